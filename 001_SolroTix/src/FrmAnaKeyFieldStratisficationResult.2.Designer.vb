@@ -1,0 +1,57 @@
+Partial Class FrmAnaKeyFieldStratisficationResult
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents CBOKeyField As System.Windows.Forms.ComboBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents LabelIndex As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Ribbon1 As System.Windows.Forms.Ribbon
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents RibbonTab1 As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanel1 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuSaveAs As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuExcel As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanel2 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuCopy As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSelectAll As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanel3 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuClose As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonTab2 As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanel4 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuHelpContent As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuHelpIndex As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuHelpSearch As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanel5 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuFAQ As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSupport As System.Windows.Forms.RibbonButton
+    Friend WithEvents Menufeedback As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuContactUs As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanel6 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuABoutUs As System.Windows.Forms.RibbonButton
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents lblRecords As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblStat As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents RibbonPanel_KeyfieldReports As System.Windows.Forms.RibbonPanel
+    Friend WithEvents Mnu_PrintReports As System.Windows.Forms.RibbonButton
+    Friend WithEvents MyPrintDocument As System.Drawing.Printing.PrintDocument
+    Friend WithEvents RibbonPanel_KeyFieldSettings As System.Windows.Forms.RibbonPanel
+    Friend WithEvents Menu_NumberSetting As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDateSetting As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal2 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal2Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal3 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal3Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal0 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal0Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate1 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate2 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate3 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate4 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MyDataGridView1 As MyDataGridView.MyDataGridView
+    Friend WithEvents DataGridView1 As MyDataGridView.MyDataGridView
+End Class

@@ -1,0 +1,185 @@
+Option Compare Text
+
+Partial Public Class FrmAnalysisStatistics
+    Inherits System.Windows.Forms.Form
+
+    Private Sub DataGridViewCharStat_CellContentDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridViewCharStat.CellContentDoubleClick,
+                                                                                       DataGridViewCharStat.CellDoubleClick
+        Dim rCurRow, cCurCol As Integer
+        rCurRow = DataGridViewCharStat.CurrentCell.RowIndex
+        cCurCol = DataGridViewCharStat.CurrentCell.ColumnIndex
+        Dim gDGVcurrentValue As String = DataGridViewCharStat.Rows(rCurRow).Cells(cCurCol).Value.ToString()
+        Dim gStatfld As String = DataGridViewCharStat.Rows(rCurRow).Cells(0).Value.ToString()
+        Dim gDrilldwnVar As String = DataGridViewCharStat.Columns(cCurCol).Name.ToString()
+
+        gDrilledDownVar = Nothing
+
+        EmptyGlobalVariables()
+
+        gReFirstFld = "[" & gDrilldwnVar & "]"
+        gReTblNo = gCurrentFileNo
+
+        gDrilledDownVar = gStatfld
+
+        If cCurCol = 0 Then Exit Sub
+        ExtractSampling = "" ' to ensure no sampling is used against results displayed in row after 3
+        Select Case gStatfld
+            Case "Starting Value ==>>"
+                If gDGVcurrentValue = "0" Then
+                    MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
+                    Exit Sub
+                End If
+                Me.gDGVcurrentValue = gDGVcurrentValue
+                Dim FrmDrillDwn As New FrmDrillDownResult
+                If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
+                FrmDrillDwn.ShowDialog()
+            Case "Number of Null Values ==>>"
+                If gDGVcurrentValue = "0" Then
+                    MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
+                    Exit Sub
+                End If
+                Me.gDGVcurrentValue = gDGVcurrentValue
+                Dim FrmDrillDwn As New FrmDrillDownResult
+                If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
+                FrmDrillDwn.ShowDialog()
+
+            Case "Ending Value ==>>"
+
+                If gDGVcurrentValue = "0" Then
+                    MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
+                    Exit Sub
+                End If
+                Me.gDGVcurrentValue = gDGVcurrentValue
+                Dim FrmDrillDwn As New FrmDrillDownResult
+                If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
+                FrmDrillDwn.ShowDialog()
+            Case "Earliest Date ==>>"
+                If gDGVcurrentValue = "0" Then
+                    MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
+                    Exit Sub
+                End If
+                Me.gDGVcurrentValue = gDGVcurrentValue
+                Dim FrmDrillDwn As New FrmDrillDownResult
+                If Svr_sCAAT_Active = False Then DrillQryString = DrillDownStat(gStatfld)
+                FrmDrillDwn.ShowDialog()
+
+            Case Else
+                If rCurRow >= 4 Then
+                    Dim StatHeaderText As Object = DataGridViewCharStat.Rows(rCurRow).Cells(0).Tag
+                    StatHeaderText = StatHeaderText.Substring(StatHeaderText.Length - 1)
+                    Dim UpperC As String = LCase(StatHeaderText)
+                    Dim LowerC As String = UCase(StatHeaderText)
+                    If Svr_sCAAT_Active = False Then DrillQryString = "Select * from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & EscapeSqlText(UpperC) & "' or left(" & gReFirstFld & ",1)='" & EscapeSqlText(LowerC) & "')  "
+                    If gDGVcurrentValue = "0" Then
+                        MessageBox.Show("No Records available", "eCAAT", MessageBoxButtons.OK)
+                        Exit Sub
+                    End If
+                    Me.gDGVcurrentValue = gDGVcurrentValue
+                    Dim FrmDrillDwn As New FrmDrillDownResult
+                    FrmDrillDwn.ShowDialog()
+                End If
+        End Select
+
+
+    End Sub
+
+    Private Shared Function EscapeSqlText(value As String) As String
+        If value Is Nothing Then Return value
+        Return value.Replace("'", "''")
+    End Function
+
+    Function DrillDownStat(StatDrill As String) As String
+        DrillQry = Nothing
+        Select Case StatDrill
+            Case "Starting Value ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "='" & EscapeSqlText(gDGVcurrentValue) & "'" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Number of Null Values ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & " is null" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Ending Value ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "='" & EscapeSqlText(gDGVcurrentValue) & "'" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "No. of Negative Records ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "<0" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "No. of Positive Records ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & ">0" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "No. of Zero Value Record ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "=0" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Record No. Of. MAX Value ==>>", "Record No. Of. MIN Value ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "in (" & gDGVcurrentValue & ")" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Maximum Value ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "= " & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "Minimum Value ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "No. of Null Value Records ==>>"
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "No. of Distinct Records ==>>"
+                DrillQry = "SELECT DISTINCT " & gReFirstFld & " From [" & tabname & "] "
+
+            Case "Earliest Date ==>>"
+                DrillQry = "Select * from [" & tabname & "] where format(" & gReFirstFld & ",""dd mmm yyyy"")='" & EscapeSqlText(gDGVcurrentValue) & "'" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "January ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "February ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "March ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "April ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "May ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "June ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "July ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "August ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "September ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "October ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "November ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "December ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Number of Null Value ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+            Case "Latest Date ==>>"
+                DrillQry = "Select * from [" & tabname & "] where format(" & gReFirstFld & ",""dd mmm yyyy"")='" & EscapeSqlText(gDGVcurrentValue) & "'" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Record Numbers of Earliest Date ==>>"
+                DrillQry = "Select * from [" & tabname & "] where sc_no in (" & gDGVcurrentValue & ")" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Record Numbers of Latest Date ==>>"
+                DrillQry = "Select * from [" & tabname & "] where sc_no in (" & gDGVcurrentValue & ")" & Replace(LCase(gReActualcond), "where", " and ") & " "
+
+            Case "Monday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Monday'"
+            Case "Tuesday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Tuesday'"
+            Case "Wednesday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Wednesday'"
+            Case "Thursday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Thursday'"
+            Case "Friday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Friday'"
+            Case "Saturday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Saturday'"
+            Case "Sunday ==>>"
+                DrillQry = "Select * from [" & tabname & "] where Format(" & gReFirstFld & ",""dddd"")='Sunday'"
+
+        End Select
+        Return DrillQry
+    End Function
+End Class

@@ -1,0 +1,62 @@
+Partial Class FrmJoinFiles
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabCtrlRelationJoinFiles As System.Windows.Forms.CustomTabControl
+
+    Friend WithEvents JoinFiles As System.Windows.Forms.TabPage
+    Friend WithEvents GrpBoxJoinFiles As System.Windows.Forms.GroupBox
+    Friend WithEvents buttonOK As System.Windows.Forms.Button
+    Friend WithEvents buttonHelp As System.Windows.Forms.Button
+    Friend WithEvents buttonCancel As System.Windows.Forms.Button
+    Friend WithEvents CmdFX As System.Windows.Forms.Button
+    Friend WithEvents txtCondition As System.Windows.Forms.TextBox
+    Friend WithEvents lblEnterQuery As System.Windows.Forms.Label
+    Friend WithEvents OptAll As System.Windows.Forms.RadioButton
+    Friend WithEvents OptRange As System.Windows.Forms.RadioButton
+    Friend WithEvents lblFrom As System.Windows.Forms.Label
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents txtFrom As System.Windows.Forms.NumericUpDown
+    Friend WithEvents txtTo As System.Windows.Forms.NumericUpDown
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents lblAccuSecFile As System.Windows.Forms.Label
+    Friend WithEvents lblAccuPriFile As System.Windows.Forms.Label
+    Friend WithEvents cboAccuSec As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAccuPri As System.Windows.Forms.ComboBox
+    Friend WithEvents lstAccuSecFlds As System.Windows.Forms.ListBox
+    Friend WithEvents lstAccuPriFlds As System.Windows.Forms.ListBox
+    Friend WithEvents chk_SelectAllSecondaryFields As System.Windows.Forms.CheckBox
+    Friend WithEvents chk_SelectAllPrimaryFields As System.Windows.Forms.CheckBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents btnEquals As System.Windows.Forms.Button
+    Friend WithEvents lstJoinSecFlds As System.Windows.Forms.ListBox
+    Friend WithEvents lstJoinPriFlds As System.Windows.Forms.ListBox
+    Friend WithEvents GrpBoxSelectMatchingFields As System.Windows.Forms.GroupBox
+    Friend WithEvents btnRemove As System.Windows.Forms.Button
+    Friend WithEvents lstJoinMatchingFlds As System.Windows.Forms.ListBox
+    Friend WithEvents cboJoinSecFiles As System.Windows.Forms.ComboBox
+    Friend WithEvents cboJoinPriFiles As System.Windows.Forms.ComboBox
+    Friend WithEvents lblSecondaryFile As System.Windows.Forms.Label
+    Friend WithEvents lblPrimaryFile As System.Windows.Forms.Label
+    Friend WithEvents Grb_ChkOption As System.Windows.Forms.GroupBox
+    Friend WithEvents Chk_SelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents Grb_SelectLocation As System.Windows.Forms.GroupBox
+    Friend WithEvents Txt_Selectedpath As System.Windows.Forms.TextBox
+    Friend WithEvents Btn_Selectpath As System.Windows.Forms.Button
+    Friend WithEvents Txt_TempName As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Rb_ExistingWorkbook As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_NewWorkbook As System.Windows.Forms.RadioButton
+    Friend WithEvents Chk_AllRecordsInBoth As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_BothTables As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Primary As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Secondary As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_AllRecordsInPrimary As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Opt_AllRecordsInBothFiles As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt_AllRecordsInPrimary As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt_NotMatchingSecondary As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt_NotMatchingPrimary As System.Windows.Forms.RadioButton
+    Friend WithEvents Opt_OnlyMatched As System.Windows.Forms.RadioButton
+End Class

@@ -1,0 +1,52 @@
+Partial Class FrmResultMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents lblRecords As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblStat As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TabControl1 As System.Windows.Forms.CustomTabControl
+    Friend WithEvents Input As System.Windows.Forms.TabPage
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents DataGridFilterExtender1 As GridViewExtensions.DataGridFilterExtender
+    Friend WithEvents Ribbon1 As System.Windows.Forms.Ribbon
+    Friend WithEvents RibbonTabFile As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanelFile As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanelEdit As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanelSampling As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanelSetting As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanelClose As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuClose As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSaveAs As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuExcel As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuCopy As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSelectAll As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSampling As System.Windows.Forms.RibbonButton
+    Friend WithEvents Menu_NumberSetting As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDateSetting As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonTabHelp As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanelHelp As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuHelpContents As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuHelpIndex As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuHelpSearch As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelOnline As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuFAQ As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSupport As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuFeedback As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuContactUs As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanel1 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuAboutUs As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal2 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal2Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal3 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal3Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal0 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal0Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate1 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate2 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate3 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate4 As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanel_ReportPrint As System.Windows.Forms.RibbonPanel
+    Friend WithEvents Mnu_Print As System.Windows.Forms.RibbonButton
+    Friend WithEvents MyPrintDocument As System.Drawing.Printing.PrintDocument
+End Class

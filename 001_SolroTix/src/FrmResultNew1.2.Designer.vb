@@ -1,0 +1,57 @@
+Partial Class FrmResultNew1
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents RibbonTab1 As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonTab2 As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanel1 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanel2 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanel3 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanel4 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents RibbonPanel5 As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuDate4 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuClose As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonTabHelp As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanelHelp As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuHelpContents As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuHelpIndex As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuHelpSearch As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelOnline As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuFAQ As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSupport As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuFeedback As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuContactUs As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelAboutUs As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuAboutUs As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelClose As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuDate3 As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonTabFile As System.Windows.Forms.RibbonTab
+    Friend WithEvents RibbonPanelFile As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuSaveAs As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuExcel As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelEdit As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuCopy As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuSelectAll As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelSampling As System.Windows.Forms.RibbonPanel
+    Friend WithEvents MenuSampling As System.Windows.Forms.RibbonButton
+    Friend WithEvents RibbonPanelSetting As System.Windows.Forms.RibbonPanel
+    Friend WithEvents Menu_NumberSetting As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal2 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal2Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal3 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal3Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal0 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDecimal0Comma As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDateSetting As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate1 As System.Windows.Forms.RibbonButton
+    Friend WithEvents MenuDate2 As System.Windows.Forms.RibbonButton
+    Friend WithEvents Ribbon1 As System.Windows.Forms.Ribbon
+    Friend WithEvents RibbonSeparator1 As System.Windows.Forms.RibbonSeparator
+    Friend WithEvents TabControl1 As System.Windows.Forms.CustomTabControl
+    Friend WithEvents Results As TabPage
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents TabPage1 As TabPage
+    Friend WithEvents SplitContainer2 As SplitContainer
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents btnCharttwoMagnify As Button
+    Friend WithEvents btnCharttwoCopy As Button
+End Class

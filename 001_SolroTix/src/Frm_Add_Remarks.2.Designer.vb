@@ -1,0 +1,57 @@
+Partial Class Frm_Add_Remarks
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CboFilter1 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboValue1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark1 As System.Windows.Forms.TextBox
+    Friend WithEvents Txt_Remark2 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue2 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter2 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField2 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark3 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue3 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter3 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField3 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark4 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue4 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter4 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField4 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark5 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue5 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter5 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField5 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark6 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue6 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter6 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField6 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark7 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue7 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter7 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField7 As System.Windows.Forms.ComboBox
+    Friend WithEvents Txt_Remark8 As System.Windows.Forms.TextBox
+    Friend WithEvents CboValue8 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboFilter8 As System.Windows.Forms.ComboBox
+    Friend WithEvents CboField8 As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents Btn_OK As System.Windows.Forms.Button
+    Friend WithEvents Btn_Help As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents Rb_Auto As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_Manual As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_MultipleColumn As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_SingleColumn As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox4 As GroupBox
+    Friend WithEvents GroupBox5 As GroupBox
+    Friend WithEvents Rb_Excel As RadioButton
+    Friend WithEvents Rb_ResultForm As RadioButton
+    Friend WithEvents Rb_OnlyRemarks As RadioButton
+    Friend WithEvents Rb_All As RadioButton
+    Friend WithEvents GroupBox6 As GroupBox
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Btn_QuickTip As Button
+End Class

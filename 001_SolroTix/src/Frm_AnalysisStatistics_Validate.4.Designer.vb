@@ -1,0 +1,4 @@
+Partial Class Frm_AnalysisStatistics_Validate
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,59 @@
+Public Class Frm_ChangeDataType
+
+    Private Sub Frm_ChangeDataType_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+        Global.SolroTix.GlobalVariable1.QuickTip = "ChangeDataType"
+
+        ' Any error stops the loop and leaves the rows added so far.
+        Try
+            ' set look and feel for the calling form
+            Call GlobalVariable1.Stylize(Me)
+
+            ' With no fields the grid stays empty.
+            If gCFOrderFields.Count = 0 Then
+                MessageBox.Show("No fields available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+
+            ' Rows follow the gCFOrderFields order. The first of gCFNum, gCFStr and gCFDate that
+            ' holds the name decides the type, and a name in none of them gets no row.
+            For k As Integer = 0 To gCFOrderFields.Count - 1
+                If gCFNum.Contains(gCFOrderFields(k)) Then
+                    ' The type word fills the Display_Format column, and Data_Type is left blank.
+                    Dim oneRow() As String = {"" & gCFOrderFields(k) & "", "Number", ""}
+                    DataGridView1.Rows.Add(oneRow)
+                ElseIf gCFStr.Contains(gCFOrderFields(k)) Then
+                    Dim oneRow() As String = {"" & gCFOrderFields(k) & "", "Text", ""}
+                    DataGridView1.Rows.Add(oneRow)
+                ElseIf gCFDate.Contains(gCFOrderFields(k)) Then
+                    Dim oneRow() As String = {"" & gCFOrderFields(k) & "", "Date", ""}
+                    DataGridView1.Rows.Add(oneRow)
+                End If
+            Next
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Sub Btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Ok.Click
+
+    End Sub
+
+    Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
+        'closes the form
+        Me.Close()
+
+        ' enable alerts and screen updating
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Exit Sub
+    End Sub
+
+    Private Sub Btn_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Help.Click
+    End Sub
+
+    Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
+        Dim tipForm As New Frm_TipOftheDay
+        tipForm.ShowDialog()
+    End Sub
+End Class

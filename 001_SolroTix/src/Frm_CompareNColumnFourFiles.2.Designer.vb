@@ -1,0 +1,67 @@
+Partial Class Frm_CompareNColumnFourFiles
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Txt_TempName As System.Windows.Forms.TextBox
+    Friend WithEvents Grb_ChkOption As System.Windows.Forms.GroupBox
+    Friend WithEvents Chk_SelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_AllInBoth As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_AllInPrimary As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_OnlyInSecondary As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_OnlyInPrimary As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_OnlyInThird As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_MatchBothTable As System.Windows.Forms.CheckBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Grp_SF_ThreeFiles As System.Windows.Forms.GroupBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Lst_SF_3_ThdFld As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Lst_SF_3_SecFld As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Lst_SF_3_PriFld As System.Windows.Forms.CheckedListBox
+    Friend WithEvents Lst_SF_3_ThdFld_SelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents Lst_SF_3_SecFld_SelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents Lst_SF_3_PriFld_SelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents Grp_ResultOption As System.Windows.Forms.GroupBox
+    Friend WithEvents Rb_ExcelSheet As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_ResultForm As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_ExistingWorkbook As System.Windows.Forms.RadioButton
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Btn_Selectpath As System.Windows.Forms.Button
+    Friend WithEvents Rb_NewWorkbook As System.Windows.Forms.RadioButton
+    Friend WithEvents buttonOK As System.Windows.Forms.Button
+    Friend WithEvents Btn_Remove As System.Windows.Forms.Button
+    Friend WithEvents Lst_Condition As System.Windows.Forms.ListBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label22 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents Lst_4thWayFld As System.Windows.Forms.ListBox
+    Friend WithEvents Cbo_4thSht As System.Windows.Forms.ComboBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Btn_Equal1 As System.Windows.Forms.Button
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Cbo_PriSht As System.Windows.Forms.ComboBox
+    Friend WithEvents Lst_PriFld As System.Windows.Forms.ListBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents Lst_SecFld As System.Windows.Forms.ListBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents Lst_3WayFld As System.Windows.Forms.ListBox
+    Friend WithEvents Cbo_SecSht As System.Windows.Forms.ComboBox
+    Friend WithEvents Cbo_3WaySht As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Btn_QuickTip As System.Windows.Forms.Button
+    Friend WithEvents lblTo As System.Windows.Forms.Label
+    Friend WithEvents lblEnterQuery As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,53 @@
+Partial Class Frm_DateAnalysisResult
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TableLayoutPanel1 As TableLayoutPanel
+    Friend WithEvents TabControl1 As Global.System.Windows.Forms.CustomTabControl
+    Friend WithEvents TabPage_Rule1 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView1 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule2 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView2 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule3 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView3 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule4 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView4 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule5 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView5 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule6 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView6 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule7 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView7 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule8 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView8 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule9 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView9 As MyDataGridView.MyDataGridView
+    Friend WithEvents TabPage_Rule10 As System.Windows.Forms.TabPage
+    Friend WithEvents DataGridView10 As MyDataGridView.MyDataGridView
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents Btn_Export As Windows.Forms.Button
+    Friend WithEvents Btn_Extract As Windows.Forms.Button
+    Friend WithEvents StatusStrip1 As Windows.Forms.StatusStrip
+    Friend WithEvents lblRecords As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblStat As Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents TableLayoutPanel3 As Windows.Forms.TableLayoutPanel
+    Friend WithEvents Lbl_Parato1 As Windows.Forms.Label
+    Friend WithEvents Chart As Windows.Forms.TabPage
+    Friend WithEvents SplitContainer1 As Windows.Forms.SplitContainer
+    Friend WithEvents Timer1 As Windows.Forms.Timer
+    Friend WithEvents Timer2 As Windows.Forms.Timer
+    Friend WithEvents GrpChart As Windows.Forms.GroupBox
+    Friend WithEvents CmdMagnify As Windows.Forms.Button
+    Friend WithEvents Button2 As Windows.Forms.Button
+    Friend WithEvents Button1 As Windows.Forms.Button
+    Friend WithEvents Funnel1 As Windows.Forms.NumericUpDown
+    Private WithEvents Rotation As Windows.Forms.NumericUpDown
+    Private WithEvents Inclination As Windows.Forms.NumericUpDown
+    Friend WithEvents lstDrawingStyle As Windows.Forms.ComboBox
+    Friend WithEvents LstDoughNutRadius As Windows.Forms.ComboBox
+    Friend WithEvents lstLabelStyle As Windows.Forms.ComboBox
+    Friend WithEvents Label4 As Windows.Forms.Label
+    Friend WithEvents Label3 As Windows.Forms.Label
+    Friend WithEvents Label2 As Windows.Forms.Label
+    Friend WithEvents ChkRotate As Windows.Forms.CheckBox
+End Class

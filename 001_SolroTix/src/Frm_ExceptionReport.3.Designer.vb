@@ -1,0 +1,4 @@
+Partial Class Frm_ExceptionReport
+    Inherits System.Windows.Forms.Form
+
+End Class

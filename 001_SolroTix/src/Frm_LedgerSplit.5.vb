@@ -1,0 +1,84 @@
+Option Compare Text
+Imports System.Math
+Imports Microsoft.Office.Core
+Imports Microsoft.Office.Interop.Excel
+Imports System.Data.OleDb
+Partial Public Class Frm_LedgerSplit
+    Inherits System.Windows.Forms.Form
+
+#Region "click Data"
+
+    Private Sub LoadTo_eC_Template()
+        Try
+            EmptyGlobalVariables()
+            EmptyAuditLogVariables()
+
+            Try
+                ' With no column selected this throws, and the outer catch skips all audit and
+                ' template logging.
+                gReFirstFld = cmb_ColumnName.SelectedItem.ToString()
+
+                ''SplitBy Value
+                Try
+                    ' A value that cannot be converted to a date throws here, and the catch ends
+                    ' the loop with only the values gathered so far.
+                    For i = 0 To lst_UsedItems.Items.Count - 1
+                        If gCFDate.Contains(gReFirstFld) Then
+                            ' Date columns are logged with the month written out, e.g. 05 March
+                            ' 2021.
+                            Dim d As Date = CType(lst_UsedItems.Items(i).ToString(), Date)
+                            ALgLowerBound = ALgLowerBound & "," & d.ToString("dd MMMM yyyy")
+                        Else
+                            ALgLowerBound = ALgLowerBound _
+                               & lst_UsedItems.Items(i).ToString() & ","
+
+                        End If
+                    Next
+                    ' Only trailing commas are removed.
+                    ALgLowerBound = ALgLowerBound.TrimEnd(",")
+                Catch ex As Exception
+                End Try
+
+                Try
+                    gRESelFld_ToDis = New ArrayList
+                    ' Every field is copied so the split result shows all columns.
+                    For j As Integer = 0 To gCFAllFields.Count - 1 Step 1
+                        gRESelFld_ToDis.Add(gCFAllFields.Item(j))
+                    Next
+                Catch ex As Exception
+                End Try
+
+                GFName = "SplitBy-Values"
+                ALgReFirstFld = gReFirstFld
+                ALgReMaxVal = gReMaxVal
+                ALgReIncrVal = gReIncrVal
+                ALgRePeriodType = gRePeriodType
+                ALgRechkFunc = GFName
+                ALgRetypofFunc = GFName
+                ALgReSecFld = gReSecFld
+                ALgReMinVal = gReMinVal
+                ALgReCondtoDisp = gReCondtoDisp
+                ALgReActualcond = gReActualcond
+                ALgReRngFrom = gReRngFrom
+                ALgReRngTo = gReRngTo
+                ALgReintFld = gReintFld
+
+                ' Under Option Compare Text this match ignores case, so "yes" also logs to the
+                ' template.
+                If eCTemp = "Yes" Then
+                    temp_GFunName = "SplitBy-Values"
+                    AddTo_TemplateLog(1)
+                End If
+
+            Catch ex As Exception
+            End Try
+        Catch ex As Exception
+        End Try
+    End Sub
+    Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
+        Dim frm_QuickTip_aspx As New Frm_TipOftheDay
+        frm_QuickTip_aspx.ShowDialog()
+    End Sub
+#End Region
+
+End Class

@@ -1,0 +1,206 @@
+Option Compare Text
+Imports Microsoft.Office.Interop
+Imports System.Math
+Imports System.Data.SqlClient
+Imports System.Drawing.Drawing2D
+Imports Microsoft.Office.Interop.Excel
+Imports Microsoft.Office.Core
+Imports itextsharp.text.pdf
+Imports itextsharp.text
+Imports System.Drawing.Printing
+Imports System.Data.Common
+Imports System.Data.Odbc
+Imports System.Security.Cryptography.X509Certificates
+Imports Microsoft.SqlServer
+
+Partial Public Class Frm_Pattern_Result
+    Inherits System.Windows.Forms.Form
+
+
+    Private Sub DataGridView4_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+
+        Try
+        Catch ex As Exception
+        End Try
+
+        Try
+
+            Dim Val As String = Nothing
+            For i = 0 To gRESelFld_ToDis.Count - 1
+                Val = Val & "[" & gRESelFld_ToDis.Item(i).ToString & "],"
+            Next
+            Val = Val.TrimEnd(",")
+            CelValue = DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(0).Value
+            CelValue1 = DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value
+            Dim CelValue1Sql As String = Replace(CelValue1 & "", "'", "''")
+
+            Try
+                P_Re1 = 0
+                P_Re2 = 0
+                Try
+                    P_Re1 = Perc_Ary_StartVal(3)
+                Catch ex As Exception
+
+                End Try
+                Try
+                    P_Re2 = Perc_Ary_EndVal(3)
+                Catch ex As Exception
+
+                End Try
+
+
+            Catch ex As Exception
+            End Try
+
+            Try
+                If Svr_sCAAT_Active = False Then
+
+                    If gCFClusterOptions = "Summary_FreeInterval" Then
+
+                        If CelValue = "Upperbound" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ")" & " and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+
+                        ElseIf CelValue = "Lowerbound" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ")" & " and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "OutOfRange" Then
+
+
+                            QryStr = "Select " & Val & " from [" & tabname & "] WHERE (" & gReFirstFld & " not between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReFirstFld & " not between " & P_Re3 & " AND " & P_Re4 & ") And (" & gReFirstFld & " not between " & P_Re5 & " AND " & P_Re6 & ") and (" & gReFirstFld & " not between " & P_Re7 & " AND " & P_Re8 & ") And (" & gReFirstFld & " not between " & P_Re9 & " AND " & P_Re10 & ") and (" & gReFirstFld & " not between " & P_Re11 & " AND " & P_Re12 & ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+
+                        ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+
+                        ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        End If
+
+                    ElseIf gCFClusterOptions = "Details" Then
+
+                        If gReMinVal1 = Nothing Then
+                            If CelValue = "C 4.1" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.2" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.3" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.4" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.5" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.6" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.7" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+
+                            ElseIf CelValue = "C 4.8" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.9" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+
+                            End If
+                        Else
+                            If CelValue = "C 4.1" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+
+                            ElseIf CelValue = "C 4.2" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.3" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.4" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.5" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.6" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.7" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.8" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            ElseIf CelValue = "C 4.9" Then
+                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+
+                            End If
+                        End If
+
+
+                    ElseIf gReMinVal1 = Nothing Then
+                        If CelValue = "C 4.1" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.2" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.3" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.4" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.5" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.6" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.7" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.8" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.9" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+
+                        End If
+                    Else
+                        If CelValue = "C 4.1" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+
+                        ElseIf CelValue = "C 4.2" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.3" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.4" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.5" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.6" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.7" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.8" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                        ElseIf CelValue = "C 4.9" Then
+                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+
+                        End If
+                    End If
+                End If
+            Catch ex As Exception
+            End Try
+            DrillDownResult(QryStr)
+        Catch ex As Exception
+        End Try
+
+
+
+    End Sub
+
+End Class

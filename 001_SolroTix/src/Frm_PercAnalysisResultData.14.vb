@@ -1,0 +1,79 @@
+Option Compare Text
+Imports System.Data.OleDb
+Imports WINCER_PF
+
+Partial Public Class Frm_PercAnalysisResultData
+    Inherits System.Windows.Forms.Form
+
+
+    Private Sub DataGridView7_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+        Try
+
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            Dim Fcondstr As String = Nothing
+
+            For m = 0 To gRESelFld_ToDis.Count - 1 'selected fields Display in Result Data
+                Fcondstr = Fcondstr & "[" & gRESelFld_ToDis.Item(m).ToString & "],"
+            Next
+            Fcondstr = Fcondstr.TrimEnd(",")
+
+            CelValue = DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(0).Value
+            CelValue1 = DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value
+
+
+            If Svr_sCAAT_Active = False Then
+                If gReMinVal1 = Nothing Then
+                    If CelValue.ToString = Nothing Then
+                        QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ") & " "
+                    Else
+                        If gCFNum.Contains(gReFirstFld) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFDate.Contains(gReFirstFld) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        Else
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        End If
+                    End If
+                Else
+                    If CelValue.ToString = Nothing Then
+                        QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ") & " "
+                    Else
+                        If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlLiteralText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlLiteralText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        Else
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ") & " "
+
+                        End If
+                    End If
+                End If
+            End If
+
+            DrillDownResult(QryStr)
+
+        Catch ex As Exception
+
+        End Try
+    End Sub
+
+    Private Shared Function SqlLiteralText(ByVal value As Object) As String
+        Return Convert.ToString(value).Replace("'", "''")
+    End Function
+End Class

@@ -1,0 +1,293 @@
+Option Compare Text
+
+Imports System.Windows.Forms.ComboBox
+Imports System.Object
+Imports System.String
+Imports SolroTix.MyDataGridView
+Imports SolroTix.AutocompleteMenu
+Imports SolroTix.ExtensionMethods
+Imports Microsoft.Office.Interop
+Imports Microsoft.Office
+Imports Microsoft.VisualBasic.ApplicationServices
+Imports System.Windows.Forms.DataVisualization
+Imports System.Windows.Forms.DataVisualization.Charting
+Imports System.Windows.Forms.DataVisualization.Charting.DataPointCollection
+Imports System.Data.OleDb
+Imports WincerDAL
+Imports WincerBAL
+Imports System.Environment
+Imports Microsoft.Win32
+Imports Microsoft.VisualStudio.Tools.Applications.Runtime
+Imports System.Deployment.Application
+
+Partial Public Class Frm_PercAnalysisResultData
+    Inherits System.Windows.Forms.Form
+
+    Private Shared Function NumLiteral(ByVal value As Object) As String
+        If TypeOf value Is String Then
+            Dim s As String = CStr(value)
+            Dim d As Double
+            If Double.TryParse(s, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, d) Then Return s.Trim()
+            Return "'" & s & "'"
+        End If
+        Return Convert.ToString(value)
+    End Function
+
+    Private Sub DataGridView9_Details()
+
+        Dim Str As String = Nothing
+
+        Try
+            If Org_Cond9 <> Nothing Then
+                Str = Org_Cond9
+                GoTo Nxt
+            End If
+        Catch ex As Exception
+        End Try
+
+        Try
+
+            If gReMinVal1 = Nothing Then
+
+                For i = 0 To Me.DataGridView9.Rows.Count() - 1
+                    CelValue = Me.DataGridView9.Rows(i).Cells(0).Value
+                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
+                    If gCFDate.Contains(gReFirstFld) Then
+                        Str = Str + "format(" + "[" + gReFirstFld + "]"
+                        Str = Str & ",'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                    Else
+                        Str = Str + "[" + gReFirstFld + "]" + " = "
+                        Str = Str & NumLiteral(CelValue) & " OR "
+                    End If
+                Next
+
+                Str = Str.TrimEnd(" ")
+                Str = Str.TrimEnd("R")
+                Str = Str.TrimEnd("O")
+                Str = Str.TrimEnd(" ")
+            Else
+                For i = 0 To Me.DataGridView9.RowCount - 1
+                    CelValue = Me.DataGridView9.Rows(i).Cells(0).Value
+                    CelValue1 = Me.DataGridView9.Rows(i).Cells(1).Value
+                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
+                    If TypeOf CelValue1 Is String Then CelValue1 = CStr(CelValue1).Replace("'", "''")
+                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                        Str = Str + "[" + gReFirstFld + "]"
+                        Str = Str & "=" & NumLiteral(CelValue1) & " and " & "["
+                        Str = Str + gReMinVal1 + "]"
+                        Str = Str + "="
+                        Str = Str & NumLiteral(CelValue) & " OR "
+                    Else
+                        If gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            Str = Str + "Format(" + "[" + gReFirstFld + "]"
+                            Str = Str & ",'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy')"
+                            Str = Str + " and " + "Format(" + "[" + gReMinVal1 + "]"
+                            Str = Str & ",'dd/MM/yyyy')" & " =" & "Format(" & "'" & CelValue & "','dd/MM/yyyy')" & " OR "
+
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            Str = Str + "format(" + "[" + gReFirstFld + "]"
+                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
+                            Str = Str & NumLiteral(CelValue) & " OR "
+
+                        ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]"
+                            Str = Str & "=" & NumLiteral(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+
+                        ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]" + "="
+                            Str = Str & NumLiteral(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+
+                        ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]" + "='"
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
+                            Str = Str + "format(" + "[" + gReFirstFld + "]"
+                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')"
+                            Str = Str & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+
+                        ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]" + "='"
+                            Str = Str & CelValue1 & "' and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+
+                        Else
+                            Str = Str + "[" + gReFirstFld + "]" + "='"
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+                        End If
+
+                    End If
+                Next
+
+                Str = Str.TrimEnd(" ")
+                Str = Str.TrimEnd("R")
+                Str = Str.TrimEnd("O")
+                Str = Str.TrimEnd(" ")
+
+            End If
+
+            Org_Cond9 = Str
+
+        Catch ex As Exception
+        End Try
+
+Nxt:
+
+        Try
+            Dim str1 As String = Nothing
+            For i As Integer = 0 To gRESelFld_ToDis.Count - 1
+                str1 = str1 + "[" + gRESelFld_ToDis.Item(i).ToString + "],"
+            Next
+            str1 = str1.TrimEnd(",")
+
+            If gReMinVal1 = Nothing Then
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+            Else
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+            End If
+
+
+            cDs = FillDataset(QryStr, CommandType.Text, Nothing) 'Query2 Send
+            Me.ResumeLayout()
+
+            Me.DataGridView9.DoubleBuffered(True)
+
+            Me.DataGridView9.DataSource = cDs.Tables(0)
+        Catch ex As Exception
+
+        End Try
+
+
+    End Sub
+
+    Private Sub DataGridView10_Details()
+
+        Dim Str As String = Nothing
+
+        Try
+            If Org_Cond10 <> Nothing Then
+                Str = Org_Cond10
+                GoTo Nxt
+            End If
+        Catch ex As Exception
+        End Try
+
+        Try
+
+            If gReMinVal1 = Nothing Then
+
+                For i = 0 To Me.DataGridView10.Rows.Count() - 1
+                    CelValue = Me.DataGridView10.Rows(i).Cells(0).Value
+                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
+                    If gCFDate.Contains(gReFirstFld) Then
+                        Str = Str + "format(" + "[" + gReFirstFld + "]"
+                        Str = Str & ",'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                    Else
+                        Str = Str + "[" + gReFirstFld + "]" + " = "
+                        Str = Str & NumLiteral(CelValue) & " OR "
+                    End If
+                Next
+
+                Str = Str.TrimEnd(" ")
+                Str = Str.TrimEnd("R")
+                Str = Str.TrimEnd("O")
+                Str = Str.TrimEnd(" ")
+            Else
+                For i = 0 To Me.DataGridView10.RowCount - 1
+                    CelValue = Me.DataGridView10.Rows(i).Cells(0).Value
+                    CelValue1 = Me.DataGridView10.Rows(i).Cells(1).Value
+                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
+                    If TypeOf CelValue1 Is String Then CelValue1 = CStr(CelValue1).Replace("'", "''")
+                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                        Str = Str + "[" + gReFirstFld + "]"
+                        Str = Str & "=" & NumLiteral(CelValue1) & " and " & "["
+                        Str = Str + gReMinVal1 + "]"
+                        Str = Str + "="
+                        Str = Str & NumLiteral(CelValue) & " OR "
+                    Else
+                        If gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            Str = Str + "Format(" + "[" + gReFirstFld + "]"
+                            Str = Str & ",'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy')"
+                            Str = Str + " and " + "Format(" + "[" + gReMinVal1 + "]"
+                            Str = Str & ",'dd/MM/yyyy')" & " =" & "Format(" & "'" & CelValue & "','dd/MM/yyyy')" & " OR "
+
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            Str = Str + "format(" + "[" + gReFirstFld + "]"
+                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
+                            Str = Str & NumLiteral(CelValue) & " OR "
+
+                        ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]"
+                            Str = Str & "=" & NumLiteral(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+
+                        ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]" + "="
+                            Str = Str & NumLiteral(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+
+                        ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]" + "='"
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+
+                        ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
+                            Str = Str + "format(" + "[" + gReFirstFld + "]"
+                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')"
+                            Str = Str & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+
+                        ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
+                            Str = Str + "[" + gReFirstFld + "]" + "='"
+                            Str = Str & CelValue1 & "' and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+
+                        Else
+                            Str = Str + "[" + gReFirstFld + "]" + "='"
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+                        End If
+
+                    End If
+                Next
+
+                Str = Str.TrimEnd(" ")
+                Str = Str.TrimEnd("R")
+                Str = Str.TrimEnd("O")
+                Str = Str.TrimEnd(" ")
+
+            End If
+
+            Org_Cond10 = Str
+
+        Catch ex As Exception
+        End Try
+
+Nxt:
+
+        Try
+            Dim str1 As String = Nothing
+            For i As Integer = 0 To gRESelFld_ToDis.Count - 1
+                str1 = str1 + "[" + gRESelFld_ToDis.Item(i).ToString + "],"
+            Next
+            str1 = str1.TrimEnd(",")
+
+            If gReMinVal1 = Nothing Then
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+            Else
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+            End If
+
+
+            cDs = FillDataset(QryStr, CommandType.Text, Nothing) 'Query2 Send
+            Me.ResumeLayout()
+
+            Me.DataGridView10.DoubleBuffered(True)
+
+            Me.DataGridView10.DataSource = cDs.Tables(0)
+        Catch ex As Exception
+
+        End Try
+
+
+    End Sub
+
+
+End Class

@@ -1,0 +1,119 @@
+Option Compare Text
+Imports System.Data.OleDb
+Imports WINCER_Tab.CustomTabControl
+Imports WINCER_PF.PathFileApp
+Imports WINCER_GRD
+Imports System.Math
+Imports System.Globalization
+Partial Public Class Frm_PercAnalysisResultData
+
+    Inherits System.Windows.Forms.Form
+
+    Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+
+        Try
+
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            Dim ColumnNameString As String = Nothing
+            For i As Integer = 0 To GlobalVariable1.gRESelFld_ToDis.Count - 1
+                ColumnNameString = ColumnNameString & "[" & GlobalVariable1.gRESelFld_ToDis.Item(i).ToString & "],"
+            Next
+            ColumnNameString = ColumnNameString.TrimEnd(CChar(","))
+
+            GlobalVariable1.CelValue = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Value
+            GlobalVariable1.CelValue1 = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value ' '' Parameter
+
+
+
+            If Server_Connection.Svr_sCAAT_Active = False Then
+                If GlobalVariable1.gReMinVal1 = Nothing Then
+                    If GlobalVariable1.CelValue.ToString = Nothing Then
+                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null  " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                    Else
+                        If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+
+
+                        ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) Then
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+
+
+                        Else
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+
+
+                        End If
+                    End If
+
+                Else
+                    If GlobalVariable1.CelValue.ToString = Nothing Then
+
+
+                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null and [" + GlobalVariable1.gReMinVal1 + "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                    Else
+
+                        If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
+
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy')" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+
+                        ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+
+                        ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+
+                        ElseIf GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue1) & " and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        ElseIf GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE format([" + GlobalVariable1.gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy') and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "'" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        ElseIf GlobalVariable1.gCFStr.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReMinVal1) Then
+
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        Else
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        End If
+
+                    End If
+                End If
+
+            End If
+            DrillDownResult(QryStr)
+        Catch ex As Exception
+
+        End Try
+
+    End Sub
+
+    Private Shared Function SqlValueText(ByVal value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) Then Return ""
+        Return CStr(value)
+    End Function
+
+    Private Shared Function SqlDateText(ByVal value As Object) As String
+        Return Replace(SqlValueText(value), "'", "''")
+    End Function
+
+    Private Shared Function SqlNumberText(ByVal value As Object) As String
+        Dim text As String = SqlValueText(value)
+        Dim number As Double
+        If Double.TryParse(text, NumberStyles.Float, CultureInfo.CurrentCulture, number) Then Return text
+        Return "'" & Replace(text, "'", "''") & "'"
+    End Function
+End Class

@@ -1,0 +1,299 @@
+Option Compare Text
+
+Public Class Frm_SoundEx
+    Dim NewFileName As String = Nothing
+    Dim SheetFileName As String = Nothing
+    Dim Cp As String = Nothing
+    Dim FstVal As String = Nothing
+    Dim RemVal As String = Nothing
+    Dim FlVal As String = Nothing
+    Dim SE_FinalVal As String = Nothing
+    Dim SE_FstVal As String = Nothing
+    Dim SE_RemVal As String = Nothing
+    Dim SE_FlVal As String = Nothing
+    Dim FldPos As Integer = 0
+    Dim FldPos1 As Integer = 0
+    Dim LastCol_Position As Integer = 0
+    Dim TotUsed_Rows As Integer = 0
+    Dim ChkColName As String = Nothing
+    Dim FldVal As String = Nothing
+    Dim lst As List(Of String) = New List(Of String)
+    Dim MySource As New AutoCompleteStringCollection()
+    Dim AryLstVal As New ArrayList
+    Dim AryLstVal1 As New ArrayList
+    Dim AryLstFld As New ArrayList
+    Dim NewColName As String = Nothing
+
+    ''' <summary>
+    ''' Index 0 of every column combo is a prompt, so gCFStr(i) sits at index i + 1. Errors while
+    ''' filling are swallowed, and SelectedIndex is set after the Try, so the prompt is always there
+    ''' to select.
+    ''' </summary>
+    Private Sub Frm_SoundEx_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+
+        ' The active workbook name is read once at load. Later workbook switches do not change Cp.
+        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+
+        ' Setting Checked here raises Rb_ExcelSheet_CheckedChanged, so the worksheet location
+        ' dialog opens modally while the form is still loading. Option Compare Text makes this
+        ' string test case-insensitive.
+        If GlobalVariable1.eLambda_Status = "True" Then
+            Rb_ExcelSheet.Checked = True
+        End If
+
+        If (eCAAT_BI_SelectState = True) Then
+            QuickTip = "Soundex"
+        Else
+            If (SCAAT_SelectState = True) Then
+                QuickTip = "Soundex"
+            Else
+                QuickTip = "Soundex"
+            End If
+        End If
+
+        Try
+            Cbo_SelectFlds.Items.Add("--Please select column name--")
+            Cbo_UserSelectFld.Items.Add("--Please select column name--")
+
+            For i As Integer = 0 To gCFStr.Count - 1
+                Cbo_SelectFlds.Items.Add(gCFStr(i))
+                Cbo_UserSelectFld.Items.Add(gCFStr(i))
+            Next
+
+
+        Catch ex As Exception
+
+        End Try
+
+        Cbo_SelectFlds.SelectedIndex = 0
+        Cbo_UserSelectFld.SelectedIndex = 0
+
+        ' This matches Rb_SoundExDup, which is checked by default in the designer.
+        Grp_SoundExDupOpt.Visible = True
+        ' Rb_Approximate is checked by default, so the exact-text inputs start hidden.
+        Label4.Visible = False
+        Txt_ExactText.Visible = False
+
+        Try
+            Cbo_Def_PriFld.Items.Add("--Please select primary column--")
+            Cbo_Def_SecFld.Items.Add("--Please select secondary column--")
+            Cbo_User_PriFld.Items.Add("--Please select primary column--")
+            Cbo_User_SecFld.Items.Add("--Please select secondary column--")
+
+            For i As Integer = 0 To gCFStr.Count - 1
+
+                Cbo_Def_PriFld.Items.Add(gCFStr(i))
+                Cbo_Def_SecFld.Items.Add(gCFStr(i))
+
+                Cbo_User_PriFld.Items.Add(gCFStr(i))
+                Cbo_User_SecFld.Items.Add(gCFStr(i))
+
+            Next
+
+        Catch ex As Exception
+
+        End Try
+
+        Cbo_Def_PriFld.SelectedIndex = 0
+        Cbo_Def_SecFld.SelectedIndex = 0
+        Cbo_User_PriFld.SelectedIndex = 0
+        Cbo_User_SecFld.SelectedIndex = 0
+
+        Label5.Visible = False
+        Txt_SL_ExactText.Visible = False
+
+    End Sub
+
+    ''' <summary>
+    ''' Statements after Close still run. Every cancel marks the template unmodified and turns Excel
+    ''' alerts and screen updating back on.
+    ''' </summary>
+    Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
+        SavedTemplate_ModifiedStatus = "False"
+        Me.Close()
+        GC.Collect()
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+    End Sub
+
+    ''' <summary>
+    ''' When the server mode flag is on, its help file wins. Otherwise BI is checked first, then
+    ''' Pro, then the default file. The BI topic name differs from the others.
+    ''' </summary>
+    Private Sub Btn_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Help.Click
+        If Svr_sCAAT_Active = True Then
+            Help.ShowHelp(Me, sCAAT_gReHelpFile, HelpNavigator.Topic, "SoundExSoundsLike.html")
+            Exit Sub
+        End If
+
+        If Svr_sCAAT_Active = False Then
+            If (eCAAT_BI_SelectState = True) Then
+                Help.ShowHelp(Me, gReHelpFile_BI, HelpNavigator.Topic, "SoundEx_SoundsLike.htm")
+            Else
+                If eCAAT_Pro_SelectState = True Then
+                    Help.ShowHelp(Me, gReHelpFile_eCPro, HelpNavigator.Topic, "SoundExSoundsLike.html")
+                Else
+                    Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "SoundExSoundsLike.html")
+                End If
+
+            End If
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Both radio buttons of a pair raise CheckedChanged on each switch, and both handlers set the
+    ''' same state. Grp_SelectColName and Grp_EnterText overlap on the page, so exactly one must
+    ''' stay visible.
+    ''' </summary>
+    Private Sub Rb_DefaultSelection_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_DefaultSelection.CheckedChanged
+        If Rb_DefaultSelection.Checked = True Then
+            Grp_SelectColName.Visible = True
+            Grp_EnterText.Visible = False
+        Else
+            Grp_SelectColName.Visible = False
+            Grp_EnterText.Visible = True
+        End If
+    End Sub
+
+    Private Sub Rb_Usertext_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_Usertext.CheckedChanged
+        If Rb_Usertext.Checked = True Then
+            Grp_EnterText.Visible = True
+            Grp_SelectColName.Visible = False
+        Else
+            Grp_EnterText.Visible = False
+            Grp_SelectColName.Visible = True
+        End If
+
+    End Sub
+
+    Private Sub Rb_SoundExStr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SoundExStr.CheckedChanged
+        If Rb_SoundExStr.Checked = True Then
+            Grp_SoundExDupOpt.Visible = False
+        Else
+            Grp_SoundExDupOpt.Visible = True
+        End If
+    End Sub
+
+    Private Sub Rb_SoundExDup_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SoundExDup.CheckedChanged
+        If Rb_SoundExDup.Checked = True Then
+            Grp_SoundExDupOpt.Visible = True
+        Else
+            Grp_SoundExDupOpt.Visible = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The exact-text box is shown only when Exact and Column mode are both checked. It is
+    ''' re-evaluated only when Rb_Exact changes.
+    ''' </summary>
+    Private Sub Rb_Exact_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_Exact.CheckedChanged
+        If Rb_Exact.Checked = True And Rb_DefaultSelection.Checked = True Then
+            Label4.Visible = True
+            Txt_ExactText.Visible = True
+        Else
+            Label4.Visible = False
+            Txt_ExactText.Visible = False
+        End If
+    End Sub
+
+
+    ''' <summary>
+    ''' Grp_SL_Def_Select and Grp_SL_UserText share one location. Keep exactly one of them visible.
+    ''' </summary>
+    Private Sub Rb_SL_DefaultSelection_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SL_DefaultSelection.CheckedChanged
+        If Rb_SL_DefaultSelection.Checked = True Then
+            Grp_SL_Def_Select.Visible = True
+            Grp_SL_UserText.Visible = False
+        Else
+            Grp_SL_Def_Select.Visible = False
+            Grp_SL_UserText.Visible = True
+        End If
+    End Sub
+
+    Private Sub Rb_SL_Usertext_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SL_Usertext.CheckedChanged
+        If Rb_SL_Usertext.Checked = True Then
+            Grp_SL_UserText.Visible = True
+            Grp_SL_Def_Select.Visible = False
+        Else
+            Grp_SL_UserText.Visible = False
+            Grp_SL_Def_Select.Visible = True
+        End If
+    End Sub
+
+    Private Sub Rb_SL_Exact_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SL_Exact.CheckedChanged
+        If Rb_SL_Exact.Checked = True And Rb_SL_DefaultSelection.Checked = True Then
+            Label5.Visible = True
+            Txt_SL_ExactText.Visible = True
+        Else
+            Label5.Visible = False
+            Txt_SL_ExactText.Visible = False
+        End If
+    End Sub
+
+    Private Sub Rb_SL_Approximate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SL_Approximate.CheckedChanged
+    End Sub
+
+    ''' <summary>
+    ''' The location dialog opens every time this button becomes checked. Its result is not read
+    ''' here.
+    ''' </summary>
+    Private Sub Rb_ExcelSheet_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_ExcelSheet.CheckedChanged
+        If Rb_ExcelSheet.Checked = True Then
+            Dim ObjExcelLoc As New Frm_ExcelSheet_Location
+            ObjExcelLoc.ShowDialog()
+        Else
+            If Rb_ResultForm.Checked = True Then
+
+            End If
+        End If
+
+    End Sub
+
+    Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
+        Dim objTipoftheday As New Frm_TipOftheDay
+        objTipoftheday.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' Ignore and Others share one group box, so only one removal source is enabled at a time. The
+    ''' listed titles carry a trailing space.
+    ''' </summary>
+    Private Sub Rb_SoundEx_Ignore_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SoundEx_Ignore.CheckedChanged
+        If Rb_SoundEx_Ignore.Checked = True Then
+            Chlb_IgnoreTxt.Enabled = True
+        Else
+            Chlb_IgnoreTxt.Enabled = False
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Per the label, several texts to remove are separated by commas in Txt_Others.
+    ''' </summary>
+    Private Sub Rb_SoundEx_Others_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SoundEx_Others.CheckedChanged
+        If Rb_SoundEx_Others.Checked = True Then
+            Txt_Others.Enabled = True
+        Else
+            Txt_Others.Enabled = False
+        End If
+    End Sub
+
+    Private Sub Rb_SoundsLike_Ignore_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SoundsLike_Ignore.CheckedChanged
+        If Rb_SoundsLike_Ignore.Checked = True Then
+            Chlb_IgnoreText.Enabled = True
+        Else
+            Chlb_IgnoreText.Enabled = False
+        End If
+
+    End Sub
+
+    Private Sub Rb_SoundsLike_Others_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_SoundsLike_Others.CheckedChanged
+        If Rb_SoundsLike_Others.Checked = True Then
+            Txt_SL_Others.Enabled = True
+        Else
+
+            Txt_SL_Others.Enabled = False
+
+        End If
+    End Sub
+End Class

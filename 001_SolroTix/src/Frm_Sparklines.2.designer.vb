@@ -1,0 +1,67 @@
+Partial Class Frm_Sparklines
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabCtrlNumericStrat As System.Windows.Forms.CustomTabControl
+    Friend WithEvents Input As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_PriDescending As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_PriAscending As System.Windows.Forms.RadioButton
+    Friend WithEvents cb_BaseColumn As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents Grp_SelPos As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_BelowData As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_RightofData As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_SparkLine As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_Chart As System.Windows.Forms.RadioButton
+    Friend WithEvents grp_Selworksheet As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_newsheet As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_Activesheet As System.Windows.Forms.RadioButton
+    Friend WithEvents Grp_ChartOptions As System.Windows.Forms.GroupBox
+    Friend WithEvents Rb_DisplayForm As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_WorkSheet As System.Windows.Forms.RadioButton
+    Friend WithEvents Chk_SelectAll As System.Windows.Forms.CheckBox
+    Friend WithEvents Grp_TrendCondition As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Resultcondition As System.Windows.Forms.TextBox
+    Friend WithEvents txt_TrendCondtion As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Chk_Maximum As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Minimum As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Average As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Sum As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Count As System.Windows.Forms.CheckBox
+    Friend WithEvents btn_ok As System.Windows.Forms.Button
+    Friend WithEvents btn_Cancel As System.Windows.Forms.Button
+    Friend WithEvents btn_Help As System.Windows.Forms.Button
+    Friend WithEvents txt_selectRange As System.Windows.Forms.TextBox
+    Friend WithEvents grp_chart As System.Windows.Forms.GroupBox
+    Friend WithEvents Grp_Sparklines As System.Windows.Forms.GroupBox
+    Friend WithEvents rb_winLoss As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_Column As System.Windows.Forms.RadioButton
+    Friend WithEvents rb_Lines As System.Windows.Forms.RadioButton
+    Friend WithEvents Grp_Combine_Column As System.Windows.Forms.GroupBox
+    Friend WithEvents cmb_DebitColumn As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Rb_minuscredit As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_minusdebit As System.Windows.Forms.RadioButton
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents cmb_CreditColumn As System.Windows.Forms.ComboBox
+    Friend WithEvents lb_CreditColumn As System.Windows.Forms.Label
+    Friend WithEvents ErrorProvider1 As System.Windows.Forms.ErrorProvider
+    Friend WithEvents Grp_Combine_MultipleCol As System.Windows.Forms.GroupBox
+    Friend WithEvents Rb_minuscredit1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Rb_minusdebit1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Chk_CombineMultipleDrCr As System.Windows.Forms.RadioButton
+    Friend WithEvents rad_OptionCombine As System.Windows.Forms.RadioButton
+    Friend WithEvents Chk_Variances As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Count_Occurrence As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_MVF As System.Windows.Forms.CheckBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Btn_QuickTip As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,13 @@
+Imports System.Windows.Forms
+
+Public Class Frm_ViewPAN
+
+    Private Sub Frm_ViewPAN_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+
+    End Sub
+
+    Private Sub Btn_Cancel_Click(sender As Object, e As EventArgs) Handles Btn_Cancel.Click
+        ' Close disposes this form unless it was opened with ShowDialog.
+        Me.Close()
+    End Sub
+End Class

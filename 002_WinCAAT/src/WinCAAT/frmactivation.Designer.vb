@@ -1,0 +1,71 @@
+Namespace WinCAAT
+Partial Class frmactivation
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents TabControl1 As System.Windows.Forms.CustomTabControl
+    Friend WithEvents TabPage_GetActivation As System.Windows.Forms.TabPage
+    Friend WithEvents CmdGetACtivationCode As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtGeneratedKey As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtGKClientName As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents CboDays As System.Windows.Forms.ComboBox
+    Friend WithEvents CmdCancel As System.Windows.Forms.Button
+    Friend WithEvents btnTestKey As System.Windows.Forms.Button
+    Friend WithEvents lblApplicationStatus As System.Windows.Forms.Label
+    Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
+    Friend WithEvents txtGetActSerialNo As System.Windows.Forms.MaskedTextBox
+    Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
+    Friend WithEvents TabPage_Welcome As System.Windows.Forms.TabPage
+    Friend WithEvents CmdACtivation As System.Windows.Forms.Button
+    Friend WithEvents btnApplicationStatus As System.Windows.Forms.Button
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents niMain As System.Windows.Forms.NotifyIcon
+    Friend WithEvents BGW_Download As System.ComponentModel.BackgroundWorker
+    Friend WithEvents WebBrowser1 As System.Windows.Forms.WebBrowser
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Radio_Online As System.Windows.Forms.RadioButton
+    Friend WithEvents Radio_Offline As System.Windows.Forms.RadioButton
+    Friend WithEvents TabPage_ActivateSurrenderLicense As System.Windows.Forms.TabPage
+    Friend WithEvents Txt_16DigitSerialNumber As System.Windows.Forms.TextBox
+    Friend WithEvents TableLayoutPanel3 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel_NotifyMe As System.Windows.Forms.Panel
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents gLic_NotifyUpDown As System.Windows.Forms.NumericUpDown
+    Friend WithEvents lblVKStatus As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Chk_Activate_eCTemplates As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Activate_TCAAT As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Activate_eCAAT_TS As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Activate_eCAAT_BI As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Activate_eCAAT As System.Windows.Forms.CheckBox
+    Friend WithEvents Btn_Verify_SerialNumber As System.Windows.Forms.Button
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents txt_Verified_SerialNumber As System.Windows.Forms.TextBox
+    Friend WithEvents Btn_Offline_Activate As System.Windows.Forms.Button
+    Friend WithEvents Btn_Previous_Attached_SerialNumber As System.Windows.Forms.Button
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents TableLayoutPanel4 As System.Windows.Forms.TableLayoutPanel
+    Friend WithEvents txt_DemoClientName As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
+    Friend WithEvents Chk_Demo_eC_Template As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Demo_TCAAT As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Demo_eCAAT_TS As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Demo_eCAAT_BI As System.Windows.Forms.CheckBox
+    Friend WithEvents Chk_Demo_eCAAT As System.Windows.Forms.CheckBox
+    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
+    Friend WithEvents Btn_DemoVerify_SerialNumber As System.Windows.Forms.Button
+    Friend WithEvents txt_DemoSerialNumber As System.Windows.Forms.TextBox
+End Class
+End Namespace
