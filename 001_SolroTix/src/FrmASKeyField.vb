@@ -61,6 +61,4 @@ Partial Public Class FrmASKeyField
     ''' The one As String applies to both names, so OrderFields is a String as well.
     ''' </summary>
     Dim OrderFields, FirFld As String
-    Dim SheetFileName As String
-    Dim Cp As String
 End Class

@@ -191,11 +191,11 @@ Public Class FrmAnaKeyfieldSatisfication
                 With dgIntervals
                     ' Interval is an Integer, so the lower limit never takes the two-decimal
                     ' format. Only the upper limit can, when the increment text has a fraction.
-                    .Rows(lintCount).Cells(0).Value = IIf(InStr(Interval, ".", CompareMethod.Text) > 0, Format(Interval, "###################0.00"), Interval)
+                    .Rows(lintCount).Cells(0).Value = IIf(InStr(CStr(Interval), ".", CompareMethod.Text) > 0, Format(Interval, "###################0.00"), Interval)
                     ' These lists are built here, but the OK handlers clear them and rebuild them
                     ' from the grid. Whatever is in the grid at OK time is what counts.
                     gLowerBound.Add(.Rows(lintCount).Cells(0).Value)
-                    .Rows(lintCount).Cells(1).Value = IIf(InStr(Interval + Val(txtResultIncrementValue.Text) - 1, ".", CompareMethod.Text) > 0, Format(Interval + Val(txtResultIncrementValue.Text) - 1, "###################0.00"), Interval + Val(txtResultIncrementValue.Text) - 1)
+                    .Rows(lintCount).Cells(1).Value = IIf(InStr(CStr(Interval + Val(txtResultIncrementValue.Text) - 1), ".", CompareMethod.Text) > 0, Format(Interval + Val(txtResultIncrementValue.Text) - 1, "###################0.00"), Interval + Val(txtResultIncrementValue.Text) - 1)
                     gUpperBound.Add(.Rows(lintCount).Cells(1).Value)
 
                 End With

@@ -623,7 +623,7 @@ Partial Public Class FrmAnalysisOutLiers
                         End Try
 
                         ' One query per group; the results are combined into DSResult.
-                        For split = 0 To GetGrpVal.Count - 1
+                        For split As Integer = 0 To GetGrpVal.Count - 1
 
                             ' The user's condition is lowercased here and every "where" in it
                             ' becomes " and ". It then follows the fixed group filter, which is

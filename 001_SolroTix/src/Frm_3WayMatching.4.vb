@@ -8,7 +8,6 @@ Partial Public Class Frm_3WayMatching
     Inherits System.Windows.Forms.Form
 
 #Region "Declaration"
-    Dim Validation2 As Integer
     Dim xDirect As Object
 
 #End Region

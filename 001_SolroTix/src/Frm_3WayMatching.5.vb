@@ -9,7 +9,6 @@ Imports System.Math
 Partial Public Class Frm_3WayMatching
     Inherits System.Windows.Forms.Form
 
-    Dim Validation3 As Integer
 
     ''' <summary>
     ''' Loads the header row (row 1) of the chosen sheet into the field lists; the placeholder item

@@ -3,9 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class Frm_3WayMatching
     Inherits System.Windows.Forms.Form
 
-    Public PriRelType
-    Public PriRelName
-    Private Validation1 As Integer
 
     ''' <summary>
     ''' Runs the duplicate check on the secondary sheet, then on the third sheet, then builds the

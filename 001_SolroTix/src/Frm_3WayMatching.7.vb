@@ -3,7 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class Frm_3WayMatching
     Inherits System.Windows.Forms.Form
 
-    Public SecRelName
 
     ''' <summary>
     ''' Returns "text", "Number", "Date" or "Currency" for SelCol in the sheet picked in Cbo_SecSht,

@@ -102,9 +102,9 @@ Partial Public Class Frm_3WayMatching
 
         Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
-        Globals.ThisAddIn.Application.ActiveSheet.UsedRange.VerticalAlignment = Interop.Excel.XlVAlign.xlVAlignTop
-        Globals.ThisAddIn.Application.ActiveSheet.UsedRange.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignLeft
-        Globals.ThisAddIn.Application.ActiveSheet.Columns("A").HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignLeft
+        Globals.ThisAddIn.Application.ActiveSheet.UsedRange.VerticalAlignment = Excel.XlVAlign.xlVAlignTop
+        Globals.ThisAddIn.Application.ActiveSheet.UsedRange.HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
+        Globals.ThisAddIn.Application.ActiveSheet.Columns("A").HorizontalAlignment = Excel.XlHAlign.xlHAlignLeft
 
         ' FreezePanes freezes everything above the selected row, so selecting row 2 keeps the
         ' header row fixed.
@@ -112,8 +112,8 @@ Partial Public Class Frm_3WayMatching
         Globals.ThisAddIn.Application.ActiveSheet.Application.ActiveWindow.FreezePanes = True
         Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).select()
 
-        Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Entirerow.VerticalAlignment = Interop.Excel.XlVAlign.xlVAlignCenter
-        Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).EntireRow.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignCenter
+        Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Entirerow.VerticalAlignment = Excel.XlVAlign.xlVAlignCenter
+        Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).EntireRow.HorizontalAlignment = Excel.XlHAlign.xlHAlignCenter
         Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
         Try
@@ -137,7 +137,7 @@ Partial Public Class Frm_3WayMatching
                         selectcellname = GlobalVariable1.REMOVEALPHA(selectcellname)
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns("" & selectcellname & "").EntireColumn.Select()
-                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                         Globals.ThisAddIn.Application.Selection.NumberFormat = "General"
 
                     ElseIf cellValue.Contains("Credit") And (cellValue.Contains("Cnt")) Then
@@ -146,7 +146,7 @@ Partial Public Class Frm_3WayMatching
                         selectcellname = GlobalVariable1.REMOVEALPHA(selectcellname)
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns("" & selectcellname & "").EntireColumn.Select()
-                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                         Globals.ThisAddIn.Application.Selection.NumberFormat = "General"
 
                     ElseIf cellValue.Contains("Debit") Or cellValue.Contains("Credit") Then
@@ -155,7 +155,7 @@ Partial Public Class Frm_3WayMatching
                         selectcellname = GlobalVariable1.REMOVEALPHA(selectcellname)
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns("" & selectcellname & "").EntireColumn.Select()
-                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                         Globals.ThisAddIn.Application.Selection.Style = "Comma"
 
                     ElseIf cellValue.Contains("Expenditure") And (cellValue.Contains("Cnt")) Then
@@ -164,7 +164,7 @@ Partial Public Class Frm_3WayMatching
                         selectcellname = GlobalVariable1.REMOVEALPHA(selectcellname)
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns("" & selectcellname & "").EntireColumn.Select()
-                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                         Globals.ThisAddIn.Application.Selection.NumberFormat = "General"
 
                     ElseIf cellValue.Contains("Expenditure") Then
@@ -173,7 +173,7 @@ Partial Public Class Frm_3WayMatching
                         selectcellname = GlobalVariable1.REMOVEALPHA(selectcellname)
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns("" & selectcellname & "").EntireColumn.Select()
-                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                         Globals.ThisAddIn.Application.Selection.Style = "Comma"
 
                     ElseIf cellValue.Contains("Sum") Or cellValue.Contains("Total") Then
@@ -182,7 +182,7 @@ Partial Public Class Frm_3WayMatching
                         selectcellname = GlobalVariable1.REMOVEALPHA(selectcellname)
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns("" & selectcellname & "").EntireColumn.Select()
-                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                        Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
                         Globals.ThisAddIn.Application.Selection.Style = "Comma"
 
                     End If
@@ -201,7 +201,7 @@ Partial Public Class Frm_3WayMatching
             For i As Integer = 0 To ColToConvert.Count - 1
                 Globals.ThisAddIn.Application.ActiveSheet.columns(ColToConvert(i) + 1).select()
                 Globals.ThisAddIn.Application.Selection.entirecolumn.select()
-                Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Interop.Excel.XlHAlign.xlHAlignRight
+                Globals.ThisAddIn.Application.Selection.HorizontalAlignment = Excel.XlHAlign.xlHAlignRight
             Next
             Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).select()
         Catch ex As Exception

@@ -102,7 +102,7 @@ Partial Public Class Frm_AppendFiles : Inherits System.Windows.Forms.Form
 
             Try
                 'Highlight All WorkSheet Name
-                For Shtname = 0 To AryShtName.Count - 1
+                For Shtname As Integer = 0 To AryShtName.Count - 1
 
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.Columns("A:A").Select

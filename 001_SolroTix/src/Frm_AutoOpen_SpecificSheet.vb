@@ -115,7 +115,7 @@ Public Class Frm_AutoOpen_SpecificSheet
 
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Dim zCount As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
-            For s = 1 To zCount
+            For s As Integer = 1 To zCount
                 SheetName = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(s).Name
                 Cbo_SelectedSheet.Items.Add(SheetName)
             Next

@@ -17,7 +17,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' "1234,5". Anything non-numeric, including Nothing or an empty string, throws
     ''' FormatException, which the calling handler swallows, so no drill-down opens.
     ''' </summary>
-    Private Shared Function ToSqlNumber(value As Object) As String
+    Private Shared Function ToSqlNumber_10(value As Object) As String
         If TypeOf value Is Double OrElse TypeOf value Is Single Then
             ' "R" keeps enough digits for the literal to parse back to the same Double.
             Return Convert.ToDouble(value).ToString("R", CultureInfo.InvariantCulture)
@@ -80,11 +80,11 @@ Partial Public Class Frm_CharacterAnalysisResult
                         ' Replace follows Option Compare Text, so the active filter's WHERE in any
                         ' letter case becomes an AND that extends this condition; an empty filter
                         ' adds nothing.
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     Else
                         QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     End If
@@ -128,11 +128,11 @@ Partial Public Class Frm_CharacterAnalysisResult
             Else
                 If Svr_sCAAT_Active = False Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     Else
                         QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     End If
@@ -177,11 +177,11 @@ Partial Public Class Frm_CharacterAnalysisResult
             Else
                 If Svr_sCAAT_Active = False Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     Else
                         QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
                     End If

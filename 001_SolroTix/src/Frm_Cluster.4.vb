@@ -222,12 +222,12 @@ Partial Public Class Frm_Cluster
                 End If
 
                 With dgIntervals
-                    .Rows(iRow).Cells(0).Value = CInt(IIf(InStr(iCount, ".", CompareMethod.Text) > 0, Format(iCount, "###################0.00"), iCount))
+                    .Rows(iRow).Cells(0).Value = CInt(IIf(InStr(CStr(iCount), ".", CompareMethod.Text) > 0, Format(iCount, "###################0.00"), iCount))
 
                     gLowerBound.Add(.Rows(iRow).Cells(0).Value)
                     ' Upper bound is start + width - 1, so bands are contiguous integer ranges,
                     ' e.g. 0–24, 25–49, 50–74, 75–99.
-                    .Rows(iRow).Cells(1).Value = CInt(IIf(InStr(iCount + Val(nCount) - 1, ".", CompareMethod.Text) > 0, Format(iCount + Val(nCount) - 1, "###################0.00"), iCount + Val(nCount) - 1))
+                    .Rows(iRow).Cells(1).Value = CInt(IIf(InStr(CStr(iCount + Val(nCount) - 1), ".", CompareMethod.Text) > 0, Format(iCount + Val(nCount) - 1, "###################0.00"), iCount + Val(nCount) - 1))
                     gUpperBound.Add(.Rows(iRow).Cells(1).Value)
 
                 End With

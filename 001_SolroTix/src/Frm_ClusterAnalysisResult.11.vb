@@ -60,13 +60,13 @@ Partial Public Class Frm_ClusterAnalysisResult
                         CelValue1 = DataGridView6.Rows(DataGridView6.CurrentCell.RowIndex).Cells(1).Value
 
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = False Then
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         Else
                             QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
@@ -117,32 +117,32 @@ Partial Public Class Frm_ClusterAnalysisResult
                         If gCFNum.Contains(gReMinVal1) = True Then
 
                             If CelValue = "C 6.1" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.1' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re1 & " And " & gReSecFld & " <= " & S_Re2 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.1' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re1 & " And " & gReSecFld & " <= " & S_Re2 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.2" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.2' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re3 & " And " & gReSecFld & " <= " & S_Re4 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.2' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re3 & " And " & gReSecFld & " <= " & S_Re4 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.3" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.3' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re5 & " And " & gReSecFld & " <= " & S_Re6 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.3' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re5 & " And " & gReSecFld & " <= " & S_Re6 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.4" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.4' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re7 & " And " & gReSecFld & " <= " & S_Re8 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.4' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re7 & " And " & gReSecFld & " <= " & S_Re8 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.5" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.5' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re9 & " And " & gReSecFld & " <= " & S_Re10 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.5' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re9 & " And " & gReSecFld & " <= " & S_Re10 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.6" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.6' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re11 & " And " & gReSecFld & " <= " & S_Re12 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.6' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re11 & " And " & gReSecFld & " <= " & S_Re12 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.7" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.7' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re13 & " And " & gReSecFld & " <= " & S_Re14 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.7' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re13 & " And " & gReSecFld & " <= " & S_Re14 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.8" Then
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.8' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re15 & " And " & gReSecFld & " <= " & S_Re16 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.8' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re15 & " And " & gReSecFld & " <= " & S_Re16 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.9" Then
 
-                                QryStr = "Select " & ComOpt_Value & ", 'C 6.9' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re17 & " And " & gReSecFld & " <= " & S_Re18 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & ComOpt_Value & ", 'C 6.9' As C_Identifier From [" & tabname & "] where  " & gReMinVal1 & " = " & NumericLiteral_11(CelValue1) & " and  " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " And ( " & "" & gReSecFld & " >= " & S_Re17 & " And " & gReSecFld & " <= " & S_Re18 & ")  " & gDGVcurrentValueGroupBy & "  Group By [" & gReMinVal1 & "]," & ComOpt_Value & " Order By " & gReFirstFld & ""
                             End If
                         ElseIf gCFDate.Contains(gReMinVal1) = True Then
 
@@ -218,7 +218,7 @@ Partial Public Class Frm_ClusterAnalysisResult
         End Try
     End Sub
 
-    Private Function NumericLiteral(value As Object) As String
+    Private Function NumericLiteral_11(value As Object) As String
         Dim text As String = value & ""
         Dim number As Double
         If Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then

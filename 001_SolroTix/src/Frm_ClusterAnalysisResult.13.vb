@@ -47,8 +47,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Dim SafeCelValue1 As String = Replace(CelValue1 & "", "'", "''")
                 ' A non-numeric cell yields "= NULL". Under SQL rules that comparison is never
                 ' true, so the drill-down returns no rows rather than a malformed statement.
-                Dim NumCelValue As String = NumericLiteral(CelValue)
-                Dim NumCelValue1 As String = NumericLiteral(CelValue1)
+                Dim NumCelValue As String = NumericLiteral_13(CelValue)
+                Dim NumCelValue1 As String = NumericLiteral_13(CelValue1)
                 ' Queries are built only when Svr_sCAAT_Active is False. Otherwise QryStr is
                 ' passed on unchanged.
                 If Svr_sCAAT_Active = False Then
@@ -58,7 +58,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         ' and NumCelValue1 were already taken from the earlier read.
                         CelValue1 = DataGridView8.Rows(Me.DataGridView8.CurrentCell.RowIndex).Cells(1).Value
                         ' Membership in gCFNum decides quoting. Numeric columns get the
-                        ' NumericLiteral text; all others get a quoted literal. The four branches
+                        ' NumericLiteral_13 text; all others get a quoted literal. The four branches
                         ' cover every combination for the two compared columns.
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
                             ' gReActualcond has its WHERE turned into " and ", so the saved filter
@@ -198,7 +198,7 @@ Partial Public Class Frm_ClusterAnalysisResult
     ''' exponent and surrounding blanks, but not thousands separators: "1,234" gives "NULL". Nothing
     ''' and DBNull become "", which fails to parse and also gives "NULL".
     ''' </summary>
-    Private Function NumericLiteral(value As Object) As String
+    Private Function NumericLiteral_13(value As Object) As String
         Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Double
         ' The invariant culture parses "NaN" and "Infinity". They are rejected here because

@@ -180,7 +180,7 @@ Partial Public Class Frm_CompareColumns
                     ' The list is rebuilt on each run and holds the checked input fields in list
                     ' order.
                     gRESelFld_ToDis = New ArrayList
-                    For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                    For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                         If Lst_SelInputFld.GetItemChecked(s) = True Then
                             gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                         End If
@@ -372,7 +372,7 @@ Partial Public Class Frm_CompareColumns
 
                 Try
                     gRESelFld_ToDis = New ArrayList
-                    For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                    For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                         If Lst_SelInputFld.GetItemChecked(s) = True Then
                             gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                         End If
@@ -521,7 +521,7 @@ Partial Public Class Frm_CompareColumns
 
                 Try
                     gRESelFld_ToDis = New ArrayList
-                    For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                    For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                         If Lst_SelInputFld.GetItemChecked(s) = True Then
                             gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                         End If
@@ -672,7 +672,7 @@ Partial Public Class Frm_CompareColumns
 
                 Try
                     gRESelFld_ToDis = New ArrayList
-                    For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                    For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                         If Lst_SelInputFld.GetItemChecked(s) = True Then
                             gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                         End If
@@ -821,7 +821,7 @@ Partial Public Class Frm_CompareColumns
 
                 Try
                     gRESelFld_ToDis = New ArrayList
-                    For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                    For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                         If Lst_SelInputFld.GetItemChecked(s) = True Then
                             gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                         End If
@@ -977,7 +977,7 @@ Partial Public Class Frm_CompareColumns
 
                     Try
                         gRESelFld_ToDis = New ArrayList
-                        For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                        For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                             If Lst_SelInputFld.GetItemChecked(s) = True Then
                                 gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                             End If
@@ -1070,7 +1070,7 @@ Partial Public Class Frm_CompareColumns
 
                     Try
                         gRESelFld_ToDis = New ArrayList
-                        For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                        For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                             If Lst_SelInputFld.GetItemChecked(s) = True Then
                                 gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                             End If
@@ -1158,7 +1158,7 @@ Partial Public Class Frm_CompareColumns
 
                     Try
                         gRESelFld_ToDis = New ArrayList
-                        For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                        For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                             If Lst_SelInputFld.GetItemChecked(s) = True Then
                                 gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                             End If
@@ -1245,7 +1245,7 @@ Partial Public Class Frm_CompareColumns
 
                     Try
                         gRESelFld_ToDis = New ArrayList
-                        For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                        For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                             If Lst_SelInputFld.GetItemChecked(s) = True Then
                                 gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                             End If
@@ -1332,7 +1332,7 @@ Partial Public Class Frm_CompareColumns
 
                     Try
                         gRESelFld_ToDis = New ArrayList
-                        For s = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
+                        For s As Integer = 0 To Lst_SelInputFld.Items.Count - 1 Step 1
                             If Lst_SelInputFld.GetItemChecked(s) = True Then
                                 gRESelFld_ToDis.Add(Lst_SelInputFld.Items(s).ToString)
                             End If

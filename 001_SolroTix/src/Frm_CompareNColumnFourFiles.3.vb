@@ -91,7 +91,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
             ' Same pattern for the second sheet, using alias sf and prefix s_. One checked field
             ' Amount gives "sf.[Amount] as [s_Amount]". Like gReMinVal, gReMaxVal is appended to
             ' without being reset in this method.
-            For s = 0 To Lst_SF_3_SecFld.CheckedItems.Count - 1 ''To display selected fields from secondary table
+            For s As Integer = 0 To Lst_SF_3_SecFld.CheckedItems.Count - 1 ''To display selected fields from secondary table
                 gReMaxVal = gReMaxVal & "sf." & "[" & Lst_SF_3_SecFld.CheckedItems(s).ToString & "]" & " as " & "[s_" & Lst_SF_3_SecFld.CheckedItems(s).ToString & "],"
             Next
             gReMaxVal = gReMaxVal.TrimEnd(",")

@@ -44,7 +44,7 @@ Partial Public Class Frm_Consolidate
                         ' Every primary field must appear somewhere in the header row; column
                         ' order is not compared. Example: primary A, B, C matches a sheet whose
                         ' headers are C, A, B.
-                        For s = 0 To Mul_PriFileFldOrder.Count - 1
+                        For s As Integer = 0 To Mul_PriFileFldOrder.Count - 1
                             If Mul_SecFileFldOrder.Contains(Mul_PriFileFldOrder(s).ToString) = True Then
                             Else
                                 ' One missing field rejects the sheet at once. The jump leaves

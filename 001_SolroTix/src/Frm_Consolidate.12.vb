@@ -9,7 +9,6 @@ Imports System.IO
 Imports System.Data
 Imports Microsoft.Win32
 Imports System.Collections
-Imports System.String
 Imports Microsoft.VisualBasic.FileSystem
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports System.Windows.Forms
@@ -522,5 +521,43 @@ Partial Public Class Frm_Consolidate
             Call GlobalVariable1.AryDelWorksheets.Clear()
 
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Appends the secondary sheets checked on the Input tab below the primary sheet, in one
+    ''' result sheet whose first column is WorkSheetName. It runs after the consolidate report
+    ''' when Chk_SigleAppendFiles is checked, with the same record condition (gReActualcond).
+    ''' </summary>
+    Private Sub AppendFiles_SingleSheetLogic()
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        STartProgressBar()
+        Try
+            GlobalVariable1.tabname = Cbo_PrimarySheet.SelectedItem.ToString & "$"
+            GlobalVariable1.AppendSecTblList = New ArrayList
+            AryShtName.Clear()
+            AryShtName.Add(Cbo_PrimarySheet.SelectedItem.ToString)
+            For Each SecSht As Object In Consolidate_SelSecSht
+                GlobalVariable1.AppendSecTblList.Add(SecSht.ToString & "$")
+                AryShtName.Add(SecSht.ToString)
+            Next
+            ' Every column of the primary sheet, e.g. "[sc_no],[Amount]", the same list the
+            ' consolidate table was built from.
+            gReSecFld = gCFAllPriField
+            AppendFiles_NewLogic()
+            Try
+                EmpRow()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns.WrapText = False
+                Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
+            Catch ex As Exception
+            End Try
+            Call GlobalVariable1.EnableDisableMenuAfterExcelView()
+        Catch ex As Exception
+            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+        EndProgressBar()
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
     End Sub
   End Class

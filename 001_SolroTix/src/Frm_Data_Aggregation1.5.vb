@@ -210,7 +210,7 @@ Partial Public Class Frm_Data_Aggregation1
                     Next
 
                     STartProgressBar()
-                    For s = 0 To Chk_ListofWorkSheet.CheckedItems.Count - 1
+                    For s As Integer = 0 To Chk_ListofWorkSheet.CheckedItems.Count - 1
                         SheetName = Chk_ListofWorkSheet.CheckedItems(s).ToString
                         ' If the opened workbook has no sheet of that name, the error is ignored
                         ' and the range is copied from whichever sheet is active.

@@ -3,7 +3,6 @@ Option Compare Text
 Partial Public Class Frm_JoinAndCompute2Files
     Inherits System.Windows.Forms.Form
 
-    Private Ary_Compute_Result As ArrayList
 
     Private Sub Btn_Add_Click(sender As System.Object, e As System.EventArgs) Handles Btn_Add.Click
         Dim i As Integer

@@ -5,7 +5,6 @@ Imports Microsoft.Office.Interop
 Partial Public Class Frm_JoinFilesTest
     Inherits System.Windows.Forms.Form
 
-    Public SecRelName
 
     Private Sub Load_Excel1()
         Globals.ThisAddIn.Application.DisplayAlerts = False

@@ -11,8 +11,6 @@ Imports System.Runtime.InteropServices
 Partial Public Class Frm_JoinFilesTest
     Inherits System.Windows.Forms.Form
 
-    Public PriRelType As Object
-    Public PriRelName As Object
 
     Private Function RelPriFlds(ByVal SelCol As String) As String
         Dim NewPriField As String = Nothing

@@ -19,7 +19,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' number. Null, DBNull and unparsable text come back as a quoted literal with single quotes
     ''' doubled, so null gives ''.
     ''' </summary>
-    Private Shared Function NumericLiteral(ByVal value As Object) As String
+    Private Shared Function NumericLiteral_8(ByVal value As Object) As String
         ' Formatting with the current culture matches the parse below, so the decimal separator
         ' survives the round trip.
         Dim text As String = If(value Is Nothing OrElse IsDBNull(value), "", Convert.ToString(value, CultureInfo.CurrentCulture))
@@ -68,18 +68,18 @@ Partial Public Class Frm_NumericAnalysisResult
             ' QryStr as it already stands.
             If Not Svr_sCAAT_Active Then
                 ' gCFNum holds numeric column names without brackets, so brackets are stripped
-                ' before the lookup. Numeric columns get NumericLiteral and other columns get a
+                ' before the lookup. Numeric columns get NumericLiteral_8 and other columns get a
                 ' quoted literal with single quotes doubled. The four branches cover each
                 ' numeric/text mix of the two columns.
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                     ' The WHERE keyword in the active condition is replaced case-insensitively
                     ' with " and ", so the existing filter narrows the drill-down further. An
                     ' empty condition adds nothing.
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
                     QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
@@ -116,11 +116,11 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             If Not Svr_sCAAT_Active Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
                     QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
@@ -157,11 +157,11 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             If Not Svr_sCAAT_Active Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
                     QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If

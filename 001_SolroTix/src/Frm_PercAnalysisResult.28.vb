@@ -26,7 +26,7 @@ Partial Public Class Frm_PercAnalysisResult
         Try
 
             If DisplayType = "Summary" Then
-                ' Summary filters on the first key column only. Values go through SqlLiteral, so
+                ' Summary filters on the first key column only. Values go through SqlLiteral_28, so
                 ' numbers stay unquoted.
                 For i = 0 To DataGridView2.Rows.Count - 1
 
@@ -37,7 +37,7 @@ Partial Public Class Frm_PercAnalysisResult
                         ' sides, so a time of day stored in the column does not stop a match.
                         MFldCond_VAL &= "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') OR "
                     Else
-                        MFldCond_VAL = MFldCond_VAL & "[" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " OR "
+                        MFldCond_VAL = MFldCond_VAL & "[" & gReFirstFld & "]=" & SqlLiteral_28(CelValue) & " OR "
                     End If
                 Next
 
@@ -58,9 +58,9 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         ' Each row becomes its own parenthesized pair, so both keys of one row
                         ' must match together before the rows are ORed.
-                        MFldCond_VAL &= "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(CelValue1) & ") OR "
+                        MFldCond_VAL &= "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral_28(CelValue1) & ") OR "
                     Else
-                        MFldCond_VAL = MFldCond_VAL & "([" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(CelValue1) & ") OR "
+                        MFldCond_VAL = MFldCond_VAL & "([" & gReFirstFld & "]=" & SqlLiteral_28(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral_28(CelValue1) & ") OR "
                     End If
 
                 Next
@@ -140,7 +140,7 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         MFldCond_VAL &= "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') OR "
                     Else
-                        MFldCond_VAL = MFldCond_VAL & "[" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " OR "
+                        MFldCond_VAL = MFldCond_VAL & "[" & gReFirstFld & "]=" & SqlLiteral_28(CelValue) & " OR "
                     End If
                 Next
                 MFldCond_VAL = MFldCond_VAL.TrimEnd(" ")
@@ -152,9 +152,9 @@ Partial Public Class Frm_PercAnalysisResult
                     CelValue = DataGridView3.Rows(i).Cells(0).Value
                     CelValue1 = DataGridView3.Rows(i).Cells(1).Value
                     If gCFDate.Contains(gReFirstFld) Then
-                        MFldCond_VAL &= "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(CelValue1) & ") OR "
+                        MFldCond_VAL &= "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral_28(CelValue1) & ") OR "
                     Else
-                        MFldCond_VAL = MFldCond_VAL & "([" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(CelValue1) & ") OR "
+                        MFldCond_VAL = MFldCond_VAL & "([" & gReFirstFld & "]=" & SqlLiteral_28(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral_28(CelValue1) & ") OR "
                     End If
                 Next
                 MFldCond_VAL = MFldCond_VAL.TrimEnd(" ")
@@ -223,7 +223,7 @@ Partial Public Class Frm_PercAnalysisResult
 
                     Else
 
-                        MFldCond_VAL = MFldCond_VAL & "[" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " OR "
+                        MFldCond_VAL = MFldCond_VAL & "[" & gReFirstFld & "]=" & SqlLiteral_28(CelValue) & " OR "
                     End If
                 Next
 
@@ -238,9 +238,9 @@ Partial Public Class Frm_PercAnalysisResult
                     CelValue1 = DataGridView4.Rows(i).Cells(1).Value
 
                     If gCFDate.Contains(gReFirstFld) Then
-                        MFldCond_VAL &= "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(CelValue1) & ") OR "
+                        MFldCond_VAL &= "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlEscape(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral_28(CelValue1) & ") OR "
                     Else
-                        MFldCond_VAL = MFldCond_VAL & "([" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(CelValue1) & ") OR "
+                        MFldCond_VAL = MFldCond_VAL & "([" & gReFirstFld & "]=" & SqlLiteral_28(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral_28(CelValue1) & ") OR "
                     End If
 
                 Next
@@ -302,7 +302,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' Turns a cell value into a SQL literal, keeping numeric text as it is and quoting anything
     ''' else.
     ''' </summary>
-    Private Shared Function SqlLiteral(ByVal value As Object) As String
+    Private Shared Function SqlLiteral_28(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value)
         Dim number As Double
         ' Numeric text that parses in the invariant culture goes in unquoted, so "12.5" and "-3e2"

@@ -12,7 +12,7 @@ Imports WINCER_PF.WincerPivot
 Partial Public Class Frm_PercAnalysisResult
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function ToSqlLiteral(ByVal value As Object) As String
+    Private Shared Function ToSqlLiteral_29(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Double
         If TypeOf value Is Boolean OrElse Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) Then
@@ -30,7 +30,7 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         SummaryCol3 = SummaryCol3 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') OR "
                     Else
-                        SummaryCol3 = SummaryCol3 & "[" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " OR "
+                        SummaryCol3 = SummaryCol3 & "[" & gReFirstFld & "]=" & ToSqlLiteral_29(CelValue) & " OR "
                     End If
                 Next i
 
@@ -44,9 +44,9 @@ Partial Public Class Frm_PercAnalysisResult
                     CelValue = DataGridView5.Rows(i).Cells(0).Value()
                     CelValue1 = DataGridView5.Rows(i).Cells(1).Value()
                     If gCFDate.Contains(gReFirstFld) Then
-                        SummaryCol3 = SummaryCol3 & "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral(CelValue1) & ") OR "
+                        SummaryCol3 = SummaryCol3 & "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral_29(CelValue1) & ") OR "
                     Else
-                        SummaryCol3 = SummaryCol3 & "([" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral(CelValue1) & ") OR "
+                        SummaryCol3 = SummaryCol3 & "([" & gReFirstFld & "]=" & ToSqlLiteral_29(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral_29(CelValue1) & ") OR "
                     End If
                 Next i
 
@@ -109,7 +109,7 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         SummaryCol4 = SummaryCol4 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') OR "
                     Else
-                        SummaryCol4 = SummaryCol4 & "[" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " OR "
+                        SummaryCol4 = SummaryCol4 & "[" & gReFirstFld & "]=" & ToSqlLiteral_29(CelValue) & " OR "
                     End If
                 Next i
 
@@ -123,9 +123,9 @@ Partial Public Class Frm_PercAnalysisResult
                     CelValue = DataGridView6.Rows(i).Cells(0).Value()
                     CelValue1 = DataGridView6.Rows(i).Cells(1).Value()
                     If gCFDate.Contains(gReFirstFld) Then
-                        SummaryCol4 = SummaryCol4 & "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral(CelValue1) & ") OR "
+                        SummaryCol4 = SummaryCol4 & "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral_29(CelValue1) & ") OR "
                     Else
-                        SummaryCol4 = SummaryCol4 & "([" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral(CelValue1) & ") OR "
+                        SummaryCol4 = SummaryCol4 & "([" & gReFirstFld & "]=" & ToSqlLiteral_29(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral_29(CelValue1) & ") OR "
                     End If
                 Next i
 
@@ -188,7 +188,7 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         SummaryCol5 = SummaryCol5 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') OR "
                     Else
-                        SummaryCol5 = SummaryCol5 & "[" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " OR "
+                        SummaryCol5 = SummaryCol5 & "[" & gReFirstFld & "]=" & ToSqlLiteral_29(CelValue) & " OR "
                     End If
                 Next i
 
@@ -202,9 +202,9 @@ Partial Public Class Frm_PercAnalysisResult
                     CelValue = DataGridView7.Rows(i).Cells(0).Value()
                     CelValue1 = DataGridView7.Rows(i).Cells(1).Value()
                     If gCFDate.Contains(gReFirstFld) Then
-                        SummaryCol5 = SummaryCol5 & "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral(CelValue1) & ") OR "
+                        SummaryCol5 = SummaryCol5 & "(format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral_29(CelValue1) & ") OR "
                     Else
-                        SummaryCol5 = SummaryCol5 & "([" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral(CelValue1) & ") OR "
+                        SummaryCol5 = SummaryCol5 & "([" & gReFirstFld & "]=" & ToSqlLiteral_29(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral_29(CelValue1) & ") OR "
                     End If
                 Next i
 

@@ -43,7 +43,7 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         StrWhere = StrWhere + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuotedText(CelValue) & "','dd/MM/yyyy') OR "
                     Else
-                        StrWhere = StrWhere + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue) & " OR "
+                        StrWhere = StrWhere + "[" + gReFirstFld + "]=" & NumericLiteral_31(CelValue) & " OR "
                     End If
 
                 Next
@@ -61,9 +61,9 @@ Partial Public Class Frm_PercAnalysisResult
                     If gCFDate.Contains(gReFirstFld) Then
                         ' Each row adds one bracketed pair, e.g. "([F1]=5 and [F2]=7) OR ", so the
                         ' AND binds inside each row before the ORs join rows.
-                        StrWhere = StrWhere + "(format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuotedText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(CelValue1) & ") OR "
+                        StrWhere = StrWhere + "(format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuotedText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral_31(CelValue1) & ") OR "
                     Else
-                        StrWhere = StrWhere + "([" + gReFirstFld + "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(CelValue1) & ") OR "
+                        StrWhere = StrWhere + "([" + gReFirstFld + "]=" & NumericLiteral_31(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral_31(CelValue1) & ") OR "
                     End If
 
                 Next
@@ -168,7 +168,7 @@ Partial Public Class Frm_PercAnalysisResult
                     If IsDBNull(CelValue) Then
                         strCon = strCon & groupcols.GetValue(i).ToString() & " IS NULL"
                     Else
-                        strCon = strCon & groupcols.GetValue(i).ToString() & "=" & NumericLiteral(CelValue) & ","
+                        strCon = strCon & groupcols.GetValue(i).ToString() & "=" & NumericLiteral_31(CelValue) & ","
                     End If
                 End If
 
@@ -199,7 +199,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' A string that parses with the invariant culture is emitted unquoted: "12.5" gives 12.5. Any
     ''' other string is quoted: "abc" gives 'abc'. Non-strings are emitted as their text form.
     ''' </summary>
-    Private Shared Function NumericLiteral(value As Object) As String
+    Private Shared Function NumericLiteral_31(value As Object) As String
         If TypeOf value Is String Then
             Dim text As String = DirectCast(value, String)
             Dim number As Double

@@ -8,7 +8,7 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText(ByVal value As Object) As String
+    Private Function SqlText_11(ByVal value As Object) As String
         Return CStr(value & "").Replace("'", "''")
     End Function
 
@@ -45,9 +45,9 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue) & " " + Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ") + " "
                         End If
                     End If
                 Else
@@ -58,21 +58,21 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]" + "='" & SqlText(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "='" & SqlText(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ") + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
                         End If
 
                     End If

@@ -12,7 +12,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' culture; it is not reformatted. Any other text throws FormatException, which the
     ''' double-click handler's Catch swallows, so no drill-down opens.
     ''' </summary>
-    Private Shared Function SqlNumber(value As Object) As String
+    Private Shared Function SqlNumber_15(value As Object) As String
         Dim text As String = Convert.ToString(value)
         Dim number As Double
         If text = "" OrElse Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then
@@ -56,7 +56,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
                             ' Both sides are formatted as dd/MM/yyyy, so rows match on the day and
                             ' any time of day is ignored.
@@ -69,30 +69,30 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         Else
                             ' Any type pairing not matched above ends here: the first value is
-                            ' quoted as text and the second is passed through SqlNumber.
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            ' quoted as text and the second is passed through SqlNumber_15.
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
                         End If
                     End If
                 End If

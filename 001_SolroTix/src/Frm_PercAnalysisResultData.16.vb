@@ -3,12 +3,12 @@ Option Compare Text
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText(ByVal value As Object) As String
+    Private Function SqlText_16(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         Return Replace(CStr(value), "'", "''")
     End Function
 
-    Private Function SqlNumber(ByVal value As Object) As String
+    Private Function SqlNumber_16(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         Dim text As String = CStr(value)
         If text = "" OrElse IsNumeric(text) Then Return text
@@ -37,35 +37,35 @@ Partial Public Class Frm_PercAnalysisResultData
                         QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ") & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
                         End If
                     End If
                 End If

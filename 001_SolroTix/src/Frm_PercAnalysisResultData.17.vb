@@ -26,9 +26,9 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue & " " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         End If
                     End If
                 Else
@@ -38,21 +38,21 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         End If
                     End If
                 End If
@@ -63,7 +63,7 @@ Partial Public Class Frm_PercAnalysisResultData
         End Try
     End Sub
 
-    Private Shared Function SqlText(value As Object) As String
+    Private Shared Function SqlText_17(value As Object) As String
         Dim text As String = "" & value
         Return Replace(text, "'", "''")
     End Function

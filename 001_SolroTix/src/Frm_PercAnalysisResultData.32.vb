@@ -24,7 +24,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' text unchanged so it can go straight into the SQL. Nothing, blanks, NaN or infinity raise
     ''' FormatException, which ends the current condition build in the caller's Catch.
     ''' </summary>
-    Private Shared Function SqlNumber(ByVal value As Object) As String
+    Private Shared Function SqlNumber_32(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture).Trim()
         Dim number As Double
         If Not Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, number) OrElse Double.IsNaN(number) OrElse Double.IsInfinity(number) Then
@@ -63,7 +63,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') " & "OR "
 
                     Else
-                        Fld_cond = Fld_cond & "[" & gReFirstFld & "] = " & SqlNumber(CelValue) & " OR "
+                        Fld_cond = Fld_cond & "[" & gReFirstFld & "] = " & SqlNumber_32(CelValue) & " OR "
                     End If
                 Next r
                 ' These trims strip the trailing " OR " in this order. For example, "[A] = 5 OR "
@@ -81,19 +81,19 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' branch below.
                     CelValue1 = DataGridView1.Rows(r).Cells(1).Value
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                        Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and " & "[" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                        Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and " & "[" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                         Fld_cond = Fld_cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
+                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                                Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & Replace(CelValue & "", "'", "''") & "'" & " OR "
+                                Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & Replace(CelValue & "", "'", "''") & "'" & " OR "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "'" & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "'" & " and [" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
 
 
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
@@ -104,7 +104,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Else
                             ' This is the fallback for any other type mix: the first key is
                             ' compared as text and the second as a number.
-                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
 
                         End If
                     End If
@@ -174,7 +174,7 @@ Aft:
                         Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') " & "OR "
 
                     Else
-                        Fld_cond = Fld_cond & "[" & gReFirstFld & "] = " & SqlNumber(CelValue) & " OR "
+                        Fld_cond = Fld_cond & "[" & gReFirstFld & "] = " & SqlNumber_32(CelValue) & " OR "
                     End If
                 Next r
                 Fld_cond = Fld_cond.TrimEnd(" ")
@@ -186,19 +186,19 @@ Aft:
                     CelValue = DataGridView2.Rows(r).Cells(0).Value
                     CelValue1 = DataGridView2.Rows(r).Cells(1).Value
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                        Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and " & "[" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                        Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and " & "[" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                         Fld_cond = Fld_cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
+                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                                Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & Replace(CelValue & "", "'", "''") & "'" & " OR "
+                                Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & Replace(CelValue & "", "'", "''") & "'" & " OR "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "'" & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "'" & " and [" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
 
 
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
@@ -207,7 +207,7 @@ Aft:
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                             Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                         Else
-                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Fld_cond = Fld_cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
 
                         End If
 

@@ -9,7 +9,6 @@ Imports Microsoft.Office.Interop.Excel
 Imports Microsoft.Office.Interop.Excel.XlBorderWeight
 Imports Microsoft.Office.Interop.Excel.XlLineStyle
 Imports Microsoft.Office.Interop.Excel.XlVAlign
-Imports System.String
 Imports System.Math
 Imports SolroTix.ExtensionMethods
 

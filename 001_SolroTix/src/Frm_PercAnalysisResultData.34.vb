@@ -15,7 +15,7 @@ Imports SolroTix.ExtensionMethods
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlNumber(ByVal value As Object) As String
+    Private Function SqlNumber_34(ByVal value As Object) As String
         Dim text As String = (Convert.ToString(value, CultureInfo.InvariantCulture) & "").Trim()
         Dim number As Double
         If Not Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) OrElse Double.IsNaN(number) OrElse Double.IsInfinity(number) Then
@@ -53,7 +53,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                     Else
-                        Cond = Cond & "[" & gReFirstFld & "] = " & SqlNumber(CelValue) & " OR "
+                        Cond = Cond & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
                     End If
 
                 Next
@@ -71,19 +71,19 @@ Partial Public Class Frm_PercAnalysisResultData
                     CelValue1 = DataGridView5.Rows(i).Cells(1).Value
 
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                        Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Cond = Cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=" & "Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =" & "Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
+                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
+                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=" & "format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
@@ -91,7 +91,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =" & "format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                         Else
-                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                         End If
                     End If
 
@@ -165,7 +165,7 @@ pass:
                         Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                     Else
-                        Cond = Cond & "[" & gReFirstFld & "] = " & SqlNumber(CelValue) & " OR "
+                        Cond = Cond & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
                     End If
 
                 Next
@@ -184,19 +184,19 @@ pass:
 
 
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                        Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Cond = Cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=" & "Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =" & "Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
+                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
+                            Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=" & "format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
@@ -204,7 +204,7 @@ pass:
                             Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =" & "format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                         Else
-                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Cond = Cond & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                         End If
                     End If
 

@@ -11,7 +11,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' and returns it unchanged. Anything else throws, so a bare value is never spliced into the
     ''' query. Nothing becomes "" and also throws.
     ''' </summary>
-    Private Shared Function SqlNumber(value As Object) As String
+    Private Shared Function SqlNumber_35(value As Object) As String
         Dim text As String = value & ""
         Dim number As Double
         Dim flag As Boolean
@@ -40,7 +40,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     If gCFDate.Contains(gReFirstFld) Then
                         Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
-                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] = " & SqlNumber(CelValue) & " OR "
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] = " & SqlNumber_35(CelValue) & " OR "
                     End If
                 Next
                 ' These four trims strip the final " OR ", for example "[A] = 1 OR " becomes "[A]
@@ -58,20 +58,20 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' always goes with the first field.
                     CelValue1 = DataGridView7.Rows(cn).Cells(1).Value
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Smp_Cond1 = Smp_Cond1 & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             ' Text values double their single quotes so they stay inside the
                             ' quoted literal.
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
@@ -79,7 +79,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Else
                             ' Any other combination quotes the first field as text and treats the
                             ' second as a number.
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                         End If
                     End If
                 Next
@@ -146,7 +146,7 @@ SkipLoop:
                     If gCFDate.Contains(gReFirstFld) Then
                         Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
-                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] = " & SqlNumber(CelValue) & " OR "
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] = " & SqlNumber_35(CelValue) & " OR "
                     End If
                 Next
                 Smp_Cond1 = Smp_Cond1.TrimEnd(" ")
@@ -160,24 +160,24 @@ SkipLoop:
                     ' holds the gReMinVal1 value.
                     CelValue1 = DataGridView8.Rows(cn).Cells(1).Value
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Smp_Cond1 = Smp_Cond1 & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(CelValue & "", "'", "''") & "' OR "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                         Else
-                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & " OR "
+                            Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]='" & Replace(CelValue1 & "", "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                         End If
                     End If
                 Next

@@ -2,7 +2,6 @@ Option Compare Text
 
 Imports System.Windows.Forms.ComboBox
 Imports System.Object
-Imports System.String
 Imports SolroTix.MyDataGridView
 Imports SolroTix.AutocompleteMenu
 Imports SolroTix.ExtensionMethods
@@ -23,7 +22,7 @@ Imports System.Deployment.Application
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function NumLiteral(ByVal value As Object) As String
+    Private Shared Function NumLiteral_36(ByVal value As Object) As String
         If TypeOf value Is String Then
             Dim s As String = CStr(value)
             Dim d As Double
@@ -57,7 +56,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Str = Str & ",'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy')" & " OR "
                     Else
                         Str = Str + "[" + gReFirstFld + "]" + " = "
-                        Str = Str & NumLiteral(CelValue) & " OR "
+                        Str = Str & NumLiteral_36(CelValue) & " OR "
                     End If
                 Next
 
@@ -73,10 +72,10 @@ Partial Public Class Frm_PercAnalysisResultData
                     If TypeOf CelValue1 Is String Then CelValue1 = CStr(CelValue1).Replace("'", "''")
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Str = Str + "[" + gReFirstFld + "]"
-                        Str = Str & "=" & NumLiteral(CelValue1) & " and " & "["
+                        Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "["
                         Str = Str + gReMinVal1 + "]"
                         Str = Str + "="
-                        Str = Str & NumLiteral(CelValue) & " OR "
+                        Str = Str & NumLiteral_36(CelValue) & " OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "Format(" + "[" + gReFirstFld + "]"
@@ -87,20 +86,20 @@ Partial Public Class Frm_PercAnalysisResultData
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
                             Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
-                            Str = Str & NumLiteral(CelValue) & " OR "
+                            Str = Str & NumLiteral_36(CelValue) & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]"
-                            Str = Str & "=" & NumLiteral(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
                             Str = Str & ",'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy')" & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "="
-                            Str = Str & NumLiteral(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+                            Str = Str & NumLiteral_36(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
 
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
@@ -114,7 +113,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                         Else
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
                         End If
 
                     End If
@@ -185,7 +184,7 @@ Nxt:
                         Str = Str & ",'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy')" & " OR "
                     Else
                         Str = Str + "[" + gReFirstFld + "]" + " = "
-                        Str = Str & NumLiteral(CelValue) & " OR "
+                        Str = Str & NumLiteral_36(CelValue) & " OR "
                     End If
                 Next
 
@@ -201,10 +200,10 @@ Nxt:
                     If TypeOf CelValue1 Is String Then CelValue1 = CStr(CelValue1).Replace("'", "''")
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Str = Str + "[" + gReFirstFld + "]"
-                        Str = Str & "=" & NumLiteral(CelValue1) & " and " & "["
+                        Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "["
                         Str = Str + gReMinVal1 + "]"
                         Str = Str + "="
-                        Str = Str & NumLiteral(CelValue) & " OR "
+                        Str = Str & NumLiteral_36(CelValue) & " OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "Format(" + "[" + gReFirstFld + "]"
@@ -215,20 +214,20 @@ Nxt:
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
                             Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
-                            Str = Str & NumLiteral(CelValue) & " OR "
+                            Str = Str & NumLiteral_36(CelValue) & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]"
-                            Str = Str & "=" & NumLiteral(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
                             Str = Str & ",'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy')" & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "="
-                            Str = Str & NumLiteral(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+                            Str = Str & NumLiteral_36(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
 
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
@@ -242,7 +241,7 @@ Nxt:
 
                         Else
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral(CelValue) & " OR "
+                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
                         End If
 
                     End If

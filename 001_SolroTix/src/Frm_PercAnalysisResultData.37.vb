@@ -7,7 +7,7 @@ Partial Public Class Frm_PercAnalysisResultData
         Return Replace(CStr(value), "'", "''")
     End Function
 
-    Private Shared Function SqlNumberText(ByVal value As Object) As String
+    Private Shared Function SqlNumberText_37(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         If TypeOf value Is Double OrElse TypeOf value Is Single Then
             Return Convert.ToDouble(value, System.Globalization.CultureInfo.CurrentCulture).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
@@ -31,7 +31,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     If gCFDate.Contains(gReFirstFld) Then
                         objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
                     Else
-                        objWhere = objWhere & "[" & gReFirstFld & "] = " & SqlNumberText(CelValue) & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "] = " & SqlNumberText_37(CelValue) & " OR "
                     End If
 
                 Next
@@ -45,26 +45,26 @@ Partial Public Class Frm_PercAnalysisResultData
                     CelValue1 = DataGridView11.Rows(i).Cells(1).Value
 
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumberText(CelValue) & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         objWhere = objWhere & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
 
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumberText(CelValue) & " OR "
+                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
                     ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & EscapeSqlText(CelValue) & "'" & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & EscapeSqlText(CelValue) & "'" & " OR "
                     ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText(CelValue) & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                         objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & "'" & EscapeSqlText(CelValue) & "'" & " OR "
                     ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
                     Else
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText(CelValue) & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     End If
                 Next

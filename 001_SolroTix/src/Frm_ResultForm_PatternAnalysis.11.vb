@@ -28,11 +28,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             If Svr_sCAAT_Active = False Then
                 If gCFPatternOptions = "Details" Then
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReIncrVal) Then
-                        QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
-                        QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
                     Else
                         QryStr = "Select " & SelFldstrDis & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where  " & " [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
                     End If
@@ -57,7 +57,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
     End Sub
 
-    Private Shared Function NumericLiteral(value As Object) As String
+    Private Shared Function NumericLiteral_11(value As Object) As String
         If TypeOf value Is String OrElse TypeOf value Is Double OrElse TypeOf value Is Single Then
             Return Convert.ToDouble(value).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         End If

@@ -50,7 +50,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null " & Cond_Quadrant4 & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " ")
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         ' Both sides are formatted as dd/MM/yyyy, so the match is on the calendar
                         ' day and any time part is ignored.
@@ -70,14 +70,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                     ' This branch does not append Cond_Quadrant4. The leading space of " and "
                     ' separates the filter from the value.
-                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null and [" & (gReSecFld) & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral(CelValue1) & " and [" & (gReSecFld) & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & (gReSecFld) & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                     Else
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' and [" & (gReSecFld) & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                     End If
                 End If
 
@@ -87,7 +87,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null " & Cond_Quadrant4 & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " ")
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
                     Else
@@ -108,7 +108,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
     End Sub
 
     'Returns a numeric value as written, any other value as a quoted SQL literal
-    Private Function NumericLiteral(value As Object) As String
+    Private Function NumericLiteral_6(value As Object) As String
         ' A null cell yields an empty string, not the word NULL.
         If value Is Nothing OrElse TypeOf value Is DBNull Then Return ""
         Dim text As String = CStr(value)

@@ -24,11 +24,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             If Svr_sCAAT_Active = False Then
                 If gCFPatternOptions = "Details" Then
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
                     Else
                         QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
                     End If
@@ -49,7 +49,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
         End Try
     End Sub
 
-    Private Shared Function NumericLiteral(ByVal value As Object) As String
+    Private Shared Function NumericLiteral_11(ByVal value As Object) As String
         Dim text As String = CStr(value & "")
         Dim number As Double
         If Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, number) Then

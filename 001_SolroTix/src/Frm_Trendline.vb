@@ -58,8 +58,6 @@ Partial Public Class Frm_Trendline
     ''' <summary>
     ''' debitCol and creditCol are both String under the same shared As clause.
     ''' </summary>
-    Dim creditCol As String
-    Dim totalCol As Integer
     Dim row As Long
     ''' <summary>
     ''' d_n and c_n are both Integer. Changing the type affects both names.

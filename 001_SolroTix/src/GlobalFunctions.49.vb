@@ -112,15 +112,15 @@ Partial Public Class GlobalFunctions
                     ' The prompt only appears above 1000 data rows. Yes sets background mode
                     ' "Yes", No runs in normal mode, and Cancel leaves without recording usage.
                     result = MessageBox.Show("This function will take some time, Do you want to perform in background?" & vbCrLf & " Click ""Yes"" to perform in background mode." & vbCrLf & " Click ""No"" to normal mode. " & vbCrLf & " Click ""Cancel"" to exit", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
-                    If (result = DialogResult.Yes) Then
+                    If (result = System.Windows.Forms.DialogResult.Yes) Then
                         BG_JoinFiles = "Yes"
                         Dim frmvalidate As New Frm_BackDatedTrans
                         frmvalidate.ShowDialog()
-                    ElseIf (result = DialogResult.No) Then
+                    ElseIf (result = System.Windows.Forms.DialogResult.No) Then
                         BG_JoinFiles = "No"
                         Dim frmvalidate As New Frm_BackDatedTrans
                         frmvalidate.ShowDialog()
-                    ElseIf (result = DialogResult.Cancel) Then
+                    ElseIf (result = System.Windows.Forms.DialogResult.Cancel) Then
                         Exit Sub
                     End If
 

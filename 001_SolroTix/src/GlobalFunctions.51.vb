@@ -173,7 +173,7 @@ Partial Public Class GlobalFunctions
 
                 End Try
                 Try
-                    HormoniseColName()
+                    HarmoniseColumnName()
                     HormoniseWorksheetName()
                 Catch ex As Exception
 

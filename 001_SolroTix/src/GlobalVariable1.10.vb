@@ -27,7 +27,7 @@ Partial Public Class GlobalVariable1
 
                 oleDbConnection1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
             Else
-                oleDbConnection1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & file_sav_inp & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                oleDbConnection1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
 
             oleDbConnection1.Open()

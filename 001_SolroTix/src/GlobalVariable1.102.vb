@@ -232,7 +232,7 @@ Partial Public Class GlobalVariable1
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
 
                 Try
-                    Call HormoniseColName()
+                    Call HarmoniseColumnName()
                     Call HormoniseWorksheetName()
                 Catch ex As Exception
 

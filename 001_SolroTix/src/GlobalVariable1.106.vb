@@ -262,7 +262,7 @@ Partial Public Class GlobalVariable1
             End If
             Try
                 Dim dttmp = New DataTable
-                For Each tab In dsSplit.Tables
+                For Each tab As DataTable In dsSplit.Tables
 
                     ' Merging into an empty table takes the first group's schema and then adds any
                     ' column a later group brings. Rows from groups without that column get DBNull

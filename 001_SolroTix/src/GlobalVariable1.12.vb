@@ -41,7 +41,7 @@ Partial Public Class GlobalVariable1
             If gREeCAATDemo = True Then
                 dbcon = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
             Else
-                dbcon = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & ClAppName.ReadSourceLocation & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                dbcon = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             dbcon.Open()
             Try

@@ -177,7 +177,7 @@ Partial Public Class GlobalVariable1
                 Dim odbcNewCnn As OleDb.OleDbConnection
                 Dim LoopRunQryRecords As New DataSet
                 If GFName = "JoinSheets" Or GFName = "CompareNColumn" Or GFName = "RelationShipBuilder" Or GFName = "AuthenticationCheck" Then
-                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & tabname1 & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 ElseIf gREeCAATDemo Then
                     odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
 
@@ -185,7 +185,7 @@ Partial Public Class GlobalVariable1
                     odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
 
                 Else
-                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & tabname1 & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 If ClassifyDiff = Nothing Then
                     If gReGroupBy = Nothing Then
@@ -295,7 +295,7 @@ Partial Public Class GlobalVariable1
                 Dim odbcNewCnn As OleDb.OleDbConnection
                 Dim LoopRunQryRecords As New DataSet
                 If GFName = "JoinSheets" Or GFName = "CompareNColumn" Or GFName = "RelationShipBuilder" Or GFName = "AuthenticationCheck" Then
-                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & tabname1 & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 ElseIf gREeCAATDemo Then
                     odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
 
@@ -303,7 +303,7 @@ Partial Public Class GlobalVariable1
                     odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
 
                 Else
-                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & tabname1 & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                    odbcNewCnn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 If ClassifyDiff = Nothing Then
                     If gReGroupBy = Nothing Then

@@ -3,14 +3,14 @@ Option Compare Text
 Imports System.Data
 Imports System.Windows.Forms
 
-Partial Module GlobalVariable1
+Partial Public Class GlobalVariable1
 
     ''' <summary>
     ''' Builds one SELECT from the module's fields. The result depends on Display_Condition, on
     ''' whether a second field is set, on grouping, on Align_Format and on ClassifyDiff. If
     ''' Display_Condition or Align_Format matches none of its literals, Nothing is returned.
     ''' </summary>
-    Public Function QuickSummarize() As String
+    Public Shared Function QuickSummarize() As String
         Dim gReQryQuickSummarise As String
         Dim DisplayFlds1 As String
         Dim DisplayGrpFlds1 As String
@@ -206,7 +206,7 @@ Partial Module GlobalVariable1
     ''' follows "order by gReFirstFld" unchanged, so it can carry a direction such as "Desc" or
     ''' further sort terms.
     ''' </summary>
-    Public Function KeyfieldSummarize() As String
+    Public Shared Function KeyfieldSummarize() As String
         Dim gReQrKeySummarise As String
         If Display_Condition = "Default" Then
             If gReGroupBy = Nothing Then
@@ -248,7 +248,7 @@ Partial Module GlobalVariable1
     ''' Builds the row source for a count. With a second field the rows are grouped by it. Without
     ''' one, the plain filtered rows are returned and no GROUP BY is added.
     ''' </summary>
-    Public Function AnalysisCount() As String
+    Public Shared Function AnalysisCount() As String
         Dim DisplayFlds1 As String
         Dim DisplayGrpFlds1 As String
         If DisplayFlds = Nothing Then
@@ -310,7 +310,7 @@ Partial Module GlobalVariable1
     ''' With a second field, gReFirstFld is selected beside "group by gReSecFld", so it must be an
     ''' aggregate such as a Sum.
     ''' </summary>
-    Public Function AnalysisTotal() As String
+    Public Shared Function AnalysisTotal() As String
         Dim gReqrTotal1 As String
         If Not gReSecFld = Nothing Then
             gReqrTotal1 = "select " & gReSecFld & "," & gReFirstFld & " FROM [" & tabname & "] " & gReActualcond & " group by " & gReSecFld & ""
@@ -326,7 +326,7 @@ Partial Module GlobalVariable1
     ''' Runs the query, adds a running total of gReFirstFld in the recordset's row order, and writes
     ''' the result to a new sheet. Nothing is written when no rows match.
     ''' </summary>
-    Public Function AnalysisCumulativeTotal() As String
+    Public Shared Function AnalysisCumulativeTotal() As String
         Dim gReqrCumulativeTotal As String
         ' gReintFld follows the condition as is, and the row order it gives is the order in which
         ' the total accumulates.
@@ -430,4 +430,4 @@ Partial Module GlobalVariable1
         Return 0
     End Function
 
-End Module
+End Class

@@ -10,12 +10,10 @@ Imports Microsoft.Win32
 Imports System.Data
 Imports System.Data.SqlClient
 Partial Public Class GlobalVariable1
-    Public Shared Property IsitForSampling As Boolean
 
     Public gOptionsPrint_DateTime As Boolean = True
 
-    Public Shared gmin, gmax, gReMinVal, gReIncrVal, gReActualcond, gReRngFrom, gReRngTo, gReCondtoDisp, gReintFld, gReGroupBy, _
-        gReGroupByQry, gReGroupCmd, gCFTopLastOptions As String
+    Public Shared gmin, gReGroupBy, gReGroupByQry As String
 
 
     ''' <summary>

@@ -14,17 +14,9 @@ Public Class GlobalVariable1
     Public Shared tabname As String
     Public Shared AVSheet As String
     Public Shared AVSIndex As Integer
-    Public Shared gReGroupBy As String
-    Public Shared gReGroupByQry As String
-    Public Shared AvailableSheets As ArrayList
     Public Shared CheckVal As Integer
     Public Shared s As String
 
-    Public Shared gCFAllFields As ArrayList
-    Public Shared gCFStr As ArrayList
-    Public Shared gCFNum As ArrayList
-    Public Shared gCFMoney As ArrayList
-    Public Shared gCFDate As ArrayList
 
     ''' <summary>
     ''' Fills the field lists from the active sheet and sets CheckVal to 1 if any field fails a test

@@ -6,7 +6,7 @@ Imports System.Net.Http
 Imports System.Reflection
 Imports Excel = Microsoft.Office.Interop.Excel
 Imports SolroTix.ExtensionMethods
-Partial Public Module GlobalVariable1
+Partial Public Class GlobalVariable1
 
 
 
@@ -16,7 +16,7 @@ Partial Public Module GlobalVariable1
     ''' gDGVcurrentValueGroupBy, not in the return value. Example: "Party,Amount" on a row holding X
     ''' and 5 gives "Where Party='X' and Amount=5".
     ''' </summary>
-    Private Function AddGroupByClauseForDrillDown() As String
+    Private Shared Function AddGroupByClauseForDrillDown() As String
 
         Dim strText As String = Nothing
         gDGVcurrentValueGroupBy = Nothing
@@ -92,7 +92,7 @@ Partial Public Module GlobalVariable1
     ''' Money fields also count as numeric. The GoTo skips the money scan once a number match is
     ''' found.
     ''' </summary>
-    Public Function isNumericField(p1 As String) As Boolean
+    Public Shared Function isNumericField(p1 As String) As Boolean
         Dim ls_i As Integer
         isNumericField = False
         p1 = Replace(p1, "]", "") ''replaces all the symbol in the enture given string
@@ -118,7 +118,7 @@ Partial Public Module GlobalVariable1
         Next
 Outt:
     End Function
-    Public Function IsCharacterField(p1 As String) As Boolean
+    Public Shared Function IsCharacterField(p1 As String) As Boolean
         Dim ls_i As Integer
         Dim exx As Exception
         IsCharacterField = False
@@ -148,7 +148,7 @@ Outt:
     ''' <summary>
     ''' Only gCFMoney is searched. The {N} tag is stripped as it is for numeric fields.
     ''' </summary>
-    Public Function isMoneyField(p1 As String) As Boolean
+    Public Shared Function isMoneyField(p1 As String) As Boolean
         Dim ls_i As Integer
         isMoneyField = False
         p1 = Replace(p1, "]", "") ''replaces all the symbol in the enture given string
@@ -167,7 +167,7 @@ Outt:
     ''' <summary>
     ''' Same test as IsCharacterField, but trailing spaces are trimmed and nothing is caught.
     ''' </summary>
-    Public Function isStrField(p1 As String) As Boolean
+    Public Shared Function isStrField(p1 As String) As Boolean
         Dim ls_i As Integer
         isStrField = False
         p1 = Replace(p1, "]", "") ''replaces all the symbol in the enture given string
@@ -183,7 +183,7 @@ Outt:
             isStrField = False
         Next
     End Function
-    Public Function isDateField(p1 As String) As Boolean
+    Public Shared Function isDateField(p1 As String) As Boolean
         Dim ls_i As Integer
         isDateField = False
         p1 = Replace(p1, "]", "") ''replaces all the symbol in the enture given string
@@ -202,7 +202,7 @@ Outt:
             isDateField = False
         Next
     End Function
-    Public Function ListOfSheetNames(ByVal NewSheetName As String) As String
+    Public Shared Function ListOfSheetNames(ByVal NewSheetName As String) As String
 
         Dim book As Excel.Workbook = Globals.ThisAddIn.Application.ActiveWorkbook
 
@@ -241,7 +241,7 @@ Outt:
     ''' Renames FieldName until it matches no entry in gCFOrderFields, using the same suffix rule as
     ''' ListOfSheetNames.
     ''' </summary>
-    Public Function CheckListOfFieldName(ByVal FieldName As String) As String
+    Public Shared Function CheckListOfFieldName(ByVal FieldName As String) As String
 
         Dim NameCount As Integer = 1
         Do
@@ -267,7 +267,7 @@ Outt:
     ''' Sets a fixed border on forms and an across-first tab order for any control. Any error is
     ''' swallowed and the result is always 0.
     ''' </summary>
-    Public Function Stylize(ByVal frm As Object)
+    Public Shared Function Stylize(ByVal frm As Object)
 
         Try
             If TypeOf frm Is Form Then
@@ -303,7 +303,7 @@ Outt:
         End Try
         Return 0
     End Function
-    Public Function CompPriFlds(SelCol As String) As String
+    Public Shared Function CompPriFlds(SelCol As String) As String
         Dim tmp_s_datatypes = New ArrayList
         Dim tmp_s_colnames = New ArrayList
         Dim searchedtype As String = Nothing
@@ -387,7 +387,7 @@ Outt:
     ''' Maps column numbers 1 to 52 to letters, for example 28 gives "AB". Any other number comes
     ''' back as its digits, so 53 gives "53".
     ''' </summary>
-    Function SortColumn(ByVal ColNum As Integer) As String
+    Shared Function SortColumn(ByVal ColNum As Integer) As String
         If ColNum = 1 Then Return "A"
         If ColNum = 2 Then Return "B"
         If ColNum = 3 Then Return "C"
@@ -447,7 +447,7 @@ Outt:
     ''' Each Prog_ routine calls EndPrb and then shows a new progress text. Errors in either are
     ''' ignored.
     ''' </summary>
-    Public Sub Prog_Full()
+    Public Shared Sub Prog_Full()
         Try
 
             EndPrb()
@@ -458,7 +458,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Primary()
+    Public Shared Sub Prog_Primary()
         Try
 
             EndPrb()
@@ -469,7 +469,7 @@ Outt:
         End Try
     End Sub
 
-    Public Sub Prog_Secondary()
+    Public Shared Sub Prog_Secondary()
         Try
 
             EndPrb()
@@ -479,7 +479,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Avl_Primary()
+    Public Shared Sub Prog_Avl_Primary()
         Try
 
             EndPrb()
@@ -489,7 +489,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Avl_Secondary()
+    Public Shared Sub Prog_Avl_Secondary()
         Try
 
             EndPrb()
@@ -499,7 +499,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Part_Primary()
+    Public Shared Sub Prog_Part_Primary()
         Try
 
             EndPrb()
@@ -510,7 +510,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Part_Secondary()
+    Public Shared Sub Prog_Part_Secondary()
         Try
 
             EndPrb()
@@ -520,7 +520,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_ColWise()
+    Public Shared Sub Prog_ColWise()
         Try
 
             EndPrb()
@@ -530,7 +530,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Null_Primary()
+    Public Shared Sub Prog_Null_Primary()
         Try
 
             EndPrb()
@@ -540,7 +540,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_Null_Secondary()
+    Public Shared Sub Prog_Null_Secondary()
         Try
 
             EndPrb()
@@ -550,7 +550,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_PartialMatching()
+    Public Shared Sub Prog_PartialMatching()
         Try
 
             EndPrb()
@@ -560,7 +560,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_ColWise_3Cond()
+    Public Shared Sub Prog_ColWise_3Cond()
         Try
 
             EndPrb()
@@ -570,7 +570,7 @@ Outt:
 
         End Try
     End Sub
-    Public Sub Prog_ColWise_2Cond()
+    Public Shared Sub Prog_ColWise_2Cond()
         Try
 
             EndPrb()
@@ -580,4 +580,4 @@ Outt:
 
         End Try
     End Sub
-End Module
+End Class

@@ -252,7 +252,7 @@ p:
     End Sub
 
 
-    Private Shared Function SameSameDifference_NewLogic()
+    Public Shared Function IdentifySameSimilarity()
         Dim SSD_FullQueryStr As String = Nothing
         If SSD_DetailsStatus = "Details" Then
             SSD_FullQueryStr = gREQryStr
@@ -332,7 +332,7 @@ p:
             Static oXlApp1 As Excel.Application
             Dim comment As Object
             oXlApp1 = New Excel.Application
-            oXlBook1 = oXlApp1.Workbooks.Open(SavePath, missing, True)
+            oXlBook1 = oXlApp1.Workbooks.Open(SavePath, Type.Missing, True)
             xlWorkSheet1 = oXlBook1.Worksheets(1)
 
             comment = xlWorkSheet1.Cells(row, col).Comment.Text.ToString()

@@ -250,7 +250,7 @@ Partial Public Class GlobalVariable1
                 ElseIf GFName = "ABC Analysis Sum" Then
                     QryString = ABCAnalysisSum()
                 ElseIf GFName = "SameSimilarity" Then 'Adhoc
-                    QryString = SameSameDifference_NewLogic()
+                    QryString = IdentifySameSimilarity()
                     ResultFormName = " Same Same Different"
                 ElseIf GFName = "DuplicatesInSameRow" Then 'Adhoc
                     QryString = IdentifyDuplicatesRowValues()

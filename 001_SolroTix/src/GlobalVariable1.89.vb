@@ -4,15 +4,15 @@ Imports System.Management
 Imports Microsoft
 Imports System.Reflection
 Imports System.Deployment.Application
-Partial Module GlobalVariable1
-    Public PRISAREX_Err_Msg As String
+Partial Public Class GlobalVariable1
+    Public Shared PRISAREX_Err_Msg As String
 
     ''' <summary>
     ''' Runs the Pareto split on cDs.Tables(0) and exports the two result tables through a result
     ''' form that is never shown. The outer Catch is empty, so any failure ends the run with no
     ''' message and no export.
     ''' </summary>
-    Public Sub Two_CallParetoAnalysis_Template_Function()
+    Public Shared Sub Two_CallParetoAnalysis_Template_Function()
         Try
             '**** Here Check Query Execute or Not******
             If FrmResultsEarlyBinding() = True Then
@@ -228,4 +228,4 @@ Partial Module GlobalVariable1
         End Try
     End Sub
 
-End Module
+End Class

@@ -3,7 +3,6 @@ Imports System.Data.SqlClient
 Imports WINCER_GRD
 Imports System.Text.RegularExpressions
 Imports System.Math
-Imports Interop
 Imports Microsoft.Office
 Imports Microsoft.Office.Core
 Imports Microsoft.Office.Interop

@@ -87,9 +87,4 @@ Partial Public Class Server_Connection
         End Try
         Return Pareto_str
     End Function
-
-    Private Shared Function EscapeIdentifier(name As String) As String
-        If name Is Nothing Then Return Nothing
-        Return name.Replace("]", "]]")
-    End Function
 End Class

@@ -239,7 +239,7 @@ Partial Public Class Server_Connection
             Firstqry = "select " & AddSQLQuotes(gReFirstFld) & "," & gReSecFld & ", Case when " & gReFirstFld & "<" & gLowerBound(N) & " then 'Lower Bound' "
         End If
 
-        For s = 0 To gLowerBound.Count - 1
+        For s As Integer = 0 To gLowerBound.Count - 1
             i = s + 1
             Firstqry = Firstqry & "when " & gReFirstFld & " >=" & gLowerBound(s) & " and " & gReFirstFld & "<=" & gUpperBound(s) & " then 'Strata " & i & "   >=" & gLowerBound(s) & " to <= " & gUpperBound(s) & "' "
         Next

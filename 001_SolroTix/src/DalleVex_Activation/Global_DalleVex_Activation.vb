@@ -140,7 +140,7 @@ Public Class Global_DalleVex_Activation
 
                 Try
                     _Updates = keySoftware.GetValue("Upds", 0)
-                    _Updates = Global.SolroTix.DecryprJustMeBoth_Global(Global.SolroTix.gWinPwd, _Updates)
+                    _Updates = DecryprJustMeBoth_Global(gWinPwd, _Updates)
                 Catch ex As Exception
 
                 End Try
@@ -294,7 +294,7 @@ Public Class Global_DalleVex_Activation
         regkey = Registry.CurrentUser.OpenSubKey("Software\" & Reg_Key & "", True)
 
         sKey = regkey.GetValue("SKeyID", "0")
-        sKey = Global.SolroTix.DecryprJustMeBoth_Global(Global.SolroTix.gWinPwd, sKey)
+        sKey = DecryprJustMeBoth_Global(gWinPwd, sKey)
 
         Dim json As String = "{""SerialNumber"":""" & sKey & """,""VersionNumber"":""" & myVersion & """,""ProductName"":""" & ProductName & """}"
         Dim iDeskObj As New Global_DalleVex_Activation
@@ -305,7 +305,7 @@ Public Class Global_DalleVex_Activation
         Using session As New HttpClient()
             session.DefaultRequestHeaders.Add("Token", sKey)
 
-            Dim response As String = Await iDeskObj.MakePostRequest(session, Global.SolroTix.ServerUrls.Updates + "?handler=VerifyUpdatestatus", json)
+            Dim response As String = Await iDeskObj.MakePostRequest(session, ServerUrls.Updates + "?handler=VerifyUpdatestatus", json)
 
             ' If the response is empty, return an empty string
             If Not String.IsNullOrWhiteSpace(response) Then

@@ -42,6 +42,79 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        ' Servers and hosts the program contacts. Application-scoped; the defaults point at this
+        ' machine, so nothing elsewhere is contacted unless WinCAAT.exe.config names another host.
+
+        '''<summary>Server (host,port) of the CRM licence database tried first.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("localhost,1433")>  _
+        Public ReadOnly Property CRM_Server() As String
+            Get
+                Return CType(Me("CRM_Server"),String)
+            End Get
+        End Property
+
+        '''<summary>Server of the CRM licence database tried second.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("127.0.0.1")>  _
+        Public ReadOnly Property CRM_Server_Legacy() As String
+            Get
+                Return CType(Me("CRM_Server_Legacy"),String)
+            End Get
+        End Property
+
+        '''<summary>Server of the alternate ("Azure") CRM licence database.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("localhost")>  _
+        Public ReadOnly Property CRM_Server_Alternate() As String
+            Get
+                Return CType(Me("CRM_Server_Alternate"),String)
+            End Get
+        End Property
+
+        '''<summary>SMTP host the program sends its mails through.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("localhost")>  _
+        Public ReadOnly Property Smtp_Host() As String
+            Get
+                Return CType(Me("Smtp_Host"),String)
+            End Get
+        End Property
+
+        '''<summary>SMTP port.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("25")>  _
+        Public ReadOnly Property Smtp_Port() As Integer
+            Get
+                Return CType(Me("Smtp_Port"),Integer)
+            End Get
+        End Property
+
+        '''<summary>Sender address of the password-reset mail.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("wincaat@localhost")>  _
+        Public ReadOnly Property Mail_From() As String
+            Get
+                Return CType(Me("Mail_From"),String)
+            End Get
+        End Property
+
+        '''<summary>Page that returns the caller's public IP address.</summary>
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost/")>  _
+        Public ReadOnly Property Public_IP_Url() As String
+            Get
+                Return CType(Me("Public_IP_Url"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 

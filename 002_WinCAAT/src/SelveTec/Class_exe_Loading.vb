@@ -10,11 +10,8 @@ Imports System.Data.SqlClient
 Imports System.Runtime.InteropServices
 
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Class_exe_Loading
-    Dim surrender_status_count As Integer
-    Private Shared Digit16_ArrayList As ArrayList
-    Private Shared Digit16_Demo_Arraylist As ArrayList
     Private Shared Sub Send_Email_from_Blocked_System_to_wincer_team(ByVal SerialKey As ArrayList, ByVal Softwares_Removed As String)
         Dim SerialKeys As String = Nothing
         For Each item In SerialKey
@@ -60,7 +57,7 @@ Partial Public Class Class_exe_Loading
         Dim pIP As String = Nothing
         Try
             Dim IP As New System.Net.WebClient()
-            Dim Addr As String = IP.DownloadString("http://checkip.dyndns.org/")
+            Dim Addr As String = IP.DownloadString(My.Settings.Public_IP_Url)
             Dim re As Text.RegularExpressions.Regex
             re = New Text.RegularExpressions.Regex("\d{1,3}\.\d{1,3}\.\d{1,3}\.\d{1,3}")
             Addr = re.Matches(Addr)(0).ToString
@@ -93,7 +90,7 @@ Partial Public Class Class_exe_Loading
                 mail.IsBodyHtml = True
 
                 Dim smtp As New System.Net.Mail.SmtpClient()
-                smtp.Host = "smtpout.secureserver.net"
+                smtp.Host = My.Settings.Smtp_Host
 
 
                 smtp.EnableSsl = False
@@ -102,7 +99,7 @@ Partial Public Class Class_exe_Loading
                 mail.CC.Add(New System.Net.Mail.MailAddress("support@solutions.example"))
                 smtp.UseDefaultCredentials = True
                 smtp.Credentials = NetworkCred
-                smtp.Port = 80
+                smtp.Port = My.Settings.Smtp_Port
                 smtp.Send(mail)
             End Using
 

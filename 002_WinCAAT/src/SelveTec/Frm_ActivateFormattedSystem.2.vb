@@ -4,15 +4,11 @@ Imports System.Text.RegularExpressions
 Imports System.Security.Cryptography
 Imports System.Data.SqlClient
 Imports Microsoft.Win32
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_ActivateFormattedSystem
     Inherits System.Windows.Forms.Form
 
-    Public UserType As String
 
-    Friend WithEvents Txt_Password As TextBox
-    Friend WithEvents Txt_EmailID As TextBox
-    Friend WithEvents ErrorProvider1 As ErrorProvider
 
 
     Private Function Validation_for_Valid_EmailID_Password() As Boolean

@@ -10,7 +10,7 @@ Imports System.Data.Sql
 Imports System.Data.SqlClient
 Imports System.Management
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_ActivateFormattedSystem
     Inherits System.Windows.Forms.Form
 

@@ -2,18 +2,11 @@ Imports System.Data.OleDb
 Imports System.Data.SqlClient
 
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_ActivateFormattedSystem
     Inherits Form
 
 
-    Dim Java_Registry_Available As Boolean
-    Dim Java_e_Registry_Available As Boolean
-    Dim Java_T_Registry_Available As Boolean
-    Dim Java_CE_Registry_Available As Boolean
-    Dim Java_IB_Registry_Available As Boolean
-    Dim Java_ST_Registry_Available As Boolean
-    Dim Java_CT_Registry_Available As Boolean
 
     ''' <summary>
     ''' Merges the module flags already stored in the registry with the module names passed in, then

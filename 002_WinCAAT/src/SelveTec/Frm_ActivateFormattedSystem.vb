@@ -1,28 +1,9 @@
 Imports System.Data.SqlClient
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_ActivateFormattedSystem
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Btn_ActivateSurrender As System.Windows.Forms.Button
-    Friend WithEvents Txt_16DigitSerialNumber As System.Windows.Forms.TextBox
-    Friend WithEvents Txt_ClientName As System.Windows.Forms.TextBox
-    Friend WithEvents TabControl1 As System.Windows.Forms.CustomTabControl
-    Friend WithEvents Lbl_Password As System.Windows.Forms.Label
-    Friend WithEvents lbl_Email_ID As System.Windows.Forms.Label
-    Friend WithEvents Cbo_Multiple_License_list As System.Windows.Forms.ComboBox
 
-    Dim gQrySQL As String
-    Dim System_Mother_Board As String
-    Dim System_Processor_ID As String
-    Dim System_VolumeSerial As String
-    Dim System_MAC_Address As String
-    Dim Primary_Key_SC_No As String
-    Dim Cust_ID As String
-    Dim Reg_EmailID As String
-    Dim Reg_Password As String
-    Dim One_License_with_Multiple_User As Boolean
-    Public Nav_Combobox_value As String
-    Dim Master_SerialNumber As String
     Private Function _1st_Step_of_Validation() As Boolean
         Master_SerialNumber = Nothing
         If Txt_ClientName.Text = Nothing Or Len(Txt_ClientName.Text.Trim()) = 0 Then

@@ -1,10 +1,9 @@
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports System.Data.SqlDbType
 Imports System.Management
 Imports Microsoft.Win32
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Demo_License
     Inherits System.Windows.Forms.Form
 

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports WINCER_PF
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Demo_License
     Inherits Form
 

@@ -10,12 +10,10 @@ Imports System.Net.Mail
 Imports System.ComponentModel
 Imports SelveTec.PRISAREX_PF.Core.Configuration
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Demo_License
     Inherits System.Windows.Forms.Form
 
-    Dim Java_Registry_Available, Java_e_Registry_Available, Java_T_Registry_Available, Java_CE_Registry_Available, Java_IB_Registry_Available As Boolean
-    Dim Java_ST_Registry_Available, Java_CT_Registry_Available As Boolean
 
     ''' <summary>
     ''' Merges the module flags already stored in the registry with the modules named in

@@ -3,26 +3,12 @@ Imports System.Data.OleDb
 Imports Microsoft.Win32
 Imports System.Text.RegularExpressions
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Demo_License
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents TabControl1 As System.Windows.Forms.CustomTabControl
-    Friend WithEvents Txt_16DigitSerialNumber As System.Windows.Forms.TextBox
-    Friend WithEvents Txt_ClientName As System.Windows.Forms.TextBox
-    Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents Chk_Open_Excel As System.Windows.Forms.CheckBox
-    Friend WithEvents Btn_Help As System.Windows.Forms.Button
-    Friend WithEvents Btn_Cancel As System.Windows.Forms.Button
-    Friend WithEvents Btn_ActivateSurrender As System.Windows.Forms.Button
-    Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
-    Friend WithEvents lbl_Email_ID As System.Windows.Forms.Label
-    Friend WithEvents Txt_EmailID As System.Windows.Forms.TextBox
 
-    Dim System_Mother_Board, System_Processor_ID, System_VolumeSerial, System_MAC_Address As String
-    Dim EmailID_Holder_CustID As Integer
 
-    Public UserType As String
 
 
     Private Sub Frm_Activate_Demo_License_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -63,10 +49,7 @@ Partial Public Class Frm_Activate_Demo_License
 
     End Sub
 
-    Dim SQLDBConn As SqlConnection
 
-    Dim gWinUn_CRM As String
-    Dim gWinPwd_CRM As String
 
     Private Function GetConnectionString_CRM() As String
 
@@ -117,8 +100,8 @@ Partial Public Class Frm_Activate_Demo_License
 
         Try
 
-            Dim Symmetric As New SelveTec.Encryption.Symmetric(Encryption.Symmetric.Provider.Rijndael, True)
-            Dim Data As New SelveTec.Encryption.Data
+            Dim Symmetric As New WinCAAT.Encryption.Symmetric(Encryption.Symmetric.Provider.Rijndael, True)
+            Dim Data As New WinCAAT.Encryption.Data
             Data.Hex = pTextToEncrypt
             Dim decrypted As Encryption.Data
             decrypted = Symmetric.Decrypt(Data, New Encryption.Data(gwinpwd))
@@ -141,10 +124,10 @@ Partial Public Class Frm_Activate_Demo_License
 
         If pTextToEncrypt.Trim.Length = 0 Then Return String.Empty
 
-        Dim EncryptionKey As New SelveTec.Encryption.Data(gwinpwd)
-        Dim Symmetric As New SelveTec.Encryption.Symmetric(Encryption.Symmetric.Provider.Rijndael, True)
+        Dim EncryptionKey As New WinCAAT.Encryption.Data(gwinpwd)
+        Dim Symmetric As New WinCAAT.Encryption.Symmetric(Encryption.Symmetric.Provider.Rijndael, True)
         Dim encrypted As Encryption.Data
-        encrypted = Symmetric.Encrypt(New SelveTec.Encryption.Data(pTextToEncrypt), EncryptionKey)
+        encrypted = Symmetric.Encrypt(New WinCAAT.Encryption.Data(pTextToEncrypt), EncryptionKey)
 
         EncryptJustMeBoth = encrypted.ToHex
 

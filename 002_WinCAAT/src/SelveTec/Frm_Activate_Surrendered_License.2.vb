@@ -12,7 +12,7 @@ Imports System.Drawing.Printing
 Imports System.Drawing.Color
 Imports System.StringComparison
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Surrendered_License
     Inherits System.Windows.Forms.Form
 

@@ -7,7 +7,7 @@ Imports System.Net
 
 #End Region
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Surrendered_License
     Inherits System.Windows.Forms.Form
 
@@ -547,7 +547,7 @@ err_trap:
             Try
                 Dim _IpAddress_Public As String
                 Dim c As New WebClient
-                _IpAddress_Public = c.DownloadString("http://checkip.dyndns.org/")
+                _IpAddress_Public = c.DownloadString(My.Settings.Public_IP_Url)
                 ' The first dotted-quad in the downloaded page is taken as the public IP. A failed
                 ' download or no match leaves an empty string.
                 _IpAddress_Public = New System.Text.RegularExpressions.Regex("\d{1,3}\.\d{1,3}\.\d{1,3}\.\d{1,3}").Matches(_IpAddress_Public)(0).ToString()

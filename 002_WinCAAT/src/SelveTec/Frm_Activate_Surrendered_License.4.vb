@@ -1,35 +1,27 @@
 Imports System.ComponentModel
 Imports System.Data.SqlClient
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Surrendered_License
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents Chk_eCAAT As CheckBox
-    Friend WithEvents Chk_eCAATTS As CheckBox
-    Friend WithEvents Chk_eCAATBI As CheckBox
-    Friend WithEvents Chk_ecTemplate As CheckBox
-    Friend WithEvents Chk_TCAAT As CheckBox
-    Friend WithEvents Chk_TcTemplate As CheckBox
-    Friend WithEvents Txt_Password As TextBox
-    Friend WithEvents Chk_Show_Hide_password As CheckBox
 
     Private Sub Create_Tree_DB_file_And_Create_Folders_in_ProgramDATA()
-        Dim npf_Path = pfFolderPath & "\CONTOSO\eCAAT"
+        Dim npf_Path = pfFolderPath & "\PRISAREX\eCAAT"
         Dim ConnectionString As String = Nothing
         ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & npf_Path & "\Tree_DB.mdb;" & "Jet OLEDB:Database Password=" & gWinPwd & ";"
         Dim cnn = New OleDb.OleDbConnection(ConnectionString)
         Try
-            If System.IO.File.Exists(pfFolderPath & "\CONTOSO\eCAAT\Tree_DB.mdb") = True Then
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Tree_DB.mdb") = True Then
 
             Else
 
                 Dim cat As ADOX.Catalog
                 Try
-                    System.IO.Directory.CreateDirectory(pfFolderPath & "\CONTOSO\eCAAT\License")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\CONTOSO", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\CONTOSO\eCAAT", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\CONTOSO\eCAAT\License", "Everyone")
+                    System.IO.Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\License")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\License", "Everyone")
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
                 End Try
@@ -351,11 +343,11 @@ Partial Public Class Frm_Activate_Surrendered_License
 
     Private Sub Downloading_Help_From_Server(mychm_Name As String)
         Try
-            If System.IO.File.Exists(pfFolderPath & "\Contoso\eCAAT\" & mychm_Name & "") Then
-                System.IO.File.Delete(pfFolderPath & "\Contoso\eCAAT\" & mychm_Name & "")
-                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\CONTOSO\eCAAT\" & mychm_Name & "")
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & mychm_Name & "") Then
+                System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\" & mychm_Name & "")
+                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\PRISAREX\eCAAT\" & mychm_Name & "")
             Else
-                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\CONTOSO\eCAAT\" & mychm_Name & "")
+                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\PRISAREX\eCAAT\" & mychm_Name & "")
             End If
         Catch ex As Exception
 

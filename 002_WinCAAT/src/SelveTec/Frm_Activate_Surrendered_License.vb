@@ -1,12 +1,9 @@
 Imports System.Data.SqlClient
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_Activate_Surrendered_License
     Inherits System.Windows.Forms.Form
 
-    Public Reactivate_Type_of_user As String
-    Dim Master_serialNumber As String
-    Friend WithEvents Txt_ClientName As System.Windows.Forms.TextBox
 
     ''' <summary>
     ''' Reactivates the eCTemplate module. It reads the licence dates for Master_serialNumber from

@@ -1,4 +1,4 @@
-Namespace SelveTec
+Namespace WinCAAT
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Frm_Add_User_Account
     Inherits System.Windows.Forms.Form

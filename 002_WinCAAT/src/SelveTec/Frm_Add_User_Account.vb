@@ -4,7 +4,7 @@ Imports System.Text.RegularExpressions
 Imports Microsoft.Win32
 Imports WINCER_PF
 
-Namespace SelveTec
+Namespace WinCAAT
 Public Class Frm_Add_User_Account
     Private Structure MyPresentdate
         Public Day As String
@@ -88,12 +88,12 @@ Public Class Frm_Add_User_Account
             MessageBox.Show("User Account Added successfully!", "SelveTec", MessageBoxButtons.OK, MessageBoxIcon.Information)
             If Chk_Open_Excel.Checked = True Then
                 Try
-                    If File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_Test_Data1.xlsx") Then
-                        SavefromResources_BatFile((pfFolderPath & "\WINCER\eCAAT\WNC_Files\SelveTec.bat"), My.Resources.SelveTec)
-                        Wait_For_Process_to_Complete("C:\ProgramData\WINCER\eCAAT\WNC_Files\SelveTec.bat", "-a")
+                    If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx") Then
+                        SavefromResources_BatFile((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\SelveTec.bat"), My.Resources.SelveTec)
+                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\SelveTec.bat", "-a")
                     Else
-                        SavefromResources_BatFile((pfFolderPath & "\WINCER\eCAAT\WNC_Files\SelveTec.bat"), My.Resources.SelveTec)
-                        Wait_For_Process_to_Complete("C:\ProgramData\WINCER\eCAAT\WNC_Files\SelveTec.bat", "")
+                        SavefromResources_BatFile((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\SelveTec.bat"), My.Resources.SelveTec)
+                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\SelveTec.bat", "")
                     End If
                 Catch ex As Exception
                 End Try

@@ -1,4 +1,4 @@
-Namespace SelveTec
+Namespace WinCAAT
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Frm_New_Update_Registration
     Inherits System.Windows.Forms.Form

@@ -1,9 +1,9 @@
 Imports Microsoft.Win32
 Imports System.Data.SqlClient
-Imports SelveTec.Encryption
+Imports WinCAAT.Encryption
 Imports System.Text.RegularExpressions
 
-Namespace SelveTec
+Namespace WinCAAT
 Public Class Frm_New_Update_Registration
 
     Public Register_From_Which_Tab As Integer

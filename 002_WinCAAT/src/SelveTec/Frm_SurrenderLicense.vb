@@ -1,22 +1,13 @@
 Imports Microsoft.Win32
 Imports System.Data.OleDb
 Imports System.Data.SqlClient
-Imports SelveTec.Activation_Global_Variables
+Imports WinCAAT.Activation_Global_Variables
 Imports WINCER_PF
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class Frm_SurrenderLicense
     Inherits System.Windows.Forms.Form
 
-    Private kstrRegSubKeyName As String
-    Public Type_of_user As String
-    Private Reg_EmailID As String
-    Private Global_serialNumber As String
-    Friend WithEvents Txt_ClientName As TextBox
-    Friend WithEvents Txt_16DigitSerialNumber As TextBox
-    Friend WithEvents Txt_Password As TextBox
-    Friend WithEvents Txt_EmailID As TextBox
-    Friend WithEvents Chk_Show_Hide_password As CheckBox
 
     ''' <summary>
     ''' Deletes the row for one module that matches all four identifiers, then copies the registry

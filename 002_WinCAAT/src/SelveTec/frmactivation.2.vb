@@ -2,32 +2,14 @@ Imports System.IO
 Imports System.Security.Cryptography
 Imports System.Text
 Imports PRISAREX_PF
-Imports SelveTec.Encryption
+Imports WinCAAT.Encryption
 Imports System.Data.SqlClient
 
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class frmactivation
     Inherits System.Windows.Forms.Form
 
-    Dim Serial_Key_Generated_in_CRM As Date
-    Dim strCompID As String
-    Dim ptxtActivationCode As String
-    Dim ptxtActivationCLientName As String
-    Dim ptxtActSerialNo As String
-    Dim pCboActivationDays As String
-    Dim strFile As String
-    Dim FileToDelete As String
-    Dim myCOn As String
 
-    Friend WithEvents txtGeneratedKey As System.Windows.Forms.TextBox
-    Friend WithEvents txtGKClientName As System.Windows.Forms.TextBox
-    Friend WithEvents CboDays As System.Windows.Forms.ComboBox
-    Friend WithEvents CmdCancel As System.Windows.Forms.Button
-    Friend WithEvents btnTestKey As System.Windows.Forms.Button
-    Friend WithEvents txtGetActSerialNo As System.Windows.Forms.MaskedTextBox
-    Friend WithEvents CmdACtivation As System.Windows.Forms.Button
-    Friend WithEvents Txt_16DigitSerialNumber As System.Windows.Forms.TextBox
-    Friend WithEvents lblVKStatus As System.Windows.Forms.Label
 
     Private Function Check_No_of_Days_Available_for_the_Module() As Integer
         Dim No_of_days As New List(Of Long)

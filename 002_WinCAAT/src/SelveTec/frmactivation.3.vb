@@ -9,35 +9,10 @@ Imports WINCER_PF.SBL_Class
 Imports WINCER_PF.Home_Class
 Imports System.Net.Mime.MediaTypeNames
 Imports System.Drawing.Drawing2D
-Namespace SelveTec
+Namespace WinCAAT
 Partial Public Class frmactivation
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents TabControl1 As System.Windows.Forms.CustomTabControl
-    Friend WithEvents CmdGetACtivationCode As System.Windows.Forms.Button
-    Friend WithEvents Radio_Online As System.Windows.Forms.RadioButton
-    Friend WithEvents Radio_Offline As System.Windows.Forms.RadioButton
-    Friend WithEvents Chk_Activate_eCTemplates As System.Windows.Forms.CheckBox
-    Friend WithEvents Chk_Activate_eCAAT As System.Windows.Forms.CheckBox
-    Friend WithEvents txt_Verified_SerialNumber As System.Windows.Forms.TextBox
-    Friend WithEvents Btn_Offline_Activate As System.Windows.Forms.Button
-    Friend WithEvents Btn_Previous_Attached_SerialNumber As System.Windows.Forms.Button
-    Friend WithEvents Chk_Demo_eC_Template As System.Windows.Forms.CheckBox
-    Friend WithEvents Chk_Demo_eCAAT As System.Windows.Forms.CheckBox
-    Friend WithEvents lbl_Email_ID As System.Windows.Forms.Label
-    Friend WithEvents Lbl_Password As System.Windows.Forms.Label
-    Friend WithEvents Btn_Activate As System.Windows.Forms.Button
-    Friend WithEvents Btn_Next As System.Windows.Forms.Button
-    Friend WithEvents Rb_Existing_Registration As System.Windows.Forms.RadioButton
-    Friend WithEvents Rb_New_Registration As System.Windows.Forms.RadioButton
-    Friend WithEvents Chk_Activate_sCAAT As System.Windows.Forms.CheckBox
-    Friend WithEvents Btn_Forgot_Password As System.Windows.Forms.LinkLabel
-    Friend WithEvents Chk_Activate_eCAAT_Pro As System.Windows.Forms.CheckBox
-    Friend WithEvents Chk_Activate_eCTemplatesPro As System.Windows.Forms.CheckBox
-    Friend WithEvents Chk_Activate_SCTemplate As System.Windows.Forms.CheckBox
-    Friend WithEvents Lbl_Reenter_Pwd As System.Windows.Forms.Label
-    Friend WithEvents txt_Reenter_Reg_Password As System.Windows.Forms.TextBox
-    Friend WithEvents Cbo_Multiple_License_list As System.Windows.Forms.ComboBox
 
 #Region "Checking Modules is Already Atcivated with This Sytem Configuration"
     ''' <summary>

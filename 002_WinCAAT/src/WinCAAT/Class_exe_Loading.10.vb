@@ -510,9 +510,9 @@ Partial Public Class Class_exe_Loading
 
         RegKey1 = Registry.CurrentUser.OpenSubKey("Software\" & EXE_RegKey, True)
 
-        RegKey1.SetValue("UserSettings", "0000000000")
+        RegKey1?.SetValue("UserSettings", "0000000000")
 
-        RegKey1.Close()
+        RegKey1?.Close()
 
 
     End Sub
@@ -681,10 +681,10 @@ Partial Public Class Class_exe_Loading
 
             sql = "Select  * from Server_setup_version where Id = 1 "
 
-            Using MycrmConnection As New SqlConnection("Data Source=crm-db.example,1433;Initial Catalog=DalleVex_DB;User Id=<db-user>;Password=<db-password>")
+            Using MycrmConnection As New SqlConnection("Data Source=" & My.Settings.CRM_Server & ";Initial Catalog=DalleVex_DB;User Id=<db-user>;Password=<db-password>")
                 MycrmConnection.Open()
                 Alternate_Server_Connections.Godaddy_Connection_Status = True
-                CRM_Connection_String = "Data Source=crm-db.example,1433;Initial Catalog=DalleVex_DB;User Id=<db-user>;Password=<db-password>"
+                CRM_Connection_String = "Data Source=" & My.Settings.CRM_Server & ";Initial Catalog=DalleVex_DB;User Id=<db-user>;Password=<db-password>"
 
 
                 MycrmConnection.Close()
@@ -702,10 +702,10 @@ Partial Public Class Class_exe_Loading
 
                 sql = "Select  * from Server_setup_version where Id = 1 "
 
-                Using MycrmConnection As New SqlConnection("Data Source=203.0.113.10;Initial Catalog=wincaatc_CRM;Persist Security Info=True;User ID=<db-user>;Password=<db-password>;Connection Timeout=10")
+                Using MycrmConnection As New SqlConnection("Data Source=" & My.Settings.CRM_Server_Legacy & ";Initial Catalog=wincaatc_CRM;Persist Security Info=True;User ID=<db-user>;Password=<db-password>;Connection Timeout=10")
                     MycrmConnection.Open()
                     Alternate_Server_Connections.Godaddy_Connection_Status = True
-                    CRM_Connection_String = "Data Source=203.0.113.10;Initial Catalog=wincaatc_CRM;Persist Security Info=True;User ID=<db-user>;Password=<db-password>"
+                    CRM_Connection_String = "Data Source=" & My.Settings.CRM_Server_Legacy & ";Initial Catalog=wincaatc_CRM;Persist Security Info=True;User ID=<db-user>;Password=<db-password>"
 
 
                     MycrmConnection.Close()
@@ -720,12 +720,12 @@ Partial Public Class Class_exe_Loading
         If Alternate_Server_Connections.Godaddy_Connection_Status = True Then
             If Alternate_Server_Connections.Azure_Connection_Status = True Then
                 Time_2_add_For_server = 330
-                Alternate_Server_Connections.Alternate_Connection_string = "Data Source=alt-db.example;Initial Catalog=SoftCAAT_DB;User Id=<db-user>;Password=<db-password>;Connection Timeout=10"
+                Alternate_Server_Connections.Alternate_Connection_string = "Data Source=" & My.Settings.CRM_Server_Alternate & ";Initial Catalog=SoftCAAT_DB;User Id=<db-user>;Password=<db-password>;Connection Timeout=10"
             End If
         Else
             If Alternate_Server_Connections.Godaddy_Connection_Status = False Then
                 If Alternate_Server_Connections.Azure_Connection_Status = True Then
-                    CRM_Connection_String = "Data Source=alt-db.example;Initial Catalog=SoftCAAT_DB;User Id=<db-user>;Password=<db-password>;Connection Timeout=10"
+                    CRM_Connection_String = "Data Source=" & My.Settings.CRM_Server_Alternate & ";Initial Catalog=SoftCAAT_DB;User Id=<db-user>;Password=<db-password>;Connection Timeout=10"
                     Time_2_add_For_server = 330
                 End If
             End If

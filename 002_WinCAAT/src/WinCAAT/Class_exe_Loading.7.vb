@@ -451,7 +451,7 @@ Partial Public Class Class_exe_Loading
                                         AppName_For_Email = AppName_For_Block
                                     Catch ex As Exception
                                     End Try
-                                    Send_Email_from_Blocked_System_to_prisarex_team(Digit16_ArrayList, AppName_For_Email)
+                                    Send_Email_from_Blocked_System_to_wincer_team(Digit16_ArrayList, AppName_For_Email)
                                 Catch ex As Exception
                                 End Try
 
@@ -473,7 +473,7 @@ Partial Public Class Class_exe_Loading
                                 Catch ex As Exception
                                 End Try
 
-                                Send_Email_from_Blocked_System_to_prisarex_team(Digit16_ArrayList, AppName_For_Email)
+                                Send_Email_from_Blocked_System_to_wincer_team(Digit16_ArrayList, AppName_For_Email)
                             Catch ex As Exception
                             End Try
 

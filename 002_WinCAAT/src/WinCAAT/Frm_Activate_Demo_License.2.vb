@@ -1,7 +1,6 @@
 Imports System.Data.OleDb
 Imports System.Security.Cryptography
 Imports System.Data.SqlClient
-Imports System.Diagnostics
 Imports Microsoft.Win32
 Imports System.Runtime.Remoting.Contexts
 Imports System.Net.NetworkInformation

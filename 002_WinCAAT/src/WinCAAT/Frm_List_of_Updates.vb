@@ -16,7 +16,7 @@ Public Class Frm_List_of_Updates
 
     Private Sub Frm_List_of_Updates_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Txt_Selectedpath.Text = "C:\ProgramData\WINCER\eCAAT"
+        Txt_Selectedpath.Text = "C:\ProgramData\PRISAREX\eCAAT"
         pfFolderPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
 
         Me.dgv_Updates_Table.DataSource = temp_Latest_updates_table
@@ -164,19 +164,19 @@ Public Class Frm_List_of_Updates
                             Dim Word_array() As String
                             Word_array = Help_File_Name.Split("@")
                             Try
-                                If File.Exists(pfFolderPath + "\Wincer\eCAAT\" + Word_array(0).ToString & "") Then
-                                    File.Delete(pfFolderPath + "\Wincer\eCAAT\" + Word_array(0).ToString & "")
+                                If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\" + Word_array(0).ToString & "") Then
+                                    File.Delete(pfFolderPath + "\PRISAREX\eCAAT\" + Word_array(0).ToString & "")
                                     Dim DownloadFILE As String = "https://demo.products.example/setups/" + Word_array(0).ToString
                                     Using MyWebClient As New System.Net.WebClient()
                                         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
-                                        MyWebClient.DownloadFile(DownloadFILE, "C:\ProgramData\WINCER\eCAAT\" + Word_array(0).ToString)
+                                        MyWebClient.DownloadFile(DownloadFILE, "C:\ProgramData\PRISAREX\eCAAT\" + Word_array(0).ToString)
                                     End Using
 
                                 Else
                                     Dim DownloadFILE As String = "https://demo.products.example/setups/" + Word_array(0).ToString
                                     Using MyWebClient As New System.Net.WebClient()
                                         System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
-                                        MyWebClient.DownloadFile(DownloadFILE, "C:\ProgramData\WINCER\eCAAT\" + Word_array(0).ToString)
+                                        MyWebClient.DownloadFile(DownloadFILE, "C:\ProgramData\PRISAREX\eCAAT\" + Word_array(0).ToString)
                                     End Using
                                 End If
 

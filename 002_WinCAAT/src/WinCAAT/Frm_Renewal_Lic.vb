@@ -20,7 +20,7 @@ Public Class Frm_Renewal_Lic
     Dim Cust_Type As String = Nothing
     Dim SC_No As Integer = 0
     Private Sub Frm_Renewal_Lic_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
-        Dim Path_For_Renewal As String = Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT\Regenerate.ini"
+        Dim Path_For_Renewal As String = Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\Regenerate.ini"
         If (File.Exists(Path_For_Renewal)) Then
             Using reader2 As TextReader = New StreamReader(Path_For_Renewal)
 

@@ -189,7 +189,7 @@ Partial Public Class Frm_SurrenderLicense
             Sys_ADD_IP = ""
         End Try
         Try
-            valuee = (New Net.WebClient).DownloadString("http://checkip.dyndns.org/")
+            valuee = (New Net.WebClient).DownloadString(My.Settings.Public_IP_Url)
             valuee = (New System.Text.RegularExpressions.Regex("\d{1,3}\.\d{1,3}\.\d{1,3}\.\d{1,3}")).Matches(valuee)(0).ToString()
             Surrender_pub_ip_addr = valuee
         Catch

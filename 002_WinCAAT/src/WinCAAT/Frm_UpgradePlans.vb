@@ -374,8 +374,8 @@ Public Class Frm_UpgradePlans
                 MessageBox.Show("Modules added successfully!", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 If Chk_Open_Excel.Checked Then
                     Try
-                        SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete("C:\ProgramData\WINCER\eCAAT\WNC_Files\WinCAAT.bat", "")
+                        SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
+                        Wait_For_Process_to_Complete("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", "")
 
                     Catch ex As Exception
                     End Try
@@ -1922,11 +1922,11 @@ Public Class Frm_UpgradePlans
     End Sub
     Private Sub Downloading_Help_From_Server(mychm_Name As String)
         Try
-            If System.IO.File.Exists(pfFolderPath & "\Wincer\eCAAT\" & mychm_Name & "") Then
-                System.IO.File.Delete(pfFolderPath & "\Wincer\eCAAT\" & mychm_Name & "")
-                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\WINCER\eCAAT\" & mychm_Name & "")
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & mychm_Name & "") Then
+                System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\" & mychm_Name & "")
+                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\PRISAREX\eCAAT\" & mychm_Name & "")
             Else
-                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\WINCER\eCAAT\" & mychm_Name & "")
+                My.Computer.Network.DownloadFile("https://downloads.example/setups/New/" & mychm_Name & "", "C:\ProgramData\PRISAREX\eCAAT\" & mychm_Name & "")
             End If
         Catch ex As Exception
         End Try

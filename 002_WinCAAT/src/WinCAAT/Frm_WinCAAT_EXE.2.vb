@@ -1,4 +1,3 @@
-Imports System.Diagnostics
 Imports System.ComponentModel
 Imports System.IO
 Imports System.IO.File

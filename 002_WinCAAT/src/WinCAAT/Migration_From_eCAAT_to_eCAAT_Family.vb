@@ -203,22 +203,22 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
     End Sub
 
     Private Shared Sub Create_Tree_DB_file_And_Create_Folders_in_ProgramDATA()
-        Dim TreeDB_Folder As String = Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT"
+        Dim TreeDB_Folder As String = Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT"
         Dim ConLic As String = Nothing
         ConLic = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & TreeDB_Folder & "\Tree_DB.mdb;Jet OLEDB:Database Password=" & gWinPwd & ";"
         Dim ConnectionToDB As New OleDbConnection(ConLic)
         Try
             Try
-                If File.Exists(Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT\Tree_DB.mdb") Then
-                    File.Delete(Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT\Tree_DB.mdb")
+                If File.Exists(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\Tree_DB.mdb") Then
+                    File.Delete(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\Tree_DB.mdb")
                 End If
             Catch ex As Exception
             End Try
             Try
-                System.IO.Directory.CreateDirectory(Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT\License")
-                GiveFUllPermissionsToFolder(Activation_Global_Variables.pfFolderPath & "\WINCER")
-                GiveFUllPermissionsToFolder(Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT")
-                GiveFUllPermissionsToFolder(Activation_Global_Variables.pfFolderPath & "\WINCER\eCAAT\License")
+                System.IO.Directory.CreateDirectory(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\License")
+                GiveFUllPermissionsToFolder(Activation_Global_Variables.pfFolderPath & "\PRISAREX")
+                GiveFUllPermissionsToFolder(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT")
+                GiveFUllPermissionsToFolder(Activation_Global_Variables.pfFolderPath & "\PRISAREX\eCAAT\License")
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
             End Try
@@ -1383,7 +1383,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
                         Sys_SIP_Add = ""
                     End Try
                     Try
-                        Dim externalip As String = (New System.Net.WebClient()).DownloadString("http://checkip.dyndns.org/")
+                        Dim externalip As String = (New System.Net.WebClient()).DownloadString(My.Settings.Public_IP_Url)
                         externalip = (New Regex("\d{1,3}\.\d{1,3}\.\d{1,3}\.\d{1,3}")).Matches(externalip)(0).ToString()
                         Sys_public_IP_Add = externalip
                     Catch ex As Exception

@@ -108,28 +108,28 @@ Partial Public Class frmactivation
 
             If Chk_Add_softwares_to_excel.Checked = False Then
                 Try
-                    If Directory.Exists((pfFolderPath & "\WINCER\eCAAT\WNC_Files")) Then
+                    If Directory.Exists((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files")) Then
                         Dim mfile As String
-                        For Each mfile In Directory.GetFiles((pfFolderPath & "\WINCER\eCAAT\WNC_Files"))
+                        For Each mfile In Directory.GetFiles((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files"))
 
                             File.Delete(mfile)
 
                         Next mfile
                     Else
                         Try
-                            System.IO.Directory.CreateDirectory(pfFolderPath & "\WINCER\eCAAT\WNC_Files")
-                            GiveFUllPermissionsToFolder((pfFolderPath & "\WINCER"), "Everyone")
-                            GiveFUllPermissionsToFolder((pfFolderPath & "\WINCER\eCAAT"), "Everyone")
-                            GiveFUllPermissionsToFolder((pfFolderPath & "\WINCER\eCAAT\WNC_Files"), "Everyone")
+                            System.IO.Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files")
+                            GiveFUllPermissionsToFolder((pfFolderPath & "\PRISAREX"), "Everyone")
+                            GiveFUllPermissionsToFolder((pfFolderPath & "\PRISAREX\eCAAT"), "Everyone")
+                            GiveFUllPermissionsToFolder((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files"), "Everyone")
 
                         Catch ex As Exception
 
                         End Try
                     End If
 
-                    SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
-                    If (File.Exists(pfFolderPath & "\WINCER\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat")) Then
-                        Wait_For_Process_to_Complete(("C:\ProgramData\WINCER\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
+                    SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
+                    If (File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat")) Then
+                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
                     End If
 
                 Catch ex As Exception
@@ -139,12 +139,12 @@ Partial Public Class frmactivation
             Else
                 Try
 
-                    If (File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_Test_Data1.xlsx")) Then
-                        SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete(("C:\ProgramData\WINCER\eCAAT\WNC_Files\WinCAAT.bat"), "-a")
+                    If (File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Test_Data1.xlsx")) Then
+                        SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
+                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat"), "-a")
                     Else
-                        SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
-                        Wait_For_Process_to_Complete(("C:\ProgramData\WINCER\eCAAT\WNC_Files\WinCAAT.bat"), "")
+                        SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat", My.Resources.WinCAAT)
+                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\WinCAAT.bat"), "")
                     End If
 
 
@@ -158,28 +158,28 @@ Partial Public Class frmactivation
 
             If Chk_Add_softwares_to_excel.Checked = False Then
                 Try
-                    If Directory.Exists((pfFolderPath & "\WINCER\eCAAT\WNC_Files")) Then
+                    If Directory.Exists((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files")) Then
                         Dim mfile As String
-                        For Each mfile In Directory.GetFiles((pfFolderPath & "\WINCER\eCAAT\WNC_Files"))
+                        For Each mfile In Directory.GetFiles((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files"))
 
                             File.Delete(mfile)
 
                         Next mfile
                     Else
                         Try
-                            System.IO.Directory.CreateDirectory(pfFolderPath & "\WINCER\eCAAT\WNC_Files")
-                            GiveFUllPermissionsToFolder((pfFolderPath & "\WINCER"), "Everyone")
-                            GiveFUllPermissionsToFolder((pfFolderPath & "\WINCER\eCAAT"), "Everyone")
-                            GiveFUllPermissionsToFolder((pfFolderPath & "\WINCER\eCAAT\WNC_Files"), "Everyone")
+                            System.IO.Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files")
+                            GiveFUllPermissionsToFolder((pfFolderPath & "\PRISAREX"), "Everyone")
+                            GiveFUllPermissionsToFolder((pfFolderPath & "\PRISAREX\eCAAT"), "Everyone")
+                            GiveFUllPermissionsToFolder((pfFolderPath & "\PRISAREX\eCAAT\WNC_Files"), "Everyone")
 
                         Catch ex As Exception
 
                         End Try
                     End If
 
-                    SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
-                    If (File.Exists(pfFolderPath & "\WINCER\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat")) Then
-                        Wait_For_Process_to_Complete(("C:\ProgramData\WINCER\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
+                    SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat", My.Resources.Dsbl_Rmv_WNS)
+                    If (File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat")) Then
+                        Wait_For_Process_to_Complete(("C:\ProgramData\PRISAREX\eCAAT\WNC_Files\Dsbl_Rmv_WNS.bat"), "")
                     End If
 
                 Catch ex As Exception
@@ -301,12 +301,12 @@ Partial Public Class frmactivation
     Private Sub Downloading_Help_From_Server(ByVal mychm_Name As String)
 
         Try
-            If File.Exists((pfFolderPath & "\Wincer\eCAAT\" & mychm_Name) & "") Then
-                File.Delete((pfFolderPath & "\Wincer\eCAAT\" & mychm_Name) & "")
-                My.Computer.Network.DownloadFile(("https://downloads.example/setups/New/" & mychm_Name) & "", ("C:\ProgramData\WINCER\eCAAT\" & mychm_Name) & "")
+            If File.Exists((pfFolderPath & "\PRISAREX\eCAAT\" & mychm_Name) & "") Then
+                File.Delete((pfFolderPath & "\PRISAREX\eCAAT\" & mychm_Name) & "")
+                My.Computer.Network.DownloadFile(("https://downloads.example/setups/New/" & mychm_Name) & "", ("C:\ProgramData\PRISAREX\eCAAT\" & mychm_Name) & "")
 
             Else
-                My.Computer.Network.DownloadFile(("https://downloads.example/setups/New/" & mychm_Name) & "", ("C:\ProgramData\WINCER\eCAAT\" & mychm_Name) & "")
+                My.Computer.Network.DownloadFile(("https://downloads.example/setups/New/" & mychm_Name) & "", ("C:\ProgramData\PRISAREX\eCAAT\" & mychm_Name) & "")
 
             End If
 

@@ -69,7 +69,7 @@ Partial Public Class frmactivation
         ActNoOfDays = ActNoOfDays.Replace(vbLf, Nothing)
 
         '-----------this for wincer key generator-------------------------
-        Dim LicenseFolder As String = pfFolderPath & "\WINCER\eCAAT\License"
+        Dim LicenseFolder As String = pfFolderPath & "\PRISAREX\eCAAT\License"
         If Directory.Exists(LicenseFolder) Then
         Else
             Directory.CreateDirectory(LicenseFolder)
@@ -425,7 +425,7 @@ Partial Public Class frmactivation
     Private Sub Delete_License_Folder_Details_From_Progamdata()
 
         Try
-            Dim paymentpath As String = pfFolderPath & "\WINCER\eCAAT\License"
+            Dim paymentpath As String = pfFolderPath & "\PRISAREX\eCAAT\License"
             If Directory.Exists(paymentpath) Then
 
                 Dim s As String() = Directory.GetFiles(paymentpath)

@@ -60,16 +60,16 @@ Partial Public Class frmactivation
     ''' the two as equal, but calling a member such as Length on an unset field throws
     ''' NullReferenceException.
     ''' </summary>
-    Private kstrRegSubKeyName As String
+    Private kstrRegSubKeyName As String = "WinCAAT\\Java"
     Private mintUsedTrialDays As Integer
-    Private mintTrialPeriod As Integer
-    Private mblnInTrial As Boolean
+    Private mintTrialPeriod As Integer = 1
+    Private mblnInTrial As Boolean = True
     Private mblnFullVersion As Boolean
     ''' <summary>
-    ''' Starts as Nothing and must be created before items are added. Elements come back as Object
+    ''' Created empty with the form. Elements come back as Object
     ''' and need a cast when read.
     ''' </summary>
-    Private Modules_Active As ArrayList
+    Private Modules_Active As New ArrayList()
     ''' <summary>
     ''' Public, so code outside the form can set it; it stays Nothing if never set.
     ''' </summary>
@@ -129,11 +129,9 @@ Partial Public Class frmactivation
     Private RegVolumeSerial As String
     Private StrNoOfLicences As Integer
 
-    Private WelcomeScreen As String
-    Private WelComeSurrenderLicense As String
 
 
-    Private LicenseDirectory As String
+    Private LicenseDirectory As String = System.Environment.GetFolderPath(System.Environment.SpecialFolder.LocalApplicationData)
     Private Dig16SerialNo As String
     Private Serial8 As String
     Private DigitKey_16 As String

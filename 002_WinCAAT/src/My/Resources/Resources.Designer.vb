@@ -158,6 +158,15 @@ Namespace My.Resources
         '''<summary>
         '''  Looks up a localized string.
         '''</summary>
+        Friend ReadOnly Property SelveTec() As String
+            Get
+                Return ResourceManager.GetString("SelveTec", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Looks up a localized string.
+        '''</summary>
         Friend ReadOnly Property Trigger() As String
             Get
                 Return ResourceManager.GetString("Trigger", resourceCulture)
