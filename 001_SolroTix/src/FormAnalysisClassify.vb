@@ -278,7 +278,7 @@ Public Class FormAnalysisClassify
                     sqlstr = "select " & strsum & " from [" & GlobalVariable1.tabname & "] " & gReActualcond & " "
                     Dim connection As OleDb.OleDbConnection
                     If gREeCAATDemo = True Then
-                        connection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb;Jet OLEDB:Database Password=;")
+                        connection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     Else
                         connection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If

@@ -219,7 +219,7 @@ Partial Public Class FrmASKeyField
                             If gREeCAATDemo = True Then
 
                                 '-----------------------------------------------Demo eCAAT-----------------------------------------
-                                accesscn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+                                accesscn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                             Else
                                 accesscn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")

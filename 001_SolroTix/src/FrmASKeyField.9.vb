@@ -213,7 +213,7 @@ Partial Public Class FrmASKeyField
                         Dim ActiveAllAccuFld As String = "select sum([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]),count(([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])) from [" & tabname & "] " & gReActualcond & ""
                         Dim conscore As OleDb.OleDbConnection
                         If gREeCAATDemo = True Then
-                            conscore = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                            conscore = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             ' HDR=YES makes the first sheet row the column names. s is the full
                             ' path of the workbook being read, and tabname is the sheet name with

@@ -18,6 +18,7 @@ Partial Class FrmAging
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cboDateField = New System.Windows.Forms.ComboBox()
         Me.Label2 = New System.Windows.Forms.Label()

@@ -89,7 +89,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             ' Demo mode reads the bundled Access database; otherwise s is an Excel workbook path,
             ' and HDR=YES makes its first row the column names.
             If gREeCAATDemo Then
-                oleDbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                oleDbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 oleDbConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

@@ -51,7 +51,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         ' In demo mode the Access database is read; otherwise the workbook at s is read, with
         ' HDR=YES treating its first row as column names.
         If gREeCAATDemo = True Then
-            Con = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Vendor\eCAAT\Vendor.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
+            Con = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
         Else
             Con = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If

@@ -105,7 +105,7 @@ Public Class FrmAnaKeyfieldSatisfication
             Dim StrGetRecQr As String = "select min([" & cboValue & "]) from [" & tabname & "]"
             Dim cnn As System.Data.OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleDemo.mdb;Jet OLEDB:Database Password=;")
+                cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 ' s is the workbook path. HDR=YES makes the first row the column names, which is
                 ' what the bracketed field names refer to.
@@ -441,7 +441,7 @@ Public Class FrmAnaKeyfieldSatisfication
                         Dim strFldDataType As String = CompPriFlds(strCol)
                         Dim cnn As System.Data.OleDb.OleDbConnection
                         If gREeCAATDemo = True Then
-                            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleDemo.mdb;Jet OLEDB:Database Password=;")
+                            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             cnn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         End If
@@ -874,7 +874,7 @@ Public Class FrmAnaKeyfieldSatisfication
                         Dim strFldDataType As String = CompPriFlds(strCol)
                         Dim cnn As System.Data.OleDb.OleDbConnection
                         If gREeCAATDemo = True Then
-                            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleDemo.mdb;Jet OLEDB:Database Password=;")
+                            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             cnn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         End If

@@ -110,7 +110,7 @@ Partial Public Class FrmAnalysisOutLiers
                 ' them.
                 Dim cnn As OleDbConnection
                 If gREeCAATDemo = True Then
-                    cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     ' The Extended Properties value contains a semicolon, so it is wrapped in
                     ' Chr(34) quotes. HDR=YES takes the first sheet row as column names.

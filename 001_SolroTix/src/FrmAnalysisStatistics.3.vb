@@ -30,7 +30,7 @@ Partial Public Class FrmAnalysisStatistics
         ' named by s read through ACE. HDR=YES makes the first sheet row the column names, and the
         ' bracketed field names in every query below must match them.
         If gREeCAATDemo Then
-            connection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            connection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             connection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If

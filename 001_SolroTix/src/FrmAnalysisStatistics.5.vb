@@ -294,7 +294,7 @@ Partial Public Class FrmAnalysisStatistics
         Dim adapter As OleDbDataAdapter = Nothing
         Dim ds As New DataSet
         If gREeCAATDemo = True Then
-            connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             ' HDR=YES makes the provider read the first worksheet row as column names, and the
             ' bracketed field names in the query depend on that.

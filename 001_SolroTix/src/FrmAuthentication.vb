@@ -691,7 +691,7 @@ Public Class FrmAuthentication
 
         Dim conn As OleDbConnection
         conn = New OleDbConnection
-        conn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\ExampleVendor\eCAAT\ExampleVendor.mdb;Jet OLEDB:Database Password=;"
+        conn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         conn.Open()
 
         strSQL = Nothing

@@ -287,7 +287,7 @@ Public Class FrmCombineSheets
                         Dim name As String = ListOfSheetNames("CombineSheets")
                         Globals.ThisAddIn.Application.ActiveSheet.Name = name
 
-                        NewSheet(var)
+                        GlobalVariable1.NewSheet(var)
                     ElseIf I >= 1 Then
                         ' Only the first sheet creates the destination, and every later sheet goes
                         ' through NewSheet1.

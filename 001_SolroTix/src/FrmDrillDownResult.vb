@@ -113,10 +113,10 @@ Public Class FrmDrillDownResult
             Try
 
                 If gREeCAATDemo Then
-                    cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     If GFName = "Consolidate Report" Then
-                        cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                        cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     Else
                         cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If
@@ -1157,7 +1157,7 @@ Public Class FrmDrillDownResult
     Private Sub Load_Theme_Ini()
         Try
             ' Read theme data from file
-            Dim ThemeData As String = System.IO.File.ReadAllText(pfFolderPath & "\WINCER\eCAAT\Themes\BluewithLightBgTheme.ini")
+            Dim ThemeData As String = System.IO.File.ReadAllText(pfFolderPath & "\PRISAREX\eCAAT\Themes\BluewithLightBgTheme.ini")
             ' A missing or unreadable theme file is ignored, and the ribbon keeps its current
             ' colours.
             System.Windows.Forms.Theme.ColorTable.ReadThemeIniFile(ThemeData)

@@ -294,4 +294,93 @@ Partial Public Class FrmExtractSamplingSize
     End Sub
 
 #End Region
+
+    ''' <summary>
+    ''' Extracts the sample: for every row of DataGridView1 with a sampling size in its last column
+    ''' (a number of records, or a percentage with RadioPercentage), reads that row's records (its
+    ''' value of gReFirstFld in the first column, within its gReGroupBy group and the record
+    ''' condition) and keeps the top ones (in descending order of the column picked in
+    ''' cbo_ColumnList, or as they come for "All") or a random choice. The sample goes to a new sheet
+    ''' (Rb_ExcelSheet) or to the extraction result window.
+    ''' </summary>
+    Private Sub ExtractButton_Click(sender As Object, e As EventArgs) Handles ExtractButton.Click
+        Get_Selected_Field()
+        SamplingDataAdapter = New DataTable
+        ExtractSampling = "Extract Sampling"
+        STartProgressBar()
+        Dim SizeCol As Integer = DataGridView1.Columns.Count - 1
+        Dim KeyFld As String = Trim(gReFirstFld & "")
+        If KeyFld <> "" AndAlso Not KeyFld.StartsWith("[") Then KeyFld = "[" & KeyFld & "]"
+        For j As Integer = 0 To DataGridView1.Rows.Count - 1
+            Dim Size As Double = Val(DataGridView1.Rows(j).Cells(SizeCol).Value & "")
+            If Size <= 0 Then Continue For
+            Try
+                AddGroupByClauseForDrillDown(j)
+                Dim Condition As String = Replace(gDGVcurrentValueGroupBy & "", "Where ", "", 1, 1, CompareMethod.Text)
+                If KeyFld <> "" Then
+                    Dim KeyValue As Object = DataGridView1.Rows(j).Cells(0).Value
+                    Dim KeyCond As String
+                    If KeyValue Is Nothing OrElse IsDBNull(KeyValue) Then
+                        KeyCond = KeyFld & " IS NULL"
+                    ElseIf IsNumeric(KeyValue) AndAlso Not TypeOf KeyValue Is String Then
+                        KeyCond = KeyFld & " = " & ToNumericLiteral(KeyValue)
+                    ElseIf TypeOf KeyValue Is Date Then
+                        KeyCond = KeyFld & " = #" & CDate(KeyValue).ToString("MM/dd/yyyy") & "#"
+                    Else
+                        KeyCond = KeyFld & " = '" & Replace(KeyValue.ToString, "'", "''") & "'"
+                    End If
+                    Condition = If(Trim(Condition) = "", KeyCond, KeyCond & " and " & Condition)
+                End If
+                Dim SqlString As String = "Select " & temp_Sel_Fld & " from [" & tabname & "]"
+                If Trim(Condition) <> "" Then
+                    SqlString = SqlString & " WHERE " & Condition & " " & Replace(gReActualcond, "WHERE", " and ")
+                Else
+                    SqlString = SqlString & " " & gReActualcond
+                End If
+                Dim Records As DataTable = FillDataset(SqlString, CommandType.Text, Nothing).Tables(0)
+                Dim Count As Integer = CInt(If(RadioPercentage.Checked, Math.Ceiling(Records.Rows.Count * Size / 100), Size))
+                Count = Math.Min(Count, Records.Rows.Count)
+                Dim Sample As DataTable
+                If Chk_Random.Checked Then
+                    Sample = GetRanDomValues(Records, Count)
+                Else
+                    Dim Ordered As DataView = Records.DefaultView
+                    If cbo_ColumnList.Visible AndAlso cbo_ColumnList.SelectedItem IsNot Nothing AndAlso cbo_ColumnList.SelectedItem.ToString <> "All" _
+                       AndAlso Records.Columns.Contains(cbo_ColumnList.SelectedItem.ToString) Then
+                        Ordered.Sort = "[" & cbo_ColumnList.SelectedItem.ToString & "] DESC"
+                    End If
+                    Sample = Records.Clone
+                    For Each Row As DataRowView In Ordered
+                        If Sample.Rows.Count >= Count Then Exit For
+                        Sample.ImportRow(Row.Row)
+                    Next
+                End If
+                SamplingDataAdapter.Merge(Sample)
+            Catch ex As Exception
+            End Try
+        Next
+        EndProgressBar()
+        Me.Close()
+        If Rb_ExcelSheet.Checked Then
+            Load_to_Excel_Sheet()
+        Else
+            Dim Result As New FrmDrillDownResult
+            Result.DataGridView1.DataSource = SamplingDataAdapter
+            Result.ShowDialog()
+        End If
+        ExtractSampling = Nothing
+    End Sub
+
+    ''' <summary>
+    ''' In template mode (Temp_Visible_SamplingButton = 1) this button takes the place of Extract:
+    ''' the sampling is recorded in the template log under the analysis name instead of being
+    ''' run, and the form closes.
+    ''' </summary>
+    Private Sub Btn_Save_To_Template_Click(sender As Object, e As EventArgs) Handles Btn_Save_To_Template.Click
+        gReReRunStatus = False
+        temp_GFunName = GFName & " - Extract Sampling"
+        AddTo_TemplateLog(DataGridView1.RowCount)
+        Temp_Visible_SamplingButton = 0
+        Me.Close()
+    End Sub
 End Class

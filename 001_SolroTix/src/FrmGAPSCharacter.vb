@@ -80,7 +80,7 @@ Public Class FrmGAPSCharacter
 
             Dim sCnct As OleDbConnection
             If gREeCAATDemo = True Then
-                sCnct = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                sCnct = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 ' HDR=YES makes the sheet's first row the column names. s is the workbook path and
                 ' tabname the sheet name with a trailing "$".

@@ -354,7 +354,7 @@ Public Class FrmGAPSDate
 
                     EndProgressBar()
 
-                    Call DoubleBuffered(m.DataGridView1, True)
+                    Call ExtensionMethods.DoubleBuffered(m.DataGridView1, True)
                     .ShowDialog()
 
                     .Dispose()

@@ -126,16 +126,16 @@ Public Class FrmImportFolderAndFileListings
                 Exit Sub
             End If
 
-            Dim basePath As String = "C:\ProgramData\WINCER\eCAAT"
+            Dim basePath As String = "C:\ProgramData\PRISAREX\eCAAT"
             ' The fixed name is used only when it does not exist yet. Later runs add day, month,
             ' year, hour, minute and millisecond without zero padding, so day 5 and month 3 give
             ' "5_3".
             If Not (File.Exists(basePath + "\eCAAT.xlsx")) Then
                 Globals.ThisAddIn.Application.Workbooks.Add()
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\WINCER\eCAAT\eCAAT.xlsx")
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\eCAAT.xlsx")
             Else
                 Globals.ThisAddIn.Application.Workbooks.Add()
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\WINCER\eCAAT\eCAAT_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Millisecond & ".xlsx")
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\eCAAT_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Millisecond & ".xlsx")
             End If
 
             Dim SForename As Object

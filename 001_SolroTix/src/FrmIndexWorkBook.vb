@@ -112,10 +112,10 @@ Public Class FrmIndexWorkBook
             '---Code Begins here
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
-            Dim path8 As String = ("C:\ProgramData\WINCER\eCAAT")
+            Dim path8 As String = ("C:\ProgramData\PRISAREX\eCAAT")
             If Not File.Exists(path8 & "\eCAAT.xls") Then
                 Globals.ThisAddIn.Application.Workbooks.Add()
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\WINCER\eCAAT\eCAAT.xls")
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\eCAAT.xls")
             Else
                 ' Refresh replaces eCAAT.xls in place. The other choice keeps it and saves a new
                 ' workbook whose name is built from the current day, month, year, hour, minute and
@@ -126,7 +126,7 @@ Public Class FrmIndexWorkBook
                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(path8 & "\eCAAT.xls")
                 Else
                     Globals.ThisAddIn.Application.Workbooks.Add()
-                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\WINCER\eCAAT\" & "eCAAT_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Millisecond & ".xls")
+                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\" & "eCAAT_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Millisecond & ".xls")
                 End If
             End If
 

@@ -218,7 +218,7 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
         Dim SConnection As System.Data.OleDb.OleDbConnection
         ' In demo mode the query runs against the Access database instead of the workbook at s.
         If gREeCAATDemo = True Then
-            SConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            SConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             ' HDR=YES makes the provider treat the first row as column names, which the field name
             ' in the query relies on.

@@ -176,7 +176,7 @@ Public Class FrmMIS_Sampling
                         Dim myCommand As String = "select sum([" + Datararow.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                         Dim myConnection As System.Data.OleDb.OleDbConnection
                         If gREeCAATDemo = True Then
-                            myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;" + "Jet OLEDB:Database Password=" + ";")
+                            myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" + "Jet OLEDB:Database Password=" + ";")
                         Else
                             myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" + "Extended Properties=""Excel 12.0;HDR=YES;""")
                         End If
@@ -899,7 +899,7 @@ Public Class FrmMIS_Sampling
             Dim myCommand As String = "select min([" & sender.text & "]),max([" & sender.text & "]) from [" & tabname & "]"
             Dim myConnection As System.Data.OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;" + "Jet OLEDB:Database Password=" + ";")
+                myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" + "Jet OLEDB:Database Password=" + ";")
             Else
                 myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" + "Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

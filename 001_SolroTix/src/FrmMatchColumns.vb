@@ -521,7 +521,7 @@ m_skp:
                 ' The form is hidden, not closed, while the append dialog runs modally.
                 Me.Hide()
 
-                Dim FrmObjApnd As New FrmAppandFiles
+                Dim FrmObjApnd As New Frm_AppendFiles
                 FrmObjApnd.ShowDialog()
             End If
             ' This runs after the append dialog closes and on the CheckVal = 1 path, but not after

@@ -73,10 +73,10 @@ Partial Public Class FrmNavigate
         ' analysis reads the workbook at GlobalVariable1.s, where HDR=YES takes the first sheet
         ' row as column names.
         If GlobalVariable1.gREeCAATDemo Then
-            myConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            myConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             If GlobalVariable1.GFName = "NumGaps" Or GlobalVariable1.GFName = "DateGaps" Or GlobalVariable1.GFName = "Periodicity" Or GlobalVariable1.GFName = "CharGaps" Or GlobalVariable1.GFName = "RandomSampling" Or GlobalVariable1.GFName = "DateDifference" Or GlobalVariable1.GFName = "Consolidate Report" Then
-                myConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                myConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 myConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

@@ -3,7 +3,7 @@ Imports System.Data.OleDb
 
 ''' <summary>
 ''' Lists audit runs from the audit log grouped four ways, one tab per grouping. Ticked rows are
-''' either opened in FrmAuditLog or deleted from rerunmst.
+''' either opened in Frm_ViewAuditLog or deleted from rerunmst.
 ''' </summary>
 Public Class FrmNewAuditLog
     ''' <summary>
@@ -242,7 +242,7 @@ Public Class FrmNewAuditLog
     End Sub
 
     ''' <summary>
-    ''' Builds an IN condition from the ticked rows of the selected tab and opens FrmAuditLog
+    ''' Builds an IN condition from the ticked rows of the selected tab and opens Frm_ViewAuditLog
     ''' filtered by it. The tab index, not the radio buttons, picks the grouping here.
     ''' </summary>
     Private Sub CmdView_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdView.Click
@@ -267,11 +267,11 @@ Public Class FrmNewAuditLog
                 Str = Str.TrimEnd(","c)
                 Str = " convert(varchar,taskdate,106) In (" & Str & ")"
 
-                Dim _AuditLog As FrmAuditLog = New FrmAuditLog()
+                Dim _AuditLog As Frm_ViewAuditLog = New Frm_ViewAuditLog()
                 _AuditLog.RadioDayWise.Checked = True
                 ' The condition is assigned before ShowDialog, since the call blocks until the
                 ' window closes.
-                FrmAuditLog.MyCondition = Str
+                Frm_ViewAuditLog.MyCondition = Str
                 _AuditLog.ShowDialog()
             End If
         ElseIf (TabCtrlAuditLog.SelectedIndex = 1) Then
@@ -288,9 +288,9 @@ Public Class FrmNewAuditLog
                 Str = Str.TrimEnd(","c)
                 Str = " chkfunc In (" & Str & ")"
 
-                Dim _AuditLog As FrmAuditLog = New FrmAuditLog()
+                Dim _AuditLog As Frm_ViewAuditLog = New Frm_ViewAuditLog()
                 _AuditLog.RadioFunctionWise.Checked = True
-                FrmAuditLog.MyCondition = Str
+                Frm_ViewAuditLog.MyCondition = Str
                 _AuditLog.ShowDialog()
             End If
         ElseIf (TabCtrlAuditLog.SelectedIndex = 2) Then
@@ -327,9 +327,9 @@ Public Class FrmNewAuditLog
                 Str = Str.TrimEnd(","c)
                 Str = " ReviewNo In (" & Str & ")"
 
-                Dim _AuditLog As FrmAuditLog = New FrmAuditLog()
+                Dim _AuditLog As Frm_ViewAuditLog = New Frm_ViewAuditLog()
                 _AuditLog.RadioAuditWise.Checked = True
-                FrmAuditLog.MyCondition = Str
+                Frm_ViewAuditLog.MyCondition = Str
                 _AuditLog.ShowDialog()
             End If
         ElseIf (TabCtrlAuditLog.SelectedIndex = 3) Then
@@ -345,9 +345,9 @@ Public Class FrmNewAuditLog
                 Str = Str.TrimEnd(","c)
                 Str = " ActualTblName In (" & Str & ")"
 
-                Dim _AuditLog As FrmAuditLog = New FrmAuditLog()
+                Dim _AuditLog As Frm_ViewAuditLog = New Frm_ViewAuditLog()
                 _AuditLog.RadioFileWise.Checked = True
-                FrmAuditLog.MyCondition = Str
+                Frm_ViewAuditLog.MyCondition = Str
                 _AuditLog.ShowDialog()
             End If
         End If

@@ -21,7 +21,7 @@ Partial Public Class FrmResultForm
         If gREeCAATDemo Then
             DBConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
-            DBConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & gFilePath & ";Extended Properties=" & """Excel 12.0;HDR=YES;""")
+            DBConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=" & """Excel 12.0;HDR=YES;""")
         End If
 
         DBConn.Open()

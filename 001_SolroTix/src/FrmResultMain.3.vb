@@ -275,7 +275,7 @@ Partial Public Class FrmResultMain
             ' In demo mode the data comes from the bundled Access database. Otherwise it comes
             ' from the Excel workbook at s, with the first row used as headers.
             If gREeCAATDemo = True Then
-                adcnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                adcnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 adcnn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

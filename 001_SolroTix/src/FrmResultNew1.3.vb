@@ -196,7 +196,7 @@ Partial Public Class FrmResultNew1
             Dim Con As New OleDbConnection
             ' In demo mode the Access database at a fixed path is read instead of the workbook.
             If gREeCAATDemo = True Then
-                Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
             Else
                 ' HDR=YES makes the first worksheet row the column names, so the bracketed field
@@ -498,7 +498,7 @@ Partial Public Class FrmResultNew1
 
                 Dim Con As New OleDbConnection
                 If gREeCAATDemo = True Then
-                    Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                 Else
                     Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";" + "Extended Properties=" + """" + "Excel 12.0;HDR=YES;" + """")

@@ -165,12 +165,12 @@ Public Class FrmsplitsheetbyGroup
                 Dim Spliced_filename As String
                 Spliced_filename = "Split_Sheet1"
                 Dim Splice_directoryname As String
-                Splice_directoryname = "C:\ProgramData\WINCER\eCAAT\SplitTable\"
+                Splice_directoryname = "C:\ProgramData\PRISAREX\eCAAT\SplitTable\"
 
                 Dim strTableName As String
                 strTableName = Svr_gReTblNo
 
-                Dim _FolderPath As String = "C:\ProgramData\WINCER\eCAAT\SplitTable"
+                Dim _FolderPath As String = "C:\ProgramData\PRISAREX\eCAAT\SplitTable"
                 Try
                     If Not System.IO.Directory.Exists(_FolderPath) Then
                         System.IO.Directory.CreateDirectory(_FolderPath)
@@ -414,7 +414,7 @@ Public Class FrmsplitsheetbyGroup
 
 
                     If Rb_ExistingWorkbook.Checked Then
-                        Splice_directoryname = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
+                        Splice_directoryname = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
                     ElseIf Rb_NewWorkbook.Checked Then
                         Splice_directoryname = Trim(Txt_ExistingLocation.Text) & "\"
                     End If
@@ -1101,7 +1101,7 @@ Public Class FrmsplitsheetbyGroup
 
 
                         If Rb_ExistingWorkbook.Checked Then
-                            Splice_directoryname = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
+                            Splice_directoryname = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
                         ElseIf Rb_NewWorkbook.Checked Then
                             Splice_directoryname = Trim(Txt_ExistingLocation.Text) & "\"
                         End If

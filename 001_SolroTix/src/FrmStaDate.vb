@@ -103,6 +103,10 @@ Public Class FrmStaDate
             MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        If Not chkCount.Checked And Not chkPercentage.Checked Then
+            MessageBox.Show("Please select Count and/or Percentage", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         If lstGrpSelFlds.CheckedItems.Contains(cboFieldToStratify.Text) Then
             MessageBox.Show("Cannot Group by field " + cboFieldToStratify.Text + "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub

@@ -18,6 +18,7 @@ Partial Class FrmStaNumeric
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cboFieldToStratify = New System.Windows.Forms.ComboBox()
         Me.Label2 = New System.Windows.Forms.Label()

@@ -18,7 +18,7 @@ Partial Public Class FrmStatifyCharacter
         ' The demo build reads the bundled Access database. Otherwise the workbook at path s is
         ' read through the ACE Excel provider, with the first row taken as column names.
         If gREeCAATDemo Then
-            svForeCastQuery_connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            svForeCastQuery_connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             svForeCastQuery_connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
@@ -238,7 +238,7 @@ Partial Public Class FrmStatifyCharacter
                             Dim ReFirstFld_filter As Object = "select sum([" + getre.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                             Dim ReFirstFld_filter_connection As OleDbConnection
                             If gREeCAATDemo Then
-                                ReFirstFld_filter_connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                                ReFirstFld_filter_connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                             Else
                                 ReFirstFld_filter_connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                             End If

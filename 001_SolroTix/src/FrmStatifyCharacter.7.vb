@@ -82,7 +82,7 @@ Partial Public Class FrmStatifyCharacter
 						vcmd = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
 						Dim objconn As OleDbConnection
 						If gREeCAATDemo Then
-							objconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+							objconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 						Else
 							objconn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
 						End If

@@ -95,7 +95,7 @@ Partial Public Class FrmStatifyNumeric
                             aggcmd = "select sum([" + UserRow.Cells(0).Value + "]),count(*) from [" + tabname + "] " & gReActualcond & ""
                             Dim otcdn As OleDbConnection
                             If (gREeCAATDemo = True) Then
-                                otcdn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                                otcdn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                             Else
                                 otcdn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                             End If
@@ -358,7 +358,7 @@ Partial Public Class FrmStatifyNumeric
             Dim selectqry As String = "select min([" & choice & "]) from [" & tabname & "]"
             Dim con As OleDbConnection
             If (gREeCAATDemo = True) Then
-                con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

@@ -24,7 +24,7 @@ Partial Public Class FrmStatifyNumeric
             Dim SfieldName As String
 
 
-            ASheetName = GNewSheet
+            ASheetName = SheetFileName
 
 
             gLowerBound.Clear()

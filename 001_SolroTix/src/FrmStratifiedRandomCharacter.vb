@@ -78,7 +78,7 @@ Public Class FrmStratifiedRandomCharacter
         ' The demo flag reads the fixed Access database. Otherwise the workbook at s is opened
         ' with HDR=YES, so its first row supplies the field names.
         If gREeCAATDemo = True Then
-            conNewMin = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            conNewMin = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             conNewMin = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If

@@ -548,4 +548,24 @@ lbl1:
     End Sub
 
 
+
+    ''' <summary>
+    ''' Checks an entry box: "OK" when it holds a whole number that is a multiple of Modulo (or is
+    ''' blank and AllowBlank), otherwise the text that completes the caller's message, e.g.
+    ''' "Minumum Value " &amp; "should not be blank".
+    ''' </summary>
+    Private Function WINCER_BLANK_CHECK_MODULO(ByVal Box As TextBox, ByVal Modulo As Integer, ByVal AllowBlank As Boolean) As String
+        Dim Text As String = Trim(Box.Text)
+        If Text = "" Then
+            Return If(AllowBlank, "OK", "should not be blank")
+        End If
+        Dim Number As Long
+        If Not Long.TryParse(Text, Number) Then
+            Return "should be a whole number"
+        End If
+        If Modulo > 1 AndAlso Number Mod Modulo <> 0 Then
+            Return "should be a multiple of " & Modulo
+        End If
+        Return "OK"
+    End Function
 End Class

@@ -142,7 +142,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     If BG_TrendLine_Status = "Yes" And eCTemp <> "Yes" Then 'BG_Status is for whether to deal with analysis background or not
                         Empty_Gridview_on_page_Load()
                     End If
-                    For ms = 0 To eLambda_WorkbookNames.Count - 1
+                    For ms As Integer = 0 To eLambda_WorkbookNames.Count - 1
                         Dim wbkname As String = eLambda_WorkbookNames(ms).ToString
                         Try
                             ' If activation fails, the steps below act on whichever workbook is

@@ -116,7 +116,7 @@ Public Class FrmTimeSeries
             Dim myExlDA As OleDb.OleDbDataAdapter
             Dim mydbset As DataSet
             If gREeCAATDemo Then
-                myDbCon = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleData.mdb;Jet OLEDB:Database Password=;")
+                myDbCon = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
             Else
                 ' HDR=YES makes the first sheet row the column names, which the bracketed field
@@ -188,7 +188,7 @@ Public Class FrmTimeSeries
 
 
             If gREeCAATDemo Then
-                myDbCon = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleData.mdb;Jet OLEDB:Database Password=;")
+                myDbCon = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 myDbCon = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -264,5 +264,15 @@ Public Class FrmTimeSeries
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         Dim Tipfrm As New Frm_TipOftheDay
         Tipfrm.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' A new group-by field lists its values as audit units in dgvGrpUnits; the units picked
+    ''' before are dropped.
+    ''' </summary>
+    Private Sub cbogrpbyFld_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Values.Clear()
+        Records.Clear()
+        ResultFormShared.FillGroupUnits(dgvGrpUnits, cbogrpbyFld.SelectedItem)
     End Sub
 End Class

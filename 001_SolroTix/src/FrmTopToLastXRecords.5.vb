@@ -31,7 +31,7 @@ Partial Public Class FrmTopToLastXRecords
                 '*********To Open the Connection**********************
                 Dim oledbconexcel As OleDbConnection
                 If gREeCAATDemo = True Then
-                    oledbconexcel = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=" & ";")
+                    oledbconexcel = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & ";")
                 Else
                     ' HDR=YES makes the first sheet row the column names, so the bracketed field
                     ' names must match those headers.

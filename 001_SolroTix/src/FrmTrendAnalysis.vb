@@ -97,7 +97,7 @@ Public Class FrmTrendAnalysis
             Dim mStr As String = Nothing
             Dim Conn_demoData As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                Conn_demoData = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Conn_demoData = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 ' HDR=YES makes the first sheet row the column names, so bracketed field names in
                 ' the queries match header text.
@@ -169,7 +169,7 @@ Public Class FrmTrendAnalysis
 
             Dim ConncnString As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                ConncnString = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                ConncnString = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 ConncnString = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -241,5 +241,15 @@ Public Class FrmTrendAnalysis
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         Dim objfrmTipOfTheday As New Frm_TipOftheDay
         objfrmTipOfTheday.ShowDialog()
+    End Sub
+
+    ''' <summary>
+    ''' A new group-by field lists its values as audit units in dgvGrpUnits; the units picked
+    ''' before are dropped.
+    ''' </summary>
+    Private Sub cbogrpbyFld_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Values.Clear()
+        Records.Clear()
+        ResultFormShared.FillGroupUnits(dgvGrpUnits, cbogrpbyFld.SelectedItem)
     End Sub
 End Class

@@ -556,7 +556,7 @@ Partial Public Class Frm_ABCAnalysis
                     ' Only the selected result tab name is kept outside the handler.
                     If BG_TrendLine_Status = "Yes" Then
                         Dim BG_TrendLine_GFName As String = Nothing
-                        BG_TrendLine_GFName = "C:\ProgramData\WINCER\eCAAT\" + Environment.UserName + "\Templates\"
+                        BG_TrendLine_GFName = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\Templates\"
                         Dim BG_TrendLine_Periodtype As String = Nothing
                         Dim BG_TrendLine_SummaryField As String = Nothing
                         Dim BG_TrendLine_ChartType As String = Nothing

@@ -19,8 +19,9 @@ Public Class Frm_ABCAnalysisResult
     Public Sub GroupByValidation()
         If gReGroupBy = Nothing Then Exit Sub
         Dim sortText As String = gReGroupBy.Trim().TrimEnd(","c)
-        For Each grid As DataGridView In FindGrids(Me)
+        For Each page As TabPage In TabControl1.TabPages
             Try
+                Dim grid As DataGridView = DirectCast(page.Controls(0), DataGridView)
                 Dim view As DataView = TryCast(grid.DataSource, DataView)
                 If view Is Nothing AndAlso TypeOf grid.DataSource Is DataTable Then view = DirectCast(grid.DataSource, DataTable).DefaultView
                 If view IsNot Nothing Then view.Sort = sortText
@@ -29,15 +30,20 @@ Public Class Frm_ABCAnalysisResult
         Next
     End Sub
 
-    ''' <summary>Writes each grid with rows to a sheet named after its tab and closes the window.</summary>
+    ''' <summary>
+    ''' Writes the grid of each tab that has rows to a sheet named after the tab and lists the sheets
+    ''' in AryClassifyFld and AryClassifyDel, which the caller copies to a new workbook and deletes.
+    ''' </summary>
     Public Sub ExportToExcel()
-        ExportGridsToSheets(Me, "")
+        For Each SheetName As String In ResultFormShared.ExportTabGrids(TabControl1, False)
+            AryClassifyFld.Add(SheetName)
+            AryClassifyDel.Add(SheetName)
+        Next
     End Sub
 
+    ''' <summary>Exports the grid of the tab on view to a new sheet named after the tab.</summary>
     Private Sub Btn_Export_Click(sender As Object, e As EventArgs) Handles Btn_Export.Click
-        AryClassifyFld.Clear()
-        AryClassifyDel.Clear()
-        ExportToExcel()
+        ResultFormShared.ExportTabGrids(TabControl1, True)
     End Sub
 
     Private Sub Btn_Cancel_Click(sender As Object, e As EventArgs) Handles Btn_Cancel.Click

@@ -250,7 +250,7 @@ Partial Public Class Frm_Analysis_Pattern
                 Dim strQry As String = "select min([" & FieldName & "]) from [" & tabname & "]"
                 Dim strConnect As OleDbConnection
                 If gREeCAATDemo = True Then
-                    strConnect = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+                    strConnect = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     ' The data file is read as an Excel workbook with HDR=YES, so its first row
                     ' supplies the column names used as field names.
@@ -371,7 +371,7 @@ Partial Public Class Frm_Analysis_Pattern
                 Dim strQry As String = "select min([" & FieldName & "]) from [" & tabname & "]"
                 Dim strConnect As OleDbConnection
                 If gREeCAATDemo = True Then
-                    strConnect = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+                    strConnect = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     strConnect = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
 

@@ -349,4 +349,23 @@ Partial Public Class Frm_Analysis_Pattern_Result
         End Try
 
     End Sub
+
+    ''' <summary>
+    ''' Writes every result grid that has rows to a sheet of its own, named after its tab, and
+    ''' lists the sheets in AryClassifyFld and AryClassifyDel, which the calling analysis copies to
+    ''' a new workbook and then deletes.
+    ''' </summary>
+    Public Sub ExportToExcel()
+        For Each SheetName As String In ResultFormShared.ExportTabGrids(TabControl1, False)
+            AryClassifyFld.Add(SheetName)
+            AryClassifyDel.Add(SheetName)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Exports the grid of the tab on view to a new sheet named after the tab.
+    ''' </summary>
+    Private Sub Btn_Export_Click(sender As Object, e As EventArgs) Handles Btn_Export.Click
+        ResultFormShared.ExportTabGrids(TabControl1, True)
+    End Sub
 End Class

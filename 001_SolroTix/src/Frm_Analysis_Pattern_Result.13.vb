@@ -273,4 +273,76 @@ Partial Public Class Frm_Analysis_Pattern_Result
         Me.Close()
     End Sub
 
+
+    ''' <summary>
+    ''' Loads the nine intervals of the primary field into P_Re1 to P_Re18 (start, end of each,
+    ''' from Perc_Ary_StartVal / Perc_Ary_EndVal) and those of the secondary field into S_Re1 to
+    ''' S_Re18 (from Perc_Ary_StartVal1 / Perc_Ary_EndVal1). An interval the user did not set
+    ''' stays 0 to 0.
+    ''' </summary>
+    Private Sub LoadIntervals()
+        Dim P(17) As Integer
+        Dim S(17) As Integer
+        For i As Integer = 0 To 8
+            Try
+                P(2 * i) = Perc_Ary_StartVal(i)
+                P(2 * i + 1) = Perc_Ary_EndVal(i)
+            Catch ex As Exception
+            End Try
+            Try
+                S(2 * i) = Perc_Ary_StartVal1(i)
+                S(2 * i + 1) = Perc_Ary_EndVal1(i)
+            Catch ex As Exception
+            End Try
+        Next
+        P_Re1 = P(0) : P_Re2 = P(1) : P_Re3 = P(2) : P_Re4 = P(3) : P_Re5 = P(4) : P_Re6 = P(5) : P_Re7 = P(6) : P_Re8 = P(7) : P_Re9 = P(8)
+        P_Re10 = P(9) : P_Re11 = P(10) : P_Re12 = P(11) : P_Re13 = P(12) : P_Re14 = P(13) : P_Re15 = P(14) : P_Re16 = P(15) : P_Re17 = P(16) : P_Re18 = P(17)
+        S_Re1 = S(0) : S_Re2 = S(1) : S_Re3 = S(2) : S_Re4 = S(3) : S_Re5 = S(4) : S_Re6 = S(5) : S_Re7 = S(6) : S_Re8 = S(7) : S_Re9 = S(8)
+        S_Re10 = S(9) : S_Re11 = S(10) : S_Re12 = S(11) : S_Re13 = S(12) : S_Re14 = S(13) : S_Re15 = S(14) : S_Re16 = S(15) : S_Re17 = S(16) : S_Re18 = S(17)
+    End Sub
+
+    ''' <summary>
+    ''' The "Summary" result: one row per interval of the primary field ("C 1.1 To C 1.9" to
+    ''' "C 9.1 To C 9.9") with the count and the sums of both fields (per gReMinVal group when one
+    ''' was chosen), sorted as Pattern_Result / Pattern_Result_Sort ask, in DataGridView10.
+    ''' </summary>
+    Private Sub AllSummary()
+        LoadIntervals()
+        Dim Bounds() As Integer = {P_Re1, P_Re2, P_Re3, P_Re4, P_Re5, P_Re6, P_Re7, P_Re8, P_Re9, P_Re10, P_Re11, P_Re12, P_Re13, P_Re14, P_Re15, P_Re16, P_Re17, P_Re18}
+        Dim GroupFld As String = If(gReMinVal = Nothing, "", "," & gReMinVal)
+        Dim sSQL As String = Nothing
+        For i As Integer = 0 To 8
+            If i > 0 Then sSQL = sSQL & " Union All "
+            sSQL = sSQL & "Select 'C " & (i + 1) & ".1 To C " & (i + 1) & ".9' as C_Identifier" & GroupFld & ", " _
+                & "Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld, Sum (" & gReSecFld & ") As Sum_Sec_Fld " _
+                & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & Bounds(2 * i) & " and " & gReFirstFld & " <= " & Bounds(2 * i + 1) & " " _
+                & Replace(gReActualcond, "WHERE", " and ") & If(gReMinVal = Nothing, "", " Group By " & gReMinVal)
+        Next
+        Ds = New DataSet
+        Try
+            Dim cn As OleDb.OleDbConnection
+            If GFName = "JoinSheets" Or GFName = "RelationShipBuilder" Or GFName = "AuthenticationCheck" Or GFName = "GSTR2Matching" Then
+                cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            ElseIf gREeCAATDemo = True Or GFName = "NumGaps" Or GFName = "DateGaps" Or GFName = "Periodicity" Or GFName = "CharGaps" Or GFName = "DateDifference" Or GFName = "CompareFiles" Or GFName = "Consolidate Report" Then
+                cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
+            Else
+                cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            End If
+            cn.Open()
+            Dim sAdapter As New OleDb.OleDbDataAdapter(sSQL, cn)
+            sAdapter.Fill(Ds)
+            cn.Close()
+            Dim SortFld As String = Nothing
+            Select Case Pattern_Result_Sort
+                Case "Count" : SortFld = "Count_PS"
+                Case "Sum - Primary" : SortFld = "Sum_Pri_Fld"
+                Case "Sum - Secondary" : SortFld = "Sum_Sec_Fld"
+            End Select
+            If SortFld <> Nothing And (Pattern_Result = "Ascending" Or Pattern_Result = "Descending") Then
+                Ds.Tables(0).DefaultView.Sort = SortFld & If(Pattern_Result = "Ascending", " Asc", " Desc")
+            End If
+            DataGridView10.DataSource = Ds.Tables(0)
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

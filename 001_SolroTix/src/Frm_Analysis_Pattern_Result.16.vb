@@ -203,11 +203,11 @@ Partial Class Frm_Analysis_Pattern_Result
                     cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Else
                     If gREeCAATDemo = True Then
-                        cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb" & ";Jet OLEDB:Database Password=;")
+                        cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
                     Else
                         If (GFName = "NumGaps" Or GFName = "DateGaps" Or GFName = "Periodicity" Or GFName = "CharGaps" Or
                                 GFName = "DateDifference" Or GFName = "CompareFiles" Or GFName = "Consolidate Report") Then
-                            cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb" & ";Jet OLEDB:Database Password=;")
+                            cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
                         Else
                             cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         End If
@@ -629,11 +629,11 @@ Partial Class Frm_Analysis_Pattern_Result
                             cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         Else
                             If gREeCAATDemo = True Then
-                                cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb" & ";Jet OLEDB:Database Password=;")
+                                cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
                             Else
                                 If (GFName = "NumGaps" Or GFName = "DateGaps" Or GFName = "Periodicity" Or GFName = "CharGaps" Or
                                         GFName = "DateDifference" Or GFName = "CompareFiles" Or GFName = "Consolidate Report") Then
-                                    cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb" & ";Jet OLEDB:Database Password=;")
+                                    cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
                                 Else
                                     cn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 End If

@@ -1019,4 +1019,15 @@ Partial Public Class Frm_Analysis_Pattern_Result
         Catch ex As Exception
         End Try
     End Sub
+
+    Private Sub releaseObject1(ByVal obj As Object)
+        Try
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
+            obj = Nothing
+        Catch ex As Exception
+            obj = Nothing
+        Finally
+            GC.Collect()
+        End Try
+    End Sub
 End Class

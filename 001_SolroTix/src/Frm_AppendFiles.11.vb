@@ -187,7 +187,7 @@ Partial Public Class Frm_AppendFiles
     End Sub
 
     ''' <summary>
-    ''' Builds the Consolidate table in Wincer.mdb from the primary sheet, then appends each checked
+    ''' Builds the Consolidate table in Prisarex.mdb from the primary sheet, then appends each checked
     ''' secondary sheet, tagging every row with its SheetName. It then prepares the grouped
     ''' count-and-sum query, and either logs a template or shows the results.
     ''' </summary>
@@ -261,7 +261,7 @@ Partial Public Class Frm_AppendFiles
 
             'Here inserting all secondary files to consolidate table.
             Try
-                Dim OleCnn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & WINCER_FilesDirectory & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                Dim OleCnn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Dim OleCmd As OleDbCommand = Nothing
                 Dim sSql As String
                 Dim OleDA As OleDbDataAdapter = Nothing
@@ -270,7 +270,7 @@ Partial Public Class Frm_AppendFiles
                 ' HDR=YES makes each sheet's first row the column names, and "[name$]" addresses a
                 ' worksheet through the provider. Single quotes in the sheet name are doubled so
                 ' the name can sit inside the SQL literal.
-                sSql = "Select " & gCFAllPriField & ",'" & Replace(cboAppendPrimaryFile.SelectedItem.ToString, "'", "''") & "' as [SheetName] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] from [" & cboAppendPrimaryFile.SelectedItem.ToString & "$] "
+                sSql = "Select " & gCFAllPriField & ",'" & Replace(cboAppendPrimaryFile.SelectedItem.ToString, "'", "''") & "' as [SheetName] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] from [" & cboAppendPrimaryFile.SelectedItem.ToString & "$] "
                 OleCmd = New OleDbCommand(sSql, OleCnn)
                 OleCmd.ExecuteNonQuery()
                 OleCmd.Cancel()
@@ -281,7 +281,7 @@ Partial Public Class Frm_AppendFiles
                     ' Every secondary sheet must have all the columns in gCFAllPriField. Any
                     ' failed insert jumps to the empty Catch, and the sheets after it are not
                     ' appended.
-                    sSql = "Insert into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Replace(Consolidate_SelSecSht(i).ToString, "'", "''") & "' as [SheetName] from [" & Consolidate_SelSecSht(i).ToString & "$]"
+                    sSql = "Insert into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Replace(Consolidate_SelSecSht(i).ToString, "'", "''") & "' as [SheetName] from [" & Consolidate_SelSecSht(i).ToString & "$]"
                     OleCmd = New OleDbCommand(sSql, OleCnn)
                     OleCmd.ExecuteNonQuery()
                     OleCmd.Cancel()

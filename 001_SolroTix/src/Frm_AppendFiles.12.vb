@@ -166,7 +166,7 @@ Partial Public Class Frm_AppendFiles
                         ' in the brackets, using the primary sheet's rows. Each row is tagged with
                         ' its source sheet in [SheetName]. It fails if the table already exists,
                         ' which is why DropIfExists runs first.
-                        strsql = "Select " & gCFAllPriField & ",'" & Cbo_PrimaryFile.SelectedItem.ToString & "' as [SheetName] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] from [" & Cbo_PrimaryFile.SelectedItem.ToString & "$] "
+                        strsql = "Select " & gCFAllPriField & ",'" & Cbo_PrimaryFile.SelectedItem.ToString & "' as [SheetName] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] from [" & Cbo_PrimaryFile.SelectedItem.ToString & "$] "
 
                         cmd = New OleDbCommand(strsql, Connection)
                         cmd.ExecuteNonQuery()
@@ -177,7 +177,7 @@ Partial Public Class Frm_AppendFiles
                             ' Each secondary sheet is appended with the same column list on both
                             ' sides. Every checked sheet therefore needs header cells matching
                             ' every name in gCFAllFields.
-                            strsql = "Insert into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Consolidate_SelSecSht.Item(i).ToString & "' as [SheetName] from [" & Consolidate_SelSecSht.Item(i).ToString & "$]"
+                            strsql = "Insert into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Consolidate_SelSecSht.Item(i).ToString & "' as [SheetName] from [" & Consolidate_SelSecSht.Item(i).ToString & "$]"
 
                             cmd = New OleDbCommand(strsql, Connection)
                             cmd.ExecuteNonQuery()
@@ -408,7 +408,7 @@ Partial Public Class Frm_AppendFiles
                         Dim da As OleDbDataAdapter = Nothing
                         Connection.Open()
 
-                        strsql = "Select " & gCFAllPriField & ",'" & Cbo_PrimaryFile.SelectedItem.ToString & "' as [SheetName] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] from [" & Cbo_PrimaryFile.SelectedItem.ToString & "$] "
+                        strsql = "Select " & gCFAllPriField & ",'" & Cbo_PrimaryFile.SelectedItem.ToString & "' as [SheetName] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] from [" & Cbo_PrimaryFile.SelectedItem.ToString & "$] "
 
                         cmd = New OleDbCommand(strsql, Connection)
                         cmd.ExecuteNonQuery()
@@ -416,7 +416,7 @@ Partial Public Class Frm_AppendFiles
 
                         For i As Integer = 0 To Consolidate_SelSecSht.Count - 1
 
-                            strsql = "Insert into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Consolidate_SelSecSht.Item(i).ToString & "' as [SheetName] from [" & Consolidate_SelSecSht.Item(i).ToString & "$]"
+                            strsql = "Insert into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Consolidate_SelSecSht.Item(i).ToString & "' as [SheetName] from [" & Consolidate_SelSecSht.Item(i).ToString & "$]"
 
                             cmd = New OleDbCommand(strsql, Connection)
                             cmd.ExecuteNonQuery()

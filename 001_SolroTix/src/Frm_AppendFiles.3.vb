@@ -206,4 +206,84 @@ Partial Public Class Frm_AppendFiles
     End Sub
 
 
+
+    ''' <summary>
+    ''' Offers the active sheet as the primary sheet (its selection loads the matching secondary
+    ''' sheets and fields) and the sheets of the active workbook for the multiple-workbook tab.
+    ''' </summary>
+    Private Sub Frm_AppendFiles_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        QuickTip = "Append Files"
+        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        Try
+            Cbo_ActWorkbook.Items.Clear()
+            Cbo_ActWorkbook.Items.Add(Cp)
+            Cbo_ActWorkbook.SelectedIndex = 0
+            Cbo_PrimaryFile.Items.Clear()
+            For Each Sheet As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
+                Cbo_PrimaryFile.Items.Add(Sheet.Name)
+            Next
+            OptAll.Checked = True
+            cboAppendPrimaryFile.Items.Clear()
+            cboAppendPrimaryFile.Items.Add(Replace(Replace(tabname & "", "$", ""), "'", ""))
+            cboAppendPrimaryFile.SelectedIndex = 0
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The first visit to the multiple-workbook tab asks for the folder whose workbooks can be
+    ''' appended (GetWorkbook).
+    ''' </summary>
+    Private Sub tabCtrlAppend_SelectedIndexChanged(sender As Object, e As EventArgs) Handles tabCtrlAppend.SelectedIndexChanged
+        If tabCtrlAppend.SelectedTab Is MulWorkBook AndAlso Chlb_MultipleWorkbook.Items.Count = 0 Then
+            GetWorkbook()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Appends the checked sheets: those of the active workbook, or with the multiple-workbook tab
+    ''' on view those of the workbooks picked there. The record condition of the Condition tab is
+    ''' then applied to the appended sheet (AppendFilesWithCondition).
+    ''' </summary>
+    Private Sub buttonOK_Click(sender As Object, e As EventArgs) Handles buttonOK.Click
+        Dim Condition As String = Nothing
+        Dim CondToDisplay As String = Trim(txtCondition.Text)
+        If OptRange.Checked Then
+            Condition = " WHERE " & If(CondToDisplay = "", "", CondToDisplay & " AND ") & "sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        ElseIf CondToDisplay <> "" Then
+            Condition = " WHERE " & CondToDisplay
+        End If
+        If tabCtrlAppend.SelectedTab Is MulWorkBook Then
+            AppendFiles_MultipleWorkbook()
+        Else
+            AppendFiles_ActiveWorkbook()
+        End If
+        If Condition <> Nothing Then
+            gReCondtoDisp = CondToDisplay
+            gReActualcond = Condition
+            AppendFilesWithCondition()
+        End If
+    End Sub
+
+    Private Sub buttonCancel_Click(sender As Object, e As EventArgs) Handles buttonCancel.Click
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Me.Close()
+    End Sub
+
+    Private Sub buttonHelp_Click(sender As Object, e As EventArgs) Handles buttonHelp.Click
+        If eCAAT_BI_SelectState = True Then
+            Help.ShowHelp(Me, gReHelpFile_BI, HelpNavigator.Topic, "AppendFiles.html")
+        ElseIf eCAAT_Pro_SelectState = True Then
+            Help.ShowHelp(Me, gReHelpFile_eCPro, HelpNavigator.Topic, "AppendFiles.html")
+        Else
+            Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "AppendFiles.html")
+        End If
+    End Sub
+
+    Private Sub CmdFX_Click(sender As Object, e As EventArgs) Handles CmdFX.Click
+        Dim FormAnalyticsFilter As New FrmAnaliticalFilter
+        FormAnalyticsFilter.ShowDialog()
+        txtCondition.Text = gSoAPAnalyticalFilter
+    End Sub
 End Class

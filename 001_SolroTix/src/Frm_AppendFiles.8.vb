@@ -37,7 +37,7 @@ Partial Public Class Frm_AppendFiles : Inherits System.Windows.Forms.Form
 
         Dim OleDbConnection1 As New OleDbConnection
         If gREeCAATDemo = True Then
-            OleDbConnection1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb;" & "Jet OLEDB:Database Password=;")
+            OleDbConnection1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" & "Jet OLEDB:Database Password=;")
         Else
             ' HDR=YES makes the first row of each sheet the column names.
             OleDbConnection1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")

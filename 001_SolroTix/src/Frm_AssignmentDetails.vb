@@ -21,7 +21,7 @@ Public Class Frm_AssignmentDetails
         Dim bolCheck As Boolean
         Try
             bolCheck = False
-            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=" & ";")
+            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=" & ";")
             Dim list As New List(Of String)
             Dim sSql1 As String
             sSql1 = Nothing
@@ -62,7 +62,7 @@ Public Class Frm_AssignmentDetails
         Dim bolCheck As Boolean
         Try
             bolCheck = False
-            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=" & ";")
+            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=" & ";")
             Dim list As New List(Of String)
             Dim sSql1 As String
             sSql1 = Nothing
@@ -98,7 +98,7 @@ Public Class Frm_AssignmentDetails
     End Function
 
     Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles btn_OK.Click
-        OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=" & ";")
+        OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=" & ";")
 
         ' Errors from an earlier click are cleared. Each check below exits at the first failure,
         ' so at most one field is marked.

@@ -7,7 +7,7 @@ Partial Public Class Frm_AutoRun
     Inherits System.Windows.Forms.Form
 
 #Region "FORM LOAD - INITIALIZE"
-    Private Sub Frm_AutoRun_Load(sender As Object, e As EventArgs)
+    Private Sub Frm_AutoRun_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The first edition flag that is set picks the tip text. The Pro and TS editions get
         ' "Rerun", and the BI edition and any other case get "Rerun Tasks".
         If eCAAT_Pro_SelectState = True Then

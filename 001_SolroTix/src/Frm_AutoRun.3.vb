@@ -255,7 +255,7 @@ Partial Public Class Frm_AutoRun
                 GFName = "SKeyfield"
                 Dim str_Con As OleDbConnection
                 If gREeCAATDemo Then
-                    str_Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+                    str_Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     str_Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
@@ -340,7 +340,7 @@ Partial Public Class Frm_AutoRun
                 End With
                 Exit Sub
             ElseIf GFName = "Cluster" Then
-                Dim klj As New Frm_ClusterResult
+                Dim klj As New Frm_ClusterAnalysisResult
                 With klj
                     Call .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     klj.ShowDialog()

@@ -364,7 +364,7 @@ Partial Public Class Frm_AutoRun
                 End With
                 Exit Sub
             ElseIf (GFName = "Cluster") = True Then
-                Dim FrmQuadForm As New Frm_ClusterResult
+                Dim FrmQuadForm As New Frm_ClusterAnalysisResult
                 With FrmQuadForm
                     FrmQuadForm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     FrmQuadForm.ShowDialog()
@@ -531,4 +531,16 @@ Partial Public Class Frm_AutoRun
         End Try
     End Sub
 
+
+    ''' <summary>
+    ''' Writes the grid of the tab on view (the rerun list, parameters or usage statistics) to a
+    ''' new sheet named after the tab, then closes the form.
+    ''' </summary>
+    Private Sub Btn_ViewInExcel_Click(sender As Object, e As EventArgs) Handles Btn_ViewInExcel.Click
+        If ResultFormShared.ExportTabGrids(tabDataTopLast, True).Count = 0 Then
+            MessageBox.Show("No Records Found.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Me.Close()
+    End Sub
 End Class

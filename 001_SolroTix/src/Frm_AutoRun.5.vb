@@ -410,7 +410,7 @@ Partial Public Class Frm_AutoRun
 
                 End If
                 If GFName = "Cluster" Then
-                    Dim CAna As New Frm_ClusterResult
+                    Dim CAna As New Frm_ClusterAnalysisResult
                     With CAna
 
 

@@ -334,7 +334,7 @@ Partial Public Class Frm_AutoRun
                         ' rather than the rerun workbook.
                         If gREeCAATDemo Then
 
-                            oleConn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                            oleConn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                         Else
                             oleConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -440,7 +440,7 @@ Partial Public Class Frm_AutoRun
                         Exit Sub
                     End If
                     If (GFName = "Cluster") Then
-                        Dim cluresult = New Frm_ClusterResult
+                        Dim cluresult = New Frm_ClusterAnalysisResult
                         With cluresult
                             cluresult.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                             cluresult.ShowDialog()

@@ -278,7 +278,7 @@ Partial Public Class Frm_BackDatedTrans
                 If chk_DispBackDated.Checked = True Or chk_DispDuplicates.Checked = True Then
                     AddDataToAccess()
                 End If
-                SolroTix.EndPrb()
+                GlobalVariable1.EndPrb()
                 If (chk_DispGaps.Checked = True) Then
                     processThread.Show("Finding gaps...Please wait.")
                     Dim gapField As String = ""
@@ -297,16 +297,16 @@ Partial Public Class Frm_BackDatedTrans
                 End If
             End If
 
-            SolroTix.EndPrb()
+            GlobalVariable1.EndPrb()
             Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).select()
-            SolroTix.EndPrb()
+            GlobalVariable1.EndPrb()
 
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
             ' The form closes after both a completed run and a template record.
             Me.Close()
         Catch ex As Exception
-            SolroTix.EndPrb()
+            GlobalVariable1.EndPrb()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Close()

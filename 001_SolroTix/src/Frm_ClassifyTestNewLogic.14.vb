@@ -345,7 +345,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                         finalQuery = "Select" & " " & sSumFields & " " & "from" & " [" & tabname & "]"
                                     End If
                                     If gREeCAATDemo = True Then
-                                        Cons = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                                        Cons = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
                                         ' s and tabname are assigned inside the workbook and sheet
                                         ' loops further down. On the first classification field
@@ -680,5 +680,12 @@ Partial Public Class Frm_ClassifyTestNewLogic
         ' Restores the Excel settings that were turned off at the start of the run.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+    End Sub
+
+    ''' <summary>
+    ''' OK runs the classification with the options chosen (eLambda_GroupBy_Function).
+    ''' </summary>
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        eLambda_GroupBy_Function()
     End Sub
 End Class

@@ -33,7 +33,7 @@ Public Class Frm_ClearRocrds_Rerun
                 Dim SqlCmd As OleDbCommand = New OleDbCommand
 
                 Try
-                    DB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Northwind\eCAAT\Northwind.mdb;Jet OLEDB:Database Password=;")
+                    DB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     DB.Open()
                     Dim SqlEcuteNonQry As String = QryDt
                     SqlCmd = New OleDbCommand(SqlEcuteNonQry, DB)
@@ -57,7 +57,7 @@ Public Class Frm_ClearRocrds_Rerun
                 Dim DB1 As OleDbConnection
                 Dim SqlCmd As OleDbCommand = New OleDbCommand
                 Try
-                    DB1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Northwind\eCAAT\Northwind.mdb;Jet OLEDB:Database Password=;")
+                    DB1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     DB1.Open()
                     Dim SqlEcuteNonQry As String = QryStr
                     SqlCmd = New OleDbCommand(SqlEcuteNonQry, DB1)

@@ -1150,7 +1150,7 @@ Partial Public Class Frm_ClusterAnalysis
                                 Dim SavedPath As String = Nothing
 
                                 ' The template folder is separate for each Windows user.
-                                SavedPath = "C:\ProgramData\Fabrikam\eCAAT\" & Environment.UserName & "\Templates\"
+                                SavedPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\Templates\"
 
                                 Dim ToReviewFld, ToselectFld, ToResultFld, PriSortBy, TrColSortBy, TrLineSlctFld, TrLineBelowSelected, TrLineWorkSelected, TrLineOptChr, TrLineOptLin, TrCcolumnChart, ToSprkWinLoss, TrcondVal As String
                                 Dim Tlvariance As String

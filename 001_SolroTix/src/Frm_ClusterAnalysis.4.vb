@@ -74,7 +74,7 @@ Partial Public Class Frm_ClusterAnalysis
                 ' In demo mode the min/max come from the bundled Access database instead of the
                 ' workbook path in s.
                 If gREeCAATDemo = True Then
-                    conObj = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
+                    conObj = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
                 Else
                     ' HDR=YES makes the first sheet row the column names, which the bracketed
                     ' field name in the query relies on.
@@ -382,7 +382,7 @@ Partial Public Class Frm_ClusterAnalysis
                 Dim colName As String = "select min([" & fld & "]) from [" & tabname & "]"
                 Dim conObj As OleDb.OleDbConnection
                 If gREeCAATDemo = True Then
-                    conObj = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
+                    conObj = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
                 Else
                     conObj = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
                 End If

@@ -24,7 +24,7 @@ Imports System.Data.OleDb
 Imports Excel_data = Microsoft.Office.Interop.Excel
 Imports System.Net.Mail
 Imports System.Runtime.InteropServices.Marshal
-Imports System.Collections.Generic.List(Of [String])
+Imports System.Collections.Generic.List(Of String)
 Imports System.Text.RegularExpressions
 
 Partial Public Class Frm_ClusterAnalysisResult

@@ -79,4 +79,80 @@ Partial Public Class Frm_ColumnarDetails
 
     End Sub
 
+
+    ''' <summary>
+    ''' Checks and takes the choices (as Frm_TransposeRowsToColumns does) and transposes the values
+    ''' of the active sheet to columns.
+    ''' </summary>
+    Private Sub Btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles Btn_OK.Click
+        TransposeRows2Columns_BaseColumn = Nothing
+        TransposeRows2Columns_AryNumericColumnToTranspose.Clear()
+        TransposeRows2Columns_BaseCol4NumericColumns = Nothing
+        TransposeRows2Columns_Ary_CriteriaToTranspose.Clear()
+        TransposeRows2Columns_GroupBy = Nothing
+        Try
+            If (Cbo_SelectColumn4RowWise.SelectedItem.ToString() = "--Please select base column--") Then
+                MessageBox.Show("Please select base column.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            If (Chlb_SelectNumericFlds.CheckedItems.Count = 0) Then
+                MessageBox.Show("Please select atleast one column from columns to transpose option.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            If (Cbo_BaseColumnToTranspose.SelectedItem.ToString() = "--Please select base column to transpose--") Then
+                MessageBox.Show("Please select base column to transpose.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            If (Chlb_SelectColumns2Compare.CheckedItems.Count = 0) Then
+                MessageBox.Show("Please select atleast one column from column(s) with criteria to transpose option.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            If (Chk_GroupBy.Checked = True) Then
+                If (Cbo_GroupBy.SelectedItem.ToString() = "--Please Select Group By Column--") Then
+                    MessageBox.Show("Please select group by column to perform this function.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            TransposeRows2Columns_BaseColumn = Cbo_SelectColumn4RowWise.SelectedItem.ToString()
+            For i As Integer = 0 To (Chlb_SelectNumericFlds.CheckedItems.Count - 1) Step 1
+                Dim sbol As String = ""
+                sbol = Chlb_SelectNumericFlds.CheckedItems(i).ToString
+                TransposeRows2Columns_AryNumericColumnToTranspose.Add(sbol)
+            Next
+            TransposeRows2Columns_BaseCol4NumericColumns = Cbo_BaseColumnToTranspose.SelectedItem.ToString()
+            For i As Integer = 0 To (Chlb_SelectColumns2Compare.CheckedItems.Count - 1) Step 1
+                Dim sbol As String = ""
+                sbol = Chlb_SelectColumns2Compare.CheckedItems(i).ToString
+                TransposeRows2Columns_Ary_CriteriaToTranspose.Add(sbol)
+            Next
+            If (Chk_GroupBy.Checked = True) Then TransposeRows2Columns_GroupBy = Cbo_GroupBy.SelectedItem.ToString()
+        Catch ex As Exception
+        End Try
+        Me.Close()
+        ' The choices are applied to the active sheet at once: one row per base value, its rows side
+        ' by side, then the transposed columns that stayed empty are dropped.
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
+            ResultFormShared.TransposeRowsToColumns()
+            EmptyColumns()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+    End Sub
 End Class

@@ -241,4 +241,92 @@ Partial Public Class Frm_CombineWorkbooks
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' Combines the chosen worksheets (all sheets with Rb_AllWorkSheets, else those ticked now and
+    ''' those added with Btn_Add) of the workbooks ticked in Chk_SelectWorkbook into one new workbook
+    ''' saved as Txt_FileName in Txt_ExistingLocation: each sheet's cells are copied to a sheet of
+    ''' the same name (special characters removed with Chk_HarmoniseWorkSheetName, the row given in
+    ''' Txt_IgnoreNoOfRows removed with Chk_IgnoreNoOfRows). Then the index sheet (Chk_IndexSheet)
+    ''' is added and, with Chk_AppendFiles, the matching sheets are appended to the first one.
+    ''' </summary>
+    Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
+        For Each Item As Object In Chk_SelectWorksheets.CheckedItems
+            If Not Ary_SelectedWorkSheetName.Contains(Item.ToString) Then Ary_SelectedWorkSheetName.Add(Item.ToString)
+        Next
+        If Chk_SelectWorkbook.CheckedItems.Count = 0 OrElse (Rb_SelectedWorkSheets.Checked AndAlso Ary_SelectedWorkSheetName.Count = 0) Then
+            MessageBox.Show("Please select atleast one worksheet.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        If Trim(Txt_FileName.Text) = "" Then
+            MessageBox.Show("Please enter the name of the workbook to create.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Dim Folder As String = If(Trim(Txt_ExistingLocation.Text) = "", Globals.ThisAddIn.Application.ActiveWorkbook.Path, Trim(Txt_ExistingLocation.Text))
+        Dim App As Object = Globals.ThisAddIn.Application
+        App.DisplayAlerts = False
+        App.ScreenUpdating = False
+        GlobalVariable1.STartProgressBar()
+        Try
+            Dim Books As New ArrayList(Chk_SelectWorkbook.CheckedItems)
+            App.Workbooks.Add()
+            App.ActiveWorkbook.SaveAs(System.IO.Path.Combine(Folder, Trim(Txt_FileName.Text) & ".xlsx"))
+            Dim NewBook As String = App.ActiveWorkbook.Name
+            Dim Copied As New ArrayList
+            For Each Book As Object In Books
+                Dim Opened As Boolean = False
+                If Book.ToString <> Org_ActiveWorkBook Then
+                    App.Workbooks.Open(xDirect & Book.ToString)
+                    Opened = True
+                End If
+                For Each Sheet As Object In App.Workbooks(Book.ToString).Worksheets
+                    If Rb_SelectedWorkSheets.Checked AndAlso Not Ary_SelectedWorkSheetName.Contains(Sheet.Name) Then Continue For
+                    Sheet.Cells.Copy()
+                    App.Workbooks(NewBook).Activate()
+                    App.ActiveWorkbook.Sheets.Add(After:=App.ActiveWorkbook.Sheets(App.ActiveWorkbook.Sheets.Count))
+                    Dim NewName As String = Sheet.Name
+                    If Chk_HarmoniseWorkSheetName.Checked Then NewName = System.Text.RegularExpressions.Regex.Replace(NewName, "[^A-Za-z0-9_]", "")
+                    Try
+                        App.ActiveSheet.Name = GlobalVariable1.ListOfSheetNames(NewName)
+                    Catch ex As Exception
+                    End Try
+                    App.ActiveSheet.Paste()
+                    If Chk_IgnoreNoOfRows.Checked AndAlso Val(Txt_IgnoreNoOfRows.Text) > 0 Then
+                        App.ActiveSheet.Rows(CInt(Val(Txt_IgnoreNoOfRows.Text))).Delete(Shift:=Excel.XlDirection.xlUp)
+                    End If
+                    App.ActiveSheet.Range("A1").Select()
+                    Copied.Add(App.ActiveSheet.Name)
+                Next
+                If Opened Then App.Workbooks(Book.ToString).Close()
+            Next
+            App.Workbooks(NewBook).Activate()
+            For Each Sheet As Object In App.ActiveWorkbook.Worksheets
+                If Not Copied.Contains(Sheet.Name) AndAlso App.WorksheetFunction.CountA(Sheet.UsedRange) = 0 Then Sheet.Delete()
+            Next
+            If Chk_IndexSheet.Checked Then IndexSheet()
+            App.ActiveWorkbook.Save()
+            If Chk_AppendFiles.Checked AndAlso Copied.Count > 1 Then
+                ' The first combined sheet is the primary sheet; the others that share its columns
+                ' are appended to it.
+                App.Workbooks(NewBook).Sheets(Copied(0)).Select()
+                GlobalVariable1.s = App.ActiveWorkbook.FullName
+                Cp = NewBook
+                ActiveWorkSheetName = Copied(0).ToString
+                AvailableSheets.Clear()
+                For Each Name As Object In Copied
+                    AvailableSheets.Add(Name)
+                Next
+                Fetch_ValidSheets()
+                AppendFiles_ActiveWorkbook()
+            End If
+            GlobalVariable1.EndProgressBar()
+            MessageBox.Show("Successfully combined the selected worksheets to " & NewBook & ".", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Catch ex As Exception
+            GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Try
+        App.ScreenUpdating = True
+        App.DisplayAlerts = True
+        Me.Close()
+    End Sub
 End Class

@@ -83,7 +83,7 @@ Partial Public Class Frm_CombineWorkbooks
                 Dim adp_Up1 As OleDb.OleDbDataAdapter = Nothing
                 OleDb_Con_Up1.Open()
                 'copy Primary key sheet to mdb (selected Fields)
-                SecSht = "Select " & gCFAllPriField & ",'" & Replace(ActiveWorkSheetName, "'", "''") & "' as [SheetName] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] from [" & ActiveWorkSheetName & "$] "
+                SecSht = "Select " & gCFAllPriField & ",'" & Replace(ActiveWorkSheetName, "'", "''") & "' as [SheetName] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] from [" & ActiveWorkSheetName & "$] "
                 OleDb_Com_Up1 = New OleDb.OleDbCommand(SecSht, OleDb_Con_Up1)
                 OleDb_Com_Up1.ExecuteNonQuery()
                 OleDb_Com_Up1.Cancel()
@@ -97,7 +97,7 @@ Partial Public Class Frm_CombineWorkbooks
                     ' The insert reuses the column list of the initial SELECT INTO so every
                     ' sheet's columns line up. The sheet name is written as a literal with its
                     ' quotes doubled, so "Bob's" is stored as 'Bob''s'.
-                    SecSht = "Insert into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Replace(Consolidate_SelSecSht(ConSheeet).ToString, "'", "''") & "' as [SheetName] from [" & Consolidate_SelSecSht(ConSheeet).ToString & "$]"
+                    SecSht = "Insert into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Consolidate] (" & gCFAllPriField & ",[SheetName]) select " & gCFAllPriField & ",'" & Replace(Consolidate_SelSecSht(ConSheeet).ToString, "'", "''") & "' as [SheetName] from [" & Consolidate_SelSecSht(ConSheeet).ToString & "$]"
                     OleDb_Com_Up1 = New OleDb.OleDbCommand(SecSht, OleDb_Con_Up1)
                     OleDb_Com_Up1.ExecuteNonQuery()
                     OleDb_Com_Up1.Cancel()

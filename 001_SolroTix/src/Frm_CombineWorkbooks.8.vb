@@ -236,7 +236,7 @@ Sub Consolidate_Load_to_Excel_Sheet()
             tmpfrmn.Dispose()
             tmpfrmn = Nothing
 
-            MainFrm.Cursor = Cursors.Default
+            Me.Cursor = Cursors.Default
 
         End If
     End Sub

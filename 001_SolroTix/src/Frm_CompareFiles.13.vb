@@ -224,7 +224,7 @@ Partial Public Class Frm_CompareFiles
         Try
 
             ' Column types come from this file on disk through OLE DB, not from the open workbook.
-            s = pfFolderPath & "\WINCER\eCAAT\eCAAT_Sample_Data.xlsx"
+            s = pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Sample_Data.xlsx"
 
             Me.Mul_Chlb_SecFld.Items.Clear()
 

@@ -45,7 +45,7 @@ Partial Public Class Frm_CompareFiles
         Dim x As Integer
         Try
 
-            RememberFileName = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+            Dim RememberFileName As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             CheckedListBox2.Items.Clear()
 
             Conn1 = New System.Data.OleDb.OleDbConnection()

@@ -245,11 +245,11 @@ Partial Public Class Frm_CompareFiles
                 ' database, while reading through the Excel connection. Com_1 groups the primary
                 ' table by key plus display fields. Com_2 reads the secondary sheet as "Sheet$",
                 ' the form the ACE Excel driver uses for a sheet table.
-                sQuery = "Select " & Grid_Query1 & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & tabname & "] A " & gReActualcond & " group by A.[" & Pri_Fields & "] " & Grid_PriTot & ""
-                Grid_Query2 = "Select " & DispIncr_Val & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_2] from [" & cboSecondarySheet.SelectedItem.ToString & "$] A " & gReActualcond & " group by A.[" & Pri_Fields & "] " & Grid_SecTot & ""
+                sQuery = "Select " & Grid_Query1 & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & tabname & "] A " & gReActualcond & " group by A.[" & Pri_Fields & "] " & Grid_PriTot & ""
+                Grid_Query2 = "Select " & DispIncr_Val & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" & cboSecondarySheet.SelectedItem.ToString & "$] A " & gReActualcond & " group by A.[" & Pri_Fields & "] " & Grid_SecTot & ""
             Else
-                sQuery = "Select " & Grid_Query1 & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & tabname & "] A " & gReActualcond & " group by A.[" & Pri_Fields & "],[A].[" & gReGroupBy & "] " & Grid_PriTot & ""
-                Grid_Query2 = "Select " & DispIncr_Val & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_2] from [" & cboSecondarySheet.SelectedItem.ToString & "$] A " & gReActualcond & " group by A.[" & Pri_Fields & "],[A].[" & gReGroupBy & "] " & Grid_SecTot & ""
+                sQuery = "Select " & Grid_Query1 & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & tabname & "] A " & gReActualcond & " group by A.[" & Pri_Fields & "],[A].[" & gReGroupBy & "] " & Grid_PriTot & ""
+                Grid_Query2 = "Select " & DispIncr_Val & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" & cboSecondarySheet.SelectedItem.ToString & "$] A " & gReActualcond & " group by A.[" & Pri_Fields & "],[A].[" & gReGroupBy & "] " & Grid_SecTot & ""
             End If
             ' SELECT ... INTO fails when the target table already exists, so both tables are
             ' dropped before each run.

@@ -279,18 +279,18 @@ Partial Public Class Frm_CompareFiles
                         ' the Access file, not into the workbook. Com_1 and Com_2 both use alias
                         ' A, so the one rewritten condition applies to both sheets, and its fields
                         ' must exist in both.
-                        FinalQryStr = "Select " + ViewStr + " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" + tabname + "] A " + gReActualcond +
+                        FinalQryStr = "Select " + ViewStr + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" + tabname + "] A " + gReActualcond +
                                        " group by A.[" + StrGroupBy + "] " + NewPriFieldsView
 
-                        Final_Qry_Str = "Select " + View_Str + " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_2] from [" + cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
+                        Final_Qry_Str = "Select " + View_Str + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" + cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
                                         " group by A.[" + StrGroupBy + "] " + NewSecFieldsView
 
                     Else
 
-                        FinalQryStr = "Select " + ViewStr + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" + tabname + "] A " + gReActualcond +
+                        FinalQryStr = "Select " + ViewStr + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" + tabname + "] A " + gReActualcond +
                                        " group by A.[" + StrGroupBy + "],[A].[" + gReGroupBy + "] " + NewPriFieldsView
 
-                        Final_Qry_Str = "Select " + View_Str + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_2] from [" + cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
+                        Final_Qry_Str = "Select " + View_Str + ",[A].[" + gReGroupBy + "] as [" + gReGroupBy + "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_2] from [" + cboSecondarySheet.SelectedItem.ToString + "$] A " + gReActualcond +
                                         " group by A.[" + StrGroupBy + "],[A].[" + gReGroupBy + "] " + NewSecFieldsView
 
                     End If

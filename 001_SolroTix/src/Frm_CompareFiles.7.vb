@@ -277,7 +277,7 @@ Partial Public Class Frm_CompareFiles
         Dim n As Integer
         Try
             'Replace New filter file
-            s = pfFolderPath & "\WINCER\eCAAT\eCAAT_Sample_Data.xlsx"
+            s = pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Sample_Data.xlsx"
             Mul_Chlb_SecFld.Items.Clear()
             objConn = New OleDbConnection
             FileOrder_Data = New DataTable

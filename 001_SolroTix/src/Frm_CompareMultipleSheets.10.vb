@@ -142,10 +142,10 @@ Partial Public Class Frm_CompareMultipleSheets
                     REQryString = REQryString.TrimEnd(CChar(","))
                     'MAKE A TABLE AND THE EXCEL SHEET NAMES AS TABLE NAME
                     If gReGroupBy = Nothing Then
-                        REqry = "Select " & REQryString & " into [" & ";database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[" & STrshtName & _
+                        REqry = "Select " & REQryString & " into [" & ";database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[" & STrshtName & _
                         "] from " & "[" & STrshtName & "$] A" & " " & gReActualcond & " group by A." & "[" & GrpByFld & "]"
                     Else
-                        REqry = "Select " & REQryString & ",[A].[" & gReGroupBy & "]" & " as " & "[" & gReGroupBy & "]" & " into [" & ";database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[" & STrshtName & _
+                        REqry = "Select " & REQryString & ",[A].[" & gReGroupBy & "]" & " as " & "[" & gReGroupBy & "]" & " into [" & ";database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[" & STrshtName & _
                         "] from " & "[" & STrshtName & "$] A" & " " & gReActualcond & " group by A." & "[" & GrpByFld & "]" & ",[A].[" & gReGroupBy & "]"
                     End If
                     DropIfExists(STrshtName)

@@ -280,4 +280,45 @@ Partial Public Class Frm_CompareMultipleSheets
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
 
     End Sub
+
+    ''' <summary>
+    ''' Adds a "Sparkline" column after the last used column of the result sheet just built: one
+    ''' line sparkline per group row (row 3 down; rows 1 and 2 hold the headers) drawn from that
+    ''' row's values in column B to the last column, with the high and low points marked.
+    ''' </summary>
+    Private Sub Adding_Sparklines()
+        AddRowSparklines(Excel.XlSparkType.xlSparkLine)
+    End Sub
+
+    ''' <summary>
+    ''' The sparklines of the "Both" sheet, which holds values and their differences side by
+    ''' side: column sparklines, so that negative differences show below the axis in their own
+    ''' colour.
+    ''' </summary>
+    Private Sub Adding_Sparklines4Both()
+        AddRowSparklines(Excel.XlSparkType.xlSparkColumn)
+    End Sub
+
+    Private Sub AddRowSparklines(ByVal SparkType As Excel.XlSparkType)
+        Try
+            Dim Sheet As Object = Globals.ThisAddIn.Application.ActiveSheet
+            Dim LastRow As Integer = Sheet.UsedRange.Rows.Count
+            Dim LastCol As Integer = Sheet.UsedRange.Columns.Count
+            If LastRow < 3 Or LastCol < 2 Then Exit Sub
+            Sheet.Cells(1, LastCol + 1).Value = "Sparkline"
+            Sheet.Columns(LastCol + 1).ColumnWidth = 15.0
+            Dim Target As Object = Sheet.Range(Sheet.Cells(3, LastCol + 1), Sheet.Cells(LastRow, LastCol + 1))
+            Dim Source As Object = Sheet.Range(Sheet.Cells(3, 2), Sheet.Cells(LastRow, LastCol))
+            Dim Group As Object = Target.SparklineGroups.Add(Type:=SparkType, SourceData:=Source.Address)
+            Group.SeriesColor.ThemeColor = 5
+            Group.Points.Negative.Visible = True
+            Group.Points.Negative.Color.ThemeColor = 6
+            Group.Points.Highpoint.Visible = True
+            Group.Points.Highpoint.Color.ThemeColor = 5
+            Group.Points.Lowpoint.Visible = True
+            Group.Points.Lowpoint.Color.ThemeColor = 6
+            Sheet.Range("A1").Select()
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

@@ -192,12 +192,12 @@ Partial Public Class Frm_CompareMultipleSheets
                     ' SELECT ... INTO writes the result into a table of the Access file rather
                     ' than returning rows. The "$" suffix addresses a worksheet by name, so sheet
                     ' Sales becomes [Sales$].
-                    sqry = "Select " & sqry2 & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]"
+                    sqry = "Select " & sqry2 & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]"
 
                 Else
                     ' Every non-aggregated column must also appear in GROUP BY, so the group-by
                     ' field is added to both lists.
-                    sqry = "Select " & sqry2 & "," & "[A].[" & gReGroupBy & "]" & " as [" & gReGroupBy & "]" & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]" & "," & "[A].[" & gReGroupBy & "]"
+                    sqry = "Select " & sqry2 & "," & "[A].[" & gReGroupBy & "]" & " as [" & gReGroupBy & "]" & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]" & "," & "[A].[" & gReGroupBy & "]"
                 End If
 
                 ' SELECT ... INTO fails if the target table already exists, so the old table is
@@ -237,10 +237,10 @@ Partial Public Class Frm_CompareMultipleSheets
                     sqry2 = sqry2.TrimEnd(","c)
 
                     If gReGroupBy = vbNullString Then
-                        Extqry = "Select " & sqry2 & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & j + 2 & "]" & " from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]"
+                        Extqry = "Select " & sqry2 & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & j + 2 & "]" & " from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]"
 
                     Else
-                        Extqry = "Select " & sqry2 & "," & "[A].[" & gReGroupBy & "]" & " as [" & gReGroupBy & "]" & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & j + 2 & "]" & " from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]" & "," & "[A].[" & gReGroupBy & "]" ' Query For 2nd File Modified
+                        Extqry = "Select " & sqry2 & "," & "[A].[" & gReGroupBy & "]" & " as [" & gReGroupBy & "]" & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & j + 2 & "]" & " from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & strdupfldname & "]" & "," & "[A].[" & gReGroupBy & "]" ' Query For 2nd File Modified
                     End If
                     DropIfExists("Com_" & j + 2)
                     sCmd_Sec = New OleDbCommand(Extqry, connsec)

@@ -116,9 +116,9 @@ Partial Public Class Frm_CompareMultipleSheets
                 Sonfls = Sonfls.TrimEnd(",")
 
                 If gReGroupBy = Nothing Then
-                    fn1 = "Select " & Sonfls & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "]"
+                    fn1 = "Select " & Sonfls & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "]"
                 Else
-                    fn1 = "Select " & Sonfls & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "],[A].[" & gReGroupBy & "]"
+                    fn1 = "Select " & Sonfls & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "],[A].[" & gReGroupBy & "]"
                 End If
                 DropIfExists("Com_1")
 
@@ -148,9 +148,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     F1Son = F1Son.TrimEnd(",")
 
                     If gReGroupBy = Nothing Then
-                        Fn2 = "Select " & F1Son & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & cntr1 + 2 & "] from [" & ArryDynamicList(cntr1 + 1) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "]"
+                        Fn2 = "Select " & F1Son & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & cntr1 + 2 & "] from [" & ArryDynamicList(cntr1 + 1) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "]"
                     Else
-                        Fn2 = "Select " & F1Son & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & cntr1 + 2 & "] from [" & ArryDynamicList(cntr1 + 1) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "],[A].[" & gReGroupBy & "]"
+                        Fn2 = "Select " & F1Son & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & cntr1 + 2 & "] from [" & ArryDynamicList(cntr1 + 1) & "$] A " & gReActualcond & " group by A.[" & rFirstfld & "],[A].[" & gReGroupBy & "]"
                     End If
                     DropIfExists("Com_" & cntr1 + 2 & "")
                     Cmd = New OleDbCommand(Fn2, Cn1)

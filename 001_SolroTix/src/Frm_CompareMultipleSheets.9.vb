@@ -137,9 +137,9 @@ Partial Public Class Frm_CompareMultipleSheets
                 Next
                 gCreqry = gCreqry.TrimEnd(",")
                 If gReGroupBy = Nothing Then
-                    gAddDataqry = "Select " & gCreqry & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "]"
+                    gAddDataqry = "Select " & gCreqry & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "]"
                 Else
-                    gAddDataqry = "Select " & gCreqry & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "],[A].[" & gReGroupBy & "]"
+                    gAddDataqry = "Select " & gCreqry & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "],[A].[" & gReGroupBy & "]"
                 End If
 
                 DropIfExists("Com_1")
@@ -169,9 +169,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     Next
                     gSecCompFileName = gSecCompFileName.TrimEnd(",")
                     If gReGroupBy = Nothing Then
-                        gFirstCompFileName = "Select " & gSecCompFileName & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & i + 2 & "] from [" & ArryDynamicList(i + 1) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "]"
+                        gFirstCompFileName = "Select " & gSecCompFileName & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & i + 2 & "] from [" & ArryDynamicList(i + 1) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "]"
                     Else
-                        gFirstCompFileName = "Select " & gSecCompFileName & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & i + 2 & "] from [" & ArryDynamicList(i + 1) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "],[A].[" & gReGroupBy & "]"
+                        gFirstCompFileName = "Select " & gSecCompFileName & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & i + 2 & "] from [" & ArryDynamicList(i + 1) & "$] A " & gReActualcond & " group by A.[" & GroupyBy & "],[A].[" & gReGroupBy & "]"
                     End If
 
                     DropIfExists("Com_" & i + 2 & "")

@@ -139,9 +139,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     ' ACE addresses a worksheet as [Name$]. The bracketed database prefix sends
                     ' the grouped result into a table of the external Access database while the
                     ' rows are read through the workbook connection.
-                    prmQry = "Select " & ReSqlstr & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1" & "] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "]"
+                    prmQry = "Select " & ReSqlstr & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1" & "] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "]"
                 Else
-                    prmQry = "Select " & ReSqlstr & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1" & "] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "],[A].[" & gReGroupBy & "]"
+                    prmQry = "Select " & ReSqlstr & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1" & "] from [" & ArryDynamicList(0) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "],[A].[" & gReGroupBy & "]"
                 End If
 
                 ' SELECT ... INTO creates a new table and fails if the name already exists, so the
@@ -185,9 +185,9 @@ Partial Public Class Frm_CompareMultipleSheets
                     Next
                     pQry = pQry.TrimEnd(",")
                     If gReGroupBy = vbNullString Then
-                        SecQry = "Select " & pQry & " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & (j + 2) & "] from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "]"
+                        SecQry = "Select " & pQry & " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & (j + 2) & "] from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "]"
                     Else
-                        SecQry = "Select " & pQry & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & (j + 2) & "] from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "],[A].[" & gReGroupBy & "]"
+                        SecQry = "Select " & pQry & ",[A].[" & gReGroupBy & "] as [" & gReGroupBy & "] into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & (j + 2) & "] from [" & ArryDynamicList(j + 1) & "$] A " & gReActualcond & " group by A.[" & PrimarySheet & "],[A].[" & gReGroupBy & "]"
                     End If
 
                     DropIfExists("Com_" & (j + 2))

@@ -38,7 +38,7 @@ Partial Public Class Frm_CompareNColumn
         Dim AdpTables As OleDb.OleDbDataAdapter = Nothing
         Dim dsTable As New DataSet
         Dim oleConn As OleDb.OleDbConnection
-        ' These three modes always read the workbook in s. The other modes read Wincer.mdb when
+        ' These three modes always read the workbook in s. The other modes read Prisarex.mdb when
         ' the demo flag is set or for the listed tools, and the workbook otherwise.
         If (GFName = "JoinSheets") Or (GFName = "RelationShipBuilder") Or (GFName = "AuthenticationCheck") Then
             ' HDR=YES makes the first sheet row the column names, so the field names in the
@@ -46,10 +46,10 @@ Partial Public Class Frm_CompareNColumn
             oleConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
         Else
             If GREeCAATDemo = True Then
-                oleConn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\WINCER\eCAAT\" & "Wincer.mdb;Jet OLEDB:Database Password=;")
+                oleConn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\PRISAREX\eCAAT\" & "Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 If (GFName = "NumGaps") Or (GFName = "DateGaps") Or (GFName = "Periodicity") Or (GFName = "CharGaps") Or (GFName = "RandomSampling") Or (GFName = "DateDifference") Or (GFName = "CompareFiles") Then
-                    oleConn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\WINCER\eCAAT\" & "Wincer.mdb;Jet OLEDB:Database Password=;")
+                    oleConn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\PRISAREX\eCAAT\" & "Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     oleConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
@@ -270,7 +270,7 @@ Partial Public Class Frm_CompareNColumn
     Private Sub FillStatistics()
         Dim oleDbCon1 As OleDb.OleDbConnection
         If GREeCAATDemo = True Then
-            oleDbCon1 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\WINCER\eCAAT\" & "Wincer.mdb;Jet OLEDB:Database Password=;")
+            oleDbCon1 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;" & "Data Source=C:\ProgramData\PRISAREX\eCAAT\" & "Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             oleDbCon1 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
         End If

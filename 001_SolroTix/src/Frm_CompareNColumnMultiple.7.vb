@@ -366,7 +366,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         If gREeCAATDemo = True Then
             ' Demo mode counts against the fixed Access database instead of the workbook. In the
             ' other branch, HDR=YES makes the first row the column names that the query refers to.
-            DatabaseConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
+            DatabaseConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
 
         Else
             DatabaseConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"";")
@@ -393,7 +393,7 @@ Partial Public Class Frm_CompareNColumnMultiple
         Dim DatabaseConn As OleDbConnection
 
         If gREeCAATDemo = True Then
-            DatabaseConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
+            DatabaseConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
 
         Else
             DatabaseConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"";")

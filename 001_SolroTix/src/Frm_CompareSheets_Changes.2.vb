@@ -87,7 +87,7 @@ Partial Public Class Frm_CompareSheets_Changes
             Try
                 Dim strCnxnString As String
                 If gREeCAATDemo = True Then
-                    strCnxnString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\ExampleVendor\eCAAT\ExampleVendor.mdb;Jet OLEDB:Database Password=;"
+                    strCnxnString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
                 Else
                     ' HDR=YES makes the first row of the sheet supply the column names used in the
                     ' queries below.

@@ -1,6 +1,5 @@
 Option Compare Text
 
-Imports WINCER_PF = Wincerp_FunctionLibrary.PublicFunctions
 Imports CAATFunctions = SoftCAAT_Functions.CAATFunctions
 Imports Newtonsoft.Json.Linq
 Imports Newtonsoft.Json

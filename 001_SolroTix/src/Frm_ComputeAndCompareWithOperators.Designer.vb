@@ -18,6 +18,7 @@ Partial Class Frm_ComputeAndCompareWithOperators
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.cboFirstField = New System.Windows.Forms.ComboBox()
         Me.cboOperator = New System.Windows.Forms.ComboBox()

@@ -339,7 +339,7 @@ Partial Public Class Frm_Compute_Compare
                         ' Demo mode reads the bundled Access database. Otherwise the workbook at
                         ' path s is read with its first row taken as headers.
                         If gREeCAATDemo = True Then
-                            sql_conn2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                            sql_conn2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             sql_conn2 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;" & "HDR=YES;""")
                         End If

@@ -314,7 +314,7 @@ Partial Public Class Frm_Compute_Compare
                         End If
 
                         If gREeCAATDemo = True Then
-                            sqlconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                            sqlconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             ' s is the workbook path from before this call; the loop below
                             ' reassigns it for each workbook. HDR=YES makes the first row the

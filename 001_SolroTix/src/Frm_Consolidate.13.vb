@@ -24,7 +24,7 @@ Partial Public Class Frm_Consolidate
         GlobalVariable1.GFName = "AppendFiles"
         Dim cnn As New OleDbConnection
         If GlobalVariable1.gREeCAATDemo = True Then
-            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\AppVendor\eCAAT\AppData.mdb;Jet OLEDB:Database Password=;")
+            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             ' HDR=YES makes the first row of each sheet supply the column names that gReSecFld
             ' refers to.
@@ -131,7 +131,7 @@ Partial Public Class Frm_Consolidate
         GlobalVariable1.GFName = "AppendFiles"
         Dim cnn As New OleDbConnection
         If GlobalVariable1.gREeCAATDemo = True Then
-            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\AppVendor\eCAAT\AppData.mdb;Jet OLEDB:Database Password=;")
+            cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             cnn = New OleDbConnection(("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;"""))
         End If

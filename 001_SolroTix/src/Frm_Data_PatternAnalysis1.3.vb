@@ -710,7 +710,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                     ' Showing the trendline on the form uses DrillDataSet. Otherwise the trendline
                     ' is added on the worksheet.
                     If Rb_DisplayForm.Checked = True Then
-                        Me.addTrendlineNewlogic(DrillDataSet.Tables(0))
+                        addTrendlineNewlogic(DrillDataSet.Tables(0))
                     Else
                         AddTrendLine()
                     End If

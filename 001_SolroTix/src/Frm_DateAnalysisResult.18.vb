@@ -319,4 +319,59 @@ Partial Public Class Frm_DateAnalysisResult
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' The chart of the view chosen in Cbo_LoadTab, as ChartInitialize builds it (views and charts
+    ''' in the same order); Nothing for "--None--" or no selection.
+    ''' </summary>
+    Private Function CurrentChart() As System.Windows.Forms.DataVisualization.Charting.Chart
+        Return ResultFormShared.ChartOfView(Cbo_LoadTab.SelectedItem, {"DateStrata-All", "DateStrata-1", "DateStrata-2", "DateStrata-3", "DateStrata-4", "DateStrata-5", "DateStrata-6", "DateStrata-7", "DateStrata-8", "DateStrata-9", "Statistics"},
+                                            {Chart1, Chart2, Chart3, Chart4, Chart5, Chart6, Chart7, Chart8, Chart9, Chart10, Chart11})
+    End Function
+
+    ''' <summary>
+    ''' Shows only the chart of the chosen view and the option controls the picked chart type
+    ''' uses, then draws the chart with that type.
+    ''' </summary>
+    Private Sub lstChartType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstChartType.SelectedIndexChanged
+        ResultFormShared.ShowOnlyChart(CurrentChart(), {Chart1, Chart2, Chart3, Chart4, Chart5, Chart6, Chart7, Chart8, Chart9, Chart10, Chart11})
+        DisableCtrls()
+        ResultFormShared.ShowChartOptions(lstChartType.Text, GrpChart, Label2, Label3, Label4, Label5, Rotation, Inclination,
+                                          ChkRotate, CmdMagnify, lstLabelStyle, LstDoughNutRadius, lstDrawingStyle, Funnel1)
+        ChartTypeCases()
+    End Sub
+
+    ''' <summary>
+    ''' Draws the chart of the chosen view with the type picked in lstChartType, the X and Y
+    ''' columns and the chart options.
+    ''' </summary>
+    Private Sub ChartTypeCases()
+        Dim Current As System.Windows.Forms.DataVisualization.Charting.Chart = CurrentChart()
+        If Current Is Nothing Then Exit Sub
+        Me.Cursor = Cursors.WaitCursor
+        GlobalVariable1.STartProgressBar()
+        ResultFormShared.ApplyChartType(Current, title1, lstChartType.Text, CboXAxis.SelectedItem, CboYAxis.SelectedItem,
+                                        lstLabelStyle.SelectedItem, LstDoughNutRadius.SelectedItem, lstDrawingStyle.SelectedItem, Funnel1.Value)
+        GlobalVariable1.EndProgressBar()
+        Me.Cursor = Cursors.Default
+    End Sub
+
+    ''' <summary>
+    ''' Writes every result grid that has rows to a sheet of its own, named after its tab, and
+    ''' lists the sheets in AryClassifyFld and AryClassifyDel, which the calling analysis copies to
+    ''' a new workbook and then deletes.
+    ''' </summary>
+    Public Sub ExportToExcel()
+        For Each SheetName As String In ResultFormShared.ExportTabGrids(TabControl1, False)
+            AryClassifyFld.Add(SheetName)
+            AryClassifyDel.Add(SheetName)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Exports the grid of the tab on view to a new sheet named after the tab.
+    ''' </summary>
+    Private Sub Btn_Export_Click(sender As Object, e As EventArgs) Handles Btn_Export.Click
+        ResultFormShared.ExportTabGrids(TabControl1, True)
+    End Sub
 End Class

@@ -112,7 +112,7 @@ Public Class Frm_Date_Validation
 
             Dim oleConn As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Northwind\eCAAT\Northwind.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
+                oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
             Else
                 oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -176,7 +176,7 @@ Public Class Frm_Date_Validation
 
             Dim oleConn As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\Northwind\eCAAT\Northwind.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
+                oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
             Else
                 oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

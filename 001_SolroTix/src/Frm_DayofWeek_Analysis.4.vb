@@ -121,7 +121,7 @@ Partial Public Class Frm_DayofWeek_Analysis
                 ' Demo mode reads the bundled Access database. Otherwise it reads the workbook at
                 ' s, with HDR=YES so the first row supplies the column names.
                 If gREeCAATDemo = True Then
-                    ledb = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\ExampleVendor\eCAAT\ExampleVendor.mdb;Jet OLEDB:Database Password=;")
+                    ledb = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     ledb = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If

@@ -136,7 +136,7 @@ Public Class Frm_Fill_With_Leading_Zeros
 
             Try
                 Dim folderLocation As String = Nothing
-                folderLocation = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+                folderLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 

@@ -401,4 +401,24 @@ Public Class Frm_FillfromAbove
         Dim frm_t = New Frm_TipOftheDay()
         frm_t.ShowDialog()
     End Sub
+
+    ''' <summary>
+    ''' Which cells the fill acts on; Btn_OK sets ALL (every blank cell of the chosen columns).
+    ''' </summary>
+    Private Enum DistinctOps
+        ALL
+    End Enum
+    Private Distinct As DistinctOps
+
+    ''' <summary>
+    ''' Lifts the protection of the sheet named SheetName (protected without a password) so the
+    ''' fill can write to it. A sheet that is not protected, or whose protection needs a password,
+    ''' is left as it is.
+    ''' </summary>
+    Private Sub UnprotectSheetByPassword(ByVal SheetName As String)
+        Try
+            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetName).Unprotect()
+        Catch ex As Exception
+        End Try
+    End Sub
 End Class

@@ -529,4 +529,21 @@ Partial Public Class Frm_FilterAndExtractVch
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
+
+    ''' <summary>
+    ''' Switches Excel to batch mode while the result sheet is written: no alerts, no redraw.
+    ''' </summary>
+    Private Sub Application_Setting()
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Me.Cursor = Cursors.WaitCursor
+    End Sub
+
+    ''' <summary>
+    ''' Turns the rows of the result sheet into columns as chosen in Frm_TransposeRowsToColumns
+    ''' (ResultFormShared.TransposeRowsToColumns).
+    ''' </summary>
+    Private Sub TransposeRowsToColumns()
+        ResultFormShared.TransposeRowsToColumns()
+    End Sub
 End Class

@@ -924,7 +924,7 @@ nwssheet:
 
             Dim Selected_Path As System.Data.OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                Selected_Path = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=;")
+                Selected_Path = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
             Else
                 Selected_Path = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -959,7 +959,7 @@ nwssheet:
             Dim str1 As String = "SELECT DATEDIFF('d', [" & Cbo_SecondaryDateFld.SelectedItem.ToString & "], [" & cb_DateCol.SelectedItem.ToString & "]) AS Compute_DateDiff From [" & tabname & "] Where [" & Cbo_SecondaryDateFld.SelectedItem.ToString & "] Is Not Null And [" & cb_DateCol.SelectedItem.ToString & "] Is Not Null"
             Dim Selected_Path As System.Data.OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                Selected_Path = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=;")
+                Selected_Path = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
             Else
                 Selected_Path = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

@@ -24,7 +24,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                     ' Keeps only ASCII letters, digits and underscore, e.g. "Sales Q1-2" becomes
                     ' "SalesQ12". If the result is empty or already used by another sheet, Excel
                     ' rejects it, the sheet keeps its name and the autofit below is skipped.
-                    FixCoding_Name = Text.RegularExpressions.Regex.Replace(Original_SheetName, "[^A-Za-z0-9_]", "")
+                    FixCoding_Name = System.Text.RegularExpressions.Regex.Replace(Original_SheetName, "[^A-Za-z0-9_]", "")
                     Globals.ThisAddIn.Application.ActiveWorkbook.ActiveSheet.Name = FixCoding_Name
                     ' Autosize cell width 
                     Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
@@ -86,7 +86,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                         ' empty strings are skipped here.
                         If Not CheckString = Nothing Then
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, n + 1).value =
-            Text.RegularExpressions.Regex.Replace(CheckString, "[^A-Za-z0-9_]", "")
+            System.Text.RegularExpressions.Regex.Replace(CheckString, "[^A-Za-z0-9_]", "")
                         End If
                     Next n
                     ' Autosize cell width

@@ -18,6 +18,7 @@ Partial Class Frm_Highlight_Inconsistent_Formula
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.chk_SelectAll = New System.Windows.Forms.CheckBox()
         Me.Chkl_Columns = New System.Windows.Forms.CheckedListBox()

@@ -18,6 +18,7 @@ Partial Class Frm_InsertMultipleSheets
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.rbEntireSheet = New System.Windows.Forms.RadioButton()
         Me.rbSelectedRange = New System.Windows.Forms.RadioButton()
         Me.txtRange = New System.Windows.Forms.TextBox()

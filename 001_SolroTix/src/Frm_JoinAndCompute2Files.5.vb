@@ -127,4 +127,101 @@ Partial Public Class Frm_JoinAndCompute2Files
 
     End Sub
 
+
+    ' The compare-condition handlers, as Frm_Compute_Compare has them.
+    Private Sub CboInteger_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboInteger.SelectedIndexChanged
+        Dim Fld_Str = Nothing
+        If lstAuthNumPriFlds.SelectedItem = lstAuthSecNumFlds.SelectedItem Then
+            MessageBox.Show("Selected fields are same. Please compare different fields", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
+        End If
+        lstAuthMatchingNumFlds.Items.Clear()
+        If Me.Rb_Select.Checked = True Then
+            If lstAuthSecNumFlds.SelectedItem Is Nothing Then
+                MessageBox.Show("Select matching secondary field first", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                DialogResult = Windows.Forms.DialogResult.None
+                Exit Sub
+            End If
+            Dim PrCName As String = lstAuthNumPriFlds.SelectedItem.ToString
+            If PrCName.Contains("[") Then
+                Fld_Str = "" & lstAuthNumPriFlds.SelectedItem & " " & CboInteger.Text & " [" & lstAuthSecNumFlds.SelectedItem & "]"
+                For i = 0 To lstAuthMatchingNumFlds.Items.Count - 1
+                    If Fld_Str = lstAuthMatchingNumFlds.Items(i).ToString Then
+                        Exit Sub
+                    End If
+                Next
+            Else
+                Fld_Str = "[" & lstAuthNumPriFlds.SelectedItem & "] " & CboInteger.Text & " [" & lstAuthSecNumFlds.SelectedItem & "]"
+
+                For i = 0 To lstAuthMatchingNumFlds.Items.Count - 1
+                    If Fld_Str = lstAuthMatchingNumFlds.Items(i).ToString Then
+                        Exit Sub
+                    End If
+                Next
+            End If
+            lstAuthMatchingNumFlds.Items.Add(Fld_Str)
+        ElseIf Me.Rb_Enter.Checked = True Then
+            Dim PrCName As String = lstAuthNumPriFlds.SelectedItem.ToString
+            If PrCName.Contains("[") Then
+                If Me.CboInteger.SelectedItem.ToString = "Between" Then
+
+                    Fld_Str = "" & lstAuthNumPriFlds.SelectedItem & " " & CboInteger.Text & " " & Txt_Entered.Text & " And " & Txt_EnteredTo.Text & ""
+                Else
+                    Fld_Str = "" & lstAuthNumPriFlds.SelectedItem & " " & CboInteger.Text & " " & Txt_Entered.Text & ""
+
+                End If
+                For i = 0 To lstAuthMatchingNumFlds.Items.Count - 1
+                    If Fld_Str = lstAuthMatchingNumFlds.Items(i).ToString Then
+                        Exit Sub
+                    End If
+                Next
+            Else
+                If Me.CboInteger.SelectedItem.ToString = "" Then
+                    Fld_Str = "[" & lstAuthNumPriFlds.SelectedItem & "] " & CboInteger.Text & " " & Txt_Entered.Text & " And " & Txt_EnteredTo.Text & ""
+                Else
+
+                    Fld_Str = "[" & lstAuthNumPriFlds.SelectedItem & "] " & CboInteger.Text & " " & Txt_Entered.Text & ""
+                End If
+                For i = 0 To lstAuthMatchingNumFlds.Items.Count - 1
+                    If Fld_Str = lstAuthMatchingNumFlds.Items(i).ToString Then
+                        Exit Sub
+                    End If
+                Next
+            End If
+            lstAuthMatchingNumFlds.Items.Add(Fld_Str)
+        End If
+    End Sub
+    Private Sub btnNumRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNumRemove.Click
+        If lstAuthMatchingNumFlds.SelectedItem = Nothing Then
+            MessageBox.Show("Please Select the condition to remove", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Dim IND_SEL As Integer = lstAuthMatchingNumFlds.SelectedIndex
+        lstAuthMatchingNumFlds.Items.RemoveAt(IND_SEL)
+    End Sub
+    Private Sub Chk_Between_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_Between.CheckedChanged
+        If Chk_Between.Checked = True Then
+            Rb_Enter.Checked = True
+            CboInteger.Items.Add("Between")
+        ElseIf Chk_Between.Checked = False Then
+            CboInteger.Items.Remove("Between")
+        End If
+    End Sub
+
+    Private Sub Chk_SelectAllPriFld_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_SelectAllPriFld.CheckedChanged
+        If Chk_SelectAllPriFld.Checked = True Then
+            SelectAll(CheckedListBox1)
+        ElseIf Chk_SelectAllPriFld.Checked = False Then
+            UnSelectAll(CheckedListBox1)
+        End If
+    End Sub
+
+    Private Sub Chk_SelectAllSecFld_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_SelectAllSecFld.CheckedChanged
+        If Chk_SelectAllSecFld.Checked = True Then
+            SelectAll(CheckedListBox2)
+        ElseIf Chk_SelectAllSecFld.Checked = False Then
+            UnSelectAll(CheckedListBox2)
+        End If
+    End Sub
 End Class

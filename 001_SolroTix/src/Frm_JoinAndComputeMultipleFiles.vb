@@ -292,7 +292,7 @@ Public Class Frm_JoinAndComputeMultipleFiles
         ' SELECT ... INTO writes the grouped totals into table Com_n of the database file named in
         ' brackets. gReActualcond sits between FROM and GROUP BY, so it must be empty or a WHERE
         ' clause. Unlike the primary sheet, these sums are not rounded.
-        Qry = "Select " + Total_Flds + " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_" & NV_TabCount & "] from [" + cboSecondarySheet.SelectedItem.ToString() & "$] [" & NV_TabCount & "] " & gReActualcond & " group by [" & NV_TabCount & "].[" & CompCriteria_FldName & "]"
+        Qry = "Select " + Total_Flds + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_" & NV_TabCount & "] from [" + cboSecondarySheet.SelectedItem.ToString() & "$] [" & NV_TabCount & "] " & gReActualcond & " group by [" & NV_TabCount & "].[" & CompCriteria_FldName & "]"
 
         ' SELECT INTO cannot write into an existing table, so any earlier Com_n is dropped first.
         DropIfExists("Com_" & NV_TabCount & "")
@@ -395,7 +395,7 @@ Public Class Frm_JoinAndComputeMultipleFiles
                     Next
                     Total_Flds = Total_Flds.TrimEnd(",")
 
-                    Qry = "Select " + Total_Flds + " into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Com_1] from [" & GlobalVariable1.tabname & "] [1] " & gReActualcond & " group by [1].[" & CompCriteria_FldName & "]"
+                    Qry = "Select " + Total_Flds + " into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Com_1] from [" & GlobalVariable1.tabname & "] [1] " & gReActualcond & " group by [1].[" & CompCriteria_FldName & "]"
 
                     DropIfExists("Com_1")
 

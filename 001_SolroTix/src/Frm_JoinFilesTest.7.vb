@@ -18,7 +18,7 @@ Partial Public Class Frm_JoinFilesTest
         Try
             Dim conn As OleDbConnection, i As Integer
             ' HDR=YES makes the first worksheet row supply the column names.
-            conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gWorkbookName & ";" & _
+            conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & _
                             "Extended Properties=""Excel 12.0;HDR=YES;""")
             conn.Open()
             ' Get the list of all tables in the workbook

@@ -124,7 +124,7 @@ Partial Public Class Frm_LedgerSplit
             End If
 
             If gREeCAATDemo = True Then
-                oconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                oconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 ' HDR=YES makes the sheet's first row the column names that the bracketed field
                 ' refers to.

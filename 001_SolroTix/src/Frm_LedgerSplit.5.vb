@@ -81,4 +81,38 @@ Partial Public Class Frm_LedgerSplit
     End Sub
 #End Region
 
+
+    ''' <summary>
+    ''' Splits the active sheet by the values moved to "Items to Extract": the records of each
+    ''' value of the column chosen in cmb_ColumnName go to a sheet of their own, named after the
+    ''' value, after the source sheet. The split is also recorded for templates (LoadTo_eC_Template).
+    ''' </summary>
+    Private Sub btn_Ok_Click(sender As Object, e As EventArgs) Handles btn_Ok.Click
+        If lst_UsedItems.Items.Count = 0 Then
+            MessageBox.Show("Please add at least one item to extract.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        LoadTo_eC_Template()
+        Dim Fld As String = cmb_ColumnName.SelectedItem.ToString()
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        STartProgressBar()
+        Ary_Split_ByValue.Clear()
+        Dim SourceSheet As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+        For Each Item As Object In lst_UsedItems.Items
+            Try
+                Dim Value As Object = If(gCFDate.Contains(Fld), CObj(CDate(Item)), CObj(Item.ToString))
+                Dim Sql As String = "Select * from [" & tabname & "] where [" & Fld & "] = ?"
+                Dim Records As DataSet = FillDataset(Sql, CommandType.Text, New OleDbParameter() {New OleDbParameter("@Value", Value)})
+                Globals.ThisAddIn.Application.Sheets(SourceSheet).Select()
+                Ary_Split_ByValue.Add(ResultFormShared.TableToNewSheet(Records.Tables(0), Item.ToString))
+            Catch ex As Exception
+            End Try
+        Next
+        Globals.ThisAddIn.Application.Sheets(SourceSheet).Select()
+        EndProgressBar()
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Me.Close()
+    End Sub
 End Class

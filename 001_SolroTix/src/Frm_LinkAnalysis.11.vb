@@ -19,7 +19,7 @@ Partial Public Class Frm_LinkAnalysis
         Try
             ' The Extended Properties value is wrapped in Chr(34) quotes because it contains
             ' semicolons. HDR=YES makes the first sheet row supply the column names.
-            Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.ThisWorkbook & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
+            Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
             con.Open()
             Dim TblUserShee As DataTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             ' The restriction order is catalog, schema, table, column, so only columns of the

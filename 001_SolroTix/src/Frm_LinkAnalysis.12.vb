@@ -190,7 +190,7 @@ Partial Public Class Frm_LinkAnalysis
 
                                 Dim con As New OleDb.OleDbConnection
                                 If gREeCAATDemo = True Then
-                                    con = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb;Jet OLEDB:Database Password=;")
+                                    con = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                 Else
                                     con = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34) & "")
                                 End If

@@ -201,7 +201,7 @@ Partial Public Class Frm_LinkAnalysis
                         gReSecFld = "p_" & Cbo_Summary.SelectedItem.ToString
                         Dim reclosecon As New OleDbConnection
                         If gREeCAATDemo Then
-                            reclosecon = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                            reclosecon = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             ' HDR=YES makes row 1 of each sheet the column names. The field names
                             ' used in the queries depend on that header row.

@@ -299,7 +299,7 @@ Partial Public Class Frm_LinkAnalysis
                         Dim con1 As New OleDbConnection
                         ' Demo mode reads the Access database instead of the workbook file.
                         If gREeCAATDemo Then
-                            con1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                            con1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             con1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + GlobalVariable1.s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                         End If

@@ -202,4 +202,115 @@ Partial Public Class Frm_LinkAnalysis
         lstJoinMatchingFlds.Items.Add(AItem)
     End Sub
 
+
+    ''' <summary>
+    ''' "=" of the three-file match: the fields picked in the primary, secondary and third lists
+    ''' become one more matching condition (LinkAnalysisShared.AddThreeFileMatch).
+    ''' </summary>
+    Private Sub Btn_Equal1_Click(sender As Object, e As EventArgs) Handles Btn_Equal1.Click
+        If Not LinkAnalysisShared.AddThreeFileMatch(Lst_PriFld.SelectedItem, Lst_SecFld.SelectedItem, Lst_3WayFld.SelectedItem,
+                                                    Cbo_SecSht.SelectedItem, Cbo_3WaySht.SelectedItem, Check_Click1, lstJoinMatchingFlds) Then
+            Me.DialogResult = DialogResult.None
+        End If
+    End Sub
+
+    Private Sub Btn_Equal1_Auto_Click(sender As Object, e As EventArgs) Handles Btn_Equal1_Auto.Click
+        If Not LinkAnalysisShared.AddThreeFileMatch(Lst_PriFld_Auto.SelectedItem, Lst_SecFld_Auto.SelectedItem, Lst_3WayFld_Auto.SelectedItem,
+                                                    Cbo_SecSht_Auto.SelectedItem, Cbo_3WaySht_Auto.SelectedItem, Check_Click1, lstJoinMatchingFlds) Then
+            Me.DialogResult = DialogResult.None
+        End If
+    End Sub
+
+    ' The two-file auto match, as Frm_LinkAnalysis_SelectFiles has it.
+    Private Sub Auto_btnEquals_Click(sender As Object, e As EventArgs) Handles Auto_btnEquals.Click
+
+        If Auto_lstJoinPriFlds.SelectedItem IsNot Nothing Then
+            GetCount.Add(Auto_lstJoinPriFlds.SelectedItem.ToString)
+        End If
+
+
+
+        If Auto_lstJoinPriFlds.SelectedItem = "" Then
+            MessageBox.Show("Please select a primary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Me.DialogResult = DialogResult.None
+            Return
+        End If
+
+        If Auto_lstJoinSecFlds.SelectedItem = "" Then
+            MessageBox.Show("Please select a secondary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Me.DialogResult = DialogResult.None
+            Return
+        End If
+
+        lstJoinMatchingFlds.Items.Clear()
+
+
+
+        Try
+
+            If Auto_lstJoinPriFlds.SelectedItem = Auto_lstJoinSecFlds.SelectedItem Then
+
+                AItem = AItem & "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
+
+                For i As Integer = 0 To lstJoinMatchingFlds.Items.Count - 1
+                    Try
+
+                        If AItem = lstJoinMatchingFlds.Items.Item(i) Then
+                            Return
+                        End If
+                    Catch ex As Exception
+
+
+                    End Try
+
+                Next
+
+                If Check_Click = 0 Then
+
+
+                    LA_TwoFiles = LA_TwoFiles + "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
+
+                    LA_TwoFiles1 = LA_TwoFiles1 + "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] <> sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
+
+                    Check_Click = Check_Click + 1
+                Else
+                    LA_TwoFiles = LA_TwoFiles + "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] <> sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
+
+                    LA_TwoFiles1 = LA_TwoFiles1 + "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
+
+                End If
+
+                If Auto_lstJoinPriFlds.SelectedItem.ToString.Contains("GSTIN") = True Then
+                    If AItem2 = Nothing Then
+                        AItem2 = "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] Not IN (Select sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] From [" & setabname & "] sf " & "Where pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] or "
+                        AItem3 = "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] Not IN (Select pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] From [" & tabname & "] pf " & "Where pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] Is Not NULL"
+                    End If
+                Else
+                    AItem4 = AItem4 & "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] Not In (Select sf.[" & Auto_lstJoinPriFlds.SelectedItem & "] " & "From [" & setabname & "] sf Where pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinPriFlds.SelectedItem & "] or "
+                End If
+
+                If Auto_lstJoinSecFlds.SelectedItem.ToString.Contains("GSTIN") = True Then
+                    If AItem5 = Nothing Then
+                        AItem5 = "pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] Not IN (Select sf.[" & Auto_lstJoinPriFlds.SelectedItem & "] From [" & tabname & "] sf " & "Where pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] = sf.[" & Auto_lstJoinPriFlds.SelectedItem & "] or "
+                        AItem6 = "pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] Not IN (Select pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] From [" & setabname & "] pf " & "Where pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] Is Not NULL"
+                    End If
+                Else
+                    AItem7 = AItem7 & "pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] Not In (Select sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] " & "From [" & tabname & "] sf Where pf.[" & Auto_lstJoinSecFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] or "
+                End If
+
+            Else
+
+                MessageBox.Show("Selected column not matched, Please select matched column and perform this.")
+                Return
+            End If
+
+        Catch ex As Exception
+
+        End Try
+
+        lstJoinMatchingFlds.Items.Add(AItem)
+
+    End Sub
 End Class

@@ -342,4 +342,38 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
 
 #End Region
+
+    ''' <summary>
+    ''' "=" of the three-file match: the fields picked in the primary, secondary and third lists
+    ''' become one more matching condition (LinkAnalysisShared.AddThreeFileMatch).
+    ''' </summary>
+    Private Sub Btn_Equal1_Click(sender As Object, e As EventArgs) Handles Btn_Equal1.Click
+        If Not LinkAnalysisShared.AddThreeFileMatch(Lst_PriFld.SelectedItem, Lst_SecFld.SelectedItem, Lst_3WayFld.SelectedItem,
+                                                    Cbo_SecSht.SelectedItem, Cbo_3WaySht.SelectedItem, Check_Click1, lstJoinMatchingFlds) Then
+            Me.DialogResult = DialogResult.None
+        End If
+    End Sub
+
+    Private Sub Btn_Equal1_Auto_Click(sender As Object, e As EventArgs) Handles Btn_Equal1_Auto.Click
+        If Not LinkAnalysisShared.AddThreeFileMatch(Lst_PriFld_Auto.SelectedItem, Lst_SecFld_Auto.SelectedItem, Lst_3WayFld_Auto.SelectedItem,
+                                                    Cbo_SecSht_Auto.SelectedItem, Cbo_3WaySht_Auto.SelectedItem, Check_Click1, lstJoinMatchingFlds) Then
+            Me.DialogResult = DialogResult.None
+        End If
+    End Sub
+
+    ' The select-all boxes of the two-file field lists, as Frm_LinkAnalysis has them.
+    Private Sub Chk_SF_2_PriFld_SelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_SF_2_PriFld_SelectAll.CheckedChanged
+        If Chk_SF_2_PriFld_SelectAll.Checked = True Then
+            SelectAll(Lst_SF_2_PriFld)
+        Else
+            UnSelectAll(Lst_SF_2_PriFld)
+        End If
+    End Sub
+    Private Sub Chk_SF_2_SecFld_SelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_SF_2_SecFld_SelectAll.CheckedChanged
+        If Chk_SF_2_SecFld_SelectAll.Checked = True Then
+            SelectAll(Lst_SF_2_SecFld)
+        Else
+            UnSelectAll(Lst_SF_2_SecFld)
+        End If
+    End Sub
 End Class

@@ -66,20 +66,20 @@ Partial Public Class Frm_Link_Analysis_New
                     excelConnection.Open()
                     Using cmd As New OleDbCommand()
                         cmd.Connection = excelConnection
-                        cmd.CommandText = "Select " & Pri_Fields & " Into [MS Access;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[" & PrimayTable & "]" & " from [" & PTabnm & "$]"
+                        cmd.CommandText = "Select " & Pri_Fields & " Into [MS Access;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[" & PrimayTable & "]" & " from [" & PTabnm & "$]"
                         cmd.ExecuteNonQuery()
                         cmd.Cancel()
                     End Using
                     Using cmd As New OleDbCommand()
                         cmd.Connection = excelConnection
-                        cmd.CommandText = "Select " & Sec_Fields & " Into [MS Access;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[" & SecondaryTable & "]" & " from [" & STabnm & "$]"
+                        cmd.CommandText = "Select " & Sec_Fields & " Into [MS Access;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[" & SecondaryTable & "]" & " from [" & STabnm & "$]"
                         cmd.ExecuteNonQuery()
                         cmd.Cancel()
                     End Using
                     excelConnection.Close()
                 End Using
 
-                Using con As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb;" & "Jet OLEDB:Database Password=" & "" & ";")
+                Using con As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" & "Jet OLEDB:Database Password=" & "" & ";")
                     con.Open()
                     If Rb_ExistingWorkbook.Checked = True Then
                         If Chk_FullyMatched.Checked = True Then

@@ -198,7 +198,7 @@ Partial Public Class Frm_Link_Analysis_New
                         gReSecFld = "Pri_" & Cbo_Summary.SelectedItem.ToString
                         Dim cn As New OleDbConnection()
                         If gREeCAATDemo = True Then
-                            cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb;Jet OLEDB:Database Password=;")
+                            cn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
                             ' HDR=YES makes row 1 supply the field names, so the headers written
                             ' to row 1 above become the query's columns.

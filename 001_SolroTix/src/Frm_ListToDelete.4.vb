@@ -266,7 +266,7 @@ Partial Public Class Frm_ListToDelete
                                 ' HDR=YES. That makes row 1 the column names, which is what lets
                                 ' the bracketed header names below resolve.
                                 If gREeCAATDemo Then
-                                    objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleVendor.mdb;Jet OLEDB:Database Password=;")
+                                    objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                 Else
                                     objConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 End If
@@ -513,7 +513,7 @@ Partial Public Class Frm_ListToDelete
                                     strResult = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                                     Dim objConnection As OleDbConnection
                                     If gREeCAATDemo Then
-                                        objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleVendor.mdb;Jet OLEDB:Database Password=;")
+                                        objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
                                         objConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     End If
@@ -675,7 +675,7 @@ Partial Public Class Frm_ListToDelete
                                     strResult = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                                     Dim objConnection As OleDbConnection
                                     If gREeCAATDemo Then
-                                        objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleVendor.mdb;Jet OLEDB:Database Password=;")
+                                        objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
                                         objConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     End If

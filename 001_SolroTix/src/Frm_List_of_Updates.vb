@@ -95,7 +95,7 @@ Public Class Frm_List_of_Updates
                                     con.Open()
                                     Dim Strcmd As String = Nothing
 
-                                    For data = 0 To Serial_Key_arraylist.Count - 1
+                                    For data As Integer = 0 To Serial_Key_arraylist.Count - 1
                                         Strcmd = "Update [eCAAT_Family_Versions_Used_Customers] set [Downloaded_Date] = DATEADD(minute," & Time_2_add_For_server & ",GETDATE()) where Generated_SerialNo=@Generated_SerialNo"
                                         Using command As New SqlCommand(Strcmd, con)
                                             command.Parameters.AddWithValue("@Generated_SerialNo", CStr(Serial_Key_arraylist(data) & ""))
@@ -120,8 +120,8 @@ Public Class Frm_List_of_Updates
                             version = dgv_Updates_Table.Rows(i).Cells(1).Value.ToString()
                             listvariable = version.Split(CChar("@"))
                             Try
-                                If File.Exists(pfFolderPath + "\Prisarex\eCAAT\" + listvariable(0) & "") Then
-                                    File.Delete(pfFolderPath + "\Prisarex\eCAAT\" + listvariable(0) & "")
+                                If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\" + listvariable(0) & "") Then
+                                    File.Delete(pfFolderPath + "\PRISAREX\eCAAT\" + listvariable(0) & "")
                                     My.Computer.Network.DownloadFile("https://selvetec.com/setups/New/" + listvariable(0) & "", "C:\ProgramData\PRISAREX\eCAAT\" + listvariable(0) & "")
                                 Else
                                     My.Computer.Network.DownloadFile("https://selvetec.com/setups/New/" + listvariable(0) & "", "C:\ProgramData\PRISAREX\eCAAT\" + listvariable(0) & "")

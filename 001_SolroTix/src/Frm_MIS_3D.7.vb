@@ -197,4 +197,152 @@ Partial Public Class Frm_MIS_3D
 
 #End Region
 
+
+   ''' <summary>
+   ''' Like MIS_DayOfMonth, but the column field is the period of Txt_SumOfDays days a date falls
+   ''' in (1 for the first N days from the earliest date, 2 for the next N, ...), so the pivot
+   ''' sums the summarized fields per group over each run of N days.
+   ''' </summary>
+   Private Sub MIS_SumOfDays()
+
+      Dim ColName As String = Nothing
+      Dim SrcDataRowCount
+      Dim ActiveShtColLtr As String
+      Dim NewColName As String
+
+      Try
+
+         ExtraColCount = ExtraColCount + 1
+         SrcDataRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+
+         NewColName = "SumOfDays"
+         ColName = CheckListOfFieldName(NewColName & "_" & 1)
+
+         Globals.ThisAddIn.Application.ActiveSheet.Cells(1, gCFOrderFields.Count + 1).Value = ColName
+         Globals.ThisAddIn.Application.ActiveSheet.Cells(1, gCFOrderFields.Count + 1).Select()
+
+         ActiveShtColLtr = Globals.ThisAddIn.Application.Selection.Address
+         ActiveShtColLtr = REMOVEALPHA(ActiveShtColLtr)
+
+         Globals.ThisAddIn.Application.Range(ActiveShtColLtr & "2").Select()
+         Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = CStr("=INT((RC[-" & gCFOrderFields.Count & "]-MIN(C[-" & gCFOrderFields.Count & "]))/" & Val(Txt_SumOfDays.Text) & ")+1")
+
+         Globals.ThisAddIn.Application.Range(ActiveShtColLtr & "2").Select()
+         Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(ActiveShtColLtr & "2:" & ActiveShtColLtr & "" & SrcDataRowCount & ""))
+
+         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+
+      Catch ex As Exception
+
+      End Try
+
+      WINCER_PF.processThread.Show("Loading MIS-3D Sum Of Days Results...Please wait...")
+
+      Try
+
+         Dim GrpByFld As String
+         Dim SumFld, DigitFld As String
+         Dim CompleteRange As Microsoft.Office.Interop.Excel.Range
+         Dim TempSheetName As String = Nothing
+         Dim PtSheetName As String = Nothing
+
+         GrpByFld = Cbo_PrimaryFld.SelectedItem
+         DigitFld = Cbo_DateFld.SelectedItem
+
+         If ASheetName.Length > 28 Then
+            TempSheetName = ASheetName.Substring(0, 25)
+            PSheetName = "PT_3D_SOD"
+            PtSheetName = "3D_SOD_PT"
+
+         Else
+            PSheetName = "PT_3D_SOD"
+            PtSheetName = "3D_SOD_PT"
+
+         End If
+
+         Try
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
+
+            Try
+               PSheetName = PSheetName
+               Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
+
+            Catch ex As Exception
+               PSheetName = PSheetName & "_" & Now.Second
+               Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
+
+            End Try
+            Globals.ThisAddIn.Application.Application.DisplayAlerts = True
+
+         Catch ex As Exception
+         End Try
+
+         Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
+         CompleteRange = Globals.ThisAddIn.Application.ActiveSheet.UsedRange
+
+         Globals.ThisAddIn.Application.Sheets(PSheetName).Activate()
+         Globals.ThisAddIn.Application.ActiveWorkbook.PivotCaches.Create _
+          (SourceType:=XlPivotTableSourceType.xlDatabase, _
+          SourceData:=CompleteRange). _
+          CreatePivotTable(TableDestination:=Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1), _
+          TableName:=PtSheetName)
+
+         For Count = 0 To Ary_GrpByFld.Count - 1
+
+            GrpByFld = Ary_GrpByFld.Item(Count).ToString()
+            With Globals.ThisAddIn.Application.ActiveSheet.PivotTables(PtSheetName).PivotFields(GrpByFld)
+               .Orientation = XlPivotFieldOrientation.xlRowField
+               .Position = Count + 1
+            End With
+
+         Next
+
+         For Count = 0 To Chk_SummarizedFlds.CheckedItems.Count - 1
+
+            SumFld = Chk_SummarizedFlds.CheckedItems(Count).ToString()
+            With Globals.ThisAddIn.Application.ActiveSheet.PivotTables(PtSheetName).PivotFields(SumFld)
+               .Orientation = XlPivotFieldOrientation.xlDataField
+               .Function = XlConsolidationFunction.xlSum
+               .Position = Count + 1
+            End With
+
+         Next
+
+         With Globals.ThisAddIn.Application.ActiveSheet.PivotTables(PtSheetName).PivotFields(ColName)
+            .Orientation = XlPivotFieldOrientation.xlColumnField
+
+            If Chk_SummarizedFlds.CheckedItems.Count = 1 Then
+               .Position = 1
+            Else
+               .Position = 2
+            End If
+         End With
+
+         DisplayOption = "MIS_3D_SumOfDays"
+         CreateNewSheet()
+
+         Globals.ThisAddIn.Application.DisplayAlerts = False
+
+         If Chk_PivotResults.Checked = True Then
+            Ary_NewSheets.Add(PSheetName)
+            Ary_NewSheetsDel.Add(PSheetName)
+
+         ElseIf Chk_PivotResults.Checked = False Then
+            Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
+
+         End If
+
+         Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
+         Alignment()
+         EndProgressBar()
+
+      Catch ex As Exception
+         EndProgressBar()
+         Globals.ThisAddIn.Application.DisplayAlerts = True
+         Globals.ThisAddIn.Application.ScreenUpdating = True
+
+      End Try
+
+   End Sub
 End Class

@@ -7,9 +7,10 @@ Option Compare Text
 Public Class Frm_MailTemplate
 
     Private Sub Frm_MailTemplate_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' The values of an earlier template are shown again; the salutation keeps its default until one is set.
         Txt_MailName.Text = Mailing_Name
         Txt_Subject.Text = Mailing_Subject
-        Txt_Salutation.Text = Mailing_GenericAddressName
+        If Mailing_GenericAddressName IsNot Nothing Then Txt_Salutation.Text = Mailing_GenericAddressName
         Txt_Body1.Text = Mailing_GenericMailBody1
         Txt_Body2.Text = Mailing_GenericMailBody2
         Txt_Body3.Text = Mailing_GenericMailBody3

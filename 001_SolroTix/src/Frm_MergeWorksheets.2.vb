@@ -52,7 +52,7 @@ Partial Public Class Frm_MergeWorksheets
         tm.Stop()
         SendKeys.Send("{ENTER}")
     End Sub
-    Private Sub Btn_OK1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Btn_OK1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         GlobalVariable1.STartProgressBar()

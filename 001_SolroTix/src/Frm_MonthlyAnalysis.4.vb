@@ -115,7 +115,7 @@ Partial Public Class Frm_MonthlyAnalysis
                                 ' In demo mode the totals come from a fixed Access file. Otherwise
                                 ' they come from workbook s, with HDR=YES taking the first row as
                                 ' column names.
-                                oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                                oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                             Else
                                 oconn25 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                             End If

@@ -143,7 +143,7 @@ Partial Public Class Frm_MonthlyAnalysis
                                 Dim assetcommand = "select sum([" + row_DGV.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                                 Dim assetConn As OleDbConnection
                                 If GlobalVariable1.gREeCAATDemo Then
-                                    assetConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\AuditVendor\eCAAT\AuditVendor.mdb;Jet OLEDB:Database Password=;")
+                                    assetConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                 Else
                                     ' HDR=YES makes the first row of the source workbook supply
                                     ' the column names used in the bracketed field references.

@@ -190,7 +190,7 @@ Partial Public Class Frm_NewDate
                 ' In demo mode the data comes from a fixed database file instead of the workbook
                 ' at s.
                 If gREeCAATDemo Then
-                    ExCon = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Northwind\eCAAT\Northwind.mdb;Jet OLEDB:Database Password=;")
+                    ExCon = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     ' HDR=YES treats the first sheet row as column names, so the bracketed column
                     ' names in the query match the headers.

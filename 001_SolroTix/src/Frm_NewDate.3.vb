@@ -77,7 +77,7 @@ Partial Public Class Frm_NewDate
                 Dim OrderCon As OleDbConnection
                 If gREeCAATDemo = True Then
                     ' Demo mode queries a fixed Access database instead of the workbook.
-                    OrderCon = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + "C:\ProgramData\Contoso\eCAAT\Contoso.mdb" & ";Jet OLEDB:Database Password=;")
+                    OrderCon = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
                 Else
                     ' HDR=YES makes the first row the column names, so the date column is
                     ' addressed by its header text.

@@ -235,7 +235,7 @@ checknames:
             Dim cn As New OleDb.OleDbConnection
             Dim cmd As New OleDb.OleDbCommand
             If gREeCAATDemo Then
-                cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+                cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

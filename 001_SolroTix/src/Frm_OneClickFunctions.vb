@@ -65,15 +65,15 @@ Public Class Frm_OneClickFunctions
                 Try
                     ' Any old copy is removed first, so the workbook written from resources is
                     ' always the embedded one.
-                    System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx")
-                    If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx") = False Then
-                        GlobalFunctions.SavefromResources(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx", My.Resources.OneClick_FunctionsList)
+                    System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx")
+                    If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx") = False Then
+                        GlobalFunctions.SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx", My.Resources.OneClick_FunctionsList)
                     End If
                 Catch ex As Exception
                     ' A single retry of the delete and extract, used when the first attempt
                     ' throws.
-                    System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx")
-                    GlobalFunctions.SavefromResources(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx", My.Resources.OneClick_FunctionsList)
+                    System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx")
+                    GlobalFunctions.SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx", My.Resources.OneClick_FunctionsList)
                 End Try
             Catch ex As Exception
 
@@ -88,13 +88,13 @@ Public Class Frm_OneClickFunctions
             End Try
             ' The provider reads a fixed path. This is the file extracted above only when
             ' pfFolderPath is C:\ProgramData.
-            Dim oledbconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\OneClick_FunctionsList.xlsx;Extended Properties=""Excel 12.0;HDR=Yes;""")
+            Dim oledbconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx;Extended Properties=""Excel 12.0;HDR=Yes;""")
             Using oledbconn
                 Using objCmd As New OleDbCommand
                     objCmd.Connection = oledbconn
                     ' With HDR=Yes, row 1 of the eCAAT sheet supplies these column names, and
                     ' every data row is copied into a new Menu_List table in the Access file.
-                    objCmd.CommandText = "Select [ID],[Panel],[Menu],[Function],[Plan],[Status],[ToolTip] Into [MS Access;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Menu_List] from [eCAAT$] "
+                    objCmd.CommandText = "Select [ID],[Panel],[Menu],[Function],[Plan],[Status],[ToolTip] Into [MS Access;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Menu_List] from [eCAAT$] "
                     If oledbconn.State = System.Data.ConnectionState.Open Then
                         oledbconn.Close()
                     End If
@@ -104,9 +104,9 @@ Public Class Frm_OneClickFunctions
             End Using
             ' The extracted workbook is deleted on both success and failure, so it exists only
             ' while the import runs.
-            System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx")
+            System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx")
         Catch ex As Exception
-            System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\OneClick_FunctionsList.xlsx")
+            System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\OneClick_FunctionsList.xlsx")
         End Try
     End Sub
     Public Sub Load_Events()
@@ -115,7 +115,7 @@ Public Class Frm_OneClickFunctions
         Dim dTable As New DataTable
         Dim sql As String
         Dim objCmd As New OleDbCommand
-        Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
             mconn.Open()
             sql = Nothing
@@ -346,7 +346,7 @@ Public Class Frm_OneClickFunctions
     End Sub
     Private Sub Drop_Table_Menu_List()
         Dim sql As String = Nothing
-        Using cn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Using cn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             cn.Open()
             sql = Nothing
             ' This throws when Menu_List does not exist. The caller ignores that.
@@ -433,7 +433,7 @@ Public Class Frm_OneClickFunctions
             Dim dTable As New DataTable()
             Dim sql As String = Nothing
             Dim objCmd As New OleDbCommand
-            Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Try
                 mconn.Open()
                 sql = Nothing
@@ -485,7 +485,7 @@ Public Class Frm_OneClickFunctions
         Dim dTable As New DataTable()
         Dim sql As String = Nothing
         Dim objCmd As New OleDbCommand
-        Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
             mconn.Open()
             sql = Nothing
@@ -532,7 +532,7 @@ Public Class Frm_OneClickFunctions
         Dim dTable As New DataTable()
         Dim sql As String = Nothing
         Dim objCmd As New OleDbCommand
-        Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Dim mconn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
             mconn.Open()
             sql = Nothing

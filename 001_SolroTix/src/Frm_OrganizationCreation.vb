@@ -20,7 +20,7 @@ Public Class Frm_OrganizationCreation
         If Svr_sCAAT_Active = True Then
             Exit Sub
         End If
-        OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pfFolderPath & "\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=" & gs_dbpwd & ";")
+        OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=" & gs_dbpwd & ";")
         OledbConn.Open()
         ErrorProvider1.Clear()
 
@@ -127,4 +127,8 @@ Public Class Frm_OrganizationCreation
         Dim objfrm As New Frm_TipOftheDay
         objfrm.ShowDialog()
     End Sub
+
+    ' The add-in's database carries no password (every other connection to Prisarex.mdb opens it
+    ' with an empty one).
+    Private gs_dbpwd As String = ""
 End Class

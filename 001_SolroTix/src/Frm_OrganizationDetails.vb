@@ -31,7 +31,7 @@ Public Class Frm_OrganizationDetails
         If Svr_sCAAT_Active = True Then
             Exit Sub
         End If
-        OledbConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        OledbConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         OledbConn.Open()
         ' Unbinding and clearing columns first lets the grid rebuild its columns from the query
         ' aliases on each reload.
@@ -100,7 +100,7 @@ Public Class Frm_OrganizationDetails
         If Svr_sCAAT_Active = True Then
             Exit Sub
         End If
-        OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         OledbConn.Open()
         Dim Sc_no As String
         Dim Result As DialogResult
@@ -139,7 +139,7 @@ Public Class Frm_OrganizationDetails
             Dim RowX As Integer = dgv_OrganizationDetails.CurrentCell.RowIndex
             Sc_no = dgv_OrganizationDetails.Rows(RowX).Cells(0).Value.ToString
 
-            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             OledbConn.Open()
             gQrySQL = Nothing
             ' Clearing every mark before setting one keeps at most one record marked for printing.
@@ -237,7 +237,7 @@ Public Class Frm_OrganizationDetails
             Exit Sub
         End If
         Try
-            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            OledbConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             OledbConn.Open()
             gQrySQL = Nothing
             gQrySQL = "Update [Organization_Details] set [Active_Status]=False"

@@ -412,7 +412,7 @@ Partial Public Class Frm_ParatoAnalysis
                 If (Svr_sCAAT_Active = False) Then
                     If BG_TrendLine_Status = "Yes" Then
                         Dim Template_path As String = Nothing
-                        Template_path = "C:\ProgramData\ExampleVendor\eCAAT\" & Environment.UserName & "\Templates\"
+                        Template_path = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\Templates\"
                         Dim tRestype As String = Nothing
                         Dim tSumFld As String = Nothing
                         Dim tDis_type As String = Nothing

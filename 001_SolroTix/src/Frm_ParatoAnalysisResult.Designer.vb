@@ -18,6 +18,7 @@ Partial Class Frm_ParatoAnalysisResult
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Lbl_Parato1 = New System.Windows.Forms.Label()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.TabPage_Rule1 = New System.Windows.Forms.TabPage()

@@ -754,7 +754,7 @@ Partial Public Class Frm_PatternAnalysis
                 If BG_TrendLine_Status = "Yes" Then
 
                     Dim Path As String = Nothing
-                    Path = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\Templates\"
+                    Path = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\Templates\"
                     Dim ResultType As String = Nothing
                     Dim FieldName As String = Nothing
                     Dim ResultTrendType As String = Nothing

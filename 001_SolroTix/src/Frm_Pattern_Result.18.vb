@@ -784,4 +784,15 @@ Partial Public Class Frm_Pattern_Result
     End Sub
 
 
+
+    Private Sub releaseObject1(ByVal obj As Object)
+        Try
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
+            obj = Nothing
+        Catch ex As Exception
+            obj = Nothing
+        Finally
+            GC.Collect()
+        End Try
+    End Sub
 End Class

@@ -649,4 +649,15 @@ Partial Public Class Frm_PercAnalysisResultData
         End Try
     End Sub
 
+
+    Private Sub releaseObject1(ByVal obj As Object)
+        Try
+            System.Runtime.InteropServices.Marshal.ReleaseComObject(obj)
+            obj = Nothing
+        Catch ex As Exception
+            obj = Nothing
+        Finally
+            GC.Collect()
+        End Try
+    End Sub
 End Class

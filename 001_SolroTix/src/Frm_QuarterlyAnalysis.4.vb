@@ -38,7 +38,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                 Dim v As Object = "select min([" & sender.text & "]),max([" & sender.text & "]) from [" & tabname & "]"
                 Dim cnlocal As OleDb.OleDbConnection
                 If gREeCAATDemo = True Then
-                    cnlocal = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleData.mdb;Jet OLEDB:Database Password=;")
+                    cnlocal = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     ' HDR=YES makes the first sheet row the column names that the query refers to.
                     cnlocal = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")

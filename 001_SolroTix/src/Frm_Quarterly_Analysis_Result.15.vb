@@ -515,4 +515,25 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         Timer2.Start()
     End Sub
 
+
+    ''' <summary>
+    ''' The chart of the view chosen in Cbo_LoadTab, as ChartInitialize builds it (views and charts
+    ''' in the same order); Nothing for "--None--" or no selection.
+    ''' </summary>
+    Private Function CurrentChart() As System.Windows.Forms.DataVisualization.Charting.Chart
+        Return ResultFormShared.ChartOfView(Cbo_LoadTab.SelectedItem, {"All", "Quarter-1", "Quarter-2", "Quarter-3", "Quarter-4", "Statistics"},
+                                            {Chart1, Chart2, Chart3, Chart4, Chart5, Chart6})
+    End Function
+
+    ''' <summary>
+    ''' Shows only the chart of the chosen view and the option controls the picked chart type
+    ''' uses, then draws the chart with that type.
+    ''' </summary>
+    Private Sub lstChartType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstChartType.SelectedIndexChanged
+        ResultFormShared.ShowOnlyChart(CurrentChart(), {Chart1, Chart2, Chart3, Chart4, Chart5, Chart6})
+        DisableCtrls()
+        ResultFormShared.ShowChartOptions(lstChartType.Text, GrpChart, Label2, Label3, Label4, Label5, Rotation, Inclination,
+                                          ChkRotate, CmdMagnify, lstLabelStyle, LstDoughNutRadius, lstDrawingStyle, Funnel1)
+        ChartTypeCases()
+    End Sub
 End Class

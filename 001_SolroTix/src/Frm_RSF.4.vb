@@ -10,7 +10,7 @@ Partial Public Class Frm_RSF
 
     ''' <summary>
     ''' Runs the relative size factor test from the form's settings. It checks the input, then
-    ''' copies the table named by GlobalVariable1.tabname into RSFTemp in Wincer.mdb. It builds
+    ''' copies the table named by GlobalVariable1.tabname into RSFTemp in Prisarex.mdb. It builds
     ''' temp1 with each first-field value's row count and largest or smallest amount, and temp2 with
     ''' the next amount, then joins them. Next it either exports to Excel, draws a trendline, or
     ''' adds variance, factor and %RSF, filters by band, sorts and shows FrmNavigate. The result
@@ -177,11 +177,11 @@ Partial Public Class Frm_RSF
                     Next
                 Catch ex As Exception
                 End Try
-                ' Wincer.mdb under ProgramData holds the working tables RSFTemp, temp1 and temp2,
+                ' Prisarex.mdb under ProgramData holds the working tables RSFTemp, temp1 and temp2,
                 ' and each run replaces them.
                 Dim Con As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" _
-                & "C:\ProgramData\WINCER\eCAAT" _
-                & "\Wincer.mdb" & ";Jet OLEDB:Database Password=" & ";")
+                & "C:\ProgramData\PRISAREX\eCAAT" _
+                & "\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & ";")
                 Try
                     Con.Open()
                     ' SELECT INTO cannot write into an existing table, so the copy from the last
@@ -202,7 +202,7 @@ Partial Public Class Frm_RSF
                 ' The [;database=...] prefix makes the Excel connection write straight into the
                 ' Access file, so the engine copies the whole sheet in one statement. This step
                 ' has no Try of its own, so any failure here goes to the outer Catch.
-                Qrystr4 = "SELECT * into [;database=" + "C:\ProgramData\WINCER\eCAAT" + "\Wincer.mdb].[RSFTemp] From [" & GlobalVariable1.tabname & "]"
+                Qrystr4 = "SELECT * into [;database=" + "C:\ProgramData\PRISAREX\eCAAT" + "\Prisarex.mdb].[RSFTemp] From [" & GlobalVariable1.tabname & "]"
                 Con4.Open()
                 Dim Cmd4 As OleDbCommand = Nothing
                 Dim Dap As OleDbDataAdapter = Nothing

@@ -129,7 +129,7 @@ Public Class Frm_RemoveAllMacro
     ''' </summary>
     Private Sub Chk_SelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_SelectAll.CheckedChanged
         If (Chk_SelectAll.Checked = True) Then
-            SelectAll(Chlb_SelectWB)
+            GlobalVariable1.SelectAll(Chlb_SelectWB)
         Else
             UnSelectAll(Chlb_SelectWB)
         End If

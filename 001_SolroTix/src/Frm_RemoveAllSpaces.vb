@@ -110,7 +110,7 @@ Public Class Frm_RemoveAllSpaces
             Try
                 Dim CurrentFileName() As String
                 Dim UndoLocation As String = Nothing
-                UndoLocation = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+                UndoLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' "Audit.xlsx" becomes "Audit_undo.xlsx". For a name with no dot, index 1 throws,

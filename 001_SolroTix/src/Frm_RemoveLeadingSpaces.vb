@@ -120,7 +120,7 @@ Public Class Frm_RemoveLeadingSpaces
             UndoFileName = Nothing
             Try
                 UndoFile_Name = Nothing
-                UndoFile_Name = "C:\ProgramData\Fabrikam\eCAAT\" & Environment.UserName & "\UndoFiles"
+                UndoFile_Name = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' Splits at every dot and keeps only the first two parts, e.g. "Sales.xlsx" gives
                 ' "Sales_undo.xlsx". With no dot in the name, undo_Str(1) throws before

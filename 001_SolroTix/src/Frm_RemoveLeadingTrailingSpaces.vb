@@ -112,7 +112,7 @@ Public Class Frm_RemoveLeadingTrailingSpaces
                 Dim foldername As String
                 Dim filename() As String
                 foldername = Nothing
-                foldername = "C:\ProgramData\Contoso\eCAAT\" & Environment.UserName & "\UndoFiles"
+                foldername = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' "Book1.xlsx" gives the undo copy "Book1_undo.xlsx" in the per-user UndoFiles
                 ' folder. It is saved before any cell changes.

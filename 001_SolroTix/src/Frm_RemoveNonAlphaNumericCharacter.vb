@@ -117,7 +117,7 @@ Public Class Frm_RemoveNonAlphaNumericCharacter
             Try
                 '-----------------------UNDO----------------------
                 Dim undo_dir As String = Nothing
-                undo_dir = "C:\ProgramData\WINCER\eCAAT\" + System.Environment.UserName + "\UndoFiles"
+                undo_dir = "C:\ProgramData\PRISAREX\eCAAT\" + System.Environment.UserName + "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 gCurrentFileName_undo = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
                 gCurrentFileName_undo(0) = gCurrentFileName_undo(0) + "_undo"

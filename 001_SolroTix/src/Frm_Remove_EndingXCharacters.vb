@@ -129,7 +129,7 @@ Public Class Frm_Remove_EndingXCharacters
             'SAVE A COPY OF UNDO FILE
             Try
                 Dim strDirectory As String = Nothing
-                strDirectory = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+                strDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' For example, "Book1.xlsx" gives "Book1_undo.xlsx". A name with no dot makes
                 ' sFiles(1) throw, and the empty Catch then skips the undo copy.

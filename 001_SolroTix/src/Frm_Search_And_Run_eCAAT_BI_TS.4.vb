@@ -23,31 +23,31 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         ' Order matters throughout: a new branch for a label that an earlier test already accepts
         ' must go above that test, or it will never be reached.
         If Form_Name = "Non-Alphabetic Characters" Then
-            Mnu_RemoveNACharacter_Click_New()
+            Mnu_RemoveNACharacter_Click()
         ElseIf Form_Name = "Non-Numeric Characters" Then
-            Mnu_RemoveNNCharacter_Click_New()
+            Mnu_RemoveNNCharacter_Click()
         ElseIf Form_Name = "Non-AlphaNumeric Characters" Then
-            Mnu_RemoveNANCharacter_Click_New()
+            Mnu_RemoveNANCharacter_Click()
         ElseIf Form_Name = "Multiple Spaces" Then
-            Mnu_RemoveMultipleSpaces_Click_New()
+            Mnu_RemoveMultipleSpaces_Click()
         ElseIf Form_Name = "All Spaces" Then
-            Mnu_RemoveAllSpaces_Click_new()
+            Mnu_RemoveAllSpaces_Click()
         ElseIf Form_Name = "Indent/Leading Spaces" Then
-            Mnu_RemoveLeadingSpaces_Click_new()
+            Mnu_RemoveLeadingSpaces_Click()
         ElseIf Form_Name = "Trailing Spaces" Then
-            Mnu_RemoveTrailigSpaces_Click_new()
+            Mnu_RemoveTrailigSpaces_Click()
         ElseIf Form_Name = "Leading & Trailing Spaces" Then
-            Mnu_LeadingTrailingSpaces_Click_new()
+            Mnu_LeadingTrailingSpaces_Click()
         ElseIf Form_Name = "Specific Character(s)" Then
-            Mnu_AdvancedCharacterRemoval_Click_new()
+            Mnu_AdvancedCharacterRemoval_Click()
         ElseIf Form_Name = "Specific/Special Character(s)" Then
-            Mnu_AdvancedCharacterRemoval_Click_new()
+            Mnu_AdvancedCharacterRemoval_Click()
         ElseIf Form_Name = "Leading 'X' Characters" Then
-            Mnu_RemoveLeadingCharacters_Click_new()
+            Mnu_RemoveLeadingCharacters_Click()
         ElseIf Form_Name = "Ending 'X' Characters" Then
-            Mnu_RemoveEndingCharacters_Click_new()
+            Mnu_RemoveEndingCharacters_Click()
         ElseIf Form_Name = "All From 'X' Characters" Then
-            Mnu_RemoveAllFromXCharacters_Click_new()
+            Mnu_RemoveAllFromXCharacters_Click()
         ElseIf Form_Name = "Remove Broken Links" Then
             RemoveBrokenLinks()
         ElseIf Form_Name = "Objects / Images" Then

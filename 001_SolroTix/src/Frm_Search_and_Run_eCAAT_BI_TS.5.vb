@@ -26,7 +26,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
     ''' </summary>
     Private Sub Drop_Table_Menu_List()
         Dim strSqlDrop As String = Nothing
-        Using con = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Using con = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             con.Open()
             strSqlDrop = Nothing
             strSqlDrop = "Drop Table [Menu_List]"
@@ -150,7 +150,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
 
                 Dim DTResult As New DataTable
                 Dim CmdData As New OleDb.OleDbCommand
-                Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                 Try
                     con.Open()
@@ -214,7 +214,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Me.Cursor = Cursors.Default
                 Dim DTResult As New DataTable
                 Dim CmdData As New OleDb.OleDbCommand
-                Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                 Try
                     con.Open()
@@ -264,7 +264,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Me.Cursor = Cursors.Default
                 Dim DTResult As New DataTable
                 Dim CmdData As New OleDb.OleDbCommand
-                Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                 Try
                     con.Open()
@@ -355,7 +355,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Me.Cursor = Cursors.Default
             Dim DTResult As New DataTable
             Dim CmdData As New OleDb.OleDbCommand
-            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
             Try
                 con.Open()
@@ -406,7 +406,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Me.Cursor = Cursors.Default
             Dim DTResult As New DataTable
             Dim CmdData As New OleDb.OleDbCommand
-            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
             Try
                 con.Open()
@@ -455,7 +455,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Me.Cursor = Cursors.Default
             Dim DTResult As New DataTable
             Dim CmdData As New OleDb.OleDbCommand
-            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
             Try
                 con.Open()

@@ -41,7 +41,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
 
             Dim dTable As New DataTable()
             Dim dCommand As New OleDbCommand()
-            Dim dConnection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Dim dConnection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
 
             Try
@@ -147,7 +147,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         Dim sqlSelect As String
         Dim Command As OleDbCommand = New OleDbCommand
         Dim dataReader As OleDbDataReader
-        Dim Connection As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Dim Connection As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
             Connection.Open()
 

@@ -18,7 +18,7 @@ Public Class Frm_SelectAssignment
     ''' </summary>
     Public Sub LoadAssignmentNames()
         Try
-            OledbConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=" & ";")
+            OledbConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=" & ";")
             Dim dictionary = New Dictionary(Of Integer, String)
             Dim ds = New DataSet
             Dim sql As String = Nothing

@@ -552,7 +552,7 @@ Public Class Frm_SimpleJoin
 
             ' With HDR=YES the first row supplies the column names. The connection reads the saved
             ' file, so unsaved header edits are not seen.
-            oleDBConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gExcelFName & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            oleDBConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             oleDBConn.Open()
             dtShtNames = oleDBConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 

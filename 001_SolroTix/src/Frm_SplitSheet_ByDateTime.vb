@@ -594,7 +594,7 @@ Public Class Frm_SplitSheet_ByDateTime
                 If Svr_sCAAT_Active = True Then
                     If Svr_sCAAT_Work_In_Background = True Then
                         Dim gDefaultPath As String = Nothing
-                        gDefaultPath = "C:\ProgramData\Fabrikam\eCAAT\" & Environment.UserName & "\sCAAT_Template\"
+                        gDefaultPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\sCAAT_Template\"
                         Insert_Functionlog_To_Database_sCAAT_BackgroundWorker("By Menu", "Analyse", gDefaultPath)
                         MessageBox.Show("Tasks will be performed in the background, you can continue working on the current workbook. Message will be displayed after completion of the tasks.", "eC-Template", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         processThread.Show("sCAAT Task Running")
@@ -602,7 +602,7 @@ Public Class Frm_SplitSheet_ByDateTime
                         ArgString = Temp_ID & " " & "Nothing" & " " & Svr_Con_Server_Name & " " & Svr_Con_Initial_Catalog & " " & Svr_Con_UName & " " & Svr_Con_Pwd
                         Dim cmdPInfo As System.Diagnostics.ProcessStartInfo
                         cmdPInfo = New System.Diagnostics.ProcessStartInfo
-                        cmdPInfo.FileName = "C:\ProgramData\Fabrikam\eCAAT\Fabrikam_sCAAT.exe"
+                        cmdPInfo.FileName = "C:\ProgramData\PRISAREX\eCAAT\Fabrikam_sCAAT.exe"
                         cmdPInfo.Arguments = ArgString
                         System.Diagnostics.Process.Start(cmdPInfo)
                         processThread.Close()

@@ -44,8 +44,8 @@ Public Class Frm_Start_up_Events
             pfFolderPath = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData)
             'Deletion Of Scpath file...
             Try
-                If File.Exists(pfFolderPath & "\WINCER\eCAAT\Scpath.ini") Then
-                    File.Delete(pfFolderPath & "\WINCER\eCAAT\Scpath.ini")
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Scpath.ini") Then
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Scpath.ini")
                 End If
             Catch d As System.Exception
             End Try
@@ -54,8 +54,8 @@ Public Class Frm_Start_up_Events
             Dim ConTree_string As String = Nothing
             ConTree_string = GetConnectionStringTree()
             Try
-                If File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT.chm") Then
-                    gReHelpFile = pfFolderPath & "\WINCER\eCAAT\eCAAT.chm"
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT.chm") Then
+                    gReHelpFile = pfFolderPath & "\PRISAREX\eCAAT\eCAAT.chm"
                 Else
                     gReHelpFile = Nothing
                 End If
@@ -64,24 +64,24 @@ Public Class Frm_Start_up_Events
 
             Try
                 ''Tools\Open_CMP
-                If File.Exists(pfFolderPath & "\WINCER\eCAAT\CMPAutoLoad.TXT") Then
-                    File.Delete(pfFolderPath & "\WINCER\eCAAT\CMPAutoLoad.TXT")
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\CMPAutoLoad.TXT") Then
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\CMPAutoLoad.TXT")
                 End If
             Catch n As System.Exception
             End Try
 
             Try
                 ''Tools\BAT_File Save
-                If File.Exists(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Enable_Disable_Software.bat") Then
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Enable_Disable_Software.bat") Then
                 Else
-                    SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Enable_Disable_Software.bat", My.Resources.WinCAAT_Enable_Disable_Software)
+                    SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Enable_Disable_Software.bat", My.Resources.WinCAAT_Enable_Disable_Software)
                 End If
             Catch ew As System.Exception
             End Try
 
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Enable_Disable_WinCAAT_Software.xlsm") Then
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Enable_Disable_WinCAAT_Software.xlsm") Then
             Else
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Enable_Disable_WinCAAT_Software.xlsm", My.Resources.Enable_Disable_WinCAAT_Software)
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Enable_Disable_WinCAAT_Software.xlsm", My.Resources.Enable_Disable_WinCAAT_Software)
             End If
             Create_Wincer_Prk_Database_And_Related_Functions_To_Be_Loaded()
             '=================================================================
@@ -93,14 +93,14 @@ Public Class Frm_Start_up_Events
             'end
 
             'removal of older temporary files
-            'files are retained at 'C:\ProgramData\WINCER\eCAAT\Application Files\eCAAT_13_0_0_0\ar-SA' folder when we publish the application updates 
+            'files are retained at 'C:\ProgramData\PRISAREX\eCAAT\Application Files\eCAAT_13_0_0_0\ar-SA' folder when we publish the application updates 
             'retainted temp files will be removed here..
             Try
                 Dim sbName2 As String = Nothing, versn2 As String = Nothing
                 versn2 = myVersion
                 sbName2 = versn2.Replace(".", "_")
                 Dim df1 As New ArrayList
-                Dim searchFolderPath2 As String = "C:\ProgramData\WINCER\eCAAT\Application Files\"
+                Dim searchFolderPath2 As String = "C:\ProgramData\PRISAREX\eCAAT\Application Files\"
 
                 Dim cur_dir2 As String = ""
                 Dim cur_dirName2 As String = ""
@@ -112,7 +112,7 @@ Public Class Frm_Start_up_Events
                         Dim curFolder2 As String = ""
 
                         curFolder2 = myVersion
-                        cur_dirName2 = cur_dirName2.Replace("C:\ProgramData\WINCER\eCAAT\Application Files\eCAAT_", "")
+                        cur_dirName2 = cur_dirName2.Replace("C:\ProgramData\PRISAREX\eCAAT\Application Files\eCAAT_", "")
                         cur_dirName2 = cur_dirName2.Replace("_", "")
                         curFolder2 = curFolder2.Replace(".", "")
                         If curFolder2 > cur_dirName2 Then
@@ -166,9 +166,9 @@ Public Class Frm_Start_up_Events
 
             End Try
             'end
-            'Deletion of databases files which are older than 7 days in the path C:\ProgramData\WINCER\eCAAT\(username)\UndoFiles
+            'Deletion of databases files which are older than 7 days in the path C:\ProgramData\PRISAREX\eCAAT\(username)\UndoFiles
             Try
-                Dim Folderpath As String = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+                Dim Folderpath As String = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 Dim di As New System.IO.DirectoryInfo(Folderpath)
                 For Each fl As IO.FileInfo In di.GetFiles()
                     If (Now - fl.CreationTime).Days > 7 Then
@@ -235,9 +235,9 @@ Public Class Frm_Start_up_Events
     Private Sub Create_Wincer_Prk_Database_And_Related_Functions_To_Be_Loaded()
 
         Try
-            Dim files As String() = Directory.GetFiles(pfFolderPath & "\WINCER\eCAAT", "*.prk")
+            Dim files As String() = Directory.GetFiles(pfFolderPath & "\PRISAREX\eCAAT", "*.prk")
             For Each prkFile As String In files
-                If prkFile.Contains("Wincer.prk") Or prkFile.Contains("Tree_DB.prk") Then
+                If prkFile.Contains("Prisarex.prk") Or prkFile.Contains("Tree_DB.prk") Then
                     Dim splitFileName As String = prkFile.Replace(".prk", ".mdb")
 
                     File.Move(prkFile, splitFileName)
@@ -250,14 +250,14 @@ Public Class Frm_Start_up_Events
         Try
 
 
-            Dim filepathf As String = pfFolderPath & "\WINCER\eCAAT"
+            Dim filepathf As String = pfFolderPath & "\PRISAREX\eCAAT"
             Dim cat As New ADOX.Catalog
             'open the first access database on the local machine.. 
             Dim Str_Con_CreateTbl As String = Nothing
             Try
-                Str_Con_CreateTbl = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & filepathf & "\Wincer.mdb;Jet OLEDB:Database Password=" & ";"
-                cat.Create("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & filepathf & "\Wincer.mdb;Jet OLEDB:Database Password=" & ";")
-                Dim wincerpath As String = filepathf & "\Wincer.mdb"
+                Str_Con_CreateTbl = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & filepathf & "\Prisarex.mdb;Jet OLEDB:Database Password=" & ";"
+                cat.Create("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & filepathf & "\Prisarex.mdb;Jet OLEDB:Database Password=" & ";")
+                Dim wincerpath As String = filepathf & "\Prisarex.mdb"
                 Try
                     Dim objfile As New IO.FileInfo(wincerpath)
                     objfile.Attributes = FileAttributes.Hidden
@@ -266,7 +266,7 @@ Public Class Frm_Start_up_Events
                 End Try
             Catch ex As System.Exception
                 Try
-                    Dim wincerpath As String = filepathf & "\Wincer.mdb"
+                    Dim wincerpath As String = filepathf & "\Prisarex.mdb"
                     Dim objfile As New IO.FileInfo(wincerpath)
                     objfile.Attributes = FileAttributes.Hidden
                 Catch ex1 As System.Exception
@@ -779,15 +779,15 @@ Public Class Frm_Start_up_Events
 
             Try
                 Try
-                    File.Delete(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
 
 
-                    If Not File.Exists(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx") Then
-                        SavefromResources(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
+                    If Not File.Exists(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx") Then
+                        SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
                     End If
                 Catch ex As System.Exception
-                    File.Delete(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
-                    SavefromResources(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
+                    SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
                 End Try
             Catch ex As System.Exception
             End Try
@@ -796,7 +796,7 @@ Public Class Frm_Start_up_Events
                 Dim Most_Used_Functions_sqlstring As String = Nothing
                 Dim reader As OleDb.OleDbDataReader
                 Dim IsTableFilled As Boolean = False
-                Dim myconIsTableFilled As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & filepathf & "\Wincer.mdb;Jet OLEDB:Database Password=" & ";")
+                Dim myconIsTableFilled As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & filepathf & "\Prisarex.mdb;Jet OLEDB:Database Password=" & ";")
                 Using myconIsTableFilled
                     myconIsTableFilled.Open()
                     If CheckTableSatus = "Existing" Then
@@ -822,11 +822,11 @@ Public Class Frm_Start_up_Events
                             cmd.ExecuteNonQuery()
                         End Using
                         'End 11.11.2021
-                        Dim FileData_Most_Used_Function As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\WinCAAT_Menu_List.xlsx;Extended Properties=" + ControlChars.Quote + "Excel 12.0;HDR=Yes;" + ControlChars.Quote)
+                        Dim FileData_Most_Used_Function As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx;Extended Properties=" + ControlChars.Quote + "Excel 12.0;HDR=Yes;" + ControlChars.Quote)
                         Using (FileData_Most_Used_Function)
                             Using cmd = New OleDb.OleDbCommand
                                 cmd.Connection = FileData_Most_Used_Function
-                                cmd.CommandText = "Select [sc_no],[Panel],[Menu],[Function_Name],[NoOfOccurance],now as [LastUsed],[Plan],[Status] Into [MS Access;database=" + "C:\ProgramData\WINCER\eCAAT" + "\Wincer.mdb].[eCAAT_MostUsedFunctions] from [Most_Used$] "
+                                cmd.CommandText = "Select [sc_no],[Panel],[Menu],[Function_Name],[NoOfOccurance],now as [LastUsed],[Plan],[Status] Into [MS Access;database=" + "C:\ProgramData\PRISAREX\eCAAT" + "\Prisarex.mdb].[eCAAT_MostUsedFunctions] from [Most_Used$] "
                                 If FileData_Most_Used_Function.State = ConnectionState.Open Then
                                     FileData_Most_Used_Function.Close()
                                 End If
@@ -842,11 +842,11 @@ Public Class Frm_Start_up_Events
             End Try
 
             Try
-                Dim FileData As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\WinCAAT_Menu_List.xlsx;Extended Properties=" + ControlChars.Quote + "Excel 12.0;HDR=Yes;" + ControlChars.Quote)
+                Dim FileData As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx;Extended Properties=" + ControlChars.Quote + "Excel 12.0;HDR=Yes;" + ControlChars.Quote)
                 Using (FileData)
                     Using cmd = New OleDb.OleDbCommand
                         cmd.Connection = FileData
-                        cmd.CommandText = "Select [ID],[Panel],[Menu],[Function],[Plan],[Status] Into [MS Access;database=" + "C:\ProgramData\WINCER\eCAAT" + "\Wincer.mdb].[Menu_List] from [eCAAT$] "
+                        cmd.CommandText = "Select [ID],[Panel],[Menu],[Function],[Plan],[Status] Into [MS Access;database=" + "C:\ProgramData\PRISAREX\eCAAT" + "\Prisarex.mdb].[Menu_List] from [eCAAT$] "
 
                         If FileData.State = ConnectionState.Open Then
                             FileData.Close()
@@ -856,9 +856,9 @@ Public Class Frm_Start_up_Events
                         cmd.ExecuteNonQuery()
                     End Using
                 End Using
-                File.Delete(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
+                File.Delete(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
             Catch ex As System.Exception
-                File.Delete(pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
+                File.Delete(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
             End Try
 
             myconCreateTbl.Close()
@@ -869,13 +869,13 @@ Public Class Frm_Start_up_Events
 
     End Sub
     Private Sub Create_Tree_DB_file_And_Create_Folders_in_ProgramDATA()
-        Dim fpath As String = pfFolderPath & "\WINCER\eCAAT"
+        Dim fpath As String = pfFolderPath & "\PRISAREX\eCAAT"
         Dim Str_Con_CreateTbl As String = Nothing
         Str_Con_CreateTbl = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & fpath & "\Tree_DB.mdb;Jet OLEDB:Database Password=" & gWinPwd & ";"
         Dim myconCreateTbl As New OleDb.OleDbConnection(Str_Con_CreateTbl)
         Try
 
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Tree_DB.mdb") Then
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Tree_DB.mdb") Then
                 Try
                     Dim wincerpath As String = fpath & "\Tree_DB.mdb"
                     Dim objfile As New IO.FileInfo(wincerpath)
@@ -886,10 +886,10 @@ Public Class Frm_Start_up_Events
             Else
                 Try
                     'Creating Wincer directory 
-                    Directory.CreateDirectory(pfFolderPath & "\WINCER\eCAAT\License")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER\eCAAT", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER\eCAAT\License", "Everyone")
+                    Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\License")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\License", "Everyone")
                 Catch a As System.Exception
                     Console.WriteLine(a.Message)
                 End Try

@@ -18,6 +18,7 @@ Partial Class Frm_StateCode
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.Chk_SelectAll = New System.Windows.Forms.CheckBox()
         Me.Chkl_StateCodes = New System.Windows.Forms.CheckedListBox()
         Me.Btn_Ok = New System.Windows.Forms.Button()

@@ -137,7 +137,7 @@ Partial Public Class Frm_StrataAnalysis
 
 		Dim cn As OleDb.OleDbConnection
 		If gREeCAATDemo = True Then
-			cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Contoso\eCAAT\Contoso.mdb;Jet OLEDB:Database Password=;")
+			cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 		Else
 			' HDR=YES makes the first worksheet row supply the column names used in the query.
 			cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")

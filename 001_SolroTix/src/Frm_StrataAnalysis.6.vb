@@ -49,4 +49,50 @@ Partial Public Class Frm_StrataAnalysis
 
 #End Region
 
+
+    ' Three, four and five stratified fields get the same side-by-side layout as Cond2 gives two.
+    Private Sub Cond3()
+        InterleaveStrataColumns(3)
+    End Sub
+
+    Private Sub Cond4()
+        InterleaveStrataColumns(4)
+    End Sub
+
+    Private Sub Cond5()
+        InterleaveStrataColumns(5)
+    End Sub
+
+    ''' <summary>
+    ''' The result sheet holds the first field's five columns (A:E) followed by four columns per
+    ''' further field. The 1st to 4th columns of every field are brought together in field order,
+    ''' and the first field's fifth column goes last, by cutting and inserting whole columns as
+    ''' Cond2 does for two fields (A F B G C H D I E).
+    ''' </summary>
+    Private Sub InterleaveStrataColumns(ByVal Fields As Integer)
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        ' Current(p) is the original column now at position p + 1.
+        Dim Current As New List(Of Integer)
+        For c As Integer = 1 To 5 + 4 * (Fields - 1)
+            Current.Add(c)
+        Next
+        Dim Wanted As New List(Of Integer)
+        For j As Integer = 1 To 4
+            Wanted.Add(j)
+            For f As Integer = 2 To Fields
+                Wanted.Add(5 + 4 * (f - 2) + j)
+            Next
+        Next
+        Wanted.Add(5)
+        For p As Integer = 0 To Wanted.Count - 1
+            Dim From As Integer = Current.IndexOf(Wanted(p))
+            If From = p Then Continue For
+            Globals.ThisAddIn.Application.Columns(From + 1).Cut()
+            Globals.ThisAddIn.Application.Columns(p + 1).Insert(Shift:=Excel.XlDirection.xlToRight)
+            Current.RemoveAt(From)
+            Current.Insert(p, Wanted(p))
+        Next
+        Globals.ThisAddIn.Application.Range("A2").Select()
+    End Sub
 End Class

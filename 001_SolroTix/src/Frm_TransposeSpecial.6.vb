@@ -617,4 +617,89 @@ Partial Public Class Frm_TransposeSpecial
             Me.Close()
         End Try
     End Sub
+
+    ' The option, list and button handlers of the trend-line dialog, as its twin Frm_Trendline has them.
+    Private Sub Chk_LstSelFldSelAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged
+        If Chk_LstSelFldSelAll.Checked = True Then
+            SelectAll(Lst_SelInputFld)
+        Else : UnSelectAll(Lst_SelInputFld)
+        End If
+    End Sub
+    Private Sub CmdFX_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CmdFX.Click
+        Dim objFrmAnaliticalFilter As New FrmAnaliticalFilter()
+        objFrmAnaliticalFilter.ShowDialog()
+        txtCondition.Text = gSoAPAnalyticalFilter
+    End Sub
+    Private Sub optAll_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptAll.CheckedChanged
+        txtFrom.Enabled = False
+        txtTo.Enabled = False
+    End Sub
+    Private Sub optRange_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles OptRange.CheckedChanged
+        txtFrom.Enabled = True
+        txtTo.Enabled = True
+        txtFrom.Maximum = gCFTotalRows
+        txtFrom.Text = 1
+        txtTo.Maximum = gCFTotalRows
+        txtTo.Text = gCFTotalRows
+    End Sub
+    Private Sub btn_Cancel_Click(sender As Object, e As EventArgs) Handles btn_Cancel.Click
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Me.Close()
+    End Sub
+    Private Sub btn_Help_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Help.Click
+        If TrendLineStatus = True Then
+            Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "Range.html")
+        End If
+    End Sub
+    Private Sub lstGrpSelFlds_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles lstGrpSelFlds.ItemCheck
+        If e.NewValue = CheckState.Checked Then
+            For Cntr = 0 To lstGrpSelFlds.Items.Count - 1
+                If Cntr <> e.Index Then
+                    lstGrpSelFlds.SetItemChecked(Cntr, False)
+                End If
+            Next
+            Me.Grp_TrendCondition.Enabled = True
+            Me.GroupBox5.Enabled = True
+            Me.GroupBox2.Enabled = True
+            Me.Chk_SelectAll.Enabled = True
+        Else
+            Me.Grp_TrendCondition.Enabled = False
+            Me.GroupBox5.Enabled = False
+            Me.GroupBox2.Enabled = False
+            Me.Chk_SelectAll.Enabled = False
+        End If
+    End Sub
+    Private Sub rb_Chart_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rb_Chart.CheckedChanged
+        Try
+            If rb_Chart.Checked Then
+                Grp_ChartOptions.Visible = True
+                grp_Selworksheet.Visible = True
+                Grp_SelPos.Visible = True
+                Grp_Sparklines.Visible = False
+            Else
+                Grp_ChartOptions.Visible = False
+                grp_Selworksheet.Visible = False
+                Grp_SelPos.Visible = False
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+    Private Sub rb_ResultDetails_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rb_ResultDetails.CheckedChanged
+        If DB_Trendline21 = "Details" Then
+            cb_SummaryCol.Visible = False
+        End If
+    End Sub
+    Private Sub rb_ResultsSummary_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rb_ResultsSummary.CheckedChanged
+        If rb_ResultsSummary.Checked Then
+            cb_SummaryCol.Items.Clear()
+            cb_SummaryCol.Items.Add(cb_BaseColumn.SelectedItem.ToString)
+            Try
+                cb_SummaryCol.Items.Add(lstGrpSelFlds.CheckedItems(0).ToString)
+            Catch ex As Exception
+            End Try
+            cb_SummaryCol.Visible = True
+        End If
+
+    End Sub
 End Class

@@ -18,6 +18,7 @@ Partial Class Frm_ViewAllAttachments
     'The layout is written in code (no .resx): every control is created and placed here.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
         Me.lstAttachments = New System.Windows.Forms.ListBox()
         Me.Btn_Remove = New System.Windows.Forms.Button()
         Me.Btn_Close = New System.Windows.Forms.Button()

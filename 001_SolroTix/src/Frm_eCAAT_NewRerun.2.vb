@@ -17,7 +17,7 @@ Partial Public Class Frm_eCAAT_NewRerun
     ''' Sets the quick tip and then fills the grid and the saved-template list in two separate Try
     ''' blocks, so a failure in one does not stop the other.
     ''' </summary>
-    Private Sub Frm_AutoRun_Load(sender As Object, e As EventArgs)
+    Private Sub Frm_AutoRun_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         If GlobalVariable1.eCAAT_Pro_SelectState Then
             GlobalVariable1.QuickTip = "Rerun"
@@ -80,7 +80,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             Dim constr As String
             ' The ACE OLE DB provider has to be installed for the same bitness as the Office
             ' process hosting the add-in, or Open fails.
-            constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
             Using Cn4 As New OleDb.OleDbConnection(constr)
                 Cn4.Open()
                 Rec_Exists = "Select " & _
@@ -164,7 +164,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
 
-        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
         Cn4 = New OleDb.OleDbConnection(Constr)
         Try
@@ -253,7 +253,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Dim Cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         Dim Constr As String
 
-        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
         Cn4 = New OleDb.OleDbConnection(Constr)
 
@@ -333,7 +333,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Dim Cmd As OleDb.OleDbCommand = New OleDb.OleDbCommand
         Dim Constr As String
 
-        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
         Cn4 = New OleDb.OleDbConnection(Constr)
 
@@ -424,7 +424,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
 
-        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+        Constr = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
         Cn4 = New OleDb.OleDbConnection(Constr)
         Try

@@ -41,7 +41,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
         Dim SelSql_S As String, Cmd_S As OleDbCommand = New OleDbCommand
         Dim Dr_S As OleDbDataReader
-        Dim Con_S As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Dim Con_S As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
         Try
             Con_S.Open()
@@ -82,7 +82,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
         Dim SelSql_S As String, Cmd_S As OleDbCommand = New OleDbCommand
         Dim Dr_S As OleDbDataReader
-        Dim Con_S As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Dim Con_S As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
         Try
             Con_S.Open()

@@ -272,7 +272,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 ' In demo mode the distinct values come from the local database instead of the
                 ' rerun workbook.
                 If gREeCAATDemo = True Then
-                    xlconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
+                    xlconn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";" & "Jet OLEDB:Database Password=" & ";")
                 Else
                     xlconn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
@@ -385,7 +385,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
             'CLUSTER 
             If GFName = "Cluster" Then
-                Dim frmstr As New Frm_ClusterResult
+                Dim frmstr As New Frm_ClusterAnalysisResult
                 With frmstr
                     frmstr.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     frmstr.ShowDialog()

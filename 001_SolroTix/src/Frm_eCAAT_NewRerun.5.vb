@@ -390,7 +390,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End With
                     Exit Sub
                 ElseIf gFname = "Cluster" Then
-                    Dim Cluster_Frm_Result As New Frm_ClusterResult
+                    Dim Cluster_Frm_Result As New Frm_ClusterAnalysisResult
                     With Cluster_Frm_Result
                         Cluster_Frm_Result.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                         Cluster_Frm_Result.ShowDialog()
@@ -568,4 +568,16 @@ Partial Public Class Frm_eCAAT_NewRerun
     End Sub
 
 
+
+    ''' <summary>
+    ''' Writes the grid of the tab on view (the rerun list, parameters or usage statistics) to a
+    ''' new sheet named after the tab, then closes the form.
+    ''' </summary>
+    Private Sub Btn_ViewInExcel_Click(sender As Object, e As EventArgs) Handles Btn_ViewInExcel.Click
+        If ResultFormShared.ExportTabGrids(TabControl1, True).Count = 0 Then
+            MessageBox.Show("No Records Found.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        Me.Close()
+    End Sub
 End Class

@@ -339,7 +339,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     ' In demo mode the key values are read from the fixed Access database rather
                     ' than the task's Excel file.
                     If gREeCAATDemo = True Then
-                        cn2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\FABRIKAM\eCAAT\Fabrikam.mdb;Jet OLEDB:Database Password=;")
+                        cn2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
                     Else
                         cn2 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -452,7 +452,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End With
 
                 Case "Cluster"
-                    Dim Frm_Cluster_result As New Frm_ClusterResult
+                    Dim Frm_Cluster_result As New Frm_ClusterAnalysisResult
                     With Frm_Cluster_result
                         Frm_Cluster_result.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
 
@@ -583,4 +583,421 @@ Partial Public Class Frm_eCAAT_NewRerun
         End If
     End Sub
 
+
+    ''' <summary>
+    ''' Reruns every analysis ticked in the last column of Dgv_Sch_AutoRun, one after the other,
+    ''' from the parameters stored in its row (the same steps as Frm_AutoRun's multiple rerun).
+    ''' </summary>
+    Private Sub Btn_MultipleRerun_Click(sender As Object, e As EventArgs) Handles Btn_MultipleRerun.Click
+        STartProgressBar()
+        For I As Integer = 0 To Dgv_Sch_AutoRun.Rows.Count - 1
+            If Dgv_Sch_AutoRun.Rows(I).Cells(22).Value = True Then
+                Dim Newpath As String = Nothing
+                Newpath = Dgv_Sch_AutoRun.Rows(I).Cells(1).Value.ToString()
+
+                Try
+                    EmptyGlobalVariables()
+                    gRESelFld_ToDis = New ArrayList
+                    Dim SelectedIndex As Single = I
+                    If SelectedIndex = -1 Then Exit Sub
+                    GFName = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(1).Value.ToString
+                    GFName = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(1).Value.ToString
+                    gReFirstFld = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(4).Value.ToString
+                    gReSecFld = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(5).Value.ToString
+                    gReMinVal = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(6).Value.ToString
+                    gReMaxVal = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(7).Value.ToString
+                    gReIncrVal = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(8).Value.ToString
+                    gRePeriodType = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(9).Value.ToString
+                    gReCondtoDisp = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(10).Value.ToString
+                    gReActualcond = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(11).Value.ToString
+                    gReRunTaskFilePath = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(18).Value.ToString
+                    gReRunTaskFileName = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(15).Value.ToString
+
+                    Try
+                        gCFTopLastOptions = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(17).Value.ToString
+                    Catch ex As Exception
+
+                    End Try
+
+                    If gReActualcond <> Nothing Then
+                        If Not LCase(gReActualcond).Contains("where") Then
+                            gReActualcond = " Where " & gReActualcond
+                        End If
+                    End If
+                    gReRngFrom = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(12).Value.ToString
+
+                    gReRngTo = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(13).Value.ToString
+                    gReGroupBy = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(14).Value.ToString
+                    gReintFld = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(16).Value.ToString
+                    Dim ProcID As Integer = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(2).Value.ToString
+                    Dim SelFlds As String = Nothing
+
+                    If Not Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(19).Value Is DBNull.Value Then
+                        SelFlds = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(19).Value.ToString
+                        Dim Sel() As String = SelFlds.Split(",")
+                        For j As Integer = 0 To Sel.Length - 1
+                            gRESelFld_ToDis.Add(Sel(j).ToString)
+                        Next
+                    End If
+
+                    Dim FLowerbound As String = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(20).Value.ToString
+
+                    Dim Fupperbound As String = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(21).Value.ToString
+                    AddGroupByFieldsFromString(gReGroupBy)
+
+                    gLowerBound.Clear() '' For Dynamic Strtum Boundaries
+                    gUpperBound.Clear() '' For Dynamic Strtum Boundaries
+
+                    If gLowerBound.Count = 0 And gUpperBound.Count = 0 Then
+                        Select Case GFName
+                            Case = "Aging Analysis"
+                                Dim LB() As String = FLowerbound.Split(",")
+                                Dim UB() As String = Fupperbound.Split(",")
+                                For idx As Integer = 0 To LB.Length - 1
+                                    gLowerBound.Add(LB(idx))
+                                Next
+                                gmin = Nothing
+                                gmax = Nothing
+                                gmin = gLowerBound(0) '' For view stratum boundary
+                            Case = "SNumeric"
+                                Dim LB() As String = FLowerbound.Split(",")
+                                Dim UB() As String = Fupperbound.Split(",")
+                                For idx As Integer = 0 To LB.Length - 1
+                                    gLowerBound.Add(LB(idx))
+                                    gUpperBound.Add(UB(idx))
+                                Next
+                                gmin = Nothing
+                                gmax = Nothing
+                                gmin = gLowerBound(0) '' For view stratum boundary
+                                gmax = gUpperBound(gUpperBound.Count - 1) '' For view stratum boundary
+
+                            Case = "SDate"
+                                Try
+                                    gLowerBound.Clear() '' For Dynamic Strtum Boundaries
+                                    gUpperBound.Clear() '' For Dynamic Strtum Boundaries
+                                    Dim LB() As String = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(20).Value.ToString.Split(",")
+                                    Dim UB() As String = Dgv_Sch_AutoRun.Rows(SelectedIndex).Cells(21).Value.ToString.Split(",")
+                                    For idx As Integer = 0 To LB.Length - 1
+                                        gLowerBound.Add(LB(idx))
+                                        gUpperBound.Add(UB(idx))
+                                    Next
+                                    gmin = Nothing
+                                    gmax = Nothing
+                                    gmin = gLowerBound(0) '' For view stratum boundary
+                                    gmax = gUpperBound(gUpperBound.Count - 1) '' For view stratum boundary
+                                Catch ex As Exception
+
+                                    EndProgressBar()
+                                    MessageBox.Show("Please set Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
+                                End Try
+                            Case = "SCharacter"
+                                gLowerBound.Clear() '' For Dynamic Strtum Boundaries
+                                gUpperBound.Clear() '' For Dynamic Strtum Boundaries
+                                gLowerBound.Add("a")
+                                gLowerBound.Add("b")
+                                gLowerBound.Add("c")
+                                gLowerBound.Add("d")
+                                gLowerBound.Add("e")
+                                gLowerBound.Add("f")
+                                gLowerBound.Add("g")
+                                gLowerBound.Add("h")
+                                gLowerBound.Add("i")
+                                gLowerBound.Add("j")
+                                gLowerBound.Add("k")
+                                gLowerBound.Add("l")
+                                gLowerBound.Add("m")
+                                gLowerBound.Add("n")
+                                gLowerBound.Add("o")
+                                gLowerBound.Add("p")
+                                gLowerBound.Add("q")
+                                gLowerBound.Add("r")
+                                gLowerBound.Add("s")
+                                gLowerBound.Add("t")
+                                gLowerBound.Add("u")
+                                gLowerBound.Add("v")
+                                gLowerBound.Add("w")
+                                gLowerBound.Add("x")
+                                gLowerBound.Add("y")
+                                gLowerBound.Add("z")
+                                gUpperBound.Add("A")
+                                gUpperBound.Add("B")
+                                gUpperBound.Add("C")
+                                gUpperBound.Add("D")
+                                gUpperBound.Add("E")
+                                gUpperBound.Add("F")
+                                gUpperBound.Add("G")
+                                gUpperBound.Add("H")
+                                gUpperBound.Add("I")
+                                gUpperBound.Add("J")
+                                gUpperBound.Add("K")
+                                gUpperBound.Add("L")
+                                gUpperBound.Add("M")
+                                gUpperBound.Add("N")
+                                gUpperBound.Add("O")
+                                gUpperBound.Add("P")
+                                gUpperBound.Add("Q")
+                                gUpperBound.Add("R")
+                                gUpperBound.Add("S")
+                                gUpperBound.Add("T")
+                                gUpperBound.Add("U")
+                                gUpperBound.Add("V")
+                                gUpperBound.Add("W")
+                                gUpperBound.Add("X")
+                                gUpperBound.Add("Y")
+                                gUpperBound.Add("Z")
+                            Case = "SKeyfield"
+                                Dim LB() As String = FLowerbound.Split(",")
+                                Dim UB() As String = Fupperbound.Split(",")
+                                For idx As Integer = 0 To LB.Length - 1
+                                    gLowerBound.Add(LB(idx))
+                                    gUpperBound.Add(UB(idx))
+                                Next
+                                gmin = Nothing
+                                gmax = Nothing
+                                gmin = gLowerBound(0) '' For view stratum boundary
+                                gmax = gUpperBound(gUpperBound.Count - 1) '' For view stratum boundary
+                            Case = "AnalyticalReview"
+                                gREQryStr = gRePeriodType
+
+                        End Select
+
+                    End If
+                    Try
+                        Dim CustCMD As OleDb.OleDbCommand = Nothing
+                        Dim MyCustOleDbDataAdapter As OleDbDataAdapter = Nothing
+                        Dim MyCustDS As DataSet = New DataSet
+                        Dim CustConStr As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gReRunTaskFilePath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+
+                        Try
+                            CustConStr.Open()
+
+                        Catch ex As Exception
+                            EndProgressBar()
+                            MessageBox.Show("ReRun File is not available in the specified path.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
+                        End Try
+                        Dim SqlQuery As String = Nothing
+                        SqlQuery = "Select count(*) from [" & Replace(gReRunTaskFileName, "]", "") & "$]"
+                        Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
+                        cmd.CommandType = CommandType.Text
+                        Dim odrCust As OleDbDataReader = cmd.ExecuteReader
+                        While odrCust.Read
+
+                        End While
+                        odrCust.Close()
+                        CustConStr.Close()
+
+                    Catch ex As Exception
+                        EndProgressBar()
+                        MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
+                    End Try
+
+                    s = gReRunTaskFilePath
+                    tabname = gReRunTaskFileName & "$"
+                    LoadGlobalVariables_ReRunTask()
+                    If GFName = "SKeyfield" Then
+                        Dim KA As New FrmAnaKeyFieldStratisficationResult
+                        KA.LabelIndex.Text = gRePeriodType
+                        KA.Label4.Text = gReFirstFld
+                        KA.Label5.Text = gReSecFld
+                        GFName = "SKeyfield"
+                        Dim CustConStr As OleDbConnection
+                        If gREeCAATDemo = True Then
+                            CustConStr = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
+                        Else
+                            CustConStr = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                        End If
+
+                        CustConStr.Open()
+                        Dim sqlstr4 As String = Nothing
+                        gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
+                        sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
+                        Dim dcmd4 As New OleDb.OleDbCommand(sqlstr4, CustConStr)
+                        dcmd4.CommandType = CommandType.Text
+                        Dim drCust4 As OleDbDataReader = dcmd4.ExecuteReader
+                        KA.CBOKeyField.Items.Add("None")
+                        While drCust4.Read
+                            If gCFDate.Contains(gRePeriodType) = True Then
+                                Dim str As String = drCust4.Item(0).ToString
+                                If str = Nothing Or str = "" Then
+                                    KA.CBOKeyField.Items.Add("")
+                                Else
+                                    Dim newdate As Date = CDate(drCust4.Item(0))
+                                    newdate = CDate(FormatDateTime(newdate, DateFormat.ShortDate))
+                                    KA.CBOKeyField.Items.Add(newdate)
+                                End If
+
+                            Else
+                                Dim str As String = drCust4.Item(0).ToString
+                                KA.CBOKeyField.Items.Add(str)
+                            End If
+                        End While
+
+                        CustConStr.Close()
+                        KA.LoadStrataResults()
+
+                        ExtensionMethods.ExtensionMethods.DoubleBuffered(KA.DataGridView1, True)
+
+                        KA.ShowDialog()
+                        Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                        Globals.ThisAddIn.Application.DisplayFormulaBar = True
+                        Me.Close()
+                        Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                    End If
+
+                    If GFName = "Pareto Analysis" Then
+                        CallParetoAnalysis()
+                    End If
+                    If GFName = "Pareto Analysis Two" Then
+                        Two_CallParetoAnalysis()
+                    End If
+                    If GFName = "ABC Analysis" Then
+                        CallABCAnalysis()
+                    End If
+                    If GFName = "ABC Analysis Sum" Then
+                        SumCallABCAnalysis()
+                    End If
+                    If GFName = "ABCD Analysis Single" Then
+                        CallPatternAnalysis()
+                    End If
+                    If GFName = "ABCD Analysis Two" Then
+                        Sum_CallPatternAnalysis()
+                    End If
+                    If GFName = "Quadrant Analysis" Then
+                        Dim frm_PatternAnalysis As New Frm_ResultForm_PatternAnalysis
+                        With frm_PatternAnalysis
+                            .Load_Result()
+                            .ShowDialog()
+                        End With
+                    End If
+                    If GFName = "Percentile Analysis Default" Then
+                        PercentileAnalysisDefault()
+
+                    End If
+                    If GFName = "Data Percentile Analysis Default" Then
+                        PercentileAnalysisDefaultData()
+                    End If
+                    If GFName = "Cluster Analysis" Then
+                        Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterAnalysisResult
+                        With Rs_frm_ClusterAnalysisResult
+                            .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "Cluster" Then
+                        Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterAnalysisResult
+                        With Rs_frm_ClusterAnalysisResult
+                            .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "Pattern Analysis" Then
+                        Dim Rs_frm_Analysis_Pattern_Result As New Frm_Analysis_Pattern_Result
+                        With Rs_frm_Analysis_Pattern_Result
+                            .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "Pattern" Then
+                        Dim Rs_frm_Analysis_Pattern_Result As New Frm_Pattern_Result
+                        With Rs_frm_Analysis_Pattern_Result
+                            .Frm_Analysis_Pattern_Result_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "SNumeric" Then
+                        Dim Rs_frmNumericAnalysisResult As New Frm_NumericAnalysisResult
+                        With Rs_frmNumericAnalysisResult
+                            .Frm_NumericAnalysisResult_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "SDate" Then
+                        Dim Rs_frmDateAnalysisResult As New Frm_DateAnalysisResult
+                        With Rs_frmDateAnalysisResult
+                            .Frm_DateAnalysisResult_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "SCharacter" Then
+                        Dim Rs_frm_CharacterAnalysisResult As New Frm_CharacterAnalysisResult
+                        With Rs_frm_CharacterAnalysisResult
+                            .Frm_CharacterAnalysisResult_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+                    If GFName = "Aging Analysis" Then
+                        Dim Rs_frm_AgingAnalysisResult As New Frm_AgingAnalysisResult
+                        With Rs_frm_AgingAnalysisResult
+                            .Frm_AgingAnalysisResult_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+
+                    If GFName = "Day Of Week Analysis" Then
+                        Dim Rs_frmDayofWeek_Analysis_Result As New Frm_DayofWeek_Analysis_Result
+                        With Rs_frmDayofWeek_Analysis_Result
+                            .Frm_DayofWeek_Analysis_Result_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+
+                    If GFName = "Quarterly" Then
+                        Dim Rs_frmQuarterlyAnalysisResult As New Frm_Quarterly_Analysis_Result
+                        With Rs_frmQuarterlyAnalysisResult
+                            .Frm_Quarterly_Analysis_Result_Load(Nothing, Nothing)
+                            .ShowDialog()
+
+                        End With
+                    End If
+
+                    GC.Collect()
+                    Dim FrmNavigate As New FrmNavigate
+                    STartProgressBar()
+                    With FrmNavigate
+                        If FrmResultsEarlyBinding() Then
+                            If cDs.Tables(0).Rows.Count = 0 Then
+                                EndProgressBar()
+                                MessageBox.Show("No Records Found in " & GFName & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Else
+                                .LoadClassify()
+                                .ExportToExcel()
+                            End If
+                        Else
+                            MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndProgressBar()
+                            gReReRunStatus = False
+                            s = CurrentFilePath
+                            Exit Sub
+                        End If
+                    End With
+                    EndProgressBar()
+                    GC.Collect()
+                    FrmNavigate = Nothing
+                    gReReRunStatus = False
+                    s = CurrentFilePath
+                Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End Try
+            End If
+
+            gReReRunStatus = False
+            s = CurrentFilePath
+
+        Next
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+    End Sub
 End Class

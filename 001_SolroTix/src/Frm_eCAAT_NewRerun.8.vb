@@ -303,7 +303,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 ' In demo mode the distinct key values come from the fixed Access database instead
                 ' of the task workbook.
                 If gREeCAATDemo = True Then
-                    conn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    conn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
@@ -401,7 +401,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End With
                 Exit Sub
             ElseIf GFName = "Cluster" Then
-                Dim CA_frm As New Frm_ClusterResult
+                Dim CA_frm As New Frm_ClusterAnalysisResult
                 With CA_frm
                     CA_frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     CA_frm.ShowDialog()

@@ -43,7 +43,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Query = "Select [Template_Name],[FileName],[FunctionName],[Results],[PerformedAt] From [MultipleRerun_Savetemplate] Where [Template_Name] = ?"
         Cmd = New OleDbCommand
 
-        Dim Cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;" & "Jet OLEDB:Database Password=;")
+        Dim Cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" & "Jet OLEDB:Database Password=;")
         Try
 
             Cn.Open()
@@ -112,7 +112,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             ' name.
             Query = "Delete * FROM [MultipleRerun_Savetemplate]"
             Cmd = New OleDbCommand
-            Dim Cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;" & "Jet OLEDB:Database Password=;")
+            Dim Cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" & "Jet OLEDB:Database Password=;")
             Cn.Open()
             Cmd = New OleDbCommand(Query, Cn)
             Cmd.ExecuteNonQuery()

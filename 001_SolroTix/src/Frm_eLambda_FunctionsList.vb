@@ -64,14 +64,14 @@ Public Class Frm_eLambda_FunctionsList
                 Try
                     ' Deleting first means the workbook is always rewritten from the resource,
                     ' never reused from a copy left on disk.
-                    File.Delete(GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
+                    File.Delete(GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
 
-                    If Not File.Exists(GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx") Then
-                        GlobalFunctions.SavefromResources(GlobalVariable1.pfFolderPath + "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
+                    If Not File.Exists(GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx") Then
+                        GlobalFunctions.SavefromResources(GlobalVariable1.pfFolderPath + "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
                     End If
                 Catch ex As Exception
-                    File.Delete(GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
-                    GlobalFunctions.SavefromResources(GlobalVariable1.pfFolderPath + "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
+                    File.Delete(GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
+                    GlobalFunctions.SavefromResources(GlobalVariable1.pfFolderPath + "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx", My.Resources.WinCAAT_Menu_List)
 
                 End Try
 
@@ -90,17 +90,17 @@ Public Class Frm_eLambda_FunctionsList
             ' The data source is fixed to C:\ProgramData while the file is written under
             ' pfFolderPath. The import only finds the file when both name the same folder. HDR=Yes
             ' takes the column names from the sheet's first row.
-            cnnExcelfile = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\WinCAAT_Menu_List.xlsx;Extended Properties=""Excel 12.0;HDR=Yes;""")
+            cnnExcelfile = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx;Extended Properties=""Excel 12.0;HDR=Yes;""")
             Using cnnExcelfile
                 Using cmd As New OleDbCommand
 
                     cmd.Connection = cnnExcelfile
                     'FOR Excel 12.0
-                    cmd.CommandText = "Select [ID],[Panel],[Menu],[Function],[Plan],[Status],[ToolTip] Into [MS Access;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Menu_List] " &
+                    cmd.CommandText = "Select [ID],[Panel],[Menu],[Function],[Plan],[Status],[ToolTip] Into [MS Access;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Menu_List] " &
                         "from [eCAAT$] "
                     If cnnExcelfile.State = ConnectionState.Open Then cnnExcelfile.Close()
                     cnnExcelfile.Open()
-                    ' One statement reads through the Excel connection and writes into Wincer.mdb
+                    ' One statement reads through the Excel connection and writes into Prisarex.mdb
                     ' through the bracketed MS Access target. The sheet must carry columns ID to
                     ' ToolTip under exactly those names.
                     cmd.ExecuteNonQuery()
@@ -109,9 +109,9 @@ Public Class Frm_eLambda_FunctionsList
             End Using
             ' The extracted workbook is removed on success and on failure; only the Access table
             ' persists.
-            File.Delete(GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
+            File.Delete(GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
         Catch ex As Exception
-            File.Delete(GlobalVariable1.pfFolderPath & "\WINCER\eCAAT\WinCAAT_Menu_List.xlsx")
+            File.Delete(GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
         End Try
 
     End Sub
@@ -130,7 +130,7 @@ Public Class Frm_eLambda_FunctionsList
         Dim olecmd_TB As New OleDbCommand
         Dim olecnn_TB As OleDbConnection
 
-        olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
 
             olecnn_TB.Open()
@@ -555,7 +555,7 @@ Public Class Frm_eLambda_FunctionsList
 
         Dim Query As String = Nothing
 
-        Using olecnn_TB As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Using olecnn_TB As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             olecnn_TB.Open()
 
             Query = Nothing
@@ -647,7 +647,7 @@ Public Class Frm_eLambda_FunctionsList
             Dim olecmd_TB As New OleDbCommand
             Dim olecnn_TB As OleDbConnection
 
-            olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Try
 
                 olecnn_TB.Open()
@@ -711,7 +711,7 @@ Public Class Frm_eLambda_FunctionsList
         Dim olecmd_TB As New OleDbCommand
         Dim olecnn_TB As OleDbConnection
 
-        olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
 
             olecnn_TB.Open()
@@ -766,7 +766,7 @@ Public Class Frm_eLambda_FunctionsList
         Dim olecmd_TB As New OleDbCommand
         Dim olecnn_TB As OleDbConnection
 
-        olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        olecnn_TB = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
 
             olecnn_TB.Open()

@@ -275,7 +275,7 @@ Partial Public Class GlobalFunctions
         LoadGlobalVariables()
         ' There is no Try and no usage counter in this handler.
         If CheckVal = 1 Then Exit Sub Else CheckVal = 0
-        Dim frm As New Frm_FixDate
+        Dim frm As New Frm_FixDates
         frm.ShowDialog()
     End Sub
     Public Shared Sub Mnu_Guidelines_Click()
@@ -283,15 +283,15 @@ Partial Public Class GlobalFunctions
             ' The existing copy is deleted so the PDF is always rewritten from the embedded
             ' resource. If the file is open and locked, Delete throws and the Catch ends the
             ' command without opening anything.
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") = True Then
-                File.Delete(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") = True Then
+                File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             End If
 
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") = True Then
-                System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") = True Then
+                System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             Else
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
-                System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
+                System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             End If
         Catch ex As Exception
         End Try

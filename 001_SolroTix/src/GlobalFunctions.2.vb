@@ -56,7 +56,7 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim frm As New FrmAppandFiles
+                Dim frm As New Frm_AppendFiles
                 frm.ShowDialog()
             End If
             eCAAT_UpdateMostUsedFunctions("Append Files")

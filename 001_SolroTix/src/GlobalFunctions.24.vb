@@ -15,7 +15,7 @@ Partial Public Class GlobalFunctions
         UndoFileName = Nothing
         Try
             Dim directorylocation As String = Nothing
-            directorylocation = "C:\ProgramData\Contoso\eCAAT\" & Environment.UserName & "\UndoFiles"
+            directorylocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim strArr() As String = Nothing
             ' Only the text before the first dot and the part after it are kept, so "Report.xlsx"
@@ -227,7 +227,7 @@ Partial Public Class GlobalFunctions
         UndoFileName = Nothing
         Try
             Dim directorylocation As String = Nothing
-            directorylocation = "C:\ProgramData\Contoso\eCAAT\" & Environment.UserName & "\UndoFiles"
+            directorylocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim strArr() As String = Nothing
             strArr = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")

@@ -22,7 +22,7 @@ Partial Public Class GlobalFunctions
         Try
 
             Dim BaseupDir As String = Nothing
-            BaseupDir = "C:\ProgramData\WINCER\eCAAT\" + Environment.UserName + "\UndoFiles"
+            BaseupDir = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' The name is split on every dot, and only the first two pieces are used. "Book1.xlsx"
             ' becomes "Book1_undo.xlsx". A name with no dot throws here, the error is swallowed,

@@ -513,7 +513,7 @@ Partial Public Class GlobalFunctions
                 If gCFDate.Count = 0 Then MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
                 If gCFNum.Count = 0 Then MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
                 Sampling_Status = True
-                Dim MisForm As FrmMIS = New FrmMIS
+                Dim MisForm As FrmMIS_Sampling = New FrmMIS_Sampling
                 MisForm.ShowDialog()
             End If
             Sampling_Status = False

@@ -256,7 +256,7 @@ Partial Public Class GlobalFunctions
         UndoFileLocation = Nothing
         Try
             Dim UndoLoc As String = Nothing
-            UndoLoc = "C:\ProgramData\WINCER\eCAAT\" & System.Environment.UserName & "\UndoFiles"
+            UndoLoc = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             Dim FileNamearr() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
 
             ' For "Ledger.xlsx" the copy is "Ledger_undo.xlsx" in UndoFiles. Only the text before

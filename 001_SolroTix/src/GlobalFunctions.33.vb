@@ -17,7 +17,7 @@ Public Partial Class GlobalFunctions
         UndoFileLocation = Nothing
         Try
             Dim oSfile As String = Nothing
-            oSfile = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+            oSfile = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             ' The workbook name is split at every dot and only the first two parts are used, so
             ' "Audit.xlsx" gives "Audit_undo.xlsx" in the UndoFiles folder. A name with no dot,
             ' such as an unsaved workbook, has no i(1). The catch below then leaves

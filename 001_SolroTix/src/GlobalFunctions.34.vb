@@ -238,7 +238,7 @@ Partial Public Class GlobalFunctions
                     Return
                 End If
 
-                Dim MIS As New FrmMIS
+                Dim MIS As New FrmMIS_Sampling
                 MIS.ShowDialog()
             End If
             eCAAT_UpdateMostUsedFunctions("MIS")

@@ -167,38 +167,38 @@ CheckOrgann1:
             " Click ""No"" to load saved sample data.", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
             ' This runs before the Cancel answer is checked, so the per-user folder is created
             ' even when the user cancels.
-            If Not Directory.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName) Then
+            If Not Directory.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName) Then
                 ' A failure to create the folder or set its permissions is dropped here, and the
                 ' steps below still run.
                 Try
-                    Directory.CreateDirectory(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName)
+                    Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
                     ' Permissions are set on each level in turn, from WINCER down to the user's
                     ' own folder.
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER\eCAAT", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName, "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName, "Everyone")
                 Catch ex As Exception
                 End Try
             End If
             ' Yes deletes the saved copy so that the next step writes a fresh one from resources.
             ' No keeps any saved copy, and if none exists a fresh one is written anyway.
             If result = DialogResult.Yes Then
-                If File.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
-                    File.Delete(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
                 End If
             ElseIf result = DialogResult.No Then
             ElseIf result = DialogResult.Cancel Then
                 Exit Sub
             End If
 
-            If Not File.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", My.Resources.eCAAT_Test_Data1)
+            If Not File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", My.Resources.eCAAT_Test_Data1)
             End If
             ' The workbook is opened only if the file now exists. If writing it failed, nothing
             ' opens, no message is shown, and no usage is recorded.
-            If Not File.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
+            If Not File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
             Else
-                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
+                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
             End If
         Catch ex As Exception
         End Try

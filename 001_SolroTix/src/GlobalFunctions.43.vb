@@ -175,7 +175,7 @@ Partial Public Class GlobalFunctions
         UndoFileName = Nothing
         Try
             Dim UndoDir As String = Nothing
-            UndoDir = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+            UndoDir = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' The name is split at every dot, and only the first two parts are used. "Sales.xlsx"
             ' gives "Sales_undo.xlsx", but "Q1.Sales.xlsx" gives "Q1_undo.Sales". A name with no
@@ -345,7 +345,7 @@ Partial Public Class GlobalFunctions
         UndoFileName = Nothing
         Try
             Dim UndoDir As String = Nothing
-            UndoDir = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+            UndoDir = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim arr() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
             arr(0) = arr(0) + "_undo"

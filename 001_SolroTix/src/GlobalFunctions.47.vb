@@ -36,18 +36,18 @@ Partial Public Class GlobalFunctions
                     ' Yes and No open the same form; only BG_TrendLine_Status differs.
                     If Rs = Windows.Forms.DialogResult.Yes Then
                         BG_TrendLine_Status = "Yes"
-                        Dim FrmObj_MIS = New FrmMIS
+                        Dim FrmObj_MIS = New FrmMIS_Sampling
                         FrmObj_MIS.ShowDialog()
                     ElseIf Rs = Windows.Forms.DialogResult.No Then
                         BG_TrendLine_Status = "No"
-                        Dim FrmObj_MIS = New FrmMIS
+                        Dim FrmObj_MIS = New FrmMIS_Sampling
                         FrmObj_MIS.ShowDialog()
                     ElseIf Rs = Windows.Forms.DialogResult.Cancel Then
                         Exit Sub
                     End If
                 Else
                     BG_TrendLine_Status = "No"
-                    Dim FrmObj_MIS = New FrmMIS
+                    Dim FrmObj_MIS = New FrmMIS_Sampling
                     FrmObj_MIS.ShowDialog()
                 End If
                 ' Both flags are reset after the dialog closes and again in Catch, so a failing

@@ -40,7 +40,7 @@ Partial Public Class GlobalFunctions
                     Else
                         Dim inpstr As String
                         inpstr = Globals.ThisAddIn.Application.ActiveWorkbook.Name & "_" & Date.Now.Minute & "_" & Date.Now.Millisecond
-                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\TemporaryFiles\" & inpstr & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook)
+                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\" & inpstr & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook)
                     End If
                 Catch ex As Exception
                 End Try

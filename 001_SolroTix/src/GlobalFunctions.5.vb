@@ -142,21 +142,21 @@ Partial Public Class GlobalFunctions
                                     & vbCrLf & " Click ""Yes"" to load fresh Sample Data." & vbCrLf & _
                                     " Click ""No"" to load saved sample data.", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
 
-            If System.IO.Directory.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName) = True Then
+            If System.IO.Directory.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName) = True Then
             Else
                 Try
-                    System.IO.Directory.CreateDirectory(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName)
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER\eCAAT", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName, "Everyone")
+                    System.IO.Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName, "Everyone")
                 Catch ex As Exception
 
                 End Try
             End If
 
             If msgrv = Windows.Forms.DialogResult.Yes Then
-                If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") = True Then
-                    System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
+                If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") = True Then
+                    System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
                 End If
             ElseIf msgrv = Windows.Forms.DialogResult.No Then
 
@@ -164,14 +164,14 @@ Partial Public Class GlobalFunctions
                 Exit Sub
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") = False Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", My.Resources.eCAAT_Test_Data1)
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") = False Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", My.Resources.eCAAT_Test_Data1)
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") = False Then
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") = False Then
             Else
 
-                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\WINCER\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", _
+                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
@@ -196,8 +196,8 @@ Partial Public Class GlobalFunctions
                                     " Click ""No"" to load saved sample data.", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
 
             If msgrv = Windows.Forms.DialogResult.Yes Then
-                If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_BI_Test_Data1.xlsx") = True Then
-                    System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\eCAAT_BI_Test_Data1.xlsx")
+                If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_BI_Test_Data1.xlsx") = True Then
+                    System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_BI_Test_Data1.xlsx")
                 End If
             ElseIf msgrv = Windows.Forms.DialogResult.No Then
 
@@ -205,14 +205,14 @@ Partial Public Class GlobalFunctions
                 Exit Sub
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_BI_Test_Data1.xlsx") = False Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\eCAAT_BI_Test_Data1.xlsx", My.Resources.eCAAT_BI_Test_Data1)
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_BI_Test_Data1.xlsx") = False Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_BI_Test_Data1.xlsx", My.Resources.eCAAT_BI_Test_Data1)
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_BI_Test_Data1.xlsx") = False Then
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_BI_Test_Data1.xlsx") = False Then
             Else
 
-                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\WINCER\eCAAT\eCAAT_BI_Test_Data1.xlsx", _
+                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_BI_Test_Data1.xlsx", _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
@@ -236,8 +236,8 @@ Partial Public Class GlobalFunctions
                                     " Click ""No"" to load saved sample data.", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
 
             If msgrv = Windows.Forms.DialogResult.Yes Then
-                If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_TS_Test_Data.xlsx") = True Then
-                    System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\eCAAT_TS_Test_Data.xlsx")
+                If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_TS_Test_Data.xlsx") = True Then
+                    System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_TS_Test_Data.xlsx")
                 End If
             ElseIf msgrv = Windows.Forms.DialogResult.No Then
 
@@ -245,14 +245,14 @@ Partial Public Class GlobalFunctions
                 Exit Sub
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_TS_Test_Data.xlsx") = False Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\eCAAT_TS_Test_Data.xlsx", My.Resources.eCAAT_TS_Test_Data)
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_TS_Test_Data.xlsx") = False Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_TS_Test_Data.xlsx", My.Resources.eCAAT_TS_Test_Data)
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_TS_Test_Data.xlsx") = False Then
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_TS_Test_Data.xlsx") = False Then
             Else
 
-                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\WINCER\eCAAT\eCAAT_TS_Test_Data.xlsx", _
+                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_TS_Test_Data.xlsx", _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                     System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _

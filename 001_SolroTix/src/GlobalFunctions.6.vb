@@ -211,19 +211,19 @@ Partial Public Class GlobalFunctions
 
     Public Shared Sub Help_Getting_Started_Document_Click()
         Try
-            If IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
-                IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+            If IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
+                IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             End If
 
             ' The file was just deleted above, so this check is false whenever the delete
             ' succeeded, and the guide is always rewritten from the embedded resource before it
             ' opens. If the delete throws, for example because the PDF is open in a viewer, the
             ' empty catch ends the command and nothing opens.
-            If IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") = True Then
-                Process.Start(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+            If IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") = True Then
+                Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             Else
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf", My.Resources.Getting_Started_eCAAT_Rel_7_0)
-                Process.Start(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf", My.Resources.Getting_Started_eCAAT_Rel_7_0)
+                Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             End If
 
         Catch ex As Exception

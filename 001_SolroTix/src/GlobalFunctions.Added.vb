@@ -51,6 +51,44 @@ Partial Public Class GlobalFunctions
         ShowAndRestore(New Frm_FunctionError)
     End Sub
 
+    ''' <summary>The result rows (cDs) as text, one row a line, as Frm_ExportResult.AryToString gives the drill-down rows.</summary>
+    Public Shared Function GlobalClassFunctRecheck_AryToStringSCategory() As String
+        Return String.Join(vbNewLine, cDs.Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) String.Join(vbTab, r.ItemArray)))
+    End Function
+
+    ''' <summary>Worksheet to image (ribbon Mnu_WorksheetToImage): the sheet's ranges as preview images.</summary>
+    Public Shared Sub WorkSheetToImg()
+        Dim F_PreviewForm As New Frm_Worksheet_Img
+        F_PreviewForm.Delete_Preview_Images()
+        F_PreviewForm.GetRange()
+        F_PreviewForm.Picture_Preview()
+        ShowAndRestore(F_PreviewForm)
+    End Sub
+
+    ''' <summary>Replace blank cells with zero (ribbon Mnu_ReplaceBlankWithZero).</summary>
+    Public Shared Sub BlankWithZero()
+        If Not FieldsLoaded() Then Exit Sub
+        If gCFStr.Count = 0 Then
+            MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        If gCFNum.Count = 0 Then
+            MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        ShowAndRestore(New Frm_ReplaceBlankWithZero)
+    End Sub
+
+    ''' <summary>Highlight misspelled words (ribbon Mnu_HighlightMispelledWords).</summary>
+    Public Shared Sub MisspelledWord()
+        If Not FieldsLoaded() Then Exit Sub
+        If gCFStr.Count = 0 Then
+            MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        ShowAndRestore(New Frm_HighlightMispelledWords)
+    End Sub
+
     ''' <summary>Highlight cells that are blank or hold only spaces (ribbon Mnu_HighlightBlankwithInvisibleSpace).</summary>
     Public Shared Sub HighlightInvisibleCells()
         If Not FieldsLoaded() Then Exit Sub
@@ -111,7 +149,7 @@ Partial Public Class GlobalFunctions
         UndoFileLocation = Nothing
         UndoFileName = Nothing
         Try
-            Dim ufl As String = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+            Dim ufl As String = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim wkbn() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
             wkbn(0) = wkbn(0) + "_undo"

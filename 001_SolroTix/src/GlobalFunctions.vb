@@ -508,7 +508,7 @@ Partial Public Class GlobalFunctions
                     Exit Sub
                 End If
 
-                Dim ref As New FrmMIS
+                Dim ref As New FrmMIS_Sampling
                 ref.ShowDialog()
             End If
 

@@ -118,7 +118,7 @@ Partial Public Class GlobalVariable1
             End Try
 
             Dim ConStr As New OleDbConnection
-            ConStr.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            ConStr.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
 
             ConStr.Open()
@@ -269,7 +269,7 @@ Partial Public Class GlobalVariable1
             If gREeCAATDemo = True Then
                 'CONSUMER
                 Dim ConnExcelCons As New OleDbConnection
-                ConnExcelCons = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                ConnExcelCons = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 ConnExcelCons.Open()
                 ConnExcelCons.Close()
             Else
@@ -293,7 +293,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim ConnExcel As New OleDbConnection
             If gREeCAATDemo = True Then
-                ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
             Else
                 ConnExcel = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -394,7 +394,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim ConnExcel As New OleDbConnection
             If gREeCAATDemo = True Then
-                ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                ConnExcel = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 ConnExcel = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If

@@ -17,7 +17,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim Con As New OleDbConnection
             If gREeCAATDemo = True Then
-                Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData" & "\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=;")
+                Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData" & "\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
 
             Else
 
@@ -107,7 +107,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim Con As New OleDbConnection
             If gREeCAATDemo = True Then
-                Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData" & "\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=;")
+                Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData" & "\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=;")
 
             Else
 
@@ -351,7 +351,7 @@ Partial Public Class GlobalVariable1
             strdatafileloc = Datapath
             Dim con As New OleDbConnection
             Dim cmd As New OleDbCommand
-            con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pfFolderPath & "\WINCER\eCAAT\Wincer.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
+            con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pfFolderPath & "\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
             con.Open()
             Dim strsql As String = Nothing
             Dim strinssql As String = Nothing

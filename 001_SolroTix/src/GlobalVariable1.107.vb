@@ -100,7 +100,7 @@ Partial Public Class GlobalVariable1
         Dim con1 As OleDb.OleDbConnection
 
         con1 = New OleDb.OleDbConnection
-        con1.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Prisarex\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
+        con1.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
 
         con1.Open()
         Dim sql As String = Nothing

@@ -16,7 +16,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim connection As OleDbConnection = New OleDbConnection()
             If gREeCAATDemo = True Then
-                connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 Dim Exceldatasource As String = s
                 connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & Exceldatasource & ";Extended Properties=""Excel 12.0;HDR=YES;""")

@@ -189,7 +189,7 @@ Partial Public Class GlobalVariable1
     Public Shared Sub Delete_SavedTemplate_SelectedRow()
         Try
             Dim Dtset As New Data.OleDb.OleDbConnection
-            Dtset.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            Dtset.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
             Dtset.Open()
             Try
                 Dim Delete_Query As String = Nothing
@@ -216,7 +216,7 @@ Partial Public Class GlobalVariable1
         ' This delete opens its own connection and runs even when the first table's delete failed.
         Try
             Dim Dtset As New Data.OleDb.OleDbConnection
-            Dtset.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            Dtset.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
             Dtset.Open()
             Try
                 Dim Delete_Query As String = Nothing

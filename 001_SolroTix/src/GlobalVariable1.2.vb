@@ -1010,7 +1010,7 @@ Partial Public Class GlobalVariable1
     ''' installed in the same 32- or 64-bit build as the host Excel process. The database path is
     ''' fixed under C:\ProgramData, so every Windows user on the machine reads the same file.
     ''' </summary>
-    Public Shared GetConnectionStringAudit As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+    Public Shared GetConnectionStringAudit As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
     Public Shared PrintProtect As Boolean = False
     Public Shared RightClickProtect As Boolean = False
     Public Shared SaveAsProtect As Boolean = False

@@ -40,7 +40,7 @@ Partial Public Class GlobalVariable1
 
         If gREeCAATDemo Then
 
-            conn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            conn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
         Else
             ' HDR=YES makes the first row of each sheet supply the column names.
@@ -59,7 +59,7 @@ Partial Public Class GlobalVariable1
             ' If pfFolderPath is Nothing, Replace throws and an empty string is returned instead
             ' of a connection string.
             Dim strFolderPath As String = pfFolderPath.Replace("\License", Nothing)
-            returnValue = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + pfFolderPath + "\WINCER\eCAAT\Tree_DB.mdb;Jet OLEDB:Database Password=" + gWinPwd + ";"
+            returnValue = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + pfFolderPath + "\PRISAREX\eCAAT\Tree_DB.mdb;Jet OLEDB:Database Password=" + gWinPwd + ";"
         Catch ex As Exception
             returnValue = String.Empty
         End Try
@@ -75,7 +75,7 @@ Partial Public Class GlobalVariable1
         Dim conn As OleDbConnection
         If gREeCAATDemo Then
 
-            conn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            conn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             conn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + strFileName + ";Extended Properties=""Excel 12.0;HDR=YES;""")
 
@@ -107,7 +107,7 @@ Partial Public Class GlobalVariable1
 
         If (gREeCAATDemo) Then
 
-            StrConn = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            StrConn = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
 
             StrConn = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strFileName & ";Extended Properties=""Excel 12.0 Xml;HDR=YES"""

@@ -143,7 +143,7 @@ Partial Public Class GlobalVariable1
 #Region "NumericGAps"
 
     Public Shared Sub DropIfExists(tblno As String)
-        Using Con As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Using Con As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Con.Open()
             Dim command = New OleDbCommand("DROP TABLE [" & tblno & "]", Con)
             Try
@@ -163,7 +163,7 @@ Partial Public Class GlobalVariable1
 
         Dim Con As OleDbConnection
         If gREeCAATDemo = True Then
-            Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
@@ -188,7 +188,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim Cmmd As New OleDbCommand
             Dim QQRy As String
-            QQRy = "SELECT DISTINCT fix(" + gReFirstFld + ") AS SEQ, fix(" + gReFirstFld + ")+1 AS SEQP INTO [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[PkGap_1] FROM [" + tabname + "] WHERE fix(" + gReFirstFld + ") is not null and fix(" + gReFirstFld + ") between Cdbl(" & TotalR & ")  and Cdbl(" & TotalPvtR & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+            QQRy = "SELECT DISTINCT fix(" + gReFirstFld + ") AS SEQ, fix(" + gReFirstFld + ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] FROM [" + tabname + "] WHERE fix(" + gReFirstFld + ") is not null and fix(" + gReFirstFld + ") between Cdbl(" & TotalR & ")  and Cdbl(" & TotalPvtR & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
             Cmmd = New OleDbCommand(QQRy, Con)
             Cmmd.ExecuteNonQuery()
             Cmmd.Cancel()
@@ -197,7 +197,7 @@ Partial Public Class GlobalVariable1
             Con.Close()
         End Try
         Try
-            Using Con2 As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Using Con2 As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Con2.Open()
 
 
@@ -276,14 +276,14 @@ Partial Public Class GlobalVariable1
         Dim number As Integer
         Dim Con As OleDbConnection
         If gREeCAATDemo = True Then
-            Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         Con.Open()
         Dim SMCQRy As String = Nothing
         DropIfExists("Char_Gaps")
-        SMCQRy = "SELECT * INTO [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[Char_Gaps] FROM [" + tabname + "] "
+        SMCQRy = "SELECT * INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[Char_Gaps] FROM [" + tabname + "] "
         Dim rd As OleDbDataReader = Nothing
         Dim com As New OleDbCommand(SMCQRy, Con)
         Try
@@ -295,7 +295,7 @@ Partial Public Class GlobalVariable1
             Con.Close()
         End Try
         Dim Con2 As OleDbConnection
-        Con2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+        Con2 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Con2.Open()
         Field_RangeCriteria = Field_RangeCriteria & "CZCZ1 varchar, "
         Field_RangeCriteria = Field_RangeCriteria & "CZCZ2 Number "
@@ -342,7 +342,7 @@ Partial Public Class GlobalVariable1
         DropIfExists("Pk_UT")
         Dim Con As OleDbConnection
         If gREeCAATDemo = True Then
-            Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
@@ -375,7 +375,7 @@ Partial Public Class GlobalVariable1
 
             Dim Cmmd As New OleDbCommand
             Dim QQRy As String
-            QQRy = "select distinct datevalue(" + gReFirstFld + ") as SEQ, datevalue(" + gReFirstFld + ")+1 as SEQP into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[PkGap_1] from [" + tabname + "] Where " + gReFirstFld + " is not null  and datevalue(" + gReFirstFld + ") between cdate('" & GTotalR & "') and cdate('" & GTotalPvtR & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+            QQRy = "select distinct datevalue(" + gReFirstFld + ") as SEQ, datevalue(" + gReFirstFld + ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" + tabname + "] Where " + gReFirstFld + " is not null  and datevalue(" + gReFirstFld + ") between cdate('" & GTotalR & "') and cdate('" & GTotalPvtR & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
             Cmmd = New OleDbCommand(QQRy, Con)
             Cmmd.ExecuteNonQuery()
             Cmmd.Cancel()
@@ -384,7 +384,7 @@ Partial Public Class GlobalVariable1
             Con.Close()
         End Try
         Try
-            Using Con2 As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Using Con2 As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Con2.Open()
 
 

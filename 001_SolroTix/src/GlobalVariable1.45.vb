@@ -10,7 +10,7 @@ Partial Public Class GlobalVariable1
 
             Dim aConnection As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                aConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                aConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 aConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -46,7 +46,7 @@ Partial Public Class GlobalVariable1
 
                 Dim aConnection2 As OleDb.OleDbConnection
                 If gREeCAATDemo = True Then
-                    aConnection2 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    aConnection2 = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     aConnection2 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
@@ -96,13 +96,13 @@ Partial Public Class GlobalVariable1
 
                     Dim selsql As String
                     If LGroup.Item(j) = Nothing Then
-                        selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[PkGap_1] " & _
+                        selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] " & _
                                     "FROM [" & tabname & "] " & _
                                     "WHERE " & gReGroupBy & " is null " & _
                                     " And fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
                                     UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
                     Else
-                        selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[PkGap_1] " & _
+                        selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] " & _
                                     "FROM [" & tabname & "] " & _
                                     "WHERE " & gReGroupBy & " = '" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & _
                                     " And fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
@@ -126,7 +126,7 @@ Partial Public Class GlobalVariable1
 
                 'New Ndgaps
                 Try
-                    Using cn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    Using cn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         cn.Open()
                         Dim Cmd19 As New OleDb.OleDbCommand
                         DTGrpMVSQL = Nothing
@@ -258,7 +258,7 @@ Partial Public Class GlobalVariable1
             DropIfExists("Pk_UT")
             Dim aConnection As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
-                aConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                aConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 aConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -287,7 +287,7 @@ Partial Public Class GlobalVariable1
                 Dim cmd1 As New OleDb.OleDbCommand
 
                 Dim selsql As String
-                selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[PkGap_1] " & _
+                selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] " & _
                             "FROM [" & tabname & "] " & _
                             "WHERE " & _
                             " fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
@@ -309,7 +309,7 @@ Partial Public Class GlobalVariable1
 
             'making a new pkgap table
             Try
-                Using cn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Using cn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     cn.Open()
                     Dim Cmd19 As New OleDb.OleDbCommand
                     sqlText = Nothing

@@ -20,7 +20,7 @@ Partial Public Class GlobalVariable1
         If gReGroupBy <> Nothing Then
             Dim con As OleDbConnection
             If gREeCAATDemo Then
-                con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                con = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -52,7 +52,7 @@ Partial Public Class GlobalVariable1
                 DropIfExists("DateDifference")
                 Dim mem As OleDbConnection
                 If gREeCAATDemo Then
-                    mem = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    mem = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
                     mem = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
@@ -64,11 +64,11 @@ Partial Public Class GlobalVariable1
                     Dim groupValue As Object = Nothing
 
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        dd = ("select * into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[DateDifference] from [" & tabname & "] where  " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where  " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
                         groupValue = al(iii)
 
                     Else
-                        dd = ("select * into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[DateDifference] from [" & tabname & "] where " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
                         groupValue = CStr(al(iii))
 
                     End If
@@ -82,7 +82,7 @@ Partial Public Class GlobalVariable1
 
                 End Try
                 Try
-                    Using tempcon As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                    Using tempcon As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         tempcon.Open()
                         Dim tempcmd As New OleDbCommand
                         Dim tmpqury As String = Nothing
@@ -143,7 +143,7 @@ Partial Public Class GlobalVariable1
                             DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "],t.sc_no FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol],sc_no FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") order by sc_no"
                         End If
                 End Select
-                Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     cn.Open()
                     Dim cmd As OleDbCommand
                     Dim dad As OleDbDataAdapter
@@ -255,7 +255,7 @@ Partial Public Class GlobalVariable1
             DropIfExists("DateDifference")
             Dim mem As OleDbConnection
             If gREeCAATDemo Then
-                mem = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                mem = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
                 mem = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
@@ -263,7 +263,7 @@ Partial Public Class GlobalVariable1
 
             mem.Open()
             Try
-                Dim dd As String = "select * into [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[DateDifference] from [" & tabname & "] " & gReActualcond & ""
+                Dim dd As String = "select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] " & gReActualcond & ""
                 Dim cmd As OleDbCommand = New OleDbCommand(dd, mem)
                 cmd.ExecuteNonQuery()
                 cmd.Cancel()
@@ -273,7 +273,7 @@ Partial Public Class GlobalVariable1
 
             End Try
             Try
-                Using tempcon As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                Using tempcon As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     tempcon.Open()
                     Dim tempcmd As New OleDbCommand
                     Dim tmpqury As String = Nothing
@@ -333,7 +333,7 @@ Partial Public Class GlobalVariable1
                         DD_proc_str = "select " & gReMaxVal & ",DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") As [" & gReSecFld & "] FROM [DateDifference] T ,   [DateDifference] T1           where  T.sc_no =T1.sc_no-1 " & Replace(LCase(Ren_acs), "where ", " and ") & " and DATEDIFF('yyyy', T." & gReFirstFld & ", T1." & gReFirstFld & ") >=1 union  select  " & gReMinVal & ",0 as [DateDiffCol] FROM [DateDifference] where sc_no=(select count(*) FROM [DateDifference] " & Replace(LCase(gReActualcond), "t.", "") & ") "
                     End If
             End Select
-            Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Using cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 cn.Open()
                 Dim cmd As OleDbCommand
                 Dim dad As OleDbDataAdapter

@@ -13,7 +13,7 @@ Partial Public Class GlobalVariable1
         Dim RsTdnodmnds As System.Data.OleDb.OleDbDataReader
         Dim setupConstr As System.Data.OleDb.OleDbConnection
         If gREeCAATDemo = True Then
-            setupConstr = New System.Data.OleDb.OleDbConnection(("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"))
+            setupConstr = New System.Data.OleDb.OleDbConnection(("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"))
         Else
             setupConstr = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If

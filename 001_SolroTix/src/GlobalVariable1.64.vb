@@ -15,7 +15,7 @@ Partial Public Class GlobalVariable1
         ' With a demo licence the table list comes from the local Access file rather than from the
         ' workbook.
         If gREeCAATDemo = True Then
-            objConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            objConnection = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             objConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
@@ -57,12 +57,12 @@ Partial Public Class GlobalVariable1
             Filedfields = Filedfields.TrimEnd(","c)
             ' SELECT INTO creates the target table inside the Access file, so a table with that
             ' name must not already exist there.
-            QryString = "SELECT " & Filedfields & " INTO [;database=C:\ProgramData\WINCER\eCAAT\Wincer.mdb].[" & tabname & "] FROM [" & tabname & "]  "
+            QryString = "SELECT " & Filedfields & " INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[" & tabname & "] FROM [" & tabname & "]  "
             sSql = New OleDb.OleDbCommand(QryString, objConnection)
             sSql.ExecuteNonQuery()
             sSql.Cancel()
             objConnection.Close()
-            Using objConnection1 As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+            Using objConnection1 As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 objConnection1.Open()
                 QryString = Nothing
                 ' The counter numbers the copied rows from 1, which the delete below relies on to

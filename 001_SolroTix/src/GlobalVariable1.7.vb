@@ -69,7 +69,7 @@ Partial Public Class GlobalVariable1
         ' In demo mode the fixed database is read. Otherwise the workbook at s is read with its
         ' first row as column names.
         If gREeCAATDemo = True Then
-            connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\Fabrikam\eCAAT\Fabrikam.mdb;Jet OLEDB:Database Password=;") '--for eCAAT Trail version
+            connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;") '--for eCAAT Trail version
             ''**For Table Record
             connection.Open()
         Else

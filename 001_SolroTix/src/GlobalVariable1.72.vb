@@ -311,7 +311,7 @@ Outt:
         Dim conn As Object
 
         If gREeCAATDemo Then
-            conn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\SampleVendor\eCAAT\SampleVendor.mdb;Jet OLEDB:Database Password=;")
+            conn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
             ' HDR=YES makes the first sheet row supply the column names that are matched below.
             conn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")

@@ -256,15 +256,15 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
     '' Create tree db file -----------------------------
     Private Shared Sub Create_Tree_DB_file_And_Create_Folders_in_ProgramDATA()
         'Removing the Tree_DB file inside the eCAAT folder and creating the folders
-        Dim pf_folder_path As String = pfFolderPath + "\WINCER\eCAAT"
+        Dim pf_folder_path As String = pfFolderPath + "\PRISAREX\eCAAT"
         Dim _conString As String = Nothing
         _conString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" + pf_folder_path + "\Tree_DB.mdb;Jet OLEDB:Database Password=" & gWinPwd & ";"
         Dim con As New OleDbConnection(_conString)
         Try
             Try
                 ''File Delete checking---------------------------------
-                If System.IO.File.Exists(pfFolderPath + "\WINCER\eCAAT\Tree_DB.mdb") = True Then
-                    System.IO.File.Delete(pfFolderPath + "\WINCER\eCAAT\Tree_DB.mdb")
+                If System.IO.File.Exists(pfFolderPath + "\PRISAREX\eCAAT\Tree_DB.mdb") = True Then
+                    System.IO.File.Delete(pfFolderPath + "\PRISAREX\eCAAT\Tree_DB.mdb")
                 End If
 
             Catch ex As Exception
@@ -274,10 +274,10 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
             Dim catalogNew As ADOX.Catalog
 
             Try
-                System.IO.Directory.CreateDirectory(pfFolderPath + "\WINCER\eCAAT\License")
-                GiveFUllPermissionsToFolder(pfFolderPath + "\WINCER")
-                GiveFUllPermissionsToFolder(pfFolderPath + "\WINCER\eCAAT")
-                GiveFUllPermissionsToFolder(pfFolderPath + "\WINCER\eCAAT\License")
+                System.IO.Directory.CreateDirectory(pfFolderPath + "\PRISAREX\eCAAT\License")
+                GiveFUllPermissionsToFolder(pfFolderPath + "\PRISAREX")
+                GiveFUllPermissionsToFolder(pfFolderPath + "\PRISAREX\eCAAT")
+                GiveFUllPermissionsToFolder(pfFolderPath + "\PRISAREX\eCAAT\License")
             Catch ex As Exception
                 System.Console.WriteLine(ex.Message)
             End Try
@@ -2077,15 +2077,15 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
     Public Shared Function Check_for_WinCAAT_exe_files_and_Dlls() As Boolean
 
         Dim i As Integer = 0
-        If System.IO.File.Exists("C:\ProgramData\WINCER\eCAAT\WinCAAT.exe") Then
+        If System.IO.File.Exists("C:\ProgramData\PRISAREX\eCAAT\WinCAAT.exe") Then
             i = i + 1
         End If
 
-        If System.IO.File.Exists("C:\ProgramData\WINCER\eCAAT\WINCER_PF.dll") Then
+        If System.IO.File.Exists("C:\ProgramData\PRISAREX\eCAAT\WINCER_PF.dll") Then
             i = i + 1
         End If
 
-        If System.IO.File.Exists("C:\ProgramData\WINCER\eCAAT\WINCER_Tab.CustomTabControl.dll") Then
+        If System.IO.File.Exists("C:\ProgramData\PRISAREX\eCAAT\WINCER_Tab.CustomTabControl.dll") Then
             i = i + 1
         End If
 

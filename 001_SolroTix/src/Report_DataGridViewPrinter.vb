@@ -32,11 +32,19 @@ Public Class Report_DataGridViewPrinter
     ''' same object can print again after a preview.
     ''' </summary>
     Public Function DrawDataGridView(ByVal g As Graphics) As Boolean
-        Dim ps As PageSettings = doc.DefaultPageSettings
-        Dim left As Single = ps.Bounds.Left + ps.Margins.Left
-        Dim top As Single = ps.Bounds.Top + ps.Margins.Top
-        Dim pageWidth As Single = ps.Bounds.Width - ps.Margins.Left - ps.Margins.Right
-        Dim bottom As Single = ps.Bounds.Bottom - ps.Margins.Bottom
+        Dim area As RectangleF
+        Try
+            Dim ps As PageSettings = doc.DefaultPageSettings
+            area = RectangleF.FromLTRB(ps.Bounds.Left + ps.Margins.Left, ps.Bounds.Top + ps.Margins.Top, ps.Bounds.Right - ps.Margins.Right, ps.Bounds.Bottom - ps.Margins.Bottom)
+        Catch ex As InvalidPrinterException
+            ' No printer installed: the page is the drawing surface, less 0.4 inch on each side.
+            Dim vb As RectangleF = g.VisibleClipBounds
+            area = RectangleF.FromLTRB(vb.Left + 40, vb.Top + 40, vb.Right - 40, vb.Bottom - 40)
+        End Try
+        Dim left As Single = area.Left
+        Dim top As Single = area.Top
+        Dim pageWidth As Single = area.Width
+        Dim bottom As Single = area.Bottom
 
         Dim cols As List(Of DataGridViewColumn) = grid.Columns.Cast(Of DataGridViewColumn)().Where(Function(c) c.Visible).OrderBy(Function(c) c.DisplayIndex).ToList()
         Dim total As Single = cols.Sum(Function(c) CSng(c.Width))

@@ -38,7 +38,7 @@ Partial Public Class Ribbon1
         Try
 
             Dim UndoFileFolderLocation As String = Nothing
-            UndoFileFolderLocation = "C:\ProgramData" & "\" & "WINCER\eCAAT" & "\" & Environment.UserName & "\" & "UndoFiles"
+            UndoFileFolderLocation = "C:\ProgramData" & "\" & "PRISAREX\eCAAT" & "\" & Environment.UserName & "\" & "UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim arrtemp() As String
             ' Builds the undo file name from the first two dot-separated parts of the name. For

@@ -231,23 +231,23 @@ Partial Public Class Ribbon1
                                                          " Click ""No"" to load saved test data.", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
 
             'delete test data file from [directory folder] if click on yes button otherwise use saved test data
-            If Not Directory.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName) Then
+            If Not Directory.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName) Then
                 ' Errors from creating the folder or setting permissions are ignored; the
                 ' File.Exists check below decides whether anything opens.
                 Try
-                    Directory.CreateDirectory(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName)
+                    Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
                     ' Both shared parent folders are opened to every user account, so later users
                     ' can create their own subfolders.
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\ExampleVendor", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\ExampleVendor\eCAAT", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
                 Catch ex As Exception
                 End Try
             End If
             ' Yes deletes the saved copy so a fresh one is extracted below, No keeps the saved
             ' copy, and Cancel exits. The folder is already created by this point.
             If result = DialogResult.Yes Then
-                If File.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
-                    File.Delete(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
                 End If
             ElseIf result = DialogResult.No Then
 
@@ -257,12 +257,12 @@ Partial Public Class Ribbon1
 
             ' The embedded resource is written only when no copy exists, so a saved copy is never
             ' overwritten.
-            If Not File.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
-                Call SavefromResources(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", My.Resources.eCAAT_Test_Data1)
+            If Not File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
+                Call SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx", My.Resources.eCAAT_Test_Data1)
             End If
             ' If extraction failed, nothing opens and no message is shown.
-            If File.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
-                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx") Then
+                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data1.xlsx")
             End If
 
         Catch ex As Exception
@@ -285,17 +285,17 @@ Partial Public Class Ribbon1
                                                          " Click ""No"" to load saved test data.", "eCAAT", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Information)
 
             'delete test data file from [directory folder] if click on yes button otherwise use saved test data
-            If Not Directory.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName) Then
+            If Not Directory.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName) Then
                 Try
-                    Directory.CreateDirectory(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName)
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\ExampleVendor", "Everyone")
-                    GiveFUllPermissionsToFolder(pfFolderPath & "\ExampleVendor\eCAAT", "Everyone")
+                    Directory.CreateDirectory(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName)
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX", "Everyone")
+                    GiveFUllPermissionsToFolder(pfFolderPath & "\PRISAREX\eCAAT", "Everyone")
                 Catch ex As Exception
                 End Try
             End If
             If result = DialogResult.Yes Then
-                If File.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx") Then
-                    File.Delete(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx")
+                If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx") Then
+                    File.Delete(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx")
                 End If
             ElseIf result = DialogResult.No Then
 
@@ -303,11 +303,11 @@ Partial Public Class Ribbon1
                 Exit Sub
             End If
 
-            If Not File.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx") Then
-                Call SavefromResources(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx", My.Resources.eCAAT_Test_Data2)
+            If Not File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx") Then
+                Call SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx", My.Resources.eCAAT_Test_Data2)
             End If
-            If File.Exists(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx") Then
-                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\ExampleVendor\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx") Then
+                Globals.ThisAddIn.Application.Workbooks.Open(pfFolderPath & "\PRISAREX\eCAAT\" & Environment.UserName & "\eCAAT_Test_Data2.xlsx")
             End If
         Catch ex As Exception
 

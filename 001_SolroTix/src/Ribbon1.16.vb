@@ -179,7 +179,8 @@ Partial Public Class Ribbon1
     ''' Menu About Us
     ''' </summary>
     Private Sub Mnu_ABoutUs_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Mnu_ABoutUs.Click
-        Dim FrmaboutUs = New Frm_AboutUs
+        Dim FrmaboutUs = New FrmUs
+        FrmaboutUs.AboutUs_From_Which_Tab = 1
         FrmaboutUs.ShowDialog()
     End Sub
 
@@ -188,30 +189,30 @@ Partial Public Class Ribbon1
             ' Any old copy is deleted so the opened PDF always comes from the current embedded
             ' resource. If the delete fails, for example because a viewer holds the file, the
             ' Catch swallows it and nothing opens.
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
-                System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
+                System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             End If
             ' This is reached only once no copy exists, so the resource is always written
             ' here.
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") = False Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf", My.Resources.Getting_Started_eCAAT_Rel_7_0)
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") = False Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf", My.Resources.Getting_Started_eCAAT_Rel_7_0)
             End If
             ' Starting a .pdf path opens it in the application associated with PDF files.
-            System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+            System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
         Catch ex As Exception
         End Try
     End Sub
 
     Private Sub Mnu_Guidelines_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs)
         Try
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
-                System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
+                System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") = False Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") = False Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
             End If
-            System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
         Catch ex As Exception
         End Try
 
@@ -222,14 +223,14 @@ Partial Public Class Ribbon1
     ''' </summary>
     Private Sub Mnu_Help_FAQ_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Mnu_Help_FAQ.Click
         Try
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\SelveTec_Software_FAQs.pdf") Then
-                System.IO.File.Delete(pfFolderPath & "\WINCER\eCAAT\SelveTec_Software_FAQs.pdf")
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\SelveTec_Software_FAQs.pdf") Then
+                System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\SelveTec_Software_FAQs.pdf")
             End If
 
-            If System.IO.File.Exists(pfFolderPath & "\WINCER\eCAAT\SelveTec_Software_FAQs.pdf") = False Then
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\SelveTec_Software_FAQs.pdf", My.Resources.SelveTec_Software_FAQs)
+            If System.IO.File.Exists(pfFolderPath & "\PRISAREX\eCAAT\SelveTec_Software_FAQs.pdf") = False Then
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\SelveTec_Software_FAQs.pdf", My.Resources.SelveTec_Software_FAQs)
             End If
-            System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\SelveTec_Software_FAQs.pdf")
+            System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\SelveTec_Software_FAQs.pdf")
         Catch ex As Exception
         End Try
     End Sub

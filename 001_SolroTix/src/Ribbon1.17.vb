@@ -238,7 +238,7 @@ Partial Public Class Ribbon1
             Dim path_for_default_folder As String, backup_final_undo_file_name() As String
 
 
-            path_for_default_folder = "C:\ProgramData\Northwind\eCAAT\" & Environment.UserName & "\UndoFiles"
+            path_for_default_folder = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
             ' Splitting on "." turns "Ledger.xlsx" into "Ledger_undo.xlsx". Only the first two
             ' pieces are used. A name with no dot, such as an unsaved "Book1", fails at index 1

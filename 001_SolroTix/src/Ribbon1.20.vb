@@ -97,7 +97,7 @@ Partial Public Class Ribbon1
         UndoFileLocation = Nothing
         Try
             Dim UndoDirectoryPath As String = Nothing
-            UndoDirectoryPath = "C:\ProgramData\Contoso\eCAAT\" & Environment.UserName & "\UndoFiles"
+            UndoDirectoryPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             ' Only the text before the first dot and the text between the first and second dot are
             ' used. A name with no dot fails on FileNamePart(1), and no undo copy is made.
             Dim FileNamePart As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
@@ -169,7 +169,7 @@ Partial Public Class Ribbon1
         UndoFileName = Nothing
         Try
             Dim UndoDirectoryPath As String = Nothing
-            UndoDirectoryPath = "C:\ProgramData\Contoso\eCAAT\" & Environment.UserName & "\UndoFiles"
+            UndoDirectoryPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim FileNamePart As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
             FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second

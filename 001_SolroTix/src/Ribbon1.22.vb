@@ -240,7 +240,7 @@ Partial Public Class Ribbon1
             Dim ufl As String = Nothing
             ' Undo copies go under ProgramData in a folder per Windows user name, so users on one
             ' machine do not overwrite each other's copies.
-            ufl = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+            ufl = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' Splitting on "." keeps only the first two parts, so "Sales.xlsx" gives the undo copy
             ' "Sales_undo.xlsx" in the per-user UndoFiles folder.
@@ -319,7 +319,7 @@ Partial Public Class Ribbon1
         UndoFileName = Nothing
         Try
             Dim ufl As String = Nothing
-            ufl = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\UndoFiles"
+            ufl = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim wkbn() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
             wkbn(0) = wkbn(0) + "_undo"
@@ -372,13 +372,13 @@ Partial Public Class Ribbon1
 
             ' Any existing copy is deleted first, so the PDF that opens is always the one
             ' rewritten from the embedded resource.
-            If File.Exists(pfFolderPath + "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then File.Delete(pfFolderPath + "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
-            If File.Exists(pfFolderPath + "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
-                Process.Start(pfFolderPath + "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then File.Delete(pfFolderPath + "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            If File.Exists(pfFolderPath + "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
+                Process.Start(pfFolderPath + "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
 
             Else
-                SavefromResources(pfFolderPath + "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
-                Process.Start(pfFolderPath + "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+                SavefromResources(pfFolderPath + "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
+                Process.Start(pfFolderPath + "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             End If
         Catch ex As Exception
         End Try

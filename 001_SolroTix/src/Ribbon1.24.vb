@@ -423,7 +423,7 @@ Partial Public Class Ribbon1
         End Select
         Return ret
     End Function
-    Private Sub Btn_Migrate_License_To_Loc_Mac_Click(sender As Object, e As RibbonControlEventArgs)
+    Private Sub Btn_Migrate_License_To_Loc_Mac_Click(sender As Object, e As RibbonControlEventArgs) Handles Btn_Migrate_License_To_Loc_Mac.Click
         Try
             If Check_for_WinCAAT_exe_files_and_Dlls() = True Then
             Else

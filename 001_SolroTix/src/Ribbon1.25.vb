@@ -156,7 +156,7 @@ Partial Public Class Ribbon1
         UndoFileName = Nothing
         Try
             Dim FODYPATH As String = Nothing
-            FODYPATH = "C:\ProgramData\WINCER\eCAAT\" + Environment.UserName + "\UndoFiles"
+            FODYPATH = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim fiSplit() As String
             ' The workbook name is split on dots and only the first two parts are kept. For
@@ -246,7 +246,7 @@ Partial Public Class Ribbon1
         UndoFileName = Nothing
         Try
             Dim FODYPATH As String = Nothing
-            FODYPATH = "C:\ProgramData\WINCER\eCAAT\" + Environment.UserName + "\UndoFiles"
+            FODYPATH = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim fiSplit() As String
             fiSplit = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")

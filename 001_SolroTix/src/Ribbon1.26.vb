@@ -26,7 +26,7 @@ Partial Public Class Ribbon1
         ' failure before that leaves it Nothing rather than pointing at an older copy.
         Try
             Dim filelocation As String = Nothing
-            filelocation = "C:\ProgramData\WINCER\eCAAT\" & System.Environment.UserName & "\UndoFiles"
+            filelocation = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' The name is split at every dot and only the first two pieces are used. "Audit.xlsx"
             ' gives "Audit_undo.xlsx". A name with no dot makes NameArry(1) throw, so no undo copy
@@ -326,7 +326,7 @@ Partial Public Class Ribbon1
         UndoFileName = Nothing
         Try
             Dim filelocation As String = Nothing
-            filelocation = "C:\ProgramData\WINCER\eCAAT\" & System.Environment.UserName & "\UndoFiles"
+            filelocation = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim NameArry As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
             NameArry(0) = NameArry(0) & "_undo"

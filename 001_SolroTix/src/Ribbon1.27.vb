@@ -159,7 +159,7 @@ Partial Public Class Ribbon1
 
             Try
 
-                Dim UploadPath = "C:\ProgramData\WINCER\eCAAT\" + Environment.UserName + "\" + "UndoFiles"
+                Dim UploadPath = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\" + "UndoFiles"
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
@@ -214,7 +214,7 @@ Partial Public Class Ribbon1
 
             Try
 
-                Dim UploadPath = "C:\ProgramData\WINCER\eCAAT\" & Environment.UserName & "\" & "UndoFiles"
+                Dim UploadPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\" & "UndoFiles"
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 

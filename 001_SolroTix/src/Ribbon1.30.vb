@@ -469,17 +469,17 @@ pr:
 
     Private Sub Mnu_ECPro_GettingStarted_Click(sender As Object, e As RibbonControlEventArgs)
         Try
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
                 ' Deleting first means that, when the delete succeeds, the guide is always
                 ' rewritten from the embedded resource. The copy opened is then the one shipped
                 ' inside the add-in, not whatever was left on disk.
-                File.Delete(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+                File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             End If
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
-                System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf") Then
+                System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             Else
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf", My.Resources.Getting_Started_eCAAT_Rel_7_0)
-                System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf", My.Resources.Getting_Started_eCAAT_Rel_7_0)
+                System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Getting_Started_eCAAT_Rel_7_0.pdf")
             End If
         Catch ex As Exception
         End Try
@@ -487,16 +487,16 @@ pr:
 
     Private Sub Mnu_ECPro_Guidelines_Click(sender As Object, e As RibbonControlEventArgs)
         Try
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
                 ' This works like the getting-started guide: delete, write from My.Resources, then
                 ' open, so an edited or stale copy on disk is not shown.
-                File.Delete(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+                File.Delete(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             End If
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
-                System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf") Then
+                System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             Else
-                SavefromResources(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
-                System.Diagnostics.Process.Start(pfFolderPath & "\WINCER\eCAAT\Guidelines_for_Using_eCAAT.pdf")
+                SavefromResources(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf", My.Resources.Guidelines_for_Using_eCAAT)
+                System.Diagnostics.Process.Start(pfFolderPath & "\PRISAREX\eCAAT\Guidelines_for_Using_eCAAT.pdf")
             End If
         Catch ex As Exception
         End Try

@@ -577,7 +577,7 @@ Partial Public Class Ribbon1
 
         End Try
 
-        Dim btn As RibbonButton = TryCast(sender, RibbonButton)
+        Dim btn As Microsoft.Office.Tools.Ribbon.RibbonButton = TryCast(sender, Microsoft.Office.Tools.Ribbon.RibbonButton)
         ' Under Option Compare Text the Id match ignores case. The flag is only ever set to True
         ' here, so an earlier True survives a click from any other button.
         If btn.Id = "Mnu_TS_FormulaToValue" Then

@@ -7,7 +7,7 @@ Imports Microsoft.Office.Tools.Ribbon
 Imports PRISAREX_PF
 
 Imports System.Security.Cryptography
-Imports SolroTix.Encryption
+Imports SolroTix.WinCAAT.Encryption
 Imports System.Net.Mail
 Imports Newtonsoft.Json.Linq
 
@@ -52,7 +52,7 @@ End_Tag:
             ' start the task. Errors inside Add_MixPanel are never seen here. Every path through
             ' this handler ends here except the early Exit Sub, so usage is logged even when the
             ' check failed or CheckVal blocked the form.
-            Task.Run(Async Function() Await Add_MixPanel(Mnu_RemovePhantomLinks.Label, Group_Curate.Label, Mnu_Cells.Label))
+            Task.Run(Function() Add_MixPanel(Mnu_RemovePhantomLinks.Label, Group_Curate.Label, Mnu_Cells.Label))
         Catch ex As Exception
         End Try
     End Sub
@@ -317,7 +317,7 @@ End_Tag:
 End_Tag:
 
         Try
-            Task.Run(Async Function() Await Add_MixPanel("Comparative -" & Mnu_Compare_N_Column.Label, Group_Investigate.Label, Mnu_InvestigateAnalysis.Label))
+            Task.Run(Function() Add_MixPanel("Comparative -" & Mnu_Compare_N_Column.Label, Group_Investigate.Label, Mnu_InvestigateAnalysis.Label))
         Catch ex As Exception
         End Try
     End Sub
@@ -348,7 +348,7 @@ End_Tag:
 End_Tag:
 
         Try
-            Task.Run(Async Function() Await Add_MixPanel(Mnu_IdentifySpecificChar.Label, Group_Analyse.Label, Mnu_Identify.Label))
+            Task.Run(Function() Add_MixPanel(Mnu_IdentifySpecificChar.Label, Group_Analyse.Label, Mnu_Identify.Label))
         Catch ex As Exception
         End Try
     End Sub

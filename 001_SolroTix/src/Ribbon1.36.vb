@@ -173,7 +173,7 @@ Partial Public Class Ribbon1
             EndProgressBar()
             If CheckVal = 1 Then
                 EndProgressBar()
-                Module2.SplashForm.Close()
+                WINCER_PF.processThread.Close()
             Else
                 ' CheckVal is reset to 0 before the form opens.
                 CheckVal = 0
@@ -204,16 +204,16 @@ Partial Public Class Ribbon1
 
     Private Sub Mnu_eC_ReleaseNote_Click(sender As Object, e As RibbonControlEventArgs) Handles Mnu_eC_ReleaseNote.Click
         Try
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_Ent_Release_Notes.txt") Then
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Ent_Release_Notes.txt") Then
                 ' Deleting first means the file opened is always freshly written from the embedded
                 ' resource, so edits made to it on disk do not last.
-                File.Delete(pfFolderPath & "\WINCER\eCAAT\eCAAT_Ent_Release_Notes.txt")
+                File.Delete(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Ent_Release_Notes.txt")
             End If
-            If File.Exists(pfFolderPath & "\WINCER\eCAAT\eCAAT_Ent_Release_Notes.txt") Then
-                Process.Start(pfFolderPath & "\WINCER\eCAAT\eCAAT_Ent_Release_Notes.txt")
+            If File.Exists(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Ent_Release_Notes.txt") Then
+                Process.Start(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Ent_Release_Notes.txt")
             Else
-                SavefromResources_BatFile(pfFolderPath & "\WINCER\eCAAT\eCAAT_Ent_Release_Notes.txt", My.Resources.eCAAT_Ent_Release_Notes)
-                Process.Start(pfFolderPath & "\WINCER\eCAAT\eCAAT_Ent_Release_Notes.txt")
+                SavefromResources_BatFile(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Ent_Release_Notes.txt", My.Resources.eCAAT_Ent_Release_Notes)
+                Process.Start(pfFolderPath & "\PRISAREX\eCAAT\eCAAT_Ent_Release_Notes.txt")
             End If
         Catch ex As Exception
 

@@ -255,8 +255,8 @@ Partial Public Class Ribbon1
 			If File_StoredInOneDrive = "Yes" Or Multiple_InstanceStatus = "Yes" Then Exit Sub
 		Catch ex As Exception
 		End Try
-		Dim tt As RibbonButton
-		tt = TryCast(sender, RibbonButton)
+		Dim tt As Microsoft.Office.Tools.Ribbon.RibbonButton
+		tt = TryCast(sender, Microsoft.Office.Tools.Ribbon.RibbonButton)
 		' The button Id picks which mode flag is raised while the modal dialog runs.
 		If tt.Id = "Create_ColumnarDetails_BI" Then
 			eCAAT_BI_SelectState = True

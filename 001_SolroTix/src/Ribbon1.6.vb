@@ -51,7 +51,7 @@ Partial Public Class Ribbon1
                     System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
-                Dim Frm As New FrmMIS
+                Dim Frm As New FrmMIS_Sampling
                 Frm.ShowDialog()
             End If
             ' This runs after the dialog closes, however it was closed, and also after the

@@ -23,7 +23,7 @@ Partial Public Class Samp_FrmBenfordsLaw
         ' GREeCAATDemo picks the source: the demo Access file at a fixed path, or the user's
         ' workbook. A missing or unreadable file shows up only as the message in the Catch block.
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             ' In workbook mode the file named by s is read. HDR=YES treats the first sheet row as
             ' column names, so queries refer to columns by their header text. The Extended
@@ -81,7 +81,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -124,7 +124,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -166,7 +166,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -206,7 +206,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -248,7 +248,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -290,7 +290,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -330,7 +330,7 @@ Partial Public Class Samp_FrmBenfordsLaw
         Dim oRS_GetContentFromDB123JetRC17_F As ADODB.Recordset
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If
@@ -370,7 +370,7 @@ Partial Public Class Samp_FrmBenfordsLaw
 
 
         If GREeCAATDemo = True Then
-            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;"
+            strFileNameN123 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
         Else
             strFileNameN123 = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34)
         End If

@@ -28,7 +28,7 @@ Partial Public Class Server_Connection
             Dim rs As OleDb.OleDbDataReader
             GlobalVariable1.PanelStatus_Arry = New ArrayList()
 
-            Cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.prk" & ";Jet OLEDB:Database Password=" & "" & ";")
+            Cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.prk" & ";Jet OLEDB:Database Password=" & "" & ";")
             Cn.Open()
             Try
                 Table_name = "Select [Panel_Name],[Panel_Status] From [eCAATPanel_Details] order by [Sc_No]"
@@ -104,7 +104,7 @@ Partial Public Class Server_Connection
         Dim Qry_Command As OleDb.OleDbCommand = New OleDb.OleDbCommand
         Dim Table_name As String
         Dim rs As OleDb.OleDbDataReader
-        Cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\WINCER\eCAAT\Wincer.prk" & ";Jet OLEDB:Database Password=" & "" & ";")
+        Cn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.prk" & ";Jet OLEDB:Database Password=" & "" & ";")
         Cn.Open()
 
         Try

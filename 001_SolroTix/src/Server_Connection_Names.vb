@@ -149,4 +149,10 @@ Public Module Server_Connection_Names
     Public Function Total_Acc_Count(ByVal fieldtoblaw As Object) As Integer
         Return Server_Connection.Total_Acc_Count(fieldtoblaw)
     End Function
+
+    ' Drill-down of a result row while the server mode is on. Nothing of the server variant stands in the
+    ' files; the rows are drilled as the local drill-down does.
+    Public Function DrilDown_for_sCAAT() As String
+        Return GlobalVariable1.DrilDown()
+    End Function
 End Module

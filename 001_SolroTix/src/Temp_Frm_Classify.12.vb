@@ -375,7 +375,7 @@ Partial Public Class Temp_Frm_Classify
                                         End If
 
                                         If gREeCAATDemo = True Then
-                                            conn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\WINCER\eCAAT\Wincer.mdb;Jet OLEDB:Database Password=;")
+                                            conn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                         Else
                                             conn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         End If
@@ -714,5 +714,42 @@ nex:
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
 
+    End Sub
+
+    ' The option handlers, as Frm_ClassifyTestNewLogic has them.
+    Private Sub Chk_AvgMaxMin_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_AvgMaxMin.CheckedChanged
+        If (Chk_AvgMaxMin.Checked = True) Then
+            Chk_MaximumVariances.Enabled = True
+        ElseIf (Chk_AvgMaxMin.Checked = False) Then
+            Chk_MaximumVariances.Checked = False
+            Chk_MaximumVariances.Enabled = False
+        End If
+    End Sub
+    Private Sub Chk_Between_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_Between.CheckedChanged
+        If (Chk_Between.Checked = True) Then
+            Rb_Enter.Checked = True
+            CboInteger.Items.Add("Between")
+        ElseIf (Chk_Between.Checked = False) Then
+            CboInteger.Items.Remove("Between")
+        End If
+    End Sub
+    Private Sub Rb_DefaultCondition_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_DefaultCondition.CheckedChanged
+        If (Rb_DefaultCondition.Checked = True) Then
+            Rb_ComputeDefault.Checked = True
+            Rb_Comp_Default.Checked = True
+        End If
+    End Sub
+    Private Sub Rb_ResultCondition_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_ResultCondition.CheckedChanged
+        If (Rb_ResultCondition.Checked = True) Then
+            Rb_ComputeFromResult.Checked = True
+            Rb_Comp_FromResults.Checked = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' OK runs the classification with the options chosen (eLambda_Classify_Function).
+    ''' </summary>
+    Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        eLambda_Classify_Function()
     End Sub
 End Class

@@ -11,7 +11,7 @@ Partial Public NotInheritable Class ThisAddIn
 
     ' Shared: three forms (FrmASKeyField.4, Frm_ImportTextFilesWithFormatting.6, Frm_SeggregateRowsFontStyle) reach it
     ' through the class name (ThisAddIn.Application), the rest through Globals.ThisAddIn.Application.
-    Friend Shared Application As Microsoft.Office.Interop.Excel.Application
+    Friend Shared Property Application As Microsoft.Office.Interop.Excel.Application
 
     Public Sub New(ByVal factory As Global.Microsoft.Office.Tools.Excel.ApplicationFactory, ByVal serviceProvider As Global.System.IServiceProvider)
         MyBase.New(factory, serviceProvider)

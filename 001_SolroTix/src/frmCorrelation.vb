@@ -175,4 +175,13 @@ Partial Public Class frmCorrelation
 
     End Sub
 
+
+    ''' <summary>
+    ''' A new group-by field lists its values as audit units in dgvGrpUnits; the units picked
+    ''' before are dropped.
+    ''' </summary>
+    Private Sub cbogrpbyFld_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Values.Clear()
+        ResultFormShared.FillGroupUnits(dgvGrpUnits, cbogrpbyFld.SelectedItem)
+    End Sub
 End Class

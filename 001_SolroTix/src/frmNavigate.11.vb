@@ -449,4 +449,156 @@ Partial Public Class FrmNavigate
         ' This runs last, once the option pickers hold their defaults and the handlers are back.
         Call ChartTypeCases()
     End Sub
+
+    ''' <summary>
+    ''' Binds Series1 of Chart1 to the columns chosen in CboXAxis and CboYAxis. Every chart type
+    ''' binds the same way; the points are then indexed and sorted ascending by Y. A failure (no
+    ''' chart yet, no selection) leaves the chart as it was.
+    ''' </summary>
+    Private Sub BindChartAxes()
+        Try
+            Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
+            Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
+            Chart1.Series("Series1").IsVisibleInLegend = True
+            Chart1.Series("Series1").IsXValueIndexed = True
+            Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub CboXAxis_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CboXAxis.SelectedIndexChanged
+        BindChartAxes()
+    End Sub
+
+    Private Sub CboYAxis_SelectedIndexChanged(sender As Object, e As EventArgs) Handles CboYAxis.SelectedIndexChanged
+        Try
+            If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
+                MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        BindChartAxes()
+        Timer1.Start()
+        Timer2.Start()
+    End Sub
+
+    ' The option pickers and the funnel gap redraw the chart with the current type.
+    Private Sub lstLabelStyle_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstLabelStyle.SelectedIndexChanged
+        ChartTypeCases()
+    End Sub
+
+    Private Sub LstDoughNutRadius_SelectedIndexChanged(sender As Object, e As EventArgs) Handles LstDoughNutRadius.SelectedIndexChanged
+        ChartTypeCases()
+    End Sub
+
+    Private Sub lstDrawingStyle_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstDrawingStyle.SelectedIndexChanged
+        ChartTypeCases()
+    End Sub
+
+    Private Sub Funnel1_ValueChanged(sender As Object, e As EventArgs) Handles Funnel1.ValueChanged
+        ChartTypeCases()
+    End Sub
+
+    Private Sub Inclination_ValueChanged(sender As Object, e As EventArgs) Handles Inclination.ValueChanged
+    End Sub
+
+    Private Sub Rotation_ValueChanged(sender As Object, e As EventArgs) Handles Rotation.ValueChanged
+    End Sub
+
+    ''' <summary>
+    ''' While ChkRotate is checked, turns an Area or SplineArea chart by 3 degrees a tick,
+    ''' wrapping from 180 to -180 (the range Area3DStyle.Rotation accepts).
+    ''' </summary>
+    Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
+        If ChkRotate.Checked = True Then
+            Select Case lstChartType.Text
+                Case "Area", "SplineArea"
+                    Try
+                        If Chart1.ChartAreas(0).Area3DStyle.Rotation <= 177 Then
+                            Chart1.ChartAreas(0).Area3DStyle.Rotation += 3
+                        Else
+                            Chart1.ChartAreas(0).Area3DStyle.Rotation = -180
+                        End If
+                    Catch
+                    End Try
+            End Select
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' While ChkRotate is checked, spins a Doughnut or Pie chart one degree a tick.
+    ''' </summary>
+    Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
+        If ChkRotate.Checked = True Then
+            Select Case lstChartType.Text
+                Case "Doughnut", "Pie"
+                    angle += 1
+                    If angle >= 360 Then
+                        angle = 0
+                    End If
+                    Try
+                        Chart1.Series("Series1")("PieStartAngle") = angle.ToString()
+                    Catch
+                    End Try
+            End Select
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Saves Chart1 as an image; the format follows the extension of the chosen file name.
+    ''' </summary>
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Dim saveFileDialog1 As New System.Windows.Forms.SaveFileDialog()
+        saveFileDialog1.Filter = "Bitmap (*.bmp)|*.bmp|JPEG (*.jpg)|*.jpg|PNG (*.png)|*.png|EMF (*.emf)|*.emf|GIF (*.gif)|*.gif|TIFF (*.tif)|*.tif|All files (*.*)|*.*"
+        saveFileDialog1.FilterIndex = 2
+        saveFileDialog1.RestoreDirectory = True
+        If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
+            Dim imageFormat As ChartImageFormat = ChartImageFormat.Bmp
+            If saveFileDialog1.FileName.EndsWith("jpg") Then
+                imageFormat = ChartImageFormat.Jpeg
+            ElseIf saveFileDialog1.FileName.EndsWith("emf") Then
+                imageFormat = ChartImageFormat.Emf
+            ElseIf saveFileDialog1.FileName.EndsWith("gif") Then
+                imageFormat = ChartImageFormat.Gif
+            ElseIf saveFileDialog1.FileName.EndsWith("png") Then
+                imageFormat = ChartImageFormat.Png
+            ElseIf saveFileDialog1.FileName.EndsWith("tif") Then
+                imageFormat = ChartImageFormat.Tiff
+            End If
+            Chart1.SaveImage(saveFileDialog1.FileName, imageFormat)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Copies Chart1 to the clipboard as a bitmap.
+    ''' </summary>
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Dim ms As New System.IO.MemoryStream()
+        Chart1.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+        Dim bmp As New System.Drawing.Bitmap(ms)
+        System.Windows.Forms.Clipboard.SetDataObject(bmp, True)
+    End Sub
+
+    ''' <summary>
+    ''' Turns 3D off and lets the user drag a zoom rectangle on both axes; the scroll bar buttons
+    ''' reset the zoom.
+    ''' </summary>
+    Private Sub CmdMagnify_Click(sender As Object, e As EventArgs) Handles CmdMagnify.Click
+        With Chart1.ChartAreas("Default")
+            .Area3DStyle.Enable3D = False
+            .CursorX.IsUserSelectionEnabled = True
+            .CursorY.IsUserSelectionEnabled = True
+            .CursorX.Position = 4.0
+            .CursorY.Position = 4.0
+            .AxisX.ScrollBar.IsPositionedInside = True
+            .AxisY.ScrollBar.IsPositionedInside = True
+            .AxisX.ScaleView.Zoomable = True
+            .AxisY.ScaleView.Zoomable = True
+            .AxisX.ScrollBar.ButtonStyle = ScrollBarButtonStyles.ResetZoom
+            .AxisY.ScrollBar.ButtonStyle = ScrollBarButtonStyles.ResetZoom
+            .CursorX.AutoScroll = True
+            .CursorY.AutoScroll = True
+        End With
+    End Sub
 End Class

@@ -301,4 +301,195 @@ Partial Public Class Frm_TransposeSpecial
 
     End Sub
 
+
+    ''' <summary>
+    ''' For each row of the trend-line grid (one value of gReFirstFld, within its gReGroupBy
+    ''' group), reads the matching records and keeps the count, sum, average, minimum and maximum
+    ''' of gReSecFld; with Chk_Variances only rows whose max-to-min variance exceeds
+    ''' txt_Resultcondition. Returns the records kept (as Frm_Trendline does).
+    ''' </summary>
+    Private Function Extract_Result_from_CDs(ByVal DataGridView1 As DataGridView) As DataSet
+        Dim Ds As New DataSet
+        Try
+            Dim ExtractString As String = Nothing
+            Try
+                If gRESelFld_ToDis.Count = 0 Then
+                    If gCFAllFields.Count = gCFOrderFields.Count Then
+                        For i1 = 0 To gCFOrderFields.Count - 1
+                            ExtractString = ExtractString & "[" & gCFOrderFields.Item(i1) & "],"
+                        Next
+                    Else
+                        For i1 = 0 To gCFAllFields.Count - 1
+                            ExtractString = ExtractString & "[" & gCFAllFields.Item(i1) & "],"
+                        Next
+                    End If
+                Else
+                    For i1 = 0 To gRESelFld_ToDis.Count - 1
+                        If gCFDate.Contains(gRESelFld_ToDis(i1).ToString) Then
+                            ExtractString = ExtractString & "[" & gRESelFld_ToDis(i1).ToString & "]" & ","
+                        Else
+                            ExtractString = ExtractString & "[" & gRESelFld_ToDis(i1).ToString & "]" & ","
+                        End If
+                    Next
+                End If
+                ExtractString = ExtractString.TrimEnd(",")
+            Catch ex As Exception
+            End Try
+            SamplingDataAdapter = New DataTable
+            For rws = 0 To DataGridView1.Rows.Count - 1
+                CelValue = DataGridView1.Rows(rws).Cells(0).Value
+                Dim DgvCurrentValue As Object = DataGridView1.Rows(rws).Cells(0).Value
+                Dim SqlString As String = Nothing
+
+                Call AddGroupByClauseForDrillDown(rws, DataGridView1)
+
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
+                Try
+                    CelValue = CelValue.trim
+                Catch ex As Exception
+                End Try
+                Try
+                    If CelValue = Nothing Then
+                        SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " Is Null " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                    Else
+                        If IsDate(CelValue) Then
+                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue & "',""dd/mm/yyyy"")" & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                        ElseIf IsNumeric(CelValue) Then
+                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " = " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                        Else
+
+                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " = '" & Convert.ToString(CelValue).Replace("'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                        End If
+                    End If
+
+
+                    Ds1 = FillDataset(SqlString, CommandType.Text, Nothing)
+                Catch ez As Exception
+
+                End Try
+                Try
+                    Dim c1 As String = Nothing
+                    Dim c2 As String = Nothing
+                    Dim c3 As String = Nothing
+                    Dim c4 As String = Nothing
+                    Dim c5 As String = Nothing
+
+                    Try
+                        c1 = Ds1.Tables(0).Compute("Count(" & gReSecFld.Replace("[", "").Replace("]", "") & ")", gReSecFld & " IS NOT NULL")
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        c2 = Ds1.Tables(0).Compute("Sum(" & gReSecFld.Replace("[", "").Replace("]", "") & ")", gReSecFld & " IS NOT NULL")
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        c3 = Ds1.Tables(0).Compute("Avg(" & gReSecFld.Replace("[", "").Replace("]", "") & ")", gReSecFld & " IS NOT NULL")
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        c4 = Ds1.Tables(0).Compute("Max(" & gReSecFld.Replace("[", "").Replace("]", "") & ")", gReSecFld & " IS NOT NULL")
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        c5 = Ds1.Tables(0).Compute("Min(" & gReSecFld.Replace("[", "").Replace("]", "") & ")", gReSecFld & " IS NOT NULL")
+                    Catch ex As Exception
+                    End Try
+                    Dim MVF As String = Nothing
+                    Try
+                        MVF = (((c4) - (c5)) * 100) / c5
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        If Chk_Variances.Checked = True Then
+                            If MVF > CDbl(txt_Resultcondition.Text) Or txt_Resultcondition.Text = "0" Then
+                                Try
+                                    Ary_Cond.Add(DgvCurrentValue)
+                                    Ary_Cond1.Add(CntValue)
+                                    Ary_Count.Add(c1)
+                                    Ary_Sum.Add(c2)
+                                    Ary_Avg.Add(c3)
+                                    Ary_Min.Add(c5)
+                                    Ary_Max.Add(c4)
+                                Catch ex As Exception
+                                End Try
+                                Call Insert_Into_Table_for_TrendLine(Ds1)
+                            Else
+                            End If
+                        Else
+                            Try
+                                Ary_Cond.Add(DgvCurrentValue)
+                                Ary_Cond1.Add(CntValue)
+                                Ary_Count.Add(c1)
+                                Ary_Sum.Add(c2)
+                                Ary_Avg.Add(c3)
+                                Ary_Min.Add(c5)
+                                Ary_Max.Add(c4)
+                            Catch ex As Exception
+                            End Try
+                            Call Insert_Into_Table_for_TrendLine(Ds1)
+                        End If
+                    Catch ex As Exception
+                    End Try
+                Catch ex As Exception
+                End Try
+            Next
+
+            Ds.Tables.Add(SamplingDataAdapter)
+        Catch d As Exception
+        End Try
+
+        Return Ds
+    End Function
+
+    Private Sub AddGroupByClauseForDrillDown(ByVal selRowNum As Integer, ByVal DataGridView1 As DataGridView)
+        Dim dgvCurrentValue As String = Nothing
+        gDGVcurrentValueGroupBy = Nothing
+        Try
+            gReGroupBy = gReGroupBy.TrimEnd(",")
+        Catch ex As Exception
+        End Try
+        If gReGroupBy <> Nothing Then
+            gDGVcurrentValueGroupBy = "Where "
+            Dim TempColName(0) As String
+            Dim ColumnName As String
+            ColumnName = gReGroupBy.ToString.Replace("[", "")
+            ColumnName = ColumnName.Replace("]", "")
+            TempColName = ColumnName.Split(",")
+            Dim SplitColumn() As String = gReGroupBy.Split(",")
+            For cnt As Integer = 0 To SplitColumn.Count - 1
+                dgvCurrentValue = Nothing
+                CntValue = DataGridView1.Rows(selRowNum).Cells(Trim(TempColName.GetValue(cnt).ToString)).Value
+                If IsCharacterField(SplitColumn.GetValue(cnt).ToString) Then
+                    If IsDBNull(CntValue) Then
+                        dgvCurrentValue = dgvCurrentValue & "LCASE(" & SplitColumn.GetValue(cnt).ToString & ") IS NULL"
+                    Else
+                        dgvCurrentValue = dgvCurrentValue & "LCASE(" & SplitColumn.GetValue(cnt).ToString & ")='" & Convert.ToString(CntValue).Replace("'", "''") & "',"
+                    End If
+                ElseIf isDateField(SplitColumn.GetValue(cnt).ToString) Then
+                    If IsDBNull(CntValue) Then
+                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " IS NULL"
+                    Else
+                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " = format('" & CntValue & "'.'mm/dd/yyyy'),"
+                    End If
+                ElseIf isNumericField(SplitColumn.GetValue(cnt).ToString) Then
+                    If IsDBNull(CntValue) Then
+                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " IS NULL"
+                    Else
+                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & "=" & CntValue & ","
+                    End If
+                End If
+                Try
+                    dgvCurrentValue = dgvCurrentValue.TrimEnd(",")
+                    dgvCurrentValue &= " and "
+                    gDGVcurrentValueGroupBy += dgvCurrentValue
+                Catch ex As Exception
+                End Try
+            Next
+            gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd(" ")
+            gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd("d")
+            gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd("n")
+            gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd("a")
+        End If
+    End Sub
 End Class

@@ -4,6 +4,8 @@
 Imports System.Drawing
 Imports System.Windows.Forms
 Imports Microsoft.Office.Tools.Ribbon
+Imports RibbonButton = Microsoft.Office.Tools.Ribbon.RibbonButton
+Imports RibbonSeparator = Microsoft.Office.Tools.Ribbon.RibbonSeparator
 
 Public Class HostWindow
     Inherits Form

@@ -46,12 +46,17 @@ Namespace Global.System.Data.OleDb
             Return f
         End Function
 
+        Private Shared ReadOnly CommonData As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData).Replace("\"c, "/"c)
+
         ' The SQLite file that stands for an Access database path.
         Friend Shared Function MapDatabase(p As String) As String
             Dim q = p.Trim().Trim(""""c).Replace("\"c, "/"c)
             Dim m = Regex.Match(q, "^[A-Za-z]:/+(.*)$")
             If m.Success Then
                 q = Path.Combine(DbFolder(), m.Groups(1).Value)
+            ElseIf q.StartsWith(CommonData & "/") Then
+                ' ProgramData as the running system names it (pfFolderPath) is the same folder as C:\ProgramData.
+                q = Path.Combine(DbFolder(), "ProgramData", q.Substring(CommonData.Length + 1))
             ElseIf q.StartsWith("//") Then
                 q = Path.Combine(DbFolder(), q.TrimStart("/"c))
             End If

@@ -319,7 +319,7 @@ Public Class Global_DalleVex_Activation
     Public Shared Async Function DownloadAndInstallUpdate(ByVal url As String, Setupversion As String) As Task(Of String)
         Try
             ' Define the download folder and file path
-            Dim downloadFolder As String = pfFolderPath & "\Contoso\eCAAT\"
+            Dim downloadFolder As String = pfFolderPath & "\PRISAREX\eCAAT\"
             If Not Directory.Exists(downloadFolder) Then
                 Directory.CreateDirectory(downloadFolder)
             End If

@@ -46,10 +46,10 @@ Namespace My
         ' Servers and hosts the program contacts. Application-scoped; the defaults point at this
         ' machine, so nothing elsewhere is contacted unless WinCAAT.exe.config names another host.
 
-        '''<summary>Server (host,port) of the CRM licence database tried first.</summary>
+        '''<summary>Server (host,port) of the CRM licence database tried first, with a short connect timeout.</summary>
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("localhost,1433")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("localhost,1433;Connect Timeout=1")>  _
         Public ReadOnly Property CRM_Server() As String
             Get
                 Return CType(Me("CRM_Server"),String)

@@ -44,17 +44,17 @@ Partial Public Class Frm_ActivateFormattedSystem
                 ' leaves the key unset.
                 If UserType = "0" Then
                     REG = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
-                    REG = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java", True)
+                    REG = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java", True)
                 ElseIf UserType = "1" Then
 
                     REG = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
 
-                    REG = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java", True)
+                    REG = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java", True)
                 End If
 
                 ' The decrypted value has the form "<address>@<flags>", so index 1 after splitting
                 ' on "@" is the comma-separated flag list written below.
-                DecodedString = DecryprJustMeBoth(gWinPwd, REG.GetValue("Wpps"))
+                DecodedString = DecryprJustMeBoth(gWinPwd, REG.GetValue("WPPS"))
                 Dim WPPS As String() = DecodedString.Split("@")
                 Dim Java As String() = WPPS(1).Split(",")
                 ' Each entry is the text "True" or "False" produced when the list was built. Its
@@ -164,7 +164,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Dim FUID As String
         Dim RFID As String
         Dim WID As String = Nothing
-        Dim KeyPath As String = "SelveTec\\Java"
+        Dim KeyPath As String = "WinCAAT\\Java"
 
         Dim writekey_WPPS_Reg As Microsoft.Win32.RegistryKey
         If UserType = "0" Then
@@ -467,7 +467,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Try
             Dim writekey_Server_Version As Microsoft.Win32.RegistryKey
             writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
-            writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\SelveTec\\" & regkey_key_To_update & "", True)
+            writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update & "", True)
 
             ' The version is encrypted with the same routine and password as the other stored
             ' values.

@@ -43,15 +43,15 @@ Partial Public Class Frm_Activate_Demo_License
                 Dim Java_Key As RegistryKey = Nothing
                 If UserType = "0" Then
                     Java_Key = Registry.CurrentUser.OpenSubKey("Software", True)
-                    Java_Key = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java", True)
+                    Java_Key = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java", True)
                 ElseIf UserType = "1" Then
                     Java_Key = Registry.LocalMachine.OpenSubKey("Software", True)
-                    Java_Key = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java", True)
+                    Java_Key = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java", True)
                 End If
                 ' The decrypted value is expected to read "<prefix>@<flags>", with the flags as
                 ' comma-separated booleans after the first "@". Registry value names are
                 ' case-insensitive, so "Wpps" here is the same value written as "WPPS" below.
-                WPPS_java_Decrypt = DecryprJustMeBoth(gWinPwd, Java_Key.GetValue("Wpps"))
+                WPPS_java_Decrypt = DecryprJustMeBoth(gWinPwd, Java_Key.GetValue("WPPS"))
                 Dim Java_Split() As String = WPPS_java_Decrypt.Split("@")
                 Dim Java_Demo_deci() As String
 
@@ -127,7 +127,7 @@ Partial Public Class Frm_Activate_Demo_License
 
         End Try
         Dim WID As String = Nothing
-        Dim influ_id As String = "SelveTec\\Java"
+        Dim influ_id As String = "WinCAAT\\Java"
         Dim CompID, FUID, RFID As String
         Dim Product_Key_WPPS_Java_Reg_Key As RegistryKey = Nothing
         ' UserType selects the hive: "0" means CurrentUser and "1" means LocalMachine. Any other
@@ -368,7 +368,7 @@ Partial Public Class Frm_Activate_Demo_License
     Private Sub Updating_of_Latest_Version_Number_In_registry(ByVal regkey_key_To_update As String, ByVal Key As String, ByVal version As String)
         Try
             Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software", True)
-            regkey = Registry.LocalMachine.OpenSubKey("Software\\SelveTec\\" & regkey_key_To_update, True)
+            regkey = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update, True)
             regkey.SetValue(Key, EncryptJustMeBoth(gWinPwd, version))
             regkey.Close()
         Catch ex As Exception

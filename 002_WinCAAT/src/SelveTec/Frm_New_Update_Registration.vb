@@ -28,9 +28,9 @@ Public Class Frm_New_Update_Registration
         Try
             If Register_From_Which_Tab = 1 Then
                 If Type_of_user = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java_e", True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_e", True)
                 ElseIf Type_of_user = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java_e", True)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_e", True)
                 End If
 
                 encripxtedkey = regKey.GetValue("Digit16", "0")
@@ -38,45 +38,45 @@ Public Class Frm_New_Update_Registration
 
             ElseIf Register_From_Which_Tab = 3 Then
                 If Type_of_user = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java_CE", True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CE", True)
                 ElseIf Type_of_user = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java_CE", True)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CE", True)
                 End If
 
                 encripxtedkey = regKey.GetValue("Digit16", "0")
                 EnCustname = regKey.GetValue("USERID", "0")
             ElseIf Register_From_Which_Tab = 7 Then
                 If Type_of_user = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java_s", True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_s", True)
                 ElseIf Type_of_user = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java_s", True)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_s", True)
                 End If
 
                 encripxtedkey = regKey.GetValue("Digit16", "0")
                 EnCustname = regKey.GetValue("USERID", "0")
             ElseIf Register_From_Which_Tab = 8 Then
                 If Type_of_user = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java_eP", True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_eP", True)
                 ElseIf Type_of_user = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java_eP", True)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_eP", True)
                 End If
 
                 encripxtedkey = regKey.GetValue("Digit16", "0")
                 EnCustname = regKey.GetValue("USERID", "0")
             ElseIf Register_From_Which_Tab = 10 Then
                 If Type_of_user = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java_CEP", True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CEP", True)
                 ElseIf Type_of_user = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java_CEP", True)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CEP", True)
                 End If
 
                 encripxtedkey = regKey.GetValue("Digit16", "0")
                 EnCustname = regKey.GetValue("USERID", "0")
             ElseIf Register_From_Which_Tab = 12 Then
                 If Type_of_user = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\SelveTec\Java_SCT", True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_SCT", True)
                 ElseIf Type_of_user = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\SelveTec\Java_SCT", True)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_SCT", True)
                 End If
 
                 encripxtedkey = regKey.GetValue("Digit16", "0")

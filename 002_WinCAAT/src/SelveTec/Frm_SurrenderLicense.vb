@@ -44,7 +44,7 @@ Partial Public Class Frm_SurrenderLicense
                     rkWpps1 = Registry.LocalMachine.OpenSubKey("Software\" & kstrRegSubKeyName, True)
                 End If
                 ' If the value is missing, "0" is what gets written to WPPS.
-                Final_WPPS = rkWpps1.GetValue("Wpps", "0")
+                Final_WPPS = rkWpps1.GetValue("WPPS", "0")
                 rkWpps1.Close()
                 Query = Nothing
                 Query = "Update [JAVA] set [WPPS] = ? where [CompID] = ? and [FUID] = ? "
@@ -135,7 +135,7 @@ Partial Public Class Frm_SurrenderLicense
         Dim result As String = Nothing
         Dim WPPS_Result As String = Nothing
         Dim Current_user_reg As Microsoft.Win32.RegistryKey
-        Current_user_reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\SelveTec\\" & "Java", True)
+        Current_user_reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\\" & "Java", True)
         Try
             result = Current_user_reg.GetValue("END", 0)
         Catch ex As Exception

@@ -149,7 +149,7 @@ Partial Public Class Class_exe_Loading
 
                     ' These four writes share one handler, so a failure stops the writes at that
                     ' value and the earlier values stay written.
-                    key.SetValue("COMPID", Activation_Global_Variables.EncryptJustMeBoth_Global(Activation_Global_Variables.gWinPwd, Migration_System_Mother_Board_DEMO))
+                    key.SetValue("CompID", Activation_Global_Variables.EncryptJustMeBoth_Global(Activation_Global_Variables.gWinPwd, Migration_System_Mother_Board_DEMO))
                     key.SetValue("FUID", Activation_Global_Variables.EncryptJustMeBoth_Global(Activation_Global_Variables.gWinPwd, Migration_System_Processor_ID_DEMO))
                     key.SetValue("WID", Activation_Global_Variables.EncryptJustMeBoth_Global(Activation_Global_Variables.gWinPwd, Migration_System_MAC_Address_DEMO))
                     key.SetValue("RFID", Activation_Global_Variables.EncryptJustMeBoth_Global(Activation_Global_Variables.gWinPwd, Migration_System_VolumeSerial_DEMO))

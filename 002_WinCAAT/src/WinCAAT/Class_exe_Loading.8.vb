@@ -119,7 +119,7 @@ Partial Public Class Class_exe_Loading
             ' Fingerprint writes have their own Try so that a failure here still lets the key be
             ' closed. KLID and DPID may already be saved at that point.
             Try
-                key.SetValue("COMPID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_Mother_Board_DEMO))
+                key.SetValue("CompID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_Mother_Board_DEMO))
                 key.SetValue("FUID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_Processor_ID_DEMO))
                 key.SetValue("WID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_MAC_Address_DEMO))
                 key.SetValue("RFID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_VolumeSerial_DEMO))
@@ -197,7 +197,7 @@ Partial Public Class Class_exe_Loading
             ElseIf Identify_Loc_Current_User = 1 Then
                 key = Registry.LocalMachine.OpenSubKey("Software\" & rkkey, True)
             End If
-            myData = key.GetValue("Wpps", "0")
+            myData = key.GetValue("WPPS", "0")
             myData = DecryprJustMeBoth_Global(gWinPwd, myData)
             Dim firstPartVal() As String = myData.Split("@")
             ' If the decrypted text has no "@", index 1 throws and nothing is written.

@@ -22,7 +22,7 @@ Partial Public Class Class_exe_Loading
                     regKey = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & keyName, False)
                 End If
                 Dim Cnt_i As Integer = 0
-                If DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("COMPID")) = Migration_System_Mother_Board_DEMO Then Cnt_i += 1
+                If DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("CompID")) = Migration_System_Mother_Board_DEMO Then Cnt_i += 1
                 If DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("FUID")) = Migration_System_Processor_ID_DEMO Then Cnt_i += 1
                 If DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("WID")) = Migration_System_MAC_Address_DEMO Then Cnt_i += 1
                 If DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("RFID")) = Migration_System_VolumeSerial_DEMO Then Cnt_i += 1
@@ -30,10 +30,10 @@ Partial Public Class Class_exe_Loading
                     Try
                         Dim WPPS_Data As String = Nothing
                         If keyName = "Java" Then
-                            Dim WPPS_Reg As String = DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("Wpps", "0"))
+                            Dim WPPS_Reg As String = DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("WPPS", "0"))
                             WPPS_Data = cHardware.GetMACAddress.Trim & "@" & WPPS_Reg.Split("@"c)(1)
                         End If
-                        regKey.SetValue("COMPID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_Mother_Board_DEMO))
+                        regKey.SetValue("CompID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_Mother_Board_DEMO))
                         regKey.SetValue("FUID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_Processor_ID_DEMO))
                         regKey.SetValue("WID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_MAC_Address_DEMO))
                         regKey.SetValue("RFID", EncryptJustMeBoth_Global(gWinPwd, Migration_System_VolumeSerial_DEMO))

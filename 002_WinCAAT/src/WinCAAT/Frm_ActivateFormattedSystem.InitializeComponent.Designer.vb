@@ -223,8 +223,8 @@ Partial Class Frm_ActivateFormattedSystem
         '
         'Containers
         '
-        Me.TabControl1.TabPages.Add(Me.TabPage_Register)
         Me.TabControl1.TabPages.Add(Me.TabPage_Validate)
+        Me.TabControl1.TabPages.Add(Me.TabPage_Register)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Panel1)
         Me.Panel1.Controls.Add(Me.Btn_Help)

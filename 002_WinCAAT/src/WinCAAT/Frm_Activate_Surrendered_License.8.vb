@@ -23,7 +23,7 @@ Partial Public Class Frm_Activate_Surrendered_License
                 key_Read = Registry.LocalMachine.OpenSubKey("Software\" & subKey_Read, True)
             End If
 
-            DescryptGWinPwd = DecryprJustMeBoth(gWinPwd, key_Read.GetValue("Wpps"))
+            DescryptGWinPwd = DecryprJustMeBoth(gWinPwd, key_Read.GetValue("WPPS"))
 
             values = DescryptGWinPwd.Split("@"c)
             values1 = values(1).Split(","c)

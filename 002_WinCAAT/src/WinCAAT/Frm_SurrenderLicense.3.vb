@@ -401,7 +401,7 @@ Partial Public Class Frm_SurrenderLicense
             ElseIf Type_of_user = 1.0 Then
                 Key = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\" & kstrRegSubKeyName, True) ' For AdminUser
             End If
-            Reg_App_Name = Key.GetValue("Wpps", "0")
+            Reg_App_Name = Key.GetValue("WPPS", "0")
             Reg_App_Name = DecryprJustMeBoth(gWinPwd, Reg_App_Name)
             Dim STR() As String
             STR = Reg_App_Name.Split("@")

@@ -235,7 +235,7 @@ Partial Public Class Frm_SurrenderLicense
 
             ' Registry value names are case-insensitive, so "Wpps" reads the value written as
             ' "WPPS". "0" means no flags are stored yet.
-            getWppsDataGR = CStr(KGRegistry.GetValue("Wpps", "0"))
+            getWppsDataGR = CStr(KGRegistry.GetValue("WPPS", "0"))
 
             If getWppsDataGR = "0" Then
 

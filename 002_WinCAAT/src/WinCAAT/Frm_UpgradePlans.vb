@@ -180,7 +180,7 @@ Public Class Frm_UpgradePlans
             ElseIf Type_of_user_Plan = 1 Then 'Check if it is system plan run from LocalMachine
                 dim_Key = Registry.LocalMachine.OpenSubKey("Software\" + kstrRegSubKeyName, False)
             End If
-            WPPS_status = dim_Key.GetValue("Wpps", "0")
+            WPPS_status = dim_Key.GetValue("WPPS", "0")
             WPPS_status = DecryprJustMeBoth(gWinPwd, WPPS_status)
             Dim WPPS() As String
             Dim wpps_Splited() As String = WPPS_status.Split("@")
@@ -438,7 +438,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -535,7 +535,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -630,7 +630,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -727,7 +727,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -822,7 +822,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -919,7 +919,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1015,7 +1015,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1100,7 +1100,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1184,7 +1184,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1269,7 +1269,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1353,7 +1353,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1437,7 +1437,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1522,7 +1522,7 @@ Public Class Frm_UpgradePlans
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
-                Dim_ProcessorID = dim_Key.GetValue("FuID", "0")
+                Dim_ProcessorID = dim_Key.GetValue("FUID", "0")
                 Dim_ProcessorID = DecryprJustMeBoth(gWinPwd, Dim_ProcessorID.ToString())
                 Dim_VolumeSerialID = dim_Key.GetValue("RFID", "0")
                 Dim_VolumeSerialID = DecryprJustMeBoth(gWinPwd, Dim_VolumeSerialID.ToString())
@@ -1854,7 +1854,7 @@ Public Class Frm_UpgradePlans
             ElseIf Type_of_user_Plan = 1 Then 'Check if it is system plan run from LocalMachine
                 dim_Key = Registry.LocalMachine.OpenSubKey("Software\" + kstrRegSubKeyName, True)
             End If
-            existing_wpps_regKey = dim_Key.GetValue("Wpps", "0")
+            existing_wpps_regKey = dim_Key.GetValue("WPPS", "0")
             existing_wpps_regKey = DecryprJustMeBoth(gWinPwd, existing_wpps_regKey)
             wpps_Splited = existing_wpps_regKey.Split("@")
             Dim Application_Access() As String = wpps_Splited(1).Split(",")

@@ -1023,7 +1023,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
                 Dim regKey1 As RegistryKey
                 regKey1 = Registry.LocalMachine.OpenSubKey("Software", True)
                 regKey1 = Registry.LocalMachine.OpenSubKey("Software\MicrosoftWave3XL\Java", True)
-                WPPS = DecryprJustMeBoth_Global(gWinPwd, regKey1.GetValue("Wpps"))
+                WPPS = DecryprJustMeBoth_Global(gWinPwd, regKey1.GetValue("WPPS"))
                 Dim Before As String() = WPPS.Split("@")
                 Dim after As String() = Before(1).Split(",")
                 If after(0).ToString Then

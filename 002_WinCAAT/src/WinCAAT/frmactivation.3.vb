@@ -539,7 +539,7 @@ Partial Public Class frmactivation
                 CurrentReg = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
             End If
             CurrentReg = CurrentReg.CreateSubKey(kstrRegSubKeyName)
-            Dim CID As String = CurrentReg.GetValue("Compid", "0")
+            Dim CID As String = CurrentReg.GetValue("CompID", "0")
             Dim FUID1 As String = CurrentReg.GetValue("FUID", "0")
             Dim LOCALPATH1 As String = CurrentReg.GetValue("LOCALPATH", "0")
             Dim RFID1 As String = CurrentReg.GetValue("RFID", "0")

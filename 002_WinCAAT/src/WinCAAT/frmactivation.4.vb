@@ -130,7 +130,7 @@ Partial Public Class frmactivation
                     ElseIf UserType = "1" Then
                         oReg = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\" + kstrRegSubKeyName, True)
                     End If
-                    Dim tCompid As String = oReg.GetValue("Compid", "0")
+                    Dim tCompid As String = oReg.GetValue("CompID", "0")
                     Dim tFUID As String = oReg.GetValue("FUID", "0")
                     Dim tLocalPath As String = oReg.GetValue("LOCALPATH", "0")
                     Dim tRFID As String = oReg.GetValue("RFID", "0")

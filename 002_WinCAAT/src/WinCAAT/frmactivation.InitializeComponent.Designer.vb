@@ -791,10 +791,10 @@ Partial Class frmactivation
         '
         'Containers
         '
-        Me.TabControl1.TabPages.Add(Me.TabPage_Registration)
-        Me.TabControl1.TabPages.Add(Me.TabPage_GetActivation)
-        Me.TabControl1.TabPages.Add(Me.TabPage_ActivateSurrenderLicense)
         Me.TabControl1.TabPages.Add(Me.TabPage_Welcome)
+        Me.TabControl1.TabPages.Add(Me.TabPage_ActivateSurrenderLicense)
+        Me.TabControl1.TabPages.Add(Me.TabPage_GetActivation)
+        Me.TabControl1.TabPages.Add(Me.TabPage_Registration)
         Me.Controls.Add(Me.Panel4)
         Me.Controls.Add(Me.TabControl1)
         Me.Panel4.Controls.Add(Me.CmdCancel)

@@ -128,6 +128,13 @@ Namespace My.Resources
             End Get
         End Property
 
+        Friend ReadOnly Property SelveTec_Software_FAQs() As Byte()
+            Get
+                Dim obj As Object = ResourceManager.GetObject("SelveTec_Software_FAQs", resourceCulture)
+                Return CType(obj, Byte())
+            End Get
+        End Property
+
         Friend ReadOnly Property GMS_GSTLedgers() As System.Drawing.Bitmap
             Get
                 Dim obj As Object = ResourceManager.GetObject("GMS_GSTLedgers", resourceCulture)

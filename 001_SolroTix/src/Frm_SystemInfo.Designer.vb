@@ -1,0 +1,67 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class Frm_SystemInfo
+    Inherits System.Windows.Forms.Form
+
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    Private components As System.ComponentModel.IContainer
+
+    'The layout is written in code (no .resx): every control is created and placed here.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.DataGridView1 = New System.Windows.Forms.DataGridView()
+        Me.Btn_Close = New System.Windows.Forms.Button()
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'DataGridView1
+        '
+        Me.DataGridView1.Name = "DataGridView1"
+        Me.DataGridView1.Location = New System.Drawing.Point(12, 12)
+        Me.DataGridView1.Size = New System.Drawing.Size(496, 270)
+        Me.DataGridView1.AllowUserToResizeRows = False
+        Me.DataGridView1.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
+        Me.DataGridView1.ReadOnly = True
+        Me.DataGridView1.AllowUserToAddRows = False
+        Me.DataGridView1.AllowUserToDeleteRows = False
+        Me.DataGridView1.RowHeadersVisible = False
+        Me.DataGridView1.Columns.Add("Item", "Item")
+        Me.DataGridView1.Columns.Add("Value", "Value")
+        Me.DataGridView1.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        '
+        'Btn_Close
+        '
+        Me.Btn_Close.Name = "Btn_Close"
+        Me.Btn_Close.Text = "Close"
+        Me.Btn_Close.Location = New System.Drawing.Point(423, 292)
+        Me.Btn_Close.Size = New System.Drawing.Size(85, 26)
+        '
+        'Frm_SystemInfo
+        '
+        Me.ClientSize = New System.Drawing.Size(520, 330)
+        Me.Controls.Add(Me.DataGridView1)
+        Me.Controls.Add(Me.Btn_Close)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.CancelButton = Me.Btn_Close
+        Me.Name = "Frm_SystemInfo"
+        Me.Text = "System Info"
+        CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+    End Sub
+
+    Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
+    Friend WithEvents Btn_Close As System.Windows.Forms.Button
+End Class
