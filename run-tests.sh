@@ -4,7 +4,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
 runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
-projects=(stubs/ExcelHost/ExcelHost.vbproj tests/WinCAAT.Tests/WinCAAT.Tests.vbproj)
+projects=(stubs/ExcelHost/ExcelHost.vbproj tests/WinCAAT.Tests/WinCAAT.Tests.vbproj tests/SolroTix.Tests/SolroTix.Tests.vbproj)
 for p in "${projects[@]}"; do [ -f "$p" ] && dotnet build "$p" -nologo -v q -clp:ErrorsOnly; done
 total=0 failed=0 status=0
 for t in tests/*/bin/Debug/*.Tests.dll; do

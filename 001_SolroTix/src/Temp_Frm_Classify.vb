@@ -52,7 +52,7 @@ Partial Public Class Temp_Frm_Classify
     ''' No initializer, so this field is Nothing until something assigns a new ArrayList. Calling
     ''' Add, Count or an indexer before then throws NullReferenceException.
     ''' </summary>
-    Private Ary_Compute_Result As ArrayList
+    Private Ary_Compute_Result As New ArrayList
     ''' <summary>
     ''' In VB.NET one As clause applies to every name in the list, so all four fields are Object,
     ''' not just PriColName. They are separate from the String fields SColType and pColType, and

@@ -500,12 +500,15 @@ Namespace Microsoft.Office.Interop.Excel
         End Sub
 
         Public Function Delete(Optional Shift As Object = Nothing) As Object
+            ' Rows and columns past the last used one are empty: deleting them changes nothing, so they are skipped.
+            Dim lastR = If(XL.LastRowUsed(XLCellsUsedOptions.All)?.RowNumber(), 0)
+            Dim lastC = If(XL.LastColumnUsed(XLCellsUsedOptions.All)?.ColumnNumber(), 0)
             If Areas.All(Function(x) x.FullRows) Then
-                For Each rs In Runs(Areas.SelectMany(Function(x) Enumerable.Range(x.R1, x.Rows)).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
+                For Each rs In Runs(Areas.SelectMany(Function(x) Enumerable.Range(x.R1, Math.Max(0, Math.Min(x.R2, lastR) - x.R1 + 1))).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
                     XL.Rows(rs.Item1, rs.Item2).Delete()
                 Next
             ElseIf Areas.All(Function(x) x.FullCols) Then
-                For Each cs In Runs(Areas.SelectMany(Function(x) Enumerable.Range(x.C1, x.Cols)).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
+                For Each cs In Runs(Areas.SelectMany(Function(x) Enumerable.Range(x.C1, Math.Max(0, Math.Min(x.C2, lastC) - x.C1 + 1))).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
                     XL.Columns(cs.Item1, cs.Item2).Delete()
                 Next
             Else

@@ -11,7 +11,7 @@ Imports Microsoft.Win32
 ''' Runs the program's own code on a UI thread of its own (under Xvfb). A timer on that thread
 ''' records every window the code opens, message boxes included, and closes it, so ShowDialog and
 ''' MessageBox.Show return: message boxes are answered with Reply (OK boxes with OK), forms are
-''' first given to OnForm, which may use them (click, type), and closed if still open.
+''' first given to OnForm, which may use them (type, click), and closed if still open.
 ''' </summary>
 Friend Class Session
     ''' <summary>What was shown, in order: "caption: text" of each message box, the type name of each form.</summary>
@@ -20,6 +20,8 @@ Friend Class Session
     Public ReadOnly Forms As New List(Of Form)
     Public Reply As Func(Of String, DialogResult) = Function(text) DialogResult.No
     Public OnForm As Action(Of Form)
+    ''' <summary>Exceptions the program did not handle: out of what OnForm did (a click), or left to Windows Forms.</summary>
+    Public ReadOnly Errors As New List(Of Exception)
     Private ReadOnly handled As New HashSet(Of Form)
 
     ''' <summary>
@@ -30,14 +32,19 @@ Friend Class Session
         Dim home As String = Environment.GetEnvironmentVariable("HOME")
         Environment.SetEnvironmentVariable("MONO_REGISTRY_PATH", Path.Combine(home, ".mono", "machine-registry"))
         WinCAAT.pfFolderPath = Path.Combine(home, "ProgramData")
-        Directory.CreateDirectory(WinCAAT.pfFolderPath & "\PRISAREX\eCAAT")
+        If Directory.Exists(WinCAAT.pfFolderPath) Then Directory.Delete(WinCAAT.pfFolderPath, True)
+        Directory.CreateDirectory(Folder)
         Registry.CurrentUser.DeleteSubKeyTree("Software\WinCAAT", False)
+        Registry.CurrentUser.DeleteSubKeyTree("Software\Microsoft", False)
         Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\Microsoft", False)
+        Registry.LocalMachine.DeleteSubKeyTree("SOFTWARE\WOW6432Node", False)
         WinCAAT.Blocked_from_server = False
         WinCAAT.CRM_Connection_String = Nothing
+        WinCAAT.Identify_Loc_Current_User = Nothing
     End Sub
 
-    Public ReadOnly Property Folder As String
+    ''' <summary>%ProgramData%\PRISAREX\eCAAT of the program.</summary>
+    Public Shared ReadOnly Property Folder As String
         Get
             Return WinCAAT.pfFolderPath & "\PRISAREX\eCAAT"
         End Get
@@ -49,6 +56,7 @@ Friend Class Session
         Dim t As New Thread(Sub()
                                 ' Mono starts a timer only on a thread that has a message queue: DoEvents makes it.
                                 Application.DoEvents()
+                                AddHandler Application.ThreadException, AddressOf Unhandled
                                 Dim timer As New System.Windows.Forms.Timer With {.Interval = 150}
                                 AddHandler timer.Tick, AddressOf Tick
                                 timer.Start()
@@ -59,6 +67,7 @@ Friend Class Session
                                 End Try
                                 timer.Stop()
                                 timer.Dispose()
+                                RemoveHandler Application.ThreadException, AddressOf Unhandled
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
         t.Start()
@@ -66,12 +75,12 @@ Friend Class Session
         If err IsNot Nothing Then Throw New TargetInvocationException(err)
     End Sub
 
-    ''' <summary>Runs the program's job dispatch (what main() does with the command-line arguments).</summary>
+    ''' <summary>Runs the program's job dispatch with a job name, as main() does with the command-line arguments.</summary>
     Public Sub Dispatch(job As String, Optional arg2 As String = Nothing, Optional arg3 As String = Nothing)
         Run(Sub() Invoke(GetType(WinCAAT.Class_exe_Loading), Nothing, "Pass_Arguments_and_Decide_The_functions_to_Use", job, arg2, arg3))
     End Sub
 
-XX that is not public (a handler or the function behind a button).</summary>
+    ''' <summary>Calls a method of the program that is not public (a handler, or the function behind a button).</summary>
     Public Shared Function Invoke(type As Type, target As Object, name As String, ParamArray args As Object()) As Object
         Dim m As MethodInfo = type.GetMethod(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance)
         Try
@@ -81,28 +90,62 @@ XX that is not public (a handler or the function behind a button).</summary>
         End Try
     End Function
 
-    ''' <summary>A field of the program that is not public.</summary>
-    Public Shared Function Field(target As Object, name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static).GetValue(target)
-    End Function
-
-    Private Sub Tick(sender As Object, e As EventArgs)
+    ''' <summary>Clicks a control of a form: raises its Click event (also when it sits on a tab page not shown).</summary>
+    Public Shared Sub Click(form As Form, control As String)
         Try
-            Tick2()
-        Catch ex As Exception
-            IO.File.AppendAllText("/tmp/w17/tick.log", "OUTER " & ex.ToString() & vbLf)
+            GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Field(form, control), {EventArgs.Empty})
+        Catch ex As TargetInvocationException
+            Throw ex.InnerException
         End Try
     End Sub
-    Private Sub Tick2()
-        Dim open As Form() = Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
-        If Environment.GetEnvironmentVariable("TICKLOG") IsNot Nothing Then IO.File.AppendAllText("/tmp/w17/tick.log", String.Join(";", open.Select(Function(x) x.GetType().Name & "/" & x.Visible & "/" & x.IsDisposed)) & vbLf)
-        For Each f As Form In open
-            Try
-                If handled.Contains(f) OrElse f.IsDisposed OrElse f.InvokeRequired Then Continue For
-            Catch ex As Exception
-                IO.File.AppendAllText("/tmp/w17/tick.log", ex.ToString() & vbLf)
-                Continue For
-            End Try
+
+    ''' <summary>A field (or WithEvents control) of the program that is not public.</summary>
+    Public Shared Function Field(target As Object, name As String) As Object
+        Const all As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+        Dim p As PropertyInfo = target.GetType().GetProperty(name, all)
+        If p IsNot Nothing Then Return p.GetValue(target)
+        Return target.GetType().GetField(name, all).GetValue(target)
+    End Function
+
+    ''' <summary>A text of the program's resources (My.Resources), e.g. a .bat script.</summary>
+    Public Shared Function Resource(name As String) As String
+        Dim t As Type = GetType(WinCAAT.Class_exe_Loading).Assembly.GetType("My.Resources.Resources")
+        Return CStr(t.GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Static).GetValue(Nothing))
+    End Function
+
+    ''' <summary>Writes a value under HKCU\Software\WinCAAT\key encrypted as the program writes its licence values.</summary>
+    Public Shared Sub Put(key As String, name As String, plain As String)
+        Using k As RegistryKey = Registry.CurrentUser.CreateSubKey("Software\WinCAAT\" & key)
+            k.SetValue(name, WinCAAT.EncryptJustMeBoth_Global(WinCAAT.gWinPwd, plain))
+        End Using
+    End Sub
+
+    ''' <summary>A value under HKCU\Software\WinCAAT\key decrypted; Nothing when the key or value is missing.</summary>
+    Public Shared Function Read(key As String, name As String) As String
+        Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & key)
+            If k Is Nothing OrElse k.GetValue(name) Is Nothing Then Return Nothing
+            Return WinCAAT.DecryprJustMeBoth_Global(WinCAAT.gWinPwd, CStr(k.GetValue(name)))
+        End Using
+    End Function
+
+    ''' <summary>True when HKCU\Software\WinCAAT still holds the licence key.</summary>
+    Public Shared ReadOnly Property LicenceKeyExists As Boolean
+        Get
+            Using k As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java")
+                Return k IsNot Nothing
+            End Using
+        End Get
+    End Property
+
+    ''' <summary>An exception the program left to Windows Forms (e.g. from a form's Load): recorded with the others.</summary>
+    Private Sub Unhandled(sender As Object, e As ThreadExceptionEventArgs)
+        Errors.Add(e.Exception)
+    End Sub
+
+    Private Sub Tick(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().Reverse().ToArray()
+            ' Windows of other threads (the program's wait window) are left alone.
+            If handled.Contains(f) OrElse f.IsDisposed OrElse f.InvokeRequired Then Continue For
             Dim kind As Type = f.GetType()
             If kind.FullName = "System.Windows.Forms.MessageBox+MessageBoxForm" Then
                 handled.Add(f)
@@ -115,8 +158,16 @@ XX that is not public (a handler or the function behind a button).</summary>
                 handled.Add(f)
                 Shown.Add(kind.Name)
                 Forms.Add(f)
-                OnForm?.Invoke(f)
-                If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                ' Posted, not called: the timer does not tick again until this handler returns, and
+                ' what OnForm does may open further windows that the timer has to close.
+                f.BeginInvoke(New MethodInvoker(Sub()
+                                                    Try
+                                                        OnForm?.Invoke(f)
+                                                    Catch ex As Exception
+                                                        Errors.Add(ex)
+                                                    End Try
+                                                    If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                End Sub))
                 Return
             End If
         Next

@@ -111,7 +111,7 @@ Partial Public Class Class_exe_Loading
     Private Shared Function Get_type_of_User() As String
         Dim Result As String = Nothing
 
-        Dim gUserPwd As String = "WinCAAT\\Java"
+        Dim gUserPwd As String = "WinCAAT\Java"
         Dim RegKey As Microsoft.Win32.RegistryKey
         RegKey = Registry.CurrentUser.OpenSubKey("Software\" & gUserPwd, True)
         Identify_Loc_Current_User = RegKey.GetValue("UType")
@@ -130,7 +130,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_e", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_e", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -148,7 +148,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_T", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_T", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -166,7 +166,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_ce", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_ce", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -185,7 +185,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_IB", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_IB", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -204,7 +204,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_ST", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_ST", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -223,7 +223,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CT", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CT", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -242,7 +242,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_S", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_S", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -261,7 +261,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_eP", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_eP", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -280,7 +280,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_TP", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_TP", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -299,7 +299,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CEP", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CEP", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -319,7 +319,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CTP", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CTP", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -338,7 +338,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_SCT", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_SCT", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then
@@ -356,7 +356,7 @@ Partial Public Class Class_exe_Loading
                 Try
                     Code = Nothing
                     Dim rKey As Microsoft.Win32.RegistryKey
-                    rKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_GSC", True)
+                    rKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_GSC", True)
                     Code = DecryprJustMeBoth_Global(gWinPwd, rKey.GetValue("DPID"))
                     rKey.Close()
                     If Code = "PAID" Then

@@ -136,7 +136,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Catch e As Exception
             WindowsID = " "
         End Try
-        Dim WincatPath As String = "WinCAAT\\Java_e"
+        Dim WincatPath As String = "WinCAAT\Java_e"
         Dim key As RegistryKey
         If UserType = "0" Then
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
@@ -301,7 +301,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Catch e As Exception
             WindowsID = " "
         End Try
-        Dim WincatPath As String = "WinCAAT\\Java_CE"
+        Dim WincatPath As String = "WinCAAT\Java_CE"
         Dim key As RegistryKey
         If UserType = "0" Then
             key = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)

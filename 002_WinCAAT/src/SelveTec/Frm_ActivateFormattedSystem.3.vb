@@ -103,7 +103,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         End Try
 
 
-        Dim path As String = "WinCAAT\\Java_ST"
+        Dim path As String = "WinCAAT\Java_ST"
 
         'Create a new subkey or open it if already exists 
         'under the Software key of the selected base in Writable mode 
@@ -341,7 +341,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         End Try
 
 
-        Dim path As String = "WinCAAT\\Java_CT"
+        Dim path As String = "WinCAAT\Java_CT"
 
         'Create a new subkey or open it if already exists 
         'under the Software key of the selected base in Writable mode 

@@ -164,7 +164,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Dim FUID As String
         Dim RFID As String
         Dim WID As String = Nothing
-        Dim KeyPath As String = "WinCAAT\\Java"
+        Dim KeyPath As String = "WinCAAT\Java"
 
         Dim writekey_WPPS_Reg As Microsoft.Win32.RegistryKey
         If UserType = "0" Then
@@ -467,7 +467,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Try
             Dim writekey_Server_Version As Microsoft.Win32.RegistryKey
             writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
-            writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update & "", True)
+            writekey_Server_Version = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update & "", True)
 
             ' The version is encrypted with the same routine and password as the other stored
             ' values.

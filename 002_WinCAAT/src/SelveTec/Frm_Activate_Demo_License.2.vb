@@ -111,7 +111,7 @@ Partial Public Class Frm_Activate_Demo_License
                 Catch ex As Exception
                     wid = " "
                 End Try
-                Dim DBPWD12345 As String = "WinCAAT\\Java_IB"
+                Dim DBPWD12345 As String = "WinCAAT\Java_IB"
                 Dim rk2345 As RegistryKey
                 ' UserType must be "0" (current user) or "1" (local machine). Otherwise rk2345
                 ' stays Nothing and CreateSubKey throws. The local machine hive needs write access
@@ -341,7 +341,7 @@ Partial Public Class Frm_Activate_Demo_License
                 Catch ex As Exception
                     wid = " "
                 End Try
-                Dim DBPWD12345 As String = "WinCAAT\\Java_ST"
+                Dim DBPWD12345 As String = "WinCAAT\Java_ST"
                 Dim rk2345 As RegistryKey
                 ' UserType must be "0" (current user) or "1" (local machine). Otherwise
                 ' CreateSubKey is called on Nothing and throws.

@@ -137,7 +137,7 @@ Partial Public Class Frm_Activate_Demo_License
         End Try
 
 
-        Dim SubKey As String = "WinCAAT\\Java_SCT"
+        Dim SubKey As String = "WinCAAT\Java_SCT"
         Dim regKey As Microsoft.Win32.RegistryKey
 
         ' UserType must be "0" for HKEY_CURRENT_USER or "1" for HKEY_LOCAL_MACHINE. Any other
@@ -409,7 +409,7 @@ Partial Public Class Frm_Activate_Demo_License
         End Try
 
 
-        Dim SubKey As String = "WinCAAT\\Java_GSC"
+        Dim SubKey As String = "WinCAAT\Java_GSC"
         Dim regKey As Microsoft.Win32.RegistryKey
         ' "0" selects HKEY_CURRENT_USER and "1" selects HKEY_LOCAL_MACHINE. Any other UserType
         ' leaves regKey as Nothing.

@@ -127,7 +127,7 @@ Partial Public Class Frm_Activate_Demo_License
 
         End Try
         Dim WID As String = Nothing
-        Dim influ_id As String = "WinCAAT\\Java"
+        Dim influ_id As String = "WinCAAT\Java"
         Dim CompID, FUID, RFID As String
         Dim Product_Key_WPPS_Java_Reg_Key As RegistryKey = Nothing
         ' UserType selects the hive: "0" means CurrentUser and "1" means LocalMachine. Any other
@@ -368,7 +368,7 @@ Partial Public Class Frm_Activate_Demo_License
     Private Sub Updating_of_Latest_Version_Number_In_registry(ByVal regkey_key_To_update As String, ByVal Key As String, ByVal version As String)
         Try
             Dim regkey As RegistryKey = Registry.LocalMachine.OpenSubKey("Software", True)
-            regkey = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update, True)
+            regkey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, True)
             regkey.SetValue(Key, EncryptJustMeBoth(gWinPwd, version))
             regkey.Close()
         Catch ex As Exception

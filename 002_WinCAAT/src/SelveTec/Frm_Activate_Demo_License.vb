@@ -345,7 +345,7 @@ Partial Public Class Frm_Activate_Demo_License
         End Try
 
         Dim GCompanyNAme As String
-        GCompanyNAme = "WinCAAT\\" & "Java_e"
+        GCompanyNAme = "WinCAAT\" & "Java_e"
 
         Dim sKey As RegistryKey
         If UserType = "0" Then

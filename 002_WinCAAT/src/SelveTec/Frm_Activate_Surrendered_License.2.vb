@@ -117,7 +117,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         Catch ex As Exception
             Temp_Ckh_Pro3 = " "
         End Try
-        key_Null_Space = "WinCAAT\\Java_eP"
+        key_Null_Space = "WinCAAT\Java_eP"
         ' Only 0 writes under HKCU and only 1 writes under HKLM. The HKLM branch needs write
         ' access to that hive.
         If Reactivate_Type_of_user = 0 Then
@@ -341,7 +341,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         End Try
         ' This module's own key keeps its values apart from the eCAAT Pro set, which uses the same
         ' value names.
-        key_Null_Space = "WinCAAT\\Java_CEP"
+        key_Null_Space = "WinCAAT\Java_CEP"
         ' Only 0 (HKCU) and 1 (HKLM) open a key.
         If Reactivate_Type_of_user = 0 Then
             Key_track2000 = Registry.CurrentUser.OpenSubKey("Software", True)

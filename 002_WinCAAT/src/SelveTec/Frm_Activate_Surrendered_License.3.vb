@@ -100,7 +100,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             Wi = " "
         End Try
 
-        Dim SubKeyName As String = "WinCAAT\\Java_CTP"
+        Dim SubKeyName As String = "WinCAAT\Java_CTP"
         Dim rki As RegistryKey
         ' 0 writes under HKEY_CURRENT_USER and 1 under HKEY_LOCAL_MACHINE. The same value is later
         ' sent to the server as UType.
@@ -308,7 +308,7 @@ err_trap:
             Wi = " "
         End Try
 
-        Dim SubKeyName As String = "WinCAAT\\Java_GSC"
+        Dim SubKeyName As String = "WinCAAT\Java_GSC"
         Dim rki As RegistryKey
         If Reactivate_Type_of_user = 0 Then
             rki = Registry.CurrentUser.OpenSubKey("Software", True)

@@ -359,7 +359,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         Try
             Dim rkey As Microsoft.Win32.RegistryKey
             rkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software", True)
-            rkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\" + regkey_key_To_update, True)
+            rkey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\" + regkey_key_To_update, True)
             rkey.SetValue(Key, EncryptJustMeBoth(gWinPwd, version))
             rkey.Close()
         Catch ex As Exception

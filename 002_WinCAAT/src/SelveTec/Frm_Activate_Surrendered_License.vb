@@ -92,7 +92,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             End Try
 
             Dim key As String
-            key = "WinCAAT\\Java_CE"
+            key = "WinCAAT\Java_CE"
             Dim R As Microsoft.Win32.RegistryKey
             ' Reactivate_Type_of_user must be "0" (current user hive) or "1" (local machine hive).
             ' Any other value leaves R as Nothing and CreateSubKey throws.
@@ -321,7 +321,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             End Try
 
             Dim key As String
-            key = "WinCAAT\\Java_S"
+            key = "WinCAAT\Java_S"
             Dim R As Microsoft.Win32.RegistryKey
             ' Only "0" and "1" give R a value before CreateSubKey.
             If Reactivate_Type_of_user = 0 Then

@@ -242,9 +242,9 @@ SerialNoKey_MST_GMS.Surrender_Status = 0 and SerialNoKey_MST_GMS.Archive_Status 
         Return True
     End Function
     Private Sub CreateRegKeysNew_from_Local_Machine_to_CurrentUser()
-        Dim SelvetecsubKey As String = "WinCAAT\\Java"
+        Dim SelvetecsubKey As String = "WinCAAT\Java"
         Try
-            Dim sKeyName As String = "WinCAAT\\Java"
+            Dim sKeyName As String = "WinCAAT\Java"
             Dim key As RegistryKey
             Dim Gstr_usersettings As String = Nothing
             Dim Gstr_operatingsystemSettings As String = Nothing

@@ -135,7 +135,7 @@ Partial Public Class Frm_SurrenderLicense
         Dim result As String = Nothing
         Dim WPPS_Result As String = Nothing
         Dim Current_user_reg As Microsoft.Win32.RegistryKey
-        Current_user_reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\\" & "Java", True)
+        Current_user_reg = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & "Java", True)
         Try
             result = Current_user_reg.GetValue("END", 0)
         Catch ex As Exception
@@ -379,7 +379,7 @@ Partial Public Class Frm_SurrenderLicense
             Dim OFID As CurrentDate
             Digit16 = Nothing
             MainSID = Nothing
-            Dim subkeyName = "MicrosoftWave3XL\\" & "Java_e"
+            Dim subkeyName = "MicrosoftWave3XL\" & "Java_e"
             mainKey = Registry.LocalMachine.OpenSubKey("Software", True)
             ' CreateSubKey opens the key if it already exists. Writing under LocalMachine needs
             ' write access to that hive.

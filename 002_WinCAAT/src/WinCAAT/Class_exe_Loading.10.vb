@@ -74,7 +74,7 @@ Partial Public Class Class_exe_Loading
     Private Shared Function Check_for_Multiple_User_or_Not() As Boolean
         Try
 
-            Dim EXE_RegKey As String = "WinCAAT\\Java"
+            Dim EXE_RegKey As String = "WinCAAT\Java"
             Dim UType As String = Nothing
 
             Dim RegKey1 As Microsoft.Win32.RegistryKey
@@ -504,7 +504,7 @@ Partial Public Class Class_exe_Loading
 
     Public Shared Sub Block_Firewall_Make_UserSettings_For_todays_Date()
 
-        Dim EXE_RegKey As String = "WinCAAT\\Java"
+        Dim EXE_RegKey As String = "WinCAAT\Java"
 
         Dim RegKey1 As Microsoft.Win32.RegistryKey
 

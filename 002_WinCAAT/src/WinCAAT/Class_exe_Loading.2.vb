@@ -57,7 +57,7 @@ Partial Public Class Class_exe_Loading
                 'This is for checking the 'Update ready' reg key for enabling alert msg
                 Try
                     Dim UPDS_Value As String = Nothing
-                    Dim substf As String = "WinCAAT\\Java"
+                    Dim substf As String = "WinCAAT\Java"
                     Dim keyf As Microsoft.Win32.RegistryKey
                     keyf = Registry.CurrentUser.OpenSubKey("Software\" & substf, True)
                     UPDS_Value = CStr(keyf.GetValue("UPDS", "0"))
@@ -126,7 +126,7 @@ Partial Public Class Class_exe_Loading
 
 
                 Dim WPPS_Value As String = Nothing
-                Dim subst As String = "WinCAAT\\Java"
+                Dim subst As String = "WinCAAT\Java"
                 Dim key As Microsoft.Win32.RegistryKey
                 key = Registry.CurrentUser.OpenSubKey("Software\" & subst, True)
                 WPPS_Value = CStr(key.GetValue("WPPS", "0"))
@@ -445,7 +445,7 @@ Partial Public Class Class_exe_Loading
                     Try
                         Dim Cur_date As DateTime = DateTime.Now
                         If Cur_date.Day = 1 Then
-                            Dim substf As String = "WinCAAT\\Java"
+                            Dim substf As String = "WinCAAT\Java"
                             Dim keyf As Microsoft.Win32.RegistryKey
                             keyf = Registry.CurrentUser.OpenSubKey("Software\" & substf, True)
                             keyf.DeleteValue("UPDS")

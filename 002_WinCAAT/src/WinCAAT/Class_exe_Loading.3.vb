@@ -72,7 +72,7 @@ Partial Public Class Class_exe_Loading
             Catch ex As Exception
             End Try
             Dim Production_Executing_Location_Current_User As Boolean = False
-            Dim LicnesedFunctionality_RegName As String = "WinCAAT\\Java"
+            Dim LicnesedFunctionality_RegName As String = "WinCAAT\Java"
 
             Dim intial_value As [String] = Nothing
             Dim intial_value_operatingsystem As [String] = Nothing
@@ -364,7 +364,7 @@ Partial Public Class Class_exe_Loading
     Public Shared Function Offline_verification_for_exe_Logic() As Boolean
         Try
             Dim final_Check As [String] = Nothing
-            Dim LicnesedFunctionality_RegName As String = "WinCAAT\\Java"
+            Dim LicnesedFunctionality_RegName As String = "WinCAAT\Java"
             Dim subkey2 = Registry.CurrentUser.OpenSubKey("Software\" & LicnesedFunctionality_RegName, True)
             If subkey2 IsNot Nothing Then
                 Try
@@ -397,7 +397,7 @@ Partial Public Class Class_exe_Loading
     ''' </summary>
     Private Shared Function Check_for_Local_Machine_registry_Deleted_by_the_User_And_Still_Data_Available_in_Currentuser() As Boolean
 
-        Dim LicnesedFunctionality_RegName As String = "WinCAAT\\Java"
+        Dim LicnesedFunctionality_RegName As String = "WinCAAT\Java"
         Dim subkey_local = Registry.LocalMachine.OpenSubKey("Software\" & LicnesedFunctionality_RegName, False)
 
         If CDbl(Activation_Global_Variables.Identify_Loc_Current_User) = 1 Then

@@ -60,7 +60,7 @@ Partial Public Class Class_exe_Loading
                 If (iterate = 0) Then
                     Try
                         ' defualt value - Java_e
-                        Reg_Files = "WinCAAT\\Java_e"
+                        Reg_Files = "WinCAAT\Java_e"
 
 
                         ' 0 opens the module key under CurrentUser, writable; 1 opens it under
@@ -167,7 +167,7 @@ Partial Public Class Class_exe_Loading
                     ' TCAAT_LANG, flag IsTCAATLicensed_New_Logic, reminder label "T-CAAT".
                     Try
                         ' defualt value - Java_T
-                        Reg_Files = "WinCAAT\\Java_T"
+                        Reg_Files = "WinCAAT\Java_T"
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
                             Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)
@@ -239,7 +239,7 @@ Partial Public Class Class_exe_Loading
                         ' VB strings have no escape sequences, so "\\" is two backslash
                         ' characters, and the path passed on is Software\WinCAAT\\Java_ce. The
                         ' same holds for every module path.
-                        Reg_Files = "WinCAAT\\Java_ce"
+                        Reg_Files = "WinCAAT\Java_ce"
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
                             Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)
@@ -304,7 +304,7 @@ Partial Public Class Class_exe_Loading
 
                     ' Module 3: subkey Java_IB, expiry in eCAATBI_LANG, reminder label "eCAAT-BI".
                     Try
-                        Reg_Files = "WinCAAT\\Java_IB"
+                        Reg_Files = "WinCAAT\Java_IB"
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
                             Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)
@@ -371,7 +371,7 @@ Partial Public Class Class_exe_Loading
 
                     ' Module 4: subkey Java_ST, expiry in eCAATTS_LANG, reminder label "eCAAT-TS".
                     Try
-                        Reg_Files = "WinCAAT\\Java_ST"
+                        Reg_Files = "WinCAAT\Java_ST"
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
                             Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)
@@ -437,7 +437,7 @@ Partial Public Class Class_exe_Loading
                     ' Module 5: subkey Java_CT, expiry in TCTemplate_LANG, reminder label "Auto
                     ' T-CAAT".
                     Try
-                        Reg_Files = "WinCAAT\\Java_CT"
+                        Reg_Files = "WinCAAT\Java_CT"
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
                             Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)
@@ -504,7 +504,7 @@ Partial Public Class Class_exe_Loading
                     ' Module 6: subkey Java_S. The expiry is read into eCAAT_LANG, the same field
                     ' module 0 uses; reminder label "S-CAAT".
                     Try
-                        Reg_Files = "WinCAAT\\Java_S"
+                        Reg_Files = "WinCAAT\Java_S"
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
                             Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)
@@ -571,7 +571,7 @@ Partial Public Class Class_exe_Loading
                     ' Module 7: subkey Java_eP, expiry in eCAATPro_LANG, reminder label "eCAAT
                     ' Pro".
                     Try
-                        Reg_Files = "WinCAAT\\Java_eP"
+                        Reg_Files = "WinCAAT\Java_eP"
 
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
@@ -640,7 +640,7 @@ Partial Public Class Class_exe_Loading
                     ' added for this module.
                     Try
                         ' defualt value - Java_TP
-                        Reg_Files = "WinCAAT\\Java_TP"
+                        Reg_Files = "WinCAAT\Java_TP"
 
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
@@ -706,7 +706,7 @@ Partial Public Class Class_exe_Loading
                     ' Module 9: subkey Java_CEP, expiry in eCTemplatePro_LANG, reminder label
                     ' "Auto eCAAT Pro".
                     Try
-                        Reg_Files = "WinCAAT\\Java_CEP"
+                        Reg_Files = "WinCAAT\Java_CEP"
 
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
@@ -771,7 +771,7 @@ Partial Public Class Class_exe_Loading
                     ' is added.
                     Try
                         ' defualt value - Java_CTP
-                        Reg_Files = "WinCAAT\\Java_CTP"
+                        Reg_Files = "WinCAAT\Java_CTP"
 
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
@@ -836,7 +836,7 @@ Partial Public Class Class_exe_Loading
                     ' S-CAAT".
                     Try
                         ' defualt value - Java_SCT
-                        Reg_Files = "WinCAAT\\Java_SCT"
+                        Reg_Files = "WinCAAT\Java_SCT"
 
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
@@ -906,7 +906,7 @@ Partial Public Class Class_exe_Loading
                     ' "GST-CAAT". This is the last index with a handler.
                     Try
                         ' defualt value - Java_GSC
-                        Reg_Files = "WinCAAT\\Java_GSC"
+                        Reg_Files = "WinCAAT\Java_GSC"
 
 
                         If (Activation_Global_Variables.Identify_Loc_Current_User = 0) Then
@@ -977,7 +977,7 @@ Partial Public Class Class_exe_Loading
                 ' The run record always goes to CurrentUser, whatever Identify_Loc_Current_User
                 ' says. If this key is missing, OpenSubKey returns Nothing, the first SetValue
                 ' throws, and none of the four values is written.
-                Reg_Files = "WinCAAT\\Java"
+                Reg_Files = "WinCAAT\Java"
 
 
                 Register_Identity_ = Registry.CurrentUser.OpenSubKey("Software" + "\" + Reg_Files, True)

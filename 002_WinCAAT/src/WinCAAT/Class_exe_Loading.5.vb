@@ -48,7 +48,7 @@ Partial Public Class Class_exe_Loading
         End Try
 
 
-        CaatSubKeyPath = "WinCAAT\\Java"
+        CaatSubKeyPath = "WinCAAT\Java"
         key = Registry.CurrentUser.OpenSubKey("Software\" + CaatSubKeyPath, True)
         key.SetValue("WPPS", WPPS_MAC_WPPS_Content)
         key.Close()
@@ -67,7 +67,7 @@ Partial Public Class Class_exe_Loading
             Dim WPPS As String
 
             WPPS = Nothing
-            CaatSubKeyPath = "WinCAAT\\Java"
+            CaatSubKeyPath = "WinCAAT\Java"
             key = Registry.CurrentUser.OpenSubKey("Software\" + CaatSubKeyPath, True)
             ' The thirteen flags are joined in a fixed order with no labels, so a reader of WPPS
             ' can only tell them apart by position.

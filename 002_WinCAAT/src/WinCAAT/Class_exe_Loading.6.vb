@@ -22,7 +22,7 @@ Partial Public Class Class_exe_Loading
         Digit16_Demo_Arraylist.Clear()
         Digit16_PAID_Arraylist.Clear()
 
-        Dim ERPSubKey_03Java As String = "WinCAAT\\Java"
+        Dim ERPSubKey_03Java As String = "WinCAAT\Java"
         Dim regkey_Read_Digit16_03 As Microsoft.Win32.RegistryKey
         Dim _Digit_16_Sub_1 As String = Nothing
         Dim _DPID_Name_Sub_1 As String = Nothing
@@ -39,9 +39,9 @@ Partial Public Class Class_exe_Loading
                 ' OpenSubKey with False opens the key read-only. It returns Nothing when the
                 ' subkey does not exist, and the check below treats that as the edition not being
                 ' installed.
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_e", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_e", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_e", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_e", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -99,9 +99,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_T", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_T", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_T", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_T", False)
             End If
 
             ' The same regkey_Read_Digit16_03 variable is reused by every block. Each block closes
@@ -141,9 +141,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_ce", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_ce", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_ce", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_ce", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -181,9 +181,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_IB", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_IB", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_IB", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_IB", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -221,9 +221,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_ST", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_ST", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_ST", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_ST", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -261,9 +261,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CT", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CT", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_CT", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CT", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -300,9 +300,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_S", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_S", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_S", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_S", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -339,9 +339,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_eP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_eP", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_eP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_eP", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -378,9 +378,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_TP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_TP", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_TP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_TP", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -417,9 +417,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CEP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CEP", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_CEP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CEP", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -456,9 +456,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CTP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CTP", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_CTP", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CTP", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -495,9 +495,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_SCT", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_SCT", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_SCT", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_SCT", False)
             End If
 
             If Not regkey_Read_Digit16_03 Is Nothing Then
@@ -534,9 +534,9 @@ Partial Public Class Class_exe_Loading
             _DPID_Name_Sub_1 = Nothing
 
             If (Identify_Loc_Current_User = 0) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_GSC", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_GSC", False)
             ElseIf (Identify_Loc_Current_User = 1) Then
-                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_GSC", False)
+                regkey_Read_Digit16_03 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_GSC", False)
             End If
 
 

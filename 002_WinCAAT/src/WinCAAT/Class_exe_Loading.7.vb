@@ -44,7 +44,7 @@ Partial Public Class Class_exe_Loading
 
             Try
 
-                Version_Name = "WinCAAT\\Java"
+                Version_Name = "WinCAAT\Java"
                 'Reading License Status_current_user location
                 out_current_user = Registry.CurrentUser.OpenSubKey("Software\" & Version_Name, True)
                 ' A missing Java key ends the check here, before UserSettings is cleared, so this
@@ -62,7 +62,7 @@ Partial Public Class Class_exe_Loading
             Catch ex As Exception
                 Return False
             End Try
-            Key_Name_current_user = "WinCAAT\\Java"
+            Key_Name_current_user = "WinCAAT\Java"
             'Updating license info as empty
             regKey = Registry.CurrentUser.OpenSubKey("Software\" & Key_Name_current_user, True)
             ' UserSettings is emptied before any server lookup. A run that returns False from here
@@ -700,7 +700,7 @@ Partial Public Class Class_exe_Loading
                 RegKey_Java = Registry.CurrentUser.OpenSubKey("Software", True)
                 ' If the Java key no longer exists, this returns Nothing and SetValue throws. The
                 ' outer Catch then makes the whole check return False.
-                RegKey_Java = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java", True)
+                RegKey_Java = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java", True)
                 ' The renewal list is stored encrypted with gWinPwd under "Rnvl".
                 RegKey_Java.SetValue("Rnvl", EncryptJustMeBoth_Global(gWinPwd, RnvlMsg))
                 RegKey_Java.Close()
@@ -713,7 +713,7 @@ Partial Public Class Class_exe_Loading
             End Try
             Dim RegKey_LicenseKeyID As RegistryKey
             RegKey_LicenseKeyID = Registry.CurrentUser.OpenSubKey("Software", True)
-            RegKey_LicenseKeyID = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java", True)
+            RegKey_LicenseKeyID = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java", True)
             ' The same fixed KAID value is written on every successful run.
             RegKey_LicenseKeyID.SetValue("KAID", "L23I56E467CV")
             RegKey_LicenseKeyID.Close()

@@ -21,10 +21,10 @@ Partial Public Class Class_exe_Loading
             ' Catch.
             If Identify_Loc_Current_User = 0 Then
                 key = Registry.CurrentUser.OpenSubKey("Software", True)
-                key = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\" & CreatedSubKeyName, True)
+                key = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & CreatedSubKeyName, True)
             ElseIf Identify_Loc_Current_User = 1 Then
                 key = Registry.LocalMachine.OpenSubKey("Software", True)
-                key = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & CreatedSubKeyName, True)
+                key = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & CreatedSubKeyName, True)
             End If
 
             If App_Type = 0 Then
@@ -105,10 +105,10 @@ Partial Public Class Class_exe_Loading
 
             If Identify_Loc_Current_User = 0 Then
                 key = Registry.CurrentUser.OpenSubKey("Software", True)
-                key = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\" & CreatedSubKeyName, True)
+                key = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & CreatedSubKeyName, True)
             ElseIf Identify_Loc_Current_User = 1 Then
                 key = Registry.LocalMachine.OpenSubKey("Software", True)
-                key = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & CreatedSubKeyName, True)
+                key = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & CreatedSubKeyName, True)
             End If
             ' The global is set before the registry is touched, so it changes even when the key
             ' cannot be opened.
@@ -153,7 +153,7 @@ Partial Public Class Class_exe_Loading
 
             Dim rkkey As String
             Dim key As RegistryKey
-            rkkey = "WinCAAT\\Java"
+            rkkey = "WinCAAT\Java"
             rd.Day = EncryptJustMeBoth_Global(gwinpwd, rd.Day)
             rd.Month = EncryptJustMeBoth_Global(gwinpwd, rd.Month)
             rd.Year = EncryptJustMeBoth_Global(gwinpwd, rd.Year)
@@ -189,7 +189,7 @@ Partial Public Class Class_exe_Loading
 
             Dim rkkey As String
             Dim key As RegistryKey
-            rkkey = "WinCAAT\\Java"
+            rkkey = "WinCAAT\Java"
             Dim myData As String
             myData = Nothing
             If Identify_Loc_Current_User = 0 Then

@@ -17,9 +17,9 @@ Partial Public Class Class_exe_Loading
             Try
                 Dim regKey As RegistryKey = Nothing
                 If Identify_Loc_Current_User = 0 Then
-                    regKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\" & keyName, True)
+                    regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & keyName, True)
                 ElseIf Identify_Loc_Current_User = 1 Then
-                    regKey = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & keyName, False)
+                    regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & keyName, False)
                 End If
                 Dim Cnt_i As Integer = 0
                 If DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("CompID")) = Migration_System_Mother_Board_DEMO Then Cnt_i += 1

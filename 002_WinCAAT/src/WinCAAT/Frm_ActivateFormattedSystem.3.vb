@@ -104,7 +104,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Catch ex As Exception
             WID = " "
         End Try
-        Dim subkey1 As String = ("WinCAAT\\Java_S")
+        Dim subkey1 As String = ("WinCAAT\Java_S")
 
         Dim keyRegistryKey1 As RegistryKey
 
@@ -343,7 +343,7 @@ Partial Public Class Frm_ActivateFormattedSystem
         Catch ex As Exception
             WID = " "
         End Try
-        Dim subkey1 As String = ("WinCAAT\\Java_eP")
+        Dim subkey1 As String = ("WinCAAT\Java_eP")
 
         Dim keyRegistryKey1 As RegistryKey
 

@@ -94,7 +94,7 @@ Partial Public Class Frm_ActivateFormattedSystem
                 'Writing into authentication Table
                 Dim Subkey As String
                 Dim Softkey As Microsoft.Win32.RegistryKey
-                Subkey = "WinCAAT\\Java_CEP"
+                Subkey = "WinCAAT\Java_CEP"
                 If UserType = 0 Then
                     Softkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
                 ElseIf UserType = 1 Then
@@ -315,7 +315,7 @@ Partial Public Class Frm_ActivateFormattedSystem
                 'Writing into authentication Table
                 Dim Subkey As String
                 Dim Softkey As Microsoft.Win32.RegistryKey
-                Subkey = "WinCAAT\\Java_SCT"
+                Subkey = "WinCAAT\Java_SCT"
                 If UserType = 0 Then
                     Softkey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
                 ElseIf UserType = 1 Then

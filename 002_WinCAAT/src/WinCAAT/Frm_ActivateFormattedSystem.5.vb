@@ -95,7 +95,7 @@ Partial Public Class Frm_ActivateFormattedSystem
                     wid = " "
                 End Try
 
-                strPath = "WinCAAT\\Java_T"
+                strPath = "WinCAAT\Java_T"
 
 
                 If UserType = "0" Then
@@ -315,7 +315,7 @@ Partial Public Class Frm_ActivateFormattedSystem
                     wid = " "
                 End Try
 
-                strPath = "WinCAAT\\Java_IB"
+                strPath = "WinCAAT\Java_IB"
 
 
                 If UserType = "0" Then

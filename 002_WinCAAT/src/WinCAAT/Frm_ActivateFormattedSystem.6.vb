@@ -95,7 +95,7 @@ Partial Public Class Frm_ActivateFormattedSystem
                     Reg_WinUserName = " "
                 End Try
 
-                InputVariables = "WinCAAT\\Java_TP"
+                InputVariables = "WinCAAT\Java_TP"
 
                 ' UserType must be "0" (per-user hive) or "1" (machine hive). No other value opens
                 ' a key, and writing under LocalMachine needs rights to that hive.
@@ -318,7 +318,7 @@ Partial Public Class Frm_ActivateFormattedSystem
             Reg_WinUserName = " "
         End Try
 
-        InputVariables = "WinCAAT\\Java_CTP"
+        InputVariables = "WinCAAT\Java_CTP"
 
         ' UserType is compared with a number here, so VB converts the string. A non-numeric
         ' UserType throws, and any value other than 0 or 1 opens no key.

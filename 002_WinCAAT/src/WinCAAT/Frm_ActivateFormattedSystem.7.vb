@@ -94,7 +94,7 @@ Partial Public Class Frm_ActivateFormattedSystem
             WinUID = " "
         End Try
 
-        Dim Java_GSC As String = "WinCAAT\\Java_GSC"
+        Dim Java_GSC As String = "WinCAAT\Java_GSC"
         ' UserType must be 0 (per-user key) or 1 (machine-wide key); any other value leaves RegKey
         ' unset before CreateSubKey.
         If UserType = 0 Then

@@ -50,7 +50,7 @@ Partial Public Class Frm_ActivateFormattedSystem
     ''' Visual Basic strings have no escape sequences, so this value holds two consecutive backslash
     ''' characters exactly as written.
     ''' </summary>
-    Dim kstrRegSubKeyName As String = "WinCAAT\\Java"
+    Dim kstrRegSubKeyName As String = "WinCAAT\Java"
     ''' <summary>
     ''' These machine identifiers stay Nothing until read, so code comparing them must handle
     ''' Nothing as well as an empty string.

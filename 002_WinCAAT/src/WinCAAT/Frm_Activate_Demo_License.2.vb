@@ -118,7 +118,7 @@ Partial Public Class Frm_Activate_Demo_License
         Catch ex As Exception
             CreateNewUser = " "
         End Try
-        Dim onput As String = "WinCAAT\\Java_T"
+        Dim onput As String = "WinCAAT\Java_T"
         Dim Java_T_Key As RegistryKey
 
         ' UserType "0" writes under HKEY_CURRENT_USER and "1" under HKEY_LOCAL_MACHINE, which
@@ -380,7 +380,7 @@ Partial Public Class Frm_Activate_Demo_License
         Catch ex As Exception
             CreateNewUser = " "
         End Try
-        Dim onput As String = "WinCAAT\\Java_CE"
+        Dim onput As String = "WinCAAT\Java_CE"
         Dim Java_CE_Key As RegistryKey
 
         ' UserType must be "0" or "1" so that Java_CE_Key is set before CreateSubKey.

@@ -134,7 +134,7 @@ Partial Public Class Frm_Activate_Demo_License
 
 
 
-                Dim key As String = "WinCAAT\\Java_CT"
+                Dim key As String = "WinCAAT\Java_CT"
                 Dim Regkey As Microsoft.Win32.RegistryKey
 
 
@@ -394,7 +394,7 @@ Partial Public Class Frm_Activate_Demo_License
 
                 ' Registry values for sCAAT go under their own key, kept apart from the TCTemplate
                 ' values.
-                Dim key As String = "WinCAAT\\Java_S"
+                Dim key As String = "WinCAAT\Java_S"
                 Dim Regkey As Microsoft.Win32.RegistryKey
 
 

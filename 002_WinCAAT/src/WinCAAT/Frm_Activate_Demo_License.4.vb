@@ -117,7 +117,7 @@ Partial Public Class Frm_Activate_Demo_License
 
         Dim registryKey As RegistryKey
         Dim ProductCurrentUserRegistryPath As String
-        ProductCurrentUserRegistryPath = "WinCAAT\\Java_eP"
+        ProductCurrentUserRegistryPath = "WinCAAT\Java_eP"
 
         ' "0" writes under CurrentUser and "1" under LocalMachine, which normally needs
         ' administrator rights. Any other value leaves registryKey as Nothing, and CreateSubKey
@@ -357,7 +357,7 @@ Partial Public Class Frm_Activate_Demo_License
 
         Dim registryKey As RegistryKey
         Dim ProductCurrentUserRegistryPath As String
-        ProductCurrentUserRegistryPath = "WinCAAT\\Java_TP"
+        ProductCurrentUserRegistryPath = "WinCAAT\Java_TP"
 
         ' "0" selects CurrentUser and "1" selects LocalMachine. Any other value leaves registryKey
         ' as Nothing, and the next line throws.

@@ -92,7 +92,7 @@ Partial Public Class Frm_Activate_Demo_License
         Catch exp As Exception
             RegistredWID = " "
         End Try
-        Dim KeyHold As String = "WinCAAT\\" + "Java_CEP"
+        Dim KeyHold As String = "WinCAAT\" + "Java_CEP"
         Dim regKey As Microsoft.Win32.RegistryKey
         If UserType = 0 Then
             regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
@@ -304,7 +304,7 @@ Partial Public Class Frm_Activate_Demo_License
         Catch exp As Exception
             RegistredWID = " "
         End Try
-        Dim KeyHold As String = "WinCAAT\\" + "Java_CTP"
+        Dim KeyHold As String = "WinCAAT\" + "Java_CTP"
         Dim regKey As Microsoft.Win32.RegistryKey
         ' 0 writes under HKEY_CURRENT_USER and 1 under HKEY_LOCAL_MACHINE. Other values leave
         ' regKey Nothing.

@@ -335,7 +335,7 @@ Partial Public Class Frm_Activate_Demo_License
     Friend WithEvents Txt_EmailID As System.Windows.Forms.TextBox
 
     Dim gQrySQL As String = Nothing
-    Dim kstrRegSubKeyName As String = "WinCAAT\\Java"
+    Dim kstrRegSubKeyName As String = "WinCAAT\Java"
 
     Dim System_Mother_Board As String = Nothing
     Dim System_Processor_ID As String = Nothing

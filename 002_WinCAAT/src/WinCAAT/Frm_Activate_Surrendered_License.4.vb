@@ -316,7 +316,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             Java_Encrypt_Mac_Address = " "
         End Try
 
-        Dim jkey As String = "WinCAAT\\Java_e"
+        Dim jkey As String = "WinCAAT\Java_e"
         Dim regBase As Microsoft.Win32.RegistryKey
         If Reactivate_Type_of_user = 0 Then
             regBase = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)

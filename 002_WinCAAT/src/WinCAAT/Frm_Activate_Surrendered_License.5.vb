@@ -91,7 +91,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             WinID = " "
         End Try
 
-        Dim Tree_node2 As String = "WinCAAT" & "\\" & "Java_SCT"
+        Dim Tree_node2 As String = "WinCAAT" & "\" & "Java_SCT"
         Dim Key2 As Microsoft.Win32.RegistryKey
         ' The string is compared with the numbers 0 and 1, so it must hold a value that converts
         ' to a number.
@@ -337,7 +337,7 @@ Partial Public Class Frm_Activate_Surrendered_License
             WinID = " "
         End Try
 
-        Dim Tree_node2 As String = "WinCAAT" & "\\" & "Java_T"
+        Dim Tree_node2 As String = "WinCAAT" & "\" & "Java_T"
         Dim Key2 As Microsoft.Win32.RegistryKey
 
         ' 0 selects HKEY_CURRENT_USER and 1 selects HKEY_LOCAL_MACHINE.

@@ -72,7 +72,7 @@ Partial Public Class Frm_Activate_Surrendered_License
                 ID = " "
             End Try
 
-            WinDir = "WinCAAT\\Java_IB"
+            WinDir = "WinCAAT\Java_IB"
             Dim PCRegistry As RegistryKey
 
             ' Reactivate_Type_of_user must be 0 to use HKEY_CURRENT_USER or 1 to use
@@ -263,7 +263,7 @@ Partial Public Class Frm_Activate_Surrendered_License
                 ID = " "
             End Try
 
-            WinDir = "WinCAAT\\Java_ST"
+            WinDir = "WinCAAT\Java_ST"
             Dim PCRegistry As RegistryKey
 
             If Reactivate_Type_of_user = 0 Then

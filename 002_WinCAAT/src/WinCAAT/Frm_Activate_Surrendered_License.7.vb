@@ -94,7 +94,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         End Try
 
 
-        Path = "WinCAAT\\" & "Java_CT"
+        Path = "WinCAAT\" & "Java_CT"
 
         '--->Open Soft virtual
         If Reactivate_Type_of_user = 0 Then
@@ -346,7 +346,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         End Try
 
 
-        Path = "WinCAAT\\" & "Java_TP"
+        Path = "WinCAAT\" & "Java_TP"
 
 
         '--->Open Soft virtual

@@ -16,7 +16,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         Dim values1() As String
         Dim key_Read As RegistryKey = Nothing
         Try
-            Dim subKey_Read = "WinCAAT\\Java"
+            Dim subKey_Read = "WinCAAT\Java"
             If (Reactivate_Type_of_user = 0) Then
                 key_Read = Registry.CurrentUser.OpenSubKey("Software\" & subKey_Read, True)
             ElseIf (Reactivate_Type_of_user = 1) Then
@@ -152,7 +152,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         End Try
 
         Dim WID_Java As String = Nothing
-        Dim subKey = "WinCAAT\\Java"
+        Dim subKey = "WinCAAT\Java"
         Dim key As RegistryKey = Nothing
         If (Reactivate_Type_of_user = 0) Then
             key = Registry.CurrentUser.OpenSubKey("Software", True)
@@ -287,11 +287,11 @@ Partial Public Class Frm_Activate_Surrendered_License
         '*************        Registry Key Java Updation Completed()                 ***********************
     End Sub
     Private Shared Sub CreateRegKeysNew_from_Local_Machine_to_CurrentUser()
-        Dim subKey = "WinCAAT\\Java"
+        Dim subKey = "WinCAAT\Java"
         Try
 
             Dim registry As Microsoft.Win32.RegistryKey
-            Dim User_RegisterLocalID1 = "WinCAAT\\Java"
+            Dim User_RegisterLocalID1 = "WinCAAT\Java"
             Dim C1 As String = Nothing
             Dim C2 As String = Nothing
             Dim C3 As String = Nothing
@@ -334,7 +334,7 @@ Partial Public Class Frm_Activate_Surrendered_License
         Dim values_Temp() As String
         Dim values1_Temp() As String
 
-        Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\\Java", True)
+        Dim key As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java", True)
         Try
             getValue = key.GetValue("END", 0)
         Catch ex As Exception

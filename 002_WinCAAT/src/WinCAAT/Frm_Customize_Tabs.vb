@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Namespace WinCAAT
 Public Class Frm_Customize_Tabs
-    Dim RegSubKeyName As String = "WinCAAT\\Java"
+    Dim RegSubKeyName As String = "WinCAAT\Java"
     Public My_File_opened_path As String = Nothing
     Private Sub Frm_Customize_Tabs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try

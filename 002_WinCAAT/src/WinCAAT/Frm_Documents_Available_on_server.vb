@@ -119,7 +119,7 @@ Public Class Frm_Documents_Available_on_server
         Try
             Dim wpps As String = Nothing
             Dim regKey_read_for_wpps As RegistryKey = Nothing
-            regKey_read_for_wpps = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & "\Java", True)
+            regKey_read_for_wpps = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & "Java", True)
             Try
                 wpps = CStr(regKey_read_for_wpps.GetValue("WPPS", 0))
             Catch
@@ -180,7 +180,7 @@ Public Class Frm_Documents_Available_on_server
     Private Function Check_Updates_Available_In_server()
         Call Empty_Updates_table_for_Latest_Updates()
         Try
-            Dim Product As String = "WinCAAT\" & "\Java"
+            Dim Product As String = "WinCAAT\" & "Java"
             Dim regKey_read_for_Uype As RegistryKey = Nothing
             regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & Product, True)
 
@@ -312,9 +312,9 @@ Public Class Frm_Documents_Available_on_server
             ' UType is compared as a number. Any value other than 0 or 1 leaves the key Nothing,
             ' and the read below throws into the catch.
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_eCAAT = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\" & KeytoOpen & "", False)
+                regKey_read_for_eCAAT = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\" & KeytoOpen & "", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_eCAAT = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\" & KeytoOpen & "", False)
+                regKey_read_for_eCAAT = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\" & KeytoOpen & "", False)
             End If
             Digit16 = CStr(regKey_read_for_eCAAT.GetValue(Chm))
             Digit16 = DecryprJustMeBoth(gWinPwd, Digit16)
@@ -844,7 +844,7 @@ Public Class Frm_Documents_Available_on_server
         Digit16_ArrayList.Clear()
         Digit16_Demo_Arraylist.Clear()
         Digit16_PAID_Arraylist.Clear()
-        Dim Product As String = "WinCAAT\" & "\Java"
+        Dim Product As String = "WinCAAT\" & "Java"
         Dim regKey_read_for_Uype As RegistryKey = Nothing
         Dim Digit16 As String = Nothing
         Dim DPID As String = Nothing
@@ -853,9 +853,9 @@ Public Class Frm_Documents_Available_on_server
             Digit16 = Nothing
             DPID = Nothing
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\Java_e", False)
+                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\Java_e", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\Java_e", False)
+                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\Java_e", False)
             End If
             Digit16 = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("Digit16")))
             DPID = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("DPID")))
@@ -882,9 +882,9 @@ Public Class Frm_Documents_Available_on_server
             Digit16 = Nothing
             DPID = Nothing
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\Java_ce", False)
+                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\Java_ce", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\Java_ce", False)
+                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\Java_ce", False)
             End If
             Digit16 = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("Digit16")))
             DPID = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("DPID")))
@@ -909,9 +909,9 @@ Public Class Frm_Documents_Available_on_server
             Digit16 = Nothing
             DPID = Nothing
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\Java_s", False)
+                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\Java_s", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\Java_s", False)
+                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\Java_s", False)
             End If
             Digit16 = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("Digit16")))
             DPID = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("DPID")))
@@ -936,9 +936,9 @@ Public Class Frm_Documents_Available_on_server
             Digit16 = Nothing
             DPID = Nothing
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\Java_eP", False)
+                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\Java_eP", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\Java_eP", False)
+                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\Java_eP", False)
             End If
             Digit16 = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("Digit16")))
             DPID = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("DPID")))
@@ -963,9 +963,9 @@ Public Class Frm_Documents_Available_on_server
             Digit16 = Nothing
             DPID = Nothing
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\Java_CEP", False)
+                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\Java_CEP", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\Java_CEP", False)
+                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\Java_CEP", False)
             End If
             Digit16 = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("Digit16")))
             DPID = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("DPID")))
@@ -990,9 +990,9 @@ Public Class Frm_Documents_Available_on_server
             Digit16 = Nothing
             DPID = Nothing
             If UType_USer_Reg = 0.0R Then
-                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\\" & "WinCAAT\\Java_SCT", False)
+                regKey_read_for_Uype = Registry.CurrentUser.OpenSubKey("Software\" & "WinCAAT\Java_SCT", False)
             ElseIf UType_USer_Reg = 1.0R Then
-                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\\" + "WinCAAT\\Java_SCT", False)
+                regKey_read_for_Uype = Registry.LocalMachine.OpenSubKey("Software\" + "WinCAAT\Java_SCT", False)
             End If
             Digit16 = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("Digit16")))
             DPID = DecryprJustMeBoth_Global(gWinPwd, CStr(regKey_read_for_Uype.GetValue("DPID")))

@@ -42,7 +42,7 @@ Public Class Frm_List_of_Updates
         'working on date of next notification
         Try
             Dim currName As String = Nothing
-            Dim str_Java As String = "WinCAAT\\Java"
+            Dim str_Java As String = "WinCAAT\Java"
             Dim key_Java As Microsoft.Win32.RegistryKey, Name_Java As String = Nothing
             key_Java = Registry.CurrentUser.OpenSubKey("Software\" & str_Java, True)
             If key_Java IsNot Nothing Then
@@ -280,10 +280,10 @@ Public Class Frm_List_of_Updates
             AutoStart_Executable = Nothing
             If UType_USer_Reg = 0 Then   '       'Current_User
                 rk_Local_Machine_SOFTWARE_WinCAT = Registry.CurrentUser.OpenSubKey("Software", False)
-                rk_Local_Machine_SOFTWARE_WinCAT = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update, False)
+                rk_Local_Machine_SOFTWARE_WinCAT = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, False)
             ElseIf UType_USer_Reg = 1 Then   '       'Local_Machine
                 rk_Local_Machine_SOFTWARE_WinCAT = Registry.LocalMachine.OpenSubKey("Software", False)
-                rk_Local_Machine_SOFTWARE_WinCAT = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update, False)
+                rk_Local_Machine_SOFTWARE_WinCAT = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, False)
             End If
             AutoStart_Executable = rk_Local_Machine_SOFTWARE_WinCAT.GetValue("Digit16")
 

@@ -11,7 +11,7 @@ Public Class Frm_Renewal_Lic
     Public RibbonTab_Selected_For_Lic_Renewal As Integer
     Public Renewal_User_Type As String = Nothing
     Dim gQrySQL As String = Nothing
-    Dim kstrRegSubKeyName As String = "WinCAAT\\Java"
+    Dim kstrRegSubKeyName As String = "WinCAAT\Java"
     Dim constr As String = Activation_Global_Variables.CRM_Connection_String
     Dim dr As SqlDataReader
     Dim Cust_ID As String = Nothing
@@ -134,19 +134,19 @@ Public Class Frm_Renewal_Lic
         ' Each ribbon tab number selects its own registry subkey. Any other number keeps the
         ' default set in the field declaration.
         If (RibbonTab_Selected_For_Lic_Renewal = 1) Then
-            kstrRegSubKeyName = "WinCAAT\\Java_e"
+            kstrRegSubKeyName = "WinCAAT\Java_e"
         ElseIf (RibbonTab_Selected_For_Lic_Renewal = 3) Then
-            kstrRegSubKeyName = "WinCAAT\\Java_ce"
+            kstrRegSubKeyName = "WinCAAT\Java_ce"
         ElseIf (RibbonTab_Selected_For_Lic_Renewal = 6) Then
-            kstrRegSubKeyName = "WinCAAT\\Java"
+            kstrRegSubKeyName = "WinCAAT\Java"
         ElseIf (RibbonTab_Selected_For_Lic_Renewal = 8) Then
-            kstrRegSubKeyName = "WinCAAT\\Java_S"
+            kstrRegSubKeyName = "WinCAAT\Java_S"
         ElseIf (RibbonTab_Selected_For_Lic_Renewal = 9) Then
-            kstrRegSubKeyName = "WinCAAT\\Java_eP"
+            kstrRegSubKeyName = "WinCAAT\Java_eP"
         ElseIf (RibbonTab_Selected_For_Lic_Renewal = 11) Then
-            kstrRegSubKeyName = "WinCAAT\\Java_CEP"
+            kstrRegSubKeyName = "WinCAAT\Java_CEP"
         ElseIf (RibbonTab_Selected_For_Lic_Renewal = 13) Then
-            kstrRegSubKeyName = "WinCAAT\\Java_SCT"
+            kstrRegSubKeyName = "WinCAAT\Java_SCT"
 
         End If
         Dim _16digit As String = Nothing

@@ -72,7 +72,7 @@ Partial Public Class Frm_SurrenderLicense
         Dim Digit_16_Registry As String = Nothing
         Dim RegistryPath_TMAID As String = Nothing
         Dim reg_name As String
-        reg_name = "MicrosoftWave3XL\\Java_T"
+        reg_name = "MicrosoftWave3XL\Java_T"
         Dim MyReg As RegistryKey
         ' Needs write access to HKLM\Software. CreateSubKey opens the key if it already exists, so
         ' a repeat activation overwrites the earlier values.
@@ -219,7 +219,7 @@ Partial Public Class Frm_SurrenderLicense
         Dim Digit_16_Registry As String = Nothing
         Dim RegistryPath_TMAID As String = Nothing
         Dim reg_name As String
-        reg_name = "MicrosoftWave3XL\\Java_CE"
+        reg_name = "MicrosoftWave3XL\Java_CE"
         Dim MyReg As RegistryKey
         MyReg = Registry.LocalMachine.OpenSubKey("Software", True)
         ' CreateSubKey opens Java_CE if it already exists, so a repeat activation overwrites its
@@ -348,7 +348,7 @@ Partial Public Class Frm_SurrenderLicense
         Dim Digit_16_Registry As String = Nothing
         Dim RegistryPath_TMAID As String = Nothing
         Dim reg_name As String
-        reg_name = "MicrosoftWave3XL\\Java_IB"
+        reg_name = "MicrosoftWave3XL\Java_IB"
         Dim MyReg As RegistryKey
         MyReg = Registry.LocalMachine.OpenSubKey("Software", True)
         ' CreateSubKey opens Java_IB if it already exists, so a repeat activation overwrites its

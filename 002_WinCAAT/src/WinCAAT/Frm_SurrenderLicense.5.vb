@@ -76,7 +76,7 @@ Partial Public Class Frm_SurrenderLicense
 
         Dim DSuiteID11 As String = Nothing
         Dim DSuiteID12 As String = Nothing
-        Dim RegistryaddPath As String = "MicrosoftWave3XL\\" & "Java_ST"
+        Dim RegistryaddPath As String = "MicrosoftWave3XL\" & "Java_ST"
 
         Dim KRegistry As RegistryKey
         ' Writing under LocalMachine needs a process with write access to that hive. CreateSubKey
@@ -229,7 +229,7 @@ Partial Public Class Frm_SurrenderLicense
         Try
             Dim getWppsDataGR As String = Nothing
             Dim Append_For_Wpps As String = Nothing
-            Dim RegPath As String = "MicrosoftWave3XL\\" & "Java"
+            Dim RegPath As String = "MicrosoftWave3XL\" & "Java"
             Dim KGRegistry As RegistryKey
             KGRegistry = Registry.LocalMachine.OpenSubKey("Software\" + RegPath, True)
 

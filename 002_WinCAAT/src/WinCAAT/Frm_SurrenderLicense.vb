@@ -22,7 +22,7 @@ Partial Public Class Frm_SurrenderLicense
     ''' Visual Basic does not treat a backslash as an escape character, so this value keeps both
     ''' backslashes exactly as written.
     ''' </summary>
-    Dim kstrRegSubKeyName As String = "WinCAAT\\Java"
+    Dim kstrRegSubKeyName As String = "WinCAAT\Java"
     Public Surrender_From_Which_Tab As Integer
     Dim Primary_Key_SC_No As Integer = 0
     Public Type_of_user As String = Nothing

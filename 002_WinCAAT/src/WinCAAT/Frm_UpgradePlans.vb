@@ -26,7 +26,7 @@ Public Class Frm_UpgradePlans
     ''' 7-> ribbontabselected is SCAAT
     ''' </summary>
     Public RibbonTab_Selected As Integer
-    Private kstrRegSubKeyName As String = "WinCAAT\\Java"
+    Private kstrRegSubKeyName As String = "WinCAAT\Java"
 
     Private Downloading_Chm As New ArrayList
 
@@ -36,17 +36,17 @@ Public Class Frm_UpgradePlans
 
     Private Sub Frm_UpgradePlans_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If RibbonTab_Selected = 1 Then
-            Load_To_Gridview_from_Server("WinCAAT\\Java_e")
+            Load_To_Gridview_from_Server("WinCAAT\Java_e")
         ElseIf RibbonTab_Selected = 3 Then
-            Load_To_Gridview_from_Server("WinCAAT\\Java_ce")
+            Load_To_Gridview_from_Server("WinCAAT\Java_ce")
         ElseIf RibbonTab_Selected = 7 Then
-            Load_To_Gridview_from_Server("WinCAAT\\Java_S")
+            Load_To_Gridview_from_Server("WinCAAT\Java_S")
         ElseIf RibbonTab_Selected = 8 Then
-            Load_To_Gridview_from_Server("WinCAAT\\Java_eP")
+            Load_To_Gridview_from_Server("WinCAAT\Java_eP")
         ElseIf RibbonTab_Selected = 10 Then
-            Load_To_Gridview_from_Server("WinCAAT\\Java_CEP")
+            Load_To_Gridview_from_Server("WinCAAT\Java_CEP")
         ElseIf RibbonTab_Selected = 12 Then
-            Load_To_Gridview_from_Server("WinCAAT\\Java_SCT")
+            Load_To_Gridview_from_Server("WinCAAT\Java_SCT")
         End If
     End Sub
     Private Sub Load_To_Gridview_from_Server(Registry_Key_Find As String)
@@ -434,7 +434,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_e", 0, "eCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_e", 0, "eCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -531,7 +531,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_T", 1, "TCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_T", 1, "TCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -626,7 +626,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_CE", 2, "eCTemplate_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_CE", 2, "eCTemplate_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -723,7 +723,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_IB", 3, "eCAATBI_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_IB", 3, "eCAATBI_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -818,7 +818,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_ST", 4, "eCAATTS_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_ST", 4, "eCAATTS_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -915,7 +915,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_CT", 5, "TCTemplate_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_CT", 5, "TCTemplate_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1011,7 +1011,7 @@ Public Class Frm_UpgradePlans
                     End While
                     re.Close()
                 End Using
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_S", 6, "sCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_S", 6, "sCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1096,7 +1096,7 @@ Public Class Frm_UpgradePlans
                 Exit Sub
             Else
                 Dim Server_version As String = Nothing
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_eP", 7, "eCAAT_Pro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_eP", 7, "eCAAT_Pro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1180,7 +1180,7 @@ Public Class Frm_UpgradePlans
                 Exit Sub
             Else
                 Dim Server_version As String = Nothing
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_TP", 8, "TCAAT_Pro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_TP", 8, "TCAAT_Pro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1265,7 +1265,7 @@ Public Class Frm_UpgradePlans
                 Exit Sub
             Else
                 Dim Server_version As String = Nothing
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_CEP", 9, "eCTemplatePro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_CEP", 9, "eCTemplatePro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1349,7 +1349,7 @@ Public Class Frm_UpgradePlans
                 Exit Sub
             Else
                 Dim Server_version As String = Nothing
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_CTP", 10, "TCTemplatePro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_CTP", 10, "TCTemplatePro_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1433,7 +1433,7 @@ Public Class Frm_UpgradePlans
                 Exit Sub
             Else
                 Dim Server_version As String = Nothing
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_SCT", 11, "sCTemplate_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_SCT", 11, "sCTemplate_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1518,7 +1518,7 @@ Public Class Frm_UpgradePlans
                 Exit Sub
             Else
                 Dim Server_version As String = Nothing
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_GSC", 12, "GSTCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_GSC", 12, "GSTCAAT_Active", No_of_days_to_activate, Server_access_Rights_Tally_Get_by_SerialID, Generated_SerialNo_ID_NumericKey, Server_version)
                 Dim Dim_MotherBoardID, Dim_ProcessorID, Dim_VolumeSerialID, Dim_MACID As String
                 Dim_MotherBoardID = dim_Key.GetValue("CompID", "0")
                 Dim_MotherBoardID = DecryprJustMeBoth(gWinPwd, Dim_MotherBoardID.ToString())
@@ -1572,10 +1572,10 @@ Public Class Frm_UpgradePlans
         End Using
     End Sub
     Private Shared Sub CreateRegKeysNew_from_Local_Machine_to_CurrentUser()
-        Dim kstrRegSubKeyName As String = "WinCAAT\\Java"
+        Dim kstrRegSubKeyName As String = "WinCAAT\Java"
         Dim Dim_Key As RegistryKey
         Try
-            Dim SubKeyName As String = "WinCAAT\\Java"
+            Dim SubKeyName As String = "WinCAAT\Java"
             Dim new_RegKey As RegistryKey
             Dim user_Settings As String = Nothing
             Dim OS As String = Nothing

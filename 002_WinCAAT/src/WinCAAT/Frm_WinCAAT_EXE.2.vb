@@ -511,7 +511,7 @@ Partial Public Class Frm_WinCAAT_EXE
                 Else 'Due to any conflicts with registry Licensed tab is not showing opening the window directly
 
                     Dim Key_Path_Debugger As String
-                    Key_Path_Debugger = "WinCAAT" + "\\" + "Java"
+                    Key_Path_Debugger = "WinCAAT" + "\" + "Java"
 
                     Dim key As RegistryKey = CurrentUser.OpenSubKey("Software" + "\" + Key_Path_Debugger, True)
 

@@ -256,7 +256,7 @@ Proceed_Suregnder_Uninstall_Process:
                             ' Demo keys are skipped. The match is on the string form of each
                             ' Digit16 entry.
                             If Not Digit16_Demo_Arraylist.Contains(Digit16_ArrayList(i).ToString) Then
-                                Dim Surrender_Subkey As String = "WinCAAT\\Java"
+                                Dim Surrender_Subkey As String = "WinCAAT\Java"
                                 Dim registeredUser As String = Nothing
                                 Dim Surrender_License As RegistryKey
                                 Surrender_Subkey = "Software\" & Surrender_Subkey

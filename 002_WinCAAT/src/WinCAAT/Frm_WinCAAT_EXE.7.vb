@@ -19,7 +19,7 @@ Partial Public Class Frm_WinCAAT_EXE
         Digit16_PAID_Arraylist.Clear()
 
 
-        Dim WinCAAT_ProductName As String = "WinCAAT\\Java"
+        Dim WinCAAT_ProductName As String = "WinCAAT\Java"
 
         Dim subKey As Microsoft.Win32.RegistryKey
         Dim Digit16, DPID As String
@@ -32,10 +32,10 @@ Partial Public Class Frm_WinCAAT_EXE
             ' the machine-wide keys.
             If Identify_Loc_Current_User = 0 Then
                 ' The key is opened read-only (False), so this scan never writes to the registry.
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_e", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_e", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_e", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_e", False)
             End If
 
             ' A missing key yields Nothing, and that product is skipped with no entry in any list.
@@ -84,10 +84,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_T", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_T", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_T", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_T", False)
             End If
 
             If subKey Is Nothing Then
@@ -120,10 +120,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_ce", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_ce", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_ce", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_ce", False)
             End If
 
             If subKey Is Nothing Then
@@ -155,10 +155,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_IB", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_IB", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_IB", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_IB", False)
             End If
 
             If subKey Is Nothing Then
@@ -190,10 +190,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_ST", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_ST", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_ST", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_ST", False)
             End If
 
             If subKey Is Nothing Then
@@ -225,10 +225,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CT", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CT", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_CT", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CT", False)
             End If
 
             If subKey Is Nothing Then
@@ -262,10 +262,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_S", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_S", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_S", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_S", False)
             End If
 
             If subKey Is Nothing Then
@@ -300,10 +300,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_eP", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_eP", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_eP", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_eP", False)
             End If
 
             If subKey Is Nothing Then
@@ -336,10 +336,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_TP", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_TP", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_TP", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_TP", False)
             End If
 
             If subKey Is Nothing Then
@@ -371,10 +371,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CEP", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CEP", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_CEP", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CEP", False)
             End If
 
             If subKey Is Nothing Then
@@ -406,10 +406,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_CTP", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_CTP", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_CTP", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_CTP", False)
             End If
 
             If subKey Is Nothing Then
@@ -442,10 +442,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_SCT", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_SCT", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_SCT", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_SCT", False)
             End If
 
             If subKey Is Nothing Then
@@ -478,10 +478,10 @@ Partial Public Class Frm_WinCAAT_EXE
             DPID = Nothing
 
             If Identify_Loc_Current_User = 0 Then
-                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\Java_GSC", False)
+                subKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java_GSC", False)
 
             ElseIf Identify_Loc_Current_User = 1 Then
-                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\Java_GSC", False)
+                subKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java_GSC", False)
             End If
 
             If subKey Is Nothing Then

@@ -103,7 +103,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
                     WINCER_PF.processThread.Close()
                     Return False
                 End If
-                Dim MicrosoftWave3XL_SubKey As String = "MicrosoftWave3XL\\Java"
+                Dim MicrosoftWave3XL_SubKey As String = "MicrosoftWave3XL\Java"
                 Dim regKey As RegistryKey
                 Try
                     regKey = Registry.LocalMachine.OpenSubKey("Software\" & MicrosoftWave3XL_SubKey, True)
@@ -350,7 +350,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         Catch ex As Exception
             Migration_MAC_Address = " "
         End Try
-        Dim MainSubID As String = "MicrosoftWave3XL\\Java_e"
+        Dim MainSubID As String = "MicrosoftWave3XL\Java_e"
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.OpenSubKey("Software", True)
         regKey = regKey.CreateSubKey(MainSubID)
@@ -483,7 +483,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         Catch ex As Exception
             Migration_MAC_Address = " "
         End Try
-        Dim MainSubID As String = "MicrosoftWave3XL\\Java_T"
+        Dim MainSubID As String = "MicrosoftWave3XL\Java_T"
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.OpenSubKey("Software", True)
         regKey = regKey.CreateSubKey(MainSubID)
@@ -617,7 +617,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         Catch ex As Exception
             Migration_MAC_Address = " "
         End Try
-        Dim MainSubID As String = "MicrosoftWave3XL\\Java_CE"
+        Dim MainSubID As String = "MicrosoftWave3XL\Java_CE"
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.OpenSubKey("Software", True)
         regKey = regKey.CreateSubKey(MainSubID)
@@ -752,7 +752,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         Catch ex As Exception
             Migration_MAC_Address = " "
         End Try
-        Dim MainSubID As String = "MicrosoftWave3XL\\Java_IB"
+        Dim MainSubID As String = "MicrosoftWave3XL\Java_IB"
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.OpenSubKey("Software", True)
         regKey = regKey.CreateSubKey(MainSubID)
@@ -885,7 +885,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         Catch ex As Exception
             Migration_MAC_Address = " "
         End Try
-        Dim MainSubID As String = "MicrosoftWave3XL\\Java_ST"
+        Dim MainSubID As String = "MicrosoftWave3XL\Java_ST"
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.OpenSubKey("Software", True)
         regKey = regKey.CreateSubKey(MainSubID)
@@ -1068,7 +1068,7 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         End Try
         Dim WID As String = Nothing
 
-        Dim MainSubID As String = "MicrosoftWave3XL\\Java"
+        Dim MainSubID As String = "MicrosoftWave3XL\Java"
         Dim regKey As RegistryKey
         regKey = Registry.LocalMachine.OpenSubKey("Software", True)
         If Migration_Java_Registry_Available = True Then
@@ -1543,10 +1543,10 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
         Try
             If Identify_Loc_Current_User = 0 Then
                 regKey = Registry.CurrentUser.OpenSubKey("Software", True)
-                regKey = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\" & CreatedSubKeyName, True)
+                regKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & CreatedSubKeyName, True)
             ElseIf Identify_Loc_Current_User = 1 Then
                 regKey = Registry.LocalMachine.OpenSubKey("Software", True)
-                regKey = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & CreatedSubKeyName, True)
+                regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & CreatedSubKeyName, True)
             End If
             regKeyLang = DecryprJustMeBoth_Global(gWinPwd, regKey.GetValue("LANG"))
             If regKeyLang.Contains("~") Then
@@ -1682,9 +1682,9 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
             Dim chk_FUID As String = Nothing
             Dim regKey As RegistryKey
             If Identify_Loc_Current_User = 0 Then
-                regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\\Java", False)
+                regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java", False)
             ElseIf Identify_Loc_Current_User = 1 Then
-                regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\\Java", False)
+                regKey = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\Java", False)
             End If
             Try
                 Check_ThreeModules_for_Customer = regKey.GetValue("WPPS", 0)
@@ -1964,9 +1964,9 @@ Public Class Migration_From_eCAAT_to_eCAAT_Family
     End Function
 
     Public Shared Sub CreateRegKeysNew_from_Local_Machine_to_CurrentUser()
-        Dim MainSubID As String = "WinCAAT\\Java"
+        Dim MainSubID As String = "WinCAAT\Java"
         Try
-            Dim MicrosoftWave3XL_SubKey As String = "WinCAAT\\Java"
+            Dim MicrosoftWave3XL_SubKey As String = "WinCAAT\Java"
             Dim regKey1 As RegistryKey
             ' LocalMachine 
             regKey1 = Registry.LocalMachine.OpenSubKey("Software\" & MicrosoftWave3XL_SubKey, False)

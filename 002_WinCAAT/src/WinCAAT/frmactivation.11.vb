@@ -50,7 +50,7 @@ Partial Public Class frmactivation
         Dim strWPPS As String = Nothing
 
 
-        Dim MyKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\\Java", True)
+        Dim MyKey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\Java", True)
         Try
             strEND2 = MyKey.GetValue("END", 0)
 

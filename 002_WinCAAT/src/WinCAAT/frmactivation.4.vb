@@ -444,7 +444,7 @@ Partial Public Class frmactivation
                     If RegProcessorID = tRegProcessorID And RegVolumeSerial = tRegVolumeSerial Then
                         mblnInTrial = False
                         mblnFullVersion = True
-                        Dim kstrRegSubKeyNameRF As String = "WinCAAT\\Java"
+                        Dim kstrRegSubKeyNameRF As String = "WinCAAT\Java"
                         Dim sRegKeyString As String = Nothing
 
                         Try

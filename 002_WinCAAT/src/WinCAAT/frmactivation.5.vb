@@ -89,9 +89,9 @@ Partial Public Class frmactivation
                 WINCERkey7 = regObject.CreateSubKey(kstrRegSubKeyName)
 
                 If UserType = "0" Then
-                    regObject = Registry.CurrentUser.OpenSubKey("Software\\" + kstrRegSubKeyName)
+                    regObject = Registry.CurrentUser.OpenSubKey("Software\" + kstrRegSubKeyName)
                 ElseIf UserType = "1" Then
-                    regObject = Registry.LocalMachine.OpenSubKey("Software\\" + kstrRegSubKeyName)
+                    regObject = Registry.LocalMachine.OpenSubKey("Software\" + kstrRegSubKeyName)
                 End If
 
                 Dim strValue As String

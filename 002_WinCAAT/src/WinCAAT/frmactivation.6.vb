@@ -58,7 +58,7 @@ Partial Public Class frmactivation
             Dim rkCU As RegistryKey
 
             Dim regkey As String
-            regkey = "WinCAAT\\JavaVM"
+            regkey = "WinCAAT\JavaVM"
             If UserType = "0" Then
                 rkCU = Registry.CurrentUser.OpenSubKey("Software\" & regkey, True)
             ElseIf UserType = "1" Then
@@ -321,10 +321,10 @@ Partial Public Class frmactivation
             Dim rkCU As RegistryKey
             If UserType = "0" Then
                 rkCU = Registry.CurrentUser.OpenSubKey("Software", True)
-                rkCU = Registry.CurrentUser.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update, True)
+                rkCU = Registry.CurrentUser.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, True)
             ElseIf UserType = "1" Then
                 rkCU = Registry.LocalMachine.OpenSubKey("Software", True)
-                rkCU = Registry.LocalMachine.OpenSubKey("Software\\WinCAAT\\" & regkey_key_To_update, True)
+                rkCU = Registry.LocalMachine.OpenSubKey("Software\WinCAAT\" & regkey_key_To_update, True)
             End If
             rkCU.SetValue((Key), (Encrypt(gWinPwd, version)))
             rkCU.Close()
@@ -541,7 +541,7 @@ Partial Public Class frmactivation
 
         Try
             Dim rkCU As RegistryKey
-            rkCU = Registry.CurrentUser.OpenSubKey(("Software\WinCAAT\\Java"), True)
+            rkCU = Registry.CurrentUser.OpenSubKey(("Software\WinCAAT\Java"), True)
             Try
                 Change_END_Value_After_Activation_Functions()
 

@@ -203,14 +203,14 @@ Partial Public Class frmactivation
         Dim Plan_details() As String = App_Activation_Plans.Split(",")
 
         If (Plan_details(0) = True And Chk_Activate_eCAAT.Checked) Or (Chk_Demo_eCAAT.Checked) Then
-            Add_Registry_Values_to_each_Applications("WinCAAT\\Java_e", 0, "eCAAT_Active")
+            Add_Registry_Values_to_each_Applications("WinCAAT\Java_e", 0, "eCAAT_Active")
         End If
 
         If (Plan_details(1) = True And Chk_Activate_TCAAT.Checked) Or (Chk_Demo_TCAAT.Checked) Then
         End If
 
         If (Plan_details(2) = True And Chk_Activate_eCTemplates.Checked) Or (Chk_Demo_eC_Template.Checked) Then
-            Add_Registry_Values_to_each_Applications("WinCAAT\\Java_CE", 2, "eCTemplate_Active")
+            Add_Registry_Values_to_each_Applications("WinCAAT\Java_CE", 2, "eCTemplate_Active")
         End If
 
         If (Plan_details(3) = True And Chk_Activate_eCAAT_BI.Checked) Or (Chk_Demo_eCAAT_BI.Checked) Then
@@ -227,14 +227,14 @@ Partial Public Class frmactivation
 
         Try
             If (Plan_details(6) = True And Chk_Activate_sCAAT.Checked) Then
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_S", 6, "sCAAT_Active")
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_S", 6, "sCAAT_Active")
             End If
         Catch ex As Exception
         End Try
 
         Try
             If (Plan_details(7) = True And Chk_Activate_eCAAT_Pro.Checked) Then
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_eP", 7, "eCAAT_Pro_Active")
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_eP", 7, "eCAAT_Pro_Active")
             End If
         Catch ex As Exception
         End Try
@@ -247,7 +247,7 @@ Partial Public Class frmactivation
 
         Try
             If (Plan_details(9) = True And Chk_Activate_eCTemplatesPro.Checked) Then
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_CEP", 9, "eCTemplatePro_Active")
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_CEP", 9, "eCTemplatePro_Active")
             End If
         Catch ex As Exception
         End Try
@@ -260,7 +260,7 @@ Partial Public Class frmactivation
 
         Try
             If (Plan_details(11) = True And Chk_Activate_SCTemplate.Checked) Then
-                Add_Registry_Values_to_each_Applications("WinCAAT\\Java_SCT", 11, "sCTemplate_Active")
+                Add_Registry_Values_to_each_Applications("WinCAAT\Java_SCT", 11, "sCTemplate_Active")
             End If
         Catch ex As Exception
         End Try

@@ -286,7 +286,7 @@ Partial Public Class frmactivation
         Dim Machine_Details As String
         Machine_Details = Nothing
         Dim read_wppswith_comma() As String
-        Dim REG_KEY As String = "WinCAAT\\Java"
+        Dim REG_KEY As String = "WinCAAT\Java"
         Dim winkey As RegistryKey
         Try
 

@@ -60,7 +60,7 @@ Partial Public Class frmactivation
     ''' the two as equal, but calling a member such as Length on an unset field throws
     ''' NullReferenceException.
     ''' </summary>
-    Private kstrRegSubKeyName As String = "WinCAAT\\Java"
+    Private kstrRegSubKeyName As String = "WinCAAT\Java"
     Private mintUsedTrialDays As Integer
     Private mintTrialPeriod As Integer = 1
     Private mblnInTrial As Boolean = True

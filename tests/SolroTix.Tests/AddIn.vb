@@ -1,0 +1,82 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports RibbonButton = Microsoft.Office.Tools.Ribbon.RibbonButton
+
+''' <summary>
+''' The add-in as the host program starts it: a workbook in the Excel stand-in, the add-in loaded, its ribbon's
+''' Load raised. Buttons are pressed behind the licence check (which leaves them disabled on a machine with no
+''' licence); the dialogs and messages a job shows are answered by the test, in order.
+''' </summary>
+Public Class AddIn
+    Public ReadOnly Excel As New Microsoft.Office.Interop.Excel.Application()
+    Public ReadOnly Ribbon As SolroTix.Ribbon1
+    ''' <summary>The text of each message box the job showed, in order.</summary>
+    Public ReadOnly Messages As New List(Of String)
+
+    ''' <summary>Saves the rows (first row the header) as Sheet1 of a new workbook, opens it and loads the add-in.</summary>
+    Public Sub New(ParamArray rows As Object()())
+        Dim book = Path.Combine(Path.GetTempPath(), "job_" & Guid.NewGuid().ToString("N") & ".xlsx")
+        Dim wb = Excel.Workbooks.Add()
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                wb.ActiveSheet.Cells(r + 1, c + 1).Value = rows(r)(c)
+            Next
+        Next
+        wb.SaveAs(book)
+        Dim addIn As New SolroTix.ThisAddIn(New Microsoft.Office.Tools.Excel.ApplicationFactory(), New ExcelHost.Host(Excel))
+        Ribbon = ExcelHost.Host.LoadAddIn(addIn).OfType(Of SolroTix.Ribbon1)().Single()
+    End Sub
+
+    Public ReadOnly Property Sheet As Object
+        Get
+            Return Excel.ActiveSheet
+        End Get
+    End Property
+
+    ''' <summary>Raises the button's Click and answers each form the job opens with the next answer; message boxes are
+    ''' read into Messages and closed with their default button.</summary>
+    Public Sub Press(button As String, ParamArray answers As Action(Of Form)())
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim seen As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.Visible OrElse seen.Contains(f) Then Continue For
+                    seen.Add(f)
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        Messages.Add(MessageText(f))
+                        f.Close()
+                    ElseIf pending.Count > 0 Then
+                        pending.Dequeue()(f)
+                    Else
+                        f.Close()
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            Dim control = CType(Ribbon.GetType().GetProperty(button, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(Ribbon), RibbonButton)
+            control.PerformClick()
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
+    Private Shared Function MessageText(f As Form) As String
+        Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Return If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)
+    End Function
+
+    ''' <summary>The control of that name on the form (at any depth).</summary>
+    Public Shared Function Ctl(Of T As Control)(f As Control, name As String) As T
+        Return CType(f.Controls.Find(name, True).Single(), T)
+    End Function
+
+    ''' <summary>Ticks the items with these texts in a checked list.</summary>
+    Public Shared Sub Tick(list As CheckedListBox, ParamArray items As String())
+        For i = 0 To list.Items.Count - 1
+            If items.Contains(list.Items(i).ToString()) Then list.SetItemChecked(i, True)
+        Next
+    End Sub
+End Class
