@@ -12,7 +12,7 @@ for t in tests/*/bin/Debug/*.Tests.dll; do
   out=$( (export HOME="$(mktemp -d)"; if [ -n "${DISPLAY:-}" ]; then mono "$runner" "$t" -noshadow
           else xvfb-run -a -s '-screen 0 1280x1024x24' mono "$runner" "$t" -noshadow; fi) 2>&1) || status=1
   echo "$out"
-  line=$(echo "$out" | grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' | tail -1)
+  line=$(echo "$out" | grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' | tail -1 || true)
   [ -n "$line" ] || { line="Total: 1, Errors: 1, Failed: 0"; status=1; }
   total=$((total + $(echo "$line" | sed -E 's/Total: ([0-9]+).*/\1/')))
   failed=$((failed $(echo "$line" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+)/+ \1 + \2/')))
