@@ -60,6 +60,13 @@ Namespace System.Windows.Forms
 
         Public Property DisplayStyle As TabStyle = TabStyle.Default
 
+        ' Mono's TabControl leaves the page that becomes selected when a page is removed hidden
+        ' (WinCAAT's troubleshooter removes pages in its Load): show it, as Windows does.
+        Protected Overrides Sub OnControlRemoved(e As ControlEventArgs)
+            MyBase.OnControlRemoved(e)
+            If SelectedTab IsNot Nothing Then SelectedTab.Show()
+        End Sub
+
         <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)>
         Public ReadOnly Property DisplayStyleProvider As TabStyleProvider
             Get

@@ -28,7 +28,8 @@ Public Class DispatchTests
 
     ''' <summary>
     ''' The daily check Excel runs: an expired module is switched off, the update reminder is set
-    ''' (UPDS "ddMMyyyy~14") and the licence value WPPS is written to Regenerate.ini, which reads back.
+    ''' (UPDS "ddMMyyyy~14"), the
+    ''' expiry is announced in a tray balloon and the licence value WPPS is written to Regenerate.ini.
     ''' </summary>
     <Fact>
     Public Sub DailyCheckWritesRegenerateIni()
@@ -42,6 +43,7 @@ Public Class DispatchTests
         Assert.EndsWith("@False,False,False,False,False,False,False,False,False,False,False,False,False", WinCAAT.DecryprJustMeBoth_Global(WinCAAT.gWinPwd, ini))
         Assert.Equal(Date.Today.ToString("ddMMyyyy") & "~14", Session.Read("Java", "UPDS"))
         Assert.False(File.Exists(Session.Folder & "\Trigger.bat"))
+        Assert.Equal({"Balloon: WinCAAT Software: License expired, Please click here to send the feedback about the product"}, s.Shown)
     End Sub
 
     ''' <summary>The scheduled verification falls back to the offline check, which removes a licence with no module.</summary>
@@ -359,6 +361,51 @@ Public Class DispatchTests
         Next
         Assert.Empty(s.Shown)
         Assert.False(Session.LicenceKeyExists)
+    End Sub
+
+    ''' <summary>Adding a user with an all-users licence: after the prompt the form opens; adding needs the server.</summary>
+    <Fact>
+    Public Sub AddUserAccountStopsAtTheServer()
+        Dim s As New Session()
+        Using k As RegistryKey = Registry.LocalMachine.CreateSubKey("Software\WinCAAT\Java")
+            k.SetValue("UType", WinCAAT.EncryptJustMeBoth_Global(WinCAAT.gWinPwd, "1"))
+        End Using
+        s.Reply = Function(text) DialogResult.Yes
+        s.OnForm = Sub(f)
+                       Type(f, "Txt_UserName", "User Two")
+                       Type(f, "Txt_16DigitSerialNumber", "0000-0000-0000-0000")
+                       Type(f, "Txt_EmailID", "user@example.com")
+                       Type(f, "Txt_Password", "secret1")
+                       Session.Click(f, "Btn_Add_Users")
+                   End Sub
+        s.Dispatch("Frm_Add_User_Account")
+        Registry.LocalMachine.DeleteSubKeyTree("Software\WinCAAT")
+        Assert.Equal({"WinCAAT: Please save your work and open a blank workbook before continuing. Clicking YES will close all open Excel instances. Do you want to continue?", "Frm_Add_User_Account"}, s.Shown)
+        Assert.Equal(NotInitialized, Assert.Single(s.Errors).Message)
+        Assert.False(Session.LicenceKeyExists)
+    End Sub
+
+    ''' <summary>Serial numbers attached to this system (from the activation form): the list comes from the server, so it opens empty.</summary>
+    <Fact>
+    Public Sub AttachedSerialNumbersStopAtTheServer()
+        Dim s As New Session()
+        s.OnForm = Sub(f) If TypeOf f Is WinCAAT.frmactivation Then Session.Click(f, "Btn_Previous_Attached_SerialNumber")
+        s.Dispatch("frmactivation_SU")
+        Assert.Equal({"frmactivation", "Frm_Attached_SerialNumbers"}, s.Shown)
+        Assert.Null(CType(Session.Field(s.Forms(1), "Dgv_Attached_SerialNumbers"), DataGridView).DataSource)
+    End Sub
+
+    ''' <summary>"Remind me later" on the list of updates (shown when the server offers updates): the reminder is saved (UPDS).</summary>
+    <Fact>
+    Public Sub UpdateReminderIsSaved()
+        Dim s As New Session()
+        s.OnForm = Sub(f)
+                       Session.Field(f, "NumUpDwn_Days").Value = 7D
+                       Session.Click(f, "Btn_Save_Notification_Settings")
+                   End Sub
+        s.Run(Sub() Call New WinCAAT.Frm_List_of_Updates().ShowDialog())
+        Assert.Equal({"Frm_List_of_Updates", "WinCAAT: Notification settings updated"}, s.Shown)
+        Assert.Equal(Date.Today.ToString("ddMMyyyy") & "~7", Session.Read("Java", "UPDS"))
     End Sub
 
 End Class

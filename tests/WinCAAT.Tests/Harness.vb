@@ -67,6 +67,8 @@ Friend Class Session
                                 End Try
                                 timer.Stop()
                                 timer.Dispose()
+                                Tray()
+                                CloseWaitWindow()
                                 RemoveHandler Application.ThreadException, AddressOf Unhandled
                             End Sub)
         t.SetApartmentState(ApartmentState.STA)
@@ -140,6 +142,35 @@ Friend Class Session
     ''' <summary>An exception the program left to Windows Forms (e.g. from a form's Load): recorded with the others.</summary>
     Private Sub Unhandled(sender As Object, e As ThreadExceptionEventArgs)
         Errors.Add(e.Exception)
+    End Sub
+
+    ''' <summary>
+    ''' Balloons of a tray icon (the licence-expiry notice) are recorded as "Balloon: title: text", and
+    ''' their icon removed on its own thread (the program leaves that to the end of its process).
+    ''' </summary>
+    Private Sub Tray()
+        Const inst As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            Dim kind As Type = f.GetType()
+            If kind.FullName <> "System.Windows.Forms.NotifyIcon+BalloonWindow" OrElse f.InvokeRequired Then Continue For
+            Shown.Add("Balloon: " & CStr(kind.GetField("title", inst).GetValue(f)) & ": " & CStr(kind.GetField("text", inst).GetValue(f)))
+            Dim window As Control = Control.FromHandle(CType(kind.GetField("owner", inst).GetValue(f), IntPtr))
+            f.Close()
+            If window IsNot Nothing Then CType(window.GetType().GetField("owner", inst).GetValue(window), NotifyIcon).Dispose()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Closes the program's wait window (its own EndPrb) if a job left it open, and waits until it is
+    ''' gone: it paints on a thread of its own, which must not outlive the forms of this test.
+    ''' </summary>
+    Private Shared Sub CloseWaitWindow()
+        WinCAAT.EndPrb()
+        Dim until As Date = Date.Now.AddSeconds(3)
+        While Date.Now < until AndAlso Application.OpenForms.Cast(Of Form)().Any(Function(f) f.GetType() Is GetType(Form))
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
     End Sub
 
     Private Sub Tick(sender As Object, e As EventArgs)

@@ -480,6 +480,10 @@ Partial Public Class Frm_WinCAAT_EXE
         End If
     End Sub
 
+    Private Sub Btn_download_MSAccess_Click(sender As Object, e As EventArgs) Handles Btn_download_MSAccess.Click
+        Process.Start("https://www.microsoft.com/en-us/download/details.aspx?id=13255")
+    End Sub
+
     Private Sub All_Cases_Passed_Execute_Common_Functions()
 
         If DotNet_Framework_status = True And Visual_Studio_tools_office = True And eCAAT_Installed_in_user_account_or_Not = True And eCAAT_Load_Behavior = "3" And Resiliency_Status = True Then

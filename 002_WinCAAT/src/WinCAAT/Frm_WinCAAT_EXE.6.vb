@@ -328,6 +328,10 @@ Partial Public Class Frm_WinCAAT_EXE
         Me.Close()
     End Sub
 
+    Private Sub Frm_WinCAAT_EXE_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+        If e.KeyCode = Keys.Escape Then Btn_Close.PerformClick()
+    End Sub
+
     Private Function Check_for_Admin_Mode() As Boolean
 
         Dim windowsIdentity As WindowsIdentity = WindowsIdentity.GetCurrent()
