@@ -48,7 +48,9 @@ Public Class AddIn
                         Messages.Add(MessageText(f))
                         f.Close()
                     ElseIf pending.Count > 0 Then
-                        pending.Dequeue()(f)
+                        ' Answered once this tick is over, so that the forms and messages the answer opens are answered too.
+                        Dim answer = pending.Dequeue()
+                        f.BeginInvoke(New MethodInvoker(Sub() answer(f)))
                     Else
                         f.Close()
                     End If
