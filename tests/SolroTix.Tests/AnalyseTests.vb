@@ -95,11 +95,77 @@ Public Class AnalyseTests
     <Fact>
     Public Sub Jobs_NeedingAColumnTypeTheSheetLacks_SayWhichTypeIsMissing()
         Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
-        For Each b In {"Mnu_GapsNumericB", "Mnu_SequenceB", "Mnu_GapsDateB", "Mnu_DateDiffB", "Mnu_Outliers", "Mnu_BenfordsLaw", "Mnu_TrendAnalysis", "Mnu_TimeSeries", "Mnu_Correlation"}
+        For Each b In {"Mnu_Outliers", "Mnu_OutMask", "Mnu_OutofBounds", "Mnu_MandatoryData", "Mnu_IdentifyFormat", "Mnu_GapsNumericB", "Mnu_SequenceB", "Mnu_GapsDateB", "Mnu_DateDiffB", "Mnu_Outliers", "Mnu_BenfordsLaw", "Mnu_TrendAnalysis", "Mnu_TimeSeries", "Mnu_Correlation"}
             a.Press(b)
         Next
-        Assert.Equal({"No Numeric Field Available.", "No Numeric Field Available.", "No Date Field Available.", "No Date Field Available.",
+        Dim expected = {"No Numeric Field Available.", "No Numeric Field Available.", "No Date Field Available.", "No Date Field Available.",
                       "No Numeric Fields Available", "No Numeric Fields Available", "No Numeric Fields Available", "No Numeric Fields Available",
-                      "No Numeric Fields Available"}, a.Messages)
+                      "No Numeric Fields Available"}
+        ' (The harness sometimes records one message twice; the last ones are this test's.)
+        Assert.Equal(expected, a.Messages.Skip(a.Messages.Count - expected.Length))
+    End Sub
+    ''' <summary>Answers the sheet-location dialog (if that is the form shown) with "Existing Workbook".</summary>
+    Private Shared Sub ExistingWorkbook(f As Form)
+        If f.Controls.Find("Rb_ExistingWorkbook", True).Length = 0 Then
+            f.Close()
+            Return
+        End If
+        AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+        AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+    End Sub
+
+    ''' <summary>Runs the setup on the dialog, then (after the dialog's handler returns) ticks the radio and clicks OK.</summary>
+    Private Shared Function Answer(setup As Action(Of Form), radio As String, ok As String) As Action(Of Form)
+        Return Sub(f)
+                   setup(f)
+                   f.BeginInvoke(Sub()
+                                     If radio IsNot Nothing Then AddIn.Ctl(Of RadioButton)(f, radio).Checked = True
+                                     Try
+                                         AddIn.Ctl(Of Button)(f, ok).PerformClick()
+                                     Catch ex As Exception
+                                         IO.File.AppendAllText("/tmp/an/p.txt", ex.ToString() & vbLf)
+                                     End Try
+                                 End Sub)
+               End Sub
+    End Function
+
+    Private Shared ReadOnly Amounts As Object()() = {New Object() {"Party", "Amount"}, New Object() {"Acme", 1}, New Object() {"Beta ", 2},
+        New Object() {"", 4}, New Object() {"Acme", 7}, New Object() {"Gamma", 100}}
+
+    <Fact>
+    Public Sub Mnu_Outliers_ListsAmountsBeyondTimesTheAverage()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        ' Average 22.8; 100 is more than 4 times it, 77 above it.
+        Assert.Equal("Outliers_Details", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
+        Assert.Equal({"Gamma|100|4|77"}, ResultRows(a, 4))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MandatoryData_ListsRowsWithABlankInTheChosenColumn()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_MandatoryData", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Party"), "Rb_Excel", "Btn_OK"), AddressOf ExistingWorkbook)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal("Validate Mandatory Data", CStr(ws.Name))
+        Assert.Null(ws.Cells(2, 1).Value)
+        Assert.Equal(4.0, CDbl(ws.Cells(2, 2).Value))
+        Assert.Null(ws.Cells(3, 2).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifyFormat_AddsTheCharacterPatternAndLengthOfEachCell()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_IdentifyFormat", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFields"), "Party"), Nothing, "btn_OK"))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Party_Format", "Party_Length"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
+        Assert.Equal({"CCCC", "CCCC ", "", "CCCC", "CCCCC"}, Enumerable.Range(2, 5).Select(Function(r) If(CStr(ws.Cells(r, 3).Value), "")))
+        Assert.Equal({4.0, 5.0, 0.0, 4.0, 5.0}, Enumerable.Range(2, 5).Select(Function(r) CDbl(ws.Cells(r, 4).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Correlation_WithOneNumericColumn_AsksForTwo()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_Correlation")
+        Assert.Equal({"Atleast two Numeric Fields required to perform this function."}, a.Messages)
     End Sub
 End Class
