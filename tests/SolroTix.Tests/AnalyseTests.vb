@@ -61,9 +61,9 @@ Public Class AnalyseTests
     Private Shared Function RunDuplicateJob(button As String) As AddIn
         Dim a As New AddIn(Parties)
         a.Press(button, Sub(f)
-                            AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
                             ' Choosing "Excel Sheet" opens the sheet-location dialog (the next answer) from its handler.
                             f.BeginInvoke(Sub()
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
                                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
                                           End Sub)
@@ -114,17 +114,13 @@ Public Class AnalyseTests
         AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
     End Sub
 
-    ''' <summary>Runs the setup on the dialog, then (after the dialog's handler returns) ticks the radio and clicks OK.</summary>
+    ''' <summary>Once the dialog has loaded (and the harness's handler returned), runs the setup, ticks the radio and clicks OK.</summary>
     Private Shared Function Answer(setup As Action(Of Form), radio As String, ok As String) As Action(Of Form)
         Return Sub(f)
-                   setup(f)
                    f.BeginInvoke(Sub()
+                                     setup(f)
                                      If radio IsNot Nothing Then AddIn.Ctl(Of RadioButton)(f, radio).Checked = True
-                                     Try
-                                         AddIn.Ctl(Of Button)(f, ok).PerformClick()
-                                     Catch ex As Exception
-                                         IO.File.AppendAllText("/tmp/an/p.txt", ex.ToString() & vbLf)
-                                     End Try
+                                     AddIn.Ctl(Of Button)(f, ok).PerformClick()
                                  End Sub)
                End Sub
     End Function
@@ -167,5 +163,26 @@ Public Class AnalyseTests
         Dim a As New AddIn(Amounts)
         a.Press("Mnu_Correlation")
         Assert.Equal({"Atleast two Numeric Fields required to perform this function."}, a.Messages)
+    End Sub
+    <Fact>
+    Public Sub Mnu_IdentifySpecificChar_ComparesEachCellWithItsTrimmedCopy()
+        Dim a As New AddIn({"Amount", "Party"}, {1, "Acme"}, {2, "Beta "}, {7, "Gamma"})
+        a.Press("Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Dup_Party", "Compare"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
+        Assert.Equal({"Acme", "Beta", "Gamma"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)))
+        ' Only "Beta " had a trailing space.
+        Assert.Equal({True, False, True}, Enumerable.Range(2, 3).Select(Function(r) CBool(ws.Cells(r, 4).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifySpecificChar_WithNoColumnTicked_AsksForOne()
+        Dim a As New AddIn(Amounts)
+        ' The dialog stays open after the message: close it once OK has returned.
+        a.Press("Mnu_IdentifySpecificChar", Sub(f) f.BeginInvoke(Sub()
+                                                                   AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                   f.Close()
+                                                               End Sub))
+        Assert.Equal({"Please select at least one column to perform this function"}, a.Messages)
     End Sub
 End Class
