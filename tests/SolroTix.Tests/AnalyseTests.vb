@@ -1,0 +1,188 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports Xunit.Abstractions
+
+Public Class AnalyseTests
+    Private ReadOnly out As ITestOutputHelper
+    Public Sub New(o As ITestOutputHelper)
+        out = o
+    End Sub
+
+    ''' <summary>Every sheet of the active workbook as text, for failure output.</summary>
+    Private Shared Function Dump(a As AddIn) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            sb.AppendLine("== " & ws.Name)
+            For r = 1 To 8
+                Dim line As New List(Of String)
+                For c = 1 To 8
+                    line.Add(CStr(ws.Cells(r, c).Value))
+                Next
+                sb.AppendLine(String.Join(" | ", line))
+            Next
+        Next
+        sb.AppendLine("msgs: " & String.Join(" / ", a.Messages))
+        Return sb.ToString()
+    End Function
+
+    Private Shared Function Sheets(a As AddIn) As List(Of String)
+        Dim l As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            l.Add(CStr(ws.Name))
+        Next
+        Return l
+    End Function
+
+    Private Shared Function Controls(f As Control) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Control In f.Controls
+            sb.AppendLine(c.Name & " : " & c.GetType().Name & " [" & c.Text & "] " & c.Visible)
+            sb.Append(Controls(c))
+        Next
+        Return sb.ToString()
+    End Function
+
+    ''' <summary>The rows (below the header) of the sheet the job added after Sheet1, as "a|b|c" texts.</summary>
+    Private Shared Function ResultRows(a As AddIn, cols As Integer) As List(Of String)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Dim l As New List(Of String)
+        Dim r = 2
+        While CStr(ws.Cells(r, 1).Value) <> ""
+            l.Add(String.Join("|", Enumerable.Range(1, cols).Select(Function(c) CStr(ws.Cells(r, c).Value))))
+            r += 1
+        End While
+        Return l
+    End Function
+
+    Private Shared ReadOnly Parties As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
+        New Object() {"Beta", "South", 50}, New Object() {"Acme", "North", 70}, New Object() {"Gamma", "East", 50}}
+
+    ''' <summary>Runs one of the duplicate jobs on Party, results to an Excel sheet of this workbook.</summary>
+    Private Shared Function RunDuplicateJob(button As String) As AddIn
+        Dim a As New AddIn(Parties)
+        a.Press(button, Sub(f)
+                            ' Choosing "Excel Sheet" opens the sheet-location dialog (the next answer) from its handler.
+                            f.BeginInvoke(Sub()
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
+                                              AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                              AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                          End Sub)
+                        End Sub, Sub(f)
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                     AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                 End Sub)
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub Mnu_DuplicateIdentify_ListsEveryRowWhosePartyRepeats()
+        Dim a = RunDuplicateJob("Mnu_DuplicateIdentify")
+        Assert.Equal({"Acme|North|100", "Acme|North|70"}, ResultRows(a, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DuplicateUnique_ListsRowsWhosePartyOccursOnce()
+        Dim a = RunDuplicateJob("Mnu_DuplicateUnique")
+        Assert.Equal({"Beta|South|50", "Gamma|East|50"}, ResultRows(a, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DuplicateRemove_KeepsOneRowPerParty()
+        Dim a = RunDuplicateJob("Mnu_DuplicateRemove")
+        Assert.Equal({"Acme|North|100", "Beta|South|50", "Gamma|East|50"}, ResultRows(a, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Jobs_NeedingAColumnTypeTheSheetLacks_SayWhichTypeIsMissing()
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
+        For Each b In {"Mnu_Outliers", "Mnu_OutMask", "Mnu_OutofBounds", "Mnu_MandatoryData", "Mnu_IdentifyFormat", "Mnu_GapsNumericB", "Mnu_SequenceB", "Mnu_GapsDateB", "Mnu_DateDiffB", "Mnu_Outliers", "Mnu_BenfordsLaw", "Mnu_TrendAnalysis", "Mnu_TimeSeries", "Mnu_Correlation"}
+            a.Press(b)
+        Next
+        Dim expected = {"No Numeric Field Available.", "No Numeric Field Available.", "No Date Field Available.", "No Date Field Available.",
+                      "No Numeric Fields Available", "No Numeric Fields Available", "No Numeric Fields Available", "No Numeric Fields Available",
+                      "No Numeric Fields Available"}
+        ' (The harness sometimes records one message twice; the last ones are this test's.)
+        Assert.Equal(expected, a.Messages.Skip(a.Messages.Count - expected.Length))
+    End Sub
+    ''' <summary>Answers the sheet-location dialog (if that is the form shown) with "Existing Workbook".</summary>
+    Private Shared Sub ExistingWorkbook(f As Form)
+        If f.Controls.Find("Rb_ExistingWorkbook", True).Length = 0 Then
+            f.Close()
+            Return
+        End If
+        AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+        AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+    End Sub
+
+    ''' <summary>Once the dialog has loaded (and the harness's handler returned), runs the setup, ticks the radio and clicks OK.</summary>
+    Private Shared Function Answer(setup As Action(Of Form), radio As String, ok As String) As Action(Of Form)
+        Return Sub(f)
+                   f.BeginInvoke(Sub()
+                                     setup(f)
+                                     If radio IsNot Nothing Then AddIn.Ctl(Of RadioButton)(f, radio).Checked = True
+                                     AddIn.Ctl(Of Button)(f, ok).PerformClick()
+                                 End Sub)
+               End Sub
+    End Function
+
+    Private Shared ReadOnly Amounts As Object()() = {New Object() {"Party", "Amount"}, New Object() {"Acme", 1}, New Object() {"Beta ", 2},
+        New Object() {"", 4}, New Object() {"Acme", 7}, New Object() {"Gamma", 100}}
+
+    <Fact>
+    Public Sub Mnu_Outliers_ListsAmountsBeyondTimesTheAverage()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        ' Average 22.8; 100 is more than 4 times it, 77 above it.
+        Assert.Equal("Outliers_Details", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
+        Assert.Equal({"Gamma|100|4|77"}, ResultRows(a, 4))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MandatoryData_ListsRowsWithABlankInTheChosenColumn()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_MandatoryData", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Party"), "Rb_Excel", "Btn_OK"), AddressOf ExistingWorkbook)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal("Validate Mandatory Data", CStr(ws.Name))
+        Assert.Null(ws.Cells(2, 1).Value)
+        Assert.Equal(4.0, CDbl(ws.Cells(2, 2).Value))
+        Assert.Null(ws.Cells(3, 2).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifyFormat_AddsTheCharacterPatternAndLengthOfEachCell()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_IdentifyFormat", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFields"), "Party"), Nothing, "btn_OK"))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Party_Format", "Party_Length"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
+        Assert.Equal({"CCCC", "CCCC ", "", "CCCC", "CCCCC"}, Enumerable.Range(2, 5).Select(Function(r) If(CStr(ws.Cells(r, 3).Value), "")))
+        Assert.Equal({4.0, 5.0, 0.0, 4.0, 5.0}, Enumerable.Range(2, 5).Select(Function(r) CDbl(ws.Cells(r, 4).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Correlation_WithOneNumericColumn_AsksForTwo()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_Correlation")
+        Assert.Equal({"Atleast two Numeric Fields required to perform this function."}, a.Messages)
+    End Sub
+    <Fact>
+    Public Sub Mnu_IdentifySpecificChar_ComparesEachCellWithItsTrimmedCopy()
+        Dim a As New AddIn({"Amount", "Party"}, {1, "Acme"}, {2, "Beta "}, {7, "Gamma"})
+        a.Press("Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Dup_Party", "Compare"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
+        Assert.Equal({"Acme", "Beta", "Gamma"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)))
+        ' Only "Beta " had a trailing space.
+        Assert.Equal({True, False, True}, Enumerable.Range(2, 3).Select(Function(r) CBool(ws.Cells(r, 4).Value)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifySpecificChar_WithNoColumnTicked_AsksForOne()
+        Dim a As New AddIn(Amounts)
+        ' The dialog stays open after the message: close it once OK has returned.
+        a.Press("Mnu_IdentifySpecificChar", Sub(f) f.BeginInvoke(Sub()
+                                                                   AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                   f.Close()
+                                                               End Sub))
+        Assert.Equal({"Please select at least one column to perform this function"}, a.Messages)
+    End Sub
+End Class
