@@ -46,6 +46,7 @@ Public Class Frm_ValidateDomain
         STartProgressBar()
         Dim data As DataTable
         Try
+            s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             data = FillDataset("Select * From [" & tabname & "]", CommandType.Text).Tables(0)
         Catch ex As Exception
             EndProgressBar()

@@ -62,7 +62,7 @@ Partial Public Class Ribbon1
         End Try
 
         ' A single field named "f1", in any case, ends the check before anything is shown.
-        If (gCFAllFields.Count = 1 And LCase(gCFAllFields(0).ToString) = "f1") Then
+        If (gCFAllFields.Count = 1 AndAlso LCase(gCFAllFields(0).ToString) = "f1") Then
             Exit Sub
         End If
 

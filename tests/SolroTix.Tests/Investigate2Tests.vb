@@ -1,0 +1,97 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>Jobs of the ribbon group Investigate, second half, run through the add-in as the ribbon joins them.</summary>
+Public Class Investigate2Tests
+
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200},
+                         {"Acme", "South", 50}, {"Gamma", "North", 75})
+    End Function
+
+    ''' <summary>The worksheet whose name starts with the text (result sheets get a suffix when the name is taken).</summary>
+    Private Shared Function SheetNamed(a As AddIn, prefix As String) As Object
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Name).StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then Return ws
+        Next
+        Throw New Xunit.Sdk.XunitException("no sheet " & prefix & ": " & String.Join("|", a.Messages))
+    End Function
+
+    Private Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>Clicks the button after the answer returns, so that the message boxes it shows are answered too
+    ''' (a click made inside the answer holds the harness's timer while its message box waits).</summary>
+    Private Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub() AddIn.Ctl(Of Button)(f, name).PerformClick()))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_ListToFilter_ExtractsTheRowsWithTheListedValue()
+        Dim a = Book()
+        a.Press("Mnu_ECE_ListToFilter",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Party")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Acme")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Exact").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_FilterBasedOnSelection").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractSheet").Checked = True
+                    Click(f, "cmdOK")
+                End Sub)
+        Dim ws = SheetNamed(a, "ListToFilter")
+        Assert.Equal("Party", CStr(ws.Cells(1, 1).Value))
+        Assert.Equal("Acme", CStr(ws.Cells(2, 1).Value))
+        Assert.Equal(100.0, CDbl(ws.Cells(2, 3).Value))
+        Assert.Equal("Acme", CStr(ws.Cells(3, 1).Value))
+        Assert.Equal(50.0, CDbl(ws.Cells(3, 3).Value))
+        Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_ListToFilter_NoFieldChosenGivesItsMessage()
+        Dim a = Book()
+        a.Press("Mnu_ECE_ListToFilter", Sub(f) Click(f, "cmdOK"))
+        Assert.Contains("Please select valid field to perform this function.", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ValidateEmailIds_MarksEachAddressValidOrInvalid()
+        Dim a As New AddIn({"Name", "Email"}, {"A", "a.b@example.com"}, {"B", "bad@@x"}, {"C", "c@mail.example.org"}, {"D", "d@nodot"})
+        a.Press("Mnu_ValidateEmailIds",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Email")
+                    AddIn.Ctl(Of CheckBox)(f, "chkVerifyDns").Checked = False ' the DNS lookup needs the network
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "Validate_EmailIds")
+        Assert.Equal("Validation_Email", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal({"Valid", "Invalid", "Valid", "Invalid"}, Enumerable.Range(2, 4).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+        Assert.Contains("Valid : 2" & vbCrLf & "Invalid : 2", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_InsertMultipleSheets_InsertsTheCopiesAfterTheSheet()
+        Dim a = Book()
+        a.Press("Mnu_InsertMultipleSheets",
+                Sub(f)
+                    AddIn.Ctl(Of NumericUpDown)(f, "nudCopies").Value = 2
+                    AddIn.Ctl(Of TextBox)(f, "txtSheetName").Text = "Copy"
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim wss = a.Excel.ActiveWorkbook.Worksheets
+        Assert.Equal(3, CInt(wss.Count))
+        Assert.Equal("Copy_1", CStr(wss(2).Name))
+        Assert.Equal("Copy_2", CStr(wss(3).Name))
+        Assert.Equal(200.0, CDbl(wss(3).Cells(3, 3).Value))
+    End Sub
+End Class
+Public Class Inv2Probe
+    <Fact>
+    Public Sub Probe()
+        Dim m = GetType(SolroTix.Frm_ValidateEmailIds).GetMethod("IsValidEmail", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Dim d = GetType(SolroTix.Frm_ValidateDomain).GetMethod("IsValidDomain", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
+        Assert.True(False, m.Invoke(Nothing, {"a.b@example.com", False}).ToString() & d.Invoke(Nothing, {"example.com", False}).ToString() & System.Text.RegularExpressions.Regex.IsMatch("a.b@example.com", "^([\w-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([\w-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$").ToString())
+    End Sub
+End Class
