@@ -22,9 +22,13 @@ Public Class Investigate2Tests
     End Sub
 
     ''' <summary>Clicks the button after the answer returns, so that the message boxes it shows are answered too
-    ''' (a click made inside the answer holds the harness's timer while its message box waits).</summary>
+    ''' (a click made inside the answer holds the harness's timer while its message box waits), then closes the form if the
+    ''' job left it open.</summary>
     Private Shared Sub Click(f As Form, name As String)
-        f.BeginInvoke(New Action(Sub() AddIn.Ctl(Of Button)(f, name).PerformClick()))
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     If f.Visible Then f.Close() ' a form left open by an error message
+                                 End Sub))
     End Sub
 
     <Fact>
