@@ -90,12 +90,76 @@ Public Class Investigate2Tests
         Assert.Equal("Copy_2", CStr(wss(3).Name))
         Assert.Equal(200.0, CDbl(wss(3).Cells(3, 3).Value))
     End Sub
-End Class
-Public Class Inv2Probe
+
     <Fact>
-    Public Sub Probe()
-        Dim m = GetType(SolroTix.Frm_ValidateEmailIds).GetMethod("IsValidEmail", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        Dim d = GetType(SolroTix.Frm_ValidateDomain).GetMethod("IsValidDomain", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)
-        Assert.True(False, m.Invoke(Nothing, {"a.b@example.com", False}).ToString() & d.Invoke(Nothing, {"example.com", False}).ToString() & System.Text.RegularExpressions.Regex.IsMatch("a.b@example.com", "^([\w-\.]+)@((\[[0-9]{1,3}\.[0-9]{1,3}\.[0-9]{1,3}\.)|(([\w-]+\.)+))([a-zA-Z]{2,4}|[0-9]{1,3})(\]?)$").ToString())
+    Public Sub Mnu_ValidateDomain_WritesValidAndInvalidSheets()
+        Dim a As New AddIn({"Name", "Site"}, {"A", "http://www.example.com/x"}, {"B", "no domain"}, {"C", "mail.example.org"})
+        a.Press("Mnu_ValidateDomain",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Site")
+                    AddIn.Ctl(Of CheckBox)(f, "chkVerifyDns").Checked = False ' the DNS lookup needs the network
+                    AddIn.Ctl(Of RadioButton)(f, "rbTwoSheets").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim valid = SheetNamed(a, "Valid_Domain"), invalid = SheetNamed(a, "Invalid_Domain")
+        Assert.Equal("A", CStr(valid.Cells(2, 1).Value))
+        Assert.Equal("C", CStr(valid.Cells(3, 1).Value))
+        Assert.Null(valid.Cells(4, 1).Value)
+        Assert.Equal("B", CStr(invalid.Cells(2, 1).Value))
+        Assert.Equal("Invalid", CStr(invalid.Cells(2, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ValidateMobileNumber_MarksEachNumberInANewColumn()
+        Dim a As New AddIn({"Name", "Mobile"}, {"A", 9876543210.0}, {"B", 5876543210.0}, {"C", 919876543210.0})
+        a.Press("Mnu_ValidateMobileNumber",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GSTINField"), "Mobile")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Ignore91").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("MobileNo_Validation", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal("Valid", CStr(ws.Cells(2, 3).Value))
+        Assert.Equal("Invalid FirstDigit", CStr(ws.Cells(3, 3).Value))
+        Assert.Equal("Valid", CStr(ws.Cells(4, 3).Value))
+    End Sub
+
+    ''' <summary>A sheet with no column of the type the job needs: the handler's own message, no dialog.</summary>
+    <Theory>
+    <InlineData("Mnu_VerifyNumbers", "No Numeric Fields Available")>
+    <InlineData("Mnu_Totals", "No Numeric Field Available.")>
+    <InlineData("Mnu_AnalyticalReview", "No Numeric Fields Available")>
+    <InlineData("Mnu_Date", "No Date Field Available.")>
+    <InlineData("Mnu_Back_Dated_Trans", "No Date Field Available.")>
+    <InlineData("Mnu_AgeCalculator", "No Date Field Available.")>
+    Public Sub NoColumnOfTheNeededTypeGivesTheHandlersMessage(button As String, message As String)
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
+        a.Press(button)
+        Assert.True(a.Messages.Contains(message), String.Join("|", a.Messages))
+    End Sub
+
+    <Theory>
+    <InlineData("Mnu_PANValidation")>
+    <InlineData("Mnu_ValidateGSTIN")>
+    Public Sub NoCharacterColumnGivesTheHandlersMessage(button As String)
+        Dim a As New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2})
+        a.Press(button)
+        Assert.True(a.Messages.Contains("No Character Field Available."), String.Join("|", a.Messages))
+    End Sub
+
+    ''' <summary>Jobs that join two files stop with their message when only one workbook is open.</summary>
+    <Theory>
+    <InlineData("Mnu_SimpleJoin")>
+    <InlineData("Mnu_JoinFiles")>
+    <InlineData("Mnu_JoinAndCompute2Files")>
+    <InlineData("Mnu_Link_Analysis")>
+    <InlineData("Mnu_JoinAndComputeMultiple")>
+    <InlineData("Mnu_CompareTbs")>
+    <InlineData("Mnu_Authentication")>
+    Public Sub JoinJobsNeedMoreThanOneFile(button As String)
+        Dim a = Book()
+        a.Press(button)
+        Assert.True(a.Messages.Contains("Need more than one file to perform this function."), String.Join("|", a.Messages))
     End Sub
 End Class
