@@ -162,4 +162,31 @@ Public Class Investigate2Tests
         a.Press(button)
         Assert.True(a.Messages.Contains("Need more than one file to perform this function."), String.Join("|", a.Messages))
     End Sub
+
+    <Fact>
+    Public Sub Mnu_VerifyNumbers_ExtractsRowsWhoseTwoNumbersDiffer()
+        Dim a As New AddIn({"Ref", "Booked", "Paid"}, {"A", 12345, 1245}, {"B", 500, 500}, {"C", 678, 687})
+        a.Press("Mnu_VerifyNumbers",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column1"), "Booked")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column2"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_MissingDigitCheck").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub)
+        Dim ws = SheetNamed(a, "NC_MissingNumber")
+        Assert.Equal("Ref", CStr(ws.Cells(1, 1).Value))
+        Assert.Equal("A", CStr(ws.Cells(2, 1).Value))
+        Assert.Equal("C", CStr(ws.Cells(3, 1).Value))
+        Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_VerifyNumbers_OneNumericColumnOrNoOptionGiveTheFormsMessages()
+        Dim a As New AddIn({"Ref", "Booked"}, {"A", 12345}, {"B", 500})
+        a.Press("Mnu_VerifyNumbers")
+        Assert.Contains("Cannot perform this operation as there is only one numeric column", a.Messages)
+        Dim b As New AddIn({"Ref", "Booked", "Paid"}, {"A", 12345, 1245}, {"B", 500, 500})
+        b.Press("Mnu_VerifyNumbers", Sub(f) Click(f, "btn_Ok"))
+        Assert.Contains("Select any one option ", b.Messages)
+    End Sub
 End Class
