@@ -189,4 +189,22 @@ Public Class Investigate2Tests
         b.Press("Mnu_VerifyNumbers", Sub(f) Click(f, "btn_Ok"))
         Assert.Contains("Select any one option ", b.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_LuhnAlgorithm_MarksCardNumbersByTheirCheckDigit()
+        Dim a As New AddIn({"Name", "Card"}, {"A", 123456789015.0}, {"B", 123456789016.0}, {"C", 400000000002.0})
+        a.Press("Mnu_LuhnAlgorithm",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleCol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Uniform").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Both").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFields"), "Card")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectNoofDigit"), "12")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Name", "Card")
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Luhn_Validation", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal({"Valid Pattern", "Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+    End Sub
 End Class
