@@ -207,4 +207,22 @@ Public Class Investigate2Tests
         Assert.Equal("Luhn_Validation", CStr(ws.Cells(1, 3).Value))
         Assert.Equal({"Valid Pattern", "Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub Mnu_DebitCredit_SplitsAnAmountColumnBySign()
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 100}, {"B", -50}, {"C", 30})
+        a.Press("Mnu_DebitCredit",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rad_OptionSplit").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn"), "Amount")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Symbol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Debit").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Debit_Amount", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal("Credit_Amount", CStr(ws.Cells(1, 4).Value))
+        Assert.Equal({"", "-50", ""}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+        Assert.Equal({"100", "", "30"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
+    End Sub
 End Class
