@@ -195,7 +195,7 @@ Public Class Frm_GetAge
 
 
                     Yeardiff = IIf(ndt > DateSerial(ndt.Year, dt.Month, Day1), DateDiff("yyyy", dt, ndt), DateDiff("yyyy", dt, ndt) - 1)
-                    Monthdiff = IIf(ndt.Day > Day1, Math.Abs(dt.Month - ndt.Month), Math.Abs(dt.Month - ndt.Month) - 1)
+                    Monthdiff = IIf(ndt.Day > Day1, (ndt.Month - dt.Month + 12) Mod 12, (ndt.Month - dt.Month + 11) Mod 12)
                     Daydiff = IIf(ndt.Day > Day1, (ndt.Day - Day1), (month_Last.Day - Day1) + ndt.Day)
 
                     CmpParam = "Compute_Age"

@@ -225,4 +225,24 @@ Public Class Investigate2Tests
         Assert.Equal({"", "-50", ""}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
         Assert.Equal({"100", "", "30"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
     End Sub
+
+    <Fact>
+    Public Sub Mnu_AgeCalculator_WritesYearsMonthsAndDaysToTheChosenDate()
+        Dim a As New AddIn({"Name", "Born"}, {"A", #1/15/2000#}, {"B", #10/10/2015#})
+        a.Press("Mnu_AgeCalculator",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleFld").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_DateCol"), "Born")
+                    AddIn.Ctl(Of RadioButton)(f, "rb_selectedDate").Checked = True
+                    AddIn.Ctl(Of DateTimePicker)(f, "Dtp_SelectDate").Value = #3/20/2020#
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Year").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Month").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Day").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Years", "Months", "Days"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value), CStr(ws.Cells(1, 5).Value)})
+        Assert.Equal({20.0, 2.0, 5.0}, {CDbl(ws.Cells(2, 3).Value), CDbl(ws.Cells(2, 4).Value), CDbl(ws.Cells(2, 5).Value)})
+        Assert.Equal({4.0, 5.0, 10.0}, {CDbl(ws.Cells(3, 3).Value), CDbl(ws.Cells(3, 4).Value), CDbl(ws.Cells(3, 5).Value)})
+    End Sub
 End Class
