@@ -245,4 +245,41 @@ Public Class Investigate2Tests
         Assert.Equal({20.0, 2.0, 5.0}, {CDbl(ws.Cells(2, 3).Value), CDbl(ws.Cells(2, 4).Value), CDbl(ws.Cells(2, 5).Value)})
         Assert.Equal({4.0, 5.0, 10.0}, {CDbl(ws.Cells(3, 3).Value), CDbl(ws.Cells(3, 4).Value), CDbl(ws.Cells(3, 5).Value)})
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Altman_ZScore_ShowsTheThreeZScores()
+        Dim scores As String = Nothing
+        Dim a = Book()
+        a.Press("Mnu_Altman_ZScore",
+                Sub(f)
+                    For Each kv In {({"txt_Netsales", "2000"}), ({"txt_OperatingIncome", "200"}), ({"txt_CurrentAssets", "500"}), ({"txt_TotalAssets", "1000"}),
+                                    ({"txt_currentLiabilities", "300"}), ({"txt_TotalLiabilities", "400"}), ({"txt_retainedEarnings", "250"}),
+                                    ({"txt_MarketValue", "800"}), ({"txt_BookValue", "600"})}
+                        AddIn.Ctl(Of TextBox)(f, kv(0)).Text = kv(1)
+                    Next
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    scores = String.Join(" ", {"lbl_ZScorePublic", "lbl_ZScorePRivate", "lbl_ZScoreGeneral"}.Select(Function(n) AddIn.Ctl(Of Label)(f, n).Text))
+                    f.Close()
+                End Sub)
+        ' X1 = 0.2, X2 = 0.25, X3 = 0.2, X4 = 2, X4A = 1.5, X5 = 2
+        Assert.Equal("4.45 3.60 5.05", scores)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Altman_ZScore_AnEmptyFieldKeepsTheFormOpen()
+        Dim opened As Form = Nothing
+        Dim a = Book()
+        a.Press("Mnu_Altman_ZScore",
+                Sub(f)
+                    opened = f
+                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                    Dim ep = CType(f.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ErrorProvider)
+                    Assert.Equal("Field cannot be empty", ep.GetError(AddIn.Ctl(Of TextBox)(f, "txt_Netsales")))
+                    Assert.True(f.Visible)
+                    f.Close()
+                End Sub)
+        Assert.NotNull(opened)
+    End Sub
 End Class
