@@ -269,17 +269,17 @@ Public Class Investigate2Tests
 
     <Fact>
     Public Sub Mnu_Altman_ZScore_AnEmptyFieldKeepsTheFormOpen()
-        Dim opened As Form = Nothing
+        Dim err As String = Nothing, stillOpen As Boolean
         Dim a = Book()
         a.Press("Mnu_Altman_ZScore",
                 Sub(f)
-                    opened = f
                     AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
                     Dim ep = CType(f.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ErrorProvider)
-                    Assert.Equal("Field cannot be empty", ep.GetError(AddIn.Ctl(Of TextBox)(f, "txt_Netsales")))
-                    Assert.True(f.Visible)
+                    err = ep.GetError(AddIn.Ctl(Of TextBox)(f, "txt_Netsales"))
+                    stillOpen = f.Visible
                     f.Close()
                 End Sub)
-        Assert.NotNull(opened)
+        Assert.Equal("Field cannot be empty", err)
+        Assert.True(stillOpen)
     End Sub
 End Class
