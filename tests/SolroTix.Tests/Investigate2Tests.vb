@@ -282,4 +282,33 @@ Public Class Investigate2Tests
         Assert.Equal("Field cannot be empty", err)
         Assert.True(stillOpen)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_BeneishMScore_ShowsTheFiveAndEightVariableScores()
+        Dim scores As String = Nothing
+        Dim a = Book()
+        ' Year 2 doubles sales, cost of goods, receivables and SGA: every index is 1 but SGI = 2, and TATA = 0.
+        Dim inputs = {({"txt_year_1", "2022", "txt_Year_2", "2023"}), ({"txt_Netsales_1", "1000", "txt_netSales_2", "2000"}),
+                      ({"txt_CostOfgoods_1", "600", "txt_CostOfGoods_2", "1200"}), ({"txt_NetReceivables_1", "100", "txt_NetReceivables_2", "200"}),
+                      ({"txt_CurrentAssets_1", "400", "txt_CurrentAssets_2", "400"}), ({"txt_Property_1", "300", "txt_Property_2", "300"}),
+                      ({"txt_Depreciation_1", "50", "txt_Depreciation_2", "50"}), ({"txt_TotalAssets_1", "1000", "txt_TotalAssets_2", "1000"}),
+                      ({"txt_SGA_1", "100", "txt_SGA_2", "200"}), ({"txt_NetIncome_1", "100", "txt_NetIncome_2", "100"}),
+                      ({"txt_CashFlow_1", "100", "txt_CashFlow_2", "100"}), ({"txt_CurrentLiabilities_1", "200", "txt_CurrentLiabilities_2", "200"}),
+                      ({"txt_LongTermDebt_1", "300", "txt_LongTermDebt_2", "300"})}
+        a.Press("Mnu_BeneishMScore",
+                Sub(f)
+                    For Each row In inputs
+                        AddIn.Ctl(Of TextBox)(f, row(0)).Text = row(1)
+                        AddIn.Ctl(Of TextBox)(f, row(2)).Text = row(3)
+                    Next
+                    AddIn.Ctl(Of CheckBox)(f, "chk_Both").Checked = True
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    scores = AddIn.Ctl(Of Label)(f, "Lbl_5Var_Value").Text & " " & AddIn.Ctl(Of Label)(f, "Lbl_8Var_Value").Text
+                    f.Close()
+                End Sub)
+        ' 5 variables: -6.065 + 0.823 + 0.906 + 0.593 + 0.717 * 2 + 0.107; 8 variables: -4.84 + 0.92 + 0.528 + 0.404 + 0.892 * 2 + 0.115 - 0.172 - 0.327
+        Assert.Equal("-2.202 -1.588", scores)
+    End Sub
 End Class
