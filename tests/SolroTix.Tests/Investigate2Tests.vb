@@ -1,0 +1,314 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>Jobs of the ribbon group Investigate, second half, run through the add-in as the ribbon joins them.</summary>
+Public Class Investigate2Tests
+
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200},
+                         {"Acme", "South", 50}, {"Gamma", "North", 75})
+    End Function
+
+    ''' <summary>The worksheet whose name starts with the text (result sheets get a suffix when the name is taken).</summary>
+    Private Shared Function SheetNamed(a As AddIn, prefix As String) As Object
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Name).StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then Return ws
+        Next
+        Throw New Xunit.Sdk.XunitException("no sheet " & prefix & ": " & String.Join("|", a.Messages))
+    End Function
+
+    Private Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>Clicks the button after the answer returns, so that the message boxes it shows are answered too
+    ''' (a click made inside the answer holds the harness's timer while its message box waits), then closes the form if the
+    ''' job left it open.</summary>
+    Private Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     If f.Visible Then f.Close() ' a form left open by an error message
+                                 End Sub))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_ListToFilter_ExtractsTheRowsWithTheListedValue()
+        Dim a = Book()
+        a.Press("Mnu_ECE_ListToFilter",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Party")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Acme")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Exact").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_FilterBasedOnSelection").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractSheet").Checked = True
+                    Click(f, "cmdOK")
+                End Sub)
+        Dim ws = SheetNamed(a, "ListToFilter")
+        Assert.Equal("Party", CStr(ws.Cells(1, 1).Value))
+        Assert.Equal("Acme", CStr(ws.Cells(2, 1).Value))
+        Assert.Equal(100.0, CDbl(ws.Cells(2, 3).Value))
+        Assert.Equal("Acme", CStr(ws.Cells(3, 1).Value))
+        Assert.Equal(50.0, CDbl(ws.Cells(3, 3).Value))
+        Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_ListToFilter_NoFieldChosenGivesItsMessage()
+        Dim a = Book()
+        a.Press("Mnu_ECE_ListToFilter", Sub(f) Click(f, "cmdOK"))
+        Assert.Contains("Please select valid field to perform this function.", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ValidateEmailIds_MarksEachAddressValidOrInvalid()
+        Dim a As New AddIn({"Name", "Email"}, {"A", "a.b@example.com"}, {"B", "bad@@x"}, {"C", "c@mail.example.org"}, {"D", "d@nodot"})
+        a.Press("Mnu_ValidateEmailIds",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Email")
+                    AddIn.Ctl(Of CheckBox)(f, "chkVerifyDns").Checked = False ' the DNS lookup needs the network
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "Validate_EmailIds")
+        Assert.Equal("Validation_Email", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal({"Valid", "Invalid", "Valid", "Invalid"}, Enumerable.Range(2, 4).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+        Assert.Contains("Valid : 2" & vbCrLf & "Invalid : 2", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_InsertMultipleSheets_InsertsTheCopiesAfterTheSheet()
+        Dim a = Book()
+        a.Press("Mnu_InsertMultipleSheets",
+                Sub(f)
+                    AddIn.Ctl(Of NumericUpDown)(f, "nudCopies").Value = 2
+                    AddIn.Ctl(Of TextBox)(f, "txtSheetName").Text = "Copy"
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim wss = a.Excel.ActiveWorkbook.Worksheets
+        Assert.Equal(3, CInt(wss.Count))
+        Assert.Equal("Copy_1", CStr(wss(2).Name))
+        Assert.Equal("Copy_2", CStr(wss(3).Name))
+        Assert.Equal(200.0, CDbl(wss(3).Cells(3, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ValidateDomain_WritesValidAndInvalidSheets()
+        Dim a As New AddIn({"Name", "Site"}, {"A", "http://www.example.com/x"}, {"B", "no domain"}, {"C", "mail.example.org"})
+        a.Press("Mnu_ValidateDomain",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Site")
+                    AddIn.Ctl(Of CheckBox)(f, "chkVerifyDns").Checked = False ' the DNS lookup needs the network
+                    AddIn.Ctl(Of RadioButton)(f, "rbTwoSheets").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim valid = SheetNamed(a, "Valid_Domain"), invalid = SheetNamed(a, "Invalid_Domain")
+        Assert.Equal("A", CStr(valid.Cells(2, 1).Value))
+        Assert.Equal("C", CStr(valid.Cells(3, 1).Value))
+        Assert.Null(valid.Cells(4, 1).Value)
+        Assert.Equal("B", CStr(invalid.Cells(2, 1).Value))
+        Assert.Equal("Invalid", CStr(invalid.Cells(2, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ValidateMobileNumber_MarksEachNumberInANewColumn()
+        Dim a As New AddIn({"Name", "Mobile"}, {"A", 9876543210.0}, {"B", 5876543210.0}, {"C", 919876543210.0})
+        a.Press("Mnu_ValidateMobileNumber",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GSTINField"), "Mobile")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Ignore91").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("MobileNo_Validation", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal("Valid", CStr(ws.Cells(2, 3).Value))
+        Assert.Equal("Invalid FirstDigit", CStr(ws.Cells(3, 3).Value))
+        Assert.Equal("Valid", CStr(ws.Cells(4, 3).Value))
+    End Sub
+
+    ''' <summary>A sheet with no column of the type the job needs: the handler's own message, no dialog.</summary>
+    <Theory>
+    <InlineData("Mnu_VerifyNumbers", "No Numeric Fields Available")>
+    <InlineData("Mnu_Totals", "No Numeric Field Available.")>
+    <InlineData("Mnu_AnalyticalReview", "No Numeric Fields Available")>
+    <InlineData("Mnu_Date", "No Date Field Available.")>
+    <InlineData("Mnu_Back_Dated_Trans", "No Date Field Available.")>
+    <InlineData("Mnu_AgeCalculator", "No Date Field Available.")>
+    Public Sub NoColumnOfTheNeededTypeGivesTheHandlersMessage(button As String, message As String)
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
+        a.Press(button)
+        Assert.True(a.Messages.Contains(message), String.Join("|", a.Messages))
+    End Sub
+
+    <Theory>
+    <InlineData("Mnu_PANValidation")>
+    <InlineData("Mnu_ValidateGSTIN")>
+    Public Sub NoCharacterColumnGivesTheHandlersMessage(button As String)
+        Dim a As New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2})
+        a.Press(button)
+        Assert.True(a.Messages.Contains("No Character Field Available."), String.Join("|", a.Messages))
+    End Sub
+
+    ''' <summary>Jobs that join two files stop with their message when only one workbook is open.</summary>
+    <Theory>
+    <InlineData("Mnu_SimpleJoin")>
+    <InlineData("Mnu_JoinFiles")>
+    <InlineData("Mnu_JoinAndCompute2Files")>
+    <InlineData("Mnu_Link_Analysis")>
+    <InlineData("Mnu_JoinAndComputeMultiple")>
+    <InlineData("Mnu_CompareTbs")>
+    <InlineData("Mnu_Authentication")>
+    Public Sub JoinJobsNeedMoreThanOneFile(button As String)
+        Dim a = Book()
+        a.Press(button)
+        Assert.True(a.Messages.Contains("Need more than one file to perform this function."), String.Join("|", a.Messages))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_VerifyNumbers_ExtractsRowsWhoseTwoNumbersDiffer()
+        Dim a As New AddIn({"Ref", "Booked", "Paid"}, {"A", 12345, 1245}, {"B", 500, 500}, {"C", 678, 687})
+        a.Press("Mnu_VerifyNumbers",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column1"), "Booked")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column2"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_MissingDigitCheck").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub)
+        Dim ws = SheetNamed(a, "NC_MissingNumber")
+        Assert.Equal("Ref", CStr(ws.Cells(1, 1).Value))
+        Assert.Equal("A", CStr(ws.Cells(2, 1).Value))
+        Assert.Equal("C", CStr(ws.Cells(3, 1).Value))
+        Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_VerifyNumbers_OneNumericColumnOrNoOptionGiveTheFormsMessages()
+        Dim a As New AddIn({"Ref", "Booked"}, {"A", 12345}, {"B", 500})
+        a.Press("Mnu_VerifyNumbers")
+        Assert.Contains("Cannot perform this operation as there is only one numeric column", a.Messages)
+        Dim b As New AddIn({"Ref", "Booked", "Paid"}, {"A", 12345, 1245}, {"B", 500, 500})
+        b.Press("Mnu_VerifyNumbers", Sub(f) Click(f, "btn_Ok"))
+        Assert.Contains("Select any one option ", b.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_LuhnAlgorithm_MarksCardNumbersByTheirCheckDigit()
+        Dim a As New AddIn({"Name", "Card"}, {"A", 123456789015.0}, {"B", 123456789016.0}, {"C", 400000000002.0})
+        a.Press("Mnu_LuhnAlgorithm",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleCol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Uniform").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Both").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFields"), "Card")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectNoofDigit"), "12")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Name", "Card")
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Luhn_Validation", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal({"Valid Pattern", "Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DebitCredit_SplitsAnAmountColumnBySign()
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 100}, {"B", -50}, {"C", 30})
+        a.Press("Mnu_DebitCredit",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rad_OptionSplit").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn"), "Amount")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Symbol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Debit").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Debit_Amount", CStr(ws.Cells(1, 3).Value))
+        Assert.Equal("Credit_Amount", CStr(ws.Cells(1, 4).Value))
+        Assert.Equal({"", "-50", ""}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+        Assert.Equal({"100", "", "30"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AgeCalculator_WritesYearsMonthsAndDaysToTheChosenDate()
+        Dim a As New AddIn({"Name", "Born"}, {"A", #1/15/2000#}, {"B", #10/10/2015#})
+        a.Press("Mnu_AgeCalculator",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleFld").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_DateCol"), "Born")
+                    AddIn.Ctl(Of RadioButton)(f, "rb_selectedDate").Checked = True
+                    AddIn.Ctl(Of DateTimePicker)(f, "Dtp_SelectDate").Value = #3/20/2020#
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Year").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Month").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Day").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Years", "Months", "Days"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value), CStr(ws.Cells(1, 5).Value)})
+        Assert.Equal({20.0, 2.0, 5.0}, {CDbl(ws.Cells(2, 3).Value), CDbl(ws.Cells(2, 4).Value), CDbl(ws.Cells(2, 5).Value)})
+        Assert.Equal({4.0, 5.0, 10.0}, {CDbl(ws.Cells(3, 3).Value), CDbl(ws.Cells(3, 4).Value), CDbl(ws.Cells(3, 5).Value)})
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Altman_ZScore_ShowsTheThreeZScores()
+        Dim scores As String = Nothing
+        Dim a = Book()
+        a.Press("Mnu_Altman_ZScore",
+                Sub(f)
+                    For Each kv In {({"txt_Netsales", "2000"}), ({"txt_OperatingIncome", "200"}), ({"txt_CurrentAssets", "500"}), ({"txt_TotalAssets", "1000"}),
+                                    ({"txt_currentLiabilities", "300"}), ({"txt_TotalLiabilities", "400"}), ({"txt_retainedEarnings", "250"}),
+                                    ({"txt_MarketValue", "800"}), ({"txt_BookValue", "600"})}
+                        AddIn.Ctl(Of TextBox)(f, kv(0)).Text = kv(1)
+                    Next
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    scores = String.Join(" ", {"lbl_ZScorePublic", "lbl_ZScorePRivate", "lbl_ZScoreGeneral"}.Select(Function(n) AddIn.Ctl(Of Label)(f, n).Text))
+                    f.Close()
+                End Sub)
+        ' X1 = 0.2, X2 = 0.25, X3 = 0.2, X4 = 2, X4A = 1.5, X5 = 2
+        Assert.Equal("4.45 3.60 5.05", scores)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Altman_ZScore_AnEmptyFieldKeepsTheFormOpen()
+        Dim err As String = Nothing, stillOpen As Boolean
+        Dim a = Book()
+        a.Press("Mnu_Altman_ZScore",
+                Sub(f)
+                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                    Dim ep = CType(f.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ErrorProvider)
+                    err = ep.GetError(AddIn.Ctl(Of TextBox)(f, "txt_Netsales"))
+                    stillOpen = f.Visible
+                    f.Close()
+                End Sub)
+        Assert.Equal("Field cannot be empty", err)
+        Assert.True(stillOpen)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_BeneishMScore_ShowsTheFiveAndEightVariableScores()
+        Dim scores As String = Nothing
+        Dim a = Book()
+        ' Year 2 doubles sales, cost of goods, receivables and SGA: every index is 1 but SGI = 2, and TATA = 0.
+        Dim inputs = {({"txt_year_1", "2022", "txt_Year_2", "2023"}), ({"txt_Netsales_1", "1000", "txt_netSales_2", "2000"}),
+                      ({"txt_CostOfgoods_1", "600", "txt_CostOfGoods_2", "1200"}), ({"txt_NetReceivables_1", "100", "txt_NetReceivables_2", "200"}),
+                      ({"txt_CurrentAssets_1", "400", "txt_CurrentAssets_2", "400"}), ({"txt_Property_1", "300", "txt_Property_2", "300"}),
+                      ({"txt_Depreciation_1", "50", "txt_Depreciation_2", "50"}), ({"txt_TotalAssets_1", "1000", "txt_TotalAssets_2", "1000"}),
+                      ({"txt_SGA_1", "100", "txt_SGA_2", "200"}), ({"txt_NetIncome_1", "100", "txt_NetIncome_2", "100"}),
+                      ({"txt_CashFlow_1", "100", "txt_CashFlow_2", "100"}), ({"txt_CurrentLiabilities_1", "200", "txt_CurrentLiabilities_2", "200"}),
+                      ({"txt_LongTermDebt_1", "300", "txt_LongTermDebt_2", "300"})}
+        a.Press("Mnu_BeneishMScore",
+                Sub(f)
+                    For Each row In inputs
+                        AddIn.Ctl(Of TextBox)(f, row(0)).Text = row(1)
+                        AddIn.Ctl(Of TextBox)(f, row(2)).Text = row(3)
+                    Next
+                    AddIn.Ctl(Of CheckBox)(f, "chk_Both").Checked = True
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    scores = AddIn.Ctl(Of Label)(f, "Lbl_5Var_Value").Text & " " & AddIn.Ctl(Of Label)(f, "Lbl_8Var_Value").Text
+                    f.Close()
+                End Sub)
+        ' 5 variables: -6.065 + 0.823 + 0.906 + 0.593 + 0.717 * 2 + 0.107; 8 variables: -4.84 + 0.92 + 0.528 + 0.404 + 0.892 * 2 + 0.115 - 0.172 - 0.327
+        Assert.Equal("-2.202 -1.588", scores)
+    End Sub
+End Class
