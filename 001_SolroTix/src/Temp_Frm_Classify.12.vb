@@ -676,6 +676,11 @@ ClassifyCompleted:
                                         Else
                                             cDs.Tables.Add(dtnew)
                                         End If
+                                    ElseIf Rb_ResultForm.Checked Then
+                                        ' The result form option (the default) shows the results, as FormAnalysisClassify's OK does.
+                                        EndProgressBar()
+                                        AddToAuditLog(cDs.Tables(0).Rows.Count)
+                                        frmResults.ShowDialog()
                                     End If
 
                                 Else
@@ -750,6 +755,11 @@ nex:
     ''' OK runs the classification with the options chosen (eLambda_Classify_Function).
     ''' </summary>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        ' Outside eLambda (which fills these lists) the run is on the active workbook and sheet.
+        If eLambda_Status <> "True" Then
+            eLambda_WorkbookNames.Clear() : eLambda_WorkbookNames.Add(Globals.ThisAddIn.Application.ActiveWorkbook.Name)
+            eLambda_WorksheetNames.Clear() : eLambda_WorksheetNames.Add(Globals.ThisAddIn.Application.ActiveSheet.Name)
+        End If
         eLambda_Classify_Function()
     End Sub
 End Class

@@ -217,7 +217,7 @@ Namespace GridViewExtensions
             If _grid Is Nothing Then Return
             Dim y = If(_position = FilterPosition.Top, 1, _grid.ColumnHeadersHeight - BoxHeight - 1)
             For Each kv In _filters
-                Dim r = If(kv.Key.Visible AndAlso _grid.ColumnHeadersVisible, _grid.GetColumnDisplayRectangle(kv.Key.Index, False), Rectangle.Empty)
+                Dim r = If(kv.Key.Visible AndAlso _grid.ColumnHeadersVisible AndAlso kv.Key.Index >= 0 AndAlso kv.Key.Index < _grid.Columns.Count, _grid.GetColumnDisplayRectangle(kv.Key.Index, False), Rectangle.Empty)
                 kv.Value.Control.Visible = r.Width > 4
                 If r.Width > 4 Then kv.Value.Control.Bounds = New Rectangle(r.X + 1, y, r.Width - 2, BoxHeight)
             Next
