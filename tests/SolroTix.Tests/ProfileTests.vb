@@ -45,8 +45,8 @@ Public Class ProfileTests
         Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         ' Acme: 100 + 25 + 5 in 3 rows; Bolt: 50 + 10 in 2 rows; shares of the total 190.
         Assert.Equal("ClassifyOn_Party|CountOfParty|SumOfAmount|PercentageOfAmount", grid(0))
-        Assert.Equal("Acme|3|130|68.42", grid(1).Substring(0, 16))
-        Assert.Equal("Bolt|2|60|31.57", grid(2).Substring(0, 15))
+        Assert.StartsWith("Acme|3|130|68.42", grid(1))
+        Assert.StartsWith("Bolt|2|60|31.57", grid(2))
         Assert.Equal(3, grid.Count)
     End Sub
 
@@ -56,5 +56,78 @@ Public Class ProfileTests
         Dim a As New AddIn({"Amount", "Qty"}, {100, 1}, {50, 2})
         a.Press("Mnu_Classify")
         Assert.Equal({"No Character Field Available."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatNumericB_CountsAndSumsEachStratum()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatNumericB",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' 0-99: 50, 25, 10, 5 (4 rows, 90); 100-199: 100 (1 row); of 5 rows and 190.
+        Assert.StartsWith("Strata 1 >=0 to <= 99|4|80|90|47.36", grid(1))
+        Assert.StartsWith("Strata 2 >=100 to <= 199|1|20|100|52.63", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatDateB_CountsAndSumsEachPeriod()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2024-01-05#, 100}, {"Bolt", #2024-02-05#, 50},
+                           {"Acme", #2024-03-05#, 25}, {"Bolt", #2024-04-05#, 10}, {"Acme", #2024-05-05#, 5})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatDateB",
+                Sub(f)
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtpFrom").Value = #2024-01-01#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtpTo").Value = #2024-06-30#
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "3"
+                    AddIn.Ctl(Of ComboBox)(f, "cboPeriodType").SelectedItem = "Months"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Jan-Mar: 100 + 50 + 25 (3 rows); Apr-Jun: 10 + 5 (2 rows).
+        Assert.StartsWith("Strata 1 >=2024-01-01 - <= 2024-03-31|3|60|175|92.10", grid(1))
+        Assert.StartsWith("Strata 2 >=2024-04-01 - <= 2024-06-30|2|40|15|7.89", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatCharacterB_CountsAndSumsEachLetterBand()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Nova", 25}, {"Zeta", 10}, {"Acme", 5})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatCharacterB",
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "13"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' a-m: Acme 100, Bolt 50, Acme 5 (3 rows, 155); n-z: Nova 25, Zeta 10 (2 rows, 35).
+        Assert.StartsWith("Strata 1 a OR m|3|60|155|81.57", grid(1))
+        Assert.StartsWith("Strata 2 n OR z|2|40|35|18.42", grid(2))
+        Assert.Equal(3, grid.Count)
     End Sub
 End Class
