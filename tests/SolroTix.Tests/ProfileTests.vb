@@ -130,4 +130,28 @@ Public Class ProfileTests
         Assert.StartsWith("Strata 2 n OR z|2|40|35|18.42", grid(2))
         Assert.Equal(3, grid.Count)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_SatKeyfield_CountsAndSumsEachStratum()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_CountSelection").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal("Strata 1 >=0 to <= 99|4|80|90|47.37", grid(1))
+        Assert.Equal("Strata 2 >=100 to <= 199|1|20|100|52.63", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
 End Class
