@@ -154,4 +154,30 @@ Public Class ProfileTests
         Assert.Equal("Strata 2 >=100 to <= 199|1|20|100|52.63", grid(2))
         Assert.Equal(3, grid.Count)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Aging_TwoFld_CountsAndSumsEachDayBand()
+        Dim a As New AddIn({"Party", "Billed", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
+                           {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
+                           {"Bolt", #2024-01-01#, #2024-03-01#, 10})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Aging_TwoFld",
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Days between: 10, 45, 20, 60.
+        Assert.StartsWith("Strata 1 >=0 to <= 29|2|50|125|67.56", grid(1))
+        Assert.StartsWith("Strata 2 >=30 to <= 59|1|25|50|27.02", grid(2))
+        Assert.StartsWith("Strata 3 >=60 to <= 89|1|25|10|5.40", grid(3))
+        ' The working difference column is gone from the sheet again.
+        Assert.Null(a.Sheet.Cells(1, 5).Value)
+    End Sub
 End Class
