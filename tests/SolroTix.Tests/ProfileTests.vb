@@ -180,4 +180,40 @@ Public Class ProfileTests
         ' The working difference column is gone from the sheet again.
         Assert.Null(a.Sheet.Cells(1, 5).Value)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_QuickSummarise_CountsAndSumsEachDistinctValue()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Acme", 100}, {"Bolt", 10}, {"Nova", 50})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_QuickSummarise",
+                Sub(f) Click(f, "buttonOk"),
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Amount|Cnt_Amount|Sum_Amount", "10|1|10", "50|2|100", "100|2|200"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_KeyFiledSummarise_CountsAndTotalsPerKey()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_KeyFiledSummarise",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstKeySelFlds"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstAccuSelFlds"), "Amount")
+                    AddIn.Ctl(Of CheckBox)(f, "chkBoxCount").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "chkBoxTotal").Checked = True
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.StartsWith("Acme|3|60|130|68.42", grid(1))
+        Assert.StartsWith("Bolt|2|40|60|31.57", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
 End Class
