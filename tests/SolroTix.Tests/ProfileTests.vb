@@ -216,4 +216,55 @@ Public Class ProfileTests
         Assert.StartsWith("Bolt|2|40|60|31.57", grid(2))
         Assert.Equal(3, grid.Count)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Count_CountsAndSumsSelectedFields()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Count",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Count_Amount|Sum_Amount", "5|190"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sum_GivesAverageMinAndMax()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Sum",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Avg_Amount|Min_Amount|Max_Amount", "38|5|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CumulativeTotal_AddsRunningTotal()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_CumulativeTotal",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisCumulativeTotal").SelectedItem = "Amount"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Region|Amount|RunningTotal", "Acme|North|100|100", "Bolt|South|50|150", "Acme|South|25|175", "Bolt|North|10|185", "Acme|North|5|190"}, grid)
+    End Sub
 End Class
