@@ -267,4 +267,22 @@ Public Class ProfileTests
         Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         Assert.Equal({"Party|Region|Amount|RunningTotal", "Acme|North|100|100", "Bolt|South|50|150", "Acme|South|25|175", "Bolt|North|10|185", "Acme|North|5|190"}, grid)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Column_Properties_CountsValidBlankAndUniqueCells()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Bolt", Nothing, 50}, {"Acme", "South", 25})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Column_Properties",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields"), "Party", "Region", "Amount")
+                    AddIn.Ctl(Of Button)(f, "Btn_LoadDetails").PerformClick()
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "Dgv_ColProperties")
+                    grid = g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                        Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToList()
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no form; messages: " & String.Join(" / ", a.Messages))
+        ' No., name, type, total, valid, blank, distinct (a blank counts as one distinct value).
+        Assert.Equal({"1|Party|Character|3|3|0|2", "2|Region|Character|3|2|1|3", "3|Amount|Number|3|3|0|3"}, grid)
+    End Sub
 End Class
