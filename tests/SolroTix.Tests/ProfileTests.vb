@@ -16,7 +16,11 @@ Public Class ProfileTests
     ''' <summary>Presses the button once the harness's answer has returned, so the forms and messages the click opens
     ''' are answered too.</summary>
     Private Shared Sub Click(f As Form, button As String)
-        f.BeginInvoke(New Action(Sub() AddIn.Ctl(Of Button)(f, button).PerformClick()))
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, button).PerformClick()
+                                     ' A dialog the click left open (a refused input) is closed, so the job ends.
+                                     If f.Visible Then f.Close()
+                                 End Sub))
     End Sub
 
     ''' <summary>The grid's header and rows as "cell|cell|..." lines.</summary>
@@ -284,5 +288,44 @@ Public Class ProfileTests
         Assert.True(grid IsNot Nothing, "no form; messages: " & String.Join(" / ", a.Messages))
         ' No., name, type, total, valid, blank, distinct (a blank counts as one distinct value).
         Assert.Equal({"1|Party|Character|3|3|0|2", "2|Region|Character|3|2|1|3", "3|Amount|Number|3|3|0|3"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CombineColumn_JoinsSelectedColumnsWithDelimiter()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_CombineColumn",
+                Sub(f)
+                    Dim avail = AddIn.Ctl(Of ListBox)(f, "AviField")
+                    For Each name In {"Party", "Region"}
+                        avail.SelectedItem = name
+                        ' As a mouse click on the item does.
+                        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(avail, {EventArgs.Empty})
+                        AddIn.Ctl(Of Button)(f, "AddButton").PerformClick()
+                    Next
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_Options").SelectedItem = "-"
+                    Click(f, "Ok")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal("Party|Region|Amount|CombinedColumn", grid(0))
+        Assert.Equal({"Acme-North", "Bolt-South", "Acme-South", "Bolt-North", "Acme-North"}, grid.Skip(1).Select(Function(r) r.Split("|"c)(3)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CombineColumn_OneField_SaysSelectMoreThanOne()
+        Dim a As New AddIn(Rows())
+        a.Press("Mnu_CombineColumn",
+                Sub(f)
+                    Dim avail = AddIn.Ctl(Of ListBox)(f, "AviField")
+                    avail.SelectedItem = "Party"
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(avail, {EventArgs.Empty})
+                    AddIn.Ctl(Of Button)(f, "AddButton").PerformClick()
+                    Click(f, "Ok")
+                End Sub)
+        Assert.Equal({"Select more than one field to perform this function"}, a.Messages)
     End Sub
 End Class
