@@ -328,4 +328,31 @@ Public Class ProfileTests
                 End Sub)
         Assert.Equal({"Select more than one field to perform this function"}, a.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_AddAuto_No_NumbersRowsWithinEachGroup()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_AddAuto_No",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryField").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AutoNoCol").SelectedItem = "Region"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' The sheet is sorted on the Auto No. column (Region) and each Region gets its own series.
+        Assert.Equal({"Party|Region|Amount|Auto_Number", "Acme|North|100|AutoNo - 1", "Bolt|North|10|AutoNo - 2", "Acme|North|5|AutoNo - 3",
+                      "Bolt|South|50|AutoNo - 1", "Acme|South|25|AutoNo - 2"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AddAuto_No_NoPrimaryField_SaysSelectPrimaryField()
+        Dim a As New AddIn(Rows())
+        a.Press("Mnu_AddAuto_No", Sub(f) Click(f, "buttonOK"))
+        Assert.Equal({"Please select primary field to perform this function"}, a.Messages)
+    End Sub
 End Class
