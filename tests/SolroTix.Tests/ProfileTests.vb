@@ -355,4 +355,24 @@ Public Class ProfileTests
         a.Press("Mnu_AddAuto_No", Sub(f) Click(f, "buttonOK"))
         Assert.Equal({"Please select primary field to perform this function"}, a.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_SplitColumn_SplitsLeftCharactersIntoNewColumn()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SplitColumn",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "SplitCheckedListBox").SelectedItem = "Party"
+                    Dim chk = AddIn.Ctl(Of CheckBox)(f, "CheckSplitFLHSide")
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(chk, {EventArgs.Empty})
+                    AddIn.Ctl(Of TextBox)(f, "TextLeftColumnValue").Text = "2"
+                    Click(f, "OkayButton")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Region|Amount|Left_2_Party", "Acme|North|100|Ac", "Bolt|South|50|Bo", "Acme|South|25|Ac", "Bolt|North|10|Bo", "Acme|North|5|Ac"}, grid)
+    End Sub
 End Class
