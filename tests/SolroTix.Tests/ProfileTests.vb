@@ -1,0 +1,378 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>The Profile group's jobs, run from the ribbon through the add-in's own code.</summary>
+Public Class ProfileTests
+
+    Private Shared Function Rows() As Object()()
+        Return {New Object() {"Party", "Region", "Amount"},
+                New Object() {"Acme", "North", 100},
+                New Object() {"Bolt", "South", 50},
+                New Object() {"Acme", "South", 25},
+                New Object() {"Bolt", "North", 10},
+                New Object() {"Acme", "North", 5}}
+    End Function
+
+    ''' <summary>Presses the button once the harness's answer has returned, so the forms and messages the click opens
+    ''' are answered too.</summary>
+    Private Shared Sub Click(f As Form, button As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, button).PerformClick()
+                                     ' A dialog the click left open (a refused input) is closed, so the job ends.
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    ''' <summary>The grid's header and rows as "cell|cell|..." lines.</summary>
+    Private Shared Function GridRows(f As Form) As List(Of String)
+        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+        Dim lines As New List(Of String) From {String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))}
+        lines.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+        Return lines
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Classify_GroupsCharacterColumnWithCountAndSum()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    Click(f, "cmdOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Acme: 100 + 25 + 5 in 3 rows; Bolt: 50 + 10 in 2 rows; shares of the total 190.
+        Assert.Equal("ClassifyOn_Party|CountOfParty|SumOfAmount|PercentageOfAmount", grid(0))
+        Assert.StartsWith("Acme|3|130|68.42", grid(1))
+        Assert.StartsWith("Bolt|2|60|31.57", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    ''' <summary>The character-field jobs refuse a sheet with no character column, with the handler's own message.</summary>
+    <Fact>
+    Public Sub CharacterJobs_NoCharacterColumn_SayNoCharacterFieldAvailable()
+        Dim a As New AddIn({"Amount", "Qty"}, {100, 1}, {50, 2})
+        a.Press("Mnu_Classify")
+        Assert.Equal({"No Character Field Available."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatNumericB_CountsAndSumsEachStratum()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatNumericB",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' 0-99: 50, 25, 10, 5 (4 rows, 90); 100-199: 100 (1 row); of 5 rows and 190.
+        Assert.StartsWith("Strata 1 >=0 to <= 99|4|80|90|47.36", grid(1))
+        Assert.StartsWith("Strata 2 >=100 to <= 199|1|20|100|52.63", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatDateB_CountsAndSumsEachPeriod()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2024-01-05#, 100}, {"Bolt", #2024-02-05#, 50},
+                           {"Acme", #2024-03-05#, 25}, {"Bolt", #2024-04-05#, 10}, {"Acme", #2024-05-05#, 5})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatDateB",
+                Sub(f)
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtpFrom").Value = #2024-01-01#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtpTo").Value = #2024-06-30#
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "3"
+                    AddIn.Ctl(Of ComboBox)(f, "cboPeriodType").SelectedItem = "Months"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Jan-Mar: 100 + 50 + 25 (3 rows); Apr-Jun: 10 + 5 (2 rows).
+        Assert.StartsWith("Strata 1 >=2024-01-01 - <= 2024-03-31|3|60|175|92.10", grid(1))
+        Assert.StartsWith("Strata 2 >=2024-04-01 - <= 2024-06-30|2|40|15|7.89", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatCharacterB_CountsAndSumsEachLetterBand()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Nova", 25}, {"Zeta", 10}, {"Acme", 5})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatCharacterB",
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "13"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' a-m: Acme 100, Bolt 50, Acme 5 (3 rows, 155); n-z: Nova 25, Zeta 10 (2 rows, 35).
+        Assert.StartsWith("Strata 1 a OR m|3|60|155|81.57", grid(1))
+        Assert.StartsWith("Strata 2 n OR z|2|40|35|18.42", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SatKeyfield_CountsAndSumsEachStratum()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_CountSelection").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal("Strata 1 >=0 to <= 99|4|80|90|47.37", grid(1))
+        Assert.Equal("Strata 2 >=100 to <= 199|1|20|100|52.63", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Aging_TwoFld_CountsAndSumsEachDayBand()
+        Dim a As New AddIn({"Party", "Billed", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
+                           {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
+                           {"Bolt", #2024-01-01#, #2024-03-01#, 10})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Aging_TwoFld",
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Days between: 10, 45, 20, 60.
+        Assert.StartsWith("Strata 1 >=0 to <= 29|2|50|125|67.56", grid(1))
+        Assert.StartsWith("Strata 2 >=30 to <= 59|1|25|50|27.02", grid(2))
+        Assert.StartsWith("Strata 3 >=60 to <= 89|1|25|10|5.40", grid(3))
+        ' The working difference column is gone from the sheet again.
+        Assert.Null(a.Sheet.Cells(1, 5).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_QuickSummarise_CountsAndSumsEachDistinctValue()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Acme", 100}, {"Bolt", 10}, {"Nova", 50})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_QuickSummarise",
+                Sub(f) Click(f, "buttonOk"),
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Amount|Cnt_Amount|Sum_Amount", "10|1|10", "50|2|100", "100|2|200"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_KeyFiledSummarise_CountsAndTotalsPerKey()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_KeyFiledSummarise",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstKeySelFlds"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstAccuSelFlds"), "Amount")
+                    AddIn.Ctl(Of CheckBox)(f, "chkBoxCount").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "chkBoxTotal").Checked = True
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.StartsWith("Acme|3|60|130|68.42", grid(1))
+        Assert.StartsWith("Bolt|2|40|60|31.57", grid(2))
+        Assert.Equal(3, grid.Count)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Count_CountsAndSumsSelectedFields()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Count",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Count_Amount|Sum_Amount", "5|190"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sum_GivesAverageMinAndMax()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Sum",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds"), "Amount")
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Avg_Amount|Min_Amount|Max_Amount", "38|5|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CumulativeTotal_AddsRunningTotal()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_CumulativeTotal",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisCumulativeTotal").SelectedItem = "Amount"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Region|Amount|RunningTotal", "Acme|North|100|100", "Bolt|South|50|150", "Acme|South|25|175", "Bolt|North|10|185", "Acme|North|5|190"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Column_Properties_CountsValidBlankAndUniqueCells()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Bolt", Nothing, 50}, {"Acme", "South", 25})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Column_Properties",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields"), "Party", "Region", "Amount")
+                    AddIn.Ctl(Of Button)(f, "Btn_LoadDetails").PerformClick()
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "Dgv_ColProperties")
+                    grid = g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                        Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToList()
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no form; messages: " & String.Join(" / ", a.Messages))
+        ' No., name, type, total, valid, blank, distinct (a blank counts as one distinct value).
+        Assert.Equal({"1|Party|Character|3|3|0|2", "2|Region|Character|3|2|1|3", "3|Amount|Number|3|3|0|3"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CombineColumn_JoinsSelectedColumnsWithDelimiter()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_CombineColumn",
+                Sub(f)
+                    Dim avail = AddIn.Ctl(Of ListBox)(f, "AviField")
+                    For Each name In {"Party", "Region"}
+                        avail.SelectedItem = name
+                        ' As a mouse click on the item does.
+                        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(avail, {EventArgs.Empty})
+                        AddIn.Ctl(Of Button)(f, "AddButton").PerformClick()
+                    Next
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_Options").SelectedItem = "-"
+                    Click(f, "Ok")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal("Party|Region|Amount|CombinedColumn", grid(0))
+        Assert.Equal({"Acme-North", "Bolt-South", "Acme-South", "Bolt-North", "Acme-North"}, grid.Skip(1).Select(Function(r) r.Split("|"c)(3)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CombineColumn_OneField_SaysSelectMoreThanOne()
+        Dim a As New AddIn(Rows())
+        a.Press("Mnu_CombineColumn",
+                Sub(f)
+                    Dim avail = AddIn.Ctl(Of ListBox)(f, "AviField")
+                    avail.SelectedItem = "Party"
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(avail, {EventArgs.Empty})
+                    AddIn.Ctl(Of Button)(f, "AddButton").PerformClick()
+                    Click(f, "Ok")
+                End Sub)
+        Assert.Equal({"Select more than one field to perform this function"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AddAuto_No_NumbersRowsWithinEachGroup()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_AddAuto_No",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryField").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AutoNoCol").SelectedItem = "Region"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' The sheet is sorted on the Auto No. column (Region) and each Region gets its own series.
+        Assert.Equal({"Party|Region|Amount|Auto_Number", "Acme|North|100|AutoNo - 1", "Bolt|North|10|AutoNo - 2", "Acme|North|5|AutoNo - 3",
+                      "Bolt|South|50|AutoNo - 1", "Acme|South|25|AutoNo - 2"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AddAuto_No_NoPrimaryField_SaysSelectPrimaryField()
+        Dim a As New AddIn(Rows())
+        a.Press("Mnu_AddAuto_No", Sub(f) Click(f, "buttonOK"))
+        Assert.Equal({"Please select primary field to perform this function"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SplitColumn_SplitsLeftCharactersIntoNewColumn()
+        Dim a As New AddIn(Rows())
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SplitColumn",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "SplitCheckedListBox").SelectedItem = "Party"
+                    Dim chk = AddIn.Ctl(Of CheckBox)(f, "CheckSplitFLHSide")
+                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(chk, {EventArgs.Empty})
+                    AddIn.Ctl(Of TextBox)(f, "TextLeftColumnValue").Text = "2"
+                    Click(f, "OkayButton")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Region|Amount|Left_2_Party", "Acme|North|100|Ac", "Bolt|South|50|Bo", "Acme|South|25|Ac", "Bolt|North|10|Bo", "Acme|North|5|Ac"}, grid)
+    End Sub
+End Class
