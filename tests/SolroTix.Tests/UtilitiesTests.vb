@@ -47,4 +47,96 @@ Public Class UtilitiesTests
         Assert.Equal("Q1Sales", CStr(ws.Cells(3, 1).Value))
         Assert.Equal(4.0, CDbl(ws.Cells(3, 5).Value))
     End Sub
+
+    ''' <summary>Runs the job while a faster timer answers its message boxes with the button of that text.</summary>
+    Private Shared Sub WithMessageAnswer(answer As String, job As Action)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
+                        For Each b In f.Controls.OfType(Of Button)()
+                            If b.Text.Replace("&", "") = answer Then b.PerformClick() : Exit For
+                        Next
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Workbooks_ListsOpenWorkbooksWithTheirSheetsAndActivatesAChosenSheet()
+        Dim a = Book()
+        Dim first = a.Excel.ActiveWorkbook
+        first.Worksheets.Add(After:=first.Worksheets(1))
+        first.ActiveSheet.Name = "Notes"
+        Dim second = a.Excel.Workbooks.Add()
+        Dim menu = CType(Member(a, "Mnu_Workbooks"), Microsoft.Office.Tools.Ribbon.RibbonMenu)
+        menu.PerformItemsLoading()
+        Assert.Equal(2, menu.Items.Count)
+        Dim wb1 = CType(menu.Items(0), Microsoft.Office.Tools.Ribbon.RibbonMenu)
+        Assert.Equal(CStr(first.Name), wb1.Label)
+        Assert.Equal({"Sheet1", "Notes"}, wb1.Items.Select(Function(i) i.Label).ToArray())
+        CType(wb1.Items(1), Microsoft.Office.Tools.Ribbon.RibbonButton).PerformClick()
+        Assert.Equal(CStr(first.Name), CStr(a.Excel.ActiveWorkbook.Name))
+        Assert.Equal("Notes", CStr(a.Excel.ActiveSheet.Name))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ArrangeSheets_SortsSheetsAlphabetically()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets(1).Name = "Cash"
+        wb.Worksheets.Add(After:=wb.Worksheets(1)).Name = "Accounts"
+        wb.Worksheets.Add(After:=wb.Worksheets(2)).Name = "Bank"
+        a.Press("Mnu_ArrangeSheets", Sub(f)
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_Alphabetic").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                     End Sub)
+        Assert.Contains("Undo Operations is not possible in this function", a.Messages)
+        Assert.Equal({"IndexSheet", "Accounts", "Bank", "Cash"}, Enumerable.Range(1, 4).Select(Function(i) CStr(wb.Worksheets(i).Name)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HideUnhideSheets_HidesTheTickedSheet()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets.Add(After:=wb.Worksheets(1)).Name = "Notes"
+        wb.Worksheets.Add(After:=wb.Worksheets(2)).Name = "Draft"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_HideUnhideSheets", Sub(f)
+                                            AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_HideSheet"), "Draft")
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        End Sub)
+        Assert.Equal(0, CInt(wb.Worksheets("Draft").Visible))
+        Assert.Equal(-1, CInt(wb.Worksheets("Notes").Visible))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HideUnhideSheets_OnASingleSheetSaysMoreSheetsAreNeeded()
+        Dim a = Book()
+        a.Press("Mnu_HideUnhideSheets")
+        Assert.Equal({"More than one sheets to perform this function."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OpenSampleData_OpensTheTestDataWorkbook()
+        Dim a = Book()
+        WithMessageAnswer("Yes", Sub() a.Press("Mnu_OpenSampleData"))
+        Out.WriteLine(CStr(a.Excel.ActiveWorkbook.Name) & " " & a.Excel.Workbooks.Count)
+        Assert.Equal("eCAAT_Test_Data1.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_EC_TestData_OpensTheSecondTestDataWorkbook()
+        Dim a = Book()
+        WithMessageAnswer("Yes", Sub() a.Press("Mnu_EC_TestData"))
+        Assert.Equal("eCAAT_Test_Data2.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
+    End Sub
 End Class
