@@ -104,6 +104,8 @@ Namespace Global.System.Data.OleDb
             If ext.StartsWith(".xl") OrElse If(ep, "").IndexOf("excel", StringComparison.OrdinalIgnoreCase) >= 0 OrElse
                If(drv, "").IndexOf("excel", StringComparison.OrdinalIgnoreCase) >= 0 Then
                 src.Workbook = If(Path.DirectorySeparatorChar = "/"c, ds.Replace("\"c, "/"c), ds)
+                ' C:\ProgramData is the folder the running system names ProgramData (pfFolderPath), as for databases.
+                If Path.DirectorySeparatorChar = "/"c Then src.Workbook = Regex.Replace(src.Workbook, "^[A-Za-z]:/+ProgramData(?=/)", CommonData, RegexOptions.IgnoreCase)
                 src.Hdr = Not Regex.IsMatch(If(ep, ""), "HDR\s*=\s*NO", RegexOptions.IgnoreCase)
                 file = WorkbookCache(src.Workbook, src.Hdr)
             Else

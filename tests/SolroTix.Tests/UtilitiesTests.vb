@@ -139,4 +139,31 @@ Public Class UtilitiesTests
         WithMessageAnswer("Yes", Sub() a.Press("Mnu_EC_TestData"))
         Assert.Equal("eCAAT_Test_Data2.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
     End Sub
+
+    ''' <summary>Lets the add-in's start-up work (a background worker that rebuilds the function list) finish.</summary>
+    Private Shared Sub Settle()
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 3000
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SearchAndRun_FindsAFunctionByNameAndRunsIt()
+        Dim a = Book()
+        Settle()
+        a.Press("Mnu_SearchAndRun")
+        Dim f = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Try
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+            Assert.True(g.Rows.Count > 100)
+            AddIn.Ctl(Of TextBox)(f, "Txt_FunctionName").Text = "Index"
+            Assert.Equal({"Index Sheets"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Function").Value)).ToArray())
+            g.Rows(0).Selected = True
+            AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+            Assert.Equal("IndexSheet", CStr(a.Excel.ActiveWorkbook.Worksheets(1).Name))
+        Finally
+            f.Close()
+        End Try
+    End Sub
 End Class
