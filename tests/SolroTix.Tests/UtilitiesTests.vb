@@ -166,4 +166,24 @@ Public Class UtilitiesTests
             f.Close()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub Mnu_OneClick_RunsTheChosenAIFeatureOnTheSheet()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {Nothing, Nothing, Nothing}, {"Bolt", "South", 250})
+        Settle()
+        a.Press("Mnu_OneClick")
+        Dim f = Application.OpenForms.OfType(Of SolroTix.Frm_OneClickFunctions)().Single()
+        Try
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+            Dim row = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Function").Value) = "Empty/ Blank Row(s) And Column(s)")
+            g.ClearSelection()
+            row.Selected = True
+            WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal("Acme", CStr(a.Sheet.Cells(2, 1).Value))
+        Assert.Equal("Bolt", CStr(a.Sheet.Cells(3, 1).Value))
+        Assert.Equal(250.0, CDbl(a.Sheet.Cells(3, 3).Value))
+    End Sub
 End Class
