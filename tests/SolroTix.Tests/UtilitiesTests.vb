@@ -186,4 +186,59 @@ Public Class UtilitiesTests
         Assert.Equal("Bolt", CStr(a.Sheet.Cells(3, 1).Value))
         Assert.Equal(250.0, CDbl(a.Sheet.Cells(3, 3).Value))
     End Sub
+
+    ''' <summary>A file under the add-in's ProgramData folder, as the add-in names it.</summary>
+    Private Shared Function DataFile(name As String) As String
+        Return SolroTix.GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\" & name
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Help_FAQ_WritesTheFaqDocumentAfreshForTheViewer()
+        Dim a = Book()
+        IO.File.WriteAllText(DataFile("SelveTec_Software_FAQs.pdf"), "old copy")
+        a.Press("Mnu_Help_FAQ")
+        Dim bytes = IO.File.ReadAllBytes(DataFile("SelveTec_Software_FAQs.pdf"))
+        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
+        Assert.Equal(1744, bytes.Length)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_eC_ReleaseNote_WritesTheReleaseNotesAfreshForTheViewer()
+        Dim a = Book()
+        IO.File.WriteAllText(DataFile("eCAAT_Ent_Release_Notes.txt"), "old copy")
+        a.Press("Mnu_eC_ReleaseNote")
+        Dim text = IO.File.ReadAllText(DataFile("eCAAT_Ent_Release_Notes.txt"))
+        Assert.StartsWith("eCAAT Enterprise - Release Notes", text)
+        Assert.DoesNotContain("old copy", text)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Help_Contents_OpensTheHelpTableOfContentsWhenTheHelpFileIsInstalled()
+        Dim a = Book()
+        SolroTix.GlobalVariable1.gReHelpVal = 0
+        SolroTix.GlobalVariable1.gReHelpFile = Nothing
+        a.Press("Mnu_Help_Contents")
+        Assert.Equal(0, CInt(SolroTix.GlobalVariable1.gReHelpVal))
+        SolroTix.GlobalVariable1.gReHelpFile = DataFile("eCAAT.chm")
+        Try
+            a.Press("Mnu_Help_Contents")
+            Assert.Equal(1, CInt(SolroTix.GlobalVariable1.gReHelpVal))
+        Finally
+            SolroTix.GlobalVariable1.gReHelpFile = Nothing
+        End Try
+        Out.WriteLine(String.Join("|", a.Messages))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TipOfTheDay_OpensTheTipFormAndReportsTheMissingTipDatabase()
+        Dim a = Book()
+        Dim shown As String = Nothing
+        a.Press("Mnu_TipOfTheDay", Sub(f)
+                                       shown = f.Name & ":" & AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text
+                                       f.Close()
+                                   End Sub)
+        Out.WriteLine(shown & " / " & String.Join("|", a.Messages))
+        Assert.StartsWith("Frm_TipOftheDay:", shown)
+        Assert.Contains("Cannot read file. Download & install AccessDatabaseEngine from Microsoft's website to open this file.", a.Messages)
+    End Sub
 End Class
