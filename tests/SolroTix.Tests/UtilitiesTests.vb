@@ -241,4 +241,66 @@ Public Class UtilitiesTests
         Assert.StartsWith("Frm_TipOftheDay:", shown)
         Assert.Contains("Cannot read file. Download & install AccessDatabaseEngine from Microsoft's website to open this file.", a.Messages)
     End Sub
+
+    ''' <summary>An answer that fills a licence form, presses its button and waits (the handler is Async) for the
+    ''' message it ends in, then closes the form. The harness's timer does not tick again while it runs this answer, so
+    ''' a timer of its own reads and closes the message boxes meanwhile.</summary>
+    Private Shared Function FillAndSend(a As AddIn, button As String, ParamArray fields As String()) As Action(Of Form)
+        Return Sub(f)
+                   For i = 0 To fields.Length - 1 Step 2
+                       AddIn.Ctl(Of TextBox)(f, fields(i)).Text = fields(i + 1)
+                   Next
+                   Dim before = a.Messages.Count
+                   Dim timer As New Timer With {.Interval = 100}
+                   AddHandler timer.Tick,
+                       Sub()
+                           For Each m In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                               a.Messages.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                               m.Close()
+                           Next
+                       End Sub
+                   timer.Start()
+                   AddIn.Ctl(Of Button)(f, button).PerformClick()
+                   Dim sw = Diagnostics.Stopwatch.StartNew()
+                   While a.Messages.Count = before AndAlso sw.ElapsedMilliseconds < 20000
+                       Application.DoEvents() : Threading.Thread.Sleep(50)
+                   End While
+                   timer.Stop()
+                   f.Close()
+               End Sub
+    End Function
+
+    Private Shared ReadOnly Licence As String() = {"Txt_ClientName", "Acme Audit", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "audit@acme.example", "Txt_Password", "secret"}
+
+    <Fact>
+    Public Sub Btn_WinCAAT_NewLicense_EndsInTheCodesRefusalWithNoLicenceServer()
+        Dim a = Book()
+        a.Press("Btn_WinCAAT_NewLicense", FillAndSend(a, "Btn_Activate", Licence))
+        Out.WriteLine(String.Join("|", a.Messages))
+        Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Btn_WinCAAT_Reactivate_Surrender_License_EndsInTheCodesRefusalWithNoLicenceServer()
+        Dim a = Book()
+        a.Press("Btn_WinCAAT_Reactivate_Surrender_License", FillAndSend(a, "Btn_Validate", Licence))
+        Out.WriteLine(String.Join("|", a.Messages))
+        Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Btn_WinCAAT_Reactivate_Formatted_License_EndsInTheCodesRefusalWithNoLicenceServer()
+        Dim a = Book()
+        a.Press("Btn_WinCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", Licence))
+        Out.WriteLine(String.Join("|", a.Messages))
+        Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_eCAAT_Surrender_License_Probe()
+        Dim a = Book()
+        a.Press("Mnu_eCAAT_Surrender_License", FillAndSend(a, "Btn_Validate_Surrender", Licence))
+        Out.WriteLine(String.Join("|", a.Messages))
+        Assert.True(False)
+    End Sub
 End Class

@@ -245,7 +245,7 @@ Public Class Global_DalleVex_Activation
     Public Shared Function IsInternetAvailable() As Boolean
         Try
             Using ping As New Net.NetworkInformation.Ping()
-                Dim reply = ping.Send("8.8.8.8", 3000)
+                Dim reply = ping.Send(New Uri(My.Settings.DalleVexServer).Host, 3000)
                 Return reply.Status = Net.NetworkInformation.IPStatus.Success
             End Using
         Catch
