@@ -245,7 +245,7 @@ Public Class UtilitiesTests
     ''' <summary>An answer that fills a licence form, presses its button and waits (the handler is Async) for the
     ''' message it ends in, then closes the form. The harness's timer does not tick again while it runs this answer, so
     ''' a timer of its own reads and closes the message boxes meanwhile.</summary>
-    Private Shared Function FillAndSend(a As AddIn, button As String, ParamArray fields As String()) As Action(Of Form)
+    Private Shared Function FillAndSend(a As AddIn, button As String, waitMs As Integer, ParamArray fields As String()) As Action(Of Form)
         Return Sub(f)
                    For i = 0 To fields.Length - 1 Step 2
                        AddIn.Ctl(Of TextBox)(f, fields(i)).Text = fields(i + 1)
@@ -262,7 +262,7 @@ Public Class UtilitiesTests
                    timer.Start()
                    AddIn.Ctl(Of Button)(f, button).PerformClick()
                    Dim sw = Diagnostics.Stopwatch.StartNew()
-                   While a.Messages.Count = before AndAlso sw.ElapsedMilliseconds < 20000
+                   While a.Messages.Count = before AndAlso sw.ElapsedMilliseconds < waitMs
                        Application.DoEvents() : Threading.Thread.Sleep(50)
                    End While
                    timer.Stop()
@@ -275,32 +275,61 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Btn_WinCAAT_NewLicense_EndsInTheCodesRefusalWithNoLicenceServer()
         Dim a = Book()
-        a.Press("Btn_WinCAAT_NewLicense", FillAndSend(a, "Btn_Activate", Licence))
+        a.Press("Btn_WinCAAT_NewLicense", FillAndSend(a, "Btn_Activate", 20000, Licence))
         Out.WriteLine(String.Join("|", a.Messages))
         Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
     End Sub
 
     <Fact>
     Public Sub Btn_WinCAAT_Reactivate_Surrender_License_EndsInTheCodesRefusalWithNoLicenceServer()
         Dim a = Book()
-        a.Press("Btn_WinCAAT_Reactivate_Surrender_License", FillAndSend(a, "Btn_Validate", Licence))
+        a.Press("Btn_WinCAAT_Reactivate_Surrender_License", FillAndSend(a, "Btn_Validate", 20000, Licence))
         Out.WriteLine(String.Join("|", a.Messages))
         Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
     End Sub
 
     <Fact>
-    Public Sub Btn_WinCAAT_Reactivate_Formatted_License_EndsInTheCodesRefusalWithNoLicenceServer()
+    Public Sub Btn_WinCAAT_Reactivate_Formatted_License_EndsWithNoLicenceWrittenWithNoLicenceServer()
         Dim a = Book()
-        a.Press("Btn_WinCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", Licence))
-        Out.WriteLine(String.Join("|", a.Messages))
-        Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+        a.Press("Btn_WinCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", 5000, Licence))
+        ' With no answer from the server this form ends silently (its message is only for a refused verification).
+        Assert.Empty(a.Messages)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+
+    <Fact>
+    Public Sub Mnu_eCAAT_Demo_License_WithoutTheInstalledDesktopProgramSaysComponentsAreMissing()
+        Dim a = Book()
+        a.Press("Mnu_eCAAT_Demo_License")
+        Assert.Equal({"One or more components are missing. Please re-install the setup."}, a.Messages)
     End Sub
 
     <Fact>
-    Public Sub Mnu_eCAAT_Surrender_License_Probe()
+    Public Sub Mnu_Renewal_Add_License_eCAAT_WithoutTheInstalledDesktopProgramSaysComponentsAreMissing()
         Dim a = Book()
-        a.Press("Mnu_eCAAT_Surrender_License", FillAndSend(a, "Btn_Validate_Surrender", Licence))
-        Out.WriteLine(String.Join("|", a.Messages))
+        a.Press("Mnu_Renewal_Add_License_eCAAT")
+        Assert.Equal({"One or more components are missing. Please re-install the setup."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Register_eCAAT_WithoutTheInstalledDesktopProgramSaysComponentsAreMissing()
+        Dim a = Book()
+        a.Press("Mnu_Register_eCAAT")
+        Assert.Equal({"One or more components are missing. Please re-install the setup."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ABoutUs_Probe()
+        Dim a = Book()
+        Dim shown As String = Nothing
+        a.Press("Mnu_ABoutUs", Sub(f)
+                                   shown = f.Name & ":" & String.Join("|", f.Controls.Cast(Of Control).Select(Function(c) c.Name & "=" & c.Text))
+                                   f.Close()
+                               End Sub)
+        Out.WriteLine(shown & " / " & String.Join("|", a.Messages))
         Assert.True(False)
     End Sub
 End Class
