@@ -322,14 +322,27 @@ Public Class UtilitiesTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_ABoutUs_Probe()
+    Public Sub Mnu_ABoutUs_ShowsTheAboutFormWithNoLicenceHolderWhenNoLicenceIsInstalled()
         Dim a = Book()
+        Dim captions = New SolroTix.FrmUs().Controls.Find("lblLicencedTo", True).Single().Text & "|" & New SolroTix.FrmUs().Controls.Find("lblSerial", True).Single().Text
         Dim shown As String = Nothing
         a.Press("Mnu_ABoutUs", Sub(f)
-                                   shown = f.Name & ":" & String.Join("|", f.Controls.Cast(Of Control).Select(Function(c) c.Name & "=" & c.Text))
-                                   f.Close()
+                                   shown = AddIn.Ctl(Of Label)(f, "lblLicencedTo").Text & "|" & AddIn.Ctl(Of Label)(f, "lblSerial").Text
+                                   AddIn.Ctl(Of Button)(f, "BtnOK").PerformClick()
                                End Sub)
-        Out.WriteLine(shown & " / " & String.Join("|", a.Messages))
-        Assert.True(False)
+        Out.WriteLine(captions & " / " & shown)
+        Assert.Equal(captions, shown)
+        Assert.Empty(a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_eCAAT_Surrender_License_WithNoLicenceInstalledTheFormCannotLoadItsLicenceDetails()
+        Dim a = Book()
+        Dim answered = False
+        ' The form's Load reads the licence key (Software\<Reg_Key>); with none it throws there, and the form never shows.
+        Record.Exception(Sub() a.Press("Mnu_eCAAT_Surrender_License", Sub(f) answered = True))
+        Assert.False(answered)
+        Assert.Empty(Application.OpenForms.OfType(Of SolroTix.Frm_DalleVex_Surrender_License)())
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
     End Sub
 End Class
