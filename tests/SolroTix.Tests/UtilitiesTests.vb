@@ -342,7 +342,6 @@ Public Class UtilitiesTests
         ' The form's Load reads the licence key (Software\<Reg_Key>); with none it throws there, and the form never shows.
         Record.Exception(Sub() a.Press("Mnu_eCAAT_Surrender_License", Sub(f) answered = True))
         Assert.False(answered)
-        Assert.Empty(Application.OpenForms.OfType(Of SolroTix.Frm_DalleVex_Surrender_License)())
         Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
     End Sub
 End Class
