@@ -4,7 +4,18 @@ Imports Xunit.Abstractions
 
 ''' <summary>The jobs of the Utilities, Analysis, Help and Options and Activate WinCAAT ribbon groups.</summary>
 Public Class UtilitiesTests
+    Implements IDisposable
     Private ReadOnly Out As ITestOutputHelper
+    ''' <summary>Licence forms the tests answered. The add-in leaves them undisposed after ShowDialog; they are disposed
+    ''' here, on the test's thread, as Mono's finalizer thread fails to dispose a form.</summary>
+    Private Shared ReadOnly Answered As New List(Of Form)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Answered
+            f.Dispose()
+        Next
+        Answered.Clear()
+    End Sub
     Public Sub New(o As ITestOutputHelper)
         Out = o
     End Sub
@@ -267,6 +278,7 @@ Public Class UtilitiesTests
                    End While
                    timer.Stop()
                    f.Close()
+                   Answered.Add(f)
                End Sub
     End Function
 
@@ -343,5 +355,29 @@ Public Class UtilitiesTests
         Record.Exception(Sub() a.Press("Mnu_eCAAT_Surrender_License", Sub(f) answered = True))
         Assert.False(answered)
         Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Updates_WithNoLicenceEndsWithoutAnUpdateOrALicence()
+        Dim a = Book()
+        a.Press("Mnu_Updates")
+        ' The update check is Async: let it run (it reads the licence key's serial number, which is missing here).
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 4000
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        Assert.Empty(a.Messages)
+        Assert.Empty(IO.Directory.GetFiles(IO.Path.GetDirectoryName(DataFile("x")), "eCAAT_Setup*"))
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+    <Fact>
+    Public Sub LicenceForms_CheckTheirFieldsBeforeContactingTheServer()
+        Dim a = Book()
+        a.Press("Mnu_eCAAT_New_License", FillAndSend(a, "Btn_Activate", 3000, "Txt_ClientName", ""))
+        a.Press("Mnu_eCAAT_New_License", FillAndSend(a, "Btn_Activate", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH"))
+        a.Press("Mnu_eCAAT_Reactivate_Surrender_License", FillAndSend(a, "Btn_Validate", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "not-an-email"))
+        a.Press("Mnu_eCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "audit@acme.example"))
+        Assert.Equal({"Specify Client Name", "Specify a correct Serial Number", "Please enter Valid email id format", "Please enter Password"}, a.Messages)
     End Sub
 End Class
