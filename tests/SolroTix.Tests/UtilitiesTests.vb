@@ -15,6 +15,11 @@ Public Class UtilitiesTests
             f.Dispose()
         Next
         Answered.Clear()
+        ' A job that ends silently leaves its wait window up; the next test's answers must not go to it.
+        WINCER_PF.processThread.Close()
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+            f.Close()
+        Next
     End Sub
     Public Sub New(o As ITestOutputHelper)
         Out = o
@@ -116,6 +121,7 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Mnu_HideUnhideSheets_HidesTheTickedSheet()
         Dim a = Book()
+        Settle()
         Dim wb = a.Excel.ActiveWorkbook
         wb.Worksheets.Add(After:=wb.Worksheets(1)).Name = "Notes"
         wb.Worksheets.Add(After:=wb.Worksheets(2)).Name = "Draft"
@@ -132,6 +138,7 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Mnu_HideUnhideSheets_OnASingleSheetSaysMoreSheetsAreNeeded()
         Dim a = Book()
+        Settle()
         a.Press("Mnu_HideUnhideSheets")
         Assert.Equal({"More than one sheets to perform this function."}, a.Messages)
     End Sub
