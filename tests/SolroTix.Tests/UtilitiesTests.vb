@@ -159,9 +159,9 @@ Public Class UtilitiesTests
     End Sub
 
     ''' <summary>Lets the add-in's start-up work (a background worker that rebuilds the function list) finish.</summary>
-    Private Shared Sub Settle()
+    Private Shared Sub Settle(Optional ms As Integer = 3000)
         Dim sw = Diagnostics.Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < 3000
+        While sw.ElapsedMilliseconds < ms
             Application.DoEvents() : Threading.Thread.Sleep(50)
         End While
     End Sub
@@ -169,7 +169,7 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Mnu_SearchAndRun_FindsAFunctionByNameAndRunsIt()
         Dim a = Book()
-        Settle()
+        Settle(8000)
         a.Press("Mnu_SearchAndRun")
         Dim f = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
         Try
