@@ -1,0 +1,390 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports Xunit.Abstractions
+
+''' <summary>The jobs of the Utilities, Analysis, Help and Options and Activate WinCAAT ribbon groups.</summary>
+Public Class UtilitiesTests
+    Implements IDisposable
+    Private ReadOnly Out As ITestOutputHelper
+    ''' <summary>Licence forms the tests answered. The add-in leaves them undisposed after ShowDialog; they are disposed
+    ''' here, on the test's thread, as Mono's finalizer thread fails to dispose a form.</summary>
+    Private Shared ReadOnly Answered As New List(Of Form)
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In Answered
+            f.Dispose()
+        Next
+        Answered.Clear()
+        ' A job that ends silently leaves its wait window up; the next test's answers must not go to it.
+        WINCER_PF.processThread.Close()
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+            f.Close()
+        Next
+    End Sub
+    Public Sub New(o As ITestOutputHelper)
+        Out = o
+    End Sub
+
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Bolt", "South", 250}, {"Cask", "North", 75})
+    End Function
+
+    ''' <summary>A ribbon control (Friend in the add-in) by name.</summary>
+    Private Shared Function Member(a As AddIn, name As String) As Object
+        Return a.Ribbon.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(a.Ribbon)
+    End Function
+
+    <Fact>
+    Public Sub Ribbon1_Load_WithNoLicenceShowsOnlyTheActivateGroup()
+        Dim a = Book()
+        For Each g In {"Group_Curate", "Group_Profile", "Group_Analyse", "Group_Sampling", "Group_Investigate", "Group_Utilities", "Grp_Analysis", "Grp_Help_Options"}
+            Assert.False(CBool(Member(a, g).Visible), g)
+        Next
+        Assert.True(CBool(Member(a, "Group_Activate_Wincaat").Visible))
+    End Sub
+
+    <Fact>
+    Public Sub IndexSheets_AddsIndexSheetWithRowAndColumnCounts()
+        Dim a = Book()
+        a.Excel.ActiveWorkbook.Worksheets.Add(After:=a.Excel.ActiveWorkbook.Worksheets(1))
+        a.Excel.ActiveSheet.Name = "Q1 Sales"
+        a.Excel.ActiveSheet.Cells(1, 1).Value = "x"
+        a.Excel.ActiveSheet.Cells(2, 2).Value = 5
+        a.Press("IndexSheets")
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Out.WriteLine(CStr(ws.Name))
+        Assert.Equal("IndexSheet", CStr(ws.Name))
+        Assert.Equal("SheetName", CStr(ws.Cells(1, 1).Value))
+        Assert.Equal("Sheet1", CStr(ws.Cells(2, 1).Value))
+        Assert.Equal("Sheet", CStr(ws.Cells(2, 2).Value))
+        Assert.Equal(4.0, CDbl(ws.Cells(2, 3).Value))
+        Assert.Equal(3.0, CDbl(ws.Cells(2, 4).Value))
+        Assert.Equal(12.0, CDbl(ws.Cells(2, 5).Value))
+        Assert.Equal("Q1Sales", CStr(ws.Cells(3, 1).Value))
+        Assert.Equal(4.0, CDbl(ws.Cells(3, 5).Value))
+    End Sub
+
+    ''' <summary>Runs the job while a faster timer answers its message boxes with the button of that text.</summary>
+    Private Shared Sub WithMessageAnswer(answer As String, job As Action)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    If f.Visible AndAlso f.GetType().Name = "MessageBoxForm" Then
+                        For Each b In f.Controls.OfType(Of Button)()
+                            If b.Text.Replace("&", "") = answer Then b.PerformClick() : Exit For
+                        Next
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            job()
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Workbooks_ListsOpenWorkbooksWithTheirSheetsAndActivatesAChosenSheet()
+        Dim a = Book()
+        Dim first = a.Excel.ActiveWorkbook
+        first.Worksheets.Add(After:=first.Worksheets(1))
+        first.ActiveSheet.Name = "Notes"
+        Dim second = a.Excel.Workbooks.Add()
+        Dim menu = CType(Member(a, "Mnu_Workbooks"), Microsoft.Office.Tools.Ribbon.RibbonMenu)
+        menu.PerformItemsLoading()
+        Assert.Equal(2, menu.Items.Count)
+        Dim wb1 = CType(menu.Items(0), Microsoft.Office.Tools.Ribbon.RibbonMenu)
+        Assert.Equal(CStr(first.Name), wb1.Label)
+        Assert.Equal({"Sheet1", "Notes"}, wb1.Items.Select(Function(i) i.Label).ToArray())
+        CType(wb1.Items(1), Microsoft.Office.Tools.Ribbon.RibbonButton).PerformClick()
+        Assert.Equal(CStr(first.Name), CStr(a.Excel.ActiveWorkbook.Name))
+        Assert.Equal("Notes", CStr(a.Excel.ActiveSheet.Name))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ArrangeSheets_SortsSheetsAlphabetically()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets(1).Name = "Cash"
+        wb.Worksheets.Add(After:=wb.Worksheets(1)).Name = "Accounts"
+        wb.Worksheets.Add(After:=wb.Worksheets(2)).Name = "Bank"
+        a.Press("Mnu_ArrangeSheets", Sub(f)
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_Alphabetic").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                     End Sub)
+        Assert.Contains("Undo Operations is not possible in this function", a.Messages)
+        Assert.Equal({"IndexSheet", "Accounts", "Bank", "Cash"}, Enumerable.Range(1, 4).Select(Function(i) CStr(wb.Worksheets(i).Name)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HideUnhideSheets_HidesTheTickedSheet()
+        Dim a = Book()
+        Settle()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets.Add(After:=wb.Worksheets(1)).Name = "Notes"
+        wb.Worksheets.Add(After:=wb.Worksheets(2)).Name = "Draft"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_HideUnhideSheets", Sub(f)
+                                            AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_HideSheet"), "Draft")
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        End Sub)
+        Assert.Equal(0, CInt(wb.Worksheets("Draft").Visible))
+        Assert.Equal(-1, CInt(wb.Worksheets("Notes").Visible))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HideUnhideSheets_OnASingleSheetSaysMoreSheetsAreNeeded()
+        Dim a = Book()
+        Settle()
+        a.Press("Mnu_HideUnhideSheets")
+        Assert.Equal({"More than one sheets to perform this function."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OpenSampleData_OpensTheTestDataWorkbook()
+        Dim a = Book()
+        WithMessageAnswer("Yes", Sub() a.Press("Mnu_OpenSampleData"))
+        Out.WriteLine(CStr(a.Excel.ActiveWorkbook.Name) & " " & a.Excel.Workbooks.Count)
+        Assert.Equal("eCAAT_Test_Data1.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_EC_TestData_OpensTheSecondTestDataWorkbook()
+        Dim a = Book()
+        WithMessageAnswer("Yes", Sub() a.Press("Mnu_EC_TestData"))
+        Assert.Equal("eCAAT_Test_Data2.xlsx", CStr(a.Excel.ActiveWorkbook.Name))
+    End Sub
+
+    ''' <summary>Lets the add-in's start-up work (a background worker that rebuilds the function list) finish.</summary>
+    Private Shared Sub Settle(Optional ms As Integer = 3000)
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < ms
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SearchAndRun_FindsAFunctionByNameAndRunsIt()
+        Dim a = Book()
+        Settle(8000)
+        a.Press("Mnu_SearchAndRun")
+        Dim f = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Try
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+            Assert.True(g.Rows.Count > 100)
+            AddIn.Ctl(Of TextBox)(f, "Txt_FunctionName").Text = "Index"
+            Assert.Equal({"Index Sheets"}, g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("Function").Value)).ToArray())
+            g.Rows(0).Selected = True
+            AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+            Assert.Equal("IndexSheet", CStr(a.Excel.ActiveWorkbook.Worksheets(1).Name))
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OneClick_RunsTheChosenAIFeatureOnTheSheet()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {Nothing, Nothing, Nothing}, {"Bolt", "South", 250})
+        Settle()
+        a.Press("Mnu_OneClick")
+        Dim f = Application.OpenForms.OfType(Of SolroTix.Frm_OneClickFunctions)().Single()
+        Try
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+            Dim row = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Function").Value) = "Empty/ Blank Row(s) And Column(s)")
+            g.ClearSelection()
+            row.Selected = True
+            WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal("Acme", CStr(a.Sheet.Cells(2, 1).Value))
+        Assert.Equal("Bolt", CStr(a.Sheet.Cells(3, 1).Value))
+        Assert.Equal(250.0, CDbl(a.Sheet.Cells(3, 3).Value))
+    End Sub
+
+    ''' <summary>A file under the add-in's ProgramData folder, as the add-in names it.</summary>
+    Private Shared Function DataFile(name As String) As String
+        Return SolroTix.GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\" & name
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Help_FAQ_WritesTheFaqDocumentAfreshForTheViewer()
+        Dim a = Book()
+        IO.File.WriteAllText(DataFile("SelveTec_Software_FAQs.pdf"), "old copy")
+        a.Press("Mnu_Help_FAQ")
+        Dim bytes = IO.File.ReadAllBytes(DataFile("SelveTec_Software_FAQs.pdf"))
+        Assert.Equal("%PDF", Text.Encoding.ASCII.GetString(bytes, 0, 4))
+        Assert.Equal(1744, bytes.Length)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_eC_ReleaseNote_WritesTheReleaseNotesAfreshForTheViewer()
+        Dim a = Book()
+        IO.File.WriteAllText(DataFile("eCAAT_Ent_Release_Notes.txt"), "old copy")
+        a.Press("Mnu_eC_ReleaseNote")
+        Dim text = IO.File.ReadAllText(DataFile("eCAAT_Ent_Release_Notes.txt"))
+        Assert.StartsWith("eCAAT Enterprise - Release Notes", text)
+        Assert.DoesNotContain("old copy", text)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Help_Contents_OpensTheHelpTableOfContentsWhenTheHelpFileIsInstalled()
+        Dim a = Book()
+        SolroTix.GlobalVariable1.gReHelpVal = 0
+        SolroTix.GlobalVariable1.gReHelpFile = Nothing
+        a.Press("Mnu_Help_Contents")
+        Assert.Equal(0, CInt(SolroTix.GlobalVariable1.gReHelpVal))
+        SolroTix.GlobalVariable1.gReHelpFile = DataFile("eCAAT.chm")
+        Try
+            a.Press("Mnu_Help_Contents")
+            Assert.Equal(1, CInt(SolroTix.GlobalVariable1.gReHelpVal))
+        Finally
+            SolroTix.GlobalVariable1.gReHelpFile = Nothing
+        End Try
+        Out.WriteLine(String.Join("|", a.Messages))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TipOfTheDay_OpensTheTipFormAndReportsTheMissingTipDatabase()
+        Dim a = Book()
+        Dim shown As String = Nothing
+        a.Press("Mnu_TipOfTheDay", Sub(f)
+                                       shown = f.Name & ":" & AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text
+                                       f.Close()
+                                   End Sub)
+        Out.WriteLine(shown & " / " & String.Join("|", a.Messages))
+        Assert.StartsWith("Frm_TipOftheDay:", shown)
+        Assert.Contains("Cannot read file. Download & install AccessDatabaseEngine from Microsoft's website to open this file.", a.Messages)
+    End Sub
+
+    ''' <summary>An answer that fills a licence form, presses its button and waits (the handler is Async) for the
+    ''' message it ends in, then closes the form. The harness's timer does not tick again while it runs this answer, so
+    ''' a timer of its own reads and closes the message boxes meanwhile.</summary>
+    Private Shared Function FillAndSend(a As AddIn, button As String, waitMs As Integer, ParamArray fields As String()) As Action(Of Form)
+        Return Sub(f)
+                   For i = 0 To fields.Length - 1 Step 2
+                       AddIn.Ctl(Of TextBox)(f, fields(i)).Text = fields(i + 1)
+                   Next
+                   Dim before = a.Messages.Count
+                   Dim timer As New Timer With {.Interval = 100}
+                   AddHandler timer.Tick,
+                       Sub()
+                           For Each m In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                               a.Messages.Add(CStr(m.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(m)))
+                               m.Close()
+                           Next
+                       End Sub
+                   timer.Start()
+                   AddIn.Ctl(Of Button)(f, button).PerformClick()
+                   Dim sw = Diagnostics.Stopwatch.StartNew()
+                   While a.Messages.Count = before AndAlso sw.ElapsedMilliseconds < waitMs
+                       Application.DoEvents() : Threading.Thread.Sleep(50)
+                   End While
+                   timer.Stop()
+                   f.Close()
+                   Answered.Add(f)
+               End Sub
+    End Function
+
+    Private Shared ReadOnly Licence As String() = {"Txt_ClientName", "Acme Audit", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "audit@acme.example", "Txt_Password", "secret"}
+
+    <Fact>
+    Public Sub Btn_WinCAAT_NewLicense_EndsInTheCodesRefusalWithNoLicenceServer()
+        Dim a = Book()
+        a.Press("Btn_WinCAAT_NewLicense", FillAndSend(a, "Btn_Activate", 20000, Licence))
+        Out.WriteLine(String.Join("|", a.Messages))
+        Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+    <Fact>
+    Public Sub Btn_WinCAAT_Reactivate_Surrender_License_EndsInTheCodesRefusalWithNoLicenceServer()
+        Dim a = Book()
+        a.Press("Btn_WinCAAT_Reactivate_Surrender_License", FillAndSend(a, "Btn_Validate", 20000, Licence))
+        Out.WriteLine(String.Join("|", a.Messages))
+        Assert.Equal({"Issue in connectivity with server,Please re-verify again"}, a.Messages)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+    <Fact>
+    Public Sub Btn_WinCAAT_Reactivate_Formatted_License_EndsWithNoLicenceWrittenWithNoLicenceServer()
+        Dim a = Book()
+        a.Press("Btn_WinCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", 5000, Licence))
+        ' With no answer from the server this form ends silently (its message is only for a refused verification).
+        Assert.Empty(a.Messages)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+
+    <Fact>
+    Public Sub Mnu_eCAAT_Demo_License_WithoutTheInstalledDesktopProgramSaysComponentsAreMissing()
+        Dim a = Book()
+        a.Press("Mnu_eCAAT_Demo_License")
+        Assert.Equal({"One or more components are missing. Please re-install the setup."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Renewal_Add_License_eCAAT_WithoutTheInstalledDesktopProgramSaysComponentsAreMissing()
+        Dim a = Book()
+        a.Press("Mnu_Renewal_Add_License_eCAAT")
+        Assert.Equal({"One or more components are missing. Please re-install the setup."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Register_eCAAT_WithoutTheInstalledDesktopProgramSaysComponentsAreMissing()
+        Dim a = Book()
+        a.Press("Mnu_Register_eCAAT")
+        Assert.Equal({"One or more components are missing. Please re-install the setup."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ABoutUs_ShowsTheAboutFormWithNoLicenceHolderWhenNoLicenceIsInstalled()
+        Dim a = Book()
+        Dim captions = New SolroTix.FrmUs().Controls.Find("lblLicencedTo", True).Single().Text & "|" & New SolroTix.FrmUs().Controls.Find("lblSerial", True).Single().Text
+        Dim shown As String = Nothing
+        a.Press("Mnu_ABoutUs", Sub(f)
+                                   shown = AddIn.Ctl(Of Label)(f, "lblLicencedTo").Text & "|" & AddIn.Ctl(Of Label)(f, "lblSerial").Text
+                                   AddIn.Ctl(Of Button)(f, "BtnOK").PerformClick()
+                               End Sub)
+        Out.WriteLine(captions & " / " & shown)
+        Assert.Equal(captions, shown)
+        Assert.Empty(a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_eCAAT_Surrender_License_WithNoLicenceInstalledTheFormCannotLoadItsLicenceDetails()
+        Dim a = Book()
+        Dim answered = False
+        ' The form's Load reads the licence key (Software\<Reg_Key>); with none it throws there, and the form never shows.
+        Record.Exception(Sub() a.Press("Mnu_eCAAT_Surrender_License", Sub(f) answered = True))
+        Assert.False(answered)
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Updates_WithNoLicenceEndsWithoutAnUpdateOrALicence()
+        Dim a = Book()
+        a.Press("Mnu_Updates")
+        ' The update check is Async: let it run (it reads the licence key's serial number, which is missing here).
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 4000
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        Assert.Empty(a.Messages)
+        Assert.Empty(IO.Directory.GetFiles(IO.Path.GetDirectoryName(DataFile("x")), "eCAAT_Setup*"))
+        Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
+    End Sub
+
+    <Fact>
+    Public Sub LicenceForms_CheckTheirFieldsBeforeContactingTheServer()
+        Dim a = Book()
+        a.Press("Mnu_eCAAT_New_License", FillAndSend(a, "Btn_Activate", 3000, "Txt_ClientName", ""))
+        a.Press("Mnu_eCAAT_New_License", FillAndSend(a, "Btn_Activate", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH"))
+        a.Press("Mnu_eCAAT_Reactivate_Surrender_License", FillAndSend(a, "Btn_Validate", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "not-an-email"))
+        a.Press("Mnu_eCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "audit@acme.example"))
+        Assert.Equal({"Specify Client Name", "Specify a correct Serial Number", "Please enter Valid email id format", "Please enter Password"}, a.Messages)
+    End Sub
+End Class
