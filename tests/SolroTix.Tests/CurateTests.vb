@@ -1,0 +1,315 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports Xunit.Abstractions
+
+Public Class CurateTests
+    Private ReadOnly out As ITestOutputHelper
+    Public Sub New(o As ITestOutputHelper)
+        out = o
+    End Sub
+
+    Private Shared Function Dump(a As AddIn) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            sb.AppendLine("== " & ws.Name)
+            Dim used = ws.UsedRange
+            For r = 1 To Math.Min(CInt(used.Rows.Count) + CInt(used.Row) - 1, 30)
+                Dim line As New List(Of String)
+                For c = 1 To Math.Min(CInt(used.Columns.Count) + CInt(used.Column) - 1, 15)
+                    line.Add(CStr(ws.Cells(r, c).Value) & "{" & CStr(ws.Cells(r, c).Interior.Color) & "}")
+                Next
+                sb.AppendLine(String.Join(" | ", line))
+            Next
+        Next
+        sb.AppendLine("msgs: " & String.Join(" / ", a.Messages))
+        Return sb.ToString()
+    End Function
+
+    Private Shared Function Controls(f As Control) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Control In f.Controls
+            sb.AppendLine(c.Name & " : " & c.GetType().Name & " [" & c.Text & "] " & c.Visible)
+            If TypeOf c Is CheckedListBox Then sb.AppendLine("   items: " & String.Join(",", CType(c, CheckedListBox).Items.Cast(Of Object)()))
+            If TypeOf c Is ComboBox Then sb.AppendLine("   items: " & String.Join(",", CType(c, ComboBox).Items.Cast(Of Object)()))
+            sb.Append(Controls(c))
+        Next
+        Return sb.ToString()
+    End Function
+
+    ''' <summary>Presses the button as AddIn.Press does, answering Yes to each Yes/No message box (the harness closes
+    ''' them, which answers No); their texts go into a.Messages too.</summary>
+    Private Shared Sub Press(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
+        PressYes(a, button, Integer.MaxValue, answers)
+    End Sub
+
+    ''' <summary>As Press, answering Yes to the first yes Yes/No boxes only (the rest are closed: No).</summary>
+    Private Shared Sub PressYes(a As AddIn, button As String, yes As Integer, ParamArray answers As Action(Of Form)())
+        Dim timer As New Timer With {.Interval = 40}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.Visible OrElse f.GetType().Name <> "MessageBoxForm" Then Continue For
+                    Dim yesButton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                    If yesButton Is Nothing OrElse yes <= 0 Then Continue For
+                    yes -= 1
+                    a.Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
+                    yesButton.PerformClick()
+                Next
+            End Sub
+        timer.Start()
+        Try
+            a.Press(button, answers)
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Name", "Code", "Amount", "When"}, {"Ab1 c-d", "X 12", 100, New Date(2024, 1, 5)}, {"  Ee  f ", "Y-34", -50, New Date(2024, 2, 6)}, {"G#h9", "", 70.456, New Date(2024, 3, 7)}, {"Ij", "Z 5", -20, New Date(2024, 4, 8)})
+    End Function
+
+    ''' <summary>Column c of the active sheet, rows 2 to 5, as text.</summary>
+    Private Shared Function Col(a As AddIn, c As Integer) As String()
+        Return Enumerable.Range(2, 4).Select(Function(r) CStr(a.Sheet.Cells(r, c).Value)).ToArray()
+    End Function
+
+    ''' <summary>Runs a cleaning job of the Select Fields kind on one field, in its existing column.</summary>
+    Private Shared Function Clean(job As String, field As String, Optional x As String = Nothing) As AddIn
+        Dim a = Book()
+        Press(a, job, Sub(f)
+                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), field)
+                          If x IsNot Nothing Then AddIn.Ctl(Of TextBox)(f, "Txt_CharToDelete").Text = x
+                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                          If Not f.IsDisposed Then f.Close()
+                      End Sub)
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub Mnu_RemoveNACharacter_KeepsOnlyLetters()
+        Dim a = Clean("Mnu_RemoveNACharacter", "Name")
+        Assert.Equal({"Ab cd", "  Ee  f ", "Gh", "Ij"}, Col(a, 1))
+        Assert.Equal("X 12", CStr(a.Sheet.Cells(2, 2).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveNNCharacter_KeepsDigitsSignAndPoint()
+        Dim a = Clean("Mnu_RemoveNNCharacter", "Code")
+        Assert.Equal({"12", "-34", Nothing, "5"}, Col(a, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveNANCharacter_KeepsLettersAndDigits()
+        Dim a = Clean("Mnu_RemoveNANCharacter", "Name")
+        Assert.Equal({"Ab1 cd", "  Ee  f ", "Gh9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveMultipleSpaces_LeavesSingleSpaces()
+        Dim a = Clean("Mnu_RemoveMultipleSpaces", "Name")
+        Assert.Equal({"Ab1 c-d", " Ee f ", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllSpaces_RemovesEverySpace()
+        Dim a = Clean("Mnu_RemoveAllSpaces", "Name")
+        Assert.Equal({"Ab1c-d", "Eef", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveLeadingSpaces_TrimsStart()
+        Dim a = Clean("Mnu_RemoveLeadingSpaces", "Name")
+        Assert.Equal("Ee  f ", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveTrailigSpaces_TrimsEnd()
+        Dim a = Clean("Mnu_RemoveTrailigSpaces", "Name")
+        Assert.Equal("  Ee  f", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_LeadingTrailingSpaces_TrimsBothEnds()
+        Dim a = Clean("Mnu_LeadingTrailingSpaces", "Name")
+        Assert.Equal("Ee  f", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveLeadingCharacters_DropsFirstX()
+        Dim a = Clean("Mnu_RemoveLeadingCharacters", "Name", "2")
+        Assert.Equal({"1 c-d", "Ee  f ", "h9", Nothing}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveEndingCharacters_DropsLastX()
+        Dim a = Clean("Mnu_RemoveEndingCharacters", "Name", "2")
+        Assert.Equal({"Ab1 c", "  Ee  ", "G#", Nothing}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllFromXCharacters_KeepsFirstX()
+        Dim a = Clean("Mnu_RemoveAllFromXCharacters", "Name", "3")
+        Assert.Equal({"Ab1", "  E", "G#h", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub SelectFieldsForms_NoFieldTicked_SayPleaseSelect()
+        Dim a = Book()
+        Press(a, "Mnu_RemoveAllSpaces", Sub(f)
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            f.Close()
+                                        End Sub)
+        Assert.Contains("Please select atleast one field", a.Messages)
+        Assert.Equal("  Ee  f ", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub XCharacterForms_NoCountGiven_AskForValue()
+        Dim a = Clean("Mnu_RemoveLeadingCharacters", "Name", "")
+        Assert.Contains("Please enter value to delete 'X' characters", a.Messages)
+        Assert.Equal("Ab1 c-d", Col(a, 1)(0))
+    End Sub
+
+    <Fact>
+    Public Sub Confirmation_AnsweredNo_OpensNothing()
+        Dim a = Book()
+        Dim opened = False
+        a.Press("Mnu_RemoveNACharacter", Sub(f) opened = True)
+        Assert.False(opened)
+        Assert.Equal("Ab1 c-d", Col(a, 1)(0))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReversePolarity_FlipsSigns()
+        Dim a = Clean("Mnu_ReversePolarity", "Amount")
+        Assert.Equal({-100.0, 50.0, -70.456, 20.0}, Enumerable.Range(2, 4).Select(Function(r) CDbl(a.Sheet.Cells(r, 3).Value)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_RoundsToDecimalPlaces()
+        Dim a = Book()
+        Press(a, "Mnu_RoundOff", Sub(f)
+                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_NumericFld"), "Amount")
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_DecimalPlace").Text = "1"
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_Round").Checked = True
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingColumn").Checked = True
+                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub)
+        Assert.Equal(70.5, CDbl(a.Sheet.Cells(4, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReplaceBlankWithZero_FillsEmptyCells()
+        Dim a = Book()
+        Press(a, "Mnu_ReplaceBlankWithZero", Sub(f)
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Code")
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Assert.Equal({"X 12", "Y-34", "0", "Z 5"}, Col(a, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightNegativeNos_ColoursNegativeCells()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightNegativeNos", Sub(f)
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Amount")
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_NegativeNo").Checked = True
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 3).Interior.Color)
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(3, 3).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 3).Interior.Color))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Column_DeletesColumnWithHeaderOnly()
+        Dim a As New AddIn({"Name", "Gap", "Amount"}, {"Acme", Nothing, 1}, {"Beta", Nothing, 2})
+        Press(a, "Mnu_Remove_Empty_Column", Sub(f)
+                                                AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveBlankColumns").Checked = True
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub)
+        Assert.Equal("Amount", CStr(a.Sheet.Cells(1, 2).Value))
+        Assert.Equal(2.0, CDbl(a.Sheet.Cells(3, 2).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Row_DeletesEmptyRow()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {Nothing, Nothing}, {"Beta", 2})
+        Press(a, "Mnu_Remove_Empty_Row", Sub(f)
+                                             AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveEmptyRows").Checked = True
+                                             AddIn.Ctl(Of RadioButton)(f, "Rb_EntireSheet").Checked = True
+                                             AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                             If Not f.IsDisposed Then f.Close()
+                                         End Sub)
+        Assert.Equal("Beta", CStr(a.Sheet.Cells(3, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TopXRows_DeletesTopRows()
+        Dim a = Book()
+        Press(a, "Mnu_TopXRows", Sub(f)
+                                     f.Controls.OfType(Of TextBox)().Single().Text = "2"
+                                     f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                 End Sub)
+        Assert.Equal("  Ee  f ", CStr(a.Sheet.Cells(1, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllBlankSheets_DeletesEmptySheet()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets.Add()
+        wb.Worksheets("Sheet1").Activate()
+        Press(a, "Mnu_RemoveAllBlankSheets")
+        Assert.Equal(1, CInt(wb.Worksheets.Count))
+        Assert.Equal("Sheet1", CStr(wb.Worksheets(1).Name))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ExtractVisibleCells_CopiesVisibleRowsToNewSheet()
+        Dim a = Book()
+        a.Sheet.Rows(3).Hidden = True
+        Press(a, "Mnu_ExtractVisibleCells")
+        Dim ec = a.Excel.ActiveWorkbook.Worksheets("Sheet1_EC")
+        Assert.Equal("Ab1 c-d", CStr(ec.Cells(2, 1).Value))
+        Assert.Equal("G#h9", CStr(ec.Cells(3, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OptimiseSheet_ReplacesSheetWithCleanCopy()
+        Dim a = Book()
+        Press(a, "Mnu_OptimiseSheet")
+        Assert.Contains("Successfully Optimised the workbook.", a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_OpSh")
+        Assert.Equal("G#h9", CStr(ws.Cells(4, 1).Value))
+        Assert.Equal(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_FileFormat_PublishesPdfBesideWorkbook()
+        Dim a = Book()
+        Dim full = CStr(a.Excel.ActiveWorkbook.FullName)
+        PressYes(a, "Mnu_FileFormat", 1)
+        Dim pdf = IO.Path.Combine(IO.Path.GetDirectoryName(full), IO.Path.GetFileNameWithoutExtension(full))
+        Assert.True(IO.File.Exists(pdf) OrElse IO.File.Exists(pdf & ".pdf"), String.Join(" / ", a.Messages))
+    End Sub
+
+    <Fact>
+    Public Sub Probe()
+        Dim job = Environment.GetEnvironmentVariable("JOB")
+        Dim a As New AddIn({"Name", "Code", "Amount", "When"}, {"Ab1 c-d", "X 12", 100, New Date(2024, 1, 5)}, {"  Ee  f ", "Y-34", -50, New Date(2024, 2, 6)}, {"G#h9", "", 70.456, New Date(2024, 3, 7)}, {"Ij", "Z 5", -20, New Date(2024, 4, 8)})
+        Dim txt = ""
+        Press(a, job, Sub(f)
+                         txt = f.GetType().Name & vbCrLf & Controls(f)
+                         f.Close()
+                     End Sub)
+        out.WriteLine(txt)
+        out.WriteLine(Dump(a))
+        Assert.True(False)
+    End Sub
+End Class
