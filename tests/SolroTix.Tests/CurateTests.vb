@@ -49,11 +49,14 @@ Public Class CurateTests
             Sub()
                 For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                     If Not f.Visible OrElse f.GetType().Name <> "MessageBoxForm" Then Continue For
-                    Dim yesButton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                    If yesButton Is Nothing OrElse yes <= 0 Then Continue For
-                    yes -= 1
                     a.Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
-                    yesButton.PerformClick()
+                    Dim yesButton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                    If yesButton Is Nothing OrElse yes <= 0 Then
+                        f.Close()
+                    Else
+                        yes -= 1
+                        yesButton.PerformClick()
+                    End If
                 Next
             End Sub
         timer.Start()
@@ -201,13 +204,13 @@ Public Class CurateTests
 
     <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_FillsEmptyCells()
-        Dim a = Book()
+        Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing}, {"Gamma", "Z2"})
         Press(a, "Mnu_ReplaceBlankWithZero", Sub(f)
                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Code")
                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                                  If Not f.IsDisposed Then f.Close()
                                              End Sub)
-        Assert.Equal({"X 12", "Y-34", "0", "Z 5"}, Col(a, 2))
+        Assert.Equal({"X1", "0", "Z2"}, Col(a, 2).Take(3))
     End Sub
 
     <Fact>
@@ -295,8 +298,151 @@ Public Class CurateTests
         Dim a = Book()
         Dim full = CStr(a.Excel.ActiveWorkbook.FullName)
         PressYes(a, "Mnu_FileFormat", 1)
-        Dim pdf = IO.Path.Combine(IO.Path.GetDirectoryName(full), IO.Path.GetFileNameWithoutExtension(full))
-        Assert.True(IO.File.Exists(pdf) OrElse IO.File.Exists(pdf & ".pdf"), String.Join(" / ", a.Messages))
+        Assert.Single(IO.Directory.GetFiles(IO.Path.GetDirectoryName(full), IO.Path.GetFileNameWithoutExtension(full) & "*.pdf"))
+    End Sub
+
+    ''' <summary>Names, types and texts of a form's controls, for failure output.</summary>
+    Private Shared Function Names(f As Control) As String
+        Return String.Join(", ", f.Controls.Cast(Of Control)().Select(Function(c) c.Name & ":" & c.GetType().Name & "[" & c.Text & "]" & " " & Names(c)))
+    End Function
+
+    <Fact>
+    Public Sub Mnu_AddText_AppendsTextAfterLastCharacter()
+        Dim a = Book()
+        Press(a, "Mnu_AddText", Sub(f)
+                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                    AddIn.Ctl(Of TextBox)(f, "Txt_TextToAdd").Text = "Z"
+                                    AddIn.Ctl(Of RadioButton)(f, "Rb_AfterLastLetter").Checked = True
+                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                    If Not f.IsDisposed Then f.Close()
+                                End Sub)
+        Assert.True("Ab1 c-dZ" = CStr(a.Sheet.Cells(2, 1).Value), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_NumerToWords_WritesAmountInWords()
+        Dim a = Book()
+        Press(a, "Mnu_NumerToWords", Sub(f)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Amount")
+                                         AddIn.Ctl(Of RadioButton)(f, "rbNumberToWords").Checked = True
+                                         AddIn.Ctl(Of RadioButton)(f, "rbDollars").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                         If Not f.IsDisposed Then f.Close()
+                                     End Sub)
+        Assert.True(False, Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_highlightSpecificValue_ColoursMatchingCells()
+        Dim a = Book()
+        Press(a, "Mnu_highlightSpecificValue", Sub(f)
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_EntireWorksheet").Checked = True
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_Contains").Checked = True
+                                                   AddIn.Ctl(Of TextBox)(f, "Txt_ValueToSearch").Text = "Ee"
+                                                   AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                   If Not f.IsDisposed Then f.Close()
+                                               End Sub)
+        Assert.True(CDbl(a.Sheet.Cells(3, 1).Interior.Color) <> CDbl(a.Sheet.Cells(2, 1).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_FillFromAbove_FillsBlanksWithValueAbove()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"Beta", 3}, {Nothing, 4})
+        Press(a, "Mnu_FillFromAbove", Sub(f)
+                                          AddIn.Ctl(Of RadioButton)(f, "rb_SelectColumn").Checked = True
+                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_SelectCol"), "Party")
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub)
+        Assert.True({"Acme", "Acme", "Beta", "Beta"}.SequenceEqual(Col(a, 1)), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AdvancedCharacterRemoval_RemovesChosenCharacters()
+        Dim a = Book()
+        Dim txt = ""
+        Press(a, "Mnu_AdvancedCharacterRemoval", Sub(f)
+                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If Not f.IsDisposed Then f.Close()
+                                                 End Sub, Sub(f)
+                                                              txt = f.Name & ": " & Names(f)
+                                                              f.Close()
+                                                          End Sub)
+        Assert.True(False, txt & Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightBlankwithInvisibleSpace_ColoursBlankAndSpaceCells()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"  ", 3})
+        Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)
+                                                             AddIn.Ctl(Of RadioButton)(f, "Rb_SelectColumn").Checked = True
+                                                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_NumericCols"), "Party")
+                                                             AddIn.Ctl(Of CheckBox)(f, "Chk_Blank").Checked = True
+                                                             AddIn.Ctl(Of CheckBox)(f, "Chk_Spaces").Checked = True
+                                                             AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                             If Not f.IsDisposed Then f.Close()
+                                                         End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.True(white <> CDbl(a.Sheet.Cells(3, 1).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(4, 1).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_Data_Format_ColoursCellsUnlikeFirst()
+        Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2}, {"E5F6", 3})
+        Press(a, "Mnu_Inconsistent_Data_Format", Sub(f)
+                                                     AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                                                     AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If Not f.IsDisposed Then f.Close()
+                                                 End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.True(white = CDbl(a.Sheet.Cells(3, 1).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(4, 1).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_DateFormat_ColoursDatesNotInFormat()
+        Dim a As New AddIn({"Ref", "When"}, {"A", "05/01/2024"}, {"B", "2024-01-06"}, {"C", "07/01/2024"})
+        Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.True(white = CDbl(a.Sheet.Cells(2, 2).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(3, 2).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemovePhantomLinks_RunsOnChosenSheet()
+        Dim a = Book()
+        Press(a, "Mnu_RemovePhantomLinks", Sub(f)
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectWorksheet"), "Sheet1")
+                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                               If Not f.IsDisposed Then f.Close()
+                                           End Sub)
+        Assert.True(False, Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TrimAndClean_TrimsChosenField()
+        Dim a = Book()
+        Press(a, "Mnu_TrimAndClean", Sub(f)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingColumn").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                         If Not f.IsDisposed Then f.Close()
+                                     End Sub)
+        Assert.True("Ee f" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightAlternateRows_ColoursEvenRows()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightAlternateRows", Sub(f)
+                                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                               End Sub)
+        Assert.True(False, Dump(a))
     End Sub
 
     <Fact>
