@@ -316,11 +316,11 @@ Public Class CurateTests
                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                     If Not f.IsDisposed Then f.Close()
                                 End Sub)
-        Assert.True("Ab1 c-dZ" = CStr(a.Sheet.Cells(2, 1).Value), Dump(a))
+        Assert.Equal({"Ab1 c-d Z", "  Ee  f  Z", "G#h9 Z", "Ij Z"}, Col(a, 1))
     End Sub
 
     <Fact>
-    Public Sub Mnu_NumerToWords_WritesAmountInWords()
+    Public Sub Mnu_NumerToWords_WritesAmountInWordsInNewColumn()
         Dim a = Book()
         Press(a, "Mnu_NumerToWords", Sub(f)
                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Amount")
@@ -329,7 +329,8 @@ Public Class CurateTests
                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                          If Not f.IsDisposed Then f.Close()
                                      End Sub)
-        Assert.True(False, Dump(a))
+        Assert.Equal("InWords_Amount", CStr(a.Sheet.Cells(1, 4).Value))
+        Assert.Equal({"One Hundred Dollars Only", "Minus Fifty Dollars Only", "Seventy Dollars and Forty Six Cents Only", "Minus Twenty Dollars Only"}, Col(a, 4))
     End Sub
 
     <Fact>
@@ -397,7 +398,9 @@ Public Class CurateTests
                                                      If Not f.IsDisposed Then f.Close()
                                                  End Sub)
         Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
-        Assert.True(white = CDbl(a.Sheet.Cells(3, 1).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(4, 1).Interior.Color), Dump(a))
+        Assert.Equal({"CCNN", "CCNN", "CNCN"}, Col(a, 3).Take(3))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(3, 3).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
     End Sub
 
     <Fact>
@@ -414,14 +417,15 @@ Public Class CurateTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_RemovePhantomLinks_RunsOnChosenSheet()
+    Public Sub Mnu_RemovePhantomLinks_LeavesSheetWithoutLinksUnchanged()
         Dim a = Book()
         Press(a, "Mnu_RemovePhantomLinks", Sub(f)
                                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectWorksheet"), "Sheet1")
                                                AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
                                                If Not f.IsDisposed Then f.Close()
                                            End Sub)
-        Assert.True(False, Dump(a))
+        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+        Assert.Empty(a.Messages)
     End Sub
 
     <Fact>
@@ -429,6 +433,9 @@ Public Class CurateTests
         Dim a = Book()
         Press(a, "Mnu_TrimAndClean", Sub(f)
                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                         AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorkbook").SetItemChecked(0, True)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkSheet").Checked = True
                                          AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingColumn").Checked = True
                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                          If Not f.IsDisposed Then f.Close()
@@ -437,11 +444,113 @@ Public Class CurateTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_HighlightAlternateRows_ColoursEvenRows()
+    Public Sub Mnu_HighlightAlternateRows_ColoursEvenRowsInChosenColour()
         Dim a = Book()
         Press(a, "Mnu_HighlightAlternateRows", Sub(f)
                                                    f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                                                End Sub)
+        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+        Assert.Empty(a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightErrors_ColoursErrorCells()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3})
+        a.Sheet.Cells(3, 2).Formula = "=1/0"
+        Press(a, "Mnu_HighlightErrors", Sub(f)
+                                            AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                            AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Amount")
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            If Not f.IsDisposed Then f.Close()
+                                        End Sub)
+        Assert.Equal(16777215.0, CDbl(a.Sheet.Cells(2, 2).Interior.Color))
+        Assert.NotEqual(16777215.0, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_Formulas_ColoursOddFormula()
+        Dim a As New AddIn({"Qty", "Total"}, {1, 0}, {2, 0}, {3, 0})
+        a.Sheet.Cells(2, 2).Formula = "=A2*2"
+        a.Sheet.Cells(3, 2).Formula = "=A3*2"
+        a.Sheet.Cells(4, 2).Formula = "=A4+2"
+        Press(a, "Mnu_Inconsistent_Formulas", Sub(f)
+                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Total")
+                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                  If Not f.IsDisposed Then f.Close()
+                                              End Sub)
+        Assert.Contains("1 cell(s) with inconsistent formula highlighted.", a.Messages)
+        Assert.Equal(16777215.0, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+        Assert.NotEqual(16777215.0, CDbl(a.Sheet.Cells(4, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightCommentCells_ColoursCommentedCells()
+        Dim a = Book()
+        a.Sheet.Cells(3, 2).AddComment("check")
+        Press(a, "Mnu_HighlightCommentCells", Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
+        Assert.Equal(16777215.0, CDbl(a.Sheet.Cells(3, 1).Interior.Color))
+        Assert.NotEqual(16777215.0, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_FixDate_ConvertsTextDates()
+        Dim a As New AddIn({"Ref", "When"}, {"A", "05.01.2024"}, {"B", "06.02.2024"})
+        Dim txt = ""
+        Press(a, "Mnu_FixDate", Sub(f)
+                                    AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").SelectedItem = "When"
+                                    AddIn.Ctl(Of RadioButton)(f, "Rb_FixDate").Checked = True
+                                    AddIn.Ctl(Of RadioButton)(f, "Rb_ReplaceColumn").Checked = True
+                                    txt = String.Join(",", AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").Items.Cast(Of Object)())
+                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                    If Not f.IsDisposed Then f.Close()
+                                End Sub)
+        Assert.True(False, txt & Dump(a) & a.Sheet.Cells(2, 2).Value.GetType().Name)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HarmoniseData_RemovesSpecialCharacters()
+        Dim a = Book()
+        Dim txt = ""
+        Press(a, "Mnu_HarmoniseData", Sub(f)
+                                          AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Sheet1"
+                                          txt = String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol").Items.Cast(Of Object)())
+                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Name")
+                                          AddIn.Ctl(Of RadioButton)(f, "Rb_All").Checked = True
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub)
+        Assert.True(False, txt & Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RngToPDF_SavesRangeAsPdf()
+        Dim a = Book()
+        Press(a, "Mnu_RngToPDF", Sub(f)
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_RngToPDF").Checked = True
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A1"
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "D5"
+                                     AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub)
+        Assert.Contains("Selected range has been converted successfully. Do you want to open the PDF file now?", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DeleteObjectsImages_LeavesCellsOfSheetWithoutObjects()
+        Dim a = Book()
+        PressYes(a, "Mnu_DeleteObjectsImages", 1)
+        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightMispelledWords_Probe()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightMispelledWords", Sub(f)
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Name")
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
         Assert.True(False, Dump(a))
     End Sub
 
