@@ -449,8 +449,10 @@ Public Class CurateTests
         Press(a, "Mnu_HighlightAlternateRows", Sub(f)
                                                    f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                                                End Sub)
-        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
-        Assert.Empty(a.Messages)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.Equal(white, CDbl(a.Sheet.Cells(4, 2).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 4).Interior.Color))
     End Sub
 
     <Fact>
@@ -552,6 +554,35 @@ Public Class CurateTests
                                                     If Not f.IsDisposed Then f.Close()
                                                 End Sub)
         Assert.True(False, Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RngToImg_EmptySelection_AsksForRange()
+        Dim a = Book()
+        a.Sheet.Range("F10").Select()
+        Press(a, "Mnu_RngToImg")
+        Assert.Equal({"Please select the range to save as Image"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightNegativeNos_NoNumericColumn_SaysSo()
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
+        Dim opened = False
+        Press(a, "Mnu_HighlightNegativeNos", Sub(f) opened = True)
+        Assert.Contains("No Numeric Field Available.", a.Messages)
+        Assert.False(opened)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_PurifyExcel_RemovesEmptyRows()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {Nothing, Nothing}, {"Beta", 2})
+        Press(a, "Mnu_PurifyExcel", Sub(f)
+                                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveEmptyRows").Checked = True
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        If Not f.IsDisposed Then f.Close()
+                                    End Sub)
+        Assert.True("Beta" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
     End Sub
 
     <Fact>
