@@ -204,7 +204,7 @@ Public Class CurateTests
 
     <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_FillsEmptyCells()
-        Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing}, {"Gamma", "Z2"})
+        Dim a As New AddIn({"Name", "Code", "Amount"}, {"Acme", "X1", 1}, {"Beta", Nothing, 2}, {"Gamma", "Z2", 3})
         Press(a, "Mnu_ReplaceBlankWithZero", Sub(f)
                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Code")
                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
@@ -565,12 +565,11 @@ Public Class CurateTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_HighlightNegativeNos_NoNumericColumn_SaysSo()
-        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
-        Dim opened = False
-        Press(a, "Mnu_HighlightNegativeNos", Sub(f) opened = True)
-        Assert.Contains("No Numeric Field Available.", a.Messages)
-        Assert.False(opened)
+    Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
+        Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
+        Press(a, "Mnu_ReplaceBlankWithZero")
+        Assert.Equal({"No Numeric fields are available to perform this task"}, a.Messages)
+        Assert.Null(a.Sheet.Cells(3, 2).Value)
     End Sub
 
     <Fact>
