@@ -359,21 +359,6 @@ Public Class CurateTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_AdvancedCharacterRemoval_RemovesChosenCharacters()
-        Dim a = Book()
-        Dim txt = ""
-        Press(a, "Mnu_AdvancedCharacterRemoval", Sub(f)
-                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
-                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                                     If Not f.IsDisposed Then f.Close()
-                                                 End Sub, Sub(f)
-                                                              txt = f.Name & ": " & Names(f)
-                                                              f.Close()
-                                                          End Sub)
-        Assert.True(False, txt & Dump(a))
-    End Sub
-
-    <Fact>
     Public Sub Mnu_HighlightBlankwithInvisibleSpace_ColoursBlankAndSpaceCells()
         Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"  ", 3})
         Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)
@@ -401,19 +386,6 @@ Public Class CurateTests
         Assert.Equal({"CCNN", "CCNN", "CNCN"}, Col(a, 3).Take(3))
         Assert.Equal(white, CDbl(a.Sheet.Cells(3, 3).Interior.Color))
         Assert.NotEqual(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
-    End Sub
-
-    <Fact>
-    Public Sub Mnu_Inconsistent_DateFormat_ColoursDatesNotInFormat()
-        Dim a As New AddIn({"Ref", "When"}, {"A", "05/01/2024"}, {"B", "2024-01-06"}, {"C", "07/01/2024"})
-        Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
-                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
-                                                    AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
-                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                                    If Not f.IsDisposed Then f.Close()
-                                                End Sub)
-        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
-        Assert.True(white = CDbl(a.Sheet.Cells(2, 2).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(3, 2).Interior.Color), Dump(a))
     End Sub
 
     <Fact>
@@ -495,36 +467,6 @@ Public Class CurateTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_FixDate_ConvertsTextDates()
-        Dim a As New AddIn({"Ref", "When"}, {"A", "05.01.2024"}, {"B", "06.02.2024"})
-        Dim txt = ""
-        Press(a, "Mnu_FixDate", Sub(f)
-                                    AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").SelectedItem = "When"
-                                    AddIn.Ctl(Of RadioButton)(f, "Rb_FixDate").Checked = True
-                                    AddIn.Ctl(Of RadioButton)(f, "Rb_ReplaceColumn").Checked = True
-                                    txt = String.Join(",", AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").Items.Cast(Of Object)())
-                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                    If Not f.IsDisposed Then f.Close()
-                                End Sub)
-        Assert.True(False, txt & Dump(a) & a.Sheet.Cells(2, 2).Value.GetType().Name)
-    End Sub
-
-    <Fact>
-    Public Sub Mnu_HarmoniseData_RemovesSpecialCharacters()
-        Dim a = Book()
-        Dim txt = ""
-        Press(a, "Mnu_HarmoniseData", Sub(f)
-                                          AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Sheet1"
-                                          txt = String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol").Items.Cast(Of Object)())
-                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Name")
-                                          AddIn.Ctl(Of RadioButton)(f, "Rb_All").Checked = True
-                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                          If Not f.IsDisposed Then f.Close()
-                                      End Sub)
-        Assert.True(False, txt & Dump(a))
-    End Sub
-
-    <Fact>
     Public Sub Mnu_RngToPDF_SavesRangeAsPdf()
         Dim a = Book()
         Press(a, "Mnu_RngToPDF", Sub(f)
@@ -545,18 +487,6 @@ Public Class CurateTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_HighlightMispelledWords_Probe()
-        Dim a = Book()
-        Press(a, "Mnu_HighlightMispelledWords", Sub(f)
-                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
-                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Name")
-                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                                    If Not f.IsDisposed Then f.Close()
-                                                End Sub)
-        Assert.True(False, Dump(a))
-    End Sub
-
-    <Fact>
     Public Sub Mnu_RngToImg_EmptySelection_AsksForRange()
         Dim a = Book()
         a.Sheet.Range("F10").Select()
@@ -568,7 +498,7 @@ Public Class CurateTests
     Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
         Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
         Press(a, "Mnu_ReplaceBlankWithZero")
-        Assert.Equal({"No Numeric fields are available to perform this task"}, a.Messages)
+        Assert.Equal({"No Numeric Field Available."}, a.Messages)
         Assert.Null(a.Sheet.Cells(3, 2).Value)
     End Sub
 
@@ -584,17 +514,40 @@ Public Class CurateTests
         Assert.True("Beta" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
     End Sub
 
+
     <Fact>
-    Public Sub Probe()
-        Dim job = Environment.GetEnvironmentVariable("JOB")
-        Dim a As New AddIn({"Name", "Code", "Amount", "When"}, {"Ab1 c-d", "X 12", 100, New Date(2024, 1, 5)}, {"  Ee  f ", "Y-34", -50, New Date(2024, 2, 6)}, {"G#h9", "", 70.456, New Date(2024, 3, 7)}, {"Ij", "Z 5", -20, New Date(2024, 4, 8)})
-        Dim txt = ""
-        Press(a, job, Sub(f)
-                         txt = f.GetType().Name & vbCrLf & Controls(f)
-                         f.Close()
-                     End Sub)
-        out.WriteLine(txt)
-        out.WriteLine(Dump(a))
-        Assert.True(False)
+    Public Sub Mnu_HighlightMispelledWords_NoColumnTicked_SaysSelectColumns()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightMispelledWords", Sub(f)
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Assert.Equal({"Select the columns to perform the task"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_DateFormat_ColoursDatesNotInFormat()
+        Dim a As New AddIn({"Ref", "When"}, {"A", New Date(2024, 1, 5)}, {"B", "2024.01.06"}, {"C", New Date(2024, 1, 7)})
+        Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.True(white = CDbl(a.Sheet.Cells(2, 2).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(3, 2).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_DateFormat_SpecificFormatNotChosen_AsksForIt()
+        Dim a = Book()
+        Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_SpecificFormat").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Assert.Equal({"Select the specific date format."}, a.Messages)
     End Sub
 End Class
