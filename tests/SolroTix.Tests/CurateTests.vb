@@ -528,7 +528,9 @@ Public Class CurateTests
 
     <Fact>
     Public Sub Mnu_Inconsistent_DateFormat_ColoursDatesNotInFormat()
-        Dim a As New AddIn({"Ref", "When"}, {"A", New Date(2024, 1, 5)}, {"B", "2024.01.06"}, {"C", New Date(2024, 1, 7)})
+        Dim a As New AddIn({"Ref", "When"}, {"A", New Date(2024, 1, 5)}, {"B", New Date(2024, 1, 6)}, {"C", New Date(2024, 1, 7)})
+        a.Sheet.Range("B2:B4").NumberFormat = "dd/mm/yyyy"
+        a.Sheet.Cells(3, 2).NumberFormat = "dd-mmm-yyyy"
         Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
@@ -536,7 +538,8 @@ Public Class CurateTests
                                                     If Not f.IsDisposed Then f.Close()
                                                 End Sub)
         Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
-        Assert.True(white = CDbl(a.Sheet.Cells(2, 2).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(3, 2).Interior.Color), Dump(a))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(4, 2).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
     End Sub
 
     <Fact>
