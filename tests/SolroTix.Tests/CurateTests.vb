@@ -553,4 +553,19 @@ Public Class CurateTests
                                                 End Sub)
         Assert.Equal({"Select the specific date format."}, a.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_AdvancedCharacterRemoval_RemovesChosenCharacters()
+        Dim a = Book()
+        ' The OK opens the character picker modally; it is clicked after this answer returns, so the harness can answer the picker.
+        Press(a, "Mnu_AdvancedCharacterRemoval", Sub(f)
+                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                                     f.BeginInvoke(New MethodInvoker(Sub() AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()))
+                                                 End Sub, Sub(f)
+                                                              AddIn.Ctl(Of Button)(f, "Btn_Numbers").PerformClick()
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                              If Not f.IsDisposed Then f.Close()
+                                                          End Sub)
+        Assert.True({"Ab c-d", "  Ee  f ", "G#h", "Ij"}.SequenceEqual(Col(a, 1)), Dump(a))
+    End Sub
 End Class
