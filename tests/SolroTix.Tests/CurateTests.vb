@@ -568,4 +568,17 @@ Public Class CurateTests
                                                           End Sub)
         Assert.True({"Ab c-d", "  Ee  f ", "G#h", "Ij"}.SequenceEqual(Col(a, 1)), Dump(a))
     End Sub
+
+    <Fact>
+    Public Sub Mnu_ChangeDataType_ListsEachFieldWithItsType()
+        Dim a = Book()
+        Dim rows As New List(Of String)
+        Press(a, "Mnu_ChangeDataType", Sub(f)
+                                           For Each r As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows
+                                               If Not r.IsNewRow Then rows.Add(CStr(r.Cells(0).Value) & ":" & CStr(r.Cells(1).Value))
+                                           Next
+                                           f.Close()
+                                       End Sub)
+        Assert.Equal({"Name:Text", "Code:Text", "Amount:Number", "When:Date"}, rows)
+    End Sub
 End Class
