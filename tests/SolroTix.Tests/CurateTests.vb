@@ -581,4 +581,15 @@ Public Class CurateTests
                                        End Sub)
         Assert.Equal({"Name:Text", "Code:Text", "Amount:Number", "When:Date"}, rows)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_WorksheetToImage_CountsOneImagePer25Rows()
+        ' The add-in's installer makes its temporary-files folder; the job lists it before counting.
+        IO.Directory.CreateDirectory("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\")
+        Dim rows = Enumerable.Range(1, 30).Select(Function(i) New Object() {"P" & i, i}).ToList()
+        rows.Insert(0, New Object() {"Party", "Amount"})
+        Dim a As New AddIn(rows.ToArray())
+        PressYes(a, "Mnu_WorksheetToImage", 0)
+        Assert.StartsWith("This will create 2  images.", a.Messages(0))
+    End Sub
 End Class
