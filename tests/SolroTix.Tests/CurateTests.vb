@@ -1,0 +1,595 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports Xunit.Abstractions
+
+Public Class CurateTests
+    Private ReadOnly out As ITestOutputHelper
+    Public Sub New(o As ITestOutputHelper)
+        out = o
+    End Sub
+
+    Private Shared Function Dump(a As AddIn) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            sb.AppendLine("== " & ws.Name)
+            Dim used = ws.UsedRange
+            For r = 1 To Math.Min(CInt(used.Rows.Count) + CInt(used.Row) - 1, 30)
+                Dim line As New List(Of String)
+                For c = 1 To Math.Min(CInt(used.Columns.Count) + CInt(used.Column) - 1, 15)
+                    line.Add(CStr(ws.Cells(r, c).Value) & "{" & CStr(ws.Cells(r, c).Interior.Color) & "}")
+                Next
+                sb.AppendLine(String.Join(" | ", line))
+            Next
+        Next
+        sb.AppendLine("msgs: " & String.Join(" / ", a.Messages))
+        Return sb.ToString()
+    End Function
+
+    Private Shared Function Controls(f As Control) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Control In f.Controls
+            sb.AppendLine(c.Name & " : " & c.GetType().Name & " [" & c.Text & "] " & c.Visible)
+            If TypeOf c Is CheckedListBox Then sb.AppendLine("   items: " & String.Join(",", CType(c, CheckedListBox).Items.Cast(Of Object)()))
+            If TypeOf c Is ComboBox Then sb.AppendLine("   items: " & String.Join(",", CType(c, ComboBox).Items.Cast(Of Object)()))
+            sb.Append(Controls(c))
+        Next
+        Return sb.ToString()
+    End Function
+
+    ''' <summary>Presses the button as AddIn.Press does, answering Yes to each Yes/No message box (the harness closes
+    ''' them, which answers No); their texts go into a.Messages too.</summary>
+    Private Shared Sub Press(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
+        PressYes(a, button, Integer.MaxValue, answers)
+    End Sub
+
+    ''' <summary>As Press, answering Yes to the first yes Yes/No boxes only (the rest are closed: No).</summary>
+    Private Shared Sub PressYes(a As AddIn, button As String, yes As Integer, ParamArray answers As Action(Of Form)())
+        Dim timer As New Timer With {.Interval = 40}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
+                    If Not f.Visible OrElse f.GetType().Name <> "MessageBoxForm" Then Continue For
+                    a.Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
+                    Dim yesButton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                    If yesButton Is Nothing OrElse yes <= 0 Then
+                        f.Close()
+                    Else
+                        yes -= 1
+                        yesButton.PerformClick()
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            a.Press(button, answers)
+        Finally
+            timer.Stop()
+        End Try
+    End Sub
+
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Name", "Code", "Amount", "When"}, {"Ab1 c-d", "X 12", 100, New Date(2024, 1, 5)}, {"  Ee  f ", "Y-34", -50, New Date(2024, 2, 6)}, {"G#h9", "", 70.456, New Date(2024, 3, 7)}, {"Ij", "Z 5", -20, New Date(2024, 4, 8)})
+    End Function
+
+    ''' <summary>Column c of the active sheet, rows 2 to 5, as text.</summary>
+    Private Shared Function Col(a As AddIn, c As Integer) As String()
+        Return Enumerable.Range(2, 4).Select(Function(r) CStr(a.Sheet.Cells(r, c).Value)).ToArray()
+    End Function
+
+    ''' <summary>Runs a cleaning job of the Select Fields kind on one field, in its existing column.</summary>
+    Private Shared Function Clean(job As String, field As String, Optional x As String = Nothing) As AddIn
+        Dim a = Book()
+        Press(a, job, Sub(f)
+                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), field)
+                          If x IsNot Nothing Then AddIn.Ctl(Of TextBox)(f, "Txt_CharToDelete").Text = x
+                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                          If Not f.IsDisposed Then f.Close()
+                      End Sub)
+        Return a
+    End Function
+
+    <Fact>
+    Public Sub Mnu_RemoveNACharacter_KeepsOnlyLetters()
+        Dim a = Clean("Mnu_RemoveNACharacter", "Name")
+        Assert.Equal({"Ab cd", "  Ee  f ", "Gh", "Ij"}, Col(a, 1))
+        Assert.Equal("X 12", CStr(a.Sheet.Cells(2, 2).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveNNCharacter_KeepsDigitsSignAndPoint()
+        Dim a = Clean("Mnu_RemoveNNCharacter", "Code")
+        Assert.Equal({"12", "-34", Nothing, "5"}, Col(a, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveNANCharacter_KeepsLettersAndDigits()
+        Dim a = Clean("Mnu_RemoveNANCharacter", "Name")
+        Assert.Equal({"Ab1 cd", "  Ee  f ", "Gh9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveMultipleSpaces_LeavesSingleSpaces()
+        Dim a = Clean("Mnu_RemoveMultipleSpaces", "Name")
+        Assert.Equal({"Ab1 c-d", " Ee f ", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllSpaces_RemovesEverySpace()
+        Dim a = Clean("Mnu_RemoveAllSpaces", "Name")
+        Assert.Equal({"Ab1c-d", "Eef", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveLeadingSpaces_TrimsStart()
+        Dim a = Clean("Mnu_RemoveLeadingSpaces", "Name")
+        Assert.Equal("Ee  f ", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveTrailigSpaces_TrimsEnd()
+        Dim a = Clean("Mnu_RemoveTrailigSpaces", "Name")
+        Assert.Equal("  Ee  f", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_LeadingTrailingSpaces_TrimsBothEnds()
+        Dim a = Clean("Mnu_LeadingTrailingSpaces", "Name")
+        Assert.Equal("Ee  f", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveLeadingCharacters_DropsFirstX()
+        Dim a = Clean("Mnu_RemoveLeadingCharacters", "Name", "2")
+        Assert.Equal({"1 c-d", "Ee  f ", "h9", Nothing}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveEndingCharacters_DropsLastX()
+        Dim a = Clean("Mnu_RemoveEndingCharacters", "Name", "2")
+        Assert.Equal({"Ab1 c", "  Ee  ", "G#", Nothing}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllFromXCharacters_KeepsFirstX()
+        Dim a = Clean("Mnu_RemoveAllFromXCharacters", "Name", "3")
+        Assert.Equal({"Ab1", "  E", "G#h", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub SelectFieldsForms_NoFieldTicked_SayPleaseSelect()
+        Dim a = Book()
+        Press(a, "Mnu_RemoveAllSpaces", Sub(f)
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            f.Close()
+                                        End Sub)
+        Assert.Contains("Please select atleast one field", a.Messages)
+        Assert.Equal("  Ee  f ", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub XCharacterForms_NoCountGiven_AskForValue()
+        Dim a = Clean("Mnu_RemoveLeadingCharacters", "Name", "")
+        Assert.Contains("Please enter value to delete 'X' characters", a.Messages)
+        Assert.Equal("Ab1 c-d", Col(a, 1)(0))
+    End Sub
+
+    <Fact>
+    Public Sub Confirmation_AnsweredNo_OpensNothing()
+        Dim a = Book()
+        Dim opened = False
+        a.Press("Mnu_RemoveNACharacter", Sub(f) opened = True)
+        Assert.False(opened)
+        Assert.Equal("Ab1 c-d", Col(a, 1)(0))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReversePolarity_FlipsSigns()
+        Dim a = Clean("Mnu_ReversePolarity", "Amount")
+        Assert.Equal({-100.0, 50.0, -70.456, 20.0}, Enumerable.Range(2, 4).Select(Function(r) CDbl(a.Sheet.Cells(r, 3).Value)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_RoundsToDecimalPlaces()
+        Dim a = Book()
+        Press(a, "Mnu_RoundOff", Sub(f)
+                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_NumericFld"), "Amount")
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_DecimalPlace").Text = "1"
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_Round").Checked = True
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingColumn").Checked = True
+                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub)
+        Assert.Equal(70.5, CDbl(a.Sheet.Cells(4, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReplaceBlankWithZero_FillsEmptyCells()
+        Dim a As New AddIn({"Name", "Code", "Amount"}, {"Acme", "X1", 1}, {"Beta", Nothing, 2}, {"Gamma", "Z2", 3})
+        Press(a, "Mnu_ReplaceBlankWithZero", Sub(f)
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Code")
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Assert.Equal({"X1", "0", "Z2"}, Col(a, 2).Take(3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightNegativeNos_ColoursNegativeCells()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightNegativeNos", Sub(f)
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Amount")
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_NegativeNo").Checked = True
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 3).Interior.Color)
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(3, 3).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 3).Interior.Color))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Column_DeletesColumnWithHeaderOnly()
+        Dim a As New AddIn({"Name", "Gap", "Amount"}, {"Acme", Nothing, 1}, {"Beta", Nothing, 2})
+        Press(a, "Mnu_Remove_Empty_Column", Sub(f)
+                                                AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveBlankColumns").Checked = True
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub)
+        Assert.Equal("Amount", CStr(a.Sheet.Cells(1, 2).Value))
+        Assert.Equal(2.0, CDbl(a.Sheet.Cells(3, 2).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Row_DeletesEmptyRow()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {Nothing, Nothing}, {"Beta", 2})
+        Press(a, "Mnu_Remove_Empty_Row", Sub(f)
+                                             AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveEmptyRows").Checked = True
+                                             AddIn.Ctl(Of RadioButton)(f, "Rb_EntireSheet").Checked = True
+                                             AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                             If Not f.IsDisposed Then f.Close()
+                                         End Sub)
+        Assert.Equal("Beta", CStr(a.Sheet.Cells(3, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TopXRows_DeletesTopRows()
+        Dim a = Book()
+        Press(a, "Mnu_TopXRows", Sub(f)
+                                     f.Controls.OfType(Of TextBox)().Single().Text = "2"
+                                     f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                 End Sub)
+        Assert.Equal("  Ee  f ", CStr(a.Sheet.Cells(1, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllBlankSheets_DeletesEmptySheet()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets.Add()
+        wb.Worksheets("Sheet1").Activate()
+        Press(a, "Mnu_RemoveAllBlankSheets")
+        Assert.Equal(1, CInt(wb.Worksheets.Count))
+        Assert.Equal("Sheet1", CStr(wb.Worksheets(1).Name))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ExtractVisibleCells_CopiesVisibleRowsToNewSheet()
+        Dim a = Book()
+        a.Sheet.Rows(3).Hidden = True
+        Press(a, "Mnu_ExtractVisibleCells")
+        Dim ec = a.Excel.ActiveWorkbook.Worksheets("Sheet1_EC")
+        Assert.Equal("Ab1 c-d", CStr(ec.Cells(2, 1).Value))
+        Assert.Equal("G#h9", CStr(ec.Cells(3, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OptimiseSheet_ReplacesSheetWithCleanCopy()
+        Dim a = Book()
+        Press(a, "Mnu_OptimiseSheet")
+        Assert.Contains("Successfully Optimised the workbook.", a.Messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_OpSh")
+        Assert.Equal("G#h9", CStr(ws.Cells(4, 1).Value))
+        Assert.Equal(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_FileFormat_PublishesPdfBesideWorkbook()
+        Dim a = Book()
+        Dim full = CStr(a.Excel.ActiveWorkbook.FullName)
+        PressYes(a, "Mnu_FileFormat", 1)
+        Assert.Single(IO.Directory.GetFiles(IO.Path.GetDirectoryName(full), IO.Path.GetFileNameWithoutExtension(full) & "*.pdf"))
+    End Sub
+
+    ''' <summary>Names, types and texts of a form's controls, for failure output.</summary>
+    Private Shared Function Names(f As Control) As String
+        Return String.Join(", ", f.Controls.Cast(Of Control)().Select(Function(c) c.Name & ":" & c.GetType().Name & "[" & c.Text & "]" & " " & Names(c)))
+    End Function
+
+    <Fact>
+    Public Sub Mnu_AddText_AppendsTextAfterLastCharacter()
+        Dim a = Book()
+        Press(a, "Mnu_AddText", Sub(f)
+                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                    AddIn.Ctl(Of TextBox)(f, "Txt_TextToAdd").Text = "Z"
+                                    AddIn.Ctl(Of RadioButton)(f, "Rb_AfterLastLetter").Checked = True
+                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                    If Not f.IsDisposed Then f.Close()
+                                End Sub)
+        Assert.Equal({"Ab1 c-d Z", "  Ee  f  Z", "G#h9 Z", "Ij Z"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_NumerToWords_WritesAmountInWordsInNewColumn()
+        Dim a = Book()
+        Press(a, "Mnu_NumerToWords", Sub(f)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Amount")
+                                         AddIn.Ctl(Of RadioButton)(f, "rbNumberToWords").Checked = True
+                                         AddIn.Ctl(Of RadioButton)(f, "rbDollars").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                         If Not f.IsDisposed Then f.Close()
+                                     End Sub)
+        Assert.Equal("InWords_Amount", CStr(a.Sheet.Cells(1, 4).Value))
+        Assert.Equal({"One Hundred Dollars Only", "Minus Fifty Dollars Only", "Seventy Dollars and Forty Six Cents Only", "Minus Twenty Dollars Only"}, Col(a, 4))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_highlightSpecificValue_ColoursMatchingCells()
+        Dim a = Book()
+        Press(a, "Mnu_highlightSpecificValue", Sub(f)
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_EntireWorksheet").Checked = True
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_Contains").Checked = True
+                                                   AddIn.Ctl(Of TextBox)(f, "Txt_ValueToSearch").Text = "Ee"
+                                                   AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                   If Not f.IsDisposed Then f.Close()
+                                               End Sub)
+        Assert.True(CDbl(a.Sheet.Cells(3, 1).Interior.Color) <> CDbl(a.Sheet.Cells(2, 1).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_FillFromAbove_FillsBlanksWithValueAbove()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"Beta", 3}, {Nothing, 4})
+        Press(a, "Mnu_FillFromAbove", Sub(f)
+                                          AddIn.Ctl(Of RadioButton)(f, "rb_SelectColumn").Checked = True
+                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_SelectCol"), "Party")
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub)
+        Assert.True({"Acme", "Acme", "Beta", "Beta"}.SequenceEqual(Col(a, 1)), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightBlankwithInvisibleSpace_ColoursBlankAndSpaceCells()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"  ", 3})
+        Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)
+                                                             AddIn.Ctl(Of RadioButton)(f, "Rb_SelectColumn").Checked = True
+                                                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_NumericCols"), "Party")
+                                                             AddIn.Ctl(Of CheckBox)(f, "Chk_Blank").Checked = True
+                                                             AddIn.Ctl(Of CheckBox)(f, "Chk_Spaces").Checked = True
+                                                             AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                             If Not f.IsDisposed Then f.Close()
+                                                         End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.True(white <> CDbl(a.Sheet.Cells(3, 1).Interior.Color) AndAlso white <> CDbl(a.Sheet.Cells(4, 1).Interior.Color), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_Data_Format_ColoursCellsUnlikeFirst()
+        Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2}, {"E5F6", 3})
+        Press(a, "Mnu_Inconsistent_Data_Format", Sub(f)
+                                                     AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                                                     AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If Not f.IsDisposed Then f.Close()
+                                                 End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.Equal({"CCNN", "CCNN", "CNCN"}, Col(a, 3).Take(3))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(3, 3).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemovePhantomLinks_LeavesSheetWithoutLinksUnchanged()
+        Dim a = Book()
+        Press(a, "Mnu_RemovePhantomLinks", Sub(f)
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectWorksheet"), "Sheet1")
+                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                               If Not f.IsDisposed Then f.Close()
+                                           End Sub)
+        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+        Assert.Empty(a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TrimAndClean_TrimsChosenField()
+        Dim a = Book()
+        Press(a, "Mnu_TrimAndClean", Sub(f)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                         AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorkbook").SetItemChecked(0, True)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkSheet").Checked = True
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingColumn").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                         If Not f.IsDisposed Then f.Close()
+                                     End Sub)
+        Assert.True("Ee f" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightAlternateRows_ColoursEvenRowsInChosenColour()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightAlternateRows", Sub(f)
+                                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                               End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.Equal(white, CDbl(a.Sheet.Cells(4, 2).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 4).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightErrors_ColoursErrorCells()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3})
+        a.Sheet.Cells(3, 2).Formula = "=1/0"
+        Press(a, "Mnu_HighlightErrors", Sub(f)
+                                            AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                            AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Amount")
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            If Not f.IsDisposed Then f.Close()
+                                        End Sub)
+        Assert.Equal(16777215.0, CDbl(a.Sheet.Cells(2, 2).Interior.Color))
+        Assert.NotEqual(16777215.0, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_Formulas_ColoursOddFormula()
+        Dim a As New AddIn({"Qty", "Total"}, {1, 0}, {2, 0}, {3, 0})
+        a.Sheet.Cells(2, 2).Formula = "=A2*2"
+        a.Sheet.Cells(3, 2).Formula = "=A3*2"
+        a.Sheet.Cells(4, 2).Formula = "=A4+2"
+        Press(a, "Mnu_Inconsistent_Formulas", Sub(f)
+                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Total")
+                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                  If Not f.IsDisposed Then f.Close()
+                                              End Sub)
+        Assert.Contains("1 cell(s) with inconsistent formula highlighted.", a.Messages)
+        Assert.Equal(16777215.0, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+        Assert.NotEqual(16777215.0, CDbl(a.Sheet.Cells(4, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HighlightCommentCells_ColoursCommentedCells()
+        Dim a = Book()
+        a.Sheet.Cells(3, 2).AddComment("check")
+        Press(a, "Mnu_HighlightCommentCells", Sub(f) f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick())
+        Assert.Equal(16777215.0, CDbl(a.Sheet.Cells(3, 1).Interior.Color))
+        Assert.NotEqual(16777215.0, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RngToPDF_SavesRangeAsPdf()
+        Dim a = Book()
+        Press(a, "Mnu_RngToPDF", Sub(f)
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_RngToPDF").Checked = True
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A1"
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "D5"
+                                     AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub)
+        Assert.Contains("Selected range has been converted successfully. Do you want to open the PDF file now?", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DeleteObjectsImages_LeavesCellsOfSheetWithoutObjects()
+        Dim a = Book()
+        PressYes(a, "Mnu_DeleteObjectsImages", 1)
+        Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RngToImg_EmptySelection_AsksForRange()
+        Dim a = Book()
+        a.Sheet.Range("F10").Select()
+        Press(a, "Mnu_RngToImg")
+        Assert.Equal({"Please select the range to save as Image"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
+        Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
+        Press(a, "Mnu_ReplaceBlankWithZero")
+        Assert.Equal({"No Numeric Field Available."}, a.Messages)
+        Assert.Null(a.Sheet.Cells(3, 2).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_PurifyExcel_RemovesEmptyRows()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {Nothing, Nothing}, {"Beta", 2})
+        Press(a, "Mnu_PurifyExcel", Sub(f)
+                                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveEmptyRows").Checked = True
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        If Not f.IsDisposed Then f.Close()
+                                    End Sub)
+        Assert.True("Beta" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
+    End Sub
+
+
+    <Fact>
+    Public Sub Mnu_HighlightMispelledWords_NoColumnTicked_SaysSelectColumns()
+        Dim a = Book()
+        Press(a, "Mnu_HighlightMispelledWords", Sub(f)
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Assert.Equal({"Select the columns to perform the task"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_DateFormat_ColoursDatesNotInFormat()
+        Dim a As New AddIn({"Ref", "When"}, {"A", New Date(2024, 1, 5)}, {"B", New Date(2024, 1, 6)}, {"C", New Date(2024, 1, 7)})
+        a.Sheet.Range("B2:B4").NumberFormat = "dd/mm/yyyy"
+        a.Sheet.Cells(3, 2).NumberFormat = "dd-mmm-yyyy"
+        Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Dim white = CDbl(a.Sheet.Cells(2, 1).Interior.Color)
+        Assert.Equal(white, CDbl(a.Sheet.Cells(4, 2).Interior.Color))
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(3, 2).Interior.Color))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Inconsistent_DateFormat_SpecificFormatNotChosen_AsksForIt()
+        Dim a = Book()
+        Press(a, "Mnu_Inconsistent_DateFormat", Sub(f)
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "When")
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_SpecificFormat").Checked = True
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        Assert.Equal({"Select the specific date format."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AdvancedCharacterRemoval_RemovesChosenCharacters()
+        Dim a = Book()
+        ' The OK opens the character picker modally; it is clicked after this answer returns, so the harness can answer the picker.
+        Press(a, "Mnu_AdvancedCharacterRemoval", Sub(f)
+                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                                     f.BeginInvoke(New MethodInvoker(Sub() AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()))
+                                                 End Sub, Sub(f)
+                                                              AddIn.Ctl(Of Button)(f, "Btn_Numbers").PerformClick()
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                              If Not f.IsDisposed Then f.Close()
+                                                          End Sub)
+        Assert.True({"Ab c-d", "  Ee  f ", "G#h", "Ij"}.SequenceEqual(Col(a, 1)), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ChangeDataType_ListsEachFieldWithItsType()
+        Dim a = Book()
+        Dim rows As New List(Of String)
+        Press(a, "Mnu_ChangeDataType", Sub(f)
+                                           For Each r As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows
+                                               If Not r.IsNewRow Then rows.Add(CStr(r.Cells(0).Value) & ":" & CStr(r.Cells(1).Value))
+                                           Next
+                                           f.Close()
+                                       End Sub)
+        Assert.Equal({"Name:Text", "Code:Text", "Amount:Number", "When:Date"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_WorksheetToImage_CountsOneImagePer25Rows()
+        ' The add-in's installer makes its temporary-files folder; the job lists it before counting.
+        IO.Directory.CreateDirectory("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\")
+        Dim rows = Enumerable.Range(1, 30).Select(Function(i) New Object() {"P" & i, i}).ToList()
+        rows.Insert(0, New Object() {"Party", "Amount"})
+        Dim a As New AddIn(rows.ToArray())
+        PressYes(a, "Mnu_WorksheetToImage", 0)
+        Assert.StartsWith("This will create 2  images.", a.Messages(0))
+    End Sub
+End Class
