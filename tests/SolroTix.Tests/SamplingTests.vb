@@ -1,0 +1,104 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+Public Class SamplingTests
+    Private Shared Failure As String
+    ''' <summary>Ten rows: Party (text), Region (text), Amount (number), Posted (date).</summary>
+    Private Shared Function Book() As AddIn
+        Dim rows As New List(Of Object()) From {New Object() {"Party", "Region", "Amount", "Posted"}}
+        For i = 1 To 10
+            rows.Add(New Object() {"P" & i, If(i <= 4, "North", "South"), i * 100, New Date(2024, 1, i)})
+        Next
+        Return New AddIn(rows.ToArray())
+    End Function
+
+    ''' <summary>The dialog's answer, then the answer for the form of that type name; the wait window the job shows
+    ''' in between takes answers too, so the second is offered several times and acts once.</summary>
+    Private Shared Function Then_(dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Failure = ""
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         Try
+                                             act(f)
+                                         Catch ex As Exception
+                                             Failure = ex.ToString()
+                                         End Try
+                                     End Sub
+        Dim first As Action(Of Form) = Sub(f)
+                                           Try
+                                               dialog(f)
+                                           Catch ex As Exception
+                                               Failure &= ex.ToString()
+                                           End Try
+                                       End Sub
+        Return {first, one, one, one, one, one, one}
+    End Function
+
+    ''' <summary>Clicks the button once the answer has returned, so the messages it shows are answered too.</summary>
+    Private Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(AddressOf AddIn.Ctl(Of Button)(f, name).PerformClick))
+    End Sub
+
+    ''' <summary>The rows of a result form's grid, each as its cell texts.</summary>
+    Private Shared Function Rows(f As Form, Optional grid As String = "DataGridView1") As List(Of String())
+        Dim g = AddIn.Ctl(Of DataGridView)(f, grid)
+        f.BeginInvoke(New Action(AddressOf f.Close))
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
+    End Function
+
+    ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
+    <Fact>
+    Public Sub Sampling_CharacterAndDateJobsOnANumbersOnlySheet_SayWhichTypeIsMissing()
+        Dim numbers = New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3})
+        numbers.Press("Mnu_TopLastX")
+        numbers.Press("Mnu_Sampl_SatCharacterB")
+        numbers.Press("Mnu_Sampl_SatDateB")
+        numbers.Press("Mnu_Sampling_MIS")
+        Assert.Equal({"No Character Field Available.", "No Date Field Available."}, numbers.Messages.Distinct())
+    End Sub
+
+    <Fact>
+    Public Sub Sampling_NumericJobsOnATextOnlySheet_SayNoNumericField()
+        Dim text = New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"})
+        text.Press("Mnu_Sampl_SatNumericB")
+        text.Press("Mnu_RSF_Sampling")
+        text.Press("Mnu_Sampl_NumericAnalysis")
+        Assert.Equal({"No Numeric Field Available.", "No Numeric Field available.", "No Numeric Fields Available"}, text.Messages)
+    End Sub
+
+    <Fact(Skip:="FrmNavigate (the result form) cannot be made here: Mono's DataVisualization Chart.BeginInit throws NotImplementedException")>
+    Public Sub Mnu_Systematic_ShowsEveryNthRecord()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Systematic", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = "3"
+                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"P3", "P6", "P9"}, got.Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    <Fact(Skip:="FrmNavigate (the result form) cannot be made here: Mono's DataVisualization Chart.BeginInit throws NotImplementedException")>
+    Public Sub Mnu_Random_PicksTheGivenNumberOfSourceRows()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Random", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Random").Checked = True
+                    AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "4"
+                    AddIn.Ctl(Of NumericUpDown)(f, "txtResultStartingRecordNumber").Value = 1
+                    AddIn.Ctl(Of NumericUpDown)(f, "txtResultEndingRecordNumber").Value = 10
+                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal(4, got.Count)
+        Assert.All(got, Sub(r) Assert.Matches("^P([1-9]|10)$", r(0)))
+        Assert.Equal(4, got.Select(Function(r) r(0)).Distinct().Count())
+    End Sub
+End Class
