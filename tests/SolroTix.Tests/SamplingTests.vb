@@ -37,8 +37,14 @@ Public Class SamplingTests
     End Function
 
     ''' <summary>Clicks the button once the answer has returned, so the messages it shows are answered too.</summary>
-    Private Shared Sub Click(f As Form, name As String)
-        f.BeginInvoke(New Action(AddressOf AddIn.Ctl(Of Button)(f, name).PerformClick))
+    Private Shared Sub Click(f As Form, name As String, Optional thenClose As Boolean = False)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               AddIn.Ctl(Of Button)(f, name).PerformClick()
+                               If thenClose Then f.Close()
+                           End Sub
+        t.Start()
     End Sub
 
     ''' <summary>The rows of a result form's grid, each as its cell texts.</summary>
@@ -67,6 +73,20 @@ Public Class SamplingTests
         text.Press("Mnu_RSF_Sampling")
         text.Press("Mnu_Sampl_NumericAnalysis")
         Assert.Equal({"No Numeric Field Available.", "No Numeric Field available.", "No Numeric Fields Available"}, text.Messages)
+    End Sub
+
+    ''' <summary>The systematic dialog checks its interval before it runs: within the row count, not empty, above zero.</summary>
+    <Fact>
+    Public Sub Mnu_Systematic_IntervalBeyondTheRowsEmptyOrZero_IsRefused()
+        Dim a = Book()
+        For Each interval In {"11", "", "0"}
+            a.Press("Mnu_Systematic",
+                    Sub(f)
+                        AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = interval
+                        Click(f, "buttonOK", True)
+                    End Sub)
+        Next
+        Assert.Equal({"Please Ensure that Interval is less than the maximum records", "Please Ensure that Interval is not empty", "Please Ensure that selection intervel is greater than zero"}, a.Messages)
     End Sub
 
     <Fact(Skip:="FrmNavigate (the result form) cannot be made here: Mono's DataVisualization Chart.BeginInit throws NotImplementedException")>
