@@ -36,6 +36,18 @@ Public Class SamplingTests
         Return {first, one, one, one, one, one, one}
     End Function
 
+    ''' <summary>The answer for the form of that type name; a wait window left from an earlier run takes answers too, so
+    ''' the answer is offered several times and acts once.</summary>
+    Private Shared Function OnlyTo(formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         act(f)
+                                     End Sub
+        Return {one, one, one, one, one, one}
+    End Function
+
     ''' <summary>Clicks the button once the answer has returned, so the messages it shows are answered too.</summary>
     Private Shared Sub Click(f As Form, name As String, Optional thenClose As Boolean = False)
         Dim t As New Timer With {.Interval = 50}
@@ -101,6 +113,31 @@ Public Class SamplingTests
                 Sub(f) got = Rows(f)))
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
         Assert.Equal({"P3", "P6", "P9"}, got.Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    ''' <summary>The random dialog needs a count and at least one field to show.</summary>
+    <Fact>
+    Public Sub Mnu_Random_NoCountOrNoFields_IsRefused()
+        Dim answers As Action(Of Form)() = {
+            Sub(f)
+                AddIn.Ctl(Of RadioButton)(f, "radioInterval").Checked = True
+                AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = ""
+                Click(f, "buttonOK", True)
+            End Sub,
+            Sub(f)
+                AddIn.Ctl(Of RadioButton)(f, "radioInterval").Checked = True
+                AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "3"
+                Dim fields = AddIn.Ctl(Of CheckedListBox)(f, "lstAvlFlds")
+                For i = 0 To fields.Items.Count - 1
+                    fields.SetItemChecked(i, False)
+                Next
+                Click(f, "buttonOK", True)
+            End Sub}
+        Dim a = Book()
+        For Each answer In answers
+            a.Press("Mnu_Random", OnlyTo("FrmRandomSampling", answer))
+        Next
+        Assert.Equal({"Please Enter the Interval", "Please Select Fields to be Shown in the Result"}, a.Messages)
     End Sub
 
     <Fact(Skip:="FrmNavigate (the result form) cannot be made here: Mono's DataVisualization Chart.BeginInit throws NotImplementedException")>
