@@ -9,7 +9,18 @@ Public Class SamplingTests
         For i = 1 To 10
             rows.Add(New Object() {"P" & i, If(i <= 4, "North", "South"), i * 100, New Date(2024, 1, i)})
         Next
-        Return New AddIn(rows.ToArray())
+        Return Settled(New AddIn(rows.ToArray()))
+    End Function
+
+    ''' <summary>Lets the add-in's start-up work (a background worker begun at load) end before the first button: a
+    ''' job pressed while it runs finds no sheet table and stops without its message.</summary>
+    Private Shared Function Settled(a As AddIn) As AddIn
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return a
     End Function
 
     ''' <summary>The dialog's answer, then the answer for the form of that type name; the wait window the job shows
@@ -70,17 +81,17 @@ Public Class SamplingTests
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
     <Fact>
     Public Sub Sampling_CharacterAndDateJobsOnANumbersOnlySheet_SayWhichTypeIsMissing()
-        Dim numbers = New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3})
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
         numbers.Press("Mnu_TopLastX")
         numbers.Press("Mnu_Sampl_SatCharacterB")
         numbers.Press("Mnu_Sampl_SatDateB")
         numbers.Press("Mnu_Sampling_MIS")
-        Assert.Equal({"No Character Field Available.", "No Date Field Available."}, numbers.Messages.Distinct())
+        Assert.Equal({"No Character Field Available.", "No Character Field Available.", "No Date Field Available.", "No Date Field Available."}, numbers.Messages)
     End Sub
 
     <Fact>
     Public Sub Sampling_NumericJobsOnATextOnlySheet_SayNoNumericField()
-        Dim text = New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"})
+        Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"}))
         text.Press("Mnu_Sampl_SatNumericB")
         text.Press("Mnu_RSF_Sampling")
         text.Press("Mnu_Sampl_NumericAnalysis")
