@@ -112,14 +112,14 @@ Public Class SamplingTests
         Assert.Equal({"Please Ensure that Interval is less than the maximum records", "Please Ensure that Interval is not empty", "Please Ensure that selection intervel is greater than zero"}, a.Messages)
     End Sub
 
-    <Fact(Skip:="FrmNavigate (the result form) cannot be made here: Mono's DataVisualization Chart.BeginInit throws NotImplementedException")>
+    <Fact(Skip:="FrmNavigate (the result form) cannot be made on Mono: DataVisualization Chart.BeginInit and ChartAreas.Add throw NotImplementedException")>
     Public Sub Mnu_Systematic_ShowsEveryNthRecord()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
         a.Press("Mnu_Systematic", Then_(
                 Sub(f)
                     AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = "3"
-                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                    Click(f, "buttonOK")
                 End Sub, "FrmNavigate",
                 Sub(f) got = Rows(f)))
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
@@ -151,7 +151,7 @@ Public Class SamplingTests
         Assert.Equal({"Please Enter the Interval", "Please Select Fields to be Shown in the Result"}, a.Messages)
     End Sub
 
-    <Fact(Skip:="FrmNavigate (the result form) cannot be made here: Mono's DataVisualization Chart.BeginInit throws NotImplementedException")>
+    <Fact(Skip:="FrmNavigate (the result form) cannot be made on Mono: DataVisualization Chart.BeginInit and ChartAreas.Add throw NotImplementedException")>
     Public Sub Mnu_Random_PicksTheGivenNumberOfSourceRows()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
@@ -161,7 +161,7 @@ Public Class SamplingTests
                     AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "4"
                     AddIn.Ctl(Of NumericUpDown)(f, "txtResultStartingRecordNumber").Value = 1
                     AddIn.Ctl(Of NumericUpDown)(f, "txtResultEndingRecordNumber").Value = 10
-                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                    Click(f, "buttonOK")
                 End Sub, "FrmNavigate",
                 Sub(f) got = Rows(f)))
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
