@@ -435,7 +435,7 @@ Namespace Global.System.Data.OleDb
                 End Using
             End Using
             If names.Count = 0 Then Throw New OleDbException("The Microsoft Access database engine cannot find the input table or query '" & tname & "'.")
-            For Each s In {"CREATE TABLE [__ace_alter] (" & String.Join(", ", defs) & ")",
+            For Each s As String In {"CREATE TABLE [__ace_alter] (" & String.Join(", ", defs) & ")",
                            "INSERT INTO [__ace_alter] SELECT " & String.Join(", ", names) & " FROM [" & tname & "]",
                            "DROP TABLE [" & tname & "]", "ALTER TABLE [__ace_alter] RENAME TO [" & tname & "]"}
                 Using c = Command(s, New List(Of Object))

@@ -294,7 +294,7 @@ Namespace Global.System.Data.OleDb
         ' Unnamed expression columns get Access' names: Agg(col) -> AggOfcol, others -> Expr1000 + position. TOP n -> LIMIT n.
         Private Shared Sub NameSelectColumns(t As List(Of AceToken))
             Dim selects = Enumerable.Range(0, t.Count).Where(Function(k) t(k).Is_("SELECT")).Reverse().ToList()
-            For Each s In selects
+            For Each s As Integer In selects
                 Dim sEnd As Integer = ScopeEnd(t, s + 1)
                 Dim k = NextSolid(t, s + 1)
                 Dim limit As String = Nothing
