@@ -1,0 +1,172 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+Public Class SamplingTests
+    Private Shared Failure As String
+    ''' <summary>Ten rows: Party (text), Region (text), Amount (number), Posted (date).</summary>
+    Private Shared Function Book() As AddIn
+        Dim rows As New List(Of Object()) From {New Object() {"Party", "Region", "Amount", "Posted"}}
+        For i = 1 To 10
+            rows.Add(New Object() {"P" & i, If(i <= 4, "North", "South"), i * 100, New Date(2024, 1, i)})
+        Next
+        Return Settled(New AddIn(rows.ToArray()))
+    End Function
+
+    ''' <summary>Lets the add-in's start-up work (a background worker begun at load) end before the first button: a
+    ''' job pressed while it runs finds no sheet table and stops without its message.</summary>
+    Private Shared Function Settled(a As AddIn) As AddIn
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return a
+    End Function
+
+    ''' <summary>The dialog's answer, then the answer for the form of that type name; the wait window the job shows
+    ''' in between takes answers too, so the second is offered several times and acts once.</summary>
+    Private Shared Function Then_(dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Failure = ""
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         Try
+                                             act(f)
+                                         Catch ex As Exception
+                                             Failure = ex.ToString()
+                                         End Try
+                                     End Sub
+        Dim first As Action(Of Form) = Sub(f)
+                                           Try
+                                               dialog(f)
+                                           Catch ex As Exception
+                                               Failure &= ex.ToString()
+                                           End Try
+                                       End Sub
+        Return {first, one, one, one, one, one, one}
+    End Function
+
+    ''' <summary>The answer for the form of that type name; a wait window left from an earlier run takes answers too, so
+    ''' the answer is offered several times and acts once.</summary>
+    Private Shared Function OnlyTo(formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         act(f)
+                                     End Sub
+        Return {one, one, one, one, one, one}
+    End Function
+
+    ''' <summary>Clicks the button once the answer has returned, so the messages it shows are answered too.</summary>
+    Private Shared Sub Click(f As Form, name As String, Optional thenClose As Boolean = False)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               AddIn.Ctl(Of Button)(f, name).PerformClick()
+                               If thenClose Then f.Close()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>The rows of a result form's grid, each as its cell texts.</summary>
+    Private Shared Function Rows(f As Form, Optional grid As String = "DataGridView1") As List(Of String())
+        Dim g = AddIn.Ctl(Of DataGridView)(f, grid)
+        f.BeginInvoke(New Action(AddressOf f.Close))
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
+    End Function
+
+    ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
+    <Fact>
+    Public Sub Sampling_CharacterAndDateJobsOnANumbersOnlySheet_SayWhichTypeIsMissing()
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
+        numbers.Press("Mnu_TopLastX")
+        numbers.Press("Mnu_Sampl_SatCharacterB")
+        numbers.Press("Mnu_Sampl_SatDateB")
+        numbers.Press("Mnu_Sampling_MIS")
+        Assert.Equal({"No Character Field Available.", "No Character Field Available.", "No Date Field Available.", "No Date Field Available."}, numbers.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Sampling_NumericJobsOnATextOnlySheet_SayNoNumericField()
+        Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"}))
+        text.Press("Mnu_Sampl_SatNumericB")
+        text.Press("Mnu_RSF_Sampling")
+        text.Press("Mnu_Sampl_NumericAnalysis")
+        Assert.Equal({"No Numeric Field Available.", "No Numeric Field available.", "No Numeric Fields Available"}, text.Messages)
+    End Sub
+
+    ''' <summary>The systematic dialog checks its interval before it runs: within the row count, not empty, above zero.</summary>
+    <Fact>
+    Public Sub Mnu_Systematic_IntervalBeyondTheRowsEmptyOrZero_IsRefused()
+        Dim a = Book()
+        For Each interval In {"11", "", "0"}
+            a.Press("Mnu_Systematic",
+                    Sub(f)
+                        AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = interval
+                        Click(f, "buttonOK", True)
+                    End Sub)
+        Next
+        Assert.Equal({"Please Ensure that Interval is less than the maximum records", "Please Ensure that Interval is not empty", "Please Ensure that selection intervel is greater than zero"}, a.Messages)
+    End Sub
+
+    <Fact(Skip:="FrmNavigate (the result form) cannot be made on Mono: DataVisualization Chart.BeginInit and ChartAreas.Add throw NotImplementedException")>
+    Public Sub Mnu_Systematic_ShowsEveryNthRecord()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Systematic", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = "3"
+                    Click(f, "buttonOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"P3", "P6", "P9"}, got.Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    ''' <summary>The random dialog needs a count and at least one field to show.</summary>
+    <Fact>
+    Public Sub Mnu_Random_NoCountOrNoFields_IsRefused()
+        Dim answers As Action(Of Form)() = {
+            Sub(f)
+                AddIn.Ctl(Of RadioButton)(f, "radioInterval").Checked = True
+                AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = ""
+                Click(f, "buttonOK", True)
+            End Sub,
+            Sub(f)
+                AddIn.Ctl(Of RadioButton)(f, "radioInterval").Checked = True
+                AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "3"
+                Dim fields = AddIn.Ctl(Of CheckedListBox)(f, "lstAvlFlds")
+                For i = 0 To fields.Items.Count - 1
+                    fields.SetItemChecked(i, False)
+                Next
+                Click(f, "buttonOK", True)
+            End Sub}
+        Dim a = Book()
+        For Each answer In answers
+            a.Press("Mnu_Random", OnlyTo("FrmRandomSampling", answer))
+        Next
+        Assert.Equal({"Please Enter the Interval", "Please Select Fields to be Shown in the Result"}, a.Messages)
+    End Sub
+
+    <Fact(Skip:="FrmNavigate (the result form) cannot be made on Mono: DataVisualization Chart.BeginInit and ChartAreas.Add throw NotImplementedException")>
+    Public Sub Mnu_Random_PicksTheGivenNumberOfSourceRows()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Random", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Random").Checked = True
+                    AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "4"
+                    AddIn.Ctl(Of NumericUpDown)(f, "txtResultStartingRecordNumber").Value = 1
+                    AddIn.Ctl(Of NumericUpDown)(f, "txtResultEndingRecordNumber").Value = 10
+                    Click(f, "buttonOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal(4, got.Count)
+        Assert.All(got, Sub(r) Assert.Matches("^P([1-9]|10)$", r(0)))
+        Assert.Equal(4, got.Select(Function(r) r(0)).Distinct().Count())
+    End Sub
+End Class
