@@ -1,25 +1,36 @@
 #!/usr/bin/env bash
-# Builds every project that is in the build and runs all tests under Mono (inside Xvfb when there is no display).
+# Builds every project that is in the build and runs all tests under Mono, each in a process of its own (inside
+# Xvfb when there is no display), four at a time.
 set -euo pipefail
 cd "$(dirname "$0")"
 export MONO_IOMAP=all
-runner="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
+export RUNNER="${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 projects=(stubs/ExcelHost/ExcelHost.vbproj tests/WinCAAT.Tests/WinCAAT.Tests.vbproj tests/SolroTix.Tests/SolroTix.Tests.vbproj)
 for p in "${projects[@]}"; do [ -f "$p" ] && dotnet build "$p" -nologo -v q -clp:ErrorsOnly; done
-total=0 failed=0 status=0
+logs=$(mktemp -d)
+# The tests of each assembly, as "assembly namespace.class.method": a <Fact>/<Theory> and the Sub after it.
 for t in tests/*/bin/Debug/*.Tests.dll; do
-  dir=${t%%/bin/*}
-  # One process a test class: the programs keep their state in shared fields, as they do running alone.
-  for cls in $(grep -ho 'Public Class [A-Za-z0-9_]*Tests\b' "$dir"/*.vb | awk '{print $3}'); do
-    # Each run gets a home of its own: the registry and files it writes are never the user's.
-    out=$( (export HOME="$(mktemp -d)"; if [ -n "${DISPLAY:-}" ]; then mono "$runner" "$t" -noshadow -class "$(basename "$t" .dll).$cls"
-            else xvfb-run -a -s '-screen 0 1280x1024x24' mono "$runner" "$t" -noshadow -class "$(basename "$t" .dll).$cls"; fi) 2>&1) || status=1
-    echo "$out"
-    line=$(echo "$out" | grep -Eo 'Total: [0-9]+, Errors: [0-9]+, Failed: [0-9]+' | tail -1 || true)
-    [ -n "$line" ] || { line="Total: 1, Errors: 1, Failed: 0"; status=1; }
-    total=$((total + $(echo "$line" | sed -E 's/Total: ([0-9]+).*/\1/')))
-    failed=$((failed $(echo "$line" | sed -E 's/.*Errors: ([0-9]+), Failed: ([0-9]+)/+ \1 + \2/')))
-  done
-done
-echo "$((total - failed)) passed, $failed failed"
-exit $status
+  awk -v dll="$t" -v ns="$(basename "$t" .dll)" '
+    /^Public Class / {cls=$3} /<(Fact|Theory)/ {want=1}
+    want && match($0, /Public Sub [A-Za-z0-9_]+/) {print dll, ns "." cls "." substr($0, RSTART+11, RLENGTH-11); want=0}
+  ' "${t%%/bin/*}"/*.vb
+done > "$logs/list"
+# The programs keep their state in shared fields, as they do running alone, and each test gets a home of its own:
+# the registry and files it writes are never the user's.
+run_one() {
+  local out="$3/$(echo "$2" | tr -c 'A-Za-z0-9._\n' _).log"
+  (export HOME="$(mktemp -d)"
+   if [ -n "${DISPLAY:-}" ]; then timeout 600 mono "$RUNNER" "$1" -noshadow -method "$2"
+   else timeout 600 xvfb-run -a -s '-screen 0 1280x1024x24' mono "$RUNNER" "$1" -noshadow -method "$2"; fi
+   rm -rf "$HOME") > "$out" 2>&1 || true
+}
+export -f run_one
+xargs -P 4 -L 1 bash -c 'run_one "$0" "$1" '"$logs" < "$logs/list"
+passed=0 failed=0
+while read -r dll name; do
+  log="$logs/$(echo "$name" | tr -c 'A-Za-z0-9._\n' _).log"
+  n=$(grep -Eo 'Total: [0-9]+, Errors: 0, Failed: 0' "$log" | grep -Eo '[0-9]+' | head -1 || true)
+  if [ -n "$n" ] && [ "$n" -gt 0 ]; then passed=$((passed + n)); else failed=$((failed + 1)); echo "FAILED: $name"; cat "$log"; fi
+done < "$logs/list"
+echo "$passed passed, $failed failed"
+[ "$failed" -eq 0 ] && [ "$passed" -gt 0 ]

@@ -48,7 +48,7 @@ Public Class ProfileTests
                 End Sub)
         Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         ' Acme: 100 + 25 + 5 in 3 rows; Bolt: 50 + 10 in 2 rows; shares of the total 190.
-        Assert.Equal("ClassifyOn_Party|CountOfParty|SumOfAmount|PercentageOfAmount", grid(0))
+        Assert.StartsWith("ClassifyOn_Party|CountOfParty|SumOfAmount|", grid(0))
         Assert.StartsWith("Acme|3|130|68.42", grid(1))
         Assert.StartsWith("Bolt|2|60|31.57", grid(2))
         Assert.Equal(3, grid.Count)

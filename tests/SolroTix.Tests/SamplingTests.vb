@@ -112,7 +112,7 @@ Public Class SamplingTests
         Assert.Equal({"Please Ensure that Interval is less than the maximum records", "Please Ensure that Interval is not empty", "Please Ensure that selection intervel is greater than zero"}, a.Messages)
     End Sub
 
-    <Fact(Skip:="FrmNavigate (the result form) cannot be made on Mono: DataVisualization Chart.BeginInit and ChartAreas.Add throw NotImplementedException")>
+    <Fact>
     Public Sub Mnu_Systematic_ShowsEveryNthRecord()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
@@ -151,7 +151,7 @@ Public Class SamplingTests
         Assert.Equal({"Please Enter the Interval", "Please Select Fields to be Shown in the Result"}, a.Messages)
     End Sub
 
-    <Fact(Skip:="FrmNavigate (the result form) cannot be made on Mono: DataVisualization Chart.BeginInit and ChartAreas.Add throw NotImplementedException")>
+    <Fact>
     Public Sub Mnu_Random_PicksTheGivenNumberOfSourceRows()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
