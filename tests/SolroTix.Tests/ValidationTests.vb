@@ -1,0 +1,26 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>The OK buttons of issue 16: PAN, GSTIN, SoundEx and Join Files.</summary>
+Public Class ValidationTests
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        WINCER_PF.processThread.Close()
+        For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+            f.Close()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_PANValidation_MarksEachPanValidOrInvalid()
+        Dim a As New AddIn({"Party", "PAN", "Amount"}, {"Acme", "ABCDE1234F", 100}, {"Bolt", "ABCD12345F", 250}, {"Cask", "abcde1234f", 75})
+        a.Press("Mnu_PANValidation", Sub(f)
+                                         AddIn.Ctl(Of ComboBox)(f, "Cbo_PanField").SelectedItem = "PAN"
+                                         AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                     End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("PAN_Validation", CStr(ws.Cells(1, 4).Value))
+        Assert.Equal({"Valid", "Invalid", "Invalid"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value), CStr(ws.Cells(4, 4).Value)})
+    End Sub
+End Class
