@@ -23,4 +23,16 @@ Public Class ValidationTests
         Assert.Equal("PAN_Validation", CStr(ws.Cells(1, 4).Value))
         Assert.Equal({"Valid", "Invalid", "Invalid"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value), CStr(ws.Cells(4, 4).Value)})
     End Sub
+
+    <Fact>
+    Public Sub Mnu_ValidateGSTIN_MarksEachGstinByFormatAndCheckCharacter()
+        Dim a As New AddIn({"Party", "GSTIN", "Amount"}, {"Acme", "27AAPFU0939F1ZV", 100}, {"Bolt", "27AAPFU0939F1ZA", 250}, {"Cask", "27AAPFU0939F1YV", 75})
+        a.Press("Mnu_ValidateGSTIN", Sub(f)
+                                         AddIn.Ctl(Of ComboBox)(f, "Cbo_GSTINField").SelectedItem = "GSTIN"
+                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("GSTIN_Validation", CStr(ws.Cells(1, 4).Value))
+        Assert.Equal({"Valid", "Invalid", "Invalid"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value), CStr(ws.Cells(4, 4).Value)})
+    End Sub
 End Class
