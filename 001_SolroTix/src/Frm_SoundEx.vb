@@ -296,4 +296,39 @@ Public Class Frm_SoundEx
 
         End If
     End Sub
+
+    ''' <summary>Writes the four-character SoundEx code of each row of the selected column into a new column.</summary>
+    Private Sub Btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Ok.Click
+        Dim Cbo As ComboBox = If(Rb_Usertext.Checked, Cbo_UserSelectFld, Cbo_SelectFlds)
+        If Cbo.SelectedIndex <= 0 Then
+            MsgBox("Please select column name", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+        Dim Sht = Globals.ThisAddIn.Application.ActiveSheet
+        FldPos = gCFOrderFields.IndexOf(Cbo.SelectedItem.ToString()) + 1
+        TotUsed_Rows = Sht.UsedRange.Rows.Count
+        LastCol_Position = Sht.UsedRange.Columns.Count
+        ChkColName = CheckListOfFieldName("SoundEx")
+        Sht.Cells(1, LastCol_Position + 1).Value = ChkColName
+        For Rnum As Integer = 2 To TotUsed_Rows
+            Sht.Cells(Rnum, LastCol_Position + 1).Value = SoundExCode(CStr(If(Sht.Cells(Rnum, FldPos).Value, "")))
+        Next
+        Me.Close()
+    End Sub
+
+    ''' <summary>First letter, then the digits of the following consonants (same digits in a row, or split only by H/W,
+    ''' count once; vowels split them), padded with 0 to four characters.</summary>
+    Private Shared Function SoundExCode(ByVal Str As String) As String
+        Const Codes As String = "01230120022455012623010202"
+        Str = UCase(System.Text.RegularExpressions.Regex.Replace(Str, "[^A-Za-z]", ""))
+        If Str = "" Then Return ""
+        Dim Result As String = Str(0)
+        Dim Last As Char = Codes(AscW(Str(0)) - 65)
+        For i As Integer = 1 To Str.Length - 1
+            Dim c As Char = Codes(AscW(Str(i)) - 65)
+            If c <> "0"c AndAlso c <> Last Then Result &= c
+            If Str(i) <> "H"c AndAlso Str(i) <> "W"c Then Last = c
+        Next
+        Return (Result & "000").Substring(0, 4)
+    End Function
 End Class

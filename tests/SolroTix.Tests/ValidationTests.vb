@@ -35,4 +35,16 @@ Public Class ValidationTests
         Assert.Equal("GSTIN_Validation", CStr(ws.Cells(1, 4).Value))
         Assert.Equal({"Valid", "Invalid", "Invalid"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value), CStr(ws.Cells(4, 4).Value)})
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Soundex_SoundsLike_WritesSoundExCodeOfSelectedColumn()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Robert", "North", 100}, {"Ashcraft", "South", 250}, {"Tymczak", "North", 75})
+        a.Press("Mnu_Soundex_SoundsLike", Sub(f)
+                                              AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFlds").SelectedItem = "Party"
+                                              AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                          End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("SoundEx", CStr(ws.Cells(1, 4).Value))
+        Assert.Equal({"R163", "A261", "T522"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value), CStr(ws.Cells(4, 4).Value)})
+    End Sub
 End Class
