@@ -1,7 +1,8 @@
 Public Class ThisAddIn
 
     Private Sub ThisAddIn_Startup() Handles Me.Startup
-        CreateDatabase()
+        CreateDatabase("C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb", "Prisarex.sql")
+        CreateDatabase("C:\ProgramData\PRISAREX\eCAAT\eCAAT_Tip_Of_The_Day.prk", "eCAAT_Tip_Of_The_Day.sql")
         Call New Frm_Start_up_Events().Start_Up_Process_with_Initial_Step()
     End Sub
 
@@ -9,10 +10,10 @@ Public Class ThisAddIn
 
     End Sub
 
-    ' The add-in's own database. When it cannot be opened (missing), it is created and given the tables of
-    ' Database\Prisarex.sql (embedded resource SolroTix.Database.Prisarex.sql).
-    Friend Shared Sub CreateDatabase()
-        Const cs As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
+    ' A database of the add-in (Prisarex.mdb, the tip database). When it cannot be opened (missing), it is created and
+    ' given the tables of Database\<sqlName> (embedded resource SolroTix.Database.<sqlName>).
+    Friend Shared Sub CreateDatabase(dbPath As String, sqlName As String)
+        Dim cs As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & dbPath & ";Jet OLEDB:Database Password=;"
         Try
             Using cn As New OleDb.OleDbConnection(cs)
                 cn.Open()
@@ -24,7 +25,7 @@ Public Class ThisAddIn
             Dim cat As New ADOX.Catalog
             cat.Create(cs)
             Dim sql As String
-            Using rd As New IO.StreamReader(GetType(ThisAddIn).Assembly.GetManifestResourceStream("SolroTix.Database.Prisarex.sql"))
+            Using rd As New IO.StreamReader(GetType(ThisAddIn).Assembly.GetManifestResourceStream("SolroTix.Database." & sqlName))
                 sql = rd.ReadToEnd()
             End Using
             Dim lines = sql.Split({vbCrLf, vbLf}, StringSplitOptions.None).Where(Function(l) Not l.TrimStart().StartsWith("--"))
@@ -39,7 +40,7 @@ Public Class ThisAddIn
                 Next
             End Using
         Catch ex As Exception
-            Trace.WriteLine("Prisarex.mdb: " & ex.Message)
+            Trace.WriteLine(dbPath & ": " & ex.Message)
         End Try
     End Sub
 

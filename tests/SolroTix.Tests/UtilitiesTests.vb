@@ -248,16 +248,16 @@ Public Class UtilitiesTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_TipOfTheDay_OpensTheTipFormAndReportsTheMissingTipDatabase()
+    Public Sub Mnu_TipOfTheDay_ShowsTheFirstTipFromTheTipDatabase()
         Dim a = Book()
         Dim shown As String = Nothing
         a.Press("Mnu_TipOfTheDay", Sub(f)
-                                       shown = f.Name & ":" & AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text
+                                       shown = f.Name & ":" & AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text & ":" & AddIn.Ctl(Of Label)(f, "Lbl_FunctionHeader").Text
                                        f.Close()
                                    End Sub)
         Out.WriteLine(shown & " / " & String.Join("|", a.Messages))
-        Assert.StartsWith("Frm_TipOftheDay:", shown)
-        Assert.Contains("Cannot read file. Download & install AccessDatabaseEngine from Microsoft's website to open this file.", a.Messages)
+        Assert.Equal("Frm_TipOftheDay:1:The 'Tip of the Day' function:", shown)
+        Assert.Empty(a.Messages)
     End Sub
 
     ''' <summary>An answer that fills a licence form, presses its button and waits (the handler is Async) for the
