@@ -311,4 +311,29 @@ Public Class Investigate2Tests
         ' 5 variables: -6.065 + 0.823 + 0.906 + 0.593 + 0.717 * 2 + 0.107; 8 variables: -4.84 + 0.92 + 0.528 + 0.404 + 0.892 * 2 + 0.115 - 0.172 - 0.327
         Assert.Equal("-2.202 -1.588", scores)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Existance_ListsThePrimaryValuesFoundInTheSecondaryColumn()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
+                           {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, {"Delta", "Gamma", 50, New DateTime(2024, 3, 7)}, {"Acme", "Acme", 25, New DateTime(2024, 4, 8)})
+        Dim found As New List(Of String)
+        ' Given to each form after the dialog, as the wait window may come before or after the result form.
+        Dim result As Action(Of Form) =
+            Sub(r)
+                If r.Name <> "FrmNavigate" Then Return
+                For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
+                    If Not row.IsNewRow Then found.Add(row.Cells(0).Value & ":" & row.Cells(1).Value)
+                Next
+                r.Close()
+            End Sub
+        a.Press("Mnu_Existance",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub, result, result, result)
+        Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
+    End Sub
+
 End Class
