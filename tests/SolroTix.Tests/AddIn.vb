@@ -12,6 +12,8 @@ Public Class AddIn
     Public ReadOnly Ribbon As SolroTix.Ribbon1
     ''' <summary>The text of each message box the job showed, in order.</summary>
     Public ReadOnly Messages As New List(Of String)
+    ''' <summary>How many Yes/No message boxes are still to be answered Yes (the others are closed: No).</summary>
+    Public YesAnswers As Integer
 
     ''' <summary>Saves the rows (first row the header) as Sheet1 of a new workbook, opens it and loads the add-in.</summary>
     Public Sub New(ParamArray rows As Object()())
@@ -46,7 +48,13 @@ Public Class AddIn
                     seen.Add(f)
                     If f.GetType().Name = "MessageBoxForm" Then
                         Messages.Add(MessageText(f))
-                        f.Close()
+                        Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                        If yes IsNot Nothing AndAlso YesAnswers > 0 Then
+                            YesAnswers -= 1
+                            f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick))
+                        Else
+                            f.Close()
+                        End If
                     ElseIf pending.Count > 0 Then
                         ' Answered once this tick is over, so that the forms and messages the answer opens are answered too.
                         Dim answer = pending.Dequeue()

@@ -44,27 +44,9 @@ Public Class CurateTests
 
     ''' <summary>As Press, answering Yes to the first yes Yes/No boxes only (the rest are closed: No).</summary>
     Private Shared Sub PressYes(a As AddIn, button As String, yes As Integer, ParamArray answers As Action(Of Form)())
-        Dim timer As New Timer With {.Interval = 40}
-        AddHandler timer.Tick,
-            Sub()
-                For Each f In Application.OpenForms.Cast(Of Form)().ToList()
-                    If Not f.Visible OrElse f.GetType().Name <> "MessageBoxForm" Then Continue For
-                    a.Messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
-                    Dim yesButton = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
-                    If yesButton Is Nothing OrElse yes <= 0 Then
-                        f.Close()
-                    Else
-                        yes -= 1
-                        yesButton.PerformClick()
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        Try
-            a.Press(button, answers)
-        Finally
-            timer.Stop()
-        End Try
+        a.YesAnswers = yes
+        a.Press(button, answers)
+        a.YesAnswers = 0
     End Sub
 
     Private Shared Function Book() As AddIn
