@@ -185,6 +185,33 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ''' <summary>A job run from the ribbon is logged in the add-in's database; Search and Run reads the log back as its
+    ''' list of frequently used functions, with the number of runs.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_FrequentListReadsBackTheJobsLoggedByTheirDialogs()
+        Dim a = Book()
+        Settle(8000)
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    f.BeginInvoke(New MethodInvoker(AddressOf AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick))
+                End Sub,
+                Sub(f) f.Close())
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Try
+            AddIn.Ctl(Of RadioButton)(s, "Rb_Frequent").Checked = True
+            Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+            Dim rows = g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                Select(Function(r) CStr(r.Cells("Function").Value) & "=" & CStr(r.Cells(g.Columns.Count - 1).Value)).ToArray()
+            ' Each test starts with a fresh database (run-tests.sh gives each its own HOME).
+            Assert.Equal({"Classify=1"}, rows)
+        Finally
+            s.Close()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Mnu_OneClick_RunsTheChosenAIFeatureOnTheSheet()
         Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {Nothing, Nothing, Nothing}, {"Bolt", "South", 250})
