@@ -11,7 +11,7 @@ logs=$(mktemp -d)
 # The tests of each assembly, as "assembly namespace.class.method": a <Fact>/<Theory> and the Sub after it.
 for t in tests/*/bin/Debug/*.Tests.dll; do
   awk -v dll="$t" -v ns="$(basename "$t" .dll)" '
-    /^Public Class / {cls=$3} /<(Fact|Theory)/ {want=1}
+    /^(Partial )?Public Class / {for (i = 1; i < NF; i++) if ($i == "Class") cls = $(i + 1)} /<(Fact|Theory)/ {want=1}
     want && match($0, /Public Sub [A-Za-z0-9_]+/) {print dll, ns "." cls "." substr($0, RSTART+11, RLENGTH-11); want=0}
   ' "${t%%/bin/*}"/*.vb
 done > "$logs/list"
