@@ -356,6 +356,7 @@ Public Class Frm_Arrange
                                 ' reads the form's controls.
                                 Me.Close()
                                 If Chk_Duplicates.Checked = True Then
+                                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                                     Try
                                         gRESelFld_ToDis = New ArrayList
                                         For i = 0 To gCFOrderFields.Count - 1

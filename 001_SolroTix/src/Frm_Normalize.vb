@@ -58,7 +58,7 @@ Public Class Frm_Normalize
                 For r As Integer = 2 To lastRow
                     Dim v As Object = sheet.Cells(r, c).Value
                     If v Is Nothing OrElse v Is DBNull.Value Then Continue For
-                    sheet.Cells(r, c + 1).Value = NormalizeText(v.ToString)
+                    sheet.Cells(r, c + 1).Value = If(TypeOf v Is String, NormalizeText(CStr(v)), v)
                 Next
             Next
             sheet.Columns.AutoFit()
