@@ -93,4 +93,55 @@ Public Class Profile2Tests
         ' Distances after stripping spaces/punctuation: 0, 0 (0/O), 3, 1.
         Assert.Equal({"Similar", "True", "True", "False", "True"}, Column(a, 3))
     End Sub
+    ''' <summary>Every open workbook, its sheets and their cells, as text (for failure messages).</summary>
+    Private Shared Function Dump(a As AddIn) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each wb In a.Excel.Workbooks
+            sb.AppendLine("BOOK " & CStr(wb.FullName))
+            For Each ws In wb.Worksheets
+                sb.AppendLine(" SHEET " & CStr(ws.Name))
+                Dim rows As Integer = ws.UsedRange.Rows.Count, cols As Integer = ws.UsedRange.Columns.Count
+                For r = 1 To Math.Min(rows, 12)
+                    sb.AppendLine("  " & String.Join("|", Enumerable.Range(1, cols).Select(Function(c) Convert.ToString(ws.Cells(r, c).Value))))
+                Next
+            Next
+        Next
+        Return sb.ToString() & " MESSAGES " & String.Join(" / ", a.Messages)
+    End Function
+
+    <Fact>
+    Public Sub ProbeGroup()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2023-01-05#, 100}, {"Bolt", #2024-02-05#, 50}, {"Acme", #2024-03-05#, 25})
+        a.Press("Mnu_SplitSheetByGroup",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CboGroupBy").SelectedItem = "Party"
+                    Click(f, "LoadResult")
+                End Sub)
+        Assert.True(False, Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub ProbeDate()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2023-01-05#, 100}, {"Bolt", #2024-02-05#, 50}, {"Acme", #2024-03-05#, 25})
+        a.Press("Mnu_SplitSheetByDate",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Booked"
+                    Click(f, "Btn_OK")
+                End Sub)
+        Assert.True(False, Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SplitSegment_WritesChosenSegmentOfEachValue()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,MH,Pune", 100}, {"IN,KA", 50}, {"US", 25})
+        a.Press("Mnu_SplitSegment",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    AddIn.Ctl(Of NumericUpDown)(f, "NumericUpDown1").Value = 2
+                    Click(f, "btn_OK")
+                End Sub)
+        ' The second comma-separated part; "US" has none, so its cell stays blank.
+        Assert.Equal({"Split Segment", "MH", "KA", ""}, Column(a, 3))
+    End Sub
 End Class
