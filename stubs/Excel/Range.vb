@@ -368,6 +368,8 @@ Namespace Microsoft.Office.Interop.Excel
             Return arr
         End Function
         Friend Sub PutValues(v As Object, parse As Boolean)
+            ' As in Excel, writing to cells ends the copy mode (a later Insert inserts blank cells).
+            Sheet.Application.CutCopyMode = 0
             If TypeOf v Is Range Then v = DirectCast(v, Range).Value
             Dim arr = TryCast(v, Array)
             If arr IsNot Nothing AndAlso Not TypeOf v Is String Then
@@ -436,6 +438,7 @@ Namespace Microsoft.Office.Interop.Excel
             Set(value As Object)
                 Dim s = If(value, "").ToString()
                 If Not s.StartsWith("=") OrElse s.Length = 1 Then PutValues(value, True) : Return
+                Sheet.Application.CutCopyMode = 0
                 For Each x In Areas
                     For rr = x.R1 To x.R2
                         For cc = x.C1 To x.C2

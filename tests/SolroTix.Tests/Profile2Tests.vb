@@ -109,26 +109,174 @@ Public Class Profile2Tests
         Return sb.ToString() & " MESSAGES " & String.Join(" / ", a.Messages)
     End Function
 
+    ''' <summary>The add-in's per-user temporary-files folder, which its installer makes.</summary>
+    Private Shared Sub MakeTemporaryFilesFolder()
+        Dim folder = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
+        ' As the add-in's file calls name it on this machine (the Excel stand-in saves through "/").
+        IO.Directory.CreateDirectory(folder.Replace("\"c, IO.Path.DirectorySeparatorChar))
+    End Sub
+
+    ''' <summary>Opens the workbook the job last saved in the temporary-files folder.</summary>
+    Private Shared Function OpenSplitWorkbook(a As AddIn) As Object
+        Dim folder = ("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles").Replace("\"c, IO.Path.DirectorySeparatorChar)
+        Dim newest = New IO.DirectoryInfo(folder).GetFiles("Split_Sheet*.xls").OrderByDescending(Function(f) f.LastWriteTimeUtc).First()
+        Return a.Excel.Workbooks.Open(newest.FullName)
+    End Function
+
+    Private Shared Function Booked() As Object()()
+        Return {New Object() {"Party", "Booked", "Amount"}, New Object() {"Acme", #2023-01-05#, 100},
+                New Object() {"Bolt", #2024-02-05#, 50}, New Object() {"Acme", #2024-03-05#, 25}}
+    End Function
+
+    ''' <summary>The sheet's rows from row 2 down, as "cell|cell|..." lines (dates as yyyy-MM-dd).</summary>
+    Private Shared Function DataRows(ws As Object) As String()
+        Dim rows As Integer = ws.UsedRange.Rows.Count, cols As Integer = ws.UsedRange.Columns.Count
+        Return Enumerable.Range(2, rows - 1).Select(Function(r) String.Join("|", Enumerable.Range(1, cols).Select(
+            Function(c)
+                Dim v = ws.Cells(r, c).Value
+                Return If(TypeOf v Is Date, CDate(v).ToString("yyyy-MM-dd"), Convert.ToString(v))
+            End Function))).ToArray()
+    End Function
+
     <Fact>
-    Public Sub ProbeGroup()
-        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2023-01-05#, 100}, {"Bolt", #2024-02-05#, 50}, {"Acme", #2024-03-05#, 25})
+    Public Sub Mnu_SplitSheetByGroup_SavesOneSheetPerValueInANewWorkbook()
+        MakeTemporaryFilesFolder()
+        Dim a As New AddIn(Booked())
         a.Press("Mnu_SplitSheetByGroup",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "CboGroupBy").SelectedItem = "Party"
                     Click(f, "LoadResult")
                 End Sub)
-        Assert.True(False, Dump(a))
+        Dim book = OpenSplitWorkbook(a)
+        Dim names = Enumerable.Range(1, book.Worksheets.Count).Select(Function(k) CStr(book.Worksheets(k).Name)).ToArray()
+        Assert.True(names.Contains("Acme") AndAlso names.Contains("Bolt") AndAlso names(0) = "IndexSheet", Dump(a))
+        Assert.Equal({"Acme|2023-01-05|100", "Acme|2024-03-05|25"}, DataRows(book.Worksheets("Acme")))
+        Assert.Equal({"Bolt|2024-02-05|50"}, DataRows(book.Worksheets("Bolt")))
+        ' The index sheet counts each group sheet's rows (header included) and columns.
+        Assert.Contains("Acme|Sheet|3|3|9", DataRows(book.Worksheets("IndexSheet")))
     End Sub
 
     <Fact>
-    Public Sub ProbeDate()
-        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", #2023-01-05#, 100}, {"Bolt", #2024-02-05#, 50}, {"Acme", #2024-03-05#, 25})
+    Public Sub Mnu_SplitSheetByDate_SavesOneSheetPerYearInANewWorkbook()
+        MakeTemporaryFilesFolder()
+        Dim a As New AddIn(Booked())
         a.Press("Mnu_SplitSheetByDate",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Booked"
                     Click(f, "Btn_OK")
                 End Sub)
-        Assert.True(False, Dump(a))
+        Dim book = OpenSplitWorkbook(a)
+        Dim names = Enumerable.Range(1, book.Worksheets.Count).Select(Function(k) CStr(book.Worksheets(k).Name)).ToArray()
+        Assert.True(names.Contains("Year_2023") AndAlso names.Contains("Year_2024"), Dump(a))
+        Assert.Equal({"Acme|2023-01-05|100"}, DataRows(book.Worksheets("Year_2023")))
+        Assert.Equal({"Bolt|2024-02-05|50", "Acme|2024-03-05|25"}, DataRows(book.Worksheets("Year_2024")))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SplitByValues_CopiesRowsOfChosenValueToItsOwnSheet()
+        Dim a As New AddIn(Booked())
+        a.Press("Mnu_SplitByValues",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_ColumnName").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "lst_UnusedItems").SelectedItem = "Acme"
+                    AddIn.Ctl(Of Button)(f, "btn_Add").PerformClick()
+                    Click(f, "btn_Ok")
+                End Sub)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal(2, CInt(wb.Worksheets.Count))
+        Assert.Equal({"Acme|2023-01-05|100", "Acme|2024-03-05|25"}, DataRows(wb.Worksheets("Acme")))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_SplitsColumnIntoPartsOnACopyOfTheSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,MH,Pune", 100}, {"IN,KA", 50}, {"US", 25})
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_c")
+        ' As many part columns as the longest value has parts; the source sheet is left as it was.
+        Assert.Equal("Code|Code1|Code2|Code3|Amount", String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+        Assert.Equal({"IN,MH,Pune|IN|MH|Pune|100", "IN,KA|IN|KA||50", "US|US|||25"}, DataRows(ws))
+        Assert.Equal({"Code", "IN,MH,Pune", "IN,KA", "US"}, Column(a, 1, a.Excel.ActiveWorkbook.Worksheets("Sheet1")))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_By_DateTime_AddsDateAndTimeColumnsNextToTheInput()
+        Dim a As New AddIn({"Party", "Stamp", "Amount"}, {"Acme", #2024-01-05 14:30:00#, 100}, {"Bolt", #2024-02-06 08:15:30#, 50})
+        a.Press("Mnu_By_DateTime",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Stamp"
+                    Click(f, "Btn_OK")
+                End Sub)
+        Assert.Equal({"SS_Date", "5-1-2024", "6-2-2024"}, Column(a, 3))
+        ' The time as a day fraction: 14:30:00 and 08:15:30.
+        Assert.Equal("SS_Time", CStr(a.Sheet.Cells(1, 4).Value))
+        Assert.Equal(14.5 / 24, CDbl(a.Sheet.Cells(2, 4).Value), 9)
+        Assert.Equal((8 * 3600 + 15 * 60 + 30) / 86400.0, CDbl(a.Sheet.Cells(3, 4).Value), 9)
+        Assert.Equal({"Amount", "100", "50"}, Column(a, 5))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SplitSheet_ByColumns_PutsEachTickedColumnOnItsOwnSheet()
+        Dim a As New AddIn(Booked())
+        a.Press("Mnu_SplitSheet_ByColumns",
+                Sub(f)
+                    Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol")
+                    For k = 0 To l.Items.Count - 1
+                        l.SetItemChecked(k, False)
+                    Next
+                    AddIn.Tick(l, "Party", "Amount")
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal(3, CInt(wb.Worksheets.Count))
+        Assert.Equal({"Party", "Acme", "Bolt", "Acme"}, Column(a, 1, wb.Worksheets("Party")))
+        Assert.Equal({"Amount", "100", "50", "25"}, Column(a, 1, wb.Worksheets("Amount")))
+    End Sub
+
+    ''' <summary>The date-split jobs refuse a sheet with no date column, each with its handler's own message.</summary>
+    <Fact>
+    Public Sub DateSplitJobs_NoDateColumn_SayNoDateFieldAvailable()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50})
+        a.Press("Mnu_SplitSheetByDate")
+        a.Press("Mnu_By_DateTime")
+        Assert.Equal({"No Date Field Available.", "No Date Fields Available"}, a.Messages)
+    End Sub
+
+    ''' <summary>OK with nothing chosen: each dialog's own message, and the sheet is left alone.</summary>
+    <Fact>
+    Public Sub Dialogs_NothingChosen_SayWhatIsMissing()
+        Dim a As New AddIn(Booked())
+        a.Press("Mnu_Normalize", Sub(f) Click(f, "Btn_OK"))
+        a.Press("Mnu_SplitSheet_Delimiter", Sub(f) Click(f, "btn_OK"))
+        a.Press("Mnu_SplitByValues", Sub(f) Click(f, "btn_Ok"))
+        a.Press("Mnu_SplitSheet_ByColumns",
+                Sub(f)
+                    Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol")
+                    For k = 0 To l.Items.Count - 1
+                        l.SetItemChecked(k, False)
+                    Next
+                    Click(f, "Btn_OK")
+                End Sub)
+        Assert.Equal({"Please select atleast one column", "Please select the column to split.",
+                      "Please add at least one item to extract.", "Please select atleast one column"}, a.Messages)
+        Assert.Equal(1, CInt(a.Excel.ActiveWorkbook.Worksheets.Count))
+        Assert.Equal({"Party", "Booked", "Amount"}, Enumerable.Range(1, 3).Select(Function(c) CStr(a.Sheet.Cells(1, c).Value)))
+    End Sub
+
+    ''' <summary>Near compares two columns of one type: a sheet with a single character column is refused.</summary>
+    <Fact>
+    Public Sub Mnu_Near_OneCharacterColumn_SaysOnlyOneColumn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50})
+        a.Press("Mnu_Near",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Columns").PerformClick()
+                    f.Close()
+                End Sub)
+        Assert.Equal({"Cannot perform this operation as there is only one Character column"}, a.Messages)
     End Sub
 
     <Fact>
