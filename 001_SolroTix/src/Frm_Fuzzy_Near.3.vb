@@ -1290,6 +1290,7 @@ Partial Public Class Frm_Fuzzy_Near
 ' Reached by the jump from the column loops, or by falling through after a typed-values result is
 ' shown in the label.
 CheckDuplicates:
+                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 If Chk_Duplicates.Checked = True Then
 
                     Dim qry1 As String

@@ -70,7 +70,7 @@ Public Class Frm_Normalize
 
     Private Function NormalizeText(ByVal text As String) As String
         If chkSpecialChars.Checked Then
-            text = System.Text.RegularExpressions.Regex.Replace(text, "[^A-Za-z0-9\s]", "")
+            text = System.Text.RegularExpressions.Regex.Replace(text, "[^\p{L}\p{N}\s]", "")
         End If
         If chkMultipleSpaces.Checked Then
             text = System.Text.RegularExpressions.Regex.Replace(text, "\s{2,}", " ")

@@ -319,6 +319,7 @@ Public Class Frm_Similar
                         Globals.ThisAddIn.Application.Columns(columnCount).EntireColumn.AutoFit()
                         Me.Close()
                         gReintFld = "Similar"
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                         ' Chk_Duplicates and Chk_Duplicates_False clear each other in their
                         ' CheckedChanged handlers, so at most one of these two result blocks runs.
                         If Chk_Duplicates.Checked = True Then

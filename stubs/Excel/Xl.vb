@@ -145,6 +145,8 @@ Namespace Microsoft.Office.Interop.Excel
                 If s.Length > 1 AndAlso s(0) = "="c Then c.FormulaA1 = s.Substring(1) : Return
                 If s.StartsWith("'") Then c.Value = s.Substring(1) : Return
                 If c.Style.NumberFormat.Format = "@" Then c.Value = s : Return
+                ' Excel takes typed TRUE/FALSE (any case) as a logical value.
+                If s.Equals("TRUE", StringComparison.OrdinalIgnoreCase) OrElse s.Equals("FALSE", StringComparison.OrdinalIgnoreCase) Then c.Value = (s.Length = 4) : Return
                 Dim d As Double
                 If s.Trim() <> "" AndAlso Double.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then c.Value = d : Return
                 Dim dt As Date

@@ -54,26 +54,36 @@ Public Class Profile2Tests
     <Fact>
     Public Sub Mnu_Near_MarksRowsWhoseEditDistanceEqualsInterval()
         Dim a As New AddIn({"Name1", "Name2"}, {"Acme", "Acne"}, {"Bolt", "Bolt"}, {"Nova", "Zeta"}, {"S0LD", "5OLT"})
+        Dim grid As List(Of String) = Nothing
         a.Press("Mnu_Near",
                 Sub(f)
                     AddIn.Ctl(Of RadioButton)(f, "rbtn_Columns").PerformClick()
                     AddIn.Ctl(Of NumericUpDown)(f, "Nud_Interval").Value = 1
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Duplicates").Checked = True
                     Click(f, "btn_OK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
                 End Sub)
         ' Distance 1, 0, 3 and 1 (S/5 and 0/O cost nothing): only exactly 1 is True.
         Assert.Equal({"Difference", "True", "False", "False", "True"}, Column(a, 3))
+        ' "Display True results" lists those rows.
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Acme|Acne", "S0LD|5OLT"}, grid.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
     End Sub
 
     <Fact>
     Public Sub Mnu_Normalize_AddsCleanedColumnNextToEachSelectedColumn()
-        Dim a As New AddIn({"Party", "Amount"}, {"  Acme,  Ltd. ", 12.5}, {"Bolt & Co", 50}, {"Nova", 7})
+        Dim a As New AddIn({"Party", "Amount"}, {"  Acme,  Ltd. ", 12.5}, {"Bolt & Co", 50}, {"Müller-Café", 7})
         a.Press("Mnu_Normalize",
                 Sub(f)
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_Columns"), "Party", "Amount")
                     Click(f, "Btn_OK")
                 End Sub)
-        Assert.Equal({"Party", "  Acme,  Ltd. ", "Bolt & Co", "Nova"}, Column(a, 1))
-        Assert.Equal({"Normalized_Party", "Acme Ltd", "Bolt Co", "Nova"}, Column(a, 2))
+        Assert.Equal({"Party", "  Acme,  Ltd. ", "Bolt & Co", "Müller-Café"}, Column(a, 1))
+        ' Letters of any alphabet stay; punctuation and symbols go.
+        Assert.Equal({"Normalized_Party", "Acme Ltd", "Bolt Co", "MüllerCafé"}, Column(a, 2))
         Assert.Equal({"Amount", "12.5", "50", "7"}, Column(a, 3))
         ' A number is a value, not text: it is kept as it is.
         Assert.Equal({"Normalized_Amount", "12.5", "50", "7"}, Column(a, 4))
@@ -82,16 +92,25 @@ Public Class Profile2Tests
     <Fact>
     Public Sub Mnu_Similar_MarksRowsWithinDifference()
         Dim a As New AddIn({"Name1", "Name2"}, {"Acme Ltd", "ACME-Ltd."}, {"Bolt", "B0lt"}, {"Nova", "Zeta"}, {"Kite", "Kites"})
+        Dim grid As List(Of String) = Nothing
         a.Press("Mnu_Similar",
                 Sub(f)
                     AddIn.Ctl(Of RadioButton)(f, "rbtn_Columns").PerformClick()
                     AddIn.Ctl(Of ComboBox)(f, "cbo_Value1").SelectedItem = "Name1"
                     AddIn.Ctl(Of ComboBox)(f, "cbo_Value2").SelectedItem = "Name2"
                     AddIn.Ctl(Of NumericUpDown)(f, "Nud_Interval").Value = 1
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Duplicates_False").Checked = True
                     Click(f, "btn_OK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
                 End Sub)
         ' Distances after stripping spaces/punctuation: 0, 0 (0/O), 3, 1.
         Assert.Equal({"Similar", "True", "True", "False", "True"}, Column(a, 3))
+        ' "Display False results" lists the one row that is not similar.
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Nova|Zeta"}, grid.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
     End Sub
     ''' <summary>Every open workbook, its sheets and their cells, as text (for failure messages).</summary>
     Private Shared Function Dump(a As AddIn) As String
