@@ -58,7 +58,7 @@ Public Class Frm_Normalize
                 For r As Integer = 2 To lastRow
                     Dim v As Object = sheet.Cells(r, c).Value
                     If v Is Nothing OrElse v Is DBNull.Value Then Continue For
-                    sheet.Cells(r, c + 1).Value = NormalizeText(v.ToString)
+                    sheet.Cells(r, c + 1).Value = If(TypeOf v Is String, NormalizeText(CStr(v)), v)
                 Next
             Next
             sheet.Columns.AutoFit()
@@ -70,7 +70,7 @@ Public Class Frm_Normalize
 
     Private Function NormalizeText(ByVal text As String) As String
         If chkSpecialChars.Checked Then
-            text = System.Text.RegularExpressions.Regex.Replace(text, "[^A-Za-z0-9\s]", "")
+            text = System.Text.RegularExpressions.Regex.Replace(text, "[^\p{L}\p{N}\s]", "")
         End If
         If chkMultipleSpaces.Checked Then
             text = System.Text.RegularExpressions.Regex.Replace(text, "\s{2,}", " ")
