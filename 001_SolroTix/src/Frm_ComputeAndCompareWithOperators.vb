@@ -63,6 +63,7 @@ Public Class Frm_ComputeAndCompareWithOperators
             Exit Sub
         End If
         Dim data As DataTable
+        GFName = "Compute & Validate" ' FillDataset picks its source by GFName: not the last job's (e.g. RSF reads Prisarex.mdb)
         STartProgressBar()
         Try
             data = FillDataset("Select * From [" & tabname & "]" & If(Trim(txtCondition.Text) = "", "", " WHERE " & Trim(txtCondition.Text)), CommandType.Text).Tables(0)

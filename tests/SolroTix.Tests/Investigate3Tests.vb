@@ -1,0 +1,242 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' Group Investigate (first half, analysis and query jobs) run from the ribbon through the harness.
+Public Class Investigate3Tests
+    Private Shared ReadOnly Parties As Object()() = {
+        New Object() {"Party", "Amount"},
+        New Object() {"Acme", 100},
+        New Object() {"Acme", 40},
+        New Object() {"Bolt", 250},
+        New Object() {"Bolt", 60},
+        New Object() {"Core", 10}}
+
+    ''' <summary>Presses the button (again, up to 3 times, while it shows nothing: see Investigate1Tests) and answers its forms.</summary>
+    Friend Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
+        Dim a As New AddIn(rows)
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim answered = False
+        ' The wait window (a form with no name, on its own thread, maybe left open by an earlier job) takes no answer.
+        Dim dispatch As Action(Of Form) = Sub(f)
+                                              If f.Name = "" Then Return
+                                              answered = True
+                                              If pending.Count > 0 Then pending.Dequeue()(f) Else f.Close()
+                                          End Sub
+        For i = 1 To 3
+            a.Press(button, Enumerable.Repeat(dispatch, answers.Length + 6).ToArray())
+            If answered OrElse a.Messages.Count > 0 Then Exit For
+        Next
+        Return a
+    End Function
+
+    ''' <summary>The worksheet whose name starts with the text (result sheets get a suffix when the name is taken).</summary>
+    Private Shared Function SheetNamed(a As AddIn, prefix As String) As Object
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Name).StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then Return ws
+        Next
+        Throw New Xunit.Sdk.XunitException("no sheet " & prefix & ": " & String.Join("|", a.Messages) & vbLf & SheetText(a))
+    End Function
+
+    Friend Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>Clicks the button after the answer returns (so its message boxes are answered too), then closes the form
+    ''' if the job left it open.</summary>
+    Friend Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
+    Friend Shared Function Shown(Of T As Control)(f As Form, name As String) As T
+        Dim c = AddIn.Ctl(Of T)(f, name)
+        Dim p As Control = c.Parent
+        While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+            p = p.Parent
+        End While
+        Return c
+    End Function
+
+    ''' <summary>An answer that reads the grid of the result form (header line, then one line per row) and closes it.</summary>
+    Private Shared Function ReadGrid(lines As List(Of String), Optional grid As String = "DataGridView1") As Action(Of Form)
+        Return Sub(f)
+                   Dim g = AddIn.Ctl(Of DataGridView)(f, grid)
+                   lines.Add(String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText)))
+                   lines.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                       Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+                   f.Close()
+               End Sub
+    End Function
+
+    Friend Shared Function SheetText(a As AddIn) As String
+        Dim sb As New Text.StringBuilder
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            sb.AppendLine("SHEET " & ws.Name)
+            For r = 1 To 12
+                Dim line = ""
+                For c = 1 To 10
+                    line &= CStr(ws.Cells(r, c).Value) & "|"
+                Next
+                sb.AppendLine(line)
+            Next
+        Next
+        Return sb.ToString()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_MVF_GivesMaxMinVarianceAndFactorPerParty()
+        Dim grid As New List(Of String)
+        Dim a = Run(Parties, "Mnu_MVF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.True(grid.Count > 0, String.Join("|", a.Messages) & vbLf & SheetText(a))
+        ' Max - Min, and that difference over Min (0 where Min is 0 or the group has one value), sorted by MVF % descending.
+        Assert.Equal({"Party|CountOf_Party|Max_Amount|Min_Amount|Max_Variance|MVF|MVF %",
+                      "Bolt|2|250|60|190|3.16666666666667|316.666666666667",
+                      "Acme|2|100|40|60|1.5|150",
+                      "Core|1|10|10|0|0|0"}, grid)
+    End Sub
+
+    Private Shared ReadOnly Lines As Object()() = {
+        New Object() {"Party", "Qty", "Rate", "Amount"},
+        New Object() {"Acme", 2, 50, 100},
+        New Object() {"Bolt", 3, 20, 70},
+        New Object() {"Core", 4, 10, 40}}
+
+    <Fact>
+    Public Sub Mnu_RSF_GivesFirstAndSecondHighestAndTheirFactor()
+        Dim grid As New List(Of String)
+        Dim a = Run(Parties, "Mnu_RSF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        ' 1st max over 2nd max: Acme 100/40 = 2.5 (150 %), Bolt 250/60; Core has one value and no second: left out.
+        Assert.Equal({"Party|CountOf_Party|1stMax_Amount|2ndMax_Amount|Relative Variance|Relative Size Factor|%RSF",
+                      "Bolt|2|250|60|190|4.16666666666667|316.66666666666700",
+                      "Acme|2|100|40|60|2.5|150.0"}, grid)
+    End Sub
+
+    ''' <summary>The rows of each grid of a result form with several grids (one per category), as "Party:Sum" lists.</summary>
+    Private Shared Function ReadCategories(cats As List(Of String), ParamArray grids As String()) As Action(Of Form)
+        Return Sub(f)
+                   For Each name In grids
+                       Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+                       cats.Add(String.Join(",", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                           Select(Function(r) r.Cells(0).Value & ":" & r.Cells(3).Value)))
+                   Next
+                   f.Close()
+               End Sub
+    End Function
+
+    ' Party totals: Bolt 310 (67.39 % of 460), Acme 140 (cumulative 97.83 %), Core 10. A category takes the parties until
+    ' the cumulative share reaches its limit, the party that crosses it included.
+    <Fact>
+    Public Sub Mnu_ParetoAnalysis_Splits80And20ByCumulativeShare()
+        Dim cats As New List(Of String)
+        Dim a = Run(Parties, "Mnu_ParetoAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                        Click(f, "Btn_OK")
+                    End Sub, ReadCategories(cats, "DataGridView1", "DataGridView2"))
+        Assert.Equal({"Bolt:310,Acme:140", "Core:10"}, cats)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ABCAnalysis_Splits60_30_10ByCumulativeShare()
+        Dim cats As New List(Of String)
+        Dim a = Run(Parties, "Mnu_ABCAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                        Click(f, "Btn_OK")
+                    End Sub, ReadCategories(cats, "DataGridView1", "DataGridView2", "DataGridView3"))
+        Assert.Equal({"Bolt:310", "Acme:140", "Core:10"}, cats)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ABCD_Analysis_Splits40_30_20_10ByCumulativeShare()
+        Dim cats As New List(Of String)
+        Dim a = Run(Parties, "Mnu_ABCD_Analysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Amount")
+                        Click(f, "Btn_OK")
+                    End Sub, ReadCategories(cats, "DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"))
+        Assert.Equal({"Bolt:310", "Acme:140", "", "Core:10"}, cats)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ABCD_Analysis_NoFieldChosenGivesItsMessage()
+        Dim a = Run(Parties, "Mnu_ABCD_Analysis", Sub(f) Click(f, "Btn_OK"))
+        Assert.Contains("Please select fields to Perform ABCD Analysis.", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Compute_Compare_AddsTheComputedFieldToEachRecord()
+        Dim grid As New List(Of String)
+        Dim a = Run(Lines, "Mnu_Compute_Compare",
+                    Sub(f)
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Qty", "Rate")
+                        AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "Qty * Rate"
+                        Shown(Of Button)(f, "Btn_Add").PerformClick()
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|Qty|Rate|Amount|Qty1|Rate1|Qty*Rate", "Acme|2|50|100|2|50|100", "Bolt|3|20|70|3|20|60", "Core|4|10|40|4|10|40"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Compute_Compare_ConditionNotAddedGivesItsMessage()
+        Dim a = Run(Lines, "Mnu_Compute_Compare",
+                    Sub(f)
+                        AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "Qty * Rate"
+                        Click(f, "cmdOK")
+                    End Sub)
+        Assert.Contains("Please Add the Computed field to perform this function", a.Messages)
+    End Sub
+
+    Private Shared Function Calculator(allRecords As Boolean, compareWith As String) As Action(Of Form)
+        Return Sub(f)
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "cboFirstField"), "Qty")
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "cboOperator"), "*")
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondField"), "Rate")
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "cboCompareField"), compareWith)
+                   AddIn.Ctl(Of RadioButton)(f, "rbAllRecords").Checked = allRecords
+                   Click(f, "buttonOk")
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_ComputeAndCompareCalculator_ListsTheRecordsWhoseQtyTimesRateIsNotTheAmount()
+        SolroTix.GlobalVariable1.GFName = "RSF" ' as the RSF job leaves it: the form reads the workbook all the same
+        Dim a = Run(Lines, "Mnu_ComputeAndCompareCalculator", Calculator(False, "Amount"))
+        Dim ws = SheetNamed(a, "Compute_Validate")
+        Assert.Equal("Party|Qty|Rate|Amount|Computed_Value|Result", String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+        Assert.Equal("Bolt|3|20|70|60|Not Matched", String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(2, c).Value))))
+        Assert.Null(ws.Cells(3, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ComputeAndCompareCalculator_AllRecordsMarksEachMatchedOrNot()
+        Dim a = Run(Lines, "Mnu_ComputeAndCompareCalculator", Calculator(True, "Amount"))
+        Dim ws = SheetNamed(a, "Compute_Validate")
+        Assert.Equal({"Matched", "Not Matched", "Matched"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 6).Value)).ToArray())
+        Assert.Equal({100.0, 60.0, 40.0}, Enumerable.Range(2, 3).Select(Function(r) CDbl(ws.Cells(r, 5).Value)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ComputeAndCompareCalculator_CompareValueLeftEmptyGivesItsMessage()
+        Dim a = Run(Lines, "Mnu_ComputeAndCompareCalculator", Calculator(False, "(Value)"))
+        Assert.Equal({"Please enter the value to compare with"}, a.Messages.ToArray())
+    End Sub
+
+End Class
