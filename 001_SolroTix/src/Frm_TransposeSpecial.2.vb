@@ -9,7 +9,7 @@ Partial Public Class Frm_TransposeSpecial
 #Region "Variable Declaration"
     Dim debitCol As String = ""
     Dim creditCol As String = ""
-    Dim totalCol As Integer = ""
+    Dim totalCol As Integer = 0 ' was = "": CInt("") threw in the constructor, so the form never opened
     Dim FldName As String = ""
     Dim GroupByFld As String = ""
     Dim Ary_Cond As New ArrayList()

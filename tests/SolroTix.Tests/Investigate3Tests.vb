@@ -16,16 +16,23 @@ Public Class Investigate3Tests
         Dim a As New AddIn(rows)
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim answered = False
+        Dim errors As New List(Of String)
         ' The wait window (a form with no name, on its own thread, maybe left open by an earlier job) takes no answer.
         Dim dispatch As Action(Of Form) = Sub(f)
                                               If f.Name = "" Then Return
                                               answered = True
-                                              If pending.Count > 0 Then pending.Dequeue()(f) Else f.Close()
+                                              Try
+                                                  If pending.Count > 0 Then pending.Dequeue()(f) Else f.Close()
+                                              Catch ex As Exception ' an answer that fails closes its form (no hang) and fails the test
+                                                  errors.Add(f.Name & ": " & ex.ToString())
+                                                  f.Close()
+                                              End Try
                                           End Sub
         For i = 1 To 3
             a.Press(button, Enumerable.Repeat(dispatch, answers.Length + 6).ToArray())
             If answered OrElse a.Messages.Count > 0 Then Exit For
         Next
+        If errors.Count > 0 Then Throw New Xunit.Sdk.XunitException(String.Join(vbLf, errors))
         Return a
     End Function
 
@@ -35,6 +42,13 @@ Public Class Investigate3Tests
             If CStr(ws.Name).StartsWith(prefix, StringComparison.OrdinalIgnoreCase) Then Return ws
         Next
         Throw New Xunit.Sdk.XunitException("no sheet " & prefix & ": " & String.Join("|", a.Messages) & vbLf & SheetText(a))
+    End Function
+
+    ''' <summary>The form's control of that name, also when it sits on no page shown (a tab page taken off the form).</summary>
+    Friend Shared Function Field(Of T As Control)(f As Form, name As String) As T
+        Dim found = f.Controls.Find(name, True)
+        If found.Length > 0 Then Return CType(found(0), T)
+        Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f), T)
     End Function
 
     Friend Shared Sub Pick(combo As ComboBox, text As String)
@@ -78,7 +92,7 @@ Public Class Investigate3Tests
             sb.AppendLine("SHEET " & ws.Name)
             For r = 1 To 12
                 Dim line = ""
-                For c = 1 To 10
+                For c = 1 To 14
                     line &= CStr(ws.Cells(r, c).Value) & "|"
                 Next
                 sb.AppendLine(line)
@@ -237,6 +251,174 @@ Public Class Investigate3Tests
     Public Sub Mnu_ComputeAndCompareCalculator_CompareValueLeftEmptyGivesItsMessage()
         Dim a = Run(Lines, "Mnu_ComputeAndCompareCalculator", Calculator(False, "(Value)"))
         Assert.Equal({"Please enter the value to compare with"}, a.Messages.ToArray())
+    End Sub
+
+    Private Shared ReadOnly TwoAcme As Object()() = {
+        New Object() {"Party", "Qty", "Rate", "Amount"},
+        New Object() {"Acme", 2, 50, 100},
+        New Object() {"Bolt", 3, 20, 70},
+        New Object() {"Acme", 4, 10, 40}}
+
+    Private Shared Function Row(ws As Object, r As Integer, columns As Integer) As String
+        Return String.Join("|", Enumerable.Range(1, columns).Select(Function(c) CStr(ws.Cells(r, c).Value)))
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Compute4Conditions_WritesTheRemarkWhereTheConditionHolds()
+        Dim a = Run(TwoAcme, "Mnu_Compute4Conditions",
+                    Sub(f)
+                        Dim field = AddIn.Ctl(Of ComboBox)(f, "CboField1")
+                        field.SelectedIndex = field.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = "Amount (N)")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboFilter1"), "greater than")
+                        AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "50"
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Operator1"), "=")
+                        AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "High"
+                        Click(f, "Btn_OK")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Compute4Conditions")
+        Assert.Equal("Party|Qty|Rate|Amount|Compute4Conditions", Row(ws, 1, 5))
+        Assert.Equal({"Acme|100|High", "Bolt|70|High", "Acme|40|"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 4).Value & "|" & ws.Cells(r, 5).Value).ToArray())
+    End Sub
+
+    ' Acme: 100 and 40 (count 2, sum 140, average 70, min 40, max 100, MVF (100-40)/40 = 1.5); Bolt: 70.
+    <Fact>
+    Public Sub Mnu_Range_ListsEachPartysValuesInColumnsWithTheirStatistics()
+        Dim a = Run(TwoAcme, "Mnu_Range",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn"), "Amount")
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Sheet1_CT")
+        Assert.Equal("Party|Sparklines|Count|Sum|Average|Minimum|Maximum|MVF", Row(ws, 1, 8))
+        Assert.Equal("Acme||2|140|70|40|100|1.5|100|40", Row(ws, 2, 10))
+        Assert.Equal("Bolt||1|70|70|70|70|0|70|", Row(ws, 3, 10))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_forPivotColumns_PutsTheValuesUnderAColumnPerPivotValue()
+        Dim a = Run(TwoAcme, "Mnu_forPivotColumns",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PivotColum"), "Qty")
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cb_TransposeColumn"), "Amount")
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "PivotColumns")
+        Assert.Equal("Party|Sparklines|||Count|Sum|Average|Minimum|Maximum|MVF|2|3|4", Row(ws, 1, 13))
+        Assert.Equal("Acme||||2|140|70|40|100|1.5|100||40", Row(ws, 2, 13))
+        Assert.Equal("Bolt||||1|70|70|70|70|0||70|", Row(ws, 3, 13))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_forPivotColumns_NoBaseColumnGivesItsMessage()
+        Dim a = Run(TwoAcme, "Mnu_forPivotColumns", Sub(f) Click(f, "btn_ok"))
+        Assert.Contains("Please Select Base Column to perform this function", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_for_Sparklines_NoRangeGivesItsMessage()
+        Dim a = Run(TwoAcme, "Mnu_for_Sparklines", Sub(f) Click(f, "btn_ok"))
+        Assert.Equal({"Please select range to add sparklines"}, a.Messages.ToArray())
+    End Sub
+
+    Private Shared ReadOnly Amounts As Object()() = {
+        New Object() {"Party", "Region", "Amount"},
+        New Object() {"Acme", "North", 100},
+        New Object() {"Bolt", "South", 75},
+        New Object() {"Acme", "South", 1200},
+        New Object() {"Core", "East", 0},
+        New Object() {"Axis", "North", 999}}
+
+    <Fact>
+    Public Sub Mnu_NumberAnalysis_FindsTheAmountsOf100()
+        Dim grid As New List(Of String)
+        Dim a = Run(Amounts, "Mnu_NumberAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn"), "Amount")
+                        AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                        AddIn.Ctl(Of CheckBox)(f, "chk_IdentifyRoundedNum").Checked = True
+                        AddIn.Ctl(Of CheckBox)(f, "rbtn_100").Checked = True
+                        Click(f, "btn_OK")
+                    End Sub, ReadGrid(grid))
+        ' The code asks for [Amount] = 100 (not every multiple of 100: 1200 is left out).
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_NumberAnalysis_NoTransactionTypeGivesItsMessage()
+        Dim a = Run(Amounts, "Mnu_NumberAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn"), "Amount")
+                        AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                        For Each c In {"chk_IdentifyRoundedNum", "chk_Identify999Transactions", "chk_Identify0Transactions", "chk_Identify_OtherTransactions", "chk_IdentifyBlankTransactions"}
+                            AddIn.Ctl(Of CheckBox)(f, c).Checked = False
+                        Next
+                        Click(f, "btn_OK")
+                    End Sub)
+        Assert.Contains("Please select at least one transaction type.", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CharacterAnalysis_FindsThePartiesBeginningWithA()
+        Dim grid As New List(Of String)
+        Dim a = Run(Amounts, "Mnu_CharacterAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn"), "Party")
+                        AddIn.Ctl(Of CheckBox)(f, "chk_BeginsWith").Checked = True
+                        AddIn.Ctl(Of TextBox)(f, "tb_BeginsWith").Text = "A"
+                        Click(f, "btn_OK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200", "Axis|North|999"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CharacterAnalysis_NoOptionGivesItsMessage()
+        Dim a = Run(Amounts, "Mnu_CharacterAnalysis", Sub(f) Click(f, "btn_OK"))
+        Assert.Contains("Select at least one option", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ExceptionalReport_ListsTheRecordsMeetingTheCondition()
+        Dim grid As New List(Of String)
+        Dim a = Run(Amounts, "Mnu_ExceptionalReport",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_column1"), "Amount")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Action1"), "Is greater than")
+                        AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "90"
+                        AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                        AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True ' one condition only
+                        Click(f, "btn_Ok")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200", "Axis|North|999"}, grid)
+    End Sub
+
+    ''' <summary>Character list of values: the Character page (swapped in by the type button's Click), Party, "Acme", whole cell, details.</summary>
+    Private Shared Function ListOfAcme(button As String) As Action(Of Form)
+        Return Sub(f)
+                   AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                   Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                   Field(Of ListBox)(f, "ListBox2").Items.Add("Acme")
+                   Field(Of RadioButton)(f, "Rb_EntireMatch").Checked = True
+                   Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                   Click(f, button)
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_ListToFind_ListsTheRecordsOfTheListedParty()
+        Dim grid As New List(Of String)
+        Dim a = Run(Amounts, "Mnu_ListToFind", ListOfAcme("Btn_OK"), ReadGrid(grid))
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_List_To_Delete_SplitsTheRecordsIntoDeletedAndKept()
+        Dim a = Run(Amounts, "Mnu_List_To_Delete", ListOfAcme("Btn_OK"))
+        Dim deleted = SheetNamed(a, "List_Deleted"), kept = SheetNamed(a, "List_After_Deletion")
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200", "||"}, Enumerable.Range(1, 4).Select(Function(r) Row(deleted, r, 3)).ToArray())
+        Assert.Equal({"Party", "Bolt", "Core", "Axis", ""}, Enumerable.Range(1, 5).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
+        Assert.Equal(999.0, CDbl(kept.Cells(4, 3).Value))
     End Sub
 
 End Class
