@@ -316,6 +316,22 @@ Public Class Investigate3Tests
         Assert.Contains("Please Select Base Column to perform this function", a.Messages)
     End Sub
 
+    ' Statistics of each row over the range B2:D4 (Qty, Rate, Amount), on a copy of the sheet.
+    <Fact>
+    Public Sub Mnu_for_Sparklines_AddsTheStatisticsOfEachRowOfTheRange()
+        Dim a = Run(TwoAcme, "Mnu_for_Sparklines",
+                    Sub(f)
+                        AddIn.Ctl(Of TextBox)(f, "txt_selectRange").Text = "B2:D4" ' as the range prompt fills it
+                        For Each n In {"Chk_Maximum", "Chk_Minimum", "Chk_Average", "Chk_Sum", "Chk_Count"}
+                            AddIn.Ctl(Of CheckBox)(f, n).Checked = True
+                        Next
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Sparklines_Sheet1")
+        Assert.Equal("Party|Count|Sum|Average|Minimum|Maximum|Sparklines|Qty|Rate|Amount", Row(ws, 1, 10))
+        Assert.Equal({"Acme|3|152|50.6666666666667|2|100", "Acme|3|54|18|4|40", "Bolt|3|93|31|3|70"}, Enumerable.Range(2, 3).Select(Function(r) Row(ws, r, 6)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_for_Sparklines_NoRangeGivesItsMessage()
         Dim a = Run(TwoAcme, "Mnu_for_Sparklines", Sub(f) Click(f, "btn_ok"))
