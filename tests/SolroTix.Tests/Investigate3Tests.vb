@@ -437,4 +437,87 @@ Public Class Investigate3Tests
         Assert.Equal(999.0, CDbl(kept.Cells(4, 3).Value))
     End Sub
 
+    ' 2nd MVF leaves out the records holding the sheet's highest amount (Bolt 250): Acme 100/40, Bolt 60 alone, Core 10.
+    <Fact>
+    Public Sub Mnu_MVF_SecondMVFLeavesOutTheHighestAmount()
+        Dim grid As New List(Of String)
+        Dim a = Run(Parties, "Mnu_MVF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_1stMVF").Checked = False
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_2ndMVF").Checked = True
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|CountOf_Party|Max_Amount|Min_Amount|Max_Variance|MVF|MVF %",
+                      "Acme|2|100|40|60|1.5|150", "Bolt|1|60|60|0|0|0", "Core|1|10|10|0|0|0"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MVF_NoResultOptionGivesItsMessage()
+        Dim a = Run(Parties, "Mnu_MVF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_1stMVF").Checked = False
+                        Click(f, "cmdOK")
+                    End Sub)
+        Assert.Contains("Please select at least one Result Option", a.Messages)
+    End Sub
+
+    ' Low: 1st min over 2nd min. Acme 40/100 = 0.4 (-60 %), Bolt 60/250 = 0.24 (-76 %).
+    <Fact>
+    Public Sub Mnu_RSF_LowComparesTheSmallestWithTheNextSmallest()
+        Dim grid As New List(Of String)
+        Dim a = Run(Parties, "Mnu_RSF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Low").Checked = True
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal("Party|CountOf_Party|1stMin_Amount|2ndMin_Amount|Relative Variance|Relative Size Factor|%RSF", grid(0))
+        Assert.Equal({"Acme|2|40|100|-60|0.4|-60.0", "Bolt|2|60|250|-190|0.24|-76.00"}, grid.Skip(1).OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ''' <summary>OK with the form as it opens (no field chosen): the form's own message.</summary>
+    <Theory>
+    <InlineData("Mnu_ParetoAnalysis", "Btn_OK", "Please select fields to Perform Pareto Analysis.")>
+    <InlineData("Mnu_ABCAnalysis", "Btn_OK", "Please select fields to Perform ABC Analysis.")>
+    <InlineData("Mnu_Compute4Conditions", "Btn_OK", "Please fill the select options.")>
+    Public Sub NoFieldChosenGivesTheFormsMessage(button As String, ok As String, message As String)
+        Dim a = Run(Parties, button, Sub(f) Click(f, ok))
+        Assert.Contains(message, a.Messages)
+    End Sub
+
+    ''' <summary>ABC rules (percent of A, B, C): at most 100 in all, each no larger than the one before.</summary>
+    <Theory>
+    <InlineData(0, 1, 8, "Given ABC Analysis Rule is More than 100 %")>
+    <InlineData(8, 6, 8, "Given ABC Analysis Rule is Incorrect")>
+    Public Sub Mnu_ABCAnalysis_RulesOutOfOrderGiveTheirMessage(rule1 As Integer, rule2 As Integer, rule3 As Integer, message As String)
+        Dim a = Run(Parties, "Mnu_ABCAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_ABCRule1").SelectedIndex = rule1 ' items 90, 80, ... 10
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_ABCRule2").SelectedIndex = rule2
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_ABCRule3").SelectedIndex = rule3
+                        Click(f, "Btn_OK")
+                    End Sub)
+        Assert.Contains(message, a.Messages)
+    End Sub
+
+    <Theory>
+    <InlineData("Mnu_ListToFind")>
+    <InlineData("Mnu_List_To_Delete")>
+    Public Sub ListJobs_NoValueListedGiveTheirMessage(button As String)
+        Dim a = Run(Amounts, button,
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                        Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub)
+        Assert.Contains("Please Provide the Values to Find.", a.Messages)
+    End Sub
+
 End Class
