@@ -12,7 +12,7 @@ Public Class Investigate3Tests
         New Object() {"Core", 10}}
 
     ''' <summary>Presses the button (again, up to 3 times, while it shows nothing: see Investigate1Tests) and answers its forms.</summary>
-    Friend Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
+    Private Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
         Dim a As New AddIn(rows)
         Dim pending As New Queue(Of Action(Of Form))(answers)
         Dim answered = False
@@ -45,19 +45,19 @@ Public Class Investigate3Tests
     End Function
 
     ''' <summary>The form's control of that name, also when it sits on no page shown (a tab page taken off the form).</summary>
-    Friend Shared Function Field(Of T As Control)(f As Form, name As String) As T
+    Private Shared Function Field(Of T As Control)(f As Form, name As String) As T
         Dim found = f.Controls.Find(name, True)
         If found.Length > 0 Then Return CType(found(0), T)
         Return CType(f.GetType().GetProperty(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public).GetValue(f), T)
     End Function
 
-    Friend Shared Sub Pick(combo As ComboBox, text As String)
+    Private Shared Sub Pick(combo As ComboBox, text As String)
         combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
     End Sub
 
     ''' <summary>Clicks the button after the answer returns (so its message boxes are answered too), then closes the form
     ''' if the job left it open.</summary>
-    Friend Shared Sub Click(f As Form, name As String)
+    Private Shared Sub Click(f As Form, name As String)
         f.BeginInvoke(New Action(Sub()
                                      AddIn.Ctl(Of Button)(f, name).PerformClick()
                                      If Not f.IsDisposed AndAlso f.Visible Then f.Close()
@@ -65,7 +65,7 @@ Public Class Investigate3Tests
     End Sub
 
     ''' <summary>Brings the tab page holding the control to the front (a button on a hidden page does not click).</summary>
-    Friend Shared Function Shown(Of T As Control)(f As Form, name As String) As T
+    Private Shared Function Shown(Of T As Control)(f As Form, name As String) As T
         Dim c = AddIn.Ctl(Of T)(f, name)
         Dim p As Control = c.Parent
         While p IsNot Nothing
@@ -86,7 +86,7 @@ Public Class Investigate3Tests
                End Sub
     End Function
 
-    Friend Shared Function SheetText(a As AddIn) As String
+    Private Shared Function SheetText(a As AddIn) As String
         Dim sb As New Text.StringBuilder
         For Each ws In a.Excel.ActiveWorkbook.Worksheets
             sb.AppendLine("SHEET " & ws.Name)
