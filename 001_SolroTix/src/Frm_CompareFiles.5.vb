@@ -258,7 +258,7 @@ Partial Public Class Frm_CompareFiles
             Dim myConnection As OleDbConnection
             ' HDR=YES makes the first row of each sheet the column names, which the bracketed
             ' field names in the queries rely on.
-            myConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            myConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & sPath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             Dim myCommand As OleDbCommand = Nothing
             Dim myDataAdapter As OleDbDataAdapter = Nothing
             myConnection.Open()

@@ -24,6 +24,12 @@ Public Class Investigate1Tests
 
     Private Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
         Dim a As New AddIn(rows)
+        Press(a, button, answers)
+        Return a
+    End Function
+
+    ''' <summary>Presses the button (again, up to 3 times, until the job shows its first form or a message).</summary>
+    Private Shared Sub Press(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
         Dim answered = False
         Dim wrapped = answers.Select(Function(x) CType(Sub(f As Form)
                                                             answered = True
@@ -33,8 +39,7 @@ Public Class Investigate1Tests
             a.Press(button, If(answered, answers, wrapped))
             If answered OrElse a.Messages.Count > 0 Then Exit For
         Next
-        Return a
-    End Function
+    End Sub
 
     Private Shared Function SheetText(a As AddIn) As String
         Dim sb As New Text.StringBuilder
@@ -98,6 +103,150 @@ Public Class Investigate1Tests
     Public Sub Mnu_StratifyAgingTwoFlds_WithOneDateField_NeedsTwo()
         Dim a = Run(Mixed, "Mnu_StratifyAgingTwoFlds")
         Assert.Equal({"Need two Date fields to perform this task."}, a.Messages.ToArray())
+    End Sub
+
+
+    Private Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>Clicks the button after the answer returns (so its message boxes are answered too), then closes the
+    ''' form if the job left it open.</summary>
+    Private Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    ''' <summary>Adds a sheet of these rows to the add-in's workbook, saves the workbook and makes Sheet1 active again.</summary>
+    Private Shared Sub AddSheet(a As AddIn, name As String, rows As Object()())
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(wb.Worksheets.Count))
+        ws.Name = name
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+            Next
+        Next
+        wb.Save()
+        wb.Worksheets("Sheet1").Activate()
+    End Sub
+
+    Public Shared ProbeLog As String = ""
+    Private Shared Sub ProbeClick(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     ProbeLog &= "after click GF=" & SolroTix.GlobalVariable1.GFName & " Q=" & SolroTix.GlobalVariable1.gREQryStr & " rows=" & If(SolroTix.GlobalVariable1.cDs Is Nothing OrElse SolroTix.GlobalVariable1.cDs.Tables.Count = 0, -1, SolroTix.GlobalVariable1.cDs.Tables(0).Rows.Count) & " WINCER=" & SolroTix.GlobalVariable1.WINCER_Err_Msg & vbLf
+                                     Try
+                                     For Each fi In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
+                                         If fi.FieldType Is GetType(ErrorProvider) Then
+                                             Dim ep = CType(fi.GetValue(f), ErrorProvider)
+                                             For Each c In AllControls(f).ToList()
+                                                 If Not TypeOf c Is TabControl AndAlso Not TypeOf c.Parent Is TabControl AndAlso ep.GetError(c) <> "" Then ProbeLog &= "ERR " & c.Name & ": " & ep.GetError(c) & vbLf
+                                             Next
+                                         End If
+                                     Next
+                                     Catch ex As Exception
+                                        ProbeLog &= ex.ToString()
+                                     End Try
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
+    End Function
+
+    Private Shared Function Names(f As Control) As String
+        Return String.Join(", ", f.Controls.Cast(Of Control)().Select(Function(c) c.Name & ":" & c.GetType().Name & "[" & c.Text & "]" & Items(c) & " " & Names(c)))
+    End Function
+
+    Private Shared Function Items(c As Control) As String
+        Dim list As IEnumerable(Of Object) = Nothing
+        If TypeOf c Is ComboBox Then list = CType(c, ComboBox).Items.Cast(Of Object)()
+        If TypeOf c Is ListBox Then list = CType(c, ListBox).Items.Cast(Of Object)()
+        If TypeOf c Is DataGridView Then list = CType(c, DataGridView).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CObj(String.Join(";", r.Cells.Cast(Of DataGridViewCell)().Select(Function(x) CStr(x.Value)))))
+        Return If(list Is Nothing, "", "{" & String.Join("/", list.Select(Function(x) x.ToString())) & "}")
+    End Function
+
+    Private Shared ReadOnly Latest As Object()() = {
+        New Object() {"ID", "Name", "Amt"},
+        New Object() {1, "A", 100},
+        New Object() {2, "B", 200},
+        New Object() {3, "C", 300}}
+    Private Shared ReadOnly Previous As Object()() = {
+        New Object() {"ID", "Name", "Amt"},
+        New Object() {1, "A", 100},
+        New Object() {2, "B", 250},
+        New Object() {3, "C", 300}}
+
+    ''' <summary>Latest (Sheet1) against Previous (sheet Old) by ID: only ID 2 changed (Amt 200 against 250).</summary>
+    <Fact>
+    Public Sub Mnu_CompareSheet_ListsTheChangedRowAndHighlightsTheChangedCells()
+        Dim a As New AddIn(Latest)
+        AddSheet(a, "Old", Previous)
+        Press(a, "Mnu_CompareSheet", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1"), "Sheet1")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2"), "Old")
+                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_IndexField"), "ID")
+                                        AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_ChangedHighlight").Checked = True
+                                        AddIn.Ctl(Of RadioButton)(f, "RadioRed").Checked = True
+                                        AddIn.Ctl(Of RadioButton)(f, "Radio1").Checked = True
+                                        Click(f, "Btn_OK")
+                                    End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Compare Changes")
+        Assert.Equal({"2", "B", "200", "2", "B", "250"}, Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(2, c).Value)).ToArray())
+        Assert.Null(ws.Cells(3, 1).Value)
+        Assert.Equal({1, 1, -4142}, {CInt(ws.Cells(2, 3).Interior.Pattern), CInt(ws.Cells(2, 6).Interior.Pattern), CInt(ws.Cells(2, 2).Interior.Pattern)}) ' filled: xlSolid
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareSheet_WithNoIdentifyOption_AsksForAMode()
+        Dim a As New AddIn(Latest)
+        AddSheet(a, "Old", Previous)
+        Press(a, "Mnu_CompareSheet", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1"), "Sheet1")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2"), "Old")
+                                        AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
+                                        For Each c In {"Chk_ChangedHighlight", "Chk_UnChangedHighlight", "Chk_AddComments", "Chk_ExtractListOfChanges"}
+                                            AddIn.Ctl(Of CheckBox)(f, c).Checked = False
+                                        Next
+                                        Click(f, "Btn_OK")
+                                    End Sub)
+        Assert.Equal({"Please select a mode to Identify Changes"}, a.Messages.ToArray())
+    End Sub
+
+    Private Shared Function CompareColumns(buyerSeller As Object()(), setup As Action(Of Form)) As AddIn
+        Dim a As New AddIn(buyerSeller)
+        Press(a, "Mnu_CompareColumns", Sub(f)
+                                          setup(f)
+                                          AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                          Click(f, "Btn_OK")
+                                      End Sub)
+        Return a
+    End Function
+
+    Private Shared Sub BuyerAgainstSeller(f As Form)
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryFld"), "Buyer")
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondaryFld"), "Seller")
+        AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_In_Both").Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareColumns_FullyMatched_ListsRowsWhereBothColumnsAgree()
+        Dim a = CompareColumns({New Object() {"Buyer", "Seller", "Amt"}, New Object() {"A", "A", 10}, New Object() {"B", "C", 20},
+                                New Object() {"C", "C", 30}, New Object() {"D", "E", 40}}, AddressOf BuyerAgainstSeller)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("CompareColumns")
+        Assert.Equal({"Buyer|Seller|Amt", "A|A|10", "C|C|30", "||"},
+                     Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareColumns_Messages_NoPrimaryField_And_NoMatchingRow()
+        Dim rows = {New Object() {"Buyer", "Seller"}, New Object() {"A", "B"}, New Object() {"B", "C"}}
+        Assert.Equal({"Please select primary field"}, CompareColumns(rows, Sub(f) AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_In_Both").Checked = True).Messages.ToArray())
+        Assert.Equal({"No Records Found"}, CompareColumns(rows, AddressOf BuyerAgainstSeller).Messages.ToArray())
     End Sub
 
 End Class
