@@ -249,4 +249,64 @@ Public Class Investigate1Tests
         Assert.Equal({"No Records Found"}, CompareColumns(rows, AddressOf BuyerAgainstSeller).Messages.ToArray())
     End Sub
 
+    Private Shared Function Row(ws As Object, r As Integer, cols As Integer) As String
+        Return String.Join("|", Enumerable.Range(1, cols).Select(Function(c) CStr(ws.Cells(r, c).Value)))
+    End Function
+
+    Private Shared Function ValueAnalysis(match As Boolean) As AddIn
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Core", 1000})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 200}, New Object() {"Dyne", 5}})
+        Press(a, "Mnu_Value_Analysis", Sub(f)
+                                           Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Old")
+                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectColumns"), "Party")
+                                           AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Amount"
+                                           AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Amount"
+                                           If match Then AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                                           Click(f, "Btn_OK")
+                                       End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Sheet1 against Old by Party, Amount = Amount: Bolt differs by 50, Core only in Sheet1, Dyne only in Old.</summary>
+    <Fact>
+    Public Sub Mnu_Value_Analysis_SplitsRowsIntoNotMatchedAndOnlyInOneSheet()
+        Dim wb = ValueAnalysis(True).Excel.ActiveWorkbook
+        Assert.Equal("Bolt|Bolt|250|200|50|Not Matched", Row(wb.Worksheets("VA_NotMatched"), 2, 6))
+        Assert.Equal("Core|1000|OnlyInPrimary", Row(wb.Worksheets("VA_OnlyInPrimary"), 2, 3))
+        Assert.Equal("Dyne|5|OnlyInSecondary", Row(wb.Worksheets("VA_OnlyInSecondary"), 2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Value_Analysis_WithNoMatchingField_AsksForOne()
+        Assert.Equal({"Please set the matching field"}, ValueAnalysis(False).Messages.ToArray())
+    End Sub
+
+    Private Shared Function Strata(fill As Boolean) As AddIn
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_StrataAnalysis", Sub(f)
+                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToStratify"), "Amount")
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                           If fill Then AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                           Click(f, "buttonOk")
+                                       End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Amounts 100, 250, 40, 1000, 60 in strata of 500: four (sum 450) in 0-499, one (1000) in 1000; 500-999 is empty.</summary>
+    <Fact>
+    Public Sub Mnu_StrataAnalysis_CountsAndSumsEachStratum()
+        Dim ws = Strata(True).Excel.ActiveWorkbook.Worksheets("Strata_Analysis_RowWise")
+        Assert.Equal("Strata 1 >=0 to <= 499|4|80|450", Row(ws, 2, 4))
+        Assert.Equal("Strata 3 >=1000 to <= 1000|1|20|1000", Row(ws, 3, 4))
+        Assert.Equal(31.03, CDbl(ws.Cells(2, 5).Value), 2)
+        Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_StrataAnalysis_WithNoIntervals_AsksForThem()
+        Assert.Equal({"Please fill the Intervals"}, Strata(False).Messages.ToArray())
+    End Sub
+
 End Class
