@@ -309,4 +309,56 @@ Public Class Investigate1Tests
         Assert.Equal({"Please fill the Intervals"}, Strata(False).Messages.ToArray())
     End Sub
 
+    Private Shared Function Mis3D(summarize As Boolean) As AddIn
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_MIS_3D", Sub(f)
+                                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryFld"), "Party")
+                                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                   If summarize Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SummarizedFlds"), "Amount")
+                                   Click(f, "buttonOK")
+                               End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Amount by Party and day (the form's default Day of Year break-up), with row and column totals.</summary>
+    <Fact>
+    Public Sub Mnu_MIS_3D_PivotsTheSummarizedFieldByPartyAndDay()
+        Dim ws = Mis3D(True).Excel.ActiveWorkbook.Worksheets("MIS_3D_Days")
+        Assert.Equal({"Party|5-Jan|10-Feb|20-Feb|1-Mar|15-Mar|Grand Total", "Acme|100||40|||140", "Bolt||250|||60|310", "Core||||1000||1000",
+                      "Grand Total|100|250|40|1000|60|1450"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 7)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MIS_3D_WithNoSummarizedField_AsksForOne()
+        Assert.Equal({"Please Select Summarized Field to perform this function."}, Mis3D(False).Messages.ToArray())
+    End Sub
+
+    Private Shared Function StratifyNumeric(badStratum As Boolean) As AddIn
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_StratifyNumeric", Sub(f)
+                                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Amount")
+                                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                            AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                            If badStratum Then AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows(0).Cells(0).Value = "low"
+                                            Click(f, "buttonOk")
+                                        End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Amount in strata of 500, summed by month of InvDate: 0-499 has Jan 100, Feb 250+40, Mar 60; 1000 has Mar 1000.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_SumsEachStratumByMonth()
+        Dim ws = StratifyNumeric(False).Excel.ActiveWorkbook.Worksheets("3D_NumericStratify")
+        Assert.Equal({"Range|Feb 2024|Jan 2024|Mar 2024|Grand Total", "Strata 1 >=0 To <=499|290|100|60|450", "Strata 3 >=1000 To <=1000|||1000|1000",
+                      "Grand Total|290|100|1060|1450"}, Enumerable.Range(1, 4).Select(Function(r) Row(ws, r, 5)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_WithATextStratum_AsksForNumbers()
+        Assert.Equal({"Please enter numeric values for stratums"}, StratifyNumeric(True).Messages.ToArray())
+    End Sub
+
 End Class
