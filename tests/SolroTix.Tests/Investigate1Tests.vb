@@ -361,4 +361,37 @@ Public Class Investigate1Tests
         Assert.Equal({"Please enter numeric values for stratums"}, StratifyNumeric(True).Messages.ToArray())
     End Sub
 
+    Private Shared Function StratifyAging(intervals As String, ByRef grid As String()) As AddIn
+        Dim a As New AddIn(Mixed)
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_StratifyAging", Sub(f)
+                                          Pick(AddIn.Ctl(Of ComboBox)(f, "cboDateField"), "InvDate")
+                                          Pick(AddIn.Ctl(Of ComboBox)(f, "cboAmountField"), "Amount")
+                                          AddIn.Ctl(Of TextBox)(f, "txtIntervals").Text = intervals
+                                          AddIn.Ctl(Of DateTimePicker)(f, "dtpAgingDate").Value = New Date(2024, 3, 31)
+                                          Click(f, "buttonOk")
+                                      End Sub, Sub(f)
+                                                   rows = AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                                       Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
+                                                   f.Close()
+                                               End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Ages on 31 Mar 2024: 15 Mar = 16 days, 1 Mar = 30, 20 Feb = 40, 10 Feb = 50, 5 Jan = 86; count and sum by period and month.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyAging_CountsAndSumsEachAgingPeriodByMonth()
+        Dim grid As String() = Nothing
+        StratifyAging("0,30,60,90", grid)
+        Assert.Equal({"Period 1 >=0 To <=30|Mar 2024|1|60", "Period 2 >=30 To <=60|Feb 2024|2|290", "Period 2 >=30 To <=60|Mar 2024|1|1000",
+                      "Period 3 >=60 To <=90|Jan 2024|1|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_StratifyAging_WithOneInterval_AsksForIntervals()
+        Dim grid As String() = Nothing
+        Assert.Equal({"Please Provide Aging Intervals"}, StratifyAging("30", grid).Messages.ToArray())
+    End Sub
+
 End Class
