@@ -394,4 +394,38 @@ Public Class Investigate1Tests
         Assert.Equal({"Please Provide Aging Intervals"}, StratifyAging("30", grid).Messages.ToArray())
     End Sub
 
+    Private Shared Function MisB(tick As Boolean, ByRef grid As String()) As AddIn
+        Dim a As New AddIn(Mixed)
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_MisB", Sub(f)
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboMISDate"), "InvDate")
+                                 Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                                 If tick Then AddIn.Tick(l, "Amount")
+                                 l.SelectedIndex = 1 ' the list's own SelectedIndexChanged fills the Count/Sum grid
+                                 l.SelectedIndex = 0
+                                 AddIn.Ctl(Of RadioButton)(f, "Chk_Month").Checked = True
+                                 Click(f, "buttonOK")
+                             End Sub, Sub(f)
+                                          rows = AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                              Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Take(5).Select(Function(c) CStr(c.Value)))).ToArray()
+                                          f.Close()
+                                      End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Months of InvDate: Jan 1 row (100), Feb 2 rows (250+40), Mar 2 rows (1000+60), with count percentages.</summary>
+    <Fact>
+    Public Sub Mnu_MisB_CountsAndSumsTheFieldByMonth()
+        Dim grid As String() = Nothing
+        MisB(True, grid)
+        Assert.Equal({"Jan|2024|1|20|100", "Feb|2024|2|40|290", "Mar|2024|2|40|1060"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MisB_WithNoFieldTicked_AsksForOne()
+        Dim grid As String() = Nothing
+        Assert.Equal({"Please select a field"}, MisB(False, grid).Messages.ToArray())
+    End Sub
+
 End Class
