@@ -175,6 +175,7 @@ Public Class Frm_ExtractedCompareNColumn
             ' the new sheet only when it was named with that same text.
             Globals.ThisAddIn.Application.Sheets(Cbo_PrimarySheet.SelectedItem.ToString).Select()
             CompareNColumn_SecSheetName = Cbo_SecondarySheet.SelectedItem.ToString
+            Globals.ThisAddIn.Application.ActiveWorkbook.Save() ' the extracted sheets are read next through OleDb, from the file
 
             Me.Close()
             EndProgressBar()

@@ -428,4 +428,58 @@ Public Class Investigate1Tests
         Assert.Equal({"Please select a field"}, MisB(False, grid).Messages.ToArray())
     End Sub
 
+    Private Shared ReadOnly Entries As Object()() = {
+        New Object() {"Source", "Ref", "Amount"},
+        New Object() {"Bank", "R1", 100}, New Object() {"Bank", "R2", 200},
+        New Object() {"Ledger", "R1", 100}, New Object() {"Ledger", "R2", 250}, New Object() {"Ledger", "R3", 5}}
+
+    ''' <summary>Entries on Sheet1 (plus a second sheet, as the job needs more than one); the extract step splits them by Source.</summary>
+    Private Shared Function Entered() As AddIn
+        Dim a As New AddIn(Entries)
+        AddSheet(a, "Other", {New Object() {"X"}, New Object() {1}})
+        Return a
+    End Function
+
+    ''' <summary>Answers the extract step: the Source values to split into sheets, then the primary and secondary of them.</summary>
+    Private Shared Function Extract(values As String(), primary As String, secondary As String) As Action(Of Form)
+        Return Sub(f)
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ActiveSheetFlds"), "Source")
+                   Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_ExtractData")
+                   AddIn.Tick(l, values)
+                   l.SelectedIndex = 0 ' the list's SelectedIndexChanged offers the ticked values as sheets
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), primary)
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondarySheet"), secondary)
+                   Click(f, "buttonOK")
+               End Sub
+    End Function
+
+    ''' <summary>Bank against Ledger by Ref: R1 and R2 in both, R3 only in Ledger.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumn_ExtractsTwoSheetsAndMatchesThemByRef()
+        Dim a = Entered()
+        Press(a, "Mnu_CompareNColumn", Extract({"Bank", "Ledger"}, "Bank", "Ledger"),
+              Sub(f)
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Ledger")
+                  AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Ref"
+                  AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Ref"
+                  AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_Secondary").Checked = True
+                  AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                  Click(f, "buttonOK")
+              End Sub)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal("Bank|R1|100", Row(wb.Worksheets("Bank"), 2, 3))
+        Assert.Equal({"p_Source|p_Ref|p_Amount|s_Source|s_Ref|s_Amount", "Bank|R1|100|Ledger|R1|100", "Bank|R2|200|Ledger|R2|250", "|||||"},
+                     Enumerable.Range(1, 4).Select(Function(r) Row(wb.Worksheets("JF_BothTableMatch"), r, 6)).ToArray())
+        Assert.Equal("Ledger|R3|5", Row(wb.Worksheets("JF_OnlyInSecondary"), 2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareNColumn_WithNothingToExtract_AsksForTwoValues()
+        Dim a = Entered()
+        Press(a, "Mnu_CompareNColumn", Extract({}, "Bank", "Ledger"))
+        Assert.Equal({"Please select two data to extract"}, a.Messages.ToArray())
+    End Sub
+
 End Class
