@@ -199,6 +199,7 @@ Public Class Frm_ExtractCompareNColumnMultiple
                 ' shows every row again.
                 Globals.ThisAddIn.Application.Selection.AutoFilter()
                 Globals.ThisAddIn.Application.Sheets(Cbo_PrimarySheet.SelectedItem.ToString).Select
+                Globals.ThisAddIn.Application.ActiveWorkbook.Save() ' the extracted sheets are read next through OleDb, from the file
 
             End If
 

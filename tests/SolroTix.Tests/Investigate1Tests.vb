@@ -249,6 +249,14 @@ Public Class Investigate1Tests
         Assert.Equal({"No Records Found"}, CompareColumns(rows, AddressOf BuyerAgainstSeller).Messages.ToArray())
     End Sub
 
+    ''' <summary>The result sheet of that name; when it is missing, fails with the job's messages and the workbook's sheets.</summary>
+    Private Shared Function Sheet(a As AddIn, name As String) As Object
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Name) = name Then Return ws
+        Next
+        Throw New Xunit.Sdk.XunitException("no sheet " & name & ": " & String.Join("|", a.Messages) & vbLf & SheetText(a))
+    End Function
+
     Private Shared Function Row(ws As Object, r As Integer, cols As Integer) As String
         Return String.Join("|", Enumerable.Range(1, cols).Select(Function(c) CStr(ws.Cells(r, c).Value)))
     End Function
@@ -480,6 +488,65 @@ Public Class Investigate1Tests
         Dim a = Entered()
         Press(a, "Mnu_CompareNColumn", Extract({}, "Bank", "Ledger"))
         Assert.Equal({"Please select two data to extract"}, a.Messages.ToArray())
+    End Sub
+
+    ''' <summary>Entries of three (or four) sources, split by the extract step into one sheet each.</summary>
+    Private Shared Function EnteredFour() As AddIn
+        Dim a As New AddIn({"Source", "Ref", "Amount"}, {"Bank", "R1", 100}, {"Bank", "R2", 200}, {"Ledger", "R1", 100}, {"Ledger", "R2", 250},
+                           {"Ledger", "R3", 5}, {"Cash", "R1", 100}, {"Cash", "R4", 7}, {"Card", "R1", 100}, {"Card", "R2", 9})
+        AddSheet(a, "Other", {New Object() {"X"}, New Object() {1}})
+        Return a
+    End Function
+
+    Private Shared Function ExtractMultiple(values As String(), Optional files As String = Nothing) As Action(Of Form)
+        Return Sub(f)
+                   If files IsNot Nothing Then AddIn.Ctl(Of RadioButton)(f, files).Checked = True
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ActiveSheetFlds"), "Source")
+                   Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_ExtractData")
+                   AddIn.Tick(l, values)
+                   l.SelectedIndex = 0 ' the list's SelectedIndexChanged offers the ticked values as sheets
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), "Bank")
+                   Click(f, "buttonOK")
+               End Sub
+    End Function
+
+    ''' <summary>Bank, Ledger and Cash matched by Ref: only R1 is in all three.</summary>
+    Private Shared Sub MatchThree(f As Form)
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
+        AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Ref"
+        AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Ref"
+        AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Ref"
+        AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+        AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+        Click(f, "buttonOK")
+    End Sub
+
+    Private Shared Function GridRows(f As Form) As String()
+        Return AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_ShowsTheRefMatchedInAllThreeSheets()
+        Dim a = EnteredFour()
+        Dim grid As String() = Nothing
+        Press(a, "Mnu_CompareNColumnMultiple", ExtractMultiple({"Bank", "Ledger", "Cash"}), AddressOf MatchThree, Sub(f)
+                                                                                                                     grid = GridRows(f)
+                                                                                                                     f.Close()
+                                                                                                                 End Sub)
+        Assert.Equal({"Bank|R1|100|Ledger|R1|100|Cash|R1|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_WithNoPrimarySheet_AsksForIt()
+        Dim a = EnteredFour()
+        Press(a, "Mnu_CompareNColumnMultiple", Sub(f)
+                                                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ActiveSheetFlds"), "Source")
+                                                   AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_ExtractData"), "Bank")
+                                                   Click(f, "buttonOK")
+                                               End Sub)
+        Assert.Equal({"Please select primary sheet"}, a.Messages.ToArray())
     End Sub
 
 End Class
