@@ -539,6 +539,41 @@ Public Class Investigate1Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_CompareNColumn4Files_ShowsTheRefMatchedInAllFourSheets()
+        Dim a = EnteredFour()
+        Dim grid As String() = Nothing
+        Press(a, "Mnu_CompareNColumn4Files", ExtractMultiple({"Bank", "Ledger", "Cash", "Card"}),
+              Sub(f)
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_4thSht"), "Card")
+                  For Each l In {"Lst_PriFld", "Lst_SecFld", "Lst_3WayFld", "Lst_4thWayFld"}
+                      AddIn.Ctl(Of ListBox)(f, l).SelectedItem = "Ref"
+                  Next
+                  AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+                  Click(f, "buttonOK")
+              End Sub, Sub(f)
+                           grid = GridRows(f)
+                           f.Close()
+                       End Sub)
+        Assert.Equal({"Bank|R1|100|Ledger|R1|100|Cash|R1|100|Card|R1|100"}, grid)
+    End Sub
+
+    ''' <summary>The combined button: the extract step's Three option leads to the three-sheet compare.</summary>
+    <Fact>
+    Public Sub Mnu_Compare_N_Column_WithThreeFiles_ShowsTheRefMatchedInAllThreeSheets()
+        Dim a = EnteredFour()
+        Dim grid As String() = Nothing
+        Press(a, "Mnu_Compare_N_Column", ExtractMultiple({"Bank", "Ledger", "Cash"}, "Rb_ByThreeFiles"), AddressOf MatchThree,
+              Sub(f)
+                  grid = GridRows(f)
+                  f.Close()
+              End Sub)
+        Assert.Equal({"Bank|R1|100|Ledger|R1|100|Cash|R1|100"}, grid)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_CompareNColumnMultiple_WithNoPrimarySheet_AsksForIt()
         Dim a = EnteredFour()
         Press(a, "Mnu_CompareNColumnMultiple", Sub(f)
