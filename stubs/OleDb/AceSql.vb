@@ -316,18 +316,8 @@ Namespace Global.System.Data.OleDb
                 If limit IsNot Nothing Then
                     t.Insert(sEnd, New AceToken(AceTok.Word, " LIMIT " & limit))
                 End If
-                ' items up to FROM/INTO/... at this depth
-                Dim items As New List(Of Tuple(Of Integer, Integer))
-                Dim depth = 0, start = k, p = k
-                While p < t.Count
-                    Dim x = t(p)
-                    If x.Kind = AceTok.Op AndAlso x.Text = ")" AndAlso depth = 0 Then Exit While
-                    depth += DepthDelta(x)
-                    If depth = 0 AndAlso ((x.Kind = AceTok.Word AndAlso ClauseEnd.Contains(x.Text)) OrElse x.Text.StartsWith(" LIMIT ")) Then Exit While
-                    If depth = 0 AndAlso x.Kind = AceTok.Op AndAlso x.Text = "," Then items.Add(Tuple.Create(start, p)) : start = p + 1
-                    p += 1
-                End While
-                items.Add(Tuple.Create(start, p))
+                Dim items = SelectItems(t, k)
+                If InlineAliases(t, items) Then items = SelectItems(t, k)
                 For n = items.Count - 1 To 0 Step -1
                     Dim a = NextSolid(t, items(n).Item1), b = PrevSolid(t, items(n).Item2 - 1)
                     If a > b Then Continue For
@@ -338,6 +328,60 @@ Namespace Global.System.Data.OleDb
                 Next
             Next
         End Sub
+
+        ' The select items (first token, end) from k up to FROM/INTO/... at this depth.
+        Private Shared Function SelectItems(t As List(Of AceToken), k As Integer) As List(Of Tuple(Of Integer, Integer))
+            Dim items As New List(Of Tuple(Of Integer, Integer))
+            Dim depth = 0, start = k, p = k
+            While p < t.Count
+                Dim x = t(p)
+                If x.Kind = AceTok.Op AndAlso x.Text = ")" AndAlso depth = 0 Then Exit While
+                depth += DepthDelta(x)
+                If depth = 0 AndAlso ((x.Kind = AceTok.Word AndAlso ClauseEnd.Contains(x.Text)) OrElse x.Text.StartsWith(" LIMIT ")) Then Exit While
+                If depth = 0 AndAlso x.Kind = AceTok.Op AndAlso x.Text = "," Then items.Add(Tuple.Create(start, p)) : start = p + 1
+                p += 1
+            End While
+            items.Add(Tuple.Create(start, p))
+            Return items
+        End Function
+
+        ' Access lets a select item use the alias of an earlier item: ([A]-[B]) AS [D] after x AS [A], y AS [B] -> ((x)-(y)).
+        ' Unqualified names only, and not in items holding a subquery. True when something was replaced.
+        Private Shared Function InlineAliases(t As List(Of AceToken), items As List(Of Tuple(Of Integer, Integer))) As Boolean
+            Dim aliases As New Dictionary(Of String, List(Of AceToken))(StringComparer.OrdinalIgnoreCase)
+            Dim offset = 0, changed = False
+            For Each it In items
+                Dim a0 = it.Item1 + offset, b0 = it.Item2 + offset
+                If Not t.Skip(a0).Take(b0 - a0).Any(Function(x) x.Is_("SELECT")) Then
+                    Dim q = a0
+                    While q < b0
+                        Dim x = t(q)
+                        Dim pq = PrevSolid(t, q - 1), nq = NextSolid(t, q + 1)
+                        If (x.Kind = AceTok.Name OrElse x.Kind = AceTok.Word) AndAlso aliases.ContainsKey(x.Bare) AndAlso
+                           Not (pq >= a0 AndAlso (t(pq).Text = "." OrElse t(pq).Is_("AS"))) AndAlso Not (nq < b0 AndAlso (t(nq).Text = "." OrElse t(nq).Text = "(")) Then
+                            Dim repl As New List(Of AceToken) From {New AceToken(AceTok.Op, "(")}
+                            repl.AddRange(aliases(x.Bare))
+                            repl.Add(New AceToken(AceTok.Op, ")"))
+                            t.RemoveAt(q)
+                            t.InsertRange(q, repl)
+                            q += repl.Count : b0 += repl.Count - 1 : offset += repl.Count - 1
+                            changed = True
+                        Else
+                            q += 1
+                        End If
+                    End While
+                End If
+                Dim a = NextSolid(t, a0), b = PrevSolid(t, b0 - 1)
+                If a >= b Then Continue For
+                Dim pb = PrevSolid(t, b - 1)
+                If pb > a AndAlso t(pb).Is_("AS") AndAlso (t(b).Kind = AceTok.Name OrElse t(b).Kind = AceTok.Word) Then
+                    Dim expr = t.GetRange(a, pb - a)
+                    Dim solid = expr.Where(Function(x) x.Kind <> AceTok.Space).ToList()
+                    If Not (solid.Count = 1 AndAlso String.Equals(solid(0).Bare, t(b).Bare, StringComparison.OrdinalIgnoreCase)) Then aliases(t(b).Bare) = expr
+                End If
+            Next
+            Return changed
+        End Function
 
         ' Nothing = keep as is (a column, *, already named); "" = Expr100n; else the Access name.
         Private Shared Function ColumnName(t As List(Of AceToken), a As Integer, b As Integer) As String

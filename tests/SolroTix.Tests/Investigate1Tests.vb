@@ -289,6 +289,39 @@ Public Class Investigate1Tests
         Assert.Equal({"Please set the matching field"}, ValueAnalysis(False).Messages.ToArray())
     End Sub
 
+    Private Shared Function CompareFile(tickSecondary As Boolean, ByRef grid As String()) As AddIn
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Acme", 40}, {"Core", 1000})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 200}, New Object() {"Dyne", 5}})
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_CompareFile", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Old")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                                        If tickSecondary Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Amount")
+                                        Click(f, "Btn_OK")
+                                    End Sub, Sub(f)
+                                                 rows = GridRows(f)
+                                                 f.Close()
+                                             End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Sheet1 against Old by Party, count and sum of Amount: Acme 2/140 against 1/100, Bolt 1/250 against 1/200,
+    ''' Core only in Sheet1, Dyne only in Old.</summary>
+    <Fact>
+    Public Sub Mnu_CompareFile_CountsAndTotalsEachPartyInBothSheets()
+        Dim grid As String() = Nothing
+        CompareFile(True, grid)
+        Assert.Equal({"Acme|2|1|1|140|100", "Bolt|1|1|0|250|200", "Core|1|0|1|1000|0", "Dyne|0|1|1|0|5"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareFile_WithNoSecondaryTotalField_AsksForOne()
+        Dim grid As String() = Nothing
+        Assert.Equal({"Select a numeric field to total in the Secondary file"}, CompareFile(False, grid).Messages.ToArray())
+    End Sub
+
     Private Shared Function Strata(fill As Boolean) As AddIn
         Dim a As New AddIn(Mixed)
         Press(a, "Mnu_StrataAnalysis", Sub(f)
