@@ -133,42 +133,6 @@ Public Class Investigate1Tests
         wb.Worksheets("Sheet1").Activate()
     End Sub
 
-    Public Shared ProbeLog As String = ""
-    Private Shared Sub ProbeClick(f As Form, name As String)
-        f.BeginInvoke(New Action(Sub()
-                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
-                                     ProbeLog &= "after click GF=" & SolroTix.GlobalVariable1.GFName & " Q=" & SolroTix.GlobalVariable1.gREQryStr & " rows=" & If(SolroTix.GlobalVariable1.cDs Is Nothing OrElse SolroTix.GlobalVariable1.cDs.Tables.Count = 0, -1, SolroTix.GlobalVariable1.cDs.Tables(0).Rows.Count) & " WINCER=" & SolroTix.GlobalVariable1.WINCER_Err_Msg & vbLf
-                                     Try
-                                     For Each fi In f.GetType().GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public)
-                                         If fi.FieldType Is GetType(ErrorProvider) Then
-                                             Dim ep = CType(fi.GetValue(f), ErrorProvider)
-                                             For Each c In AllControls(f).ToList()
-                                                 If Not TypeOf c Is TabControl AndAlso Not TypeOf c.Parent Is TabControl AndAlso ep.GetError(c) <> "" Then ProbeLog &= "ERR " & c.Name & ": " & ep.GetError(c) & vbLf
-                                             Next
-                                         End If
-                                     Next
-                                     Catch ex As Exception
-                                        ProbeLog &= ex.ToString()
-                                     End Try
-                                     If f.Visible Then f.Close()
-                                 End Sub))
-    End Sub
-    Private Shared Function AllControls(c As Control) As IEnumerable(Of Control)
-        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(AllControls(x)))
-    End Function
-
-    Private Shared Function Names(f As Control) As String
-        Return String.Join(", ", f.Controls.Cast(Of Control)().Select(Function(c) c.Name & ":" & c.GetType().Name & "[" & c.Text & "]" & Items(c) & " " & Names(c)))
-    End Function
-
-    Private Shared Function Items(c As Control) As String
-        Dim list As IEnumerable(Of Object) = Nothing
-        If TypeOf c Is ComboBox Then list = CType(c, ComboBox).Items.Cast(Of Object)()
-        If TypeOf c Is ListBox Then list = CType(c, ListBox).Items.Cast(Of Object)()
-        If TypeOf c Is DataGridView Then list = CType(c, DataGridView).Rows.Cast(Of DataGridViewRow)().Select(Function(r) CObj(String.Join(";", r.Cells.Cast(Of DataGridViewCell)().Select(Function(x) CStr(x.Value)))))
-        Return If(list Is Nothing, "", "{" & String.Join("/", list.Select(Function(x) x.ToString())) & "}")
-    End Function
-
     Private Shared ReadOnly Latest As Object()() = {
         New Object() {"ID", "Name", "Amt"},
         New Object() {1, "A", 100},
@@ -248,14 +212,6 @@ Public Class Investigate1Tests
         Assert.Equal({"Please select primary field"}, CompareColumns(rows, Sub(f) AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_In_Both").Checked = True).Messages.ToArray())
         Assert.Equal({"No Records Found"}, CompareColumns(rows, AddressOf BuyerAgainstSeller).Messages.ToArray())
     End Sub
-
-    ''' <summary>The result sheet of that name; when it is missing, fails with the job's messages and the workbook's sheets.</summary>
-    Private Shared Function Sheet(a As AddIn, name As String) As Object
-        For Each ws In a.Excel.ActiveWorkbook.Worksheets
-            If CStr(ws.Name) = name Then Return ws
-        Next
-        Throw New Xunit.Sdk.XunitException("no sheet " & name & ": " & String.Join("|", a.Messages) & vbLf & SheetText(a))
-    End Function
 
     Private Shared Function Row(ws As Object, r As Integer, cols As Integer) As String
         Return String.Join("|", Enumerable.Range(1, cols).Select(Function(c) CStr(ws.Cells(r, c).Value)))
