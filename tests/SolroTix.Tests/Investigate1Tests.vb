@@ -278,6 +278,40 @@ Public Class Investigate1Tests
         Assert.Equal({"Select a numeric field to total in the Secondary file"}, CompareFile(False, grid).Messages.ToArray())
     End Sub
 
+    Private Shared Function CompareMultiple(secondaries As String()) As AddIn
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Acme", 40}, {"Core", 1000})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 200}, New Object() {"Dyne", 5}})
+        AddSheet(a, "Older", {New Object() {"Party", "Amount"}, New Object() {"Acme", 90}, New Object() {"Core", 900}})
+        Press(a, "Mnu_Compare_ByMultipleFiles", Sub(f)
+                                                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                                                    AddIn.Tick(sec, secondaries)
+                                                    sec.SelectedIndex = 0
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                                    For Each l In {"CheckedListBox1", "CheckedListBox2"} ' ticked and selected, as a click does
+                                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, l), "Amount")
+                                                        AddIn.Ctl(Of CheckedListBox)(f, l).SelectedIndex = 0
+                                                    Next
+                                                    Click(f, "Btn_OK")
+                                                End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Sequential compare by Party of Sheet1 with Old (Comp_1_2) and Old with Older (Comp_2_3): counts, totals and
+    ''' the difference of the totals (second minus first).</summary>
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_ComparesEachSheetWithTheNext()
+        Dim ws = CompareMultiple({"Old", "Older"}).Excel.ActiveWorkbook.Worksheets("Sequential_Compare")
+        Assert.Equal({"Party|Count_Party_1|Count_Party_2|Difference_Count|Total_Amount_1|Total_Amount_2|Difference_Value|Comment",
+                      "Acme|2|1|1|140|100|-40|Comp_1_2", "Bolt|1|1|0|250|200|-50|Comp_1_2", "Core|1|0|1|1000|0|-1000|Comp_1_2",
+                      "Dyne|0|1|1|0|5|5|Comp_1_2", "Acme|1|1|0|100|90|-10|Comp_2_3", "Bolt|1|0|1|200|0|-200|Comp_2_3",
+                      "Dyne|1|0|1|5|0|-5|Comp_2_3", "Core|0|1|1|0|900|900|Comp_2_3"}, Enumerable.Range(1, 9).Select(Function(r) Row(ws, r, 8)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_WithNoSecondarySheet_AsksForOne()
+        Assert.Equal({"Select Secondary sheet"}, CompareMultiple({}).Messages.ToArray())
+    End Sub
+
     Private Shared Function Strata(fill As Boolean) As AddIn
         Dim a As New AddIn(Mixed)
         Press(a, "Mnu_StrataAnalysis", Sub(f)
