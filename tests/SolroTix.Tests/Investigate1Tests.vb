@@ -24,6 +24,12 @@ Public Class Investigate1Tests
 
     Private Shared Function Run(rows As Object()(), button As String, ParamArray answers As Action(Of Form)()) As AddIn
         Dim a As New AddIn(rows)
+        Press(a, button, answers)
+        Return a
+    End Function
+
+    ''' <summary>Presses the button (again, up to 3 times, until the job shows its first form or a message).</summary>
+    Private Shared Sub Press(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
         Dim answered = False
         Dim wrapped = answers.Select(Function(x) CType(Sub(f As Form)
                                                             answered = True
@@ -33,8 +39,7 @@ Public Class Investigate1Tests
             a.Press(button, If(answered, answers, wrapped))
             If answered OrElse a.Messages.Count > 0 Then Exit For
         Next
-        Return a
-    End Function
+    End Sub
 
     Private Shared Function SheetText(a As AddIn) As String
         Dim sb As New Text.StringBuilder
@@ -98,6 +103,508 @@ Public Class Investigate1Tests
     Public Sub Mnu_StratifyAgingTwoFlds_WithOneDateField_NeedsTwo()
         Dim a = Run(Mixed, "Mnu_StratifyAgingTwoFlds")
         Assert.Equal({"Need two Date fields to perform this task."}, a.Messages.ToArray())
+    End Sub
+
+
+    Private Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>Clicks the button after the answer returns (so its message boxes are answered too), then closes the
+    ''' form if the job left it open.</summary>
+    Private Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    ''' <summary>Adds a sheet of these rows to the add-in's workbook, saves the workbook and makes Sheet1 active again.</summary>
+    Private Shared Sub AddSheet(a As AddIn, name As String, rows As Object()())
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(wb.Worksheets.Count))
+        ws.Name = name
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+            Next
+        Next
+        wb.Save()
+        wb.Worksheets("Sheet1").Activate()
+    End Sub
+
+    Private Shared ReadOnly Latest As Object()() = {
+        New Object() {"ID", "Name", "Amt"},
+        New Object() {1, "A", 100},
+        New Object() {2, "B", 200},
+        New Object() {3, "C", 300}}
+    Private Shared ReadOnly Previous As Object()() = {
+        New Object() {"ID", "Name", "Amt"},
+        New Object() {1, "A", 100},
+        New Object() {2, "B", 250},
+        New Object() {3, "C", 300}}
+
+    ''' <summary>Latest (Sheet1) against Previous (sheet Old) by ID: only ID 2 changed (Amt 200 against 250).</summary>
+    <Fact>
+    Public Sub Mnu_CompareSheet_ListsTheChangedRowAndHighlightsTheChangedCells()
+        Dim a As New AddIn(Latest)
+        AddSheet(a, "Old", Previous)
+        Press(a, "Mnu_CompareSheet", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1"), "Sheet1")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2"), "Old")
+                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_IndexField"), "ID")
+                                        AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_ChangedHighlight").Checked = True
+                                        AddIn.Ctl(Of RadioButton)(f, "RadioRed").Checked = True
+                                        AddIn.Ctl(Of RadioButton)(f, "Radio1").Checked = True
+                                        Click(f, "Btn_OK")
+                                    End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Compare Changes")
+        Assert.Equal({"2", "B", "200", "2", "B", "250"}, Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(2, c).Value)).ToArray())
+        Assert.Null(ws.Cells(3, 1).Value)
+        Assert.Equal({1, 1, -4142}, {CInt(ws.Cells(2, 3).Interior.Pattern), CInt(ws.Cells(2, 6).Interior.Pattern), CInt(ws.Cells(2, 2).Interior.Pattern)}) ' filled: xlSolid
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareSheet_WithNoIdentifyOption_AsksForAMode()
+        Dim a As New AddIn(Latest)
+        AddSheet(a, "Old", Previous)
+        Press(a, "Mnu_CompareSheet", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1"), "Sheet1")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2"), "Old")
+                                        AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
+                                        For Each c In {"Chk_ChangedHighlight", "Chk_UnChangedHighlight", "Chk_AddComments", "Chk_ExtractListOfChanges"}
+                                            AddIn.Ctl(Of CheckBox)(f, c).Checked = False
+                                        Next
+                                        Click(f, "Btn_OK")
+                                    End Sub)
+        Assert.Equal({"Please select a mode to Identify Changes"}, a.Messages.ToArray())
+    End Sub
+
+    Private Shared Function CompareColumns(buyerSeller As Object()(), setup As Action(Of Form)) As AddIn
+        Dim a As New AddIn(buyerSeller)
+        Press(a, "Mnu_CompareColumns", Sub(f)
+                                          setup(f)
+                                          AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                          Click(f, "Btn_OK")
+                                      End Sub)
+        Return a
+    End Function
+
+    Private Shared Sub BuyerAgainstSeller(f As Form)
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryFld"), "Buyer")
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondaryFld"), "Seller")
+        AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_In_Both").Checked = True
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareColumns_FullyMatched_ListsRowsWhereBothColumnsAgree()
+        Dim a = CompareColumns({New Object() {"Buyer", "Seller", "Amt"}, New Object() {"A", "A", 10}, New Object() {"B", "C", 20},
+                                New Object() {"C", "C", 30}, New Object() {"D", "E", 40}}, AddressOf BuyerAgainstSeller)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("CompareColumns")
+        Assert.Equal({"Buyer|Seller|Amt", "A|A|10", "C|C|30", "||"},
+                     Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareColumns_Messages_NoPrimaryField_And_NoMatchingRow()
+        Dim rows = {New Object() {"Buyer", "Seller"}, New Object() {"A", "B"}, New Object() {"B", "C"}}
+        Assert.Equal({"Please select primary field"}, CompareColumns(rows, Sub(f) AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_In_Both").Checked = True).Messages.ToArray())
+        Assert.Equal({"No Records Found"}, CompareColumns(rows, AddressOf BuyerAgainstSeller).Messages.ToArray())
+    End Sub
+
+    Private Shared Function Row(ws As Object, r As Integer, cols As Integer) As String
+        Return String.Join("|", Enumerable.Range(1, cols).Select(Function(c) CStr(ws.Cells(r, c).Value)))
+    End Function
+
+    Private Shared Function ValueAnalysis(match As Boolean) As AddIn
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Core", 1000})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 200}, New Object() {"Dyne", 5}})
+        Press(a, "Mnu_Value_Analysis", Sub(f)
+                                           Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Old")
+                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectColumns"), "Party")
+                                           AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Amount"
+                                           AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Amount"
+                                           If match Then AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                                           Click(f, "Btn_OK")
+                                       End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Sheet1 against Old by Party, Amount = Amount: Bolt differs by 50, Core only in Sheet1, Dyne only in Old.</summary>
+    <Fact>
+    Public Sub Mnu_Value_Analysis_SplitsRowsIntoNotMatchedAndOnlyInOneSheet()
+        Dim wb = ValueAnalysis(True).Excel.ActiveWorkbook
+        Assert.Equal("Bolt|Bolt|250|200|50|Not Matched", Row(wb.Worksheets("VA_NotMatched"), 2, 6))
+        Assert.Equal("Core|1000|OnlyInPrimary", Row(wb.Worksheets("VA_OnlyInPrimary"), 2, 3))
+        Assert.Equal("Dyne|5|OnlyInSecondary", Row(wb.Worksheets("VA_OnlyInSecondary"), 2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Value_Analysis_WithNoMatchingField_AsksForOne()
+        Assert.Equal({"Please set the matching field"}, ValueAnalysis(False).Messages.ToArray())
+    End Sub
+
+    Private Shared Function CompareFile(tickSecondary As Boolean, ByRef grid As String()) As AddIn
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Acme", 40}, {"Core", 1000})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 200}, New Object() {"Dyne", 5}})
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_CompareFile", Sub(f)
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Old")
+                                        Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                                        If tickSecondary Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Amount")
+                                        Click(f, "Btn_OK")
+                                    End Sub, Sub(f)
+                                                 rows = GridRows(f)
+                                                 f.Close()
+                                             End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Sheet1 against Old by Party, count and sum of Amount: Acme 2/140 against 1/100, Bolt 1/250 against 1/200,
+    ''' Core only in Sheet1, Dyne only in Old.</summary>
+    <Fact>
+    Public Sub Mnu_CompareFile_CountsAndTotalsEachPartyInBothSheets()
+        Dim grid As String() = Nothing
+        CompareFile(True, grid)
+        Assert.Equal({"Acme|2|1|1|140|100", "Bolt|1|1|0|250|200", "Core|1|0|1|1000|0", "Dyne|0|1|1|0|5"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareFile_WithNoSecondaryTotalField_AsksForOne()
+        Dim grid As String() = Nothing
+        Assert.Equal({"Select a numeric field to total in the Secondary file"}, CompareFile(False, grid).Messages.ToArray())
+    End Sub
+
+    Private Shared Function CompareMultiple(secondaries As String()) As AddIn
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 250}, {"Acme", 40}, {"Core", 1000})
+        AddSheet(a, "Old", {New Object() {"Party", "Amount"}, New Object() {"Acme", 100}, New Object() {"Bolt", 200}, New Object() {"Dyne", 5}})
+        AddSheet(a, "Older", {New Object() {"Party", "Amount"}, New Object() {"Acme", 90}, New Object() {"Core", 900}})
+        Press(a, "Mnu_Compare_ByMultipleFiles", Sub(f)
+                                                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                                                    AddIn.Tick(sec, secondaries)
+                                                    sec.SelectedIndex = 0
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                                                    For Each l In {"CheckedListBox1", "CheckedListBox2"} ' ticked and selected, as a click does
+                                                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, l), "Amount")
+                                                        AddIn.Ctl(Of CheckedListBox)(f, l).SelectedIndex = 0
+                                                    Next
+                                                    Click(f, "Btn_OK")
+                                                End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Sequential compare by Party of Sheet1 with Old (Comp_1_2) and Old with Older (Comp_2_3): counts, totals and
+    ''' the difference of the totals (second minus first).</summary>
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_ComparesEachSheetWithTheNext()
+        Dim ws = CompareMultiple({"Old", "Older"}).Excel.ActiveWorkbook.Worksheets("Sequential_Compare")
+        Assert.Equal({"Party|Count_Party_1|Count_Party_2|Difference_Count|Total_Amount_1|Total_Amount_2|Difference_Value|Comment",
+                      "Acme|2|1|1|140|100|-40|Comp_1_2", "Bolt|1|1|0|250|200|-50|Comp_1_2", "Core|1|0|1|1000|0|-1000|Comp_1_2",
+                      "Dyne|0|1|1|0|5|5|Comp_1_2", "Acme|1|1|0|100|90|-10|Comp_2_3", "Bolt|1|0|1|200|0|-200|Comp_2_3",
+                      "Dyne|1|0|1|5|0|-5|Comp_2_3", "Core|0|1|1|0|900|900|Comp_2_3"}, Enumerable.Range(1, 9).Select(Function(r) Row(ws, r, 8)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Compare_ByMultipleFiles_WithNoSecondarySheet_AsksForOne()
+        Assert.Equal({"Select Secondary sheet"}, CompareMultiple({}).Messages.ToArray())
+    End Sub
+
+    Private Shared Function Strata(fill As Boolean) As AddIn
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_StrataAnalysis", Sub(f)
+                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToStratify"), "Amount")
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                           If fill Then AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                           Click(f, "buttonOk")
+                                       End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Amounts 100, 250, 40, 1000, 60 in strata of 500: four (sum 450) in 0-499, one (1000) in 1000; 500-999 is empty.</summary>
+    <Fact>
+    Public Sub Mnu_StrataAnalysis_CountsAndSumsEachStratum()
+        Dim ws = Strata(True).Excel.ActiveWorkbook.Worksheets("Strata_Analysis_RowWise")
+        Assert.Equal("Strata 1 >=0 to <= 499|4|80|450", Row(ws, 2, 4))
+        Assert.Equal("Strata 3 >=1000 to <= 1000|1|20|1000", Row(ws, 3, 4))
+        Assert.Equal(31.03, CDbl(ws.Cells(2, 5).Value), 2)
+        Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_StrataAnalysis_WithNoIntervals_AsksForThem()
+        Assert.Equal({"Please fill the Intervals"}, Strata(False).Messages.ToArray())
+    End Sub
+
+    Private Shared Function Mis3D(summarize As Boolean) As AddIn
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_MIS_3D", Sub(f)
+                                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryFld"), "Party")
+                                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                   If summarize Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SummarizedFlds"), "Amount")
+                                   Click(f, "buttonOK")
+                               End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Amount by Party and day (the form's default Day of Year break-up), with row and column totals.</summary>
+    <Fact>
+    Public Sub Mnu_MIS_3D_PivotsTheSummarizedFieldByPartyAndDay()
+        Dim ws = Mis3D(True).Excel.ActiveWorkbook.Worksheets("MIS_3D_Days")
+        Assert.Equal({"Party|5-Jan|10-Feb|20-Feb|1-Mar|15-Mar|Grand Total", "Acme|100||40|||140", "Bolt||250|||60|310", "Core||||1000||1000",
+                      "Grand Total|100|250|40|1000|60|1450"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 7)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MIS_3D_WithNoSummarizedField_AsksForOne()
+        Assert.Equal({"Please Select Summarized Field to perform this function."}, Mis3D(False).Messages.ToArray())
+    End Sub
+
+    Private Shared Function StratifyNumeric(badStratum As Boolean) As AddIn
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_StratifyNumeric", Sub(f)
+                                            Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Amount")
+                                            Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                            AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                            AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                            If badStratum Then AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows(0).Cells(0).Value = "low"
+                                            Click(f, "buttonOk")
+                                        End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Amount in strata of 500, summed by month of InvDate: 0-499 has Jan 100, Feb 250+40, Mar 60; 1000 has Mar 1000.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_SumsEachStratumByMonth()
+        Dim ws = StratifyNumeric(False).Excel.ActiveWorkbook.Worksheets("3D_NumericStratify")
+        Assert.Equal({"Range|Feb 2024|Jan 2024|Mar 2024|Grand Total", "Strata 1 >=0 To <=499|290|100|60|450", "Strata 3 >=1000 To <=1000|||1000|1000",
+                      "Grand Total|290|100|1060|1450"}, Enumerable.Range(1, 4).Select(Function(r) Row(ws, r, 5)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_StratifyNumeric_WithATextStratum_AsksForNumbers()
+        Assert.Equal({"Please enter numeric values for stratums"}, StratifyNumeric(True).Messages.ToArray())
+    End Sub
+
+    Private Shared Function StratifyAging(intervals As String, ByRef grid As String()) As AddIn
+        Dim a As New AddIn(Mixed)
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_StratifyAging", Sub(f)
+                                          Pick(AddIn.Ctl(Of ComboBox)(f, "cboDateField"), "InvDate")
+                                          Pick(AddIn.Ctl(Of ComboBox)(f, "cboAmountField"), "Amount")
+                                          AddIn.Ctl(Of TextBox)(f, "txtIntervals").Text = intervals
+                                          AddIn.Ctl(Of DateTimePicker)(f, "dtpAgingDate").Value = New Date(2024, 3, 31)
+                                          Click(f, "buttonOk")
+                                      End Sub, Sub(f)
+                                                   rows = AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                                       Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
+                                                   f.Close()
+                                               End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Ages on 31 Mar 2024: 15 Mar = 16 days, 1 Mar = 30, 20 Feb = 40, 10 Feb = 50, 5 Jan = 86; count and sum by period and month.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyAging_CountsAndSumsEachAgingPeriodByMonth()
+        Dim grid As String() = Nothing
+        StratifyAging("0,30,60,90", grid)
+        Assert.Equal({"Period 1 >=0 To <=30|Mar 2024|1|60", "Period 2 >=30 To <=60|Feb 2024|2|290", "Period 2 >=30 To <=60|Mar 2024|1|1000",
+                      "Period 3 >=60 To <=90|Jan 2024|1|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_StratifyAging_WithOneInterval_AsksForIntervals()
+        Dim grid As String() = Nothing
+        Assert.Equal({"Please Provide Aging Intervals"}, StratifyAging("30", grid).Messages.ToArray())
+    End Sub
+
+    Private Shared Function MisB(tick As Boolean, ByRef grid As String()) As AddIn
+        Dim a As New AddIn(Mixed)
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_MisB", Sub(f)
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboMISDate"), "InvDate")
+                                 Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                                 If tick Then AddIn.Tick(l, "Amount")
+                                 l.SelectedIndex = 1 ' the list's own SelectedIndexChanged fills the Count/Sum grid
+                                 l.SelectedIndex = 0
+                                 AddIn.Ctl(Of RadioButton)(f, "Chk_Month").Checked = True
+                                 Click(f, "buttonOK")
+                             End Sub, Sub(f)
+                                          rows = AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                              Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Take(5).Select(Function(c) CStr(c.Value)))).ToArray()
+                                          f.Close()
+                                      End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Months of InvDate: Jan 1 row (100), Feb 2 rows (250+40), Mar 2 rows (1000+60), with count percentages.</summary>
+    <Fact>
+    Public Sub Mnu_MisB_CountsAndSumsTheFieldByMonth()
+        Dim grid As String() = Nothing
+        MisB(True, grid)
+        Assert.Equal({"Jan|2024|1|20|100", "Feb|2024|2|40|290", "Mar|2024|2|40|1060"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_MisB_WithNoFieldTicked_AsksForOne()
+        Dim grid As String() = Nothing
+        Assert.Equal({"Please select a field"}, MisB(False, grid).Messages.ToArray())
+    End Sub
+
+    Private Shared ReadOnly Entries As Object()() = {
+        New Object() {"Source", "Ref", "Amount"},
+        New Object() {"Bank", "R1", 100}, New Object() {"Bank", "R2", 200},
+        New Object() {"Ledger", "R1", 100}, New Object() {"Ledger", "R2", 250}, New Object() {"Ledger", "R3", 5}}
+
+    ''' <summary>Entries on Sheet1 (plus a second sheet, as the job needs more than one); the extract step splits them by Source.</summary>
+    Private Shared Function Entered() As AddIn
+        Dim a As New AddIn(Entries)
+        AddSheet(a, "Other", {New Object() {"X"}, New Object() {1}})
+        Return a
+    End Function
+
+    ''' <summary>Answers the extract step: the Source values to split into sheets, then the primary and secondary of them.</summary>
+    Private Shared Function Extract(values As String(), primary As String, secondary As String) As Action(Of Form)
+        Return Sub(f)
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ActiveSheetFlds"), "Source")
+                   Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_ExtractData")
+                   AddIn.Tick(l, values)
+                   l.SelectedIndex = 0 ' the list's SelectedIndexChanged offers the ticked values as sheets
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), primary)
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecondarySheet"), secondary)
+                   Click(f, "buttonOK")
+               End Sub
+    End Function
+
+    ''' <summary>Bank against Ledger by Ref: R1 and R2 in both, R3 only in Ledger.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumn_ExtractsTwoSheetsAndMatchesThemByRef()
+        Dim a = Entered()
+        Press(a, "Mnu_CompareNColumn", Extract({"Bank", "Ledger"}, "Bank", "Ledger"),
+              Sub(f)
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Ledger")
+                  AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Ref"
+                  AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Ref"
+                  AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_Secondary").Checked = True
+                  AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                  Click(f, "buttonOK")
+              End Sub)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal("Bank|R1|100", Row(wb.Worksheets("Bank"), 2, 3))
+        Assert.Equal({"p_Source|p_Ref|p_Amount|s_Source|s_Ref|s_Amount", "Bank|R1|100|Ledger|R1|100", "Bank|R2|200|Ledger|R2|250", "|||||"},
+                     Enumerable.Range(1, 4).Select(Function(r) Row(wb.Worksheets("JF_BothTableMatch"), r, 6)).ToArray())
+        Assert.Equal("Ledger|R3|5", Row(wb.Worksheets("JF_OnlyInSecondary"), 2, 3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareNColumn_WithNothingToExtract_AsksForTwoValues()
+        Dim a = Entered()
+        Press(a, "Mnu_CompareNColumn", Extract({}, "Bank", "Ledger"))
+        Assert.Equal({"Please select two data to extract"}, a.Messages.ToArray())
+    End Sub
+
+    ''' <summary>Entries of three (or four) sources, split by the extract step into one sheet each.</summary>
+    Private Shared Function EnteredFour() As AddIn
+        Dim a As New AddIn({"Source", "Ref", "Amount"}, {"Bank", "R1", 100}, {"Bank", "R2", 200}, {"Ledger", "R1", 100}, {"Ledger", "R2", 250},
+                           {"Ledger", "R3", 5}, {"Cash", "R1", 100}, {"Cash", "R4", 7}, {"Card", "R1", 100}, {"Card", "R2", 9})
+        AddSheet(a, "Other", {New Object() {"X"}, New Object() {1}})
+        Return a
+    End Function
+
+    Private Shared Function ExtractMultiple(values As String(), Optional files As String = Nothing) As Action(Of Form)
+        Return Sub(f)
+                   If files IsNot Nothing Then AddIn.Ctl(Of RadioButton)(f, files).Checked = True
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ActiveSheetFlds"), "Source")
+                   Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_ExtractData")
+                   AddIn.Tick(l, values)
+                   l.SelectedIndex = 0 ' the list's SelectedIndexChanged offers the ticked values as sheets
+                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), "Bank")
+                   Click(f, "buttonOK")
+               End Sub
+    End Function
+
+    ''' <summary>Bank, Ledger and Cash matched by Ref: only R1 is in all three.</summary>
+    Private Shared Sub MatchThree(f As Form)
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
+        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
+        AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Ref"
+        AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Ref"
+        AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Ref"
+        AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+        AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+        Click(f, "buttonOK")
+    End Sub
+
+    Private Shared Function GridRows(f As Form) As String()
+        Return AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) CStr(c.Value)))).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_ShowsTheRefMatchedInAllThreeSheets()
+        Dim a = EnteredFour()
+        Dim grid As String() = Nothing
+        Press(a, "Mnu_CompareNColumnMultiple", ExtractMultiple({"Bank", "Ledger", "Cash"}), AddressOf MatchThree, Sub(f)
+                                                                                                                     grid = GridRows(f)
+                                                                                                                     f.Close()
+                                                                                                                 End Sub)
+        Assert.Equal({"Bank|R1|100|Ledger|R1|100|Cash|R1|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareNColumn4Files_ShowsTheRefMatchedInAllFourSheets()
+        Dim a = EnteredFour()
+        Dim grid As String() = Nothing
+        Press(a, "Mnu_CompareNColumn4Files", ExtractMultiple({"Bank", "Ledger", "Cash", "Card"}),
+              Sub(f)
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_4thSht"), "Card")
+                  For Each l In {"Lst_PriFld", "Lst_SecFld", "Lst_3WayFld", "Lst_4thWayFld"}
+                      AddIn.Ctl(Of ListBox)(f, l).SelectedItem = "Ref"
+                  Next
+                  AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                  AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+                  Click(f, "buttonOK")
+              End Sub, Sub(f)
+                           grid = GridRows(f)
+                           f.Close()
+                       End Sub)
+        Assert.Equal({"Bank|R1|100|Ledger|R1|100|Cash|R1|100|Card|R1|100"}, grid)
+    End Sub
+
+    ''' <summary>The combined button: the extract step's Three option leads to the three-sheet compare.</summary>
+    <Fact>
+    Public Sub Mnu_Compare_N_Column_WithThreeFiles_ShowsTheRefMatchedInAllThreeSheets()
+        Dim a = EnteredFour()
+        Dim grid As String() = Nothing
+        Press(a, "Mnu_Compare_N_Column", ExtractMultiple({"Bank", "Ledger", "Cash"}, "Rb_ByThreeFiles"), AddressOf MatchThree,
+              Sub(f)
+                  grid = GridRows(f)
+                  f.Close()
+              End Sub)
+        Assert.Equal({"Bank|R1|100|Ledger|R1|100|Cash|R1|100"}, grid)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_WithNoPrimarySheet_AsksForIt()
+        Dim a = EnteredFour()
+        Press(a, "Mnu_CompareNColumnMultiple", Sub(f)
+                                                   Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_ActiveSheetFlds"), "Source")
+                                                   AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_ExtractData"), "Bank")
+                                                   Click(f, "buttonOK")
+                                               End Sub)
+        Assert.Equal({"Please select primary sheet"}, a.Messages.ToArray())
     End Sub
 
 End Class
