@@ -328,6 +328,36 @@ Namespace Global.System.Data.OleDb
                     p += 1
                 End While
                 items.Add(Tuple.Create(start, p))
+                ' Access lets an item use the alias of an earlier item (x + 1 AS [From], [To]-[From] AS [Range]): the
+                ' alias is replaced by the earlier expression (aliases of plain columns are left alone).
+                Dim aliases As New Dictionary(Of String, List(Of AceToken))(StringComparer.OrdinalIgnoreCase)
+                For n = 0 To items.Count - 1
+                    Dim a = NextSolid(t, items(n).Item1), b = PrevSolid(t, items(n).Item2 - 1)
+                    If a > b Then Continue For
+                    Dim pb = PrevSolid(t, b - 1), e = b
+                    If pb > a AndAlso t(pb).Is_("AS") Then e = PrevSolid(t, pb - 1)
+                    Dim shift = 0
+                    For k = e To a Step -1
+                        Dim x = t(k)
+                        If (x.Kind <> AceTok.Name AndAlso (x.Kind <> AceTok.Word OrElse ClauseEnd.Contains(x.Text) OrElse x.Is_("SELECT"))) OrElse Not aliases.ContainsKey(x.Bare) Then Continue For
+                        Dim pk = PrevSolid(t, k - 1), nk = NextSolid(t, k + 1)
+                        If (pk >= 0 AndAlso t(pk).Text = ".") OrElse (nk < t.Count AndAlso (t(nk).Text = "." OrElse t(nk).Text = "(")) Then Continue For
+                        Dim sub_ As New List(Of AceToken) From {New AceToken(AceTok.Op, "(")}
+                        sub_.AddRange(aliases(x.Bare))
+                        sub_.Add(New AceToken(AceTok.Op, ")"))
+                        t.RemoveAt(k)
+                        t.InsertRange(k, sub_)
+                        shift += sub_.Count - 1
+                    Next
+                    e += shift
+                    If shift <> 0 Then
+                        items(n) = Tuple.Create(items(n).Item1, items(n).Item2 + shift)
+                        For m = n + 1 To items.Count - 1
+                            items(m) = Tuple.Create(items(m).Item1 + shift, items(m).Item2 + shift)
+                        Next
+                    End If
+                    If e <> b + shift AndAlso Not IsColumnRef(t, a, e) Then aliases(t(b + shift).Bare) = t.GetRange(a, e - a + 1)
+                Next
                 For n = items.Count - 1 To 0 Step -1
                     Dim a = NextSolid(t, items(n).Item1), b = PrevSolid(t, items(n).Item2 - 1)
                     If a > b Then Continue For
@@ -633,10 +663,20 @@ Namespace Global.System.Data.OleDb
             If t(op).Is_("ADD") AndAlso (t(c2).Is_("CONSTRAINT") OrElse t(c2).Is_("PRIMARY")) Then st.Kind = "noop" : Return
             If t(op).Is_("ADD") Then
                 Dim counter = False
-                Dim def = ColumnDef(t.Skip(c2).ToList(), counter, True)
+                ' Access adds several columns at once: ADD a type, b type (each a statement here).
+                Dim defs As New List(Of List(Of AceToken)) From {New List(Of AceToken)}
+                Dim depth = 0
+                For k = c2 To t.Count - 1
+                    depth += DepthDelta(t(k))
+                    If depth = 0 AndAlso t(k).Text = "," Then defs.Add(New List(Of AceToken)) Else defs.Last().Add(t(k))
+                Next
+                Dim def = ColumnDef(defs(0), counter, True)
                 st.Sql = "ALTER TABLE " & tableText & " ADD COLUMN " & def
                 st.Kind = "ddl"
                 If counter Then st.After.Add("UPDATE " & tableText & " SET " & t(c2).Text & " = rowid")
+                For Each d In defs.Skip(1)
+                    st.After.Add("ALTER TABLE " & tableText & " ADD COLUMN " & ColumnDef(d, counter, True))
+                Next
             ElseIf t(op).Is_("ALTER") Then
                 Dim ty = NextSolid(t, c2 + 1)
                 st.Kind = "altercolumn"

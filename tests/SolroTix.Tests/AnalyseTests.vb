@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports Xunit.Abstractions
 
-Public Class AnalyseTests
+Partial Public Class AnalyseTests
     Private ReadOnly out As ITestOutputHelper
     Public Sub New(o As ITestOutputHelper)
         out = o
@@ -184,5 +184,49 @@ Public Class AnalyseTests
                                                                    f.Close()
                                                                End Sub))
         Assert.Equal({"Please select at least one column to perform this function"}, a.Messages)
+    End Sub
+    ''' <summary>The header and rows of a result form's grid, as "a|b|c" texts.</summary>
+    Private Shared Function Grid(f As Form, Optional name As String = "DataGridView1") As List(Of String)
+        Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+        Dim l As New List(Of String) From {String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))}
+        l.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+        Return l
+    End Function
+
+    ''' <summary>Presses the button, answers its dialog (setup, then the radio and OK) and returns the grid of the result form it opens.</summary>
+    Private Shared Function ResultGrid(a As AddIn, button As String, setup As Action(Of Form), Optional ok As String = "buttonOK") As List(Of String)
+        Dim g As List(Of String) = Nothing
+        a.Press(button, Answer(setup, "Rb_ResultForm", ok), Sub(f)
+                                                               g = Grid(f)
+                                                               f.Close()
+                                                           End Sub)
+        Return g
+    End Function
+
+    <Fact>
+    Public Sub Mnu_GapsNumericB_ListsTheMissingRunsBetweenMinimumAndMaximum()
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 1}, {"B", 2}, {"C", 3}, {"D", 7}, {"E", 8}, {"F", 12})
+        ' The dialog fills start 1, end 12, interval 1 from the column.
+        Assert.Equal({"Gap_From|Gap_To|Range", "4|6|3", "9|11|3"}, ResultGrid(a, "Mnu_GapsNumericB", Sub(f) Return))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_GapsDateB_ListsTheMissingDaysBetweenEarliestAndLatest()
+        Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-02#}, {"C", #2024-01-05#}, {"D", #2024-01-06#}, {"E", #2024-01-10#})
+        Dim g = ResultGrid(a, "Mnu_GapsDateB", Sub(f) Return)
+        Assert.Equal("Gap_From|Gap_To|Range", g(0))
+        Assert.Equal({"2024-01-03|2024-01-04|2", "2024-01-07|2024-01-09|3"},
+                     g.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Select(Function(v, i) If(i < 2, CDate(v).ToString("yyyy-MM-dd"), v)))))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_GapsCharacterB_ListsTheMissingNumbersBehindTheLetters()
+        Dim a As New AddIn({"Invoice", "Amount"}, {"INV01", 1}, {"INV02", 2}, {"INV05", 3}, {"INV06", 4}, {"INV09", 5})
+        ' The mask comes from the first value (CCCNN); the gaps are in the two digits.
+        Assert.Equal({"From|To|Range", "3|4|2", "7|8|2"}, ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) Return))
+        Dim b As New AddIn({"Amount"}, {1}, {2})
+        b.Press("Mnu_GapsCharacterB")
+        Assert.Equal({"No Character Field Available."}, b.Messages)
     End Sub
 End Class
