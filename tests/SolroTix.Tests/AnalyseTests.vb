@@ -229,4 +229,35 @@ Partial Public Class AnalyseTests
         b.Press("Mnu_GapsCharacterB")
         Assert.Equal({"No Character Field Available."}, b.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_SequenceB_WritesTheMissingNumbersToASequenceSheet()
+        Dim a As New AddIn({"Party", "No"}, {"A", 1}, {"B", 2}, {"C", 4}, {"D", 5}, {"E", 8})
+        a.Press("Mnu_SequenceB", Answer(Sub(f) Return, "Rb_ExcelSheet", "buttonOK"), AddressOf ExistingWorkbook)
+        Assert.Equal("Sequence", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
+        Assert.Equal({"3", "6", "7"}, ResultRows(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DateDiffB_AddsTheDaysToTheNextDateToEachRow()
+        Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-03#}, {"C", #2024-01-10#})
+        Dim g = ResultGrid(a, "Mnu_DateDiffB", Sub(f) Return)
+        Assert.Equal("Party|Posted|DateDiffcol", g(0))
+        Assert.Equal({"A|2", "B|7", "C|0"}, g.Skip(1).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(2)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OutofBounds_ListsRowsWhoseLengthDiffersFromTheMask()
+        Dim a As New AddIn({"Code", "Amount"}, {"AB1", 1}, {"ABCD12", 2}, {"XY9", 3}, {"Q", 4})
+        Dim mask As String = Nothing
+        Dim g = ResultGrid(a, "Mnu_OutofBounds", Sub(f)
+                                                     AddIn.Ctl(Of ComboBox)(f, "CBOMask").SelectedItem = "Code"
+                                                     mask = AddIn.Ctl(Of TextBox)(f, "TextMask").Text
+                                                     AddIn.Ctl(Of TextBox)(f, "TextMask").Text = "CCC"
+                                                     AddIn.Ctl(Of ComboBox)(f, "CboMaskOption").SelectedIndex = 1 ' <>
+                                                 End Sub, "OK")
+        ' Choosing the column proposes a text mask as long as its longest value.
+        Assert.Equal("CCCCCC", mask)
+        Assert.Equal({"Code|Amount", "ABCD12|2", "Q|4"}, g)
+    End Sub
 End Class
