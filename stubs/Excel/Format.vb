@@ -139,6 +139,9 @@ Namespace Microsoft.Office.Interop.Excel
         ''' <summary>1..56 = Excel's palette (ClosedXML indexed colour n+7); xlNone clears the fill.</summary>
         Public Property ColorIndex As Object
             Get
+                ' A range's fill is read back from the cell (a palette colour as its index).
+                If _r IsNot Nothing AndAlso _r.FirstStyle.Fill.PatternType = XLFillPatternValues.None Then Return Constants.xlNone
+                If _r IsNot Nothing AndAlso _r.FirstStyle.Fill.BackgroundColor.ColorType = XLColorType.Indexed Then Return _r.FirstStyle.Fill.BackgroundColor.Indexed - 7
                 Return _colorIndex
             End Get
             Set(value As Object)

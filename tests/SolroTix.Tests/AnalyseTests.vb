@@ -260,4 +260,54 @@ Partial Public Class AnalyseTests
         Assert.Equal("CCCCCC", mask)
         Assert.Equal({"Code|Amount", "ABCD12|2", "Q|4"}, g)
     End Sub
+
+    Private Shared ReadOnly Pairs As Object()() = {New Object() {"Buyer", "Seller", "Amount"}, New Object() {"Acme", "Beta", 1},
+        New Object() {"Gamma", "Gamma", 2}, New Object() {"Delta", "Echo", 3}, New Object() {"Zeta", "Zeta", 4}}
+
+    <Fact>
+    Public Sub Mnu_DuplicatesInSameRow_ListsRowsWhereTheTickedColumnsHoldTheSameValue()
+        Dim a As New AddIn(Pairs)
+        Dim g = ResultGrid(a, "Mnu_DuplicatesInSameRow", Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Buyer", "Seller"))
+        Assert.Equal({"Buyer|Seller|Amount", "Gamma|Gamma|2", "Zeta|Zeta|4"}, g)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DuplicatesInSameRow_WithOneColumnTicked_AsksForTwo()
+        Dim a As New AddIn(Pairs)
+        a.Press("Mnu_DuplicatesInSameRow", Sub(f) f.BeginInvoke(Sub()
+                                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Buyer")
+                                                                  AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                  f.Close()
+                                                              End Sub))
+        Assert.Equal({"Please Select at least two Field(s) for detect Duplicates in Same Row."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifyChanges_HighlightsTheCellsThatDifferFromTheOldSheet()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Beta", 50}, {"Gamma", 70})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim old = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        old.Name = "Old"
+        For Each r In {New Object() {1, "Party", "Amount"}, New Object() {2, "Acme", 100}, New Object() {3, "Beta", 55}, New Object() {4, "Gamma", 70}}
+            old.Cells(r(0), 1).Value = r(1)
+            old.Cells(r(0), 2).Value = r(2)
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_IdentifyChanges", Sub(f) f.BeginInvoke(Sub()
+                                                              AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1").SelectedItem = "Sheet1"
+                                                              AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2").SelectedItem = "Old"
+                                                              AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
+                                                              AddIn.Ctl(Of CheckBox)(f, "Chk_ChangedHighlight").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "RadioGreen").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "Radio1").Checked = True
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          End Sub))
+        Dim ws = wb.Worksheets(2)
+        Assert.Equal("IdentifyChanges", CStr(ws.Name))
+        Assert.Equal({"Party|Amount", "Acme|100", "Beta|50", "Gamma|70"}, Enumerable.Range(1, 4).Select(Function(r) CStr(ws.Cells(r, 1).Value) & "|" & CStr(ws.Cells(r, 2).Value)))
+        ' Only Beta's amount changed (55 before): green (colour index 4); nothing else is filled.
+        Dim filled = From r In Enumerable.Range(1, 4) From c In Enumerable.Range(1, 3) Where CInt(ws.Cells(r, c).Interior.ColorIndex) <> -4142 Select r & "," & c & "=" & CInt(ws.Cells(r, c).Interior.ColorIndex)
+        Assert.Equal({"3,2=4"}, filled)
+    End Sub
 End Class
