@@ -195,9 +195,9 @@ Partial Public Class AnalyseTests
     End Function
 
     ''' <summary>Presses the button, answers its dialog (setup, then the radio and OK) and returns the grid of the result form it opens.</summary>
-    Private Shared Function ResultGrid(a As AddIn, button As String, setup As Action(Of Form), Optional ok As String = "buttonOK") As List(Of String)
+    Private Shared Function ResultGrid(a As AddIn, button As String, setup As Action(Of Form), Optional ok As String = "buttonOK", Optional radio As String = "Rb_ResultForm") As List(Of String)
         Dim g As List(Of String) = Nothing
-        a.Press(button, Answer(setup, "Rb_ResultForm", ok), Sub(f)
+        a.Press(button, Answer(setup, radio, ok), Sub(f)
                                                                g = Grid(f)
                                                                f.Close()
                                                            End Sub)
@@ -309,5 +309,32 @@ Partial Public Class AnalyseTests
         ' Only Beta's amount changed (55 before): green (colour index 4); nothing else is filled.
         Dim filled = From r In Enumerable.Range(1, 4) From c In Enumerable.Range(1, 3) Where CInt(ws.Cells(r, c).Interior.ColorIndex) <> -4142 Select r & "," & c & "=" & CInt(ws.Cells(r, c).Interior.ColorIndex)
         Assert.Equal({"3,2=4"}, filled)
+    End Sub
+
+    Private Shared ReadOnly Orders As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
+        New Object() {"Beta", "South", 50}, New Object() {"Acme", "North", 70}, New Object() {"Beta", "South", 50}, New Object() {"Gamma", "East", 10}}
+
+    <Fact>
+    Public Sub Mnu_SameSameSimilarity_ListsRowsWithTheSamePartyButADifferentAmount()
+        Dim a As New AddIn(Orders)
+        Dim g As List(Of String) = Nothing
+        ' The details open straight in the extract dialog (its grid has a tick column last).
+        a.Press("Mnu_SameSameSimilarity", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party"), Nothing, "buttonOk"),
+                Sub(f)
+                    g = Grid(f, "DataGridView2")
+                    f.Close()
+                End Sub)
+        Assert.Equal({"Party|Region|Amount|", "Acme|North|70|", "Acme|North|100|"}, g)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SameSameSimilarity_RefusesTheDifferentFieldAmongTheSameFields()
+        Dim a As New AddIn(Orders)
+        a.Press("Mnu_SameSameSimilarity", Sub(f) f.BeginInvoke(Sub()
+                                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party", "Amount")
+                                                                 AddIn.Ctl(Of Button)(f, "buttonOk").PerformClick()
+                                                                 f.Close()
+                                                             End Sub))
+        Assert.Equal({"The field with different values cannot be one of the same fields"}, a.Messages)
     End Sub
 End Class
