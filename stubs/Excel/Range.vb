@@ -423,7 +423,15 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
             Set(value As Object)
                 Dim s = CStr(value)
-                XLRange(A).FormulaArrayA1 = If(s.StartsWith("="), s.Substring(1), s)
+                s = If(s.StartsWith("="), s.Substring(1), s)
+                ' Excel takes an array formula in R1C1 style too (R2C3:R5C3): turned into A1 from the first cell.
+                If System.Text.RegularExpressions.Regex.IsMatch(s, "\bR(\d+|\[-?\d+\])C(\d+|\[-?\d+\])\b") Then
+                    Dim c = Cell(A.R1, A.C1)
+                    c.FormulaR1C1 = s
+                    s = c.FormulaA1
+                    c.Clear()
+                End If
+                XLRange(A).FormulaArrayA1 = s
             End Set
         End Property
         ''' <summary>R1C1 formulas: each cell of the range gets the formula, relative references shift as in Excel.</summary>

@@ -337,4 +337,41 @@ Partial Public Class AnalyseTests
                                                              End Sub))
         Assert.Equal({"The field with different values cannot be one of the same fields"}, a.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_TrendAnalysis_CopiesTheDataBesideATimePeriodAndAddsATrendColumn()
+        Dim a As New AddIn({"Month", "Sales"}, {"Jan", 10}, {"Feb", 14}, {"Mar", 20}, {"Apr", 24})
+        a.Press("Mnu_TrendAnalysis", Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal("Sheet1_TrendAnalysis", CStr(ws.Name))
+        Assert.Equal({"time period|Month|Sales|Trend", "1|Jan|10|", "2|Feb|14|", "3|Mar|20|", "4|Apr|24|"},
+                     Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value))) & "|" & If(r = 1, CStr(ws.Cells(r, 4).Value), "")))
+        ' The trend column is one array formula over the Sales values (given in R1C1 style by the job).
+        Assert.Equal({"=TREND( $C$2:$C$5)"}, Enumerable.Range(2, 4).Select(Function(r) CStr(ws.Cells(r, 4).Formula)).Distinct())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
+        Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})
+        a.Press("Mnu_TimeSeries", Sub(f) f.BeginInvoke(Sub()
+                                                           AddIn.Ctl(Of TextBox)(f, "txt_SeasonalLength").Text = "4"
+                                                           AddIn.Ctl(Of TextBox)(f, "txt_ForcastCycle").Text = "1"
+                                                           AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                       End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Sheet1_TimeSeries", CStr(ws.Name))
+        Assert.Equal("time period|Quarter|Sales|Moving Average|Cumulative Moving Average|Seasonality & Irregularity component|Seasonality component|Deseasonalise|Trend component|Prediction",
+                     String.Join("|", Enumerable.Range(1, 10).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+        ' 4-quarter moving averages 25..29, centred 25.5..28.5, sales / centred average, one factor per quarter.
+        Dim col = Function(c As Integer) Enumerable.Range(2, 8).Select(Function(r) If(CStr(ws.Cells(r, c).Value), "")).ToArray()
+        Assert.Equal({"", "", "25", "26", "27", "28", "29", ""}, col(4))
+        Assert.Equal({"", "", "25.5", "26.5", "27.5", "28.5", "", ""}, col(5))
+        Assert.Equal({"", "", "1.176", "1.509", "0.509", "0.842", "", ""}, col(6))
+        Assert.Equal({"0.509", "0.842", "1.176", "1.509", "0.509", "0.842", "1.176", "1.509"}, col(7))
+        ' One season is forecast (periods 9 to 12); the prediction is season factor times trend.
+        Assert.Equal("12", CStr(ws.Cells(13, 1).Value))
+        For r = 2 To 13
+            Assert.Equal(CDbl(ws.Cells(r, 7).Value) * CDbl(ws.Cells(r, 9).Value), CDbl(ws.Cells(r, 10).Value), 2)
+        Next
+    End Sub
 End Class
