@@ -374,4 +374,30 @@ Partial Public Class AnalyseTests
             Assert.Equal(CDbl(ws.Cells(r, 7).Value) * CDbl(ws.Cells(r, 9).Value), CDbl(ws.Cells(r, 10).Value), 2)
         Next
     End Sub
+
+    ''' <summary>Runs By Mask on Code (mask proposed from the first value, AB12 = CCNN) and returns the copy sheet's rows.</summary>
+    Private Shared Function RunMask(wrongOnly As Boolean) As List(Of String)
+        Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2}, {"E5", 3}, {"FG6H", 4})
+        Dim mask As String = Nothing
+        a.Press("Mnu_OutMask", Sub(f) f.BeginInvoke(Sub()
+                                                        AddIn.Ctl(Of ComboBox)(f, "CBOMask").SelectedItem = "Code"
+                                                        mask = AddIn.Ctl(Of TextBox)(f, "TextMask").Text
+                                                        AddIn.Ctl(Of CheckBox)(f, "Chk_WrongPatten").Checked = wrongOnly
+                                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    End Sub))
+        Assert.Equal("CCNN", mask)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal("Sheet1_OutOfMask", CStr(ws.Name))
+        Return Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_OutMask_FlagsTheValuesThatDoNotFitTheMaskOnACopyOfTheSheet()
+        Assert.Equal({"Code|Amount|OutOfMask", "AB12|1|", "CD34|2|", "E5|3|Wrong Pattern", "FG6H|4|Wrong Pattern"}, RunMask(False))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OutMask_WrongPatternOnly_DeletesTheRowsThatFit()
+        Assert.Equal({"Code|Amount|OutOfMask", "E5|3|Wrong Pattern", "FG6H|4|Wrong Pattern", "||", "||"}, RunMask(True))
+    End Sub
 End Class
