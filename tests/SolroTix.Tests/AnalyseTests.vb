@@ -54,6 +54,22 @@ Partial Public Class AnalyseTests
         Return l
     End Function
 
+    ''' <summary>Presses the button as AddIn.Press does, but the "please wait" window of the wait-window stand-in
+    ''' (its own thread, so the harness may see it among the open forms) takes none of the answers.</summary>
+    Private Shared Sub Run(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
+        Dim real As New Queue(Of Action(Of Form))(answers)
+        Dim lock As New Object
+        Dim skipping As Action(Of Form) = Sub(f)
+                                             If f.GetType().Assembly.GetName().Name = "PF" Then Return
+                                             Dim answer As Action(Of Form) = Nothing
+                                             SyncLock lock
+                                                 If real.Count > 0 Then answer = real.Dequeue()
+                                             End SyncLock
+                                             If answer Is Nothing Then f.Close() Else answer(f)
+                                         End Sub
+        a.Press(button, Enumerable.Repeat(skipping, answers.Length + 6).ToArray())
+    End Sub
+
     Private Shared ReadOnly Parties As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
         New Object() {"Beta", "South", 50}, New Object() {"Acme", "North", 70}, New Object() {"Gamma", "East", 50}}
 
@@ -131,7 +147,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_Outliers_ListsAmountsBeyondTimesTheAverage()
         Dim a As New AddIn(Amounts)
-        a.Press("Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        Run(a, "Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
         ' Average 22.8; 100 is more than 4 times it, 77 above it.
         Assert.Equal("Outliers_Details", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
         Assert.Equal({"Gamma|100|4|77"}, ResultRows(a, 4))
@@ -140,7 +156,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_MandatoryData_ListsRowsWithABlankInTheChosenColumn()
         Dim a As New AddIn(Amounts)
-        a.Press("Mnu_MandatoryData", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Party"), "Rb_Excel", "Btn_OK"), AddressOf ExistingWorkbook)
+        Run(a, "Mnu_MandatoryData", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Party"), "Rb_Excel", "Btn_OK"), AddressOf ExistingWorkbook)
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
         Assert.Equal("Validate Mandatory Data", CStr(ws.Name))
         Assert.Null(ws.Cells(2, 1).Value)
@@ -151,7 +167,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_IdentifyFormat_AddsTheCharacterPatternAndLengthOfEachCell()
         Dim a As New AddIn(Amounts)
-        a.Press("Mnu_IdentifyFormat", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFields"), "Party"), Nothing, "btn_OK"))
+        Run(a, "Mnu_IdentifyFormat", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFields"), "Party"), Nothing, "btn_OK"))
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal({"Party_Format", "Party_Length"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
         Assert.Equal({"CCCC", "CCCC ", "", "CCCC", "CCCCC"}, Enumerable.Range(2, 5).Select(Function(r) If(CStr(ws.Cells(r, 3).Value), "")))
@@ -167,7 +183,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_IdentifySpecificChar_ComparesEachCellWithItsTrimmedCopy()
         Dim a As New AddIn({"Amount", "Party"}, {1, "Acme"}, {2, "Beta "}, {7, "Gamma"})
-        a.Press("Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
+        Run(a, "Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal({"Dup_Party", "Compare"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
         Assert.Equal({"Acme", "Beta", "Gamma"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)))
@@ -179,7 +195,7 @@ Partial Public Class AnalyseTests
     Public Sub Mnu_IdentifySpecificChar_WithNoColumnTicked_AsksForOne()
         Dim a As New AddIn(Amounts)
         ' The dialog stays open after the message: close it once OK has returned.
-        a.Press("Mnu_IdentifySpecificChar", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_IdentifySpecificChar", Sub(f) f.BeginInvoke(Sub()
                                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                                                    f.Close()
                                                                End Sub))
@@ -197,7 +213,7 @@ Partial Public Class AnalyseTests
     ''' <summary>Presses the button, answers its dialog (setup, then the radio and OK) and returns the grid of the result form it opens.</summary>
     Private Shared Function ResultGrid(a As AddIn, button As String, setup As Action(Of Form), Optional ok As String = "buttonOK", Optional radio As String = "Rb_ResultForm") As List(Of String)
         Dim g As List(Of String) = Nothing
-        a.Press(button, Answer(setup, radio, ok), Sub(f)
+        Run(a, button, Answer(setup, radio, ok), Sub(f)
                                                                g = Grid(f)
                                                                f.Close()
                                                            End Sub)
@@ -233,7 +249,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_SequenceB_WritesTheMissingNumbersToASequenceSheet()
         Dim a As New AddIn({"Party", "No"}, {"A", 1}, {"B", 2}, {"C", 4}, {"D", 5}, {"E", 8})
-        a.Press("Mnu_SequenceB", Answer(Sub(f) Return, "Rb_ExcelSheet", "buttonOK"), AddressOf ExistingWorkbook)
+        Run(a, "Mnu_SequenceB", Answer(Sub(f) Return, "Rb_ExcelSheet", "buttonOK"), AddressOf ExistingWorkbook)
         Assert.Equal("Sequence", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
         Assert.Equal({"3", "6", "7"}, ResultRows(a, 1))
     End Sub
@@ -274,7 +290,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_DuplicatesInSameRow_WithOneColumnTicked_AsksForTwo()
         Dim a As New AddIn(Pairs)
-        a.Press("Mnu_DuplicatesInSameRow", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_DuplicatesInSameRow", Sub(f) f.BeginInvoke(Sub()
                                                                   AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Buyer")
                                                                   AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
                                                                   f.Close()
@@ -294,7 +310,7 @@ Partial Public Class AnalyseTests
         Next
         wb.Worksheets("Sheet1").Activate()
         wb.Save()
-        a.Press("Mnu_IdentifyChanges", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_IdentifyChanges", Sub(f) f.BeginInvoke(Sub()
                                                               AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1").SelectedItem = "Sheet1"
                                                               AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2").SelectedItem = "Old"
                                                               AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
@@ -319,7 +335,7 @@ Partial Public Class AnalyseTests
         Dim a As New AddIn(Orders)
         Dim g As List(Of String) = Nothing
         ' The details open straight in the extract dialog (its grid has a tick column last).
-        a.Press("Mnu_SameSameSimilarity", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party"), Nothing, "buttonOk"),
+        Run(a, "Mnu_SameSameSimilarity", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party"), Nothing, "buttonOk"),
                 Sub(f)
                     g = Grid(f, "DataGridView2")
                     f.Close()
@@ -330,7 +346,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_SameSameSimilarity_RefusesTheDifferentFieldAmongTheSameFields()
         Dim a As New AddIn(Orders)
-        a.Press("Mnu_SameSameSimilarity", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_SameSameSimilarity", Sub(f) f.BeginInvoke(Sub()
                                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party", "Amount")
                                                                  AddIn.Ctl(Of Button)(f, "buttonOk").PerformClick()
                                                                  f.Close()
@@ -341,7 +357,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_TrendAnalysis_CopiesTheDataBesideATimePeriodAndAddsATrendColumn()
         Dim a As New AddIn({"Month", "Sales"}, {"Jan", 10}, {"Feb", 14}, {"Mar", 20}, {"Apr", 24})
-        a.Press("Mnu_TrendAnalysis", Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()))
+        Run(a, "Mnu_TrendAnalysis", Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()))
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
         Assert.Equal("Sheet1_TrendAnalysis", CStr(ws.Name))
         Assert.Equal({"time period|Month|Sales|Trend", "1|Jan|10|", "2|Feb|14|", "3|Mar|20|", "4|Apr|24|"},
@@ -353,7 +369,7 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
         Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})
-        a.Press("Mnu_TimeSeries", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_TimeSeries", Sub(f) f.BeginInvoke(Sub()
                                                            AddIn.Ctl(Of TextBox)(f, "txt_SeasonalLength").Text = "4"
                                                            AddIn.Ctl(Of TextBox)(f, "txt_ForcastCycle").Text = "1"
                                                            AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
@@ -379,7 +395,7 @@ Partial Public Class AnalyseTests
     Private Shared Function RunMask(wrongOnly As Boolean) As List(Of String)
         Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2}, {"E5", 3}, {"FG6H", 4})
         Dim mask As String = Nothing
-        a.Press("Mnu_OutMask", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_OutMask", Sub(f) f.BeginInvoke(Sub()
                                                         AddIn.Ctl(Of ComboBox)(f, "CBOMask").SelectedItem = "Code"
                                                         mask = AddIn.Ctl(Of TextBox)(f, "TextMask").Text
                                                         AddIn.Ctl(Of CheckBox)(f, "Chk_WrongPatten").Checked = wrongOnly
@@ -399,5 +415,21 @@ Partial Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_OutMask_WrongPatternOnly_DeletesTheRowsThatFit()
         Assert.Equal({"Code|Amount|OutOfMask", "E5|3|Wrong Pattern", "FG6H|4|Wrong Pattern", "||", "||"}, RunMask(True))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Correlation_GivesThePearsonCoefficientOfTheTwoColumns()
+        Dim a As New AddIn({"Party", "X", "Y"}, {"A", 1, 2}, {"B", 2, 4}, {"C", 3, 5}, {"D", 4, 4}, {"E", 5, 5})
+        Dim g As List(Of String) = Nothing
+        Run(a, "Mnu_Correlation", Sub(f) f.BeginInvoke(Sub()
+                                                           AddIn.Ctl(Of ComboBox)(f, "lstAvlFlds").SelectedItem = "X"
+                                                           AddIn.Ctl(Of ComboBox)(f, "lstselFlds").SelectedItem = "Y"
+                                                           AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                       End Sub), Sub(f)
+                                                                     g = Grid(f)
+                                                                     f.Close()
+                                                                 End Sub)
+        ' Sxy 6, Sxx 10, Syy 6: r = 6 / Sqrt(60) = 0.7746.
+        Assert.Equal({"X", "0.77"}, g)
     End Sub
 End Class
