@@ -60,7 +60,7 @@ Partial Public Class AnalyseTests
         Dim real As New Queue(Of Action(Of Form))(answers)
         Dim lock As New Object
         Dim skipping As Action(Of Form) = Sub(f)
-                                             If f.GetType().Assembly.GetName().Name = "PF" Then Return
+                                             If f.GetType() Is GetType(Form) Then Return ' the wait window is a plain Form
                                              Dim answer As Action(Of Form) = Nothing
                                              SyncLock lock
                                                  If real.Count > 0 Then answer = real.Dequeue()
