@@ -432,4 +432,20 @@ Partial Public Class AnalyseTests
         ' Sxy 6, Sxx 10, Syy 6: r = 6 / Sqrt(60) = 0.7746.
         Assert.Equal({"X", "0.77"}, g)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_BenfordsLaw_ComparesTheFirstDigitsWithBenfordsShares()
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 120}, {"B", 150}, {"C", 230}, {"D", 310}, {"E", 1900}, {"F", 95})
+        Dim g As List(Of String) = Nothing
+        Run(a, "Mnu_BenfordsLaw", Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btnGenerate").PerformClick()), Sub(f)
+                                                                                                                      g = Grid(f)
+                                                                                                                      f.Close()
+                                                                                                                  End Sub)
+        Assert.Equal("Digit|BlawPer|ActualPer|Diff|Variance|Actual_Occurrance|BLawOccur|Diff_Occurance", g(0))
+        ' Six amounts, three starting with 1: 50% against 30.1% (1.8 expected, rounded 2); 95 starts with 9.
+        Assert.Equal("1|30.1|50|-19.9|-66.1|3|2|-1", g(1))
+        Assert.Equal("4|9.7|0|9.7|100|0|1|1", g(4))
+        Assert.Equal("9|4.6|16.7|-12.1|-263|1|0|-1", g(9))
+        Assert.Equal(10, g.Count)
+    End Sub
 End Class
