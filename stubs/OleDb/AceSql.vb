@@ -677,10 +677,20 @@ Namespace Global.System.Data.OleDb
             If t(op).Is_("ADD") AndAlso (t(c2).Is_("CONSTRAINT") OrElse t(c2).Is_("PRIMARY")) Then st.Kind = "noop" : Return
             If t(op).Is_("ADD") Then
                 Dim counter = False
-                Dim def = ColumnDef(t.Skip(c2).ToList(), counter, True)
+                ' Access adds several columns at once: ADD a type, b type (each a statement here).
+                Dim defs As New List(Of List(Of AceToken)) From {New List(Of AceToken)}
+                Dim depth = 0
+                For k = c2 To t.Count - 1
+                    depth += DepthDelta(t(k))
+                    If depth = 0 AndAlso t(k).Text = "," Then defs.Add(New List(Of AceToken)) Else defs.Last().Add(t(k))
+                Next
+                Dim def = ColumnDef(defs(0), counter, True)
                 st.Sql = "ALTER TABLE " & tableText & " ADD COLUMN " & def
                 st.Kind = "ddl"
                 If counter Then st.After.Add("UPDATE " & tableText & " SET " & t(c2).Text & " = rowid")
+                For Each d In defs.Skip(1)
+                    st.After.Add("ALTER TABLE " & tableText & " ADD COLUMN " & ColumnDef(d, counter, True))
+                Next
             ElseIf t(op).Is_("ALTER") Then
                 Dim ty = NextSolid(t, c2 + 1)
                 st.Kind = "altercolumn"

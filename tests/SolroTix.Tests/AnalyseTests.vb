@@ -2,7 +2,7 @@ Imports System.Windows.Forms
 Imports Xunit
 Imports Xunit.Abstractions
 
-Public Class AnalyseTests
+Partial Public Class AnalyseTests
     Private ReadOnly out As ITestOutputHelper
     Public Sub New(o As ITestOutputHelper)
         out = o
@@ -53,6 +53,22 @@ Public Class AnalyseTests
         End While
         Return l
     End Function
+
+    ''' <summary>Presses the button as AddIn.Press does, but the "please wait" window of the wait-window stand-in
+    ''' (its own thread, so the harness may see it among the open forms) takes none of the answers.</summary>
+    Private Shared Sub Run(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
+        Dim real As New Queue(Of Action(Of Form))(answers)
+        Dim lock As New Object
+        Dim skipping As Action(Of Form) = Sub(f)
+                                             If f.GetType() Is GetType(Form) Then Return ' the wait window is a plain Form
+                                             Dim answer As Action(Of Form) = Nothing
+                                             SyncLock lock
+                                                 If real.Count > 0 Then answer = real.Dequeue()
+                                             End SyncLock
+                                             If answer Is Nothing Then f.Close() Else answer(f)
+                                         End Sub
+        a.Press(button, Enumerable.Repeat(skipping, answers.Length + 6).ToArray())
+    End Sub
 
     Private Shared ReadOnly Parties As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
         New Object() {"Beta", "South", 50}, New Object() {"Acme", "North", 70}, New Object() {"Gamma", "East", 50}}
@@ -131,7 +147,7 @@ Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_Outliers_ListsAmountsBeyondTimesTheAverage()
         Dim a As New AddIn(Amounts)
-        a.Press("Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        Run(a, "Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
         ' Average 22.8; 100 is more than 4 times it, 77 above it.
         Assert.Equal("Outliers_Details", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
         Assert.Equal({"Gamma|100|4|77"}, ResultRows(a, 4))
@@ -140,7 +156,7 @@ Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_MandatoryData_ListsRowsWithABlankInTheChosenColumn()
         Dim a As New AddIn(Amounts)
-        a.Press("Mnu_MandatoryData", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Party"), "Rb_Excel", "Btn_OK"), AddressOf ExistingWorkbook)
+        Run(a, "Mnu_MandatoryData", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol"), "Party"), "Rb_Excel", "Btn_OK"), AddressOf ExistingWorkbook)
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
         Assert.Equal("Validate Mandatory Data", CStr(ws.Name))
         Assert.Null(ws.Cells(2, 1).Value)
@@ -151,7 +167,7 @@ Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_IdentifyFormat_AddsTheCharacterPatternAndLengthOfEachCell()
         Dim a As New AddIn(Amounts)
-        a.Press("Mnu_IdentifyFormat", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFields"), "Party"), Nothing, "btn_OK"))
+        Run(a, "Mnu_IdentifyFormat", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFields"), "Party"), Nothing, "btn_OK"))
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal({"Party_Format", "Party_Length"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
         Assert.Equal({"CCCC", "CCCC ", "", "CCCC", "CCCCC"}, Enumerable.Range(2, 5).Select(Function(r) If(CStr(ws.Cells(r, 3).Value), "")))
@@ -167,7 +183,7 @@ Public Class AnalyseTests
     <Fact>
     Public Sub Mnu_IdentifySpecificChar_ComparesEachCellWithItsTrimmedCopy()
         Dim a As New AddIn({"Amount", "Party"}, {1, "Acme"}, {2, "Beta "}, {7, "Gamma"})
-        a.Press("Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
+        Run(a, "Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal({"Dup_Party", "Compare"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
         Assert.Equal({"Acme", "Beta", "Gamma"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)))
@@ -179,10 +195,257 @@ Public Class AnalyseTests
     Public Sub Mnu_IdentifySpecificChar_WithNoColumnTicked_AsksForOne()
         Dim a As New AddIn(Amounts)
         ' The dialog stays open after the message: close it once OK has returned.
-        a.Press("Mnu_IdentifySpecificChar", Sub(f) f.BeginInvoke(Sub()
+        Run(a, "Mnu_IdentifySpecificChar", Sub(f) f.BeginInvoke(Sub()
                                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                                                    f.Close()
                                                                End Sub))
         Assert.Equal({"Please select at least one column to perform this function"}, a.Messages)
+    End Sub
+    ''' <summary>The header and rows of a result form's grid, as "a|b|c" texts.</summary>
+    Private Shared Function Grid(f As Form, Optional name As String = "DataGridView1") As List(Of String)
+        Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+        Dim l As New List(Of String) From {String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))}
+        l.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+        Return l
+    End Function
+
+    ''' <summary>Presses the button, answers its dialog (setup, then the radio and OK) and returns the grid of the result form it opens.</summary>
+    Private Shared Function ResultGrid(a As AddIn, button As String, setup As Action(Of Form), Optional ok As String = "buttonOK", Optional radio As String = "Rb_ResultForm") As List(Of String)
+        Dim g As List(Of String) = Nothing
+        Run(a, button, Answer(setup, radio, ok), Sub(f)
+                                                               g = Grid(f)
+                                                               f.Close()
+                                                           End Sub)
+        Return g
+    End Function
+
+    <Fact>
+    Public Sub Mnu_GapsNumericB_ListsTheMissingRunsBetweenMinimumAndMaximum()
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 1}, {"B", 2}, {"C", 3}, {"D", 7}, {"E", 8}, {"F", 12})
+        ' The dialog fills start 1, end 12, interval 1 from the column.
+        Assert.Equal({"Gap_From|Gap_To|Range", "4|6|3", "9|11|3"}, ResultGrid(a, "Mnu_GapsNumericB", Sub(f) Return))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_GapsDateB_ListsTheMissingDaysBetweenEarliestAndLatest()
+        Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-02#}, {"C", #2024-01-05#}, {"D", #2024-01-06#}, {"E", #2024-01-10#})
+        Dim g = ResultGrid(a, "Mnu_GapsDateB", Sub(f) Return)
+        Assert.Equal("Gap_From|Gap_To|Range", g(0))
+        Assert.Equal({"2024-01-03|2024-01-04|2", "2024-01-07|2024-01-09|3"},
+                     g.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Select(Function(v, i) If(i < 2, CDate(v).ToString("yyyy-MM-dd"), v)))))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_GapsCharacterB_ListsTheMissingNumbersBehindTheLetters()
+        Dim a As New AddIn({"Invoice", "Amount"}, {"INV01", 1}, {"INV02", 2}, {"INV05", 3}, {"INV06", 4}, {"INV09", 5})
+        ' The mask comes from the first value (CCCNN); the gaps are in the two digits.
+        Assert.Equal({"From|To|Range", "3|4|2", "7|8|2"}, ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) Return))
+        Dim b As New AddIn({"Amount"}, {1}, {2})
+        b.Press("Mnu_GapsCharacterB")
+        Assert.Equal({"No Character Field Available."}, b.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SequenceB_WritesTheMissingNumbersToASequenceSheet()
+        Dim a As New AddIn({"Party", "No"}, {"A", 1}, {"B", 2}, {"C", 4}, {"D", 5}, {"E", 8})
+        Run(a, "Mnu_SequenceB", Answer(Sub(f) Return, "Rb_ExcelSheet", "buttonOK"), AddressOf ExistingWorkbook)
+        Assert.Equal("Sequence", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
+        Assert.Equal({"3", "6", "7"}, ResultRows(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DateDiffB_AddsTheDaysToTheNextDateToEachRow()
+        Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-03#}, {"C", #2024-01-10#})
+        Dim g = ResultGrid(a, "Mnu_DateDiffB", Sub(f) Return)
+        Assert.Equal("Party|Posted|DateDiffcol", g(0))
+        Assert.Equal({"A|2", "B|7", "C|0"}, g.Skip(1).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(2)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OutofBounds_ListsRowsWhoseLengthDiffersFromTheMask()
+        Dim a As New AddIn({"Code", "Amount"}, {"AB1", 1}, {"ABCD12", 2}, {"XY9", 3}, {"Q", 4})
+        Dim mask As String = Nothing
+        Dim g = ResultGrid(a, "Mnu_OutofBounds", Sub(f)
+                                                     AddIn.Ctl(Of ComboBox)(f, "CBOMask").SelectedItem = "Code"
+                                                     mask = AddIn.Ctl(Of TextBox)(f, "TextMask").Text
+                                                     AddIn.Ctl(Of TextBox)(f, "TextMask").Text = "CCC"
+                                                     AddIn.Ctl(Of ComboBox)(f, "CboMaskOption").SelectedIndex = 1 ' <>
+                                                 End Sub, "OK")
+        ' Choosing the column proposes a text mask as long as its longest value.
+        Assert.Equal("CCCCCC", mask)
+        Assert.Equal({"Code|Amount", "ABCD12|2", "Q|4"}, g)
+    End Sub
+
+    Private Shared ReadOnly Pairs As Object()() = {New Object() {"Buyer", "Seller", "Amount"}, New Object() {"Acme", "Beta", 1},
+        New Object() {"Gamma", "Gamma", 2}, New Object() {"Delta", "Echo", 3}, New Object() {"Zeta", "Zeta", 4}}
+
+    <Fact>
+    Public Sub Mnu_DuplicatesInSameRow_ListsRowsWhereTheTickedColumnsHoldTheSameValue()
+        Dim a As New AddIn(Pairs)
+        Dim g = ResultGrid(a, "Mnu_DuplicatesInSameRow", Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Buyer", "Seller"))
+        Assert.Equal({"Buyer|Seller|Amount", "Gamma|Gamma|2", "Zeta|Zeta|4"}, g)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DuplicatesInSameRow_WithOneColumnTicked_AsksForTwo()
+        Dim a As New AddIn(Pairs)
+        Run(a, "Mnu_DuplicatesInSameRow", Sub(f) f.BeginInvoke(Sub()
+                                                                  AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Buyer")
+                                                                  AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                  f.Close()
+                                                              End Sub))
+        Assert.Equal({"Please Select at least two Field(s) for detect Duplicates in Same Row."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifyChanges_HighlightsTheCellsThatDifferFromTheOldSheet()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Beta", 50}, {"Gamma", 70})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim old = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        old.Name = "Old"
+        For Each r In {New Object() {1, "Party", "Amount"}, New Object() {2, "Acme", 100}, New Object() {3, "Beta", 55}, New Object() {4, "Gamma", 70}}
+            old.Cells(r(0), 1).Value = r(1)
+            old.Cells(r(0), 2).Value = r(2)
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Run(a, "Mnu_IdentifyChanges", Sub(f) f.BeginInvoke(Sub()
+                                                              AddIn.Ctl(Of ComboBox)(f, "ComboSheetName1").SelectedItem = "Sheet1"
+                                                              AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2").SelectedItem = "Old"
+                                                              AddIn.Ctl(Of RadioButton)(f, "RB_DisplayNewSheet").Checked = True
+                                                              AddIn.Ctl(Of CheckBox)(f, "Chk_ChangedHighlight").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "RadioGreen").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "Radio1").Checked = True
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          End Sub))
+        Dim ws = wb.Worksheets(2)
+        Assert.Equal("IdentifyChanges", CStr(ws.Name))
+        Assert.Equal({"Party|Amount", "Acme|100", "Beta|50", "Gamma|70"}, Enumerable.Range(1, 4).Select(Function(r) CStr(ws.Cells(r, 1).Value) & "|" & CStr(ws.Cells(r, 2).Value)))
+        ' Only Beta's amount changed (55 before): green (colour index 4); nothing else is filled.
+        Dim filled = From r In Enumerable.Range(1, 4) From c In Enumerable.Range(1, 3) Where CInt(ws.Cells(r, c).Interior.ColorIndex) <> -4142 Select r & "," & c & "=" & CInt(ws.Cells(r, c).Interior.ColorIndex)
+        Assert.Equal({"3,2=4"}, filled)
+    End Sub
+
+    Private Shared ReadOnly Orders As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
+        New Object() {"Beta", "South", 50}, New Object() {"Acme", "North", 70}, New Object() {"Beta", "South", 50}, New Object() {"Gamma", "East", 10}}
+
+    <Fact>
+    Public Sub Mnu_SameSameSimilarity_ListsRowsWithTheSamePartyButADifferentAmount()
+        Dim a As New AddIn(Orders)
+        Dim g As List(Of String) = Nothing
+        ' The details open straight in the extract dialog (its grid has a tick column last).
+        Run(a, "Mnu_SameSameSimilarity", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party"), Nothing, "buttonOk"),
+                Sub(f)
+                    g = Grid(f, "DataGridView2")
+                    f.Close()
+                End Sub)
+        Assert.Equal({"Party|Region|Amount|", "Acme|North|70|", "Acme|North|100|"}, g)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SameSameSimilarity_RefusesTheDifferentFieldAmongTheSameFields()
+        Dim a As New AddIn(Orders)
+        Run(a, "Mnu_SameSameSimilarity", Sub(f) f.BeginInvoke(Sub()
+                                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstSameFlds"), "Party", "Amount")
+                                                                 AddIn.Ctl(Of Button)(f, "buttonOk").PerformClick()
+                                                                 f.Close()
+                                                             End Sub))
+        Assert.Equal({"The field with different values cannot be one of the same fields"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TrendAnalysis_CopiesTheDataBesideATimePeriodAndAddsATrendColumn()
+        Dim a As New AddIn({"Month", "Sales"}, {"Jan", 10}, {"Feb", 14}, {"Mar", 20}, {"Apr", 24})
+        Run(a, "Mnu_TrendAnalysis", Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal("Sheet1_TrendAnalysis", CStr(ws.Name))
+        Assert.Equal({"time period|Month|Sales|Trend", "1|Jan|10|", "2|Feb|14|", "3|Mar|20|", "4|Apr|24|"},
+                     Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value))) & "|" & If(r = 1, CStr(ws.Cells(r, 4).Value), "")))
+        ' The trend column is one array formula over the Sales values (given in R1C1 style by the job).
+        Assert.Equal({"=TREND( $C$2:$C$5)"}, Enumerable.Range(2, 4).Select(Function(r) CStr(ws.Cells(r, 4).Formula)).Distinct())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
+        Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})
+        Run(a, "Mnu_TimeSeries", Sub(f) f.BeginInvoke(Sub()
+                                                           AddIn.Ctl(Of TextBox)(f, "txt_SeasonalLength").Text = "4"
+                                                           AddIn.Ctl(Of TextBox)(f, "txt_ForcastCycle").Text = "1"
+                                                           AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                       End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Sheet1_TimeSeries", CStr(ws.Name))
+        Assert.Equal("time period|Quarter|Sales|Moving Average|Cumulative Moving Average|Seasonality & Irregularity component|Seasonality component|Deseasonalise|Trend component|Prediction",
+                     String.Join("|", Enumerable.Range(1, 10).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+        ' 4-quarter moving averages 25..29, centred 25.5..28.5, sales / centred average, one factor per quarter.
+        Dim col = Function(c As Integer) Enumerable.Range(2, 8).Select(Function(r) If(CStr(ws.Cells(r, c).Value), "")).ToArray()
+        Assert.Equal({"", "", "25", "26", "27", "28", "29", ""}, col(4))
+        Assert.Equal({"", "", "25.5", "26.5", "27.5", "28.5", "", ""}, col(5))
+        Assert.Equal({"", "", "1.176", "1.509", "0.509", "0.842", "", ""}, col(6))
+        Assert.Equal({"0.509", "0.842", "1.176", "1.509", "0.509", "0.842", "1.176", "1.509"}, col(7))
+        ' One season is forecast (periods 9 to 12); the prediction is season factor times trend.
+        Assert.Equal("12", CStr(ws.Cells(13, 1).Value))
+        For r = 2 To 13
+            Assert.Equal(CDbl(ws.Cells(r, 7).Value) * CDbl(ws.Cells(r, 9).Value), CDbl(ws.Cells(r, 10).Value), 2)
+        Next
+    End Sub
+
+    ''' <summary>Runs By Mask on Code (mask proposed from the first value, AB12 = CCNN) and returns the copy sheet's rows.</summary>
+    Private Shared Function RunMask(wrongOnly As Boolean) As List(Of String)
+        Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2}, {"E5", 3}, {"FG6H", 4})
+        Dim mask As String = Nothing
+        Run(a, "Mnu_OutMask", Sub(f) f.BeginInvoke(Sub()
+                                                        AddIn.Ctl(Of ComboBox)(f, "CBOMask").SelectedItem = "Code"
+                                                        mask = AddIn.Ctl(Of TextBox)(f, "TextMask").Text
+                                                        AddIn.Ctl(Of CheckBox)(f, "Chk_WrongPatten").Checked = wrongOnly
+                                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    End Sub))
+        Assert.Equal("CCNN", mask)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal("Sheet1_OutOfMask", CStr(ws.Name))
+        Return Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_OutMask_FlagsTheValuesThatDoNotFitTheMaskOnACopyOfTheSheet()
+        Assert.Equal({"Code|Amount|OutOfMask", "AB12|1|", "CD34|2|", "E5|3|Wrong Pattern", "FG6H|4|Wrong Pattern"}, RunMask(False))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_OutMask_WrongPatternOnly_DeletesTheRowsThatFit()
+        Assert.Equal({"Code|Amount|OutOfMask", "E5|3|Wrong Pattern", "FG6H|4|Wrong Pattern", "||", "||"}, RunMask(True))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Correlation_GivesThePearsonCoefficientOfTheTwoColumns()
+        Dim a As New AddIn({"Party", "X", "Y"}, {"A", 1, 2}, {"B", 2, 4}, {"C", 3, 5}, {"D", 4, 4}, {"E", 5, 5})
+        Dim g As List(Of String) = Nothing
+        Run(a, "Mnu_Correlation", Sub(f) f.BeginInvoke(Sub()
+                                                           AddIn.Ctl(Of ComboBox)(f, "lstAvlFlds").SelectedItem = "X"
+                                                           AddIn.Ctl(Of ComboBox)(f, "lstselFlds").SelectedItem = "Y"
+                                                           AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                       End Sub), Sub(f)
+                                                                     g = Grid(f)
+                                                                     f.Close()
+                                                                 End Sub)
+        ' Sxy 6, Sxx 10, Syy 6: r = 6 / Sqrt(60) = 0.7746.
+        Assert.Equal({"X", "0.77"}, g)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_BenfordsLaw_ComparesTheFirstDigitsWithBenfordsShares()
+        Dim a As New AddIn({"Party", "Amount"}, {"A", 120}, {"B", 150}, {"C", 230}, {"D", 310}, {"E", 1900}, {"F", 95})
+        Dim g As List(Of String) = Nothing
+        Run(a, "Mnu_BenfordsLaw", Sub(f) f.BeginInvoke(Sub() AddIn.Ctl(Of Button)(f, "btnGenerate").PerformClick()), Sub(f)
+                                                                                                                      g = Grid(f)
+                                                                                                                      f.Close()
+                                                                                                                  End Sub)
+        Assert.Equal("Digit|BlawPer|ActualPer|Diff|Variance|Actual_Occurrance|BLawOccur|Diff_Occurance", g(0))
+        ' Six amounts, three starting with 1: 50% against 30.1% (1.8 expected, rounded 2); 95 starts with 9.
+        Assert.Equal("1|30.1|50|-19.9|-66.1|3|2|-1", g(1))
+        Assert.Equal("4|9.7|0|9.7|100|0|1|1", g(4))
+        Assert.Equal("9|4.6|16.7|-12.1|-263|1|0|-1", g(9))
+        Assert.Equal(10, g.Count)
     End Sub
 End Class
