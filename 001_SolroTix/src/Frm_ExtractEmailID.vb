@@ -378,6 +378,7 @@ Public Class Frm_ExtractEmailID
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 ' The query addresses the sheet as the table "[name$]".
                 tabname = (Globals.ThisAddIn.Application.ActiveSheet.Name & "$")
+                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 'where To set value.
                 gReActualcond = ""
                 For i As Integer = 0 To TotColumnName.Count - 1 Step 1

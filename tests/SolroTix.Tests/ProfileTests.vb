@@ -375,4 +375,86 @@ Public Class ProfileTests
         Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         Assert.Equal({"Party|Region|Amount|Left_2_Party", "Acme|North|100|Ac", "Bolt|South|50|Bo", "Acme|South|25|Ac", "Bolt|North|10|Bo", "Acme|North|5|Ac"}, grid)
     End Sub
+    ''' <summary>The dialog's answer, then the answer for the result form of that type name; the wait window shown in
+    ''' between takes answers too, so the second is offered several times and acts once.</summary>
+    Private Shared Function Then_(dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         act(f)
+                                     End Sub
+        Return {dialog, one, one, one, one}
+    End Function
+
+    ''' <summary>The rows of the named grid as "cell|cell|..." lines (no header).</summary>
+    Private Shared Function Grid(f As Form, name As String) As List(Of String)
+        Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_SplitsPairsAtTheMidRangeOfBothFields()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
+        Dim q As New List(Of List(Of String))
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    For i = 1 To 4
+                        q.Add(Grid(f, "DataGridView" & i))
+                    Next
+                    f.Close()
+                End Sub))
+        Assert.True(q.Count = 4, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Amount 10..90 splits at 50, Qty 1..9 at 5; (50, 5) lies on both lines, so it is in every quadrant.
+        Assert.Equal({"10|1|1|1|10|1|Quadrants-1", "50|5|1|1|50|5|Quadrants-1"}, q(0))
+        Assert.Equal({"50|5|1|1|50|5|Quadrants-2", "80|2|1|1|80|2|Quadrants-2"}, q(1))
+        Assert.Equal({"20|8|1|1|20|8|Quadrants-3", "50|5|1|1|50|5|Quadrants-3"}, q(2))
+        Assert.Equal({"50|5|1|1|50|5|Quadrants-4", "90|9|1|1|90|9|Quadrants-4"}, q(3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_NoPrimaryField_SaysSelectPrimaryField()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9})
+        a.Press("Mnu_Data_Quadrants", Sub(f) Click(f, "Btn_OK"))
+        Assert.Equal({"Please select primary field"}, a.Messages)
+    End Sub
+
+    ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>
+    <Fact>
+    Public Sub NumericJobs_NoNumericColumn_SayNoNumericFieldAvailable()
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Bolt", "South"})
+        a.Press("Mnu_Data_Quadrants")
+        Assert.Equal({"No Numeric Field Available."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Extract_EmailID_AddsTheAddressesAndKeepsRowsThatHaveOne()
+        Dim a As New AddIn({"Party", "Contact", "Amount"}, {"Acme", "mail ann@acme.com now", 10}, {"Bolt", "none", 90},
+                           {"Cyan", "x bob@cyan.org, eve@cyan.org", 50}, {"Dyne", "", 5})
+        a.Press("Mnu_Extract_EmailID",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_SelectCols"), "Contact")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ValidateDomain").Checked = False ' the domain check needs DNS
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Email_Sheet1")
+        Assert.Equal({"Party", "Contact", "EmailId_Contact", "Amount"}, Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Acme", "ann@acme.com"}, {CStr(ws.Cells(2, 1).Value), CStr(ws.Cells(2, 3).Value)})
+        Assert.Equal({"Cyan", "bob@cyan.org,eve@cyan.org"}, {CStr(ws.Cells(3, 1).Value), CStr(ws.Cells(3, 3).Value)})
+        Assert.Null(ws.Cells(4, 1).Value)
+        Assert.Equal("Acme", CStr(a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(2, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Extract_EmailID_NoColumnTicked_SaysSelectTheColumn()
+        Dim a As New AddIn({"Party", "Contact"}, {"Acme", "ann@acme.com"})
+        a.Press("Mnu_Extract_EmailID", Sub(f) Click(f, "Btn_OK"))
+        Assert.Equal({"Please select the column to extract."}, a.Messages)
+    End Sub
 End Class
