@@ -457,4 +457,37 @@ Public Class ProfileTests
         a.Press("Mnu_Extract_EmailID", Sub(f) Click(f, "Btn_OK"))
         Assert.Equal({"Please select the column to extract."}, a.Messages)
     End Sub
+
+    ''' <summary>Answers each form of the given type names in order (name, action, name, action); wait windows
+    ''' shown in between take answer slots too and are left alone; other forms are closed.</summary>
+    Private Shared Function Answers(name1 As String, act1 As Action(Of Form), Optional name2 As String = Nothing, Optional act2 As Action(Of Form) = Nothing,
+                                    Optional name3 As String = Nothing, Optional act3 As Action(Of Form) = Nothing) As Action(Of Form)()
+        Dim queue As New Queue(Of Tuple(Of String, Action(Of Form)))
+        For Each st In {Tuple.Create(name1, act1), Tuple.Create(name2, act2), Tuple.Create(name3, act3)}
+            If st.Item1 IsNot Nothing Then queue.Enqueue(st)
+        Next
+        Dim one As Action(Of Form) = Sub(f)
+                                         If f.GetType() Is GetType(Form) Then Return ' the wait window
+                                         If queue.Count > 0 AndAlso queue.Peek().Item1 = f.GetType().Name Then
+                                             queue.Dequeue().Item2.Invoke(f)
+                                         Else
+                                             f.Close()
+                                         End If
+                                     End Sub
+        Return Enumerable.Repeat(one, 12).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Statistics_NoFieldTicked_SaysSelectTheFields()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 10}, {"Bolt", -4})
+        a.Press("Mnu_Statistics", Answers("Frm_AnalysisStatistics_Validate_New",
+                                          Sub(f)
+                                              Dim list = AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields")
+                                              For i = 0 To list.Items.Count - 1
+                                                  list.SetItemChecked(i, False)
+                                              Next
+                                              Click(f, "btn_Ok")
+                                          End Sub))
+        Assert.Equal({"Select the fields to find statistics"}, a.Messages)
+    End Sub
 End Class
