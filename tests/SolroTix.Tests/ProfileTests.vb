@@ -490,4 +490,41 @@ Public Class ProfileTests
                                           End Sub))
         Assert.Equal({"Select the fields to find statistics"}, a.Messages)
     End Sub
+
+    ''' <summary>Ten rows: Acme 4, Bolt 3, Cyan 2, Dyne 1 (amounts 10 to 100, dates in 2024).</summary>
+    Private Shared Function Book10() As AddIn
+        Return New AddIn({"Party", "Amount", "Booked"}, {"Acme", 10, #2024-01-05#}, {"Bolt", 20, #2024-02-05#}, {"Acme", 30, #2024-03-05#},
+                         {"Cyan", 40, #2024-03-09#}, {"Bolt", 50, #2024-04-09#}, {"Cyan", 60, #2024-04-19#}, {"Acme", 70, #2024-05-09#},
+                         {"Dyne", 80, #2024-05-19#}, {"Bolt", 90, #2024-06-09#}, {"Acme", 100, #2024-06-19#})
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Percentile_PutsEachValueInTheTenthOfItsRankByCount()
+        Dim a = Book10()
+        Dim bands As New List(Of String)
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    For i = 1 To 11
+                        bands.Add(AddIn.Ctl(Of TabPage)(f, If(i = 11, "All", "TabPage_Rule" & i)).Text & ": " & String.Join(" ", Grid(f, "DataGridView" & i)))
+                    Next
+                    f.Close()
+                End Sub))
+        ' Counts 4, 3, 2, 1 of 10 rows, in that order; with 4 groups the ranks are 25, 50, 75 and 100 per cent.
+        Assert.Equal({"Percentile: 1-10: ", "Percentile: 11-20: ", "Percentile: 21-30: Acme|4|40", "Percentile: 31-40: ",
+                      "Percentile: 41-50: Bolt|3|30", "Percentile: 51-60: ", "Percentile: 61-70: ", "Percentile: 71-80: Cyan|2|20",
+                      "Percentile: 81-90: ", "Percentile: 91-100: Dyne|1|10", "All: Acme|4|40 Bolt|3|30 Cyan|2|20 Dyne|1|10"}, bands)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Percentile_NoFieldChosen_SaysSelectAnalysisAndSummaryField()
+        Dim a = Book10()
+        a.Press("Mnu_Percentile", Answers("Frm_PercentileAnalysisData", Sub(f) Click(f, "Btn_OK")))
+        Assert.Equal({"Please Select Analysis and Summary field"}, a.Messages)
+    End Sub
 End Class
