@@ -527,4 +527,44 @@ Public Class ProfileTests
         a.Press("Mnu_Percentile", Answers("Frm_PercentileAnalysisData", Sub(f) Click(f, "Btn_OK")))
         Assert.Equal({"Please Select Analysis and Summary field"}, a.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Pattern_CountsAndSumsEachIntervalPerGroup()
+        Dim a = Book10()
+        Dim tabs As New List(Of String)
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_Pattern_Result",
+                Sub(f)
+                    For i = 1 To 3
+                        tabs.Add(AddIn.Ctl(Of TabPage)(f, "TabPage_Rule" & i).Text & ": " & String.Join(" ", Grid(f, "DataGridView" & i)))
+                    Next
+                    f.Close()
+                End Sub))
+        ' Amount 10..100 in three intervals 10-39, 40-69, 70-100; per party, fewest rows first.
+        Assert.Equal({"Pattern-1: C 1.1|Bolt|1|20 C 1.1|Acme|2|40",
+                      "Pattern-2: C 2.1|Bolt|1|50 C 2.1|Cyan|2|100",
+                      "Pattern-3: C 3.1|Bolt|1|90 C 3.1|Dyne|1|80 C 3.1|Acme|2|170"}, tabs)
+    End Sub
+
+    ''' <summary>Pattern and Cluster refuse to run before the intervals are filled, with their own message.</summary>
+    <Fact>
+    Public Sub IntervalJobs_NoIntervals_SayFillTheIntervals()
+        For Each job In {"Mnu_Pattern", "Mnu_Data_Cluster"}
+            Dim a = Book10()
+            a.Press(job, Answers(If(job = "Mnu_Pattern", "Frm_Pattern", "Frm_Cluster"),
+                                 Sub(f)
+                                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                     Click(f, "Btn_OK")
+                                 End Sub))
+            Assert.Equal({"Please fill the intervals to Perform Cluster Analysis."}, a.Messages)
+        Next
+    End Sub
 End Class
