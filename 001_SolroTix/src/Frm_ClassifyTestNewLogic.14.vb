@@ -686,6 +686,11 @@ Partial Public Class Frm_ClassifyTestNewLogic
     ''' OK runs the classification with the options chosen (eLambda_GroupBy_Function).
     ''' </summary>
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
+        ' Outside eLambda (which fills these lists) the run is on the active workbook and sheet.
+        If eLambda_Status <> "True" Then
+            eLambda_WorkbookNames.Clear() : eLambda_WorkbookNames.Add(Globals.ThisAddIn.Application.ActiveWorkbook.Name)
+            eLambda_WorksheetNames.Clear() : eLambda_WorksheetNames.Add(Globals.ThisAddIn.Application.ActiveSheet.Name)
+        End If
         eLambda_GroupBy_Function()
     End Sub
 End Class

@@ -567,4 +567,36 @@ Public Class ProfileTests
             Assert.Equal({"Please fill the intervals to Perform Cluster Analysis."}, a.Messages)
         Next
     End Sub
+
+    <Fact>
+    Public Sub Mnu_ClassifyNew_WritesCountAndSumOfEachValueToASheet()
+        Dim a = Book10()
+        a.Press("Mnu_ClassifyNew", Answers(
+                "Frm_ClassifyTestNewLogic",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' its location dialog is closed: the same workbook
+                    Click(f, "cmdOK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Ext_Classify_")
+        Dim rows = Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        ' Acme 10 + 30 + 70 + 100, Bolt 20 + 50 + 90, Cyan 40 + 60, Dyne 80.
+        Assert.Equal({"ClassifyOn_Party|CountOfParty|SumOfAmount", "Acme|4|210", "Bolt|3|160", "Cyan|2|100", "Dyne|1|80"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ClassifyNew_NoFieldToSum_CountsEachValueOnly()
+        Dim a = Book10()
+        a.Press("Mnu_ClassifyNew", Answers(
+                "Frm_ClassifyTestNewLogic",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                    Click(f, "cmdOK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Ext_Classify_")
+        Dim rows = Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"ClassifyOn_Party|CountOfParty|", "Acme|4|", "Bolt|3|", "Cyan|2|", "Dyne|1|"}, rows)
+    End Sub
 End Class
