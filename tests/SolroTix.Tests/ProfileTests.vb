@@ -599,4 +599,44 @@ Public Class ProfileTests
         Dim rows = Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
         Assert.Equal({"ClassifyOn_Party|CountOfParty|", "Acme|4|", "Bolt|3|", "Cyan|2|", "Dyne|1|"}, rows)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Add_Remarks_WritesTheRemarkOnRowsMeetingTheCondition()
+        Dim a = Book10()
+        a.Press("Mnu_Add_Remarks", Answers(
+                "Frm_Add_Remarks",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Party (S)"
+                    AddIn.Ctl(Of ComboBox)(f, "CboFilter1").SelectedItem = "equals"
+                    AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "Acme"
+                    AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "Key"
+                    Click(f, "Btn_OK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("AddRemarks")
+        Assert.Equal("Remarks4Conditions", CStr(ws.Cells(1, 4).Value))
+        ' Acme is on rows 1, 3, 7 and 10 of the data.
+        Assert.Equal({"Acme:Key", "Bolt:", "Acme:Key", "Cyan:", "Bolt:", "Cyan:", "Acme:Key", "Dyne:", "Bolt:", "Acme:Key"},
+                     Enumerable.Range(2, 10).Select(Function(r) CStr(ws.Cells(r, 1).Value) & ":" & Trim(CStr(ws.Cells(r, 4).Value))).ToArray())
+        Assert.Equal(100.0, CDbl(ws.Cells(11, 2).Value))
+    End Sub
+
+    ''' <summary>Add Remarks asks first for the load mode, then for a filled condition.</summary>
+    <Fact>
+    Public Sub Mnu_Add_Remarks_Incomplete_SaysWhatIsMissing()
+        Dim a = Book10()
+        a.Press("Mnu_Add_Remarks", Answers("Frm_Add_Remarks",
+                                           Sub(f)
+                                               AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Party (S)"
+                                               f.Close()
+                                           End Sub))
+        Assert.Equal({"First select Load (Manual/Auto) option."}, a.Messages)
+        Dim b = Book10()
+        b.Press("Mnu_Add_Remarks", Answers("Frm_Add_Remarks",
+                                           Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                                               Click(f, "Btn_OK")
+                                           End Sub))
+        Assert.Equal({"Please fill the select options."}, b.Messages)
+    End Sub
 End Class
