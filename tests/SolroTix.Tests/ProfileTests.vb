@@ -639,4 +639,40 @@ Public Class ProfileTests
                                            End Sub))
         Assert.Equal({"Please fill the select options."}, b.Messages)
     End Sub
+
+    <Fact>
+    Public Sub Mnu_TopToLastXRecords_ListsTheRowsWithTheLargestValues()
+        Dim a = Book10()
+        Dim top As List(Of String) = Nothing
+        a.Press("Mnu_TopToLastXRecords", Answers(
+                "FrmTopToLastXRecords",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "ListBoxValues").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "TxtRecords").Text = "3"
+                    Click(f, "buttonOK")
+                End Sub,
+                "FrmNavigate",
+                Sub(f)
+                    top = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(top IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Acme|100", "Bolt|90", "Dyne|80"}, top.Select(Function(r) String.Join("|", r.Split("|"c).Take(2))).ToArray())
+    End Sub
+
+    ''' <summary>The number of records must be given, above 0 and within the rows of the sheet.</summary>
+    <Fact>
+    Public Sub Mnu_TopToLastXRecords_BadNumber_SaysWhatToEnter()
+        For Each n In {"", "0", "11"}
+            Dim a = Book10()
+            a.Press("Mnu_TopToLastXRecords", Answers("FrmTopToLastXRecords",
+                                                     Sub(f)
+                                                         AddIn.Ctl(Of ListBox)(f, "ListBoxValues").SelectedItem = "Amount"
+                                                         AddIn.Ctl(Of TextBox)(f, "TxtRecords").Text = n
+                                                         Click(f, "buttonOK")
+                                                     End Sub))
+            Assert.Equal({If(n = "", "Please enter the Number of records", If(n = "0", "Entered the Number of records must be more than 1",
+                                                                              "Please enter a value less than 10 Records"))}, a.Messages)
+        Next
+    End Sub
 End Class
