@@ -574,4 +574,49 @@ Public Class CurateTests
         PressYes(a, "Mnu_WorksheetToImage", 0)
         Assert.StartsWith("This will create 2  images.", a.Messages(0))
     End Sub
+
+    ''' <summary>Answers the form of that type name (the wait windows shown before it take answer slots too and are
+    ''' left alone; other forms are closed).</summary>
+    Private Shared Function OnForm(name As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Dim one As Action(Of Form) = Sub(f)
+                                         If f.GetType() Is GetType(Form) Then Return
+                                         If Not done AndAlso f.GetType().Name = name Then
+                                             done = True
+                                             act(f)
+                                         Else
+                                             f.Close()
+                                         End If
+                                     End Sub
+        Return Enumerable.Repeat(one, 8).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_HarmoniseData_RemovesSpecialCharactersFromTheTickedColumnsOfTheChosenSheet()
+        Dim a As New AddIn({"Name", "Code", "Amount"}, {"Ab#1 c-d", "X@12", 100}, {"E$e f", "Y-34", -50})
+        a.Press("Mnu_HarmoniseData", OnForm("Frm_HarmoniseData",
+                                            Sub(f)
+                                                AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Sheet1"
+                                                Dim cols = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol")
+                                                Assert.Equal({"Name", "Code", "Amount"}, cols.Items.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray())
+                                                cols.SetItemChecked(2, False)
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            End Sub))
+        Assert.Equal({"Undo Operations is not possible in this function"}, a.Messages)
+        Assert.Equal({"Ab1cd", "Eef"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(3, 1).Value)})
+        Assert.Equal({"X12", "Y34"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
+        Assert.Equal(-50.0, CDbl(a.Sheet.Cells(3, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HarmoniseData_NoSheetChosen_SaysSelectValidWorksheet()
+        Dim a As New AddIn({"Name", "Amount"}, {"Ab#1", 100})
+        a.Press("Mnu_HarmoniseData", OnForm("Frm_HarmoniseData",
+                                            Sub(f)
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                f.Close()
+                                            End Sub))
+        Assert.Equal({"Undo Operations is not possible in this function", "Please select valid worksheet"}, a.Messages)
+        Assert.Equal("Ab#1", CStr(a.Sheet.Cells(2, 1).Value))
+    End Sub
 End Class
