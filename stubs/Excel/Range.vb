@@ -715,7 +715,7 @@ Namespace Microsoft.Office.Interop.Excel
                 For Each c In XLRange(cx.Value).CellsUsed(XLCellsUsedOptions.Contents)
                     Dim t As String
                     If st.LookIn = XlFindLookIn.xlValues OrElse Not c.HasFormula Then
-                        t = If(st.LookIn = XlFindLookIn.xlValues, c.GetFormattedString(), If(CellVariant(c), "").ToString())
+                        t = If(st.LookIn = XlFindLookIn.xlValues OrElse c.Value.IsError, c.GetFormattedString(), If(CellVariant(c), "").ToString())
                     Else
                         t = "=" & c.FormulaA1
                     End If

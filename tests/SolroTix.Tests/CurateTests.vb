@@ -619,4 +619,36 @@ Public Class CurateTests
         Assert.Equal({"Undo Operations is not possible in this function", "Please select valid worksheet"}, a.Messages)
         Assert.Equal("Ab#1", CStr(a.Sheet.Cells(2, 1).Value))
     End Sub
+
+    <Fact>
+    Public Sub Mnu_FixDate_ConvertsTextDatesIntoANewDateColumn()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", "'12/01/2021", 100}, {"Bolt", "'2024-03-07", 50}, {"Cyan", "", 5})
+        a.Press("Mnu_FixDate", OnForm("Frm_FixDates",
+                                      Sub(f)
+                                          AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").SelectedItem = "Booked"
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal("Booked_1", CStr(a.Sheet.Cells(1, 4).Value))
+        Assert.Equal(#2021-12-01#, Date.FromOADate(CDbl(a.Sheet.Cells(2, 4).Value2)))
+        Assert.Equal(#2024-03-07#, Date.FromOADate(CDbl(a.Sheet.Cells(3, 4).Value2)))
+        Assert.Equal("", CStr(a.Sheet.Cells(4, 4).Value))
+        Assert.Equal("m/d/yyyy", CStr(a.Sheet.Cells(2, 4).NumberFormat))
+    End Sub
+
+    ''' <summary>A value DATEVALUE cannot read leaves a #VALUE!: the new column is removed and the user is sent to the
+    ''' custom format option.</summary>
+    <Fact>
+    Public Sub Mnu_FixDate_UnreadableDate_SaysUseCustomFormat()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", "'12/01/2021", 100}, {"Bolt", "'no date", 50})
+        a.Press("Mnu_FixDate", OnForm("Frm_FixDates",
+                                      Sub(f)
+                                          AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").SelectedItem = "Booked"
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub))
+        Assert.Equal({"Please use Custom Format option to fix the date"}, a.Messages)
+        Assert.Null(a.Sheet.Cells(1, 4).Value)
+    End Sub
 End Class
