@@ -375,4 +375,304 @@ Public Class ProfileTests
         Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         Assert.Equal({"Party|Region|Amount|Left_2_Party", "Acme|North|100|Ac", "Bolt|South|50|Bo", "Acme|South|25|Ac", "Bolt|North|10|Bo", "Acme|North|5|Ac"}, grid)
     End Sub
+    ''' <summary>The dialog's answer, then the answer for the result form of that type name; the wait window shown in
+    ''' between takes answers too, so the second is offered several times and acts once.</summary>
+    Private Shared Function Then_(dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         act(f)
+                                     End Sub
+        Return {dialog, one, one, one, one}
+    End Function
+
+    ''' <summary>The rows of the named grid as "cell|cell|..." lines (no header).</summary>
+    Private Shared Function Grid(f As Form, name As String) As List(Of String)
+        Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToList()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_SplitsPairsAtTheMidRangeOfBothFields()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
+        Dim q As New List(Of List(Of String))
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    For i = 1 To 4
+                        q.Add(Grid(f, "DataGridView" & i))
+                    Next
+                    f.Close()
+                End Sub))
+        Assert.True(q.Count = 4, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Amount 10..90 splits at 50, Qty 1..9 at 5; (50, 5) lies on both lines, so it is in every quadrant.
+        Assert.Equal({"10|1|1|1|10|1|Quadrants-1", "50|5|1|1|50|5|Quadrants-1"}, q(0))
+        Assert.Equal({"50|5|1|1|50|5|Quadrants-2", "80|2|1|1|80|2|Quadrants-2"}, q(1))
+        Assert.Equal({"20|8|1|1|20|8|Quadrants-3", "50|5|1|1|50|5|Quadrants-3"}, q(2))
+        Assert.Equal({"50|5|1|1|50|5|Quadrants-4", "90|9|1|1|90|9|Quadrants-4"}, q(3))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_NoPrimaryField_SaysSelectPrimaryField()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9})
+        a.Press("Mnu_Data_Quadrants", Sub(f) Click(f, "Btn_OK"))
+        Assert.Equal({"Please select primary field"}, a.Messages)
+    End Sub
+
+    ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>
+    <Fact>
+    Public Sub NumericJobs_NoNumericColumn_SayNoNumericFieldAvailable()
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Bolt", "South"})
+        a.Press("Mnu_Data_Quadrants")
+        Assert.Equal({"No Numeric Field Available."}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Extract_EmailID_AddsTheAddressesAndKeepsRowsThatHaveOne()
+        Dim a As New AddIn({"Party", "Contact", "Amount"}, {"Acme", "mail ann@acme.com now", 10}, {"Bolt", "none", 90},
+                           {"Cyan", "x bob@cyan.org, eve@cyan.org", 50}, {"Dyne", "", 5})
+        a.Press("Mnu_Extract_EmailID",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_SelectCols"), "Contact")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ValidateDomain").Checked = False ' the domain check needs DNS
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Email_Sheet1")
+        Assert.Equal({"Party", "Contact", "EmailId_Contact", "Amount"}, Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Acme", "ann@acme.com"}, {CStr(ws.Cells(2, 1).Value), CStr(ws.Cells(2, 3).Value)})
+        Assert.Equal({"Cyan", "bob@cyan.org,eve@cyan.org"}, {CStr(ws.Cells(3, 1).Value), CStr(ws.Cells(3, 3).Value)})
+        Assert.Null(ws.Cells(4, 1).Value)
+        Assert.Equal("Acme", CStr(a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(2, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Extract_EmailID_NoColumnTicked_SaysSelectTheColumn()
+        Dim a As New AddIn({"Party", "Contact"}, {"Acme", "ann@acme.com"})
+        a.Press("Mnu_Extract_EmailID", Sub(f) Click(f, "Btn_OK"))
+        Assert.Equal({"Please select the column to extract."}, a.Messages)
+    End Sub
+
+    ''' <summary>Answers each form of the given type names in order (name, action, name, action); wait windows
+    ''' shown in between take answer slots too and are left alone; other forms are closed.</summary>
+    Private Shared Function Answers(name1 As String, act1 As Action(Of Form), Optional name2 As String = Nothing, Optional act2 As Action(Of Form) = Nothing,
+                                    Optional name3 As String = Nothing, Optional act3 As Action(Of Form) = Nothing) As Action(Of Form)()
+        Dim queue As New Queue(Of Tuple(Of String, Action(Of Form)))
+        For Each st In {Tuple.Create(name1, act1), Tuple.Create(name2, act2), Tuple.Create(name3, act3)}
+            If st.Item1 IsNot Nothing Then queue.Enqueue(st)
+        Next
+        Dim one As Action(Of Form) = Sub(f)
+                                         If f.GetType() Is GetType(Form) Then Return ' the wait window
+                                         If queue.Count > 0 AndAlso queue.Peek().Item1 = f.GetType().Name Then
+                                             queue.Dequeue().Item2.Invoke(f)
+                                         Else
+                                             f.Close()
+                                         End If
+                                     End Sub
+        Return Enumerable.Repeat(one, 12).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Statistics_NoFieldTicked_SaysSelectTheFields()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 10}, {"Bolt", -4})
+        a.Press("Mnu_Statistics", Answers("Frm_AnalysisStatistics_Validate_New",
+                                          Sub(f)
+                                              Dim list = AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields")
+                                              For i = 0 To list.Items.Count - 1
+                                                  list.SetItemChecked(i, False)
+                                              Next
+                                              Click(f, "btn_Ok")
+                                          End Sub))
+        Assert.Equal({"Select the fields to find statistics"}, a.Messages)
+    End Sub
+
+    ''' <summary>Ten rows: Acme 4, Bolt 3, Cyan 2, Dyne 1 (amounts 10 to 100, dates in 2024).</summary>
+    Private Shared Function Book10() As AddIn
+        Return New AddIn({"Party", "Amount", "Booked"}, {"Acme", 10, #2024-01-05#}, {"Bolt", 20, #2024-02-05#}, {"Acme", 30, #2024-03-05#},
+                         {"Cyan", 40, #2024-03-09#}, {"Bolt", 50, #2024-04-09#}, {"Cyan", 60, #2024-04-19#}, {"Acme", 70, #2024-05-09#},
+                         {"Dyne", 80, #2024-05-19#}, {"Bolt", 90, #2024-06-09#}, {"Acme", 100, #2024-06-19#})
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Percentile_PutsEachValueInTheTenthOfItsRankByCount()
+        Dim a = Book10()
+        Dim bands As New List(Of String)
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    For i = 1 To 11
+                        bands.Add(AddIn.Ctl(Of TabPage)(f, If(i = 11, "All", "TabPage_Rule" & i)).Text & ": " & String.Join(" ", Grid(f, "DataGridView" & i)))
+                    Next
+                    f.Close()
+                End Sub))
+        ' Counts 4, 3, 2, 1 of 10 rows, in that order; with 4 groups the ranks are 25, 50, 75 and 100 per cent.
+        Assert.Equal({"Percentile: 1-10: ", "Percentile: 11-20: ", "Percentile: 21-30: Acme|4|40", "Percentile: 31-40: ",
+                      "Percentile: 41-50: Bolt|3|30", "Percentile: 51-60: ", "Percentile: 61-70: ", "Percentile: 71-80: Cyan|2|20",
+                      "Percentile: 81-90: ", "Percentile: 91-100: Dyne|1|10", "All: Acme|4|40 Bolt|3|30 Cyan|2|20 Dyne|1|10"}, bands)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Percentile_NoFieldChosen_SaysSelectAnalysisAndSummaryField()
+        Dim a = Book10()
+        a.Press("Mnu_Percentile", Answers("Frm_PercentileAnalysisData", Sub(f) Click(f, "Btn_OK")))
+        Assert.Equal({"Please Select Analysis and Summary field"}, a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Pattern_CountsAndSumsEachIntervalPerGroup()
+        Dim a = Book10()
+        Dim tabs As New List(Of String)
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_Pattern_Result",
+                Sub(f)
+                    For i = 1 To 3
+                        tabs.Add(AddIn.Ctl(Of TabPage)(f, "TabPage_Rule" & i).Text & ": " & String.Join(" ", Grid(f, "DataGridView" & i)))
+                    Next
+                    f.Close()
+                End Sub))
+        ' Amount 10..100 in three intervals 10-39, 40-69, 70-100; per party, fewest rows first.
+        Assert.Equal({"Pattern-1: C 1.1|Bolt|1|20 C 1.1|Acme|2|40",
+                      "Pattern-2: C 2.1|Bolt|1|50 C 2.1|Cyan|2|100",
+                      "Pattern-3: C 3.1|Bolt|1|90 C 3.1|Dyne|1|80 C 3.1|Acme|2|170"}, tabs)
+    End Sub
+
+    ''' <summary>Pattern and Cluster refuse to run before the intervals are filled, with their own message.</summary>
+    <Fact>
+    Public Sub IntervalJobs_NoIntervals_SayFillTheIntervals()
+        For Each job In {"Mnu_Pattern", "Mnu_Data_Cluster"}
+            Dim a = Book10()
+            a.Press(job, Answers(If(job = "Mnu_Pattern", "Frm_Pattern", "Frm_Cluster"),
+                                 Sub(f)
+                                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                     Click(f, "Btn_OK")
+                                 End Sub))
+            Assert.Equal({"Please fill the intervals to Perform Cluster Analysis."}, a.Messages)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ClassifyNew_WritesCountAndSumOfEachValueToASheet()
+        Dim a = Book10()
+        a.Press("Mnu_ClassifyNew", Answers(
+                "Frm_ClassifyTestNewLogic",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' its location dialog is closed: the same workbook
+                    Click(f, "cmdOK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Ext_Classify_")
+        Dim rows = Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        ' Acme 10 + 30 + 70 + 100, Bolt 20 + 50 + 90, Cyan 40 + 60, Dyne 80.
+        Assert.Equal({"ClassifyOn_Party|CountOfParty|SumOfAmount", "Acme|4|210", "Bolt|3|160", "Cyan|2|100", "Dyne|1|80"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ClassifyNew_NoFieldToSum_CountsEachValueOnly()
+        Dim a = Book10()
+        a.Press("Mnu_ClassifyNew", Answers(
+                "Frm_ClassifyTestNewLogic",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                    Click(f, "cmdOK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Ext_Classify_")
+        Dim rows = Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"ClassifyOn_Party|CountOfParty|", "Acme|4|", "Bolt|3|", "Cyan|2|", "Dyne|1|"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Add_Remarks_WritesTheRemarkOnRowsMeetingTheCondition()
+        Dim a = Book10()
+        a.Press("Mnu_Add_Remarks", Answers(
+                "Frm_Add_Remarks",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Party (S)"
+                    AddIn.Ctl(Of ComboBox)(f, "CboFilter1").SelectedItem = "equals"
+                    AddIn.Ctl(Of ComboBox)(f, "CboValue1").Text = "Acme"
+                    AddIn.Ctl(Of TextBox)(f, "Txt_Remark1").Text = "Key"
+                    Click(f, "Btn_OK")
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("AddRemarks")
+        Assert.Equal("Remarks4Conditions", CStr(ws.Cells(1, 4).Value))
+        ' Acme is on rows 1, 3, 7 and 10 of the data.
+        Assert.Equal({"Acme:Key", "Bolt:", "Acme:Key", "Cyan:", "Bolt:", "Cyan:", "Acme:Key", "Dyne:", "Bolt:", "Acme:Key"},
+                     Enumerable.Range(2, 10).Select(Function(r) CStr(ws.Cells(r, 1).Value) & ":" & Trim(CStr(ws.Cells(r, 4).Value))).ToArray())
+        Assert.Equal(100.0, CDbl(ws.Cells(11, 2).Value))
+    End Sub
+
+    ''' <summary>Add Remarks asks first for the load mode, then for a filled condition.</summary>
+    <Fact>
+    Public Sub Mnu_Add_Remarks_Incomplete_SaysWhatIsMissing()
+        Dim a = Book10()
+        a.Press("Mnu_Add_Remarks", Answers("Frm_Add_Remarks",
+                                           Sub(f)
+                                               AddIn.Ctl(Of ComboBox)(f, "CboField1").SelectedItem = "Party (S)"
+                                               f.Close()
+                                           End Sub))
+        Assert.Equal({"First select Load (Manual/Auto) option."}, a.Messages)
+        Dim b = Book10()
+        b.Press("Mnu_Add_Remarks", Answers("Frm_Add_Remarks",
+                                           Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_Manual").Checked = True
+                                               Click(f, "Btn_OK")
+                                           End Sub))
+        Assert.Equal({"Please fill the select options."}, b.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TopToLastXRecords_ListsTheRowsWithTheLargestValues()
+        Dim a = Book10()
+        Dim top As List(Of String) = Nothing
+        a.Press("Mnu_TopToLastXRecords", Answers(
+                "FrmTopToLastXRecords",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "ListBoxValues").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "TxtRecords").Text = "3"
+                    Click(f, "buttonOK")
+                End Sub,
+                "FrmNavigate",
+                Sub(f)
+                    top = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(top IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Acme|100", "Bolt|90", "Dyne|80"}, top.Select(Function(r) String.Join("|", r.Split("|"c).Take(2))).ToArray())
+    End Sub
+
+    ''' <summary>The number of records must be given, above 0 and within the rows of the sheet.</summary>
+    <Fact>
+    Public Sub Mnu_TopToLastXRecords_BadNumber_SaysWhatToEnter()
+        For Each n In {"", "0", "11"}
+            Dim a = Book10()
+            a.Press("Mnu_TopToLastXRecords", Answers("FrmTopToLastXRecords",
+                                                     Sub(f)
+                                                         AddIn.Ctl(Of ListBox)(f, "ListBoxValues").SelectedItem = "Amount"
+                                                         AddIn.Ctl(Of TextBox)(f, "TxtRecords").Text = n
+                                                         Click(f, "buttonOK")
+                                                     End Sub))
+            Assert.Equal({If(n = "", "Please enter the Number of records", If(n = "0", "Entered the Number of records must be more than 1",
+                                                                              "Please enter a value less than 10 Records"))}, a.Messages)
+        Next
+    End Sub
 End Class
