@@ -146,9 +146,10 @@ Namespace Microsoft.Office.Interop.Excel
                       End Sub
             Dim agg = Function(f As PivotField, idx As Integer, sel As IEnumerable(Of Tuple(Of Object(), Object, Object()))) f.Aggregate(sel.Select(Function(x) x.Item3(idx)))
             If colF IsNot Nothing AndAlso dataF.Count > 0 Then
-                put(r, _c0, dataF(0).Caption) : put(r, _c0 + nR, "Column Labels")
+                put(r, _c0, If(dataF.Count = 1, dataF(0).Caption, Nothing)) : put(r, _c0 + nR, "Column Labels")
                 r += 1
                 _colRow = r
+                If dataF.Count > 1 Then r += 1 ' the Values row: each data field's caption under each column item
             End If
             ' header row
             If rowsF.Count <= 1 Then put(r, _c0, If(rowsF.Count = 1, "Row Labels", Nothing)) Else rowsF.Select(Function(f, i) i).ToList().ForEach(Sub(i) put(r, _c0 + i, rowsF(i).Name))
@@ -157,11 +158,18 @@ Namespace Microsoft.Office.Interop.Excel
                 If dataF.Count > 0 Then
                     For Each ci In colItems
                         Dim k = KeyText(ci)
-                        put(r, _c0 + nR + valueCols.Count, ci)
-                        valueCols.Add(Function(sel) agg(dataF(0), 0, sel.Where(Function(x) KeyText(x.Item2) = k)))
+                        put(_colRow, _c0 + nR + valueCols.Count, ci)
+                        For d = 0 To dataF.Count - 1
+                            Dim dd = d
+                            If dataF.Count > 1 Then put(r, _c0 + nR + valueCols.Count, dataF(d).Caption)
+                            valueCols.Add(Function(sel) agg(dataF(dd), dd, sel.Where(Function(x) KeyText(x.Item2) = k)))
+                        Next
                     Next
-                    put(r, _c0 + nR + valueCols.Count, "Grand Total")
-                    valueCols.Add(Function(sel) agg(dataF(0), 0, sel))
+                    For d = 0 To dataF.Count - 1
+                        Dim dd = d
+                        put(_colRow, _c0 + nR + valueCols.Count, If(dataF.Count = 1, "Grand Total", "Total " & dataF(d).Caption))
+                        valueCols.Add(Function(sel) agg(dataF(dd), dd, sel))
+                    Next
                 End If
             Else
                 For i = 0 To dataF.Count - 1

@@ -1,0 +1,80 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+' Group Investigate: result checks of jobs whose other paths Investigate1Tests and Investigate3Tests cover.
+Public Class Investigate4Tests
+    Private Shared ReadOnly Mixed As Object()() = {
+        New Object() {"Party", "Region", "Amount", "Qty", "InvDate"},
+        New Object() {"Acme", "North", 100, 1, New Date(2024, 1, 5)},
+        New Object() {"Bolt", "South", 250, 2, New Date(2024, 2, 10)},
+        New Object() {"Acme", "North", 40, 3, New Date(2024, 2, 20)},
+        New Object() {"Core", "East", 1000, 4, New Date(2024, 3, 1)},
+        New Object() {"Bolt", "South", 60, 5, New Date(2024, 3, 15)}}
+
+    ''' <summary>Presses the button (again, up to 3 times, until the job shows its first form or a message: see Investigate1Tests).</summary>
+    Private Shared Sub Press(a As AddIn, button As String, ParamArray answers As Action(Of Form)())
+        Dim answered = False
+        Dim wrapped = answers.Select(Function(x) CType(Sub(f As Form)
+                                                            answered = True
+                                                            x(f)
+                                                        End Sub, Action(Of Form))).ToArray()
+        For i = 1 To 3
+            a.Press(button, If(answered, answers, wrapped))
+            If answered OrElse a.Messages.Count > 0 Then Exit For
+        Next
+    End Sub
+
+    Private Shared Sub Pick(combo As ComboBox, text As String)
+        combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)
+    End Sub
+
+    ''' <summary>Clicks the button after the answer returns (so its message boxes are answered too), then closes the
+    ''' form if the job left it open.</summary>
+    Private Shared Sub Click(f As Form, name As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, name).PerformClick()
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    Private Shared Function Row(ws As Object, r As Integer, cols As Integer) As String
+        Return String.Join("|", Enumerable.Range(1, cols).Select(Function(c) CStr(ws.Cells(r, c).Value)))
+    End Function
+
+    Private Shared Function StratifyCharacter(dropColumnTotals As Boolean) As Object
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_StratifyCharacter", Sub(f)
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat"), "Party")
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToTotal"), "Amount")
+                                              Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                              If dropColumnTotals Then
+                                                  AddIn.Ctl(Of CheckBox)(f, "Chk_ColumnTotal").Checked = False
+                                                  AddIn.Ctl(Of CheckBox)(f, "Chk_DisplayCount").Checked = True
+                                              End If
+                                              AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "2"
+                                              AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                              Click(f, "buttonOk")
+                                          End Sub)
+        Return a.Excel.ActiveWorkbook.Worksheets("3D_CharacterStratify")
+    End Function
+
+    ''' <summary>Party in strata of 2 letters (a-b, c-d, ...): rows counted and Amount summed by month of InvDate (a text
+    ''' month, so sorted as text), with the "Sum of" captions stripped and the strata header renamed "Range".</summary>
+    <Fact>
+    Public Sub Mnu_StratifyCharacter_CountsAndSumsEachStratumByMonth()
+        Dim ws = StratifyCharacter(False)
+        Assert.Equal({"|Feb 2024||Jan 2024||Mar 2024||Total  Count_Party|Total  Sum_Amount",
+                      "Range| Count_Party| Sum_Amount| Count_Party| Sum_Amount| Count_Party| Sum_Amount||",
+                      "Strata 1 a To b|2|290|1|100|1|60|4|450", "Strata 2 c To d|||||1|1000|1|1000",
+                      "Grand Total|2|290|1|100|2|1060|5|1450"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 9)).ToArray())
+    End Sub
+
+    ''' <summary>Column totals unticked: the total columns of the Amount count and sum are found by their labels and deleted.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyCharacter_WithoutColumnTotals_DeletesTheTotalColumns()
+        Dim ws = StratifyCharacter(True)
+        Assert.Equal({"|Feb 2024|||Jan 2024|||Mar 2024|||Total  Count_Party|",
+                      "Range| Count_Party| Count_Amount| Sum_Amount| Count_Party| Count_Amount| Sum_Amount| Count_Party| Count_Amount| Sum_Amount||",
+                      "Grand Total|2|2|290|1|1|100|2|2|1060|5|"}, {1, 2, 5}.Select(Function(r) Row(ws, r, 12)).ToArray())
+    End Sub
+End Class
