@@ -368,8 +368,6 @@ Namespace Microsoft.Office.Interop.Excel
             Return arr
         End Function
         Friend Sub PutValues(v As Object, parse As Boolean)
-            ' As in Excel, writing to cells ends the copy mode (a later Insert inserts blank cells).
-            Sheet.Application.CutCopyMode = 0
             If TypeOf v Is Range Then v = DirectCast(v, Range).Value
             Dim arr = TryCast(v, Array)
             If arr IsNot Nothing AndAlso Not TypeOf v Is String Then
@@ -446,7 +444,6 @@ Namespace Microsoft.Office.Interop.Excel
             Set(value As Object)
                 Dim s = If(value, "").ToString()
                 If Not s.StartsWith("=") OrElse s.Length = 1 Then PutValues(value, True) : Return
-                Sheet.Application.CutCopyMode = 0
                 For Each x In Areas
                     For rr = x.R1 To x.R2
                         For cc = x.C1 To x.C2
@@ -567,6 +564,8 @@ Namespace Microsoft.Office.Interop.Excel
                     app.Clip = New Range(Sheet, s, clip.Mode)
                 End If
                 app.PasteClip(target, XlPasteType.xlPasteAll, False, False)
+                ' As in Excel, inserting the copied cells ends the copy mode (a later Insert inserts blank cells).
+                app.CutCopyMode = 0
             End If
             Sheet.Changed()
             Return True
