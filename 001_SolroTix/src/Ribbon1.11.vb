@@ -118,11 +118,11 @@ Partial Public Class Ribbon1
                         ' "Yes" for background mode. Resetting it to "No" here stops that value
                         ' from carrying into the join dialog.
                         BG_JoinFiles = "No"
-                        Dim frm As New FrmJoinFiles()
+                        Dim frm As New FrmJoinFiles1()
                         frm.ShowDialog()
                     Else
                         BG_JoinFiles = "No"
-                        Dim frm1 As New FrmJoinFiles()
+                        Dim frm1 As New FrmJoinFiles1()
                         frm1.ShowDialog()
                     End If
                 ElseIf Msg = Windows.Forms.DialogResult.No Then

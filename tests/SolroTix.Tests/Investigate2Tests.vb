@@ -31,6 +31,78 @@ Public Class Investigate2Tests
                                  End Sub))
     End Sub
 
+    ''' <summary>The book with a second sheet "Rates" (first row the header), saved, Sheet1 active.</summary>
+    Private Shared Function TwoSheets(ParamArray rows As Object()()) As AddIn
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Rates"
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+            Next
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Return a
+    End Function
+
+    Private Shared Function Dump(a As AddIn) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            sb.AppendLine("== " & ws.Name)
+            For r = 1 To 8
+                sb.AppendLine(String.Join(" | ", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value))))
+            Next
+        Next
+        Return sb.AppendLine("msgs: " & String.Join(" / ", a.Messages)).ToString()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_JoinFiles_MatchFromBothAddsTheSecondarySheetsColumns()
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        a.YesAnswers = 1 ' the second file has unique values
+        a.Press("Mnu_JoinFiles",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecFile"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "lst_PriFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "lst_SecFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Btn_Eql").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTabl").Checked = True
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"p_Party", "p_Region", "p_Amount", "Rates_Party", "Rates_Rate"}, Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
+        Assert.Null(ws.Cells(5, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Probe()
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        Dim grid As String = ""
+        a.Press("Mnu_SimpleJoin",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
+                    Dim p = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_PrimaryFields")
+                    AddIn.Tick(p, "Party")
+                    p.SelectedItem = "Party"
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondaryFields"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CboGroupBy"), "Rate")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_AllInPrimary").Checked = True
+                    Click(f, "buttonOK")
+                End Sub, Sub(f)
+                    grid &= f.Name
+                    For Each g In f.Controls.Find("DataGridView1", True)
+                        For Each row As DataGridViewRow In CType(g, DataGridView).Rows
+                            grid &= String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value & ""))) & vbLf
+                        Next
+                    Next
+                    f.Close()
+                End Sub)
+        Throw New Exception(grid & vbLf & Dump(a))
+    End Sub
+
     <Fact>
     Public Sub Mnu_ECE_ListToFilter_ExtractsTheRowsWithTheListedValue()
         Dim a = Book()
