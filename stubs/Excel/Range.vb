@@ -743,7 +743,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Dim cx = Clip(x)
                 If Not cx.HasValue Then Continue For
                 For Each c In XLRange(cx.Value).CellsUsed(XLCellsUsedOptions.Contents).ToList()
-                    Dim t = If(c.HasFormula, "=" & c.FormulaA1, If(CellVariant(c), "").ToString())
+                    Dim t = If(c.HasFormula, "=" & c.FormulaA1, If(c.Value.IsError, c.Value.ToString(), If(CellVariant(c), "").ToString())) ' an error constant reads as its text, e.g. #N/A
                     If Not rx.IsMatch(t) Then Continue For
                     Dim nt = rx.Replace(t, rep)
                     If nt <> t Then

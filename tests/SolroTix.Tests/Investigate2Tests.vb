@@ -78,29 +78,27 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
-    Public Sub Probe()
+    Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
-        Dim grid As String = ""
         a.Press("Mnu_SimpleJoin",
                 Sub(f)
                     Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
-                    Dim p = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_PrimaryFields")
+                    Dim p = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_PrimaryFields"), s = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondaryFields")
                     AddIn.Tick(p, "Party")
                     p.SelectedItem = "Party"
-                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondaryFields"), "Party")
+                    AddIn.Tick(s, "Party")
+                    s.SelectedItem = "Party"
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CboGroupBy"), "Rate")
-                    AddIn.Ctl(Of CheckBox)(f, "Chk_AllInPrimary").Checked = True
-                    Click(f, "buttonOK")
-                End Sub, Sub(f)
-                    grid &= f.Name
-                    For Each g In f.Controls.Find("DataGridView1", True)
-                        For Each row As DataGridViewRow In CType(g, DataGridView).Rows
-                            grid &= String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value & ""))) & vbLf
-                        Next
+                    For Each c In {"Chk_FullyMatched", "Chk_AllInPrimary", "Chk_NotInSecondary"}
+                        AddIn.Ctl(Of CheckBox)(f, c).Checked = True
                     Next
-                    f.Close()
+                    Click(f, "buttonOK")
                 End Sub)
-        Throw New Exception(grid & vbLf & Dump(a))
+        Dim col = Function(ws As Object, c As Integer) Enumerable.Range(1, 5).Select(Function(r) CStr(ws.Cells(r, c).Value)).ToArray()
+        Assert.Equal({"Rate", "1.5", "2", "1.5", "0"}, col(SheetNamed(a, "QJ_AllInPrimary"), 4))
+        Assert.Equal({"Party", "Acme", "Beta", "Acme", Nothing}, col(SheetNamed(a, "QJ_FullyMatched"), 1))
+        Assert.Equal({"Party", "Gamma", Nothing, Nothing, Nothing}, col(SheetNamed(a, "QJ_NotInSecondary"), 1))
+        Assert.Null(a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(1, 4).Value) ' the looked-up column is taken off the primary sheet again
     End Sub
 
     <Fact>
