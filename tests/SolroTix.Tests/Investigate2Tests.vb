@@ -77,6 +77,57 @@ Public Class Investigate2Tests
         Assert.Null(ws.Cells(5, 1).Value)
     End Sub
 
+    Private Shared Function Grid(f As Form, Optional name As String = "DataGridView1") As String
+        Dim s = ""
+        For Each g In f.Controls.Find(name, True)
+            For Each row As DataGridViewRow In CType(g, DataGridView).Rows
+                If Not row.IsNewRow Then s &= String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value & ""))) & vbLf
+            Next
+        Next
+        Return s
+    End Function
+
+    <Fact>
+    Public Sub Mnu_JoinAndCompute2Files_TotalsBothSheetsByTheCompareField()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Press("Mnu_JoinAndCompute2Files",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "JoinAndCompute2Files")
+        Dim rows = Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray()
+        ' matched parties, then those only in the primary sheet, then those only in the secondary sheet
+        Assert.Equal({"Party|Pri_Amount|Sec_Paid", "Acme|150|120", "Beta|200|200", "Gamma|75|", "Delta||9", "||"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_JoinAndComputeMultiple_TotalsEachAddedSheetBesideThePrimaryTotals()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Press("Mnu_JoinAndComputeMultiple",
+                Sub(f)
+                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                    sec.SelectedItem = "Rates"
+                    AddIn.Tick(sec, "Rates")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub)
+        Assert.Contains("Fields added successfully.", a.Messages)
+        Dim ws = SheetNamed(a, "JoinAndComputeMultipleFiles")
+        ' only the parties found in every sheet
+        Assert.Equal({"Party|1_Amount|2_Paid", "Acme|150|120", "Beta|200|200", "||"},
+                     Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
