@@ -129,6 +129,29 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Link_Analysis_TwoFilesWritesFullyMatchedAndOnlyInPrimarySheets()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick() ' returns when the file selection below is answered
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_FullyMatched").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Only_In_Primary").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim rows = Function(ws As Object) Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"p_Party|p_Region|p_Amount|s_Party|s_Paid", "Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120", "||||"},
+                     rows(SheetNamed(a, "Fully_Matched")))
+        Assert.Equal({"p_Party|p_Region|p_Amount||", "Gamma|North|75||", "||||", "||||", "||||"}, rows(SheetNamed(a, "Only_In_Primary")))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
