@@ -666,4 +666,16 @@ Namespace Global.System.Data.OleDb
         End Function
     End Class
 
+    ' The collation of date columns: Access compares a date with a date text (e.g. Format(x,'dd-MMM-yyyy')) as dates.
+    <SqliteFunction(Name:="ACEDATE", FuncType:=FunctionType.Collation)>
+    Friend Class AccDateCollation : Inherits SqliteFunction
+        Public Overrides Function Compare(param1 As String, param2 As String) As Integer
+            If Not (AceValue.IsIsoDate(param1) AndAlso AceValue.IsIsoDate(param2)) Then
+                Dim d1 = AceValue.ToDate(param1), d2 = AceValue.ToDate(param2)
+                If d1.HasValue AndAlso d2.HasValue Then Return d1.Value.CompareTo(d2.Value)
+            End If
+            Return String.CompareOrdinal(param1, param2)
+        End Function
+    End Class
+
 End Namespace

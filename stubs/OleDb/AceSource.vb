@@ -642,7 +642,7 @@ Namespace Global.System.Data.OleDb
                     Dim nf = ws.Cell(first + fr, c1 + c).Style.NumberFormat
                     If {5, 6, 7, 8, 42, 44}.Contains(nf.NumberFormatId) OrElse Regex.IsMatch(If(nf.Format, ""), "[$€£₹¥]") Then decls(c) = "CURRENCY"
                 ElseIf dates > texts AndAlso dates >= bools Then
-                    decls(c) = "ACEDATE"
+                    decls(c) = "ACEDATE COLLATE ACEDATE"
                 ElseIf bools > texts Then
                     decls(c) = "YESNO"
                 End If
