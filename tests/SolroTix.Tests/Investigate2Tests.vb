@@ -151,6 +151,74 @@ Public Class Investigate2Tests
         Assert.Equal({"p_Party|p_Region|p_Amount||", "Gamma|North|75||", "||||", "||||", "||||"}, rows(SheetNamed(a, "Only_In_Primary")))
     End Sub
 
+    ''' <summary>The grid of the result form (FrmNavigate) as "a|b|c" rows; given to each form after the dialog, as the
+    ''' wait window may come before or after the result form.</summary>
+    Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
+        Return Sub(r)
+                   If r.Name <> "FrmNavigate" Then Return
+                   For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
+                       If Not row.IsNewRow Then found.Add(String.Join("|", Enumerable.Range(0, cols).Select(Function(c) CStr(row.Cells(c).Value & ""))))
+                   Next
+                   r.Close()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Totals_ShowsTheRowsOfGroupsWhoseTwoTotalsDiffer()
+        Dim a As New AddIn({"Party", "Booked", "Paid", "Dated"}, {"Acme", 100, 100, #1/5/2024#}, {"Beta", 200, 150, #2/5/2024#},
+                           {"Acme", 50, 60, #3/5/2024#}, {"Gamma", 75, 75, #4/5/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Totals",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleSheet").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriCol"), "Booked")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecCol"), "Paid")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                    Click(f, "btn_Validate")
+                End Sub, res, res, res)
+        ' Acme 150 / 160 and Beta 200 / 150 differ, Gamma tallies
+        Assert.Equal({"Acme|100|100", "Acme|50|60", "Beta|200|150"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Date_ShowsTheSecondaryDatesBeyondThePrimaryPeriod()
+        Dim a As New AddIn({"Party", "Invoiced", "Paid"}, {"Acme", #1/5/2024#, #1/20/2024#}, {"Beta", #2/5/2024#, #2/10/2024#},
+                           {"Gamma", #3/5/2024#, #4/15/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Date",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleSheet").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriDateCol"), "Invoiced")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecDateCol"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_outliers").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                    ' the period of the primary dates (the form fills it in itself on Windows; Mono's DateTimePicker.Text cannot parse without a CustomFormat)
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriFrom").Value = #1/5/2024#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriTo").Value = #3/5/2024#
+                    Click(f, "btn_Validate")
+                End Sub, res, res, res)
+        ' Paid dates outside 5 Jan - 5 Mar 2024: only Gamma's
+        Assert.Equal({"Gamma|03/05/2024|04/15/2024"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Probe()
+        Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"V1", "Cash", 100}, {"V1", "Acme", -100}, {"V2", "Bank", 50},
+                           {"V2", "Beta", -50}, {"V3", "Cash", 30}, {"V3", "Acme", -30})
+        a.Press("Mnu_ECE_FilterAndExtract",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Ledger")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Acme")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectCommonFlds"), "Voucher")
+                    Click(f, "cmdOK")
+                End Sub)
+        Throw New Exception(Dump(a))
+    End Sub
+
     <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
