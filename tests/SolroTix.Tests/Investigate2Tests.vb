@@ -205,18 +205,39 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
-    Public Sub Probe()
+    Public Sub Mnu_ECE_FilterAndExtract_ShowsEveryRowOfTheVouchersThatHoldTheValue()
         Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"V1", "Cash", 100}, {"V1", "Acme", -100}, {"V2", "Bank", 50},
                            {"V2", "Beta", -50}, {"V3", "Cash", 30}, {"V3", "Acme", -30})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
         a.Press("Mnu_ECE_FilterAndExtract",
                 Sub(f)
                     Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Ledger")
                     AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Acme")
                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectCommonFlds"), "Voucher")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
                     Click(f, "cmdOK")
-                End Sub)
-        Throw New Exception(Dump(a))
+                End Sub, res, res, res)
+        ' Acme is in V1 and V3: both whole vouchers
+        Assert.Equal({"V1|Cash|100", "V1|Acme|-100", "V3|Cash|30", "V3|Acme|-30"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_QueryByValues_ExtractsTheRowsMeetingTheBuiltCondition()
+        Dim a = Book()
+        Dim condition As String = Nothing
+        a.Press("Mnu_QueryByValues",
+                Sub(f) f.BeginInvoke(New Action(Sub() ' choosing the column shows the wait window
+                                                    AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
+                                                    AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
+                                                    AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "75"
+                                                    condition = AddIn.Ctl(Of Control)(f, "RTB").Text
+                                                    Click(f, "LoadQuery")
+                                                End Sub)))
+        Assert.Equal("[Amount] >= 75", condition)
+        Dim ws = SheetNamed(a, "QueryByExample")
+        Assert.Equal({"Acme|100", "Beta|200", "Gamma|75", "|"}, Enumerable.Range(2, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value).ToArray())
     End Sub
 
     <Fact>
