@@ -241,6 +241,60 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Appand_AppendsTheTickedSheetWithTheSourceSheetName()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        a.Press("Mnu_Appand",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles"), "Rates")
+                                                    Click(f, "buttonOK")
+                                                End Sub)))
+        Dim ws = SheetNamed(a, "AppendFiles")
+        Assert.Equal({"CorrLedgerName|Party|Amount", "Sheet1|Acme|100", "Sheet1|Beta|200", "Sheet1|Acme|50", "Sheet1|Gamma|75", "Rates|Delta|10", "Rates|Acme|20", "||"},
+                     Enumerable.Range(1, 8).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_UnmatchedColumn_AppendsWithTheColumnsOfBothSheets()
+        Dim a = TwoSheets({"Party", "Amount", "Note"}, {"Delta", 10, "late"}, {"Acme", 20, "ok"})
+        Dim unmatched As String = Nothing
+        a.Press("Mnu_UnmatchedColumn",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecondaryFile"), "Rates")
+                                                    unmatched = String.Join(",", AddIn.Ctl(Of ListBox)(f, "lb_NonMatchingCols").Items.Cast(Of Object))
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_allCols").Checked = True
+                                                    Click(f, "btn_Ok")
+                                                End Sub)))
+        Assert.Equal("Region(Primary),Note(Secondary)", unmatched)
+        Dim ws = SheetNamed(a, "AllPrimary&Secondary")
+        Dim rows = Enumerable.Range(1, 8).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) Trim(CStr(ws.Cells(r, c).Value))))).ToArray()
+        Assert.Equal({"WorkSheetName|Party|Amount|Region|Note", "Sheet1|Acme|100|North|", "Sheet1|Beta|200|South|", "Sheet1|Acme|50|South|",
+                      "Sheet1|Gamma|75|North|", "Rates|Delta|10||late", "Rates|Acme|20||ok", "||||"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Probe()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount"}, {"Acme", "Beta", 100}, {"Gamma", "Acme", 200}, {"Delta", "Gamma", 50}, {"Acme", "Acme", 25})
+        Dim g As New List(Of String)
+        Dim res = ResultGrid(g)
+        a.Press("Mnu_Duplicates",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Try
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_Primary").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                                                    g.Add(String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "lstSelFldsToDisplay").CheckedItems.Cast(Of Object)))
+                                                    Click(f, "Btn_OK")
+                                                    Catch ex As Exception
+                                                     Console.WriteLine("EXC " & ex.ToString())
+                                                     f.Close()
+                                                    End Try
+                                                End Sub)), res, res, res, res)
+        Throw New Exception(String.Join(vbLf, g) & Dump(a))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
