@@ -272,26 +272,22 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
-    Public Sub Probe()
-        Dim a As New AddIn({"Buyer", "Seller", "Amount"}, {"Acme", "Beta", 100}, {"Gamma", "Acme", 200}, {"Delta", "Gamma", 50}, {"Acme", "Acme", 25})
-        Dim g As New List(Of String)
-        Dim res = ResultGrid(g)
+    Public Sub Mnu_Duplicates_ShowsTheRowsWhoseValueStandsInBothColumns()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
+                           {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
         a.Press("Mnu_Duplicates",
                 Sub(f) f.BeginInvoke(New Action(Sub()
-                                                    Try
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_Primary").Checked = True
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
-                                                    g.Add(String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "lstSelFldsToDisplay").CheckedItems.Cast(Of Object)))
                                                     Click(f, "Btn_OK")
-                                                    Catch ex As Exception
-                                                     Console.WriteLine("EXC " & ex.ToString())
-                                                     f.Close()
-                                                    End Try
                                                 End Sub)), res, res, res, res)
-        Throw New Exception(String.Join(vbLf, g) & Dump(a))
+        ' Acme and Gamma are Buyers found among the Sellers; the details are the rows holding the value in both columns
+        Assert.Equal({"Acme|Acme|25"}, found.ToArray())
     End Sub
 
     <Fact>
