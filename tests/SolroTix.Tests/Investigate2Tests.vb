@@ -155,11 +155,14 @@ Public Class Investigate2Tests
     ''' wait window may come before or after the result form.</summary>
     Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
         Return Sub(r)
-                   If r.Name <> "FrmNavigate" Then Return
-                   For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
-                       If Not row.IsNewRow Then found.Add(String.Join("|", Enumerable.Range(0, cols).Select(Function(c) CStr(row.Cells(c).Value & ""))))
-                   Next
-                   r.Close()
+                   If Not TypeOf r Is SolroTix.FrmNavigate Then Return
+                   Try
+                       For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
+                           If Not row.IsNewRow Then found.Add(String.Join("|", Enumerable.Range(0, Math.Min(cols, row.Cells.Count)).Select(Function(c) CStr(row.Cells(c).Value & ""))))
+                       Next
+                   Finally
+                       r.Close()
+                   End Try
                End Sub
     End Function
 
@@ -288,6 +291,23 @@ Public Class Investigate2Tests
                                                 End Sub)), res, res, res, res)
         ' Acme and Gamma are Buyers found among the Sellers; the details are the rows holding the value in both columns
         Assert.Equal({"Acme|Acme|25"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
+        Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 5)
+        a.Press("Mnu_AnalyticalReview",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_LatestValues"), "Booked")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_ComparitiveValues"), "Paid")
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_Difference").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Party")
+                                                    Click(f, "btn_Ok")
+                                                End Sub)), res, res, res, res)
+        ' only the rows that differ: 200 - 150 = 50 (33.333 % of 150), 80 - 100 = -20 (-20 %)
+        Assert.Equal({"Beta|200|150|50|33.333", "Gamma|80|100|-20|-20"}, found.ToArray())
     End Sub
 
     <Fact>
