@@ -483,6 +483,12 @@ Namespace Global.ADOR
                 Return f
             End Get
         End Property
+        ' Fields(i) read late-bound: with two properties named Fields the late binder does not go on to the default Item.
+        Public Shadows ReadOnly Property Fields(Index As Object) As Global.ADODB.Field
+            Get
+                Return f(Index)
+            End Get
+        End Property
     End Class
 
     <ProgId("ADOR.Recordset")>

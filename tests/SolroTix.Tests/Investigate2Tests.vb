@@ -311,6 +311,27 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Back_Dated_Trans_MarksAndExtractsTheEntriesDatedBeforeAnEarlierOne()
+        Dim a As New AddIn({"VchNo", "Dated", "Amount"}, {1, #1/1/2024#, 10}, {2, #1/5/2024#, 20}, {3, #1/3/2024#, 30}, {4, #1/10/2024#, 40}, {5, #1/9/2024#, 50})
+        a.Press("Mnu_Back_Dated_Trans",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectPrimaryField"), "VchNo")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectDateField"), "Dated")
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_DispBackDated").Checked = True
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_AddComments").Checked = True
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractResults").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_OriginalData").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "VchNo", "Dated", "Amount")
+                                                    Click(f, "btn_OK")
+                                                End Sub)))
+        ' 3 (3 Jan) comes after 2 (5 Jan), 5 (9 Jan) after 4 (10 Jan)
+        Dim marked = SheetNamed(a, "Sheet1_BD_C")
+        Assert.Equal({"BackDatedEntries", "", "", "Y", "", "Y"}, Enumerable.Range(1, 6).Select(Function(r) CStr(marked.Cells(r, 4).Value) & "").ToArray())
+        Dim extracted = SheetNamed(a, "Sheet1_BD_E")
+        Assert.Equal({"VchNo", "3", "5", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(extracted.Cells(r, 1).Value) & "").ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
