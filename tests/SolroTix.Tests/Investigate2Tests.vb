@@ -332,6 +332,22 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Consolidate_CountsAndSumsEachValueOverTheSheets()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        a.Press("Mnu_Consolidate",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), "Sheet1")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondarySheet"), "Rates")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SummaryFld"), "Amount")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GroupByFld"), "Party")
+                                                    Click(f, "Btn_OK")
+                                                End Sub)))
+        Dim ws = SheetNamed(a, "Consolidate_Result")
+        Assert.Equal({"Party|Cnt_Amount|Sum_Amount", "Acme|3|170", "Beta|1|200", "Delta|1|10", "Gamma|1|75", "||"},
+                     Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
