@@ -348,6 +348,22 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_DataAggregation_CollatesTheRangeOfEachTickedSheet()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        a.Press("Mnu_DataAggregation",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkBook").Checked = True
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A2"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "C3"
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet"), "Sheet1", "Rates")
+                                                    Click(f, "cmdOK")
+                                                End Sub)))
+        Dim ws = SheetNamed(a, "Collate")
+        Assert.Equal({"Worksheet Name|Column_1|Column_3", "Rates|Delta|10", "|Acme|20", "Sheet1|Acme|100", "|Beta|200", "||"},
+                     Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
