@@ -364,6 +364,23 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_CompareTbs_ShowsTheRowsMatchedInBothSheets()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 5)
+        a.Press("Mnu_CompareTbs",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
+                                                    Click(f, "buttonOK")
+                                                End Sub)), res, res, res, res)
+        Assert.Equal({"Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120"}, found.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
