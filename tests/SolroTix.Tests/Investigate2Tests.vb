@@ -381,6 +381,26 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Authentication_ShowsTheSamePartyRowsWhoseAmountsDiffer()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 100}, {"Beta", 150}, {"Gamma", 75})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 5)
+        a.Press("Mnu_Authentication",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboAuthSecFile"), "Rates")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthPriFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecFlds").SelectedItem = "Party"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboString"), "Equals")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthNumPriFlds").SelectedItem = "Amount"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecNumFlds").SelectedItem = "Paid"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboInteger"), "<>")
+                                                    Click(f, "buttonOK")
+                                                End Sub)), res, res, res, res)
+        ' Party equal and Amount <> Paid: Beta 200 / 150, Acme 50 / 100 (Acme 100 / 100 and Gamma 75 / 75 tally)
+        Assert.Equal({"Beta|South|200|Beta|150", "Acme|South|50|Acme|100"}, found.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
