@@ -401,6 +401,50 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_3WayMatching_ShowsTheRowsMatchedInAllThreeSheets()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim third = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        third.Name = "Third"
+        For Each rc In {({1, 1, "Party"}), ({1, 2, "Note"}), ({2, 1, "Acme"}), ({2, 2, "ok"}), ({3, 1, "Gamma"}), ({3, 2, "late"})}
+            third.Cells(rc(0), rc(1)).Value = rc(2)
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.YesAnswers = 1 ' the second and third sheets have unique values
+        Dim found As New List(Of String), condition As String = Nothing
+        Dim res = ResultGrid(found, 7)
+        a.Press("Mnu_3WayMatching",
+                Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Rates")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Third")
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                                                    condition = String.Join(";", AddIn.Ctl(Of ListBox)(f, "Lst_Condition").Items.Cast(Of Object))
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+                                                    Click(f, "cmdOK")
+                                                End Sub)), res, res, res, res)
+        Assert.Equal("pf.[Party] = sf.[Party] AND pf.[Party] = tf.[Party]", condition)
+        ' only Acme stands in all three sheets
+        Assert.Equal({"Acme|North|100|Acme|120|Acme|ok", "Acme|South|50|Acme|120|Acme|ok"}, found.ToArray())
+    End Sub
+
+    ''' <summary>The join dialogs pressed OK with nothing chosen stop with their own message.</summary>
+    <Theory>
+    <InlineData("Mnu_JoinFiles", "Btn_Ok", "Select at least one option")>
+    <InlineData("Mnu_SimpleJoin", "buttonOK", "Please select primary file field to join")>
+    <InlineData("Mnu_CompareTbs", "buttonOK", "Select at least one option")>
+    <InlineData("Mnu_JoinAndCompute2Files", "Btn_OK", "Select Compare by field")>
+    Public Sub JoinDialogsWithNothingChosenGiveTheirMessage(button As String, ok As String, message As String)
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        a.YesAnswers = 1 ' Join Files first asks whether the second file has unique values
+        a.Press(button, Sub(f) Click(f, ok))
+        Assert.True(a.Messages.Contains(message), String.Join("|", a.Messages))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
         a.Press("Mnu_SimpleJoin",
