@@ -47,17 +47,6 @@ Public Class Investigate2Tests
         Return a
     End Function
 
-    Private Shared Function Dump(a As AddIn) As String
-        Dim sb As New System.Text.StringBuilder
-        For Each ws In a.Excel.ActiveWorkbook.Worksheets
-            sb.AppendLine("== " & ws.Name)
-            For r = 1 To 8
-                sb.AppendLine(String.Join(" | ", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value))))
-            Next
-        Next
-        Return sb.AppendLine("msgs: " & String.Join(" / ", a.Messages)).ToString()
-    End Function
-
     <Fact>
     Public Sub Mnu_JoinFiles_MatchFromBothAddsTheSecondarySheetsColumns()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
@@ -76,16 +65,6 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
         Assert.Null(ws.Cells(5, 1).Value)
     End Sub
-
-    Private Shared Function Grid(f As Form, Optional name As String = "DataGridView1") As String
-        Dim s = ""
-        For Each g In f.Controls.Find(name, True)
-            For Each row As DataGridViewRow In CType(g, DataGridView).Rows
-                If Not row.IsNewRow Then s &= String.Join("|", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) CStr(c.Value & ""))) & vbLf
-            Next
-        Next
-        Return s
-    End Function
 
     <Fact>
     Public Sub Mnu_JoinAndCompute2Files_TotalsBothSheetsByTheCompareField()
