@@ -4,6 +4,11 @@ Imports Xunit
 ''' <summary>Jobs of the ribbon group Investigate, second half, run through the add-in as the ribbon joins them.</summary>
 Public Class Investigate2Tests
 
+    ''' <summary>A wait window left open by an earlier job would take this test's first answer: closed first.</summary>
+    Public Sub New()
+        WINCER_PF.processThread.Close()
+    End Sub
+
     Private Shared Function Book() As AddIn
         Return New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200},
                          {"Acme", "South", 50}, {"Gamma", "North", 75})
@@ -47,6 +52,15 @@ Public Class Investigate2Tests
         Return a
     End Function
 
+    ''' <summary>Answers the dialog of that name even when another window (left open by an earlier job) was given
+    ''' this answer; the answers after it (ResultGrid) leave the dialog alone.</summary>
+    Private Shared Function Dialog(name As String, act As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dim d = If(f.Name = name, f, Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = name))
+                   If d IsNot Nothing Then d.BeginInvoke(New Action(Sub() act(d)))
+               End Sub
+    End Function
+
     <Fact>
     Public Sub Mnu_JoinFiles_MatchFromBothAddsTheSecondarySheetsColumns()
         Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
@@ -86,7 +100,8 @@ Public Class Investigate2Tests
     <Fact>
     Public Sub Mnu_JoinAndComputeMultiple_TotalsEachAddedSheetBesideThePrimaryTotals()
         Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
-        a.Press("Mnu_JoinAndComputeMultiple",
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_JoinAndComputeMultiple", Dialog("Frm_JoinAndComputeMultipleFiles",
                 Sub(f)
                     Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
                     sec.SelectedItem = "Rates"
@@ -99,7 +114,7 @@ Public Class Investigate2Tests
                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                                  If f.Visible Then f.Close()
                                              End Sub))
-                End Sub)
+                End Sub), none, none, none)
         Assert.Contains("Fields added successfully.", a.Messages)
         Dim ws = SheetNamed(a, "JoinAndComputeMultipleFiles")
         ' only the parties found in every sheet
@@ -365,7 +380,7 @@ Public Class Investigate2Tests
         Dim found As New List(Of String)
         Dim res = ResultGrid(found, 5)
         a.Press("Mnu_Authentication",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Dialog("Frm_AuthenticationCheck", Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "CboAuthSecFile"), "Rates")
                                                     AddIn.Ctl(Of ListBox)(f, "lstAuthPriFlds").SelectedItem = "Party"
                                                     AddIn.Ctl(Of ListBox)(f, "lstAuthSecFlds").SelectedItem = "Party"
@@ -374,7 +389,7 @@ Public Class Investigate2Tests
                                                     AddIn.Ctl(Of ListBox)(f, "lstAuthSecNumFlds").SelectedItem = "Paid"
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "CboInteger"), "<>")
                                                     Click(f, "buttonOK")
-                                                End Sub)), res, res, res, res)
+                                                End Sub))), res, res, res, res)
         ' Party equal and Amount <> Paid: Beta 200 / 150, Acme 50 / 100 (Acme 100 / 100 and Gamma 75 / 75 tally)
         Assert.Equal({"Beta|South|200|Beta|150", "Acme|South|50|Acme|100"}, found.ToArray())
     End Sub
