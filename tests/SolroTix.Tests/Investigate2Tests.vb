@@ -54,6 +54,14 @@ Public Class Investigate2Tests
 
     ''' <summary>Answers the dialog of that name even when another window (left open by an earlier job) was given
     ''' this answer; the answers after it (ResultGrid) leave the dialog alone.</summary>
+    ''' <summary>Answers the job's dialog even when a wait window (left open by an earlier job) was given this answer.</summary>
+    Private Shared Function Answer(act As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dim d = If(f.Name <> "", f, Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Name <> "" AndAlso x.GetType().Name <> "MessageBoxForm"))
+                   If d IsNot Nothing Then act(d)
+               End Sub
+    End Function
+
     Private Shared Function Dialog(name As String, act As Action(Of Form)) As Action(Of Form)
         Return Sub(f)
                    Dim d = If(f.Name = name, f, Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = name))
@@ -149,6 +157,7 @@ Public Class Investigate2Tests
     ''' wait window may come before or after the result form.</summary>
     Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
         Return Sub(r)
+                   If r.Name = "" Then r.Close() ' a wait window: closed as the harness would, so that it is not left to the next test
                    If Not TypeOf r Is SolroTix.FrmNavigate Then Return
                    Try
                        For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
@@ -225,13 +234,13 @@ Public Class Investigate2Tests
         Dim a = Book()
         Dim condition As String = Nothing
         a.Press("Mnu_QueryByValues",
-                Sub(f) f.BeginInvoke(New Action(Sub() ' choosing the column shows the wait window
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub() ' choosing the column shows the wait window
                                                     AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
                                                     AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
                                                     AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "75"
                                                     condition = AddIn.Ctl(Of Control)(f, "RTB").Text
                                                     Click(f, "LoadQuery")
-                                                End Sub)))
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         Assert.Equal("[Amount] >= 75", condition)
         Dim ws = SheetNamed(a, "QueryByExample")
         Assert.Equal({"Acme|100", "Beta|200", "Gamma|75", "|"}, Enumerable.Range(2, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value).ToArray())
@@ -240,11 +249,12 @@ Public Class Investigate2Tests
     <Fact>
     Public Sub Mnu_Appand_AppendsTheTickedSheetWithTheSourceSheetName()
         Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        Dim none = ResultGrid(New List(Of String))
         a.Press("Mnu_Appand",
-                Sub(f) f.BeginInvoke(New Action(Sub()
-                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles"), "Rates")
-                                                    Click(f, "buttonOK")
-                                                End Sub)))
+                Dialog("Frm_AppendFiles", Sub(f)
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles"), "Rates")
+                                              Click(f, "buttonOK")
+                                          End Sub), none, none, none)
         Dim ws = SheetNamed(a, "AppendFiles")
         Assert.Equal({"CorrLedgerName|Party|Amount", "Sheet1|Acme|100", "Sheet1|Beta|200", "Sheet1|Acme|50", "Sheet1|Gamma|75", "Rates|Delta|10", "Rates|Acme|20", "||"},
                      Enumerable.Range(1, 8).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
@@ -255,12 +265,12 @@ Public Class Investigate2Tests
         Dim a = TwoSheets({"Party", "Amount", "Note"}, {"Delta", 10, "late"}, {"Acme", 20, "ok"})
         Dim unmatched As String = Nothing
         a.Press("Mnu_UnmatchedColumn",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecondaryFile"), "Rates")
                                                     unmatched = String.Join(",", AddIn.Ctl(Of ListBox)(f, "lb_NonMatchingCols").Items.Cast(Of Object))
                                                     AddIn.Ctl(Of CheckBox)(f, "chk_allCols").Checked = True
                                                     Click(f, "btn_Ok")
-                                                End Sub)))
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         Assert.Equal("Region(Primary),Note(Secondary)", unmatched)
         Dim ws = SheetNamed(a, "AllPrimary&Secondary")
         Dim rows = Enumerable.Range(1, 8).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) Trim(CStr(ws.Cells(r, c).Value))))).ToArray()
@@ -275,14 +285,14 @@ Public Class Investigate2Tests
         Dim found As New List(Of String)
         Dim res = ResultGrid(found)
         a.Press("Mnu_Duplicates",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_Primary").Checked = True
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
                                                     Click(f, "Btn_OK")
-                                                End Sub)), res, res, res, res)
+                                                End Sub))), res, res, res, res)
         ' Acme and Gamma are Buyers found among the Sellers; the details are the rows holding the value in both columns
         Assert.Equal({"Acme|Acme|25"}, found.ToArray())
     End Sub
@@ -293,13 +303,13 @@ Public Class Investigate2Tests
         Dim found As New List(Of String)
         Dim res = ResultGrid(found, 5)
         a.Press("Mnu_AnalyticalReview",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_LatestValues"), "Booked")
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_ComparitiveValues"), "Paid")
                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_Difference").Checked = True
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Party")
                                                     Click(f, "btn_Ok")
-                                                End Sub)), res, res, res, res)
+                                                End Sub))), res, res, res, res)
         ' only the rows that differ: 200 - 150 = 50 (33.333 % of 150), 80 - 100 = -20 (-20 %)
         Assert.Equal({"Beta|200|150|50|33.333", "Gamma|80|100|-20|-20"}, found.ToArray())
     End Sub
@@ -308,7 +318,7 @@ Public Class Investigate2Tests
     Public Sub Mnu_Back_Dated_Trans_MarksAndExtractsTheEntriesDatedBeforeAnEarlierOne()
         Dim a As New AddIn({"VchNo", "Dated", "Amount"}, {1, #1/1/2024#, 10}, {2, #1/5/2024#, 20}, {3, #1/3/2024#, 30}, {4, #1/10/2024#, 40}, {5, #1/9/2024#, 50})
         a.Press("Mnu_Back_Dated_Trans",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectPrimaryField"), "VchNo")
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectDateField"), "Dated")
                                                     AddIn.Ctl(Of CheckBox)(f, "chk_DispBackDated").Checked = True
@@ -317,7 +327,7 @@ Public Class Investigate2Tests
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_OriginalData").Checked = True
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "VchNo", "Dated", "Amount")
                                                     Click(f, "btn_OK")
-                                                End Sub)))
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         ' 3 (3 Jan) comes after 2 (5 Jan), 5 (9 Jan) after 4 (10 Jan)
         Dim marked = SheetNamed(a, "Sheet1_BD_C")
         Assert.Equal({"BackDatedEntries", "", "", "Y", "", "Y"}, Enumerable.Range(1, 6).Select(Function(r) CStr(marked.Cells(r, 4).Value) & "").ToArray())
@@ -329,13 +339,13 @@ Public Class Investigate2Tests
     Public Sub Mnu_Consolidate_CountsAndSumsEachValueOverTheSheets()
         Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
         a.Press("Mnu_Consolidate",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), "Sheet1")
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondarySheet"), "Rates")
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SummaryFld"), "Amount")
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GroupByFld"), "Party")
                                                     Click(f, "Btn_OK")
-                                                End Sub)))
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         Dim ws = SheetNamed(a, "Consolidate_Result")
         Assert.Equal({"Party|Cnt_Amount|Sum_Amount", "Acme|3|170", "Beta|1|200", "Delta|1|10", "Gamma|1|75", "||"},
                      Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
@@ -345,13 +355,13 @@ Public Class Investigate2Tests
     Public Sub Mnu_DataAggregation_CollatesTheRangeOfEachTickedSheet()
         Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
         a.Press("Mnu_DataAggregation",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkBook").Checked = True
                                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A2"
                                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "C3"
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet"), "Sheet1", "Rates")
                                                     Click(f, "cmdOK")
-                                                End Sub)))
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         Dim ws = SheetNamed(a, "Collate")
         Assert.Equal({"Worksheet Name|Column_1|Column_3", "Rates|Delta|10", "|Acme|20", "Sheet1|Acme|100", "|Beta|200", "||"},
                      Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
@@ -363,14 +373,14 @@ Public Class Investigate2Tests
         Dim found As New List(Of String)
         Dim res = ResultGrid(found, 5)
         a.Press("Mnu_CompareTbs",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
                                                     AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Party"
                                                     AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Party"
                                                     AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
                                                     AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
                                                     Click(f, "buttonOK")
-                                                End Sub)), res, res, res, res)
+                                                End Sub))), res, res, res, res)
         Assert.Equal({"Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120"}, found.ToArray())
     End Sub
 
@@ -409,7 +419,7 @@ Public Class Investigate2Tests
         Dim found As New List(Of String), condition As String = Nothing
         Dim res = ResultGrid(found, 7)
         a.Press("Mnu_3WayMatching",
-                Sub(f) f.BeginInvoke(New Action(Sub()
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Rates")
                                                     Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Third")
                                                     AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Party"
@@ -419,7 +429,7 @@ Public Class Investigate2Tests
                                                     condition = String.Join(";", AddIn.Ctl(Of ListBox)(f, "Lst_Condition").Items.Cast(Of Object))
                                                     AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
                                                     Click(f, "cmdOK")
-                                                End Sub)), res, res, res, res)
+                                                End Sub))), res, res, res, res)
         Assert.Equal("pf.[Party] = sf.[Party] AND pf.[Party] = tf.[Party]", condition)
         ' only Acme stands in all three sheets
         Assert.Equal({"Acme|North|100|Acme|120|Acme|ok", "Acme|South|50|Acme|120|Acme|ok"}, found.ToArray())
