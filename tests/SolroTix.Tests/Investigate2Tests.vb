@@ -520,11 +520,11 @@ Public Class Investigate2Tests
     Public Sub Mnu_InsertMultipleSheets_InsertsTheCopiesAfterTheSheet()
         Dim a = Book()
         a.Press("Mnu_InsertMultipleSheets",
-                Sub(f)
-                    AddIn.Ctl(Of NumericUpDown)(f, "nudCopies").Value = 2
-                    AddIn.Ctl(Of TextBox)(f, "txtSheetName").Text = "Copy"
-                    Click(f, "Btn_OK")
-                End Sub)
+                Answer(Sub(f)
+                           AddIn.Ctl(Of NumericUpDown)(f, "nudCopies").Value = 2
+                           AddIn.Ctl(Of TextBox)(f, "txtSheetName").Text = "Copy"
+                           Click(f, "Btn_OK")
+                       End Sub), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         Dim wss = a.Excel.ActiveWorkbook.Worksheets
         Assert.Equal(3, CInt(wss.Count))
         Assert.Equal("Copy_1", CStr(wss(2).Name))
@@ -761,6 +761,7 @@ Public Class Investigate2Tests
         ' Given to each form after the dialog, as the wait window may come before or after the result form.
         Dim result As Action(Of Form) =
             Sub(r)
+                If r.Name = "" Then r.Close() ' a wait window
                 If r.Name <> "FrmNavigate" Then Return
                 For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
                     If Not row.IsNewRow Then found.Add(row.Cells(0).Value & ":" & row.Cells(1).Value)
@@ -768,12 +769,12 @@ Public Class Investigate2Tests
                 r.Close()
             End Sub
         a.Press("Mnu_Existance",
-                Sub(f)
-                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
-                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
-                    AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
-                    Click(f, "Btn_OK")
-                End Sub, result, result, result)
+                Answer(Sub(f)
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                           AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                           Click(f, "Btn_OK")
+                       End Sub), result, result, result)
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
     End Sub
 
