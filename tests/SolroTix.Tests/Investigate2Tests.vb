@@ -4,6 +4,11 @@ Imports Xunit
 ''' <summary>Jobs of the ribbon group Investigate, second half, run through the add-in as the ribbon joins them.</summary>
 Public Class Investigate2Tests
 
+    ''' <summary>A wait window left open by an earlier job would take this test's first answer: closed first.</summary>
+    Public Sub New()
+        WINCER_PF.processThread.Close()
+    End Sub
+
     Private Shared Function Book() As AddIn
         Return New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Beta", "South", 200},
                          {"Acme", "South", 50}, {"Gamma", "North", 75})
@@ -29,6 +34,442 @@ Public Class Investigate2Tests
                                      AddIn.Ctl(Of Button)(f, name).PerformClick()
                                      If f.Visible Then f.Close() ' a form left open by an error message
                                  End Sub))
+    End Sub
+
+    ''' <summary>The book with a second sheet "Rates" (first row the header), saved, Sheet1 active.</summary>
+    Private Shared Function TwoSheets(ParamArray rows As Object()()) As AddIn
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Rates"
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+            Next
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Return a
+    End Function
+
+    ''' <summary>Answers the dialog of that name even when another window (left open by an earlier job) was given
+    ''' this answer; the answers after it (ResultGrid) leave the dialog alone.</summary>
+    ''' <summary>Answers the job's dialog even when a wait window (left open by an earlier job) was given this answer.</summary>
+    Private Shared Function Answer(act As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dim d = If(f.Name <> "", f, Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Visible AndAlso x.Name <> "" AndAlso x.GetType().Name <> "MessageBoxForm"))
+                   If d IsNot Nothing Then act(d)
+               End Sub
+    End Function
+
+    Private Shared Function Dialog(name As String, act As Action(Of Form)) As Action(Of Form)
+        Return Sub(f)
+                   Dim d = If(f.Name = name, f, Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.Name = name))
+                   If d IsNot Nothing Then d.BeginInvoke(New Action(Sub() act(d)))
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_JoinFiles_MatchFromBothAddsTheSecondarySheetsColumns()
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        a.YesAnswers = 1 ' the second file has unique values
+        a.Press("Mnu_JoinFiles",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecFile"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "lst_PriFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "lst_SecFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Btn_Eql").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTabl").Checked = True
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"p_Party", "p_Region", "p_Amount", "Rates_Party", "Rates_Rate"}, Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
+        Assert.Null(ws.Cells(5, 1).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_JoinAndCompute2Files_TotalsBothSheetsByTheCompareField()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Press("Mnu_JoinAndCompute2Files",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "JoinAndCompute2Files")
+        Dim rows = Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray()
+        ' matched parties, then those only in the primary sheet, then those only in the secondary sheet
+        Assert.Equal({"Party|Pri_Amount|Sec_Paid", "Acme|150|120", "Beta|200|200", "Gamma|75|", "Delta||9", "||"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_JoinAndComputeMultiple_TotalsEachAddedSheetBesideThePrimaryTotals()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_JoinAndComputeMultiple", Dialog("Frm_JoinAndComputeMultipleFiles",
+                Sub(f)
+                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                    sec.SelectedItem = "Rates"
+                    AddIn.Tick(sec, "Rates")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub), none, none, none)
+        Assert.Contains("Fields added successfully.", a.Messages)
+        Dim ws = SheetNamed(a, "JoinAndComputeMultipleFiles")
+        ' only the parties found in every sheet
+        Assert.Equal({"Party|1_Amount|2_Paid", "Acme|150|120", "Beta|200|200", "||"},
+                     Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Link_Analysis_TwoFilesWritesFullyMatchedAndOnlyInPrimarySheets()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick() ' returns when the file selection below is answered
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_FullyMatched").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Only_In_Primary").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim rows = Function(ws As Object) Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"p_Party|p_Region|p_Amount|s_Party|s_Paid", "Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120", "||||"},
+                     rows(SheetNamed(a, "Fully_Matched")))
+        Assert.Equal({"p_Party|p_Region|p_Amount||", "Gamma|North|75||", "||||", "||||", "||||"}, rows(SheetNamed(a, "Only_In_Primary")))
+    End Sub
+
+    ''' <summary>The grid of the result form (FrmNavigate) as "a|b|c" rows; given to each form after the dialog, as the
+    ''' wait window may come before or after the result form.</summary>
+    Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
+        Return Sub(r)
+                   If r.Name = "" Then r.Close() ' a wait window: closed as the harness would, so that it is not left to the next test
+                   If Not TypeOf r Is SolroTix.FrmNavigate Then Return
+                   Try
+                       For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
+                           If Not row.IsNewRow Then found.Add(String.Join("|", Enumerable.Range(0, Math.Min(cols, row.Cells.Count)).Select(Function(c) CStr(row.Cells(c).Value & ""))))
+                       Next
+                   Finally
+                       r.Close()
+                   End Try
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Totals_ShowsTheRowsOfGroupsWhoseTwoTotalsDiffer()
+        Dim a As New AddIn({"Party", "Booked", "Paid", "Dated"}, {"Acme", 100, 100, #1/5/2024#}, {"Beta", 200, 150, #2/5/2024#},
+                           {"Acme", 50, 60, #3/5/2024#}, {"Gamma", 75, 75, #4/5/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Totals",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleSheet").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriCol"), "Booked")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecCol"), "Paid")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                    Click(f, "btn_Validate")
+                End Sub, res, res, res)
+        ' Acme 150 / 160 and Beta 200 / 150 differ, Gamma tallies
+        Assert.Equal({"Acme|100|100", "Acme|50|60", "Beta|200|150"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Date_ShowsTheSecondaryDatesBeyondThePrimaryPeriod()
+        Dim a As New AddIn({"Party", "Invoiced", "Paid"}, {"Acme", #1/5/2024#, #1/20/2024#}, {"Beta", #2/5/2024#, #2/10/2024#},
+                           {"Gamma", #3/5/2024#, #4/15/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Date",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleSheet").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriDateCol"), "Invoiced")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecDateCol"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_outliers").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                    ' the period of the primary dates (the form fills it in itself on Windows; Mono's DateTimePicker.Text cannot parse without a CustomFormat)
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriFrom").Value = #1/5/2024#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriTo").Value = #3/5/2024#
+                    Click(f, "btn_Validate")
+                End Sub, res, res, res)
+        ' Paid dates outside 5 Jan - 5 Mar 2024: only Gamma's
+        Assert.Equal({"Gamma|03/05/2024|04/15/2024"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_FilterAndExtract_ShowsEveryRowOfTheVouchersThatHoldTheValue()
+        Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"V1", "Cash", 100}, {"V1", "Acme", -100}, {"V2", "Bank", 50},
+                           {"V2", "Beta", -50}, {"V3", "Cash", 30}, {"V3", "Acme", -30})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_ECE_FilterAndExtract",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Ledger")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Acme")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectCommonFlds"), "Voucher")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, res, res, res)
+        ' Acme is in V1 and V3: both whole vouchers
+        Assert.Equal({"V1|Cash|100", "V1|Acme|-100", "V3|Cash|30", "V3|Acme|-30"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_QueryByValues_ExtractsTheRowsMeetingTheBuiltCondition()
+        Dim a = Book()
+        Dim condition As String = Nothing
+        a.Press("Mnu_QueryByValues",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub() ' choosing the column shows the wait window
+                                                    AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
+                                                    AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
+                                                    AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "75"
+                                                    condition = AddIn.Ctl(Of Control)(f, "RTB").Text
+                                                    Click(f, "LoadQuery")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        Assert.Equal("[Amount] >= 75", condition)
+        Dim ws = SheetNamed(a, "QueryByExample")
+        Assert.Equal({"Acme|100", "Beta|200", "Gamma|75", "|"}, Enumerable.Range(2, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Appand_AppendsTheTickedSheetWithTheSourceSheetName()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_Appand",
+                Dialog("Frm_AppendFiles", Sub(f)
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles"), "Rates")
+                                              Click(f, "buttonOK")
+                                          End Sub), none, none, none)
+        Dim ws = SheetNamed(a, "AppendFiles")
+        Assert.Equal({"CorrLedgerName|Party|Amount", "Sheet1|Acme|100", "Sheet1|Beta|200", "Sheet1|Acme|50", "Sheet1|Gamma|75", "Rates|Delta|10", "Rates|Acme|20", "||"},
+                     Enumerable.Range(1, 8).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_UnmatchedColumn_AppendsWithTheColumnsOfBothSheets()
+        Dim a = TwoSheets({"Party", "Amount", "Note"}, {"Delta", 10, "late"}, {"Acme", 20, "ok"})
+        Dim unmatched As String = Nothing
+        a.Press("Mnu_UnmatchedColumn",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecondaryFile"), "Rates")
+                                                    unmatched = String.Join(",", AddIn.Ctl(Of ListBox)(f, "lb_NonMatchingCols").Items.Cast(Of Object))
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_allCols").Checked = True
+                                                    Click(f, "btn_Ok")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        Assert.Equal("Region(Primary),Note(Secondary)", unmatched)
+        Dim ws = SheetNamed(a, "AllPrimary&Secondary")
+        Dim rows = Enumerable.Range(1, 8).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) Trim(CStr(ws.Cells(r, c).Value))))).ToArray()
+        Assert.Equal({"WorkSheetName|Party|Amount|Region|Note", "Sheet1|Acme|100|North|", "Sheet1|Beta|200|South|", "Sheet1|Acme|50|South|",
+                      "Sheet1|Gamma|75|North|", "Rates|Delta|10||late", "Rates|Acme|20||ok", "||||"}, rows)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Duplicates_ShowsTheRowsWhoseValueStandsInBothColumns()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
+                           {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Duplicates",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_Primary").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), res, res, res, res)
+        ' Acme and Gamma are Buyers found among the Sellers; the details are the rows holding the value in both columns
+        Assert.Equal({"Acme|Acme|25"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
+        Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 5)
+        a.Press("Mnu_AnalyticalReview",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_LatestValues"), "Booked")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_ComparitiveValues"), "Paid")
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_Difference").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Party")
+                                                    Click(f, "btn_Ok")
+                                                End Sub))), res, res, res, res)
+        ' only the rows that differ: 200 - 150 = 50 (33.333 % of 150), 80 - 100 = -20 (-20 %)
+        Assert.Equal({"Beta|200|150|50|33.333", "Gamma|80|100|-20|-20"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Back_Dated_Trans_MarksAndExtractsTheEntriesDatedBeforeAnEarlierOne()
+        Dim a As New AddIn({"VchNo", "Dated", "Amount"}, {1, #1/1/2024#, 10}, {2, #1/5/2024#, 20}, {3, #1/3/2024#, 30}, {4, #1/10/2024#, 40}, {5, #1/9/2024#, 50})
+        a.Press("Mnu_Back_Dated_Trans",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectPrimaryField"), "VchNo")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SelectDateField"), "Dated")
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_DispBackDated").Checked = True
+                                                    AddIn.Ctl(Of CheckBox)(f, "chk_AddComments").Checked = True
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractResults").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_OriginalData").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "VchNo", "Dated", "Amount")
+                                                    Click(f, "btn_OK")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        ' 3 (3 Jan) comes after 2 (5 Jan), 5 (9 Jan) after 4 (10 Jan)
+        Dim marked = SheetNamed(a, "Sheet1_BD_C")
+        Assert.Equal({"BackDatedEntries", "", "", "Y", "", "Y"}, Enumerable.Range(1, 6).Select(Function(r) CStr(marked.Cells(r, 4).Value) & "").ToArray())
+        Dim extracted = SheetNamed(a, "Sheet1_BD_E")
+        Assert.Equal({"VchNo", "3", "5", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(extracted.Cells(r, 1).Value) & "").ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Consolidate_CountsAndSumsEachValueOverTheSheets()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        a.Press("Mnu_Consolidate",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimarySheet"), "Sheet1")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondarySheet"), "Rates")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SummaryFld"), "Amount")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GroupByFld"), "Party")
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        Dim ws = SheetNamed(a, "Consolidate_Result")
+        Assert.Equal({"Party|Cnt_Amount|Sum_Amount", "Acme|3|170", "Beta|1|200", "Delta|1|10", "Gamma|1|75", "||"},
+                     Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DataAggregation_CollatesTheRangeOfEachTickedSheet()
+        Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
+        a.Press("Mnu_DataAggregation",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkBook").Checked = True
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A2"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "C3"
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_ListofWorkSheet"), "Sheet1", "Rates")
+                                                    Click(f, "cmdOK")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        Dim ws = SheetNamed(a, "Collate")
+        Assert.Equal({"Worksheet Name|Column_1|Column_3", "Rates|Delta|10", "|Acme|20", "Sheet1|Acme|100", "|Beta|200", "||"},
+                     Enumerable.Range(1, 6).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_CompareTbs_ShowsTheRowsMatchedInBothSheets()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 5)
+        a.Press("Mnu_CompareTbs",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstJoinPriFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstJoinSecFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of Button)(f, "btnEquals").PerformClick()
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_BothTables").Checked = True
+                                                    Click(f, "buttonOK")
+                                                End Sub))), res, res, res, res)
+        Assert.Equal({"Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Authentication_ShowsTheSamePartyRowsWhoseAmountsDiffer()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 100}, {"Beta", 150}, {"Gamma", 75})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 5)
+        a.Press("Mnu_Authentication",
+                Dialog("Frm_AuthenticationCheck", Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboAuthSecFile"), "Rates")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthPriFlds").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecFlds").SelectedItem = "Party"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboString"), "Equals")
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthNumPriFlds").SelectedItem = "Amount"
+                                                    AddIn.Ctl(Of ListBox)(f, "lstAuthSecNumFlds").SelectedItem = "Paid"
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboInteger"), "<>")
+                                                    Click(f, "buttonOK")
+                                                End Sub))), res, res, res, res)
+        ' Party equal and Amount <> Paid: Beta 200 / 150, Acme 50 / 100 (Acme 100 / 100 and Gamma 75 / 75 tally)
+        Assert.Equal({"Beta|South|200|Beta|150", "Acme|South|50|Acme|100"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_3WayMatching_ShowsTheRowsMatchedInAllThreeSheets()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim third = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        third.Name = "Third"
+        For Each rc In {({1, 1, "Party"}), ({1, 2, "Note"}), ({2, 1, "Acme"}), ({2, 2, "ok"}), ({3, 1, "Gamma"}), ({3, 2, "late"})}
+            third.Cells(rc(0), rc(1)).Value = rc(2)
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.YesAnswers = 1 ' the second and third sheets have unique values
+        Dim found As New List(Of String), condition As String = Nothing
+        Dim res = ResultGrid(found, 7)
+        a.Press("Mnu_3WayMatching",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Rates")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Third")
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_PriFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_SecFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of ListBox)(f, "Lst_3WayFld").SelectedItem = "Party"
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                                                    condition = String.Join(";", AddIn.Ctl(Of ListBox)(f, "Lst_Condition").Items.Cast(Of Object))
+                                                    AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTable").Checked = True
+                                                    Click(f, "cmdOK")
+                                                End Sub))), res, res, res, res)
+        Assert.Equal("pf.[Party] = sf.[Party] AND pf.[Party] = tf.[Party]", condition)
+        ' only Acme stands in all three sheets
+        Assert.Equal({"Acme|North|100|Acme|120|Acme|ok", "Acme|South|50|Acme|120|Acme|ok"}, found.ToArray())
+    End Sub
+
+    ''' <summary>The join dialogs pressed OK with nothing chosen stop with their own message.</summary>
+    <Theory>
+    <InlineData("Mnu_JoinFiles", "Btn_Ok", "Select at least one option")>
+    <InlineData("Mnu_SimpleJoin", "buttonOK", "Please select primary file field to join")>
+    <InlineData("Mnu_CompareTbs", "buttonOK", "Select at least one option")>
+    <InlineData("Mnu_JoinAndCompute2Files", "Btn_OK", "Select Compare by field")>
+    Public Sub JoinDialogsWithNothingChosenGiveTheirMessage(button As String, ok As String, message As String)
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        a.YesAnswers = 1 ' Join Files first asks whether the second file has unique values
+        a.Press(button, Sub(f) Click(f, ok))
+        Assert.True(a.Messages.Contains(message), String.Join("|", a.Messages))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_SimpleJoin_LooksUpTheSecondaryColumnForEachOutputOption()
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        a.Press("Mnu_SimpleJoin",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
+                    Dim p = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_PrimaryFields"), s = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondaryFields")
+                    AddIn.Tick(p, "Party")
+                    p.SelectedItem = "Party"
+                    AddIn.Tick(s, "Party")
+                    s.SelectedItem = "Party"
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CboGroupBy"), "Rate")
+                    For Each c In {"Chk_FullyMatched", "Chk_AllInPrimary", "Chk_NotInSecondary"}
+                        AddIn.Ctl(Of CheckBox)(f, c).Checked = True
+                    Next
+                    Click(f, "buttonOK")
+                End Sub)
+        Dim col = Function(ws As Object, c As Integer) Enumerable.Range(1, 5).Select(Function(r) CStr(ws.Cells(r, c).Value)).ToArray()
+        Assert.Equal({"Rate", "1.5", "2", "1.5", "0"}, col(SheetNamed(a, "QJ_AllInPrimary"), 4))
+        Assert.Equal({"Party", "Acme", "Beta", "Acme", Nothing}, col(SheetNamed(a, "QJ_FullyMatched"), 1))
+        Assert.Equal({"Party", "Gamma", Nothing, Nothing, Nothing}, col(SheetNamed(a, "QJ_NotInSecondary"), 1))
+        Assert.Null(a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(1, 4).Value) ' the looked-up column is taken off the primary sheet again
     End Sub
 
     <Fact>
@@ -79,11 +520,11 @@ Public Class Investigate2Tests
     Public Sub Mnu_InsertMultipleSheets_InsertsTheCopiesAfterTheSheet()
         Dim a = Book()
         a.Press("Mnu_InsertMultipleSheets",
-                Sub(f)
-                    AddIn.Ctl(Of NumericUpDown)(f, "nudCopies").Value = 2
-                    AddIn.Ctl(Of TextBox)(f, "txtSheetName").Text = "Copy"
-                    Click(f, "Btn_OK")
-                End Sub)
+                Answer(Sub(f)
+                           AddIn.Ctl(Of NumericUpDown)(f, "nudCopies").Value = 2
+                           AddIn.Ctl(Of TextBox)(f, "txtSheetName").Text = "Copy"
+                           Click(f, "Btn_OK")
+                       End Sub), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
         Dim wss = a.Excel.ActiveWorkbook.Worksheets
         Assert.Equal(3, CInt(wss.Count))
         Assert.Equal("Copy_1", CStr(wss(2).Name))
@@ -320,6 +761,7 @@ Public Class Investigate2Tests
         ' Given to each form after the dialog, as the wait window may come before or after the result form.
         Dim result As Action(Of Form) =
             Sub(r)
+                If r.Name = "" Then r.Close() ' a wait window
                 If r.Name <> "FrmNavigate" Then Return
                 For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
                     If Not row.IsNewRow Then found.Add(row.Cells(0).Value & ":" & row.Cells(1).Value)
@@ -327,12 +769,12 @@ Public Class Investigate2Tests
                 r.Close()
             End Sub
         a.Press("Mnu_Existance",
-                Sub(f)
-                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
-                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
-                    AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
-                    Click(f, "Btn_OK")
-                End Sub, result, result, result)
+                Answer(Sub(f)
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                           AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                           Click(f, "Btn_OK")
+                       End Sub), result, result, result)
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
     End Sub
 
