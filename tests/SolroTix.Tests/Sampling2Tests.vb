@@ -1,0 +1,161 @@
+Imports System.Windows.Forms
+Imports Xunit
+Imports Xunit.Abstractions
+
+Public Class Sampling2Tests
+    Private Shared Failure As String
+    Private ReadOnly Out As ITestOutputHelper
+    Public Sub New(o As ITestOutputHelper)
+        Out = o
+    End Sub
+
+    ''' <summary>Ten rows: Party (text), Region (text), Amount (number), Posted (date).</summary>
+    Private Shared Function Book() As AddIn
+        Dim rows As New List(Of Object()) From {New Object() {"Party", "Region", "Amount", "Posted"}}
+        For i = 1 To 10
+            rows.Add(New Object() {"P" & i, If(i <= 4, "North", "South"), i * 100, New Date(2024, 1, i)})
+        Next
+        Return Settled(New AddIn(rows.ToArray()))
+    End Function
+
+    ''' <summary>Lets the add-in's start-up work end before the first button.</summary>
+    Private Shared Function Settled(a As AddIn) As AddIn
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return a
+    End Function
+
+    ''' <summary>The dialog's answer, then the answer for the form of that type name (offered several times, acts once).</summary>
+    Private Shared Function Then_(dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim done = False
+        Failure = ""
+        Dim one As Action(Of Form) = Sub(f)
+                                         If done OrElse f.GetType().Name <> formName Then Return
+                                         done = True
+                                         Try
+                                             act(f)
+                                         Catch ex As Exception
+                                             Failure = ex.ToString()
+                                         End Try
+                                     End Sub
+        Dim first As Action(Of Form) = Sub(f)
+                                           Try
+                                               dialog(f)
+                                           Catch ex As Exception
+                                               Failure &= ex.ToString()
+                                           End Try
+                                       End Sub
+        Return {first, one, one, one, one, one, one}
+    End Function
+
+    ''' <summary>Clicks the button once the answer has returned, so the messages it shows are answered too.</summary>
+    Private Shared Sub Click(f As Form, name As String, Optional thenClose As Boolean = False)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               AddIn.Ctl(Of Button)(f, name).PerformClick()
+                               If thenClose Then f.Close()
+                           End Sub
+        t.Start()
+    End Sub
+
+    ''' <summary>The rows of a result form's grid, each as its cell texts.</summary>
+    Private Shared Function Rows(f As Form, Optional grid As String = "DataGridView1", Optional close As Boolean = True) As List(Of String())
+        Dim g = AddIn.Ctl(Of DataGridView)(f, grid)
+        If close Then f.BeginInvoke(New Action(AddressOf f.Close))
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
+    End Function
+
+    ''' <summary>Default percentiles split the ten amounts into ten groups of one (10 percent each).</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_Percentile_SplitsAmountsIntoTenPercentiles()
+        Dim a = Book()
+        Dim first, all As List(Of String())
+        a.Press("Mnu_Sampling_Percentile", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_PercAnalysisResultData",
+                Sub(f)
+                    first = Rows(f, "DataGridView1", False)
+                    all = Rows(f, "DataGridView11")
+                End Sub))
+        Assert.True(all IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"100", "1", "10"}, first.Single())
+        Assert.Equal(Enumerable.Range(1, 10).Select(Function(i) CStr(i * 100)).ToArray(), all.Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    Private Shared Function Dump(c As Control, Optional ind As String = "") As String
+        Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
+        If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+        If TypeOf c Is ComboBox Then s &= " items=" & String.Join(",", CType(c, ComboBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
+        If TypeOf c Is CheckedListBox Then s &= " checked=" & String.Join(",", CType(c, CheckedListBox).CheckedItems.Cast(Of Object)().Select(Function(o) o.ToString()))
+        If TypeOf c Is RadioButton Then s &= " chk=" & CType(c, RadioButton).Checked
+        If TypeOf c Is CheckBox Then s &= " chk=" & CType(c, CheckBox).Checked
+        If TypeOf c Is DataGridView Then
+            Dim g = CType(c, DataGridView)
+            s &= " cols=" & String.Join(",", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(x) x.HeaderText))
+            For Each r As DataGridViewRow In g.Rows
+                s &= vbLf & ind & "  | " & String.Join(" | ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(x) Convert.ToString(x.Value)))
+            Next
+        End If
+        s &= vbLf
+        For Each ch As Control In c.Controls
+            s &= Dump(ch, ind & "  ")
+        Next
+        Return s
+    End Function
+
+    Private Shared Function Sheets(a As AddIn) As String
+        Dim s = ""
+        For Each wb In a.Excel.Workbooks
+            For Each ws In wb.Worksheets
+                s &= "== " & wb.Name & "!" & ws.Name & vbLf
+                For r = 1 To 15
+                    Dim line = ""
+                    For c = 1 To 10
+                        line &= Convert.ToString(ws.Cells(r, c).Value) & " | "
+                    Next
+                    s &= line & vbLf
+                Next
+            Next
+        Next
+        Return s
+    End Function
+
+    Private Shared Sub Setup(f As Form)
+        Select Case f.GetType().Name
+            Case "Frm_PercentileAnalysisData"
+                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                Click(f, "Btn_OK")
+        End Select
+    End Sub
+
+    <Fact>
+    Public Sub Probe()
+        Dim a = Book()
+        Dim log = ""
+        Dim d As Action(Of Form) = Sub(f)
+                                       Try
+                                           log &= Dump(f)
+                                       Catch ex As Exception
+                                           log &= ex.ToString()
+                                       End Try
+                                       f.BeginInvoke(New Action(AddressOf f.Close))
+                                   End Sub
+        Dim first As Action(Of Form) = Sub(f)
+                                           Try
+                                               Setup(f)
+                                           Catch ex As Exception
+                                               log &= ex.ToString()
+                                           End Try
+                                       End Sub
+        a.Press(Environment.GetEnvironmentVariable("PROBE_BTN"), If(Environment.GetEnvironmentVariable("PROBE_SETUP") Is Nothing, d, first), d, d, d, d)
+        Out.WriteLine(String.Join("|", a.Messages) & vbLf & log & Sheets(a))
+        Assert.True(False)
+    End Sub
+End Class
