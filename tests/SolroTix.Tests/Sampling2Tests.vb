@@ -89,6 +89,28 @@ Public Class Sampling2Tests
         Assert.Equal(Enumerable.Range(1, 10).Select(Function(i) CStr(i * 100)).ToArray(), all.Select(Function(r) r(0)).ToArray())
     End Sub
 
+    ''' <summary>Patterns count and sum the amounts inside each interval typed into the interval grid (the form's Fill
+    ''' button has no handler, so the rows are put in as Fill leaves them, with an empty last row).</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Pattern_CountsAndSumsAmountsPerInterval()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_Pattern", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "dgIntervals")
+                    g.Rows.Add(100, 350)
+                    g.Rows.Add(351, 700)
+                    g.Rows.Add(701, 1000)
+                    g.Rows.Add()
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_Pattern_Result",
+                Sub(f) got = {1, 2, 3}.SelectMany(Function(i) Rows(f, "DataGridView" & i, i = 3)).ToList()))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' One tab per pattern: 100-350 holds 100..300, 351-700 holds 400..700, 701-1000 holds 800..1000.
+        Assert.Equal({"C 1.1|3|600", "C 2.1|4|2200", "C 3.1|3|2700"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -131,6 +153,19 @@ Public Class Sampling2Tests
         Select Case f.GetType().Name
             Case "Frm_PercentileAnalysisData"
                 AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                Click(f, "Btn_OK")
+            Case "Frm_Cluster"
+                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                Click(f, "Btn_OK")
+            Case "Frm_Pattern"
+                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                Dim g = AddIn.Ctl(Of DataGridView)(f, "dgIntervals")
+                g.Rows.Add(100, 350)
+                g.Rows.Add(351, 700)
+                g.Rows.Add(701, 1000)
+                g.Rows.Add()
                 Click(f, "Btn_OK")
         End Select
     End Sub
