@@ -111,6 +111,38 @@ Public Class Sampling2Tests
         Assert.Equal({"C 1.1|3|600", "C 2.1|4|2200", "C 3.1|3|2700"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>The stratified chooser opens the dialog of the chosen data type.</summary>
+    <Fact>
+    Public Sub Mnu_StratifiedRandom_OpensTheDialogOfTheChosenType()
+        Dim a = Book()
+        Dim opened As New List(Of String)
+        For Each choice In {"radioNumeric", "radioDate", "radioCharacter"}
+            Dim c = choice
+            a.Press("Mnu_StratifiedRandom",
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, c).Checked = True
+                        Click(f, "buttonOK")
+                    End Sub,
+                    Sub(f)
+                        opened.Add(f.GetType().Name)
+                        f.BeginInvoke(New Action(AddressOf f.Close))
+                    End Sub)
+        Next
+        Assert.Equal({"frmsatisfiedRandomNumeric", "FrmStratifiedRandomDate", "FrmStratifiedRandomCharacter"}, opened)
+    End Sub
+
+    ''' <summary>The chooser checks the sheet has a column of the chosen type.</summary>
+    <Fact>
+    Public Sub Mnu_StratifiedRandom_DateOnANumbersAndTextSheet_SaysNoDateField()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Beta", 200}, {"Cobalt", 300}))
+        a.Press("Mnu_StratifiedRandom",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "radioDate").Checked = True
+                    Click(f, "buttonOK")
+                End Sub)
+        Assert.Equal({"No Date Field Available."}, a.Messages)
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
