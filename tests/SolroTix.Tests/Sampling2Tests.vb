@@ -143,6 +143,22 @@ Public Class Sampling2Tests
         Assert.Equal({"No Date Field Available."}, a.Messages)
     End Sub
 
+    ''' <summary>Summarised sampling counts and sums each distinct amount within each ticked group-by field.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_QuickSummarise_CountsAndSumsEachAmountPerRegion()
+        Dim a = Settled(New AddIn({"Region", "Amount"}, {"North", 100}, {"South", 50}, {"North", 100}, {"South", 100}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_QuickSummarise", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboField").Text = "Amount"
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"50|South|1|50", "100|North|2|200", "100|South|1|100"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
