@@ -159,6 +159,22 @@ Public Class Sampling2Tests
         Assert.Equal({"50|South|1|50", "100|North|2|200", "100|South|1|100"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>Classified sampling groups a character column with its row count and the sum of a number column.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_Classify_GroupsRegionWithCountAndSum()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_Classify", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisClassifyClassification").SelectedItem = "Region"
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"North|4|1000|18.1818181818182", "South|6|4500|81.8181818181818"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
