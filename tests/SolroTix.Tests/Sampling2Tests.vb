@@ -175,6 +175,25 @@ Public Class Sampling2Tests
         Assert.Equal({"North|4|1000|18.1818181818182", "South|6|4500|81.8181818181818"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>Aging sampling buckets each amount by its age in days at the aging date.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_AgingSummary_SumsAmountsPerAgeBucket()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_AgingSummary", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateField").SelectedItem = "Posted"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAmountField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtpAgingDate").Value = New Date(2024, 1, 15)
+                    AddIn.Ctl(Of TextBox)(f, "txtIntervals").Text = "0,7,14"
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' At 15 Jan: 9 and 10 Jan are 6 and 5 days old; 2 to 8 Jan 13 to 7 days; 1 Jan 14 days.
+        Assert.Equal({"Period 1 >= 0 and < 7|2|1900|34.5454545454545", "Period 2 >= 7 and < 14|7|3500|63.6363636363636", "Blanks|0||", "Lower Bound < 0|0||", "Upper Bound >= 14|1|100|1.81818181818182"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
