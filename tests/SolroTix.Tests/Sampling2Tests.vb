@@ -46,6 +46,7 @@ Public Class Sampling2Tests
                                                dialog(f)
                                            Catch ex As Exception
                                                Failure &= ex.ToString()
+                                               f.Close()
                                            End Try
                                        End Sub
         Return {first, one, one, one, one, one, one}
@@ -192,6 +193,27 @@ Public Class Sampling2Tests
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
         ' At 15 Jan: 9 and 10 Jan are 6 and 5 days old; 2 to 8 Jan 13 to 7 days; 1 Jan 14 days.
         Assert.Equal({"Period 1 >= 0 and < 7|2|1900|34.5454545454545", "Period 2 >= 7 and < 14|7|3500|63.6363636363636", "Blanks|0||", "Lower Bound < 0|0||", "Upper Bound >= 14|1|100|1.81818181818182"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    ''' <summary>MIS sampling counts and sums the ticked number column per month of the date column.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_MIS_CountsAndSumsAmountsPerMonth()
+        Dim a = Settled(New AddIn({"Posted", "Amount"}, {New Date(2024, 1, 5), 100}, {New Date(2024, 1, 20), 200},
+                                  {New Date(2024, 2, 3), 300}, {New Date(2024, 3, 10), 400}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_MIS", Then_(
+                Sub(f)
+                    Dim fields = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                    AddIn.Tick(fields, "Amount")
+                    fields.SelectedIndex = -1
+                    fields.SelectedIndex = 0
+                    AddIn.Ctl(Of RadioButton)(f, "Chk_Month").Checked = True
+                    Click(f, "buttonOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Month, year, count, % of the 4 rows, sum, % of the 1000 total; in ascending order of count.
+        Assert.Equal({"Feb|2024|1|25|300|30", "Mar|2024|1|25|400|40", "Jan|2024|2|50|300|30"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
