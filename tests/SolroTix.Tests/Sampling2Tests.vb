@@ -216,6 +216,28 @@ Public Class Sampling2Tests
         Assert.Equal({"Feb|2024|1|25|300|30", "Mar|2024|1|25|400|40", "Jan|2024|2|50|300|30"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>Pareto 80-20 sampling: the parties in falling order of amount up to the one that takes the running
+    ''' share past 80% (4400 of 5500), then the rest.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_ParetoAnalysis_SplitsPartiesAt80Percent()
+        Dim a = Book()
+        Dim top, rest As List(Of String())
+        a.Press("Mnu_Sampling_ParetoAnalysis", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_ParatoAnalysisResult",
+                Sub(f)
+                    top = Rows(f, "DataGridView1", False)
+                    rest = Rows(f, "DataGridView2")
+                End Sub))
+        Assert.True(rest IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"P10", "P9", "P8", "P7", "P6", "P5"}, top.Select(Function(r) r(0)).ToArray())
+        Assert.Equal("4500", top.Last()(5))
+        Assert.Equal({"P4", "P3", "P2", "P1"}, rest.Select(Function(r) r(0)).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -271,6 +293,10 @@ Public Class Sampling2Tests
                 g.Rows.Add(351, 700)
                 g.Rows.Add(701, 1000)
                 g.Rows.Add()
+                Click(f, "Btn_OK")
+            Case "Frm_ParatoAnalysis"
+                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
                 Click(f, "Btn_OK")
         End Select
     End Sub
