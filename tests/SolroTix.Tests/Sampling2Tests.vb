@@ -238,6 +238,22 @@ Public Class Sampling2Tests
         Assert.Equal({"P4", "P3", "P2", "P1"}, rest.Select(Function(r) r(0)).ToArray())
     End Sub
 
+    ''' <summary>ABC 60-30-10 sampling: A up to the party taking the running share past 60%, B past 90%, C the rest.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_ABCAnalysis_SplitsPartiesAt60And90Percent()
+        Dim a = Book()
+        Dim got As List(Of String) = Nothing
+        a.Press("Mnu_Sampling_ABCAnalysis", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_ABCAnalysisResult",
+                Sub(f) got = {1, 2, 3}.Select(Function(i) String.Join(",", Rows(f, "DataGridView" & i, i = 3).Select(Function(r) r(0)))).ToList()))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"P10,P9,P8,P7", "P6,P5,P4,P3", "P2,P1"}, got)
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -294,7 +310,7 @@ Public Class Sampling2Tests
                 g.Rows.Add(701, 1000)
                 g.Rows.Add()
                 Click(f, "Btn_OK")
-            Case "Frm_ParatoAnalysis"
+            Case "Frm_ParatoAnalysis", "Frm_ABCAnalysis"
                 AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
                 AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
                 Click(f, "Btn_OK")
