@@ -254,6 +254,23 @@ Public Class Sampling2Tests
         Assert.Equal({"P10,P9,P8,P7", "P6,P5,P4,P3", "P2,P1"}, got)
     End Sub
 
+    ''' <summary>ABCD 40-30-20-10 sampling: the groups end at the parties taking the running share past 40%, 70%
+    ''' and 90%.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_ABCDAnalysis_SplitsPartiesAt40And70And90Percent()
+        Dim a = Book()
+        Dim got As List(Of String) = Nothing
+        a.Press("Mnu_Sampling_ABCDAnalysis", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_PatternAnalysisResult",
+                Sub(f) got = {1, 2, 3, 4}.Select(Function(i) String.Join(",", Rows(f, "DataGridView" & i, i = 4).Select(Function(r) r(0)))).ToList()))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"P10,P9,P8", "P7,P6", "P5,P4,P3", "P2,P1"}, got)
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -314,6 +331,10 @@ Public Class Sampling2Tests
                 AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
                 AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
                 Click(f, "Btn_OK")
+            Case "Frm_PatternAnalysis"
+                AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                Click(f, "Btn_OK")
         End Select
     End Sub
 
@@ -334,6 +355,7 @@ Public Class Sampling2Tests
                                                Setup(f)
                                            Catch ex As Exception
                                                log &= ex.ToString()
+                                               f.Close()
                                            End Try
                                        End Sub
         a.Press(Environment.GetEnvironmentVariable("PROBE_BTN"), If(Environment.GetEnvironmentVariable("PROBE_SETUP") Is Nothing, d, first), d, d, d, d)
