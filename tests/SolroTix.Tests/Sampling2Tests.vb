@@ -271,6 +271,24 @@ Public Class Sampling2Tests
         Assert.Equal({"P10,P9,P8", "P7,P6", "P5,P4,P3", "P2,P1"}, got)
     End Sub
 
+    ''' <summary>Relative size factor per region: the largest amount over the second largest.</summary>
+    <Fact>
+    Public Sub Mnu_RSF_Sampling_GivesLargestOverSecondLargestPerRegion()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_RSF_Sampling", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField").SelectedItem = "Region"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField").SelectedItem = "Amount"
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' North: 400 / 300; South: 1000 / 900.
+        Assert.Equal({"North|4|400|300|100|1.33333333333333", "South|6|1000|900|100|1.11111111111111"},
+                     got.Select(Function(r) String.Join("|", r.Take(6))).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -335,6 +353,10 @@ Public Class Sampling2Tests
                 AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
                 AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
                 Click(f, "Btn_OK")
+            Case "Frm_RSF", "Frm_MVF"
+                AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField").SelectedItem = "Region"
+                AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField").SelectedItem = "Amount"
+                Click(f, "cmdOK")
         End Select
     End Sub
 
