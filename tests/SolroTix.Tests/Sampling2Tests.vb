@@ -289,6 +289,23 @@ Public Class Sampling2Tests
                      got.Select(Function(r) String.Join("|", r.Take(6))).ToArray())
     End Sub
 
+    ''' <summary>Maximum variance factor per region: (largest - smallest) / smallest.</summary>
+    <Fact>
+    Public Sub Mnu_MVF_Sampling_GivesMaxVarianceOverMinPerRegion()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_MVF_Sampling", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField").SelectedItem = "Region"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField").SelectedItem = "Amount"
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' North: (400 - 100) / 100; South: (1000 - 500) / 500.
+        Assert.Equal({"North|4|400|100|300|3|300", "South|6|1000|500|500|1|100"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
