@@ -23,8 +23,8 @@ Partial Public Class Samp_FrmBenfordsLaw
     Friend WithEvents Btn_QuickTip As System.Windows.Forms.Button
 
     Private ActiveSheet As String
-    Private AryBenfordFld As ArrayList
-    Private AryBenfordFldDel As ArrayList
+    Private AryBenfordFld As New ArrayList
+    Private AryBenfordFldDel As New ArrayList
 
     Private Sub FrmBenfordsLaw_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 

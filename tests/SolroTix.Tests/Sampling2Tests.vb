@@ -306,6 +306,39 @@ Public Class Sampling2Tests
         Assert.Equal({"North|4|400|100|300|3|300", "South|6|1000|500|500|1|100"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
+    <Fact>
+    Public Sub Sampling2_JobsOnASheetWithoutTheNeededType_SayWhichTypeIsMissing()
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
+        For Each job In {"Mnu_Sampling_Percentile", "Mnu_Sampling_Data_Cluster", "Mnu_Sampl_Pattern", "Mnu_Sampling_Classify", "Mnu_Sampling_ABCDAnalysis", "Mnu_Sampling_AgingSummary"}
+            numbers.Press(job)
+        Next
+        Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"}))
+        For Each job In {"Mnu_Sampling_QuickSummarise", "Mnu_MVF_Sampling", "Mnu_Sampling_BenfordsLaw"}
+            text.Press(job)
+        Next
+        Assert.Equal({"No Character Field Available.", "No Character Field Available.", "No Character Field Available.", "No Character Field Available.", "No Character Field Available.", "No Date Field Available."}, numbers.Messages)
+        Assert.Equal({"No Numeric Field Available.", "No Numeric Field available.", "No Numeric Fields Available"}, text.Messages)
+    End Sub
+
+    ''' <summary>The cluster and pattern dialogs need intervals and an analysis field; percentiles need an analysis or
+    ''' summary field.</summary>
+    <Fact>
+    Public Sub Sampling2_IntervalDialogsWithoutIntervalsOrField_AreRefused()
+        Dim a = Book()
+        a.Press("Mnu_Sampling_Data_Cluster", Sub(f) Click(f, "Btn_OK", True))
+        a.Press("Mnu_Sampl_Pattern", Sub(f) Click(f, "Btn_OK", True))
+        a.Press("Mnu_Sampl_Pattern",
+                Sub(f)
+                    AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Add(100, 1000)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "None"
+                    Click(f, "Btn_OK", True)
+                End Sub)
+        a.Press("Mnu_Sampling_Percentile", Sub(f) Click(f, "Btn_OK", True))
+        Assert.Equal({"Please fill the intervals to Perform Cluster Analysis.", "Please fill the intervals to Perform Cluster Analysis.",
+                      "Please select fields to Perform Cluster Analysis.", "Please Select Analysis and Summary field"}, a.Messages)
+    End Sub
+
     Private Shared Function Dump(c As Control, Optional ind As String = "") As String
         Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
         If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
@@ -374,6 +407,19 @@ Public Class Sampling2Tests
                 AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField").SelectedItem = "Region"
                 AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField").SelectedItem = "Amount"
                 Click(f, "cmdOK")
+            Case "Samp_FrmBenfordsLaw"
+                IO.File.WriteAllText("/tmp/sampB/bf0.txt", Dump(f))
+                Dim ok = f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK")
+                Dim t As New Timer With {.Interval = 50}
+                AddHandler t.Tick, Sub()
+                                       t.Stop()
+                                       Try
+                                           ok.PerformClick()
+                                       Catch ex As Exception
+                                           IO.File.WriteAllText("/tmp/sampB/bf.txt", ex.ToString())
+                                       End Try
+                                   End Sub
+                t.Start()
         End Select
     End Sub
 
@@ -398,7 +444,7 @@ Public Class Sampling2Tests
                                            End Try
                                        End Sub
         a.Press(Environment.GetEnvironmentVariable("PROBE_BTN"), If(Environment.GetEnvironmentVariable("PROBE_SETUP") Is Nothing, d, first), d, d, d, d)
-        Out.WriteLine(String.Join("|", a.Messages) & vbLf & log & Sheets(a))
+        Out.WriteLine(String.Join("|", a.Messages) & vbLf & Failure & log & Sheets(a))
         Assert.True(False)
     End Sub
 End Class
