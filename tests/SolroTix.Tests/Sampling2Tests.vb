@@ -1,13 +1,8 @@
 Imports System.Windows.Forms
 Imports Xunit
-Imports Xunit.Abstractions
 
 Public Class Sampling2Tests
     Private Shared Failure As String
-    Private ReadOnly Out As ITestOutputHelper
-    Public Sub New(o As ITestOutputHelper)
-        Out = o
-    End Sub
 
     ''' <summary>Ten rows: Party (text), Region (text), Amount (number), Posted (date).</summary>
     Private Shared Function Book() As AddIn
@@ -337,114 +332,5 @@ Public Class Sampling2Tests
         a.Press("Mnu_Sampling_Percentile", Sub(f) Click(f, "Btn_OK", True))
         Assert.Equal({"Please fill the intervals to Perform Cluster Analysis.", "Please fill the intervals to Perform Cluster Analysis.",
                       "Please select fields to Perform Cluster Analysis.", "Please Select Analysis and Summary field"}, a.Messages)
-    End Sub
-
-    Private Shared Function Dump(c As Control, Optional ind As String = "") As String
-        Dim s = ind & c.GetType().Name & " " & c.Name & " [" & c.Text & "] vis=" & c.Visible & " en=" & c.Enabled
-        If TypeOf c Is ListBox Then s &= " items=" & String.Join(",", CType(c, ListBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
-        If TypeOf c Is ComboBox Then s &= " items=" & String.Join(",", CType(c, ComboBox).Items.Cast(Of Object)().Select(Function(o) o.ToString()))
-        If TypeOf c Is CheckedListBox Then s &= " checked=" & String.Join(",", CType(c, CheckedListBox).CheckedItems.Cast(Of Object)().Select(Function(o) o.ToString()))
-        If TypeOf c Is RadioButton Then s &= " chk=" & CType(c, RadioButton).Checked
-        If TypeOf c Is CheckBox Then s &= " chk=" & CType(c, CheckBox).Checked
-        If TypeOf c Is DataGridView Then
-            Dim g = CType(c, DataGridView)
-            s &= " cols=" & String.Join(",", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(x) x.HeaderText))
-            For Each r As DataGridViewRow In g.Rows
-                s &= vbLf & ind & "  | " & String.Join(" | ", r.Cells.Cast(Of DataGridViewCell)().Select(Function(x) Convert.ToString(x.Value)))
-            Next
-        End If
-        s &= vbLf
-        For Each ch As Control In c.Controls
-            s &= Dump(ch, ind & "  ")
-        Next
-        Return s
-    End Function
-
-    Private Shared Function Sheets(a As AddIn) As String
-        Dim s = ""
-        For Each wb In a.Excel.Workbooks
-            For Each ws In wb.Worksheets
-                s &= "== " & wb.Name & "!" & ws.Name & vbLf
-                For r = 1 To 15
-                    Dim line = ""
-                    For c = 1 To 10
-                        line &= Convert.ToString(ws.Cells(r, c).Value) & " | "
-                    Next
-                    s &= line & vbLf
-                Next
-            Next
-        Next
-        Return s
-    End Function
-
-    Private Shared Sub Setup(f As Form)
-        Select Case f.GetType().Name
-            Case "Frm_PercentileAnalysisData"
-                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
-                Click(f, "Btn_OK")
-            Case "Frm_Cluster"
-                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
-                AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
-                AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
-                Click(f, "Btn_OK")
-            Case "Frm_Pattern"
-                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
-                Dim g = AddIn.Ctl(Of DataGridView)(f, "dgIntervals")
-                g.Rows.Add(100, 350)
-                g.Rows.Add(351, 700)
-                g.Rows.Add(701, 1000)
-                g.Rows.Add()
-                Click(f, "Btn_OK")
-            Case "Frm_ParatoAnalysis", "Frm_ABCAnalysis"
-                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
-                AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
-                Click(f, "Btn_OK")
-            Case "Frm_PatternAnalysis"
-                AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
-                AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
-                Click(f, "Btn_OK")
-            Case "Frm_RSF", "Frm_MVF"
-                AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField").SelectedItem = "Region"
-                AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField").SelectedItem = "Amount"
-                Click(f, "cmdOK")
-            Case "Samp_FrmBenfordsLaw"
-                IO.File.WriteAllText("/tmp/sampB/bf0.txt", Dump(f))
-                Dim ok = f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "OK")
-                Dim t As New Timer With {.Interval = 50}
-                AddHandler t.Tick, Sub()
-                                       t.Stop()
-                                       Try
-                                           ok.PerformClick()
-                                       Catch ex As Exception
-                                           IO.File.WriteAllText("/tmp/sampB/bf.txt", ex.ToString())
-                                       End Try
-                                   End Sub
-                t.Start()
-        End Select
-    End Sub
-
-    <Fact>
-    Public Sub Probe()
-        Dim a = Book()
-        Dim log = ""
-        Dim d As Action(Of Form) = Sub(f)
-                                       Try
-                                           log &= Dump(f)
-                                       Catch ex As Exception
-                                           log &= ex.ToString()
-                                       End Try
-                                       f.BeginInvoke(New Action(AddressOf f.Close))
-                                   End Sub
-        Dim first As Action(Of Form) = Sub(f)
-                                           Try
-                                               Setup(f)
-                                           Catch ex As Exception
-                                               log &= ex.ToString()
-                                               f.Close()
-                                           End Try
-                                       End Sub
-        a.Press(Environment.GetEnvironmentVariable("PROBE_BTN"), If(Environment.GetEnvironmentVariable("PROBE_SETUP") Is Nothing, d, first), d, d, d, d)
-        Out.WriteLine(String.Join("|", a.Messages) & vbLf & Failure & log & Sheets(a))
-        Assert.True(False)
     End Sub
 End Class
