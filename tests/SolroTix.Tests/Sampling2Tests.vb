@@ -23,28 +23,28 @@ Public Class Sampling2Tests
         Return a
     End Function
 
-    ''' <summary>The dialog's answer, then the answer for the form of that type name (offered several times, acts once).</summary>
+    ''' <summary>The dialog's answer, then the answer for the form of that type name. Wait windows (plain forms, also
+    ''' one left from an earlier job) take answers too, so both are offered several times, pass those by and act once.</summary>
     Private Shared Function Then_(dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
-        Dim done = False
+        Dim asked = False, done = False
         Failure = ""
         Dim one As Action(Of Form) = Sub(f)
-                                         If done OrElse f.GetType().Name <> formName Then Return
-                                         done = True
+                                         If f.GetType() Is GetType(Form) Then Return
                                          Try
-                                             act(f)
+                                             If f.GetType().Name = formName Then
+                                                 If done Then Return
+                                                 done = True
+                                                 act(f)
+                                             ElseIf Not asked Then
+                                                 asked = True
+                                                 dialog(f)
+                                             End If
                                          Catch ex As Exception
-                                             Failure = ex.ToString()
+                                             Failure &= ex.ToString()
+                                             f.Close()
                                          End Try
                                      End Sub
-        Dim first As Action(Of Form) = Sub(f)
-                                           Try
-                                               dialog(f)
-                                           Catch ex As Exception
-                                               Failure &= ex.ToString()
-                                               f.Close()
-                                           End Try
-                                       End Sub
-        Return {first, one, one, one, one, one, one}
+        Return Enumerable.Repeat(one, 8).ToArray()
     End Function
 
     ''' <summary>Clicks the button once the answer has returned, so the messages it shows are answered too.</summary>
@@ -114,15 +114,20 @@ Public Class Sampling2Tests
         Dim opened As New List(Of String)
         For Each choice In {"radioNumeric", "radioDate", "radioCharacter"}
             Dim c = choice
-            a.Press("Mnu_StratifiedRandom",
-                    Sub(f)
-                        AddIn.Ctl(Of RadioButton)(f, c).Checked = True
-                        Click(f, "buttonOK")
-                    End Sub,
-                    Sub(f)
-                        opened.Add(f.GetType().Name)
-                        f.BeginInvoke(New Action(AddressOf f.Close))
-                    End Sub)
+            Dim chosen = False
+            ' Offered to each form the job opens (a wait window left from an earlier job takes answers too).
+            Dim answer As Action(Of Form) = Sub(f)
+                                                If f.GetType().Name = "FrmSatisfiedRandomSampling" Then
+                                                    If chosen Then Return
+                                                    chosen = True
+                                                    AddIn.Ctl(Of RadioButton)(f, c).Checked = True
+                                                    Click(f, "buttonOK")
+                                                ElseIf f.GetType().Name.Contains("Strat") OrElse f.GetType().Name.Contains("satisfied") Then
+                                                    opened.Add(f.GetType().Name)
+                                                    f.BeginInvoke(New Action(AddressOf f.Close))
+                                                End If
+                                            End Sub
+            a.Press("Mnu_StratifiedRandom", answer, answer, answer, answer, answer)
         Next
         Assert.Equal({"frmsatisfiedRandomNumeric", "FrmStratifiedRandomDate", "FrmStratifiedRandomCharacter"}, opened)
     End Sub
