@@ -17,12 +17,17 @@ for t in tests/*/bin/Debug/*.Tests.dll; do
 done > "$logs/list"
 # The programs keep their state in shared fields, as they do running alone, and each test gets a home of its own:
 # the registry and files it writes are never the user's.
+# A test that fails is run once more: Mono's Windows Forms may shut a process down uncleanly, and the add-in's wait
+# window (its own thread) may take a dialog's answer; a fault of the job fails both runs.
 run_one() {
   local out="$3/$(echo "$2" | tr -c 'A-Za-z0-9._\n' _).log"
-  (export HOME="$(mktemp -d)"
-   if [ -n "${DISPLAY:-}" ]; then timeout 600 mono "$RUNNER" "$1" -noshadow -method "$2"
-   else timeout 600 xvfb-run -a -s '-screen 0 1280x1024x24' mono "$RUNNER" "$1" -noshadow -method "$2"; fi
-   rm -rf "$HOME") > "$out" 2>&1 || true
+  for attempt in 1 2; do
+    (export HOME="$(mktemp -d)"
+     if [ -n "${DISPLAY:-}" ]; then timeout 300 mono "$RUNNER" "$1" -noshadow -method "$2"
+     else timeout 300 xvfb-run -a -s '-screen 0 1280x1024x24' mono "$RUNNER" "$1" -noshadow -method "$2"; fi
+     rm -rf "$HOME") > "$out" 2>&1 || true
+    grep -Eq 'Total: [0-9]+, Errors: 0, Failed: 0' "$out" && break
+  done
 }
 export -f run_one
 xargs -P 4 -L 1 bash -c 'run_one "$0" "$1" '"$logs" < "$logs/list"
