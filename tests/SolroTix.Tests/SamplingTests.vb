@@ -29,6 +29,7 @@ Public Class SamplingTests
         Dim done = False
         Failure = ""
         Dim one As Action(Of Form) = Sub(f)
+                                         Failure &= "[" & f.GetType().Name & "]"
                                          If done OrElse f.GetType().Name <> formName Then Return
                                          done = True
                                          Try
@@ -38,6 +39,7 @@ Public Class SamplingTests
                                          End Try
                                      End Sub
         Dim first As Action(Of Form) = Sub(f)
+                                           Failure &= "[" & f.GetType().Name & "]"
                                            Try
                                                dialog(f)
                                            Catch ex As Exception
@@ -77,6 +79,100 @@ Public Class SamplingTests
         Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
             Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
     End Function
+
+    ''' <summary>Each sheet of the active workbook as "name:" and its rows (cell texts joined by |) until the first empty row.</summary>
+    Private Shared Function Sheets(a As AddIn) As String
+        Dim l As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            l.Add(CStr(ws.Name) & ":")
+            Dim r = 1
+            While CStr(ws.Cells(r, 1).Value) <> "" OrElse CStr(ws.Cells(r, 2).Value) <> ""
+                l.Add(String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value))).TrimEnd("|"c))
+                r += 1
+            End While
+        Next
+        Return String.Join(vbLf, l)
+    End Function
+
+    ''' <summary>The rows of the named sheet of the active workbook (cell texts joined by |), until the first empty row.</summary>
+    Private Shared Function SheetRows(a As AddIn, name As String) As String()
+        Dim l As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Name) <> name Then Continue For
+            Dim r = 1
+            While CStr(ws.Cells(r, 1).Value) <> "" OrElse CStr(ws.Cells(r, 2).Value) <> ""
+                l.Add(String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value))).TrimEnd("|"c))
+                r += 1
+            End While
+        Next
+        Return l.ToArray()
+    End Function
+
+    ''' <summary>TEMP probe: answers the dialog, then records each later form's type and grids, and closes it.</summary>
+    Private Shared Function Probe(dialog As Action(Of Form)) As Action(Of Form)()
+        Failure = ""
+        Dim first As Action(Of Form) = Sub(f)
+                                           Failure &= "[" & f.GetType().Name & "]"
+                                           Try
+                                               dialog(f)
+                                           Catch ex As Exception
+                                               Failure &= ex.ToString()
+                                           End Try
+                                       End Sub
+        Dim one As Action(Of Form) = Sub(f)
+                                         Failure &= vbLf & "[" & f.GetType().Name & "] " & f.Text
+                                         For Each g In AllGrids(f)
+                                             Failure &= vbLf & " grid " & g.Name & ": " & String.Join(vbLf & "   ", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+                                         Next
+                                         f.BeginInvoke(New Action(AddressOf f.Close))
+                                     End Sub
+        Return {first, one, one, one, one, one, one}
+    End Function
+
+    Private Shared Sub SafeClick(f As Form, name As String)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               t.Stop()
+                               Try
+                                   AddIn.Ctl(Of Button)(f, name).PerformClick()
+                               Catch ex As Exception
+                                   Failure &= "CLICK:" & ex.ToString()
+                               End Try
+                               If f.Visible Then Failure &= "(still open)" : f.Close()
+                           End Sub
+        t.Start()
+    End Sub
+
+    Private Shared Function AllGrids(c As Control) As List(Of DataGridView)
+        Dim l As New List(Of DataGridView)
+        For Each k As Control In c.Controls
+            If TypeOf k Is DataGridView Then l.Add(CType(k, DataGridView))
+            l.AddRange(AllGrids(k))
+        Next
+        Return l
+    End Function
+
+    <Fact>
+    Public Sub Probe1()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_Statistics", Probe(Sub(f)
+                                                   Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields")
+                                                   Failure &= "items:" & String.Join(",", l.Items.Cast(Of Object)())
+                                                   AddIn.Tick(l, "Amount")
+                                                   SafeClick(f, "btn_Ok")
+                                               End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact>
+    Public Sub Probe2()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 10}, {"B", 20}, {"C", 30}, {"D", 40}, {"E", 500}))
+        a.Press("Mnu_Sampling_Number", Probe(Sub(f)
+                                                   AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount"
+                                                   Click(f, "cmdOK")
+                                               End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
 
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
     <Fact>
@@ -168,5 +264,49 @@ Public Class SamplingTests
         Assert.Equal(4, got.Count)
         Assert.All(got, Sub(r) Assert.Matches("^P([1-9]|10)$", r(0)))
         Assert.Equal(4, got.Select(Function(r) r(0)).Distinct().Count())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TopLastX_ListsEachCharacterValueWithItsCount()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_TopLastX", Then_(
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Region")
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"North|4", "South|6"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_NumericAnalysis_ListsRowsWithRoundedAmounts()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_NumericAnalysis", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "chk_IdentifyRoundedNum").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "rbtn_100").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "rbtn_1000").Checked = True
+                    Click(f, "btn_OK")
+                End Sub, "x", Nothing))
+        ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
+        Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "NumAnalysis_Sampling"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_CharAnalysis_ListsRowsBeginningWithTheText()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_CharAnalysis", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn").SelectedItem = "Party"
+                    AddIn.Ctl(Of CheckBox)(f, "chk_BeginsWith").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "tb_BeginsWith").Text = "P1"
+                    Click(f, "btn_OK")
+                End Sub, "x", Nothing))
+        ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
+        Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "CharAnalysis_Sampling"))
     End Sub
 End Class
