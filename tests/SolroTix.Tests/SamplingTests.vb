@@ -152,7 +152,7 @@ Public Class SamplingTests
         Return l
     End Function
 
-    <Fact>
+    <Fact(Skip:="probe")>
     Public Sub Probe1()
         Dim a = Book()
         a.Press("Mnu_Sampl_Statistics", Probe(Sub(f)
@@ -164,13 +164,70 @@ Public Class SamplingTests
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
-    <Fact>
-    Public Sub Probe2()
-        Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 10}, {"B", 20}, {"C", 30}, {"D", 40}, {"E", 500}))
-        a.Press("Mnu_Sampling_Number", Probe(Sub(f)
-                                                   AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount"
-                                                   Click(f, "cmdOK")
+    <Fact(Skip:="probe")>
+    Public Sub Probe3()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_Exceptions", Probe(Sub(f)
+                                                   AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Amount"
+                                                   AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                                                   Dim c = AddIn.Ctl(Of ComboBox)(f, "cmb_Action1")
+                                                   Failure &= "actions:" & String.Join(",", c.Items.Cast(Of Object)())
+                                                   c.SelectedIndex = 2
+                                                   AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "700"
+                                                   SafeClick(f, "btn_Ok")
                                                End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe4()
+        Dim a = Book()
+        a.Press("Mnu_Samp_Search", Probe(Sub(f)
+                                              AddIn.Ctl(Of RadioButton)(f, "rb_SingleValue").Checked = True
+                                              AddIn.Ctl(Of RadioButton)(f, "Rb_EntireContents").Checked = True
+                                              AddIn.Ctl(Of TextBox)(f, "tb_FindValue").Text = "p7"
+                                              SafeClick(f, "btn_Export")
+                                          End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe5()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_QueryByValues", Probe(Sub(f)
+                                                      AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
+                                                      AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
+                                                      AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "800"
+                                                      Failure &= "rtb=" & AddIn.Ctl(Of RichTextBox)(f, "RTB").Text
+                                                      SafeClick(f, "LoadQuery")
+                                                  End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe6()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_ListOfValues", Probe(Sub(f)
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").Checked = True
+                                                     AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem = "Party"
+                                                     AddIn.Ctl(Of RadioButton)(f, "Radio_CharacterUserInput").Checked = True
+                                                     For Each v In {"P2", "P5"}
+                                                         AddIn.Ctl(Of TextBox)(f, "Txt_CharacterValue").Text = v
+                                                         AddIn.Ctl(Of Button)(f, "Btn_CharacterAdd").PerformClick()
+                                                     Next
+                                                     Failure &= "list=" & String.Join(",", AddIn.Ctl(Of ListBox)(f, "ListBox2").Items.Cast(Of Object)())
+                                                     SafeClick(f, "Btn_OK")
+                                                 End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe7()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_DuplicateIdentify", Probe(Sub(f)
+                                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
+                                                          SafeClick(f, "buttonOK")
+                                                      End Sub))
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
@@ -308,5 +365,63 @@ Public Class SamplingTests
                 End Sub, "x", Nothing))
         ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
         Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "CharAnalysis_Sampling"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampling_Number_ShowsAmountsAboveTimesTheAverage()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 10}, {"B", 20}, {"C", 30}, {"D", 40}, {"E", 500}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_Number", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Average 120; only 500 lies above once the average: 4 times it (rounded), 380 above it.
+        Assert.Equal({"E|500|4|380"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Samp_Search_WritesRowsHoldingTheValueToASamplingSheet()
+        Dim a = Book()
+        a.Press("Mnu_Samp_Search", OnlyTo("Frm_SearchByValuesAndColums",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleValue").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_EntireContents").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "tb_FindValue").Text = "p7"
+                    Click(f, "btn_Export")
+                End Sub))
+        ' The search ignores case; only P7 matches an entire cell.
+        Assert.Equal({"Party|Region|Amount|Posted", "P7|South|700|01/07/2024"}, SheetRows(a, "FindAllFromFields_Sampling"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_QueryByValues_WritesRowsMeetingTheConditionToASheet()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_QueryByValues", OnlyTo("FrmQueryByValues",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "800"
+                    Click(f, "LoadQuery")
+                End Sub))
+        ' The condition built is [Amount] >= 800.
+        Assert.Equal({"Party|Region|Amount|Posted", "P8|South|800|01/08/2024", "P9|South|900|01/09/2024", "P10|South|1000|01/10/2024"}, SheetRows(a, "QueryByExample"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_DuplicateIdentify_CountsEachRepeatedValue()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_DuplicateIdentify", Then_(
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
+                    Click(f, "buttonOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"North|4", "South|6"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 End Class
