@@ -164,7 +164,7 @@ Public Class SamplingTests
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
-    <Fact(Skip:="probe")>
+    <Fact>
     Public Sub Probe3()
         Dim a = Book()
         a.Press("Mnu_Sampl_Exceptions", Probe(Sub(f)
@@ -174,6 +174,7 @@ Public Class SamplingTests
                                                    Failure &= "actions:" & String.Join(",", c.Items.Cast(Of Object)())
                                                    c.SelectedIndex = 2
                                                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "700"
+                                                   AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
                                                    SafeClick(f, "btn_Ok")
                                                End Sub))
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
@@ -204,7 +205,7 @@ Public Class SamplingTests
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
-    <Fact(Skip:="probe")>
+    <Fact>
     Public Sub Probe6()
         Dim a = Book()
         a.Press("Mnu_Sampl_ListOfValues", Probe(Sub(f)
@@ -423,5 +424,20 @@ Public Class SamplingTests
                 Sub(f) got = Rows(f)))
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
         Assert.Equal({"North|4", "South|6"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_WritesRowsMeetingTheConditionToASamplingSheet()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is greater than"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "700"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Region|Amount|Posted", "P8|South|800|08 Jan 2024", "P9|South|900|09 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
     End Sub
 End Class
