@@ -117,6 +117,7 @@ Public Class SamplingTests
                                                dialog(f)
                                            Catch ex As Exception
                                                Failure &= ex.ToString()
+                                               f.Close()
                                            End Try
                                        End Sub
         Dim one As Action(Of Form) = Sub(f)
@@ -164,7 +165,7 @@ Public Class SamplingTests
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
-    <Fact>
+    <Fact(Skip:="probe")>
     Public Sub Probe3()
         Dim a = Book()
         a.Press("Mnu_Sampl_Exceptions", Probe(Sub(f)
@@ -205,18 +206,27 @@ Public Class SamplingTests
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
-    <Fact>
+    <Fact(Skip:="probe")>
     Public Sub Probe6()
         Dim a = Book()
         a.Press("Mnu_Sampl_ListOfValues", Probe(Sub(f)
-                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").Checked = True
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
                                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem = "Party"
-                                                     AddIn.Ctl(Of RadioButton)(f, "Radio_CharacterUserInput").Checked = True
+                                                     AddIn.Ctl(Of RadioButton)(f, "Radio_CharacterUserInput").PerformClick()
                                                      For Each v In {"P2", "P5"}
                                                          AddIn.Ctl(Of TextBox)(f, "Txt_CharacterValue").Text = v
                                                          AddIn.Ctl(Of Button)(f, "Btn_CharacterAdd").PerformClick()
                                                      Next
                                                      Failure &= "list=" & String.Join(",", AddIn.Ctl(Of ListBox)(f, "ListBox2").Items.Cast(Of Object)())
+                                                     Dim sums = AddIn.Ctl(Of CheckedListBox)(f, "lstCharSelFlds")
+                                                     AddIn.Tick(sums, "Amount")
+                                                     sums.SelectedItem = "Amount"
+                                                     Failure &= "dgv2=" & AddIn.Ctl(Of DataGridView)(f, "DataGridView2").Rows.Count
+                                                     For Each n In {"Rb_Details", "Rb_Summary", "Rb_EntireMatch", "Rb_CellContains", "Rb_CharacterType", "Rb_ExcelSheet", "Rb_ResultForm"}
+                                                         Failure &= n & "=" & AddIn.Ctl(Of RadioButton)(f, n).Checked & ";"
+                                                     Next
+                                                     Failure &= "sel=" & Convert.ToString(AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem) & ";in=" & String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld").CheckedItems.Cast(Of Object)())
                                                      SafeClick(f, "Btn_OK")
                                                  End Sub))
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
@@ -439,5 +449,32 @@ Public Class SamplingTests
                     Click(f, "btn_Ok")
                 End Sub))
         Assert.Equal({"Party|Region|Amount|Posted", "P8|South|800|08 Jan 2024", "P9|South|900|09 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+    ''' <summary>Sampling hides the details/summary choice and keeps the summary: the listed values grouped, with the
+    ''' statistics of the numeric field chosen.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_ListOfValues_SummarisesTheRowsOfTheListedValues()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_ListOfValues", Then_(
+                Sub(f)
+                    ' The first click on a type only arms the type switch (it stands for the click a shown form gets).
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Radio_CharacterUserInput").PerformClick()
+                    For Each v In {"P2", "P5"}
+                        AddIn.Ctl(Of TextBox)(f, "Txt_CharacterValue").Text = v
+                        AddIn.Ctl(Of Button)(f, "Btn_CharacterAdd").PerformClick()
+                    Next
+                    Dim sums = AddIn.Ctl(Of CheckedListBox)(f, "lstCharSelFlds")
+                    AddIn.Tick(sums, "Amount")
+                    sums.SelectedItem = "Amount"
+                    Click(f, "Btn_OK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Party, sum, share of the total 5500 (%), average, maximum, minimum, count, share of the 10 rows (%).
+        Assert.Equal({"P2|200|3.63636363636364|200|200|200|1|10", "P5|500|9.09090909090909|500|500|500|1|10"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 End Class
