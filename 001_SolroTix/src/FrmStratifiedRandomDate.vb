@@ -120,8 +120,8 @@ Public Class FrmStratifiedRandomDate
         str1 = resultqry
 
         OLCon.Close()
-        DateStratMinVal.Text = str
-        DateStratMaxVal.Text = str1
+        DateStratMinVal.Value = CDate(str) ' Value, not Text: Mono parses Text with the (empty) custom format and throws
+        DateStratMaxVal.Value = CDate(str1)
 
         ' Resets the increment whenever the field changes. A later period-type change overrides
         ' it.

@@ -242,6 +242,79 @@ Public Class SamplingTests
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
     End Sub
 
+    <Fact(Skip:="probe")>
+    Public Sub Probe8()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_SatNumericB", Probe(Sub(f)
+                                                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                                                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "999"
+                                                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                    Failure &= "rows=" & AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
+                                                    SafeClick(f, "buttonOk")
+                                                End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe9()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_SatDateB", Probe(Sub(f)
+                                                 AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat").SelectedItem = "Posted"
+                                                 Failure &= "text=" & AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").Text & ";"
+                                                 AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Weeks"
+                                                 AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Days"
+                                                 AddIn.Ctl(Of DateTimePicker)(f, "DateStratMinVal").Value = #2024-01-01#
+                                                 AddIn.Ctl(Of DateTimePicker)(f, "DateStratMaxVal").Value = #2024-01-10#
+                                                 AddIn.Ctl(Of TextBox)(f, "txtResultIncVal").Text = "5"
+                                                 AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                 Failure &= "rows=" & AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
+                                                 SafeClick(f, "buttonOk")
+                                             End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe10()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_SatCharacterB", Probe(Sub(f)
+                                                      AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Region"
+                                                      AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "13"
+                                                      AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                      Failure &= "rows=" & AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
+                                                      SafeClick(f, "buttonOk")
+                                                  End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe11()
+        Dim a = Settled(New AddIn({"Party", "Ordered", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
+                           {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
+                           {"Bolt", #2024-01-01#, #2024-03-01#, 10}))
+        a.Press("Mnu_Sampl_Aging_TwoFld", Probe(Sub(f)
+                                                     AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
+                                                     AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
+                                                     AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                     SafeClick(f, "buttonOk")
+                                                 End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact(Skip:="probe")>
+    Public Sub Probe12()
+        Dim a = Settled(New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}))
+        a.Press("Mnu_Sampl_Quadrants", Probe(Sub(f)
+                                                  AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                                  AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                                                  AddIn.Ctl(Of CheckBox)(f, "Chk_All").Checked = True
+                                                  Failure &= "xy=" & AddIn.Ctl(Of RadioButton)(f, "Rb_XAndyAxis").Checked & ";det=" & AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked & ";sum=" & AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked
+                                                  SafeClick(f, "Btn_OK")
+                                              End Sub))
+        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
     <Fact>
     Public Sub Sampling_CharacterAndDateJobsOnANumbersOnlySheet_SayWhichTypeIsMissing()
@@ -476,5 +549,84 @@ Public Class SamplingTests
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
         ' Party, sum, share of the total 5500 (%), average, maximum, minimum, count, share of the 10 rows (%).
         Assert.Equal({"P2|200|3.63636363636364|200|200|200|1|10", "P5|500|9.09090909090909|500|500|500|1|10"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+    <Fact>
+    Public Sub Mnu_Sampl_SatNumericB_CountsAndSumsEachStratumAndTheRowsAbove()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatNumericB", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "999"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' 100-400 below 500 (4 rows, 1000 of 5500); 500-900 (5 rows, 3500); 1000 above the last bound.
+        Assert.Equal({"Upper Bound|1|10|1000|18.1818181818182", "Strata 1 >=0 to <= 499|4|40|1000|18.1818181818182",
+                      "Strata 2 >=500 to <= 999|5|50|3500|63.6363636363636"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_SatDateB_CountsAndSumsEachPeriodOfDays()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatDateB", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat").SelectedItem = "Posted"
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Days"
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateStratMinVal").Value = #2024-01-01#
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateStratMaxVal").Value = #2024-01-10#
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncVal").Text = "5"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' 1-6 January: 100..600 (6 rows, 2100 of 5500); 7-10 January: 700..1000 (4 rows, 3400).
+        Assert.Equal({"Strata 1 >=01 January 2024 - <= 06 January 2024|6|60|2100|38.1818181818182",
+                      "Strata 2 >=07 January 2024 - <= 10 January 2024|4|40|3400|61.8181818181818"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_SatCharacterB_CountsAndSumsEachLetterBand()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Nova", 25}, {"Zeta", 10}, {"Acme", 5}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatCharacterB", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Party"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "13"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' a-m: Acme 100, Bolt 50, Acme 5 (3 rows, 155 of 190); n-z: Nova 25, Zeta 10 (2 rows, 35).
+        Assert.Equal(2, got.Count)
+        Assert.StartsWith("Strata 1 a OR m|3|60|155|81.57", String.Join("|", got(0)))
+        Assert.StartsWith("Strata 2 n OR z|2|40|35|18.42", String.Join("|", got(1)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_Aging_TwoFld_CountsAndSumsEachBandOfDaysBetweenTheDates()
+        Dim a = Settled(New AddIn({"Party", "Ordered", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
+                                  {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
+                                  {"Bolt", #2024-01-01#, #2024-03-01#, 10}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_Aging_TwoFld", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Days between: 10, 45, 20, 60.
+        Assert.Equal({"Strata 1 >=0 to <= 29|2|50|125|67.5675675675676", "Strata 2 >=30 to <= 59|1|25|50|27.027027027027",
+                      "Strata 3 >=60 to <= 89|1|25|10|5.40540540540541"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 End Class
