@@ -629,4 +629,25 @@ Public Class SamplingTests
         Assert.Equal({"Strata 1 >=0 to <= 29|2|50|125|67.5675675675676", "Strata 2 >=30 to <= 59|1|25|50|27.027027027027",
                       "Strata 3 >=60 to <= 89|1|25|10|5.40540540540541"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
+    ''' <summary>Quadrants on the averages of the two fields (Amount 50, Qty 5): each row lands in one quadrant.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Quadrants_PutsEachRowInTheQuadrantOfItsTwoValues()
+        Dim a = Settled(New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}))
+        Dim got As New List(Of String)
+        a.Press("Mnu_Sampl_Quadrants", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_All").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    For Each g In {"DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"}
+                        got.AddRange(Rows(f, g).Select(Function(r) String.Join("|", r)))
+                    Next
+                End Sub))
+        Assert.True(got.Count > 0, String.Join("|", a.Messages) & Failure)
+        ' Low amount and low quantity, high amount low quantity, low amount high quantity, both high.
+        Assert.Equal({"10|1|1|1|10|1|Quadrants-1", "80|2|1|1|80|2|Quadrants-2", "20|8|1|1|20|8|Quadrants-3", "90|9|1|1|90|9|Quadrants-4"}, got)
+    End Sub
 End Class
