@@ -160,6 +160,9 @@ Public Class SamplingTests
                                                    Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields")
                                                    Failure &= "items:" & String.Join(",", l.Items.Cast(Of Object)())
                                                    AddIn.Tick(l, "Amount")
+                                                   For Each n In {"cb_NSum", "cb_NMaxValue", "cb_NMinValue", "cb_NTotalRows"}
+                                                       AddIn.Ctl(Of CheckBox)(f, n).Checked = True
+                                                   Next
                                                    SafeClick(f, "btn_Ok")
                                                End Sub))
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
@@ -313,6 +316,25 @@ Public Class SamplingTests
                                                   SafeClick(f, "Btn_OK")
                                               End Sub))
         Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
+    End Sub
+
+    <Fact>
+    Public Sub Probe13()
+        Dim a = Book()
+        Dim got As String = Nothing
+        a.Press("Mnu_Sampl_Statistics", Then_(
+                Sub(f)
+                    For Each n In {"cb_NSum", "cb_NMaxValue", "cb_NMinValue", "cb_NTotalRows"}
+                        AddIn.Ctl(Of CheckBox)(f, n).Checked = True
+                    Next
+                    SafeClick(f, "btn_Ok")
+                End Sub, "FrmAnalysisStatistics",
+                Sub(f)
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridViewNumStat")
+                    got = "cols=" & g.ColumnCount & " rows=" & g.Rows.Count & " opts=" & String.Join(",", SolroTix.GlobalVariable1.gCFSelStatsOptionNumeric.Cast(Of Object)()) & " flds=" & String.Join(",", SolroTix.GlobalVariable1.gCFStatsFldsNum.Cast(Of Object)()) & ":" & String.Join(vbLf, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+                    f.BeginInvoke(New Action(AddressOf f.Close))
+                End Sub))
+        Assert.True(False, got & Failure)
     End Sub
 
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
@@ -649,5 +671,44 @@ Public Class SamplingTests
         Assert.True(got.Count > 0, String.Join("|", a.Messages) & Failure)
         ' Low amount and low quantity, high amount low quantity, low amount high quantity, both high.
         Assert.Equal({"10|1|1|1|10|1|Quadrants-1", "80|2|1|1|80|2|Quadrants-2", "20|8|1|1|20|8|Quadrants-3", "90|9|1|1|90|9|Quadrants-4"}, got)
+    End Sub
+    ''' <summary>More jobs check the active sheet for the column types they need before their dialog opens.</summary>
+    <Fact>
+    Public Sub Sampling_AnalysisJobsWithoutTheColumnTypeTheyNeed_SayWhichIsMissing()
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
+        numbers.Press("Mnu_Sampl_CharAnalysis")
+        numbers.Press("Mnu_Sampl_Quadrants")
+        numbers.Press("Mnu_Sampl_Aging_TwoFld")
+        Assert.Equal({"No Character Fields Available", "No Character Field Available.", "No Date Field Available."}, numbers.Messages)
+        Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}))
+        text.Press("Mnu_Sampling_Number")
+        Assert.Equal({"No Numeric Fields Available"}, text.Messages)
+    End Sub
+
+    ''' <summary>Each dialog refuses to run without the choice it needs, with its own message.</summary>
+    <Fact>
+    Public Sub Sampling_DialogsMissingARequiredChoice_AreRefused()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_CharAnalysis", OnlyTo("Frm_CharacterAnalysis",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn").SelectedItem = "Party"
+                    Click(f, "btn_OK", True)
+                End Sub))
+        a.Press("Mnu_Sampl_NumericAnalysis", OnlyTo("Frm_NumberAnalysis",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                    For Each n In {"chk_IdentifyRoundedNum", "chk_Identify999Transactions", "chk_Identify0Transactions", "chk_Identify_OtherTransactions", "chk_IdentifyBlankTransactions"}
+                        AddIn.Ctl(Of CheckBox)(f, n).Checked = False
+                    Next
+                    Click(f, "btn_OK", True)
+                End Sub))
+        a.Press("Mnu_Samp_Search", OnlyTo("Frm_SearchByValuesAndColums",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleValue").Checked = True
+                    Click(f, "btn_Export", True)
+                End Sub))
+        a.Press("Mnu_Sampl_SatNumericB", OnlyTo("frmsatisfiedRandomNumeric", Sub(f) Click(f, "buttonOk", True)))
+        Assert.Equal({"Select at least one option", "Please select at least one transaction type.", "Please enter values to find", "Please fill the Intervals"}, a.Messages)
     End Sub
 End Class
