@@ -49,6 +49,22 @@ Public Class SamplingTests
         Return {first, one, one, one, one, one, one}
     End Function
 
+    ''' <summary>As Then_, with the dialog named too: a wait window left from an earlier job takes answers, so each answer
+    ''' is offered to every form and acts on the form of its type name only, once.</summary>
+    Private Shared Function Then_(dialogName As String, dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim pair = Then_(dialog, formName, act)
+        Dim asked = False
+        Dim any As Action(Of Form) = Sub(f)
+                                         If Not asked AndAlso f.GetType().Name = dialogName Then
+                                             asked = True
+                                             pair(0)(f)
+                                         Else
+                                             pair(1)(f)
+                                         End If
+                                     End Sub
+        Return Enumerable.Repeat(any, 8).ToArray()
+    End Function
+
     ''' <summary>The answer for the form of that type name; a wait window left from an earlier run takes answers too, so
     ''' the answer is offered several times and acts once.</summary>
     Private Shared Function OnlyTo(formName As String, act As Action(Of Form)) As Action(Of Form)()
@@ -80,20 +96,6 @@ Public Class SamplingTests
             Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
     End Function
 
-    ''' <summary>Each sheet of the active workbook as "name:" and its rows (cell texts joined by |) until the first empty row.</summary>
-    Private Shared Function Sheets(a As AddIn) As String
-        Dim l As New List(Of String)
-        For Each ws In a.Excel.ActiveWorkbook.Worksheets
-            l.Add(CStr(ws.Name) & ":")
-            Dim r = 1
-            While CStr(ws.Cells(r, 1).Value) <> "" OrElse CStr(ws.Cells(r, 2).Value) <> ""
-                l.Add(String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value))).TrimEnd("|"c))
-                r += 1
-            End While
-        Next
-        Return String.Join(vbLf, l)
-    End Function
-
     ''' <summary>The rows of the named sheet of the active workbook (cell texts joined by |), until the first empty row.</summary>
     Private Shared Function SheetRows(a As AddIn, name As String) As String()
         Dim l As New List(Of String)
@@ -107,235 +109,6 @@ Public Class SamplingTests
         Next
         Return l.ToArray()
     End Function
-
-    ''' <summary>TEMP probe: answers the dialog, then records each later form's type and grids, and closes it.</summary>
-    Private Shared Function Probe(dialog As Action(Of Form)) As Action(Of Form)()
-        Failure = ""
-        Dim first As Action(Of Form) = Sub(f)
-                                           Failure &= "[" & f.GetType().Name & "]"
-                                           Try
-                                               dialog(f)
-                                           Catch ex As Exception
-                                               Failure &= ex.ToString()
-                                               f.Close()
-                                           End Try
-                                       End Sub
-        Dim one As Action(Of Form) = Sub(f)
-                                         Failure &= vbLf & "[" & f.GetType().Name & "] " & f.Text
-                                         For Each g In AllGrids(f)
-                                             Failure &= vbLf & " grid " & g.Name & ": " & String.Join(vbLf & "   ", g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
-                                         Next
-                                         f.BeginInvoke(New Action(AddressOf f.Close))
-                                     End Sub
-        Return {first, one, one, one, one, one, one}
-    End Function
-
-    Private Shared Sub SafeClick(f As Form, name As String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               t.Stop()
-                               Try
-                                   AddIn.Ctl(Of Button)(f, name).PerformClick()
-                               Catch ex As Exception
-                                   Failure &= "CLICK:" & ex.ToString()
-                               End Try
-                               If f.Visible Then Failure &= "(still open)" : f.Close()
-                           End Sub
-        t.Start()
-    End Sub
-
-    Private Shared Function AllGrids(c As Control) As List(Of DataGridView)
-        Dim l As New List(Of DataGridView)
-        For Each k As Control In c.Controls
-            If TypeOf k Is DataGridView Then l.Add(CType(k, DataGridView))
-            l.AddRange(AllGrids(k))
-        Next
-        Return l
-    End Function
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe1()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_Statistics", Probe(Sub(f)
-                                                   Dim l = AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields")
-                                                   Failure &= "items:" & String.Join(",", l.Items.Cast(Of Object)())
-                                                   AddIn.Tick(l, "Amount")
-                                                   For Each n In {"cb_NSum", "cb_NMaxValue", "cb_NMinValue", "cb_NTotalRows"}
-                                                       AddIn.Ctl(Of CheckBox)(f, n).Checked = True
-                                                   Next
-                                                   SafeClick(f, "btn_Ok")
-                                               End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe3()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_Exceptions", Probe(Sub(f)
-                                                   AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Amount"
-                                                   AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
-                                                   Dim c = AddIn.Ctl(Of ComboBox)(f, "cmb_Action1")
-                                                   Failure &= "actions:" & String.Join(",", c.Items.Cast(Of Object)())
-                                                   c.SelectedIndex = 2
-                                                   AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "700"
-                                                   AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
-                                                   SafeClick(f, "btn_Ok")
-                                               End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe4()
-        Dim a = Book()
-        a.Press("Mnu_Samp_Search", Probe(Sub(f)
-                                              AddIn.Ctl(Of RadioButton)(f, "rb_SingleValue").Checked = True
-                                              AddIn.Ctl(Of RadioButton)(f, "Rb_EntireContents").Checked = True
-                                              AddIn.Ctl(Of TextBox)(f, "tb_FindValue").Text = "p7"
-                                              SafeClick(f, "btn_Export")
-                                          End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe5()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_QueryByValues", Probe(Sub(f)
-                                                      AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
-                                                      AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
-                                                      AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "800"
-                                                      Failure &= "rtb=" & AddIn.Ctl(Of RichTextBox)(f, "RTB").Text
-                                                      SafeClick(f, "LoadQuery")
-                                                  End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe6()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_ListOfValues", Probe(Sub(f)
-                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
-                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
-                                                     AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem = "Party"
-                                                     AddIn.Ctl(Of RadioButton)(f, "Radio_CharacterUserInput").PerformClick()
-                                                     For Each v In {"P2", "P5"}
-                                                         AddIn.Ctl(Of TextBox)(f, "Txt_CharacterValue").Text = v
-                                                         AddIn.Ctl(Of Button)(f, "Btn_CharacterAdd").PerformClick()
-                                                     Next
-                                                     Failure &= "list=" & String.Join(",", AddIn.Ctl(Of ListBox)(f, "ListBox2").Items.Cast(Of Object)())
-                                                     Dim sums = AddIn.Ctl(Of CheckedListBox)(f, "lstCharSelFlds")
-                                                     AddIn.Tick(sums, "Amount")
-                                                     sums.SelectedItem = "Amount"
-                                                     Failure &= "dgv2=" & AddIn.Ctl(Of DataGridView)(f, "DataGridView2").Rows.Count
-                                                     For Each n In {"Rb_Details", "Rb_Summary", "Rb_EntireMatch", "Rb_CellContains", "Rb_CharacterType", "Rb_ExcelSheet", "Rb_ResultForm"}
-                                                         Failure &= n & "=" & AddIn.Ctl(Of RadioButton)(f, n).Checked & ";"
-                                                     Next
-                                                     Failure &= "sel=" & Convert.ToString(AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem) & ";in=" & String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld").CheckedItems.Cast(Of Object)())
-                                                     SafeClick(f, "Btn_OK")
-                                                 End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe7()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_DuplicateIdentify", Probe(Sub(f)
-                                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
-                                                          SafeClick(f, "buttonOK")
-                                                      End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe8()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_SatNumericB", Probe(Sub(f)
-                                                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
-                                                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
-                                                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "999"
-                                                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
-                                                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
-                                                    Failure &= "rows=" & AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
-                                                    SafeClick(f, "buttonOk")
-                                                End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe9()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_SatDateB", Probe(Sub(f)
-                                                 AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat").SelectedItem = "Posted"
-                                                 Failure &= "text=" & AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").Text & ";"
-                                                 AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Weeks"
-                                                 AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Days"
-                                                 AddIn.Ctl(Of DateTimePicker)(f, "DateStratMinVal").Value = #2024-01-01#
-                                                 AddIn.Ctl(Of DateTimePicker)(f, "DateStratMaxVal").Value = #2024-01-10#
-                                                 AddIn.Ctl(Of TextBox)(f, "txtResultIncVal").Text = "5"
-                                                 AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
-                                                 Failure &= "rows=" & AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
-                                                 SafeClick(f, "buttonOk")
-                                             End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe10()
-        Dim a = Book()
-        a.Press("Mnu_Sampl_SatCharacterB", Probe(Sub(f)
-                                                      AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Region"
-                                                      AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "13"
-                                                      AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
-                                                      Failure &= "rows=" & AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Count
-                                                      SafeClick(f, "buttonOk")
-                                                  End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe11()
-        Dim a = Settled(New AddIn({"Party", "Ordered", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
-                           {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
-                           {"Bolt", #2024-01-01#, #2024-03-01#, 10}))
-        a.Press("Mnu_Sampl_Aging_TwoFld", Probe(Sub(f)
-                                                     AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
-                                                     AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
-                                                     AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
-                                                     SafeClick(f, "buttonOk")
-                                                 End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact(Skip:="probe")>
-    Public Sub Probe12()
-        Dim a = Settled(New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}))
-        a.Press("Mnu_Sampl_Quadrants", Probe(Sub(f)
-                                                  AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
-                                                  AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
-                                                  AddIn.Ctl(Of CheckBox)(f, "Chk_All").Checked = True
-                                                  Failure &= "xy=" & AddIn.Ctl(Of RadioButton)(f, "Rb_XAndyAxis").Checked & ";det=" & AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked & ";sum=" & AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked
-                                                  SafeClick(f, "Btn_OK")
-                                              End Sub))
-        Assert.True(False, String.Join("|", a.Messages) & Failure & vbLf & Sheets(a))
-    End Sub
-
-    <Fact>
-    Public Sub Probe13()
-        Dim a = Book()
-        Dim got As String = Nothing
-        a.Press("Mnu_Sampl_Statistics", Then_(
-                Sub(f)
-                    For Each n In {"cb_NSum", "cb_NMaxValue", "cb_NMinValue", "cb_NTotalRows"}
-                        AddIn.Ctl(Of CheckBox)(f, n).Checked = True
-                    Next
-                    SafeClick(f, "btn_Ok")
-                End Sub, "FrmAnalysisStatistics",
-                Sub(f)
-                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridViewNumStat")
-                    got = "cols=" & g.ColumnCount & " rows=" & g.Rows.Count & " opts=" & String.Join(",", SolroTix.GlobalVariable1.gCFSelStatsOptionNumeric.Cast(Of Object)()) & " flds=" & String.Join(",", SolroTix.GlobalVariable1.gCFStatsFldsNum.Cast(Of Object)()) & ":" & String.Join(vbLf, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
-                    f.BeginInvoke(New Action(AddressOf f.Close))
-                End Sub))
-        Assert.True(False, got & Failure)
-    End Sub
 
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
     <Fact>
@@ -433,7 +206,7 @@ Public Class SamplingTests
     Public Sub Mnu_TopLastX_ListsEachCharacterValueWithItsCount()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_TopLastX", Then_(
+        a.Press("Mnu_TopLastX", Then_("Temp_Frm_Classify",
                 Sub(f)
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Region")
                     Click(f, "cmdOK")
@@ -477,7 +250,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampling_Number_ShowsAmountsAboveTimesTheAverage()
         Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 10}, {"B", 20}, {"C", 30}, {"D", 40}, {"E", 500}))
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampling_Number", Then_(
+        a.Press("Mnu_Sampling_Number", Then_("FrmAnalysisOutLiers",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount"
                     AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
@@ -521,7 +294,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_DuplicateIdentify_CountsEachRepeatedValue()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampl_DuplicateIdentify", Then_(
+        a.Press("Mnu_Sampl_DuplicateIdentify", Then_("FrmDataIdentifyDuplicatesNew",
                 Sub(f)
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
                     Click(f, "buttonOK")
@@ -551,7 +324,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_ListOfValues_SummarisesTheRowsOfTheListedValues()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampl_ListOfValues", Then_(
+        a.Press("Mnu_Sampl_ListOfValues", Then_("Frm_ListToFind",
                 Sub(f)
                     ' The first click on a type only arms the type switch (it stands for the click a shown form gets).
                     AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
@@ -576,7 +349,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_SatNumericB_CountsAndSumsEachStratumAndTheRowsAbove()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampl_SatNumericB", Then_(
+        a.Press("Mnu_Sampl_SatNumericB", Then_("frmsatisfiedRandomNumeric",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
                     AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
@@ -596,7 +369,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_SatDateB_CountsAndSumsEachPeriodOfDays()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampl_SatDateB", Then_(
+        a.Press("Mnu_Sampl_SatDateB", Then_("FrmStratifiedRandomDate",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat").SelectedItem = "Posted"
                     AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Days"
@@ -617,7 +390,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_SatCharacterB_CountsAndSumsEachLetterBand()
         Dim a = Settled(New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Nova", 25}, {"Zeta", 10}, {"Acme", 5}))
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampl_SatCharacterB", Then_(
+        a.Press("Mnu_Sampl_SatCharacterB", Then_("FrmStratifiedRandomCharacter",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Party"
                     AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "13"
@@ -638,7 +411,7 @@ Public Class SamplingTests
                                   {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
                                   {"Bolt", #2024-01-01#, #2024-03-01#, 10}))
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Sampl_Aging_TwoFld", Then_(
+        a.Press("Mnu_Sampl_Aging_TwoFld", Then_("FrmAging_TwoFld",
                 Sub(f)
                     AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
                     AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
@@ -656,7 +429,7 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_Quadrants_PutsEachRowInTheQuadrantOfItsTwoValues()
         Dim a = Settled(New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}))
         Dim got As New List(Of String)
-        a.Press("Mnu_Sampl_Quadrants", Then_(
+        a.Press("Mnu_Sampl_Quadrants", Then_("Frm_Data_PatternAnalysis1",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
                     AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
