@@ -135,11 +135,11 @@ Public Class SamplingTests
     Public Sub Mnu_Systematic_IntervalBeyondTheRowsEmptyOrZero_IsRefused()
         Dim a = Book()
         For Each interval In {"11", "", "0"}
-            a.Press("Mnu_Systematic",
+            a.Press("Mnu_Systematic", OnlyTo("FrmSystematicSampling",
                     Sub(f)
                         AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = interval
                         Click(f, "buttonOK", True)
-                    End Sub)
+                    End Sub))
         Next
         Assert.Equal({"Please Ensure that Interval is less than the maximum records", "Please Ensure that Interval is not empty", "Please Ensure that selection intervel is greater than zero"}, a.Messages)
     End Sub
@@ -148,7 +148,7 @@ Public Class SamplingTests
     Public Sub Mnu_Systematic_ShowsEveryNthRecord()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Systematic", Then_(
+        a.Press("Mnu_Systematic", Then_("FrmSystematicSampling",
                 Sub(f)
                     AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = "3"
                     Click(f, "buttonOK")
@@ -187,7 +187,7 @@ Public Class SamplingTests
     Public Sub Mnu_Random_PicksTheGivenNumberOfSourceRows()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Random", Then_(
+        a.Press("Mnu_Random", Then_("FrmRandomSampling",
                 Sub(f)
                     AddIn.Ctl(Of RadioButton)(f, "Rb_Random").Checked = True
                     AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "4"
