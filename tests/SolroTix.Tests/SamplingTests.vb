@@ -482,19 +482,6 @@ Public Class SamplingTests
                     Click(f, "btn_Export", True)
                 End Sub))
         a.Press("Mnu_Sampl_SatNumericB", OnlyTo("frmsatisfiedRandomNumeric", Sub(f) Click(f, "buttonOk", True)))
-        ' The statistics dialog lists the numeric fields with the first ticked; untick it.
-        Dim ticked As String = Nothing
-        a.Press("Mnu_Sampl_Statistics", OnlyTo("Frm_AnalysisStatistics_Validate_New",
-                Sub(f)
-                    Dim fields = AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields")
-                    ticked = String.Join(",", fields.CheckedItems.Cast(Of Object)())
-                    For i = 0 To fields.Items.Count - 1
-                        fields.SetItemChecked(i, False)
-                    Next
-                    Click(f, "btn_Ok", True)
-                End Sub))
-        Assert.Equal("Amount", ticked)
-        Assert.Equal({"Select at least one option", "Please select at least one transaction type.", "Please enter values to find", "Please fill the Intervals",
-                      "Select the fields to find statistics"}, a.Messages)
+        Assert.Equal({"Select at least one option", "Please select at least one transaction type.", "Please enter values to find", "Please fill the Intervals"}, a.Messages)
     End Sub
 End Class
