@@ -219,7 +219,7 @@ Public Class SamplingTests
     <Fact>
     Public Sub Mnu_Sampl_NumericAnalysis_ListsRowsWithRoundedAmounts()
         Dim a = Book()
-        a.Press("Mnu_Sampl_NumericAnalysis", Then_(
+        a.Press("Mnu_Sampl_NumericAnalysis", OnlyTo("Frm_NumberAnalysis",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn").SelectedItem = "Amount"
                     AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
@@ -227,7 +227,7 @@ Public Class SamplingTests
                     AddIn.Ctl(Of CheckBox)(f, "rbtn_100").Checked = True
                     AddIn.Ctl(Of CheckBox)(f, "rbtn_1000").Checked = True
                     Click(f, "btn_OK")
-                End Sub, "x", Nothing))
+                End Sub))
         ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
         Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "NumAnalysis_Sampling"))
     End Sub
@@ -235,13 +235,13 @@ Public Class SamplingTests
     <Fact>
     Public Sub Mnu_Sampl_CharAnalysis_ListsRowsBeginningWithTheText()
         Dim a = Book()
-        a.Press("Mnu_Sampl_CharAnalysis", Then_(
+        a.Press("Mnu_Sampl_CharAnalysis", OnlyTo("Frm_CharacterAnalysis",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn").SelectedItem = "Party"
                     AddIn.Ctl(Of CheckBox)(f, "chk_BeginsWith").Checked = True
                     AddIn.Ctl(Of TextBox)(f, "tb_BeginsWith").Text = "P1"
                     Click(f, "btn_OK")
-                End Sub, "x", Nothing))
+                End Sub))
         ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
         Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "CharAnalysis_Sampling"))
     End Sub
