@@ -29,6 +29,7 @@ Public Class SamplingTests
         Dim done = False
         Failure = ""
         Dim one As Action(Of Form) = Sub(f)
+                                         Failure &= "[" & f.GetType().Name & "]"
                                          If done OrElse f.GetType().Name <> formName Then Return
                                          done = True
                                          Try
@@ -38,6 +39,7 @@ Public Class SamplingTests
                                          End Try
                                      End Sub
         Dim first As Action(Of Form) = Sub(f)
+                                           Failure &= "[" & f.GetType().Name & "]"
                                            Try
                                                dialog(f)
                                            Catch ex As Exception
@@ -45,6 +47,22 @@ Public Class SamplingTests
                                            End Try
                                        End Sub
         Return {first, one, one, one, one, one, one}
+    End Function
+
+    ''' <summary>As Then_, with the dialog named too: a wait window left from an earlier job takes answers, so each answer
+    ''' is offered to every form and acts on the form of its type name only, once.</summary>
+    Private Shared Function Then_(dialogName As String, dialog As Action(Of Form), formName As String, act As Action(Of Form)) As Action(Of Form)()
+        Dim pair = Then_(dialog, formName, act)
+        Dim asked = False
+        Dim any As Action(Of Form) = Sub(f)
+                                         If Not asked AndAlso f.GetType().Name = dialogName Then
+                                             asked = True
+                                             pair(0)(f)
+                                         Else
+                                             pair(1)(f)
+                                         End If
+                                     End Sub
+        Return Enumerable.Repeat(any, 8).ToArray()
     End Function
 
     ''' <summary>The answer for the form of that type name; a wait window left from an earlier run takes answers too, so
@@ -78,6 +96,20 @@ Public Class SamplingTests
             Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
     End Function
 
+    ''' <summary>The rows of the named sheet of the active workbook (cell texts joined by |), until the first empty row.</summary>
+    Private Shared Function SheetRows(a As AddIn, name As String) As String()
+        Dim l As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If CStr(ws.Name) <> name Then Continue For
+            Dim r = 1
+            While CStr(ws.Cells(r, 1).Value) <> "" OrElse CStr(ws.Cells(r, 2).Value) <> ""
+                l.Add(String.Join("|", Enumerable.Range(1, 8).Select(Function(c) CStr(ws.Cells(r, c).Value))).TrimEnd("|"c))
+                r += 1
+            End While
+        Next
+        Return l.ToArray()
+    End Function
+
     ''' <summary>Each job checks the active sheet has a column of the type it needs before its dialog opens.</summary>
     <Fact>
     Public Sub Sampling_CharacterAndDateJobsOnANumbersOnlySheet_SayWhichTypeIsMissing()
@@ -103,11 +135,11 @@ Public Class SamplingTests
     Public Sub Mnu_Systematic_IntervalBeyondTheRowsEmptyOrZero_IsRefused()
         Dim a = Book()
         For Each interval In {"11", "", "0"}
-            a.Press("Mnu_Systematic",
+            a.Press("Mnu_Systematic", OnlyTo("FrmSystematicSampling",
                     Sub(f)
                         AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = interval
                         Click(f, "buttonOK", True)
-                    End Sub)
+                    End Sub))
         Next
         Assert.Equal({"Please Ensure that Interval is less than the maximum records", "Please Ensure that Interval is not empty", "Please Ensure that selection intervel is greater than zero"}, a.Messages)
     End Sub
@@ -116,7 +148,7 @@ Public Class SamplingTests
     Public Sub Mnu_Systematic_ShowsEveryNthRecord()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Systematic", Then_(
+        a.Press("Mnu_Systematic", Then_("FrmSystematicSampling",
                 Sub(f)
                     AddIn.Ctl(Of Control)(f, "txtResultSelectionInterval").Text = "3"
                     Click(f, "buttonOK")
@@ -155,7 +187,7 @@ Public Class SamplingTests
     Public Sub Mnu_Random_PicksTheGivenNumberOfSourceRows()
         Dim a = Book()
         Dim got As List(Of String()) = Nothing
-        a.Press("Mnu_Random", Then_(
+        a.Press("Mnu_Random", Then_("FrmRandomSampling",
                 Sub(f)
                     AddIn.Ctl(Of RadioButton)(f, "Rb_Random").Checked = True
                     AddIn.Ctl(Of Control)(f, "txtResultTotalInterval").Text = "4"
@@ -168,5 +200,288 @@ Public Class SamplingTests
         Assert.Equal(4, got.Count)
         Assert.All(got, Sub(r) Assert.Matches("^P([1-9]|10)$", r(0)))
         Assert.Equal(4, got.Select(Function(r) r(0)).Distinct().Count())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TopLastX_ListsEachCharacterValueWithItsCount()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_TopLastX", Then_("Temp_Frm_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Region")
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"North|4", "South|6"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_NumericAnalysis_ListsRowsWithRoundedAmounts()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_NumericAnalysis", OnlyTo("Frm_NumberAnalysis",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "chk_IdentifyRoundedNum").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "rbtn_100").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "rbtn_1000").Checked = True
+                    Click(f, "btn_OK")
+                End Sub))
+        ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
+        Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "NumAnalysis_Sampling"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_CharAnalysis_ListsRowsBeginningWithTheText()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_CharAnalysis", OnlyTo("Frm_CharacterAnalysis",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn").SelectedItem = "Party"
+                    AddIn.Ctl(Of CheckBox)(f, "chk_BeginsWith").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "tb_BeginsWith").Text = "P1"
+                    Click(f, "btn_OK")
+                End Sub))
+        ' Amounts 100 and 1000 are the rounded ones; P1 and P10 the parties beginning with "P1".
+        Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "CharAnalysis_Sampling"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampling_Number_ShowsAmountsAboveTimesTheAverage()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 10}, {"B", 20}, {"C", 30}, {"D", 40}, {"E", 500}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_Number", Then_("FrmAnalysisOutLiers",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Average 120; only 500 lies above once the average: 4 times it (rounded), 380 above it.
+        Assert.Equal({"E|500|4|380"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Samp_Search_WritesRowsHoldingTheValueToASamplingSheet()
+        Dim a = Book()
+        a.Press("Mnu_Samp_Search", OnlyTo("Frm_SearchByValuesAndColums",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleValue").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_EntireContents").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "tb_FindValue").Text = "p7"
+                    Click(f, "btn_Export")
+                End Sub))
+        ' The search ignores case; only P7 matches an entire cell.
+        Assert.Equal({"Party|Region|Amount|Posted", "P7|South|700|01/07/2024"}, SheetRows(a, "FindAllFromFields_Sampling"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_QueryByValues_WritesRowsMeetingTheConditionToASheet()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_QueryByValues", OnlyTo("FrmQueryByValues",
+                Sub(f)
+                    AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "ColGreaterThan").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "TxtColGreaterThan").Text = "800"
+                    Click(f, "LoadQuery")
+                End Sub))
+        ' The condition built is [Amount] >= 800.
+        Assert.Equal({"Party|Region|Amount|Posted", "P8|South|800|01/08/2024", "P9|South|900|01/09/2024", "P10|South|1000|01/10/2024"}, SheetRows(a, "QueryByExample"))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_DuplicateIdentify_CountsEachRepeatedValue()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_DuplicateIdentify", Then_("FrmDataIdentifyDuplicatesNew",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
+                    Click(f, "buttonOK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        Assert.Equal({"North|4", "South|6"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_WritesRowsMeetingTheConditionToASamplingSheet()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is greater than"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "700"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Region|Amount|Posted", "P8|South|800|08 Jan 2024", "P9|South|900|09 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+    ''' <summary>Sampling hides the details/summary choice and keeps the summary: the listed values grouped, with the
+    ''' statistics of the numeric field chosen.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_ListOfValues_SummarisesTheRowsOfTheListedValues()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_ListOfValues", Then_("Frm_ListToFind",
+                Sub(f)
+                    ' The first click on a type only arms the type switch (it stands for the click a shown form gets).
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_CharacterField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Radio_CharacterUserInput").PerformClick()
+                    For Each v In {"P2", "P5"}
+                        AddIn.Ctl(Of TextBox)(f, "Txt_CharacterValue").Text = v
+                        AddIn.Ctl(Of Button)(f, "Btn_CharacterAdd").PerformClick()
+                    Next
+                    Dim sums = AddIn.Ctl(Of CheckedListBox)(f, "lstCharSelFlds")
+                    AddIn.Tick(sums, "Amount")
+                    sums.SelectedItem = "Amount"
+                    Click(f, "Btn_OK")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Party, sum, share of the total 5500 (%), average, maximum, minimum, count, share of the 10 rows (%).
+        Assert.Equal({"P2|200|3.63636363636364|200|200|200|1|10", "P5|500|9.09090909090909|500|500|500|1|10"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+    <Fact>
+    Public Sub Mnu_Sampl_SatNumericB_CountsAndSumsEachStratumAndTheRowsAbove()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatNumericB", Then_("frmsatisfiedRandomNumeric",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "999"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' 100-400 below 500 (4 rows, 1000 of 5500); 500-900 (5 rows, 3500); 1000 above the last bound.
+        Assert.Equal({"Upper Bound|1|10|1000|18.1818181818182", "Strata 1 >=0 to <= 499|4|40|1000|18.1818181818182",
+                      "Strata 2 >=500 to <= 999|5|50|3500|63.6363636363636"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_SatDateB_CountsAndSumsEachPeriodOfDays()
+        Dim a = Book()
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatDateB", Then_("FrmStratifiedRandomDate",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateStratFieldToStrat").SelectedItem = "Posted"
+                    AddIn.Ctl(Of ComboBox)(f, "cboDateStratPeriodType").SelectedItem = "Days"
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateStratMinVal").Value = #2024-01-01#
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateStratMaxVal").Value = #2024-01-10#
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncVal").Text = "5"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' 1-6 January: 100..600 (6 rows, 2100 of 5500); 7-10 January: 700..1000 (4 rows, 3400).
+        Assert.Equal({"Strata 1 >=01 January 2024 - <= 06 January 2024|6|60|2100|38.1818181818182",
+                      "Strata 2 >=07 January 2024 - <= 10 January 2024|4|40|3400|61.8181818181818"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_SatCharacterB_CountsAndSumsEachLetterBand()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Bolt", 50}, {"Nova", 25}, {"Zeta", 10}, {"Acme", 5}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_SatCharacterB", Then_("FrmStratifiedRandomCharacter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboCharStratFieldToStrat").SelectedItem = "Party"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultCharStratIncrementValue").Text = "13"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' a-m: Acme 100, Bolt 50, Acme 5 (3 rows, 155 of 190); n-z: Nova 25, Zeta 10 (2 rows, 35).
+        Assert.Equal(2, got.Count)
+        Assert.StartsWith("Strata 1 a OR m|3|60|155|81.57", String.Join("|", got(0)))
+        Assert.StartsWith("Strata 2 n OR z|2|40|35|18.42", String.Join("|", got(1)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_Aging_TwoFld_CountsAndSumsEachBandOfDaysBetweenTheDates()
+        Dim a = Settled(New AddIn({"Party", "Ordered", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
+                                  {"Bolt", #2024-01-01#, #2024-02-15#, 50}, {"Acme", #2024-01-01#, #2024-01-21#, 25},
+                                  {"Bolt", #2024-01-01#, #2024-03-01#, 10}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampl_Aging_TwoFld", Then_("FrmAging_TwoFld",
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "30"
+                    AddIn.Ctl(Of TextBox)(f, "txtMaxValue").Text = "89"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    Click(f, "buttonOk")
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' Days between: 10, 45, 20, 60.
+        Assert.Equal({"Strata 1 >=0 to <= 29|2|50|125|67.5675675675676", "Strata 2 >=30 to <= 59|1|25|50|27.027027027027",
+                      "Strata 3 >=60 to <= 89|1|25|10|5.40540540540541"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+    ''' <summary>Quadrants on the averages of the two fields (Amount 50, Qty 5): each row lands in one quadrant.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Quadrants_PutsEachRowInTheQuadrantOfItsTwoValues()
+        Dim a = Settled(New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}))
+        Dim got As New List(Of String)
+        a.Press("Mnu_Sampl_Quadrants", Then_("Frm_Data_PatternAnalysis1",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_All").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    For Each g In {"DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"}
+                        got.AddRange(Rows(f, g).Select(Function(r) String.Join("|", r)))
+                    Next
+                End Sub))
+        Assert.True(got.Count > 0, String.Join("|", a.Messages) & Failure)
+        ' Low amount and low quantity, high amount low quantity, low amount high quantity, both high.
+        Assert.Equal({"10|1|1|1|10|1|Quadrants-1", "80|2|1|1|80|2|Quadrants-2", "20|8|1|1|20|8|Quadrants-3", "90|9|1|1|90|9|Quadrants-4"}, got)
+    End Sub
+    ''' <summary>More jobs check the active sheet for the column types they need before their dialog opens.</summary>
+    <Fact>
+    Public Sub Sampling_AnalysisJobsWithoutTheColumnTypeTheyNeed_SayWhichIsMissing()
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
+        numbers.Press("Mnu_Sampl_CharAnalysis")
+        numbers.Press("Mnu_Sampl_Quadrants")
+        numbers.Press("Mnu_Sampl_Aging_TwoFld")
+        Assert.Equal({"No Character Fields Available", "No Character Field Available.", "No Date Field Available."}, numbers.Messages)
+        Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}))
+        text.Press("Mnu_Sampling_Number")
+        Assert.Equal({"No Numeric Fields Available"}, text.Messages)
+    End Sub
+
+    ''' <summary>Each dialog refuses to run without the choice it needs, with its own message.</summary>
+    <Fact>
+    Public Sub Sampling_DialogsMissingARequiredChoice_AreRefused()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_CharAnalysis", OnlyTo("Frm_CharacterAnalysis",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn").SelectedItem = "Party"
+                    Click(f, "btn_OK", True)
+                End Sub))
+        a.Press("Mnu_Sampl_NumericAnalysis", OnlyTo("Frm_NumberAnalysis",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                    For Each n In {"chk_IdentifyRoundedNum", "chk_Identify999Transactions", "chk_Identify0Transactions", "chk_Identify_OtherTransactions", "chk_IdentifyBlankTransactions"}
+                        AddIn.Ctl(Of CheckBox)(f, n).Checked = False
+                    Next
+                    Click(f, "btn_OK", True)
+                End Sub))
+        a.Press("Mnu_Samp_Search", OnlyTo("Frm_SearchByValuesAndColums",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleValue").Checked = True
+                    Click(f, "btn_Export", True)
+                End Sub))
+        a.Press("Mnu_Sampl_SatNumericB", OnlyTo("frmsatisfiedRandomNumeric", Sub(f) Click(f, "buttonOk", True)))
+        Assert.Equal({"Select at least one option", "Please select at least one transaction type.", "Please enter values to find", "Please fill the Intervals"}, a.Messages)
     End Sub
 End Class
