@@ -279,10 +279,13 @@ Namespace Microsoft.Office.Interop.Excel
                 Return dlg.FileName
             End Using
         End Function
-        ''' <summary>Spell check of one word. No dictionary is installed with this stand-in, so every word is accepted.</summary>
+        ''' <summary>Spell check of one word, handed on to Hunspell (WeCantSpell.Hunspell) with this machine's en_US dictionary
+        ''' (Debian's hunspell-en-us, /usr/share/hunspell).</summary>
         Public Function CheckSpelling(Word As String, Optional CustomDictionary As Object = Nothing, Optional IgnoreUppercase As Object = Nothing) As Boolean
-            Return True
+            Return Dictionary.Value.Check(Word)
         End Function
+        Private Shared ReadOnly Dictionary As New Lazy(Of WeCantSpell.Hunspell.WordList)(
+            Function() WeCantSpell.Hunspell.WordList.CreateFromFiles("/usr/share/hunspell/en_US.dic", "/usr/share/hunspell/en_US.aff"))
         Public Sub SaveWorkspace(Optional Filename As Object = Nothing)
             For Each wb In _workbooks.List.Where(Function(w) w.Path <> "")
                 wb.Save()
