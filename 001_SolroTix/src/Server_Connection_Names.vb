@@ -130,10 +130,6 @@ Public Module Server_Connection_Names
         Server_Connection.Insert_Functionlog_To_Database_sCAAT_BackgroundWorker(TemplateType, TemplateHead, Workbookpath)
     End Sub
 
-    Public Function BFL_FirstDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
-        Return Server_Connection.BFL_FirstDigit(fieldToBLaw, RTot)
-    End Function
-
     Public Function BFL_SecondDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
         Return Server_Connection.BFL_SecondDigit(fieldToBLaw, RTot)
     End Function
@@ -144,10 +140,6 @@ Public Module Server_Connection_Names
 
     Public Function BFL_FourthDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
         Return Server_Connection.BFL_FourthDigit(fieldToBLaw, RTot)
-    End Function
-
-    Public Function Total_Acc_Count(ByVal fieldtoblaw As Object) As Integer
-        Return Server_Connection.Total_Acc_Count(fieldtoblaw)
     End Function
 
     ' Drill-down of a result row while the server mode is on. Nothing of the server variant stands in the
