@@ -615,7 +615,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         ''' <summary>Fills the destination from this (top/left) range: formulas are carried relatively, two or more
-        ''' numbers make a linear series, anything else is repeated.</summary>
+        ''' numbers make a linear series (xlGrowthTrend: a geometric one), anything else is repeated.</summary>
         Public Function AutoFill(Destination As Range, Optional Type As XlAutoFillType = XlAutoFillType.xlFillDefault) As Object
             Dim d = Destination.A, s = A
             Dim down = d.Cols = s.Cols
@@ -628,9 +628,12 @@ Namespace Microsoft.Office.Interop.Excel
                 Dim nums = src.Select(Function(c) c.Value).ToList()
                 Dim series = Type <> XlAutoFillType.xlFillDefault OrElse (n >= 2 AndAlso src.All(Function(c) Not c.HasFormula AndAlso c.Value.IsNumber))
                 Dim step0 = 0.0, first = 0.0
+                Dim growth = Type = XlAutoFillType.xlGrowthTrend AndAlso src.All(Function(c) c.Value.IsNumber AndAlso c.Value.GetNumber() > 0)
                 If series AndAlso src.All(Function(c) c.Value.IsNumber) Then
                     first = src(0).Value.GetNumber()
                     step0 = If(n >= 2, (src(n - 1).Value.GetNumber() - first) / (n - 1), If(Type = XlAutoFillType.xlFillDefault, 0, 1))
+                    ' A growth series steps by a constant ratio: a linear series of the logarithms (ratio 1 from one value).
+                    If growth Then first = Math.Log(first) : step0 = If(n >= 2, (Math.Log(src(n - 1).Value.GetNumber()) - first) / (n - 1), 0)
                 Else
                     series = False
                 End If
@@ -640,7 +643,7 @@ Namespace Microsoft.Office.Interop.Excel
                     If pos >= 0 AndAlso pos < n Then Continue For
                     Dim sc = src(((pos Mod n) + n) Mod n)
                     If series Then
-                        tgt.Value = first + step0 * pos
+                        tgt.Value = If(growth, Math.Exp(first + step0 * pos), first + step0 * pos)
                     ElseIf sc.HasFormula Then
                         tgt.FormulaR1C1 = sc.FormulaR1C1
                     Else

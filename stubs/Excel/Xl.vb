@@ -134,6 +134,8 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
 
         Friend Function CellVariant(c As IXLCell, Optional value2 As Boolean = False) As Object
+            Dim fit As Object = Nothing
+            If ArrayFit.TryFit(c, fit) Then Return fit
             Return ToVariant(c.Value, value2)
         End Function
 

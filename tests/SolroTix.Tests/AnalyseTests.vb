@@ -364,6 +364,26 @@ Partial Public Class AnalyseTests
                      Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value))) & "|" & If(r = 1, CStr(ws.Cells(r, 4).Value), "")))
         ' The trend column is one array formula over the Sales values (given in R1C1 style by the job).
         Assert.Equal({"=TREND( $C$2:$C$5)"}, Enumerable.Range(2, 4).Select(Function(r) CStr(ws.Cells(r, 4).Formula)).Distinct())
+        ' Least squares over periods 1..4: mean 17, slope 24 / 5 = 4.8, so 17 + 4.8 * (period - 2.5).
+        Assert.Equal({9.8, 14.6, 19.4, 24.2}, Enumerable.Range(2, 4).Select(Function(r) Math.Round(CDbl(ws.Cells(r, 4).Value), 9)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_TrendAnalysis_WithGrowthAndForecastAddsAnExponentialFitAndExtendsBothFits()
+        Dim a As New AddIn({"Month", "Sales"}, {"Jan", 1}, {"Feb", 2}, {"Mar", 4}, {"Apr", 4})
+        Run(a, "Mnu_TrendAnalysis", Sub(f) f.BeginInvoke(Sub()
+                                                              AddIn.Ctl(Of CheckBox)(f, "chk_Growth").Checked = True
+                                                              AddIn.Ctl(Of CheckBox)(f, "chk_Forecast").Checked = True
+                                                              AddIn.Ctl(Of TextBox)(f, "txt_ForcastPeriod").Text = "2"
+                                                              AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                          End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"Trend", "Growth", "6"}, {CStr(ws.Cells(1, 4).Value), CStr(ws.Cells(1, 5).Value), CStr(ws.Cells(7, 1).Value)})
+        ' Trend: mean 2.75, slope 5.5 / 5 = 1.1, so 1.1 * period, continued for periods 5 and 6.
+        Assert.Equal({1.1, 2.2, 3.3, 4.4, 5.5, 6.6}, Enumerable.Range(2, 6).Select(Function(r) Math.Round(CDbl(ws.Cells(r, 4).Value), 9)))
+        ' Growth: log2 of the sales is 0, 1, 2, 2: mean 1.25, slope 3.5 / 5 = 0.7, so 2 ^ (0.7 * period - 0.5), continued
+        ' by the same ratio.
+        Assert.Equal({0.2, 0.9, 1.6, 2.3, 3.0, 3.7}.Select(Function(p) Math.Round(2 ^ p, 9)), Enumerable.Range(2, 6).Select(Function(r) Math.Round(CDbl(ws.Cells(r, 5).Value), 9)))
     End Sub
 
     <Fact>
