@@ -280,9 +280,9 @@ Namespace Microsoft.Office.Interop.Excel
             End Using
         End Function
         ''' <summary>Spell check of one word, handed on to Hunspell (WeCantSpell.Hunspell) with this machine's en_US dictionary
-        ''' (Debian's hunspell-en-us, /usr/share/hunspell).</summary>
+        ''' (Debian's hunspell-en-us, /usr/share/hunspell). Blanks around the word are not part of it.</summary>
         Public Function CheckSpelling(Word As String, Optional CustomDictionary As Object = Nothing, Optional IgnoreUppercase As Object = Nothing) As Boolean
-            Return Dictionary.Value.Check(Word)
+            Return Dictionary.Value.Check(Word.Trim())
         End Function
         Private Shared ReadOnly Dictionary As New Lazy(Of WeCantSpell.Hunspell.WordList)(
             Function() WeCantSpell.Hunspell.WordList.CreateFromFiles("/usr/share/hunspell/en_US.dic", "/usr/share/hunspell/en_US.aff"))

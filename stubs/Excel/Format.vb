@@ -8,6 +8,8 @@ Namespace Microsoft.Office.Interop.Excel
     Public Class Font
         Private ReadOnly _r As Range
         Private _bold, _italic, _size, _name, _color As Object
+        ''' <summary>The characters of a cell this font belongs to: its colour goes into the cell's rich text.</summary>
+        Friend Chars As Characters
         Friend Sub New(r As Range)
             _r = r
         End Sub
@@ -62,6 +64,7 @@ Namespace Microsoft.Office.Interop.Excel
                 _color = value
                 Dim c = ToXLColor(value)
                 Apply(Sub(s) s.Font.FontColor = c)
+                If Chars IsNot Nothing Then Chars.Rich().SetFontColor(c)
             End Set
         End Property
         Public Property ColorIndex As Object
@@ -240,14 +243,21 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property ThemeColor As Object
     End Class
 
-    ''' <summary>Part of a cell's text (Characters(start, length)): its text, and a font kept on the object.</summary>
+    ''' <summary>Part of a cell's text (Characters(start, length)): its text, and a font kept on the object whose colour
+    ''' is written into that part of the cell's rich text.</summary>
     Public Class Characters
         Private ReadOnly _r As Range
         Private ReadOnly _start, _len As Integer
         Friend Sub New(r As Range, start As Integer, len As Integer)
             _r = r : _start = start : _len = len
-            Font = New Font(Nothing)
+            Font = New Font(Nothing) With {.Chars = Me}
         End Sub
+        ''' <summary>The run of the first cell's rich text these characters cover (the cell's text becomes rich text).</summary>
+        Friend Function Rich() As IXLFormattedText(Of IXLRichText)
+            Dim t = _r.Cell(_r.A.R1, _r.A.C1).GetRichText()
+            Dim s = Math.Min(_start - 1, t.Length)
+            Return t.Substring(s, If(_len < 0, t.Length - s, Math.Min(_len, t.Length - s)))
+        End Function
         Public ReadOnly Property Font As Font
         Public ReadOnly Property Text As String
             Get

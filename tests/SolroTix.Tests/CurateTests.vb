@@ -508,6 +508,28 @@ Public Class CurateTests
         Assert.Equal({"Select the columns to perform the task"}, a.Messages)
     End Sub
 
+    ''' <summary>The words after a space are spell-checked; a misspelled one is coloured in the cell's text, the others
+    ''' are black. Read back from the saved workbook.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightMispelledWords_ColoursMisspelledWordInSavedText()
+        Dim a As New AddIn({"Party", "Note"}, {"Acme", "the quick fox"}, {"Beta", "a brwn dog"}, {"Gamma", "good day"})
+        Press(a, "Mnu_HighlightMispelledWords", Sub(f)
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Note")
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        a.Excel.ActiveWorkbook.Save()
+        Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
+            Dim red = ClosedXML.Excel.XLColor.FromArgb(&HFB, &H3F, &H31)
+            Dim runs = Function(r As Integer) wb.Worksheet(1).Cell(r, 2).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text).ToArray()
+            Assert.Equal({"brwn "}, runs(3))
+            Assert.Empty(runs(2))
+            Assert.Empty(runs(4))
+            Assert.Equal("a brwn dog", wb.Worksheet(1).Cell(3, 2).GetString())
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Mnu_Inconsistent_DateFormat_ColoursDatesNotInFormat()
         Dim a As New AddIn({"Ref", "When"}, {"A", New Date(2024, 1, 5)}, {"B", New Date(2024, 1, 6)}, {"C", New Date(2024, 1, 7)})
