@@ -16,6 +16,8 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Clip As Range
         Friend ClipCut As Boolean
         Friend ClipPicture As Boolean
+        ''' <summary>The picture on the clipboard while ClipPicture is set (drawn by the plain renderer stand-in, Picture.vb).</summary>
+        Friend ClipImage As System.Drawing.Image
         Friend ReadOnly FindState As New FindState()
         Private ReadOnly _recent As New List(Of RecentFile)
 

@@ -300,6 +300,8 @@ Namespace Microsoft.Office.Interop.Excel
         Public Property Width As Double
         Public Property Height As Double
         Public Property Visible As Object = True
+        ''' <summary>A pasted picture's image (from the plain renderer stand-in, Picture.vb).</summary>
+        Friend Picture As System.Drawing.Image
         Public ReadOnly Property TextFrame As TextFrame
         Public Overridable ReadOnly Property Chart As Chart
             Get
@@ -333,6 +335,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function CopyPicture(Optional Appearance As Object = Nothing, Optional Format As Object = Nothing) As Object
             Sheet.Application.CutCopyMode = 0
             Sheet.Application.ClipPicture = True
+            Sheet.Application.ClipImage = Picture
             Return True
         End Function
         Public Function Copy() As Object
@@ -466,15 +469,20 @@ Namespace Microsoft.Office.Interop.Excel
                 Return New PivotLayout(_owner.Sheet.PivotList.LastOrDefault())
             End Get
         End Property
+        ''' <summary>A picture pasted into the chart (drawn by the plain renderer stand-in, Picture.vb); Export draws it.</summary>
+        Friend Picture As System.Drawing.Image
         Public Function Paste(Optional Type As Object = Nothing) As Object
+            If _owner.Sheet.Application.ClipPicture Then Picture = _owner.Sheet.Application.ClipImage
             _owner.Sheet.Application.ClipPicture = False
             Return True
         End Function
-        ''' <summary>Export: no chart renderer exists here, so a blank image of the chart's size is written.</summary>
+        ''' <summary>Export: no chart renderer exists here, so an image of the chart's size is written, blank but for a
+        ''' picture pasted into the chart (plain renderer stand-in: the picture is stretched over it).</summary>
         Public Function Export(Filename As String, Optional FilterName As Object = Nothing, Optional Interactive As Object = Nothing) As Boolean
             Using bmp As New System.Drawing.Bitmap(Math.Max(1, CInt(_owner.Width)), Math.Max(1, CInt(_owner.Height)))
                 Using g = System.Drawing.Graphics.FromImage(bmp)
                     g.Clear(System.Drawing.Color.White)
+                    If Picture IsNot Nothing Then g.DrawImage(Picture, 0, 0, bmp.Width, bmp.Height)
                 End Using
                 Dim fmt = If(ArgStr(FilterName, System.IO.Path.GetExtension(Filename).TrimStart("."c)).ToLowerInvariant() = "png",
                              System.Drawing.Imaging.ImageFormat.Png, System.Drawing.Imaging.ImageFormat.Jpeg)

@@ -610,7 +610,10 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
         Public Function CopyPicture(Optional Appearance As XlPictureAppearance = XlPictureAppearance.xlScreen,
                                     Optional Format As XlCopyPictureFormat = XlCopyPictureFormat.xlPicture) As Object
-            Sheet.Application.SetClip(Me, False)
+            ' A picture of the cells from the plain renderer stand-in (Picture.vb) goes on the clipboard.
+            Sheet.Application.CutCopyMode = 0
+            Sheet.Application.ClipImage = Picture.Draw(Me)
+            Sheet.Application.ClipPicture = True
             Return True
         End Function
 

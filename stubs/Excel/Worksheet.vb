@@ -190,7 +190,8 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub Paste(Optional Destination As Object = Nothing, Optional Link As Object = Nothing)
             If Application.ClipPicture Then
                 Application.ClipPicture = False
-                Dim s = New Shape(Me, "Picture " & (ShapeList.Count + 1), 13)
+                Dim s = New Shape(Me, "Picture " & (ShapeList.Count + 1), 13) With {.Picture = Application.ClipImage}
+                If s.Picture IsNot Nothing Then s.Width = s.Picture.Width : s.Height = s.Picture.Height
                 ShapeList.Add(s)
                 s.Select()
                 Return

@@ -476,6 +476,41 @@ Public Class CurateTests
         Assert.Equal({"Please select the range to save as Image"}, a.Messages)
     End Sub
 
+    ''' <summary>Answers the save dialog with that file name (Save), or cancels it when the name is Nothing.</summary>
+    Private Shared Function SaveAs(file As String) As Action(Of Form)
+        Return Sub(f)
+                   If file Is Nothing Then f.Close() : Return
+                   f.Controls.OfType(Of ComboBox)().Single(Function(c) c.Items.Count = 0).Text = file
+                   f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_RngToImg_SavesSelectedRangeAsJpegAndRemovesTemporaryShapes()
+        Dim a = Book()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "rng_" & Guid.NewGuid().ToString("N") & ".jpg")
+        a.Sheet.Range("A1:D5").Select()
+        Press(a, "Mnu_RngToImg", SaveAs(file))
+        Assert.Equal({"Image is saved."}, a.Messages)
+        Dim bytes = IO.File.ReadAllBytes(file)
+        Assert.Equal({&HFF, &HD8}, bytes.Take(2).Select(Function(b) CInt(b)))
+        Using img = Drawing.Image.FromFile(file)
+            Assert.InRange(img.Width, 4 * 48, 4 * 200)
+            Assert.InRange(img.Height, 5 * 15, 5 * 30)
+        End Using
+        IO.File.Delete(file)
+        Assert.Equal(0, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RngToImg_SaveCancelled_WritesNothingAndRemovesTemporaryShapes()
+        Dim a = Book()
+        a.Sheet.Range("A1:D5").Select()
+        Press(a, "Mnu_RngToImg", SaveAs(Nothing))
+        Assert.Empty(a.Messages)
+        Assert.Equal(0, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
     <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
         Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
