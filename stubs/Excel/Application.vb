@@ -16,6 +16,8 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Clip As Range
         Friend ClipCut As Boolean
         Friend ClipPicture As Boolean
+        ''' <summary>The picture on the clipboard while ClipPicture is set (drawn by the plain renderer stand-in, Picture.vb).</summary>
+        Friend ClipImage As System.Drawing.Image
         Friend ReadOnly FindState As New FindState()
         Private ReadOnly _recent As New List(Of RecentFile)
 
@@ -280,9 +282,9 @@ Namespace Microsoft.Office.Interop.Excel
             End Using
         End Function
         ''' <summary>Spell check of one word, handed on to Hunspell (WeCantSpell.Hunspell) with this machine's en_US dictionary
-        ''' (Debian's hunspell-en-us, /usr/share/hunspell).</summary>
+        ''' (Debian's hunspell-en-us, /usr/share/hunspell). Blanks around the word are not part of it.</summary>
         Public Function CheckSpelling(Word As String, Optional CustomDictionary As Object = Nothing, Optional IgnoreUppercase As Object = Nothing) As Boolean
-            Return Dictionary.Value.Check(Word)
+            Return Dictionary.Value.Check(Word.Trim())
         End Function
         Private Shared ReadOnly Dictionary As New Lazy(Of WeCantSpell.Hunspell.WordList)(
             Function() WeCantSpell.Hunspell.WordList.CreateFromFiles("/usr/share/hunspell/en_US.dic", "/usr/share/hunspell/en_US.aff"))

@@ -476,6 +476,41 @@ Public Class CurateTests
         Assert.Equal({"Please select the range to save as Image"}, a.Messages)
     End Sub
 
+    ''' <summary>Answers the save dialog with that file name (Save), or cancels it when the name is Nothing.</summary>
+    Private Shared Function SaveAs(file As String) As Action(Of Form)
+        Return Sub(f)
+                   If file Is Nothing Then f.Close() : Return
+                   f.Controls.OfType(Of ComboBox)().Single(Function(c) c.Items.Count = 0).Text = file
+                   f.Controls.OfType(Of Button)().Single(Function(b) b.Text = "Save").PerformClick()
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub Mnu_RngToImg_SavesSelectedRangeAsJpegAndRemovesTemporaryShapes()
+        Dim a = Book()
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "rng_" & Guid.NewGuid().ToString("N") & ".jpg")
+        a.Sheet.Range("A1:D5").Select()
+        Press(a, "Mnu_RngToImg", SaveAs(file))
+        Assert.Equal({"Image is saved."}, a.Messages)
+        Dim bytes = IO.File.ReadAllBytes(file)
+        Assert.Equal({&HFF, &HD8}, bytes.Take(2).Select(Function(b) CInt(b)))
+        Using img = Drawing.Image.FromFile(file)
+            Assert.InRange(img.Width, 4 * 48, 4 * 200)
+            Assert.InRange(img.Height, 5 * 15, 5 * 30)
+        End Using
+        IO.File.Delete(file)
+        Assert.Equal(0, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RngToImg_SaveCancelled_WritesNothingAndRemovesTemporaryShapes()
+        Dim a = Book()
+        a.Sheet.Range("A1:D5").Select()
+        Press(a, "Mnu_RngToImg", SaveAs(Nothing))
+        Assert.Empty(a.Messages)
+        Assert.Equal(0, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
     <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
         Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
@@ -506,6 +541,28 @@ Public Class CurateTests
                                                     If Not f.IsDisposed Then f.Close()
                                                 End Sub)
         Assert.Equal({"Select the columns to perform the task"}, a.Messages)
+    End Sub
+
+    ''' <summary>The words after a space are spell-checked; a misspelled one is coloured in the cell's text, the others
+    ''' are black. Read back from the saved workbook.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightMispelledWords_ColoursMisspelledWordInSavedText()
+        Dim a As New AddIn({"Party", "Note"}, {"Acme", "the quick fox"}, {"Beta", "a brwn dog"}, {"Gamma", "good day"})
+        Press(a, "Mnu_HighlightMispelledWords", Sub(f)
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Note")
+                                                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    If Not f.IsDisposed Then f.Close()
+                                                End Sub)
+        a.Excel.ActiveWorkbook.Save()
+        Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
+            Dim red = ClosedXML.Excel.XLColor.FromArgb(&HFB, &H3F, &H31)
+            Dim runs = Function(r As Integer) wb.Worksheet(1).Cell(r, 2).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text).ToArray()
+            Assert.Equal({"brwn "}, runs(3))
+            Assert.Empty(runs(2))
+            Assert.Empty(runs(4))
+            Assert.Equal("a brwn dog", wb.Worksheet(1).Cell(3, 2).GetString())
+        End Using
     End Sub
 
     <Fact>
