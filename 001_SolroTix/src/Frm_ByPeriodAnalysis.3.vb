@@ -274,11 +274,11 @@ SetNewwidth:
         Qry = "select max([" & sender.text & "]) from [" & tabname & "]"
         DataExecution(s, Qry)
         MaxAge = resultqry
-        txtAgMin.Text = MinAge
-        txtAgMax.Text = MaxAge
-        ' Setting AgingDate.Text raises AgingDate_ValueChanged, which works out the day span once;
+        txtAgMin.Value = CDate(MinAge) ' Value, not Text: Mono parses Text with the picker's format and throws
+        txtAgMax.Value = CDate(MaxAge)
+        ' Setting AgingDate.Value raises AgingDate_ValueChanged, which works out the day span once;
         ' the line below then sets it again from the same min and max.
-        AgingDate.Text = MaxAge
+        AgingDate.Value = CDate(MaxAge)
 
         Dim j As Integer
         ' Counts the days between the dates without the start day, so the 1st to the 31st of a

@@ -533,7 +533,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function Insert(Optional Shift As Object = Nothing, Optional CopyOrigin As Object = Nothing) As Object
             Dim app = Sheet.Application
             Dim clip = app.Clip
-            Dim target = Me
+            Dim target = Me, moved As Range = Nothing
             If clip IsNot Nothing Then
                 Dim cr = clip.PasteRows.Count, cc = clip.PasteCols.Count
                 If clip.A.FullRows Then
@@ -562,8 +562,11 @@ Namespace Microsoft.Office.Interop.Excel
                     If Not right AndAlso s.R1 >= t.R1 Then s = New Area(s.R1 + t.Rows, s.C1, s.R2 + t.Rows, s.C2)
                     If right AndAlso s.C1 >= t.C1 Then s = New Area(s.R1, s.C1 + t.Cols, s.R2, s.C2 + t.Cols)
                     app.Clip = New Range(Sheet, s, clip.Mode)
+                    moved = If(s.FullCols OrElse s.FullRows, app.Clip, Nothing)
                 End If
                 app.PasteClip(target, XlPasteType.xlPasteAll, False, False)
+                ' As in Excel, inserting cut whole columns/rows moves them: their old place closes up.
+                If moved IsNot Nothing Then moved.Delete()
                 ' As in Excel, inserting the copied cells ends the copy mode (a later Insert inserts blank cells).
                 app.CutCopyMode = 0
             End If

@@ -607,4 +607,65 @@ Public Class Investigate1Tests
         Assert.Equal({"Please select primary sheet"}, a.Messages.ToArray())
     End Sub
 
+    Private Shared ReadOnly Postings As Object()() = {
+        New Object() {"Party", "Amount", "Posted"},
+        New Object() {"A", 10, New Date(2024, 1, 5)}, New Object() {"B", 20, New Date(2024, 1, 20)}, New Object() {"C", 30, New Date(2024, 2, 3)},
+        New Object() {"D", 40, New Date(2024, 2, 25)}, New Object() {"E", 50, New Date(2024, 3, 10)}, New Object() {"F", 60, New Date(2024, 3, 30)},
+        New Object() {"G", 70, New Date(2024, 4, 12)}, New Object() {"H", 80, New Date(2024, 4, 29)}, New Object() {"I", 90, New Date(2024, 5, 15)},
+        New Object() {"J", 100, New Date(2024, 5, 31)}, New Object() {"K", 110, New Date(2024, 6, 10)}, New Object() {"L", 120, New Date(2024, 6, 30)}}
+
+    ''' <summary>Runs By Period on Posted and Amount: for each ageing date given, fills the intervals 0 to 180 by the
+    ''' increment and adds the period; then OK.</summary>
+    Private Shared Function ByPeriod(increment As String, ParamArray agingDates As Date()) As AddIn
+        Dim a As New AddIn(Postings)
+        Press(a, "Mnu_By_Period", Sub(f)
+                                      f.BeginInvoke(New Action(Sub()
+                                                                   For Each d In agingDates
+                                                                       AddIn.Ctl(Of DateTimePicker)(f, "AgingDate").Value = d
+                                                                       AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "180"
+                                                                       AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = increment
+                                                                       AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                                       AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                                                   Next
+                                                                   If agingDates.Length = 0 Then
+                                                                       AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = increment
+                                                                       AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                                   End If
+                                                                   AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                   If f.Visible Then f.Close()
+                                                               End Sub))
+                                  End Sub)
+        Return a
+    End Function
+
+    ''' <summary>Days from Posted to 30 Jun 2024: L 0, K 20, J 30, I 46 (0-60: 4 rows, 420); H 62, G 79, F 92, E 112 (60-120:
+    ''' 260); D 125, C 148, B 162, A 177 (120-180: 100). To 31 Mar 2024: F 1, E 21, D 35, C 57 (0-60: 180); B 71, A 86
+    ''' (60-120: 30); G..L come after it (below 0: 6 rows, 570). Shares of the total 780; the two runs side by side, P_ and S_.</summary>
+    <Fact>
+    Public Sub Mnu_By_Period_CountsAndSumsEachAgeingPeriodForTwoAgeingDates()
+        Dim a = ByPeriod("60", New Date(2024, 6, 30), New Date(2024, 3, 31))
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets("Period_Analysis")
+        Assert.Equal({"P_Period_Analysis|S_Period_Analysis|P_Cnt_Amount|S_Cnt_Amount|P_Sum_Amount|S_Sum_Amount|P_PercOfAmount|S_PercOfAmount|",
+                      "Period 1 >= 0 and < 60|Period 1 >= 0 and < 60|4|4|420|180|53.8461538461538|23.0769230769231|",
+                      "Period 2 >= 60 and < 120|Period 2 >= 60 and < 120|4|2|260|30|33.3333333333333|3.84615384615385|",
+                      "Period 3 >= 120 and < 180|Period 3 >= 120 and < 180|4|0|100||12.8205128205128||",
+                      "Blanks|Blanks|0|0|||||", "Lower Bound < 0|Lower Bound < 0|0|6||570||73.0769230769231|",
+                      "Upper Bound >= 180|Upper Bound >= 180|0|0|||||"}, Enumerable.Range(1, 7).Select(Function(r) Row(ws, r, 9)).ToArray())
+        Assert.Equal({"Sheet1", "Period_Analysis"}, Enumerable.Range(1, wb.Worksheets.Count).Select(Function(i) CStr(wb.Worksheets(i).Name)).ToArray())
+        Assert.Equal({"Period result added successfully.", "Period result added successfully."}, a.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_By_Period_Messages_IncrementAboveMax_And_NoPeriodAdded()
+        Assert.Equal({"Please change the increment interval to lesser than max interval", "Please add same period value."},
+                     ByPeriod("200").Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_By_Period_WithNoNumericField_SaysSo()
+        Dim a = Run({New Object() {"Party", "Posted"}, New Object() {"A", New Date(2024, 1, 5)}, New Object() {"B", New Date(2024, 2, 5)}}, "Mnu_By_Period")
+        Assert.Equal({"No Numeric Field Available."}, a.Messages.ToArray())
+    End Sub
+
 End Class
