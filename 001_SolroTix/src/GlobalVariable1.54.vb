@@ -78,7 +78,8 @@ Partial Public Class GlobalVariable1
 
     ''' <summary>
     ''' Four-table version of ThreeWayMatching. "All Records in Primary" and "All Records in Both
-    ''' Files" still use only the first three tables.
+    ''' Files" still use only the first three tables. The three-sheet compare (CompareNColumn_Multiple)
+    ''' uses it too: the fourth table is then left out of the "only in" options.
     ''' </summary>
     Public Shared Function CompareNColumn4Multiple() As String
         Dim IncrVals2nd As String = Nothing
@@ -100,15 +101,15 @@ Partial Public Class GlobalVariable1
 
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(gReMinVal) & " FROM [" & tabname & "] pf " &
                 "WHERE NOT EXISTS(SELECT * FROM [" & setabname & "] sf WHERE pf." & gReFirstFld & " = sf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf WHERE pf." & gReFirstFld & " = tf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff WHERE pf." & gReFirstFld & " = ff." & gReSecFld & ")"
+                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf WHERE pf." & gReFirstFld & " = tf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
+                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff WHERE pf." & gReFirstFld & " = ff." & gReSecFld & ")", "")
 
             Case "All Secondary Files"
 
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(gReMaxVal) & " FROM [" & setabname & "] sf " &
                 "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  sf." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where sf." & gReFirstFld & " = tf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where sf." & gReFirstFld & " = ff." & gReSecFld & ")"
+                "NOT EXISTS (SELECT * From [" & ThdTable & "] tf Where sf." & gReFirstFld & " = tf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
+                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where sf." & gReFirstFld & " = ff." & gReSecFld & ")", "")
 
             Case "All Third Files"
 
@@ -116,8 +117,8 @@ Partial Public Class GlobalVariable1
                 ' ThreeWayMatching uses StableFlds.
                 IncrVals2nd = "SELECT DISTINCT " & AddSQLQuotes(ThdTableFlds) & " FROM [" & ThdTable & "] tf " &
                 "WHERE NOT EXISTS(SELECT * FROM [" & tabname & "] pf WHERE  tf." & gReFirstFld & " = pf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where tf." & gReFirstFld & " = sf." & gReSecFld & ") AND " &
-                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where tf." & gReFirstFld & " = ff." & gReSecFld & ")"
+                "NOT EXISTS (SELECT * From [" & setabname & "] sf Where tf." & gReFirstFld & " = sf." & gReSecFld & ")" & If(GFName = "CompareNColumn_FourFiles", " AND " &
+                "NOT EXISTS (SELECT * From [" & FourthTable & "] ff Where tf." & gReFirstFld & " = ff." & gReSecFld & ")", "")
 
             Case "All Fourth Files"
 

@@ -668,4 +668,44 @@ Public Class Investigate1Tests
         Assert.Equal({"No Numeric Field Available."}, a.Messages.ToArray())
     End Sub
 
+    ''' <summary>Bank, Ledger and Cash by Ref with one "only in" option ticked; the result window's rows (Nothing if none shows).</summary>
+    Private Shared Function OnlyInThree(opt As String, ByRef grid As String()) As AddIn
+        Dim a = EnteredFour()
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_CompareNColumnMultiple", ExtractMultiple({"Bank", "Ledger", "Cash"}),
+              Sub(f)
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecSht"), "Ledger")
+                  Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_3WaySht"), "Cash")
+                  For Each l In {"Lst_PriFld", "Lst_SecFld", "Lst_3WayFld"}
+                      AddIn.Ctl(Of ListBox)(f, l).SelectedItem = "Ref"
+                  Next
+                  AddIn.Ctl(Of Button)(f, "Btn_Equal1").PerformClick()
+                  AddIn.Ctl(Of CheckBox)(f, opt).Checked = True
+                  Click(f, "buttonOK")
+              End Sub, Sub(f)
+                           rows = GridRows(f)
+                           f.Close()
+                       End Sub)
+        grid = rows
+        Return a
+    End Function
+
+    ''' <summary>Ledger has R1, R2 (both in Bank) and R3 (in neither Bank nor Cash): only R3 is only in the second sheet.
+    ''' No fourth sheet is chosen, so none takes part.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_OnlyInSecondSheet_ShowsTheRefNeitherOtherSheetHas()
+        Dim grid As String() = Nothing
+        Dim a = OnlyInThree("Chk_OnlyInSecondary", grid)
+        Assert.Equal({"Ledger|R3|5"}, grid)
+        Assert.Empty(a.Messages)
+    End Sub
+
+    ''' <summary>Bank's R1 and R2 are both in Ledger: nothing is only in the first sheet.</summary>
+    <Fact>
+    Public Sub Mnu_CompareNColumnMultiple_OnlyInFirstSheet_WithEveryRefElsewhere_FindsNoRecords()
+        Dim grid As String() = Nothing
+        Assert.Equal({"No Records Found"}, OnlyInThree("Chk_OnlyInPrimary", grid).Messages.ToArray())
+        Assert.Null(grid)
+    End Sub
+
 End Class
