@@ -562,7 +562,7 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Return
                 End If
-                Dim join As New FrmJoinFiles
+                Dim join As New FrmJoinFiles1
                 join.ShowDialog()
             End If
             eCAAT_UpdateMostUsedFunctions("Join Files")

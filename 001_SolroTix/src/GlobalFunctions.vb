@@ -729,7 +729,7 @@ Partial Public Class GlobalFunctions
                     Exit Sub
                 End If
 
-                Dim ref As New FrmJoinFiles
+                Dim ref As New FrmJoinFiles1
                 ref.ShowDialog()
             End If
 

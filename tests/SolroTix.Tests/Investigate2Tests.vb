@@ -88,6 +88,54 @@ Public Class Investigate2Tests
         Assert.Null(ws.Cells(5, 1).Value)
     End Sub
 
+    ''' <summary>Search and Run's "Join Files" opens the join dialog the ribbon opens (FrmJoinFiles1, whose OK joins).</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_JoinFilesJoinsTheSheetsLikeTheRibbonButton()
+        Dim a = TwoSheets({"Party", "Rate"}, {"Acme", 1.5}, {"Beta", 2})
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 8000 ' the add-in's start-up work rebuilds the function list
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+        AddIn.Ctl(Of TextBox)(s, "Txt_FunctionName").Text = "Join"
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = "Join Files").Selected = True
+        Dim answered = False
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x IsNot s).ToList()
+                    If Not TypeOf f Is SolroTix.FrmJoinFiles1 Then
+                        If f.Name <> "" OrElse f.GetType().Name = "MessageBoxForm" Then f.Close() ' any other dialog or message (not the wait window)
+                        Continue For
+                    End If
+                    If answered Then Continue For
+                    answered = True
+                    f.BeginInvoke(New Action(Sub()
+                                                 Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SecFile"), "Rates")
+                                                 AddIn.Ctl(Of ListBox)(f, "lst_PriFld").SelectedItem = "Party"
+                                                 AddIn.Ctl(Of ListBox)(f, "lst_SecFld").SelectedItem = "Party"
+                                                 AddIn.Ctl(Of Button)(f, "Btn_Eql").PerformClick()
+                                                 AddIn.Ctl(Of CheckBox)(f, "Chk_MatchBothTabl").Checked = True
+                                                 Click(f, "Btn_Ok")
+                                             End Sub))
+                Next
+            End Sub
+        timer.Start()
+        Try
+            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
+        Finally
+            timer.Stop()
+            s.Close()
+        End Try
+        Assert.True(answered)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"p_Party", "p_Region", "p_Amount", "Rates_Party", "Rates_Rate"}, Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_JoinAndCompute2Files_TotalsBothSheetsByTheCompareField()
         Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
