@@ -20,12 +20,20 @@ Partial Public Class GlobalVariable1
         Return BenfordFirstQuery
     End Function
 
-    ''' <summary>Count of the field's values in the sheet table (server variant in server mode).</summary>
+    ''' <summary>Fourth-digit query of FrmResultsEarlyBinding: the local one on the sheet table (BFL_FourthDigit1), the
+    ''' server variant in server mode.</summary>
+    Public Shared Function BFL_FourthDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
+        If Svr_sCAAT_Active Then Return Server_Connection.BFL_FourthDigit(fieldToBLaw, RTot)
+        Return BFL_FourthDigit1(fieldToBLaw, RTot)
+    End Function
+
+    ''' <summary>Count of the field's values in the sheet table (server variant in server mode); for the fourth-digit
+    ''' test only the values of four digits or more, as the forms' own counts take them.</summary>
     Public Shared Function Total_Acc_Count(ByVal fieldtoblaw As Object) As Integer
         If Svr_sCAAT_Active Then Return Server_Connection.Total_Acc_Count(fieldtoblaw)
         Using cn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             cn.Open()
-            Return CInt(New OleDbCommand("Select Count(" & fieldtoblaw & ") From [" & tabname & "]", cn).ExecuteScalar())
+            Return CInt(New OleDbCommand("Select Count(" & fieldtoblaw & ") From [" & tabname & "]" & If(gRePeriodType = "Fourth", " Where len(Round(" & fieldtoblaw & ",0))>=4", ""), cn).ExecuteScalar())
         End Using
     End Function
 End Class

@@ -138,10 +138,6 @@ Public Module Server_Connection_Names
         Return Server_Connection.BFL_ThirdDigit(fieldToBLaw, RTot)
     End Function
 
-    Public Function BFL_FourthDigit(ByVal fieldToBLaw As Object, ByVal RTot As Object) As String
-        Return Server_Connection.BFL_FourthDigit(fieldToBLaw, RTot)
-    End Function
-
     ' Drill-down of a result row while the server mode is on. Nothing of the server variant stands in the
     ' files; the rows are drilled as the local drill-down does.
     Public Function DrilDown_for_sCAAT() As String
