@@ -70,6 +70,7 @@ Partial Public Class FrmAnalysisStatistics
                     ' There is one grid column per selected field after the STATISTICS label
                     ' column. The field names become the column names that the alignment loop
                     ' looks up later.
+                    DataGridViewNumStat.AllowUserToAddRows = False ' Mono cannot add a column while the new-row line is shown
                     Me.DataGridViewNumStat.ColumnCount = gCFStatsFldsNum.Count + 1
                     Me.DataGridViewNumStat.Columns(0).Name = "STATISTICS"
                     For j As Integer = 0 To gCFStatsFldsNum.Count - 1
@@ -1338,7 +1339,9 @@ Partial Public Class FrmAnalysisStatistics
 
                 'Process All Statistics
                 DataGridViewDateStat.Rows.Clear()
+                DataGridViewDateStat.AllowUserToAddRows = False ' Mono cannot add a column while the new-row line is shown
                 DataGridViewDateStat.ColumnCount = gCFStatsFldsDate.Count + 1
+                DataGridViewDateStat.AllowUserToAddRows = True
                 Me.DataGridViewDateStat.Columns(0).Name = "STATISTICS"
                 For j As Integer = 0 To gCFStatsFldsDate.Count - 1
                     Me.DataGridViewDateStat.Columns(j + 1).Name = gCFStatsFldsDate(j)

@@ -63,11 +63,11 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
     Friend WithEvents Clb_DateFields As CheckedListBox
 
     ''' <summary>
-    ''' A class-level Dim is Private to this form. The field starts as Nothing, so an ArrayList must
-    ''' be assigned before anything is added to it, or the first Add throws. ArrayList stores
+    ''' A class-level Dim is Private to this form. The list is created with the form, so OK can
+    ''' clear and fill it. ArrayList stores
     ''' Object, so entries need a cast to their real type when read back.
     ''' </summary>
-    Dim Ary_SelectedFldName As ArrayList
+    Dim Ary_SelectedFldName As New ArrayList
     ''' <summary>
     ''' This Private field starts as Nothing, not an empty string. The VB = operator treats Nothing
     ''' as equal to "", so a check like Cp = "" is True before assignment. Member calls such as
