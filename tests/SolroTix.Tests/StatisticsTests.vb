@@ -1,0 +1,123 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>Column statistics (Profile and Sampling groups), run from the ribbon through the add-in's own code.</summary>
+Public Class StatisticsTests
+
+    ''' <summary>Five rows: amounts 10, -4, 0, 30 and one blank; dates on a Fri, Mon, Tue, Sat and Wed of early 2024.</summary>
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Party", "Amount", "Booked"}, {"Acme", 10, #2024-01-05#}, {"Bolt", -4, #2024-02-05#},
+                         {"Acme", 0, #2024-03-05#}, {"Cyan", 30, #2024-03-09#}, {"Dyne", Nothing, #2024-04-10#})
+    End Function
+
+    ''' <summary>Answers the forms the job opens in order (the wait window, a plain Form, is skipped; forms left over are
+    ''' closed).</summary>
+    Private Shared Function Answers(ParamArray acts As Action(Of Form)()) As Action(Of Form)()
+        Dim queue As New Queue(Of Action(Of Form))(acts)
+        Dim one As Action(Of Form) = Sub(f)
+                                         If f.GetType() Is GetType(Form) Then Return ' the wait window
+                                         If queue.Count > 0 Then queue.Dequeue()(f) Else f.Close()
+                                     End Sub
+        Return Enumerable.Repeat(one, 12).ToArray()
+    End Function
+
+    ''' <summary>Presses the button once the harness's answer has returned, so the forms the click opens are answered too.</summary>
+    Private Shared Sub Click(f As Form, button As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, button).PerformClick()
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    ''' <summary>Runs the action once the result form's Load is over: its fill loops call DoEvents, so an answer could
+    ''' otherwise come while the grids are half built. Load ends by setting GFName.</summary>
+    Private Shared Function WhenLoaded(act As Action(Of Form)) As Action(Of Form)
+        SolroTix.GlobalVariable1.GFName = Nothing
+        Return Sub(f)
+                   Dim t As New Timer With {.Interval = 100}
+                   AddHandler t.Tick, Sub()
+                                          If SolroTix.GlobalVariable1.GFName <> "FieldStatistics" Then Return
+                                          t.Stop()
+                                          f.BeginInvoke(New Action(Sub()
+                                                                       Try
+                                                                           act(f)
+                                                                       Finally
+                                                                           If f.Visible Then f.Close()
+                                                                       End Try
+                                                                   End Sub))
+                                      End Sub
+                   t.Start()
+               End Sub
+    End Function
+
+    ''' <summary>The grid's column names and rows as "cell|cell|..." lines.</summary>
+    Private Shared Function GridRows(f As Form, name As String) As List(Of String)
+        Dim g = AddIn.Ctl(Of DataGridView)(f, name)
+        Dim lines As New List(Of String) From {String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.Name))}
+        lines.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+        Return lines
+    End Function
+
+    Private Shared Sub Check(f As Form, ParamArray boxes As String())
+        For Each b In boxes
+            AddIn.Ctl(Of CheckBox)(f, b).Checked = True
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Statistics_GivesNumberDateAndTextStatisticsOfTheTickedColumns()
+        Dim a = Book()
+        Dim num As List(Of String) = Nothing, dates As List(Of String) = Nothing, text As List(Of String) = Nothing
+        a.Press("Mnu_Statistics", Answers(
+                Sub(f)
+                    Check(f, "cb_NTotalRows", "Chk_AvgAllRecords", "cb_NNumberPositive", "cb_NNumberZeroValue", "cb_NRange", "Chk_DateFld", "Chk_CharacterFld")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f)
+                               num = GridRows(f, "DataGridViewNumStat")
+                               dates = GridRows(f, "DataGridViewDateStat")
+                               text = GridRows(f, "DataGridViewCharStat")
+                           End Sub)))
+        Assert.True(num IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Amount 10, -4, 0, 30 and a blank: averages, sums and counts as Access gives them; maximum, minimum and range
+        ' are taken over the values above zero (30, 10, 20).
+        Assert.Equal({"STATISTICS|Amount", "Average of Positive Records|20.00", "Average of Negative Records|-4.00",
+                      "Average of All Records|9.00", "No. of Positive Records ==>>|2", "Total No. of Records|5",
+                      "No. of Null Value Records ==>>|1", "No. of Zero Value Records ==>>|1", "Sum of Negative Records|-4.00",
+                      "Sum of All Records|36.00", "Maximum Value ==>>|30.00", "Minimum Value ==>>|10.00", "Range|20.00"}, num)
+        ' 5 Jan (Fri), 5 Feb (Mon), 5 Mar (Tue), 9 Mar (Sat), 10 Apr (Wed); the saved defaults tick these months and days.
+        Assert.Equal({"STATISTICS|Booked", "Total No of Records|5", "Number of Null Value ==>>|0", "Earliest Date ==>>|05 Jan 2024",
+                      "Latest Date ==>>|10 Apr 2024", "April ==>>|1", "October ==>>|0", "Monday ==>>|1", "Tuesday ==>>|1",
+                      "Wednesday ==>>|1", "Thursday ==>>|0", "Friday ==>>|1"}, dates)
+        Assert.Equal({"STATISTICS|Party", "Total No of Rows|5", "Number of Null Values ==>>|0", "Starting Value ==>>|Acme",
+                      "Ending Value ==>>|Dyne"}, text)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_Statistics_OffersTheDrillableStatisticsOfTheChosenColumnForSampling()
+        Dim a = Book()
+        Dim num As List(Of String) = Nothing, columns As String = Nothing, sampling As List(Of String) = Nothing
+        a.Press("Mnu_Sampl_Statistics", Answers(
+                Sub(f)
+                    Check(f, "cb_NNumberPositive")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f)
+                               num = GridRows(f, "DataGridViewNumStat")
+                               columns = String.Join(",", AddIn.Ctl(Of ComboBox)(f, "cb_SelectSamplingCol").Items.Cast(Of Object))
+                               AddIn.Ctl(Of Button)(f, "btn_Sampling").PerformClick()
+                           End Sub),
+                Sub(f)
+                    sampling = GridRows(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(num IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"STATISTICS|Amount", "Average of Positive Records|20.00", "Average of Negative Records|-4.00",
+                      "No. of Positive Records ==>>|2", "No. of Null Value Records ==>>|1", "Sum of Negative Records|-4.00",
+                      "Sum of All Records|36.00", "Maximum Value ==>>|30.00", "Minimum Value ==>>|10.00"}, num)
+        Assert.Equal("Amount", columns)
+        ' The rows that lead to records (==>>), except maximum and minimum, with a Sampling Size column to fill in.
+        Assert.Equal({"STATISTICS|Amount|SamplingSize", "No. of Positive Records ==>>|2|", "No. of Null Value Records ==>>|1|"}, sampling)
+    End Sub
+End Class
