@@ -6,8 +6,15 @@ Public Class StatisticsTests
 
     ''' <summary>Five rows: amounts 10, -4, 0, 30 and one blank; dates on a Fri, Mon, Tue, Sat and Wed of early 2024.</summary>
     Private Shared Function Book() As AddIn
-        Return New AddIn({"Party", "Amount", "Booked"}, {"Acme", 10, #2024-01-05#}, {"Bolt", -4, #2024-02-05#},
+        Dim a As New AddIn({"Party", "Amount", "Booked"}, {"Acme", 10, #2024-01-05#}, {"Bolt", -4, #2024-02-05#},
                          {"Acme", 0, #2024-03-05#}, {"Cyan", 30, #2024-03-09#}, {"Dyne", Nothing, #2024-04-10#})
+        ' The add-in's start-up work is let end before the first button.
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Return a
     End Function
 
     ''' <summary>Answers the forms the job opens in order (the wait window, a plain Form, is skipped; forms left over are
@@ -34,19 +41,20 @@ Public Class StatisticsTests
     Private Shared Function WhenLoaded(act As Action(Of Form)) As Action(Of Form)
         SolroTix.GlobalVariable1.GFName = Nothing
         Return Sub(f)
-                   Dim t As New Timer With {.Interval = 100}
-                   AddHandler t.Tick, Sub()
-                                          If SolroTix.GlobalVariable1.GFName <> "FieldStatistics" Then Return
-                                          t.Stop()
-                                          f.BeginInvoke(New Action(Sub()
-                                                                       Try
-                                                                           act(f)
-                                                                       Finally
-                                                                           If f.Visible Then f.Close()
-                                                                       End Try
-                                                                   End Sub))
-                                      End Sub
-                   t.Start()
+                   Dim started = 0
+                   Dim idle As EventHandler = Nothing
+                   idle = Sub(s, e)
+                              If SolroTix.GlobalVariable1.GFName <> "FieldStatistics" OrElse Threading.Interlocked.Exchange(started, 1) = 1 Then Return
+                              RemoveHandler Application.Idle, idle
+                              f.BeginInvoke(New Action(Sub()
+                                                           Try
+                                                               act(f)
+                                                           Finally
+                                                               If f.Visible Then f.Close()
+                                                           End Try
+                                                       End Sub))
+                          End Sub
+                   AddHandler Application.Idle, idle
                End Sub
     End Function
 
@@ -119,5 +127,25 @@ Public Class StatisticsTests
         Assert.Equal("Amount", columns)
         ' The rows that lead to records (==>>), except maximum and minimum, with a Sampling Size column to fill in.
         Assert.Equal({"STATISTICS|Amount|SamplingSize", "No. of Positive Records ==>>|2|", "No. of Null Value Records ==>>|1|"}, sampling)
+    End Sub
+    ''' <summary>With only the date type ticked, the result opens on the date tab; the number grid gets no statistics.</summary>
+    <Fact>
+    Public Sub Statistics_OnlyDatesTicked_OpensOnTheDateTabWithNoNumberStatistics()
+        Dim a = Book()
+        Dim tab As Integer = -1, num As List(Of String) = Nothing, dates As List(Of String) = Nothing
+        a.Press("Mnu_Statistics", Answers(
+                Sub(f)
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Numeric").Checked = False
+                    Check(f, "Chk_DateFld")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f)
+                               tab = AddIn.Ctl(Of TabControl)(f, "TabStatistics").SelectedIndex
+                               num = GridRows(f, "DataGridViewNumStat")
+                               dates = GridRows(f, "DataGridViewDateStat")
+                           End Sub)))
+        Assert.Equal(1, tab)
+        Assert.Equal({"STATISTICS"}, num)
+        Assert.Equal({"STATISTICS|Booked", "Total No of Records|5"}, dates.Take(2))
     End Sub
 End Class
