@@ -326,9 +326,9 @@ Partial Public Class Frm_Cluster
 
                             ' The branches below read C1_cDs to CA_cDs right after
                             ' Cluster_TrendLine runs on this new result form.
-                            Dim _Frm_ClusterResult As New Frm_ClusterAnalysisResult
+                            Dim _Frm_ClusterResult As New Frm_ClusterResult
 
-                            _Frm_ClusterResult.ClusterAnalysis_TrendLine()
+                            _Frm_ClusterResult.Cluster_TrendLine()
                             StartPrB()
                             Dim CountTrend As String = "Count_PS"
                             ' The text is converted to Integer implicitly. Empty or non-numeric
@@ -888,7 +888,7 @@ Partial Public Class Frm_Cluster
                         Else
                             ' The result form is modal. After it closes, execution falls through
                             ' to the audit log below.
-                            Dim _Frm_ClusterResult As New Frm_ClusterAnalysisResult
+                            Dim _Frm_ClusterResult As New Frm_ClusterResult
                             If Result_Form = "ResultForm" Then
                                 _Frm_ClusterResult.ShowDialog()
                             ElseIf Result_Form = "ExcelSheet" Then

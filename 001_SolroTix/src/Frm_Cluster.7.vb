@@ -268,7 +268,7 @@ Partial Public Class Frm_Cluster
                         Catch ex As Exception
                         End Try
                         ' The form closes before the per-sheet work starts, but the rest of this
-                        ' method still runs and results appear in Frm_ClusterAnalysisResult or in Excel.
+                        ' method still runs and results appear in Frm_ClusterResult or in Excel.
                         Close()
                         GlobalVariable1.GFName = "Cluster"
                         ' The grid is emptied only when the trend line flag is "Yes" and eCTemp is
@@ -309,7 +309,7 @@ Partial Public Class Frm_Cluster
                                     GlobalVariable1.tabname = wsName & "$"
                                     ' A new result form is created for each worksheet and reads
                                     ' the sheet from GlobalVariable1.tabname.
-                                    Dim frmResult As New Frm_ClusterAnalysisResult()
+                                    Dim frmResult As New Frm_ClusterResult()
                                     If GlobalVariable1.Result_Form = "ResultForm" Then
                                         ' ShowDialog blocks, so the next worksheet is processed
                                         ' only after this result window is closed.

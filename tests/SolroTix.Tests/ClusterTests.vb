@@ -1,0 +1,113 @@
+Imports System.Windows.Forms
+Imports Xunit
+
+''' <summary>The one-field cluster jobs (Frm_Cluster and its result form Frm_ClusterResult), run from the ribbon.</summary>
+Public Class ClusterTests
+
+    ''' <summary>Ten rows; Amount runs from 10 to 100, so three intervals are 10-39, 40-69 and 70-100.</summary>
+    Private Shared Function Book() As AddIn
+        Return New AddIn({"Party", "Amount"}, {"Acme", 10}, {"Bolt", 20}, {"Acme", 10}, {"Cyan", 40}, {"Bolt", 50},
+                         {"Cyan", 60}, {"Acme", 70}, {"Dyne", 80}, {"Bolt", 90}, {"Acme", 100})
+    End Function
+
+    ''' <summary>One answer per form type name, in order; wait windows (plain forms) are passed by, other forms closed.</summary>
+    Private Shared Function Answers(name1 As String, act1 As Action(Of Form), Optional name2 As String = Nothing, Optional act2 As Action(Of Form) = Nothing,
+                                    Optional name3 As String = Nothing, Optional act3 As Action(Of Form) = Nothing) As Action(Of Form)()
+        Dim queue As New Queue(Of Tuple(Of String, Action(Of Form)))
+        For Each st In {Tuple.Create(name1, act1), Tuple.Create(name2, act2), Tuple.Create(name3, act3)}
+            If st.Item1 IsNot Nothing Then queue.Enqueue(st)
+        Next
+        Dim one As Action(Of Form) = Sub(f)
+                                         If f.GetType() Is GetType(Form) Then Return ' the wait window
+                                         If queue.Count > 0 AndAlso queue.Peek().Item1 = f.GetType().Name Then
+                                             queue.Dequeue().Item2.Invoke(f)
+                                         Else
+                                             f.Close()
+                                         End If
+                                     End Sub
+        Return Enumerable.Repeat(one, 12).ToArray()
+    End Function
+
+    ''' <summary>Presses the button once the answer has returned, so the forms and messages it opens are answered too.</summary>
+    Private Shared Sub Click(f As Form, button As String)
+        f.BeginInvoke(New Action(Sub()
+                                     AddIn.Ctl(Of Button)(f, button).PerformClick()
+                                     If f.Visible Then f.Close()
+                                 End Sub))
+    End Sub
+
+    ''' <summary>The grid's header and rows as "cell|cell|..." lines.</summary>
+    Private Shared Function Grid(g As DataGridView) As String
+        Dim lines As New List(Of String) From {String.Join("|", g.Columns.Cast(Of DataGridViewColumn)().Select(Function(c) c.HeaderText))}
+        lines.AddRange(g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+        Return String.Join(" / ", lines)
+    End Function
+
+    ''' <summary>Each tab of the result form as "tab: grid".</summary>
+    Private Shared Function Tabs(f As Form) As List(Of String)
+        Return AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages.Cast(Of TabPage)().
+            Select(Function(p) p.Text & ": " & Grid(p.Controls.OfType(Of DataGridView)().Single())).ToList()
+    End Function
+
+    ''' <summary>Amount in three intervals from its minimum to its maximum, grouped by Party.</summary>
+    Private Shared Sub ThreeIntervalsByParty(f As Form)
+        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+        AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+        AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+        AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Data_Cluster_ListsEachValueOfTheFieldPerGroupInItsInterval()
+        Dim a = Book()
+        Dim got As List(Of String) = Nothing
+        a.Press("Mnu_Data_Cluster", Answers(
+                "Frm_Cluster", Sub(f)
+                                   ThreeIntervalsByParty(f)
+                                   Click(f, "Btn_OK")
+                               End Sub,
+                "Frm_ClusterResult", Sub(f)
+                                         got = Tabs(f)
+                                         f.Close()
+                                     End Sub))
+        Assert.True(got IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Min 10, max 100, 3 intervals of width 30: 10-39, 40-69, 70-100 (the last one ends at the maximum).
+        Dim head = "Party|Amount|Count_PS|Sum_Pri_Fld|C_Identifier / "
+        Assert.Equal({"Cluster-1: " & head & "Acme|10|2|20|C 1 / Bolt|20|1|20|C 1",
+                      "Cluster-2: " & head & "Cyan|40|1|40|C 2 / Bolt|50|1|50|C 2 / Cyan|60|1|60|C 2",
+                      "Cluster-3: " & head & "Acme|70|1|70|C 3 / Dyne|80|1|80|C 3 / Bolt|90|1|90|C 3 / Acme|100|1|100|C 3",
+                      "Cluster-All: " & head & "Acme|10|2|20|C 1 / Bolt|20|1|20|C 1 / Cyan|40|1|40|C 2 / Bolt|50|1|50|C 2 / Cyan|60|1|60|C 2 / " &
+                      "Acme|70|1|70|C 3 / Dyne|80|1|80|C 3 / Bolt|90|1|90|C 3 / Acme|100|1|100|C 3"}, got)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampling_Data_Cluster_SumsEachGroupPerClusterAndHandsAClusterToSampling()
+        Dim a = Book()
+        Dim got As List(Of String) = Nothing
+        Dim sampled As String = Nothing
+        a.Press("Mnu_Sampling_Data_Cluster", Answers(
+                "Frm_Cluster", Sub(f)
+                                   ThreeIntervalsByParty(f)
+                                   Click(f, "Btn_OK")
+                               End Sub,
+                "Frm_ClusterResult", Sub(f)
+                                         got = Tabs(f)
+                                         AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedIndex = 2
+                                         Click(f, "Btn_Sampling")
+                                     End Sub,
+                "FrmExtractSamplingSize", Sub(f)
+                                              sampled = Grid(AddIn.Ctl(Of DataGridView)(f, "DataGridView1"))
+                                              f.Close()
+                                          End Sub))
+        Assert.True(got IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Sampling runs the summary: count and sum of Amount per party in each interval.
+        Dim head = "Party|Count_PS|Sum_Pri_Fld|C_Identifier / "
+        Assert.Equal({"Cluster-1: " & head & "Acme|2|20|C 1 / Bolt|1|20|C 1",
+                      "Cluster-2: " & head & "Bolt|1|50|C 2 / Cyan|2|100|C 2",
+                      "Cluster-3: " & head & "Acme|2|170|C 3 / Bolt|1|90|C 3 / Dyne|1|80|C 3",
+                      "Cluster-All: " & head & "Acme|2|20|C 1 / Bolt|1|20|C 1 / Bolt|1|50|C 2 / Cyan|2|100|C 2 / Acme|2|170|C 3 / Bolt|1|90|C 3 / Dyne|1|80|C 3"}, got)
+        ' The third cluster goes to the sampling dialog, with a column for the sample size.
+        Assert.Equal("Party|Count_PS|Sum_Pri_Fld|C_Identifier|Sampling Size / Acme|2|170|C 3| / Bolt|1|90|C 3| / Dyne|1|80|C 3|", sampled)
+    End Sub
+End Class
