@@ -110,4 +110,33 @@ Public Class ClusterTests
         ' The third cluster goes to the sampling dialog, with a column for the sample size.
         Assert.Equal("Party|Count_PS|Sum_Pri_Fld|C_Identifier|Sampling Size / Acme|2|170|C 3| / Bolt|1|90|C 3| / Dyne|1|80|C 3|", sampled)
     End Sub
+    ''' <summary>To an Excel sheet, with a condition and no group-by field: one sheet per cluster with the count and sum of the rows
+    ''' that meet the condition; a cluster none of them falls in gets no sheet.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Cluster_SummaryWithConditionToExcel_WritesASheetPerCluster()
+        Dim a = Book()
+        a.Press("Mnu_Data_Cluster", Answers(
+                "Frm_Cluster", Sub(f)
+                                   f.BeginInvoke(Sub()
+                                                     ThreeIntervalsByParty(f)
+                                                     AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "None"
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                                                     AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Party] = 'Acme'"
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 End Sub)
+                               End Sub,
+                "Frm_ExcelSheet_Location", Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub))
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            sheets.Add(ws.Name & ": " & String.Join(" / ", Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).Where(Function(r) r <> "||")))
+        Next
+        ' Acme has 10 and 10 in 10-39, nothing in 40-69, 70 and 100 in 70-100. Each sheet goes in straight after Sheet1, so the
+        ' last written comes first.
+        Assert.Equal({"Sheet1: Party|Amount| / Acme|10| / Bolt|20|", "Cluster-All: Count_PS|Sum_Pri_Fld|C_Identifier / 2|20|C 1 / 2|170|C 3",
+                      "Cluster-3: Count_PS|Sum_Pri_Fld|C_Identifier / 2|170|C 3", "Cluster-1: Count_PS|Sum_Pri_Fld|C_Identifier / 2|20|C 1"}, sheets)
+    End Sub
 End Class
