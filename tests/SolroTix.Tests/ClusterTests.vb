@@ -139,4 +139,31 @@ Public Class ClusterTests
         Assert.Equal({"Sheet1: Party|Amount| / Acme|10| / Bolt|20|", "Cluster-All: Count_PS|Sum_Pri_Fld|C_Identifier / 2|20|C 1 / 2|170|C 3",
                       "Cluster-3: Count_PS|Sum_Pri_Fld|C_Identifier / 2|170|C 3", "Cluster-1: Count_PS|Sum_Pri_Fld|C_Identifier / 2|20|C 1"}, sheets)
     End Sub
+    ''' <summary>Both cluster jobs check the sheet has a character and a numeric column before the dialog opens.</summary>
+    <Fact>
+    Public Sub ClusterJobs_SheetWithoutTheNeededType_SayWhichTypeIsMissing()
+        Dim numbers As New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2})
+        numbers.Press("Mnu_Data_Cluster")
+        Dim text As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Bolt", "South"})
+        text.Press("Mnu_Data_Cluster")
+        text.Press("Mnu_Sampling_Data_Cluster")
+        Assert.Equal({"No Character Field Available."}, numbers.Messages)
+        Assert.Equal({"No Numeric Field Available.", "No Numeric Field Available."}, text.Messages)
+    End Sub
+
+    ''' <summary>The dialog refuses to fill intervals with no count, and to run with the analysis field set back to None.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Cluster_DialogWithoutCountOrField_IsRefused()
+        Dim a = Book()
+        a.Press("Mnu_Data_Cluster", Answers("Frm_Cluster", Sub(f)
+                                                               AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                                               Click(f, "buttonFill")
+                                                           End Sub))
+        a.Press("Mnu_Data_Cluster", Answers("Frm_Cluster", Sub(f)
+                                                               ThreeIntervalsByParty(f)
+                                                               AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "None"
+                                                               Click(f, "Btn_OK")
+                                                           End Sub))
+        Assert.Equal({"Please enter the increment value.", "Please select fields to Perform Cluster Analysis."}, a.Messages)
+    End Sub
 End Class
