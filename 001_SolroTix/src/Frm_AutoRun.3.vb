@@ -340,7 +340,7 @@ Partial Public Class Frm_AutoRun
                 End With
                 Exit Sub
             ElseIf GFName = "Cluster" Then
-                Dim klj As New Frm_ClusterAnalysisResult
+                Dim klj As New Frm_ClusterResult
                 With klj
                     Call .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     klj.ShowDialog()

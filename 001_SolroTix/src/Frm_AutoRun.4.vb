@@ -364,7 +364,7 @@ Partial Public Class Frm_AutoRun
                 End With
                 Exit Sub
             ElseIf (GFName = "Cluster") = True Then
-                Dim FrmQuadForm As New Frm_ClusterAnalysisResult
+                Dim FrmQuadForm As New Frm_ClusterResult
                 With FrmQuadForm
                     FrmQuadForm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     FrmQuadForm.ShowDialog()

@@ -410,7 +410,7 @@ Partial Public Class Frm_AutoRun
 
                 End If
                 If GFName = "Cluster" Then
-                    Dim CAna As New Frm_ClusterAnalysisResult
+                    Dim CAna As New Frm_ClusterResult
                     With CAna
 
 

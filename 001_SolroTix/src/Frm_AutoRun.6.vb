@@ -383,7 +383,7 @@ Partial Public Class Frm_AutoRun
                         End With
                     End If
                     If GFName = "Cluster" Then
-                        Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterAnalysisResult
+                        Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterResult
                         With Rs_frm_ClusterAnalysisResult
                             .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                             .ShowDialog()

@@ -440,7 +440,7 @@ Partial Public Class Frm_AutoRun
                         Exit Sub
                     End If
                     If (GFName = "Cluster") Then
-                        Dim cluresult = New Frm_ClusterAnalysisResult
+                        Dim cluresult = New Frm_ClusterResult
                         With cluresult
                             cluresult.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                             cluresult.ShowDialog()

@@ -85,6 +85,11 @@ Public Class Frm_ClusterResult
         Next
     End Sub
 
+    ''' <summary>Template run (GlobalVariable1.CallCluster_Template_Function): each cluster goes to a sheet of its own.</summary>
+    Public Sub Btn_Export1()
+        ResultFormShared.ExportTabGrids(TabControl1, False)
+    End Sub
+
     ''' <summary>Hands the cluster on view to the sampling dialog.</summary>
     Private Sub Btn_Sampling_Click(sender As Object, e As EventArgs) Handles Btn_Sampling.Click
         Dim Sampling As New FrmExtractSamplingSize

@@ -403,7 +403,7 @@ Public Class Frm_RerunTasks
                 Exit Sub
             End If
             If GFName = "Cluster" Then
-                Dim Frm As New Frm_ClusterAnalysisResult
+                Dim Frm As New Frm_ClusterResult
                 With Frm
                     Frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     Frm.ShowDialog()
@@ -832,7 +832,7 @@ Public Class Frm_RerunTasks
                 Exit Sub
             End If
             If GFName = "Cluster" Then
-                Dim Frm As New Frm_ClusterAnalysisResult
+                Dim Frm As New Frm_ClusterResult
                 With Frm
                     Frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     Frm.ShowDialog()

@@ -385,7 +385,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
             'CLUSTER 
             If GFName = "Cluster" Then
-                Dim frmstr As New Frm_ClusterAnalysisResult
+                Dim frmstr As New Frm_ClusterResult
                 With frmstr
                     frmstr.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     frmstr.ShowDialog()

@@ -390,7 +390,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End With
                     Exit Sub
                 ElseIf gFname = "Cluster" Then
-                    Dim Cluster_Frm_Result As New Frm_ClusterAnalysisResult
+                    Dim Cluster_Frm_Result As New Frm_ClusterResult
                     With Cluster_Frm_Result
                         Cluster_Frm_Result.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                         Cluster_Frm_Result.ShowDialog()

@@ -452,7 +452,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End With
 
                 Case "Cluster"
-                    Dim Frm_Cluster_result As New Frm_ClusterAnalysisResult
+                    Dim Frm_Cluster_result As New Frm_ClusterResult
                     With Frm_Cluster_result
                         Frm_Cluster_result.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
 
@@ -888,7 +888,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                         End With
                     End If
                     If GFName = "Cluster" Then
-                        Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterAnalysisResult
+                        Dim Rs_frm_ClusterAnalysisResult As New Frm_ClusterResult
                         With Rs_frm_ClusterAnalysisResult
                             .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                             .ShowDialog()

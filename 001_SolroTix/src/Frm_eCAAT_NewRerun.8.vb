@@ -401,7 +401,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End With
                 Exit Sub
             ElseIf GFName = "Cluster" Then
-                Dim CA_frm As New Frm_ClusterAnalysisResult
+                Dim CA_frm As New Frm_ClusterResult
                 With CA_frm
                     CA_frm.Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
                     CA_frm.ShowDialog()

@@ -32,7 +32,7 @@ Partial Public Class GlobalVariable1
         End With
     End Sub
     Public Shared Sub CallCluster_Template_Function()
-        Dim Cls As New Frm_ClusterAnalysisResult
+        Dim Cls As New Frm_ClusterResult
         With Cls
             .Frm_ClusterAnalysisResult_Load(Nothing, Nothing)
             .Btn_Export1()
