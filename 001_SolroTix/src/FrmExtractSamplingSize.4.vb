@@ -301,7 +301,8 @@ Partial Public Class FrmExtractSamplingSize
     ''' value of gReFirstFld in the first column, within its gReGroupBy group and the record
     ''' condition) and keeps the top ones (in descending order of the column picked in
     ''' cbo_ColumnList, or as they come for "All") or a random choice. The sample goes to a new sheet
-    ''' (Rb_ExcelSheet) or to the extraction result window.
+    ''' (Rb_ExcelSheet) or to the extraction result window. From the statistics form a row's records are
+    ''' those its drill-down (FrmAnalysisStatistics.DrillDownStat) reads for the row's statistic.
     ''' </summary>
     Private Sub ExtractButton_Click(sender As Object, e As EventArgs) Handles ExtractButton.Click
         Get_Selected_Field()
@@ -311,31 +312,43 @@ Partial Public Class FrmExtractSamplingSize
         Dim SizeCol As Integer = DataGridView1.Columns.Count - 1
         Dim KeyFld As String = Trim(gReFirstFld & "")
         If KeyFld <> "" AndAlso Not KeyFld.StartsWith("[") Then KeyFld = "[" & KeyFld & "]"
+        ' From the statistics form (GFName "FieldStatistics") a row holds a statistic label and its value: its records
+        ' are those the statistics form's own drill-down reads for that label.
+        Dim StatForm As FrmAnalysisStatistics = If(GFName = "FieldStatistics", New FrmAnalysisStatistics, Nothing)
         For j As Integer = 0 To DataGridView1.Rows.Count - 1
             Dim Size As Double = Val(DataGridView1.Rows(j).Cells(SizeCol).Value & "")
             If Size <= 0 Then Continue For
             Try
-                AddGroupByClauseForDrillDown(j)
-                Dim Condition As String = Replace(gDGVcurrentValueGroupBy & "", "Where ", "", 1, 1, CompareMethod.Text)
-                If KeyFld <> "" Then
-                    Dim KeyValue As Object = DataGridView1.Rows(j).Cells(0).Value
-                    Dim KeyCond As String
-                    If KeyValue Is Nothing OrElse IsDBNull(KeyValue) Then
-                        KeyCond = KeyFld & " IS NULL"
-                    ElseIf IsNumeric(KeyValue) AndAlso Not TypeOf KeyValue Is String Then
-                        KeyCond = KeyFld & " = " & ToNumericLiteral(KeyValue)
-                    ElseIf TypeOf KeyValue Is Date Then
-                        KeyCond = KeyFld & " = #" & CDate(KeyValue).ToString("MM/dd/yyyy") & "#"
-                    Else
-                        KeyCond = KeyFld & " = '" & Replace(KeyValue.ToString, "'", "''") & "'"
-                    End If
-                    Condition = If(Trim(Condition) = "", KeyCond, KeyCond & " and " & Condition)
-                End If
-                Dim SqlString As String = "Select " & temp_Sel_Fld & " from [" & tabname & "]"
-                If Trim(Condition) <> "" Then
-                    SqlString = SqlString & " WHERE " & Condition & " " & Replace(gReActualcond, "WHERE", " and ")
+                Dim SqlString As String
+                If StatForm IsNot Nothing Then
+                    Dim Label As String = DataGridView1.Rows(j).Cells(0).Value & ""
+                    Dim MonthNo As Integer = Array.IndexOf(Globalization.CultureInfo.InvariantCulture.DateTimeFormat.MonthNames, Split(Label)(0)) + 1
+                    StatForm.gDGVcurrentValue = If(MonthNo > 0, CStr(MonthNo), DataGridView1.Rows(j).Cells(1).Value & "")
+                    gReFirstFld = If(Label Like "Record No. Of.*", "sc_no", KeyFld)
+                    SqlString = StatForm.DrillDownStat(Label)
                 Else
-                    SqlString = SqlString & " " & gReActualcond
+                    AddGroupByClauseForDrillDown(j)
+                    Dim Condition As String = Replace(gDGVcurrentValueGroupBy & "", "Where ", "", 1, 1, CompareMethod.Text)
+                    If KeyFld <> "" Then
+                        Dim KeyValue As Object = DataGridView1.Rows(j).Cells(0).Value
+                        Dim KeyCond As String
+                        If KeyValue Is Nothing OrElse IsDBNull(KeyValue) Then
+                            KeyCond = KeyFld & " IS NULL"
+                        ElseIf IsNumeric(KeyValue) AndAlso Not TypeOf KeyValue Is String Then
+                            KeyCond = KeyFld & " = " & ToNumericLiteral(KeyValue)
+                        ElseIf TypeOf KeyValue Is Date Then
+                            KeyCond = KeyFld & " = #" & CDate(KeyValue).ToString("MM/dd/yyyy") & "#"
+                        Else
+                            KeyCond = KeyFld & " = '" & Replace(KeyValue.ToString, "'", "''") & "'"
+                        End If
+                        Condition = If(Trim(Condition) = "", KeyCond, KeyCond & " and " & Condition)
+                    End If
+                    SqlString = "Select " & temp_Sel_Fld & " from [" & tabname & "]"
+                    If Trim(Condition) <> "" Then
+                        SqlString = SqlString & " WHERE " & Condition & " " & Replace(gReActualcond, "WHERE", " and ")
+                    Else
+                        SqlString = SqlString & " " & gReActualcond
+                    End If
                 End If
                 Dim Records As DataTable = FillDataset(SqlString, CommandType.Text, Nothing).Tables(0)
                 Dim Count As Integer = CInt(If(RadioPercentage.Checked, Math.Ceiling(Records.Rows.Count * Size / 100), Size))

@@ -128,6 +128,35 @@ Public Class StatisticsTests
         ' The rows that lead to records (==>>), except maximum and minimum, with a Sampling Size column to fill in.
         Assert.Equal({"STATISTICS|Amount|SamplingSize", "No. of Positive Records ==>>|2|", "No. of Null Value Records ==>>|1|"}, sampling)
     End Sub
+    ''' <summary>A sampling size typed on a statistic row takes that many of the records the statistic's drill-down reads.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Statistics_ExtractsTheSizedRecordsOfEachStatistic()
+        Dim a = Book()
+        Dim sample As List(Of String) = Nothing
+        a.Press("Mnu_Sampl_Statistics", Answers(
+                Sub(f)
+                    Check(f, "cb_NNumberPositive")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f)
+                               AddIn.Ctl(Of ComboBox)(f, "cb_SelectSamplingCol").SelectedItem = "Amount"
+                               AddIn.Ctl(Of Button)(f, "btn_Sampling").PerformClick()
+                           End Sub),
+                Sub(f)
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                    g.Rows(0).Cells("SamplingSize").Value = "5" ' No. of Positive Records: more than its 2 records
+                    g.Rows(1).Cells("SamplingSize").Value = "1" ' No. of Null Value Records
+                    Click(f, "ExtractButton")
+                End Sub,
+                Sub(f)
+                    sample = GridRows(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(sample IsNot Nothing, "no extraction result; messages: " & String.Join(" / ", a.Messages))
+        ' Positives are 10 (Acme) and 30 (Cyan); the blank amount is Dyne's.
+        Assert.Equal({"Acme|10", "Cyan|30", "Dyne|"}, sample.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
+    End Sub
+
     ''' <summary>With only the date type ticked, the result opens on the date tab; the number grid gets no statistics.</summary>
     <Fact>
     Public Sub Statistics_OnlyDatesTicked_OpensOnTheDateTabWithNoNumberStatistics()
