@@ -106,7 +106,7 @@ Partial Public Class FrmAnalysisStatistics
             Case "No. of Positive Records ==>>"
                 DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & ">0" & Replace(LCase(gReActualcond), "where", " and ") & " "
 
-            Case "No. of Zero Value Record ==>>"
+            Case "No. of Zero Value Records ==>>"
                 DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "=0" & Replace(LCase(gReActualcond), "where", " and ") & " "
 
             Case "Record No. Of. MAX Value ==>>", "Record No. Of. MIN Value ==>>"

@@ -70,7 +70,7 @@ Partial Public Class FrmAnalysisStatistics
                     DrillQryString = DrillDownStat(Colname)
                 End If
                 FrmDrillDownResult.ShowDialog()
-            Case "No. of Zero Value Record ==>>"
+            Case "No. of Zero Value Records ==>>"
                 If ColValue = "0" Then
                     Exit Sub
                 End If

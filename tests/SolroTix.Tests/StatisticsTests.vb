@@ -135,7 +135,7 @@ Public Class StatisticsTests
         Dim sample As List(Of String) = Nothing
         a.Press("Mnu_Sampl_Statistics", Answers(
                 Sub(f)
-                    Check(f, "cb_NNumberPositive")
+                    Check(f, "cb_NNumberPositive", "cb_NNumberZeroValue")
                     Click(f, "btn_Ok")
                 End Sub,
                 WhenLoaded(Sub(f)
@@ -146,6 +146,7 @@ Public Class StatisticsTests
                     Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
                     g.Rows(0).Cells("SamplingSize").Value = "5" ' No. of Positive Records: more than its 2 records
                     g.Rows(1).Cells("SamplingSize").Value = "1" ' No. of Null Value Records
+                    g.Rows(2).Cells("SamplingSize").Value = "1" ' No. of Zero Value Records
                     Click(f, "ExtractButton")
                 End Sub,
                 Sub(f)
@@ -153,8 +154,8 @@ Public Class StatisticsTests
                     f.Close()
                 End Sub))
         Assert.True(sample IsNot Nothing, "no extraction result; messages: " & String.Join(" / ", a.Messages))
-        ' Positives are 10 (Acme) and 30 (Cyan); the blank amount is Dyne's.
-        Assert.Equal({"Acme|10", "Cyan|30", "Dyne|"}, sample.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
+        ' Positives are 10 (Acme) and 30 (Cyan); the blank amount is Dyne's, the zero one Acme's.
+        Assert.Equal({"Acme|10", "Cyan|30", "Dyne|", "Acme|0"}, sample.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
     End Sub
 
     ''' <summary>With only the date type ticked, the result opens on the date tab; the number grid gets no statistics.</summary>
