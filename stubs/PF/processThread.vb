@@ -10,6 +10,7 @@ Namespace WINCER_PF
         Private Shared ReadOnly gate As New Object
         Private Shared waitForm As Form
         Private Shared waitLabel As Label
+        Private Shared waitThread As Thread
 
         ''' <summary>Shows the wait window with msg (or changes its message when it is already shown).</summary>
         Public Shared Sub Show(ByVal msg As String)
@@ -42,6 +43,7 @@ Namespace WINCER_PF
                                         AddHandler f.Shown, Sub() ready.Set()
                                         Application.Run(f)
                                     End Sub)
+                waitThread = t
                 t.IsBackground = True
                 t.SetApartmentState(ApartmentState.STA)
                 t.Start()
@@ -56,8 +58,11 @@ Namespace WINCER_PF
                 waitForm = Nothing
                 waitLabel = Nothing
                 If f Is Nothing Then Return
+                ' Closed before the caller goes on: Mono's Windows Forms may not open the caller's next form while the
+                ' window's thread is still closing it.
                 Try
-                    f.BeginInvoke(New MethodInvoker(AddressOf f.Close))
+                    f.Invoke(New MethodInvoker(AddressOf f.Close))
+                    waitThread.Join(5000)
                 Catch
                 End Try
             End SyncLock
