@@ -302,7 +302,8 @@ Partial Public Class FrmExtractSamplingSize
     ''' condition) and keeps the top ones (in descending order of the column picked in
     ''' cbo_ColumnList, or as they come for "All") or a random choice. The sample goes to a new sheet
     ''' (Rb_ExcelSheet) or to the extraction result window. From the statistics form a row's records are
-    ''' those its drill-down (FrmAnalysisStatistics.DrillDownStat) reads for the row's statistic.
+    ''' those its drill-down (FrmAnalysisStatistics.DrillDownStat) reads for the row's statistic; from the cluster
+    ''' result, those of the row's group within its cluster's interval.
     ''' </summary>
     Private Sub ExtractButton_Click(sender As Object, e As EventArgs) Handles ExtractButton.Click
         Get_Selected_Field()
@@ -320,6 +321,7 @@ Partial Public Class FrmExtractSamplingSize
             If Size <= 0 Then Continue For
             Try
                 Dim SqlString As String
+                Dim Params As OleDbParameter() = Nothing
                 If StatForm IsNot Nothing Then
                     Dim Label As String = DataGridView1.Rows(j).Cells(0).Value & ""
                     Dim MonthNo As Integer = Array.IndexOf(Globalization.CultureInfo.InvariantCulture.DateTimeFormat.MonthNames, Split(Label)(0)) + 1
@@ -329,8 +331,15 @@ Partial Public Class FrmExtractSamplingSize
                 Else
                     AddGroupByClauseForDrillDown(j)
                     Dim Condition As String = Replace(gDGVcurrentValueGroupBy & "", "Where ", "", 1, 1, CompareMethod.Text)
-                    If KeyFld <> "" Then
-                        Dim KeyValue As Object = DataGridView1.Rows(j).Cells(0).Value
+                    ' A cluster's row (Frm_ClusterResult, column C_Identifier "C n") stands for the values of its interval n, or
+                    ' in Details for its own value of the field.
+                    Dim Cluster As Integer = If(DataGridView1.Columns.Contains("C_Identifier"), CInt(Val(Mid(DataGridView1.Rows(j).Cells("C_Identifier").Value & "", 3))), 0)
+                    Dim FldCol As String = KeyFld.Trim("["c, "]"c)
+                    If Cluster > 0 AndAlso Not DataGridView1.Columns.Contains(FldCol) Then
+                        Condition = If(Trim(Condition) = "", "", Condition & " and ") & KeyFld & " >= ? and " & KeyFld & " <= ?"
+                        Params = {New OleDbParameter("@Lower", CDbl(Perc_Ary_StartVal(Cluster - 1))), New OleDbParameter("@Upper", CDbl(Perc_Ary_EndVal(Cluster - 1)))}
+                    ElseIf KeyFld <> "" Then
+                        Dim KeyValue As Object = DataGridView1.Rows(j).Cells(If(Cluster > 0, DataGridView1.Columns(FldCol).Index, 0)).Value
                         Dim KeyCond As String
                         If KeyValue Is Nothing OrElse IsDBNull(KeyValue) Then
                             KeyCond = KeyFld & " IS NULL"
@@ -350,7 +359,7 @@ Partial Public Class FrmExtractSamplingSize
                         SqlString = SqlString & " " & gReActualcond
                     End If
                 End If
-                Dim Records As DataTable = FillDataset(SqlString, CommandType.Text, Nothing).Tables(0)
+                Dim Records As DataTable = FillDataset(SqlString, CommandType.Text, Params).Tables(0)
                 Dim Count As Integer = CInt(If(RadioPercentage.Checked, Math.Ceiling(Records.Rows.Count * Size / 100), Size))
                 Count = Math.Min(Count, Records.Rows.Count)
                 Dim Sample As DataTable

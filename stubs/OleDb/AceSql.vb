@@ -288,6 +288,9 @@ Namespace Global.System.Data.OleDb
                 Throw New OleDbException(verb & " is not supported by this engine.")
             End If
             st.Sql = String.Concat(t.Select(Function(x) x.Text))
+            ' Access compares text without regard to case; SQLite does so for the NOCASE text columns, but not for what
+            ' UCase/LCase return (e.g. LCASE(Party)='Acme' of the drill-downs).
+            st.Sql = Text.RegularExpressions.Regex.Replace(st.Sql, "acc_[lu]case\((?:[^()']|'[^']*')*\)", "$0 COLLATE NOCASE")
             Return st
         End Function
 

@@ -12,9 +12,10 @@ Public Class ClusterTests
 
     ''' <summary>One answer per form type name, in order; wait windows (plain forms) are passed by, other forms closed.</summary>
     Private Shared Function Answers(name1 As String, act1 As Action(Of Form), Optional name2 As String = Nothing, Optional act2 As Action(Of Form) = Nothing,
-                                    Optional name3 As String = Nothing, Optional act3 As Action(Of Form) = Nothing) As Action(Of Form)()
+                                    Optional name3 As String = Nothing, Optional act3 As Action(Of Form) = Nothing,
+                                    Optional name4 As String = Nothing, Optional act4 As Action(Of Form) = Nothing) As Action(Of Form)()
         Dim queue As New Queue(Of Tuple(Of String, Action(Of Form)))
-        For Each st In {Tuple.Create(name1, act1), Tuple.Create(name2, act2), Tuple.Create(name3, act3)}
+        For Each st In {Tuple.Create(name1, act1), Tuple.Create(name2, act2), Tuple.Create(name3, act3), Tuple.Create(name4, act4)}
             If st.Item1 IsNot Nothing Then queue.Enqueue(st)
         Next
         Dim one As Action(Of Form) = Sub(f)
@@ -85,7 +86,7 @@ Public Class ClusterTests
     Public Sub Mnu_Sampling_Data_Cluster_SumsEachGroupPerClusterAndHandsAClusterToSampling()
         Dim a = Book()
         Dim got As List(Of String) = Nothing
-        Dim sampled As String = Nothing
+        Dim sampled As String = Nothing, sample As String = Nothing
         a.Press("Mnu_Sampling_Data_Cluster", Answers(
                 "Frm_Cluster", Sub(f)
                                    ThreeIntervalsByParty(f)
@@ -97,9 +98,16 @@ Public Class ClusterTests
                                          Click(f, "Btn_Sampling")
                                      End Sub,
                 "FrmExtractSamplingSize", Sub(f)
-                                              sampled = Grid(AddIn.Ctl(Of DataGridView)(f, "DataGridView1"))
-                                              f.Close()
-                                          End Sub))
+                                              Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                                              sampled = Grid(g)
+                                              g.Rows(0).Cells("SamplingSize").Value = "1" ' Acme: 70 and 100 in the third cluster
+                                              g.Rows(2).Cells("SamplingSize").Value = "5" ' Dyne: only 80
+                                              Click(f, "ExtractButton")
+                                          End Sub,
+                "FrmDrillDownResult", Sub(f)
+                                          sample = Grid(AddIn.Ctl(Of DataGridView)(f, "DataGridView1"))
+                                          f.Close()
+                                      End Sub))
         Assert.True(got IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         ' Sampling runs the summary: count and sum of Amount per party in each interval.
         Dim head = "Party|Count_PS|Sum_Pri_Fld|C_Identifier / "
@@ -109,6 +117,8 @@ Public Class ClusterTests
                       "Cluster-All: " & head & "Acme|2|20|C 1 / Bolt|1|20|C 1 / Bolt|1|50|C 2 / Cyan|2|100|C 2 / Acme|2|170|C 3 / Bolt|1|90|C 3 / Dyne|1|80|C 3"}, got)
         ' The third cluster goes to the sampling dialog, with a column for the sample size.
         Assert.Equal("Party|Count_PS|Sum_Pri_Fld|C_Identifier|Sampling Size / Acme|2|170|C 3| / Bolt|1|90|C 3| / Dyne|1|80|C 3|", sampled)
+        ' Extract takes each sized row's records: its party's amounts within the cluster's interval 70-100.
+        Assert.Equal("Party|Amount / Acme|70 / Dyne|80", sample)
     End Sub
     ''' <summary>To an Excel sheet, with a condition and no group-by field: one sheet per cluster with the count and sum of the rows
     ''' that meet the condition; a cluster none of them falls in gets no sheet.</summary>
