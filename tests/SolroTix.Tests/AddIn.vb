@@ -25,6 +25,8 @@ Public Class AddIn
             Next
         Next
         wb.SaveAs(book)
+        ' The folder the add-in's setup installs into (%ProgramData%\PRISAREX\eCAAT): its start writes the function list there.
+        Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData), "PRISAREX", "eCAAT"))
         Dim addIn As New SolroTix.ThisAddIn(New Microsoft.Office.Tools.Excel.ApplicationFactory(), New ExcelHost.Host(Excel))
         Ribbon = ExcelHost.Host.LoadAddIn(addIn).OfType(Of SolroTix.Ribbon1)().Single()
     End Sub
