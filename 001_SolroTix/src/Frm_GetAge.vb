@@ -194,9 +194,9 @@ Public Class Frm_GetAge
                     month_Last = DateSerial(dt.Year, dt.Month + 1, 1).AddDays(-1)
 
 
-                    Yeardiff = IIf(ndt > DateSerial(ndt.Year, dt.Month, Day1), DateDiff("yyyy", dt, ndt), DateDiff("yyyy", dt, ndt) - 1)
-                    Monthdiff = IIf(ndt.Day > Day1, (ndt.Month - dt.Month + 12) Mod 12, (ndt.Month - dt.Month + 11) Mod 12)
-                    Daydiff = IIf(ndt.Day > Day1, (ndt.Day - Day1), (month_Last.Day - Day1) + ndt.Day)
+                    Yeardiff = IIf(ndt >= DateSerial(ndt.Year, dt.Month, Day1), DateDiff("yyyy", dt, ndt), DateDiff("yyyy", dt, ndt) - 1)
+                    Monthdiff = IIf(ndt.Day >= Day1, (ndt.Month - dt.Month + 12) Mod 12, (ndt.Month - dt.Month + 11) Mod 12)
+                    Daydiff = IIf(ndt.Day >= Day1, (ndt.Day - Day1), (month_Last.Day - Day1) + ndt.Day)
 
                     CmpParam = "Compute_Age"
                     Globals.ThisAddIn.Application.ActiveSheet.Cells(1, gCFOrderFields.Count + 1).value = "Years"

@@ -164,10 +164,9 @@ Public Class Frm_HighlightMispelledWords
 
                         Len2 = Len(Tempobj.Value)
 
-                        For I = 1 To Len2
-                            ' Only text that follows a space is taken as a word, so the text
-                            ' before the first space in a cell is not checked.
-                            If Asc(Mid(Tempobj.Value, I, 1)) = 32 Then
+                        For I = 0 To Len2 - 1
+                            ' A word starts at the cell's start (I = 0) or after a space.
+                            If I = 0 OrElse Asc(Mid(Tempobj.Value, I, 1)) = 32 Then
 
                                 J = I + 1
 
@@ -192,8 +191,7 @@ Public Class Frm_HighlightMispelledWords
                                         Exit Sub
                                     End If
 
-                                    ' Characters is 1-based, so I + 1 is the first character after
-                                    ' the space.
+                                    ' Characters is 1-based, so I + 1 is the word's first character.
                                     Tempobj.Characters(I + 1, Len(TempWord)).Font.Color = intResult
                                     ' \ binds tighter than Mod, so this equals (intResult \ 256)
                                     ' Mod 256. Refreshing R, G and B keeps the filter criterion
@@ -223,8 +221,8 @@ Public Class Frm_HighlightMispelledWords
 
                             Len1 = Len(Tempobj.Value)
 
-                            For K = 1 To Len1
-                                If Asc(Mid(Tempobj.Value, K, 1)) = 32 Then
+                            For K = 0 To Len1 - 1
+                                If K = 0 OrElse Asc(Mid(Tempobj.Value, K, 1)) = 32 Then
                                     J = K + 1
 
                                     If InStr(J, Tempobj.Value, " ", CompareMethod.Text) = 0 Then
@@ -280,8 +278,8 @@ Public Class Frm_HighlightMispelledWords
 
                             Len2 = Len(Tempobj.Value)
 
-                            For I = 1 To Len2
-                                If Asc(Mid(Tempobj.Value, I, 1)) = 32 Then
+                            For I = 0 To Len2 - 1
+                                If I = 0 OrElse Asc(Mid(Tempobj.Value, I, 1)) = 32 Then
 
                                     J = I + 1
 
@@ -321,8 +319,8 @@ Public Class Frm_HighlightMispelledWords
 
                                 Len1 = Len(Tempobj.Value)
 
-                                For K = 1 To Len1
-                                    If Asc(Mid(Tempobj.Value, K, 1)) = 32 Then
+                                For K = 0 To Len1 - 1
+                                    If K = 0 OrElse Asc(Mid(Tempobj.Value, K, 1)) = 32 Then
                                         J = K + 1
 
                                         If InStr(J, Tempobj.Value, " ", CompareMethod.Text) = 0 Then

@@ -88,8 +88,8 @@ Public Class Frm_IdentifySpecificCharacter
                 Globals.ThisAddIn.Application.Cells(1, ColCount + 1).Value = "Compare"
                 Globals.ThisAddIn.Application.Cells(2, ColCount + 1).Select()
 
-                ' TRUE when the two cells directly to the left of this column are equal.
-                Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=RC[-2]=RC[-1]"
+                ' TRUE when the field's own cell equals its trimmed copy directly to the left.
+                Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=RC" & Globals.ThisAddIn.Application.Range(ColHead & "1").Column & "=RC[-1]"
 
                 Globals.ThisAddIn.Application.Cells(2, ColCount + 1).Select()
 

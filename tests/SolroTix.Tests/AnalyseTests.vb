@@ -182,12 +182,12 @@ Partial Public Class AnalyseTests
     End Sub
     <Fact>
     Public Sub Mnu_IdentifySpecificChar_ComparesEachCellWithItsTrimmedCopy()
-        Dim a As New AddIn({"Amount", "Party"}, {1, "Acme"}, {2, "Beta "}, {7, "Gamma"})
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {"Beta ", 2}, {"Gamma", 7})
         Run(a, "Mnu_IdentifySpecificChar", Answer(Sub(f) AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectFlds"), "Party"), Nothing, "Btn_OK"))
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal({"Dup_Party", "Compare"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value)})
         Assert.Equal({"Acme", "Beta", "Gamma"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)))
-        ' Only "Beta " had a trailing space.
+        ' Only "Beta " had a trailing space; Party is not the last column.
         Assert.Equal({True, False, True}, Enumerable.Range(2, 3).Select(Function(r) CBool(ws.Cells(r, 4).Value)))
     End Sub
 

@@ -543,24 +543,26 @@ Public Class CurateTests
         Assert.Equal({"Select the columns to perform the task"}, a.Messages)
     End Sub
 
-    ''' <summary>The words after a space are spell-checked; a misspelled one is coloured in the cell's text, the others
-    ''' are black. Read back from the saved workbook.</summary>
-    <Fact>
-    Public Sub Mnu_HighlightMispelledWords_ColoursMisspelledWordInSavedText()
-        Dim a As New AddIn({"Party", "Note"}, {"Acme", "the quick fox"}, {"Beta", "a brwn dog"}, {"Gamma", "good day"})
+    ''' <summary>Every word of a ticked column's or the given range's cells is spell-checked, the first and a lone word too;
+    ''' a misspelled one is coloured in the cell's text, the others are black. Read back from the saved workbook.</summary>
+    <Theory>
+    <InlineData("Rb_SelectedColumn")>
+    <InlineData("Rb_SelectedRange")>
+    Public Sub Mnu_HighlightMispelledWords_ColoursMisspelledWordInSavedText(radio As String)
+        Dim a As New AddIn({"Party", "Note"}, {"Acme", "recieve teh paymant"}, {"Beta", "a brwn dog"}, {"Delta", Nothing}, {"Gamma", "paymant"})
         Press(a, "Mnu_HighlightMispelledWords", Sub(f)
-                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedColumn").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, radio).Checked = True
                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Note")
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "B2"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "B5"
                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                                                     If Not f.IsDisposed Then f.Close()
                                                 End Sub)
         a.Excel.ActiveWorkbook.Save()
         Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
             Dim red = ClosedXML.Excel.XLColor.FromArgb(&HFB, &H3F, &H31)
-            Dim runs = Function(r As Integer) wb.Worksheet(1).Cell(r, 2).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text).ToArray()
-            Assert.Equal({"brwn "}, runs(3))
-            Assert.Empty(runs(2))
-            Assert.Empty(runs(4))
+            Dim runs = Function(r As Integer) String.Concat(wb.Worksheet(1).Cell(r, 2).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text))
+            Assert.Equal({"recieve teh paymant", "brwn ", "paymant"}, {runs(2), runs(3), runs(5)})
             Assert.Equal("a brwn dog", wb.Worksheet(1).Cell(3, 2).GetString())
         End Using
     End Sub

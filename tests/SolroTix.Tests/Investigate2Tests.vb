@@ -717,7 +717,7 @@ Public Class Investigate2Tests
 
     <Fact>
     Public Sub Mnu_AgeCalculator_WritesYearsMonthsAndDaysToTheChosenDate()
-        Dim a As New AddIn({"Name", "Born"}, {"A", #1/15/2000#}, {"B", #10/10/2015#})
+        Dim a As New AddIn({"Name", "Born"}, {"A", #1/15/2000#}, {"B", #10/10/2015#}, {"C", #3/20/2010#}, {"D", #9/20/2019#})
         a.Press("Mnu_AgeCalculator",
                 Sub(f)
                     AddIn.Ctl(Of RadioButton)(f, "Rb_SingleFld").Checked = True
@@ -733,6 +733,9 @@ Public Class Investigate2Tests
         Assert.Equal({"Years", "Months", "Days"}, {CStr(ws.Cells(1, 3).Value), CStr(ws.Cells(1, 4).Value), CStr(ws.Cells(1, 5).Value)})
         Assert.Equal({20.0, 2.0, 5.0}, {CDbl(ws.Cells(2, 3).Value), CDbl(ws.Cells(2, 4).Value), CDbl(ws.Cells(2, 5).Value)})
         Assert.Equal({4.0, 5.0, 10.0}, {CDbl(ws.Cells(3, 3).Value), CDbl(ws.Cells(3, 4).Value), CDbl(ws.Cells(3, 5).Value)})
+        ' The day itself counts: a birthday gives whole years, the same day of a month whole months.
+        Assert.Equal({10.0, 0.0, 0.0}, {CDbl(ws.Cells(4, 3).Value), CDbl(ws.Cells(4, 4).Value), CDbl(ws.Cells(4, 5).Value)})
+        Assert.Equal({0.0, 6.0, 0.0}, {CDbl(ws.Cells(5, 3).Value), CDbl(ws.Cells(5, 4).Value), CDbl(ws.Cells(5, 5).Value)})
     End Sub
 
     <Fact>
