@@ -19,16 +19,18 @@ for t in tests/*/bin/Debug/*.Tests.dll; do
 done > "$logs/all"
 if [ $# -gt 0 ]; then printf '%s\n' "$@" | grep -F -f - "$logs/all" > "$logs/list" || true; else cp "$logs/all" "$logs/list"; fi
 # Four Xvfb servers, one a running test: each picks its own free display number (-displayfd), so no two starts race
-# for one, and no two tests share a screen, focus or clipboard. A test takes a free one for the time it runs.
+# for one, and no two tests share a screen, focus or clipboard. A test takes a free one for the time it runs. -noreset:
+# a server that resets when its last client leaves refuses the next test's connection for that moment.
 slots=4
 if [ -z "${DISPLAY:-}" ]; then
   for i in $(seq $slots); do
-    Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp 3> "$logs/display$i" > /dev/null 2>&1 &
+    Xvfb -displayfd 3 -screen 0 1280x1024x24 -nolisten tcp -noreset 3> "$logs/display$i" > /dev/null 2>&1 &
     echo $! >> "$logs/xvfb"
   done
   trap 'kill $(cat "$logs/xvfb") 2> /dev/null || true' EXIT
   for i in $(seq $slots); do
-    for _ in $(seq 100); do [ -s "$logs/display$i" ] && break; sleep 0.1; done
+    for _ in $(seq 600); do [ -s "$logs/display$i" ] && break; sleep 0.1; done
+    [ -s "$logs/display$i" ] || { echo "Xvfb did not start"; exit 1; }
   done
 else
   for i in $(seq $slots); do echo "${DISPLAY#:}" > "$logs/display$i"; done
