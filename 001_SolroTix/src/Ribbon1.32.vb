@@ -7,7 +7,7 @@ Imports Microsoft.Office.Tools.Ribbon
 Imports PRISAREX_PF
 
 Imports System.Security.Cryptography
-Imports SolroTix.WinCAAT.Encryption
+Imports WinCAAT.Encryption
 Imports System.Net.Mail
 Imports Newtonsoft.Json.Linq
 
