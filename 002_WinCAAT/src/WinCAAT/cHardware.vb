@@ -4,8 +4,8 @@ Imports System.Management
 Imports System.Net.NetworkInformation
 Imports System.Runtime.InteropServices
 
-' No Namespace statement: the desktop program and the add-in compile this same file, each in its
-' own root namespace.
+' No Namespace statement: the class stands in the global namespace of WinCAAT.exe (root namespace empty), where
+' the add-in, which references the desktop program, uses it too.
 
 ''' <summary>
 ''' Hardware ids of this computer, which the licence binds to. On Windows they come from WMI; on
