@@ -36,7 +36,32 @@ Public Class Frm_ChangeDataType
     End Sub
 
     Private Sub Btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Ok.Click
-
+        ' Alerts and screen updates stay off during the edits and are restored after the form closes.
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
+            Dim lrow As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            For Each oneRow As DataGridViewRow In DataGridView1.Rows
+                ' The formats of To Numeric, To Character and To Date. A row with no Data_Type keeps its column as it is.
+                Dim sFormat As String = Nothing
+                If oneRow.Cells(2).Value = "Number" Then
+                    sFormat = "0"
+                ElseIf oneRow.Cells(2).Value = "Text" Then
+                    sFormat = "@"
+                ElseIf oneRow.Cells(2).Value = "Date" Then
+                    sFormat = "m/d/yyyy"
+                Else
+                    Continue For
+                End If
+                ' The field's header is found in row 1, and its cells from row 2 to the last row take the format.
+                Dim FieldCell = Globals.ThisAddIn.Application.ActiveSheet.Rows(1).Find(What:=oneRow.Cells(0).Value & "", LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, MatchCase:=False)
+                Globals.ThisAddIn.Application.ActiveSheet.Range(FieldCell.Offset(1, 0), Globals.ThisAddIn.Application.ActiveSheet.Cells(lrow, FieldCell.Column)).NumberFormat = sFormat
+            Next
+        Catch ex As Exception
+        End Try
+        Me.Close()
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click

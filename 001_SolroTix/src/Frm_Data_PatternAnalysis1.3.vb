@@ -850,10 +850,10 @@ Partial Public Class Frm_Data_PatternAnalysis1
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
-                ' The audit entry records the row count of cDs, and only when no server connection
-                ' is active.
+                ' The audit entry records the row count of Ds, the last quadrant table the result
+                ' form filled, and only when no server connection is active.
                 If Server_Connection.Svr_sCAAT_Active = False Then
-                    AddToAuditLog(cDs.Tables(0).Rows.Count)
+                    AddToAuditLog(Ds.Tables(0).Rows.Count)
                 End If
             End If
             If Server_Connection.Svr_sCAAT_Active = False Then

@@ -5,7 +5,7 @@ Imports Microsoft
 Imports System.Reflection
 Imports System.Deployment.Application
 Partial Public Class GlobalVariable1
-    Public Shared PRISAREX_Err_Msg As String
+    Public Shared PRISAREX_Err_Msg As String = WINCER_Err_Msg
 
     ''' <summary>
     ''' Runs the Pareto split on cDs.Tables(0) and exports the two result tables through a result

@@ -3,6 +3,8 @@ Public Class ThisAddIn
     Private Sub ThisAddIn_Startup() Handles Me.Startup
         CreateDatabase("C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb", "Prisarex.sql")
         CreateDatabase("C:\ProgramData\PRISAREX\eCAAT\eCAAT_Tip_Of_The_Day.prk", "eCAAT_Tip_Of_The_Day.sql")
+        ' The per-user folder for temporary files (Worksheet to Image, Split Sheet's default location, HTML to Table).
+        IO.Directory.CreateDirectory("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\")
         Call New Frm_Start_up_Events().Start_Up_Process_with_Initial_Step()
     End Sub
 

@@ -608,28 +608,44 @@ Public Class CurateTests
         Assert.True({"Ab c-d", "  Ee  f ", "G#h", "Ij"}.SequenceEqual(Col(a, 1)), Dump(a))
     End Sub
 
+    ''' <summary>OK gives each field's data rows the format of the type typed for it (To Numeric "0", To Character "@",
+    ''' To Date "m/d/yyyy"); a field with no type and the header row keep theirs.</summary>
     <Fact>
-    Public Sub Mnu_ChangeDataType_ListsEachFieldWithItsType()
+    Public Sub Mnu_ChangeDataType_FormatsEachColumnAsTheTypeTypedForIt()
         Dim a = Book()
-        Dim rows As New List(Of String)
+        Dim general = CStr(a.Sheet.Cells(5, 1).NumberFormat)
+        Dim closed = False
         Press(a, "Mnu_ChangeDataType", Sub(f)
-                                           For Each r As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows
-                                               If Not r.IsNewRow Then rows.Add(CStr(r.Cells(0).Value) & ":" & CStr(r.Cells(1).Value))
-                                           Next
-                                           f.Close()
+                                           Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                                           ' Rows Name, Code, Amount, When: Name gets no type.
+                                           g.Rows(1).Cells(2).Value = "Date"
+                                           g.Rows(2).Cells(2).Value = "Text"
+                                           g.Rows(3).Cells(2).Value = "Number"
+                                           AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                           closed = Not f.Visible
                                        End Sub)
-        Assert.Equal({"Name:Text", "Code:Text", "Amount:Number", "When:Date"}, rows)
+        Assert.True(closed, "the form stayed open")
+        Assert.Equal({general, "m/d/yyyy", "@", "0"}, Enumerable.Range(1, 4).Select(Function(c) CStr(a.Sheet.Cells(5, c).NumberFormat)).ToArray())
+        Assert.Equal(general, CStr(a.Sheet.Cells(1, 3).NumberFormat))
     End Sub
 
     <Fact>
-    Public Sub Mnu_WorksheetToImage_CountsOneImagePer25Rows()
-        ' The add-in's installer makes its temporary-files folder; the job lists it before counting.
-        IO.Directory.CreateDirectory("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\")
+    Public Sub Mnu_WorksheetToImage_WritesAndCountsOneImagePer25Rows()
         Dim rows = Enumerable.Range(1, 30).Select(Function(i) New Object() {"P" & i, i}).ToList()
         rows.Insert(0, New Object() {"Party", "Amount"})
         Dim a As New AddIn(rows.ToArray())
-        PressYes(a, "Mnu_WorksheetToImage", 0)
+        Dim start = Date.Now
+        ' Yes to the preview and to the default location (the add-in's TemporaryFiles folder).
+        Press(a, "Mnu_WorksheetToImage", OnForm("Frm_Worksheet_Img",
+                                                Sub(f)
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                    f.Close()
+                                                End Sub))
         Assert.StartsWith("This will create 2  images.", a.Messages(0))
+        Assert.Equal("Worksheet to images converted successfully.", a.Messages.Last())
+        ' Written by this run, where the job names them (its folder exists from the add-in's start).
+        Dim folder = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
+        Assert.True({"Img1.jpg", "Img2.jpg"}.All(Function(n) New IO.FileInfo(folder & n).LastWriteTime >= start))
     End Sub
 
     ''' <summary>Answers the form of that type name (the wait windows shown before it take answer slots too and are

@@ -398,11 +398,17 @@ Public Class ProfileTests
     Public Sub Mnu_Data_Quadrants_SplitsPairsAtTheMidRangeOfBothFields()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
         Dim q As New List(Of List(Of String))
+        Dim ended As String = Nothing
         a.Press("Mnu_Data_Quadrants", Then_(
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
                     AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
-                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    Try
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                        ended = "alerts on: " & a.Excel.DisplayAlerts
+                    Catch ex As Exception
+                        ended = ex.Message
+                    End Try
                 End Sub, "Frm_ResultForm_PatternAnalysis_Data",
                 Sub(f)
                     For i = 1 To 4
@@ -416,6 +422,8 @@ Public Class ProfileTests
         Assert.Equal({"50|5|1|1|50|5|Quadrants-2", "80|2|1|1|80|2|Quadrants-2"}, q(1))
         Assert.Equal({"20|8|1|1|20|8|Quadrants-3", "50|5|1|1|50|5|Quadrants-3"}, q(2))
         Assert.Equal({"50|5|1|1|50|5|Quadrants-4", "90|9|1|1|90|9|Quadrants-4"}, q(3))
+        ' OK ends without an exception, Excel's alerts back on.
+        Assert.Equal("alerts on: True", ended)
     End Sub
 
     <Fact>

@@ -262,6 +262,14 @@ Public Class SamplingTests
         Assert.Equal({"E|500|4|380"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>OK on the form's defaults: the job stops with the add-in's error message, not an empty box.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_Number_Defaults_ShowTheTaskCannotBeCompletedMessage()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"A", 10}, {"B", 500}))
+        a.Press("Mnu_Sampling_Number", OnlyTo("FrmAnalysisOutLiers", Sub(f) Click(f, "cmdOK", True)))
+        Assert.Equal({" Task cannot be completed , " & vbNewLine & " Please Check your inputs."}, a.Messages)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Samp_Search_WritesRowsHoldingTheValueToASamplingSheet()
         Dim a = Book()
@@ -429,12 +437,18 @@ Public Class SamplingTests
     Public Sub Mnu_Sampl_Quadrants_PutsEachRowInTheQuadrantOfItsTwoValues()
         Dim a = Settled(New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}))
         Dim got As New List(Of String)
+        Dim ended As String = Nothing
         a.Press("Mnu_Sampl_Quadrants", Then_("Frm_Data_PatternAnalysis1",
                 Sub(f)
                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
                     AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
                     AddIn.Ctl(Of CheckBox)(f, "Chk_All").Checked = True
-                    Click(f, "Btn_OK")
+                    Try
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                        ended = "alerts on: " & a.Excel.DisplayAlerts
+                    Catch ex As Exception
+                        ended = ex.Message
+                    End Try
                 End Sub, "Frm_ResultForm_PatternAnalysis_Data",
                 Sub(f)
                     For Each g In {"DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"}
@@ -444,6 +458,8 @@ Public Class SamplingTests
         Assert.True(got.Count > 0, String.Join("|", a.Messages) & Failure)
         ' Low amount and low quantity, high amount low quantity, low amount high quantity, both high.
         Assert.Equal({"10|1|1|1|10|1|Quadrants-1", "80|2|1|1|80|2|Quadrants-2", "20|8|1|1|20|8|Quadrants-3", "90|9|1|1|90|9|Quadrants-4"}, got)
+        ' OK ends without an exception, Excel's alerts back on.
+        Assert.Equal("alerts on: True", ended)
     End Sub
     ''' <summary>More jobs check the active sheet for the column types they need before their dialog opens.</summary>
     <Fact>
