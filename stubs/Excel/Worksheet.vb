@@ -506,8 +506,11 @@ Namespace Microsoft.Office.Interop.Excel
             Else
                 Select Case op
                     Case XlAutoFilterOperator.xlFilterValues
-                        Dim wanted = New HashSet(Of String)(DirectCast(c1, IEnumerable).Cast(Of Object)().Select(Function(o) CStr(o).TrimStart("="c)), StringComparer.OrdinalIgnoreCase)
-                        _crit(field) = Function(c) wanted.Contains(c.GetFormattedString())
+                        Dim items = DirectCast(c1, IEnumerable).Cast(Of Object)().Select(Function(o) CStr(o).TrimStart("="c)).ToList()
+                        Dim wanted = New HashSet(Of String)(items, StringComparer.OrdinalIgnoreCase)
+                        ' A value that reads as a date/time matches a date cell by its value, whatever the cell shows.
+                        Dim dates = New HashSet(Of Date)(items.Select(Function(i) ParseDate(i)).Where(Function(d) d.HasValue).Select(Function(d) d.Value))
+                        _crit(field) = Function(c) wanted.Contains(c.GetFormattedString()) OrElse (dates.Count > 0 AndAlso CellDate(c).HasValue AndAlso dates.Contains(CellDate(c).Value))
                     Case XlAutoFilterOperator.xlFilterCellColor
                         Dim want = CInt(c1)
                         _crit(field) = Function(c) c.Style.Fill.PatternType <> XLFillPatternValues.None AndAlso FromXLColor(c.Style.Fill.BackgroundColor) = want
@@ -534,17 +537,21 @@ Namespace Microsoft.Office.Interop.Excel
             Next
             Dim num As Double
             Dim isNum = Double.TryParse(crit, num)
+            Dim dt = If(isNum, Nothing, ParseDate(crit))
             Dim rx = WildcardRegex(crit, True, False)
             Return Function(c)
                        Dim t = c.GetFormattedString()
                        Dim v = c.Value
+                       Dim cd = If(dt.HasValue, CellDate(c), Nothing)
                        If op = "" OrElse op = "=" OrElse op = "<>" Then
-                           Dim eq = If(crit = "", v.IsBlank, rx.IsMatch(t) OrElse (isNum AndAlso v.IsNumber AndAlso v.GetNumber() = num))
+                           Dim eq = If(crit = "", v.IsBlank, rx.IsMatch(t) OrElse (isNum AndAlso v.IsNumber AndAlso v.GetNumber() = num) OrElse (cd.HasValue AndAlso cd.Value = dt.Value))
                            Return If(op = "<>", Not eq, eq)
                        End If
                        Dim cmp As Integer
                        If isNum AndAlso v.IsNumber Then
                            cmp = v.GetNumber().CompareTo(num)
+                       ElseIf cd.HasValue Then
+                           cmp = cd.Value.CompareTo(dt.Value)
                        ElseIf isNum OrElse v.IsBlank Then
                            Return False
                        Else
@@ -557,6 +564,19 @@ Namespace Microsoft.Office.Interop.Excel
                            Case Else : Return cmp <= 0
                        End Select
                    End Function
+        End Function
+        ''' <summary>A criterion that reads as a date or time, to the second (Excel compares such a criterion with a date cell's value).</summary>
+        Private Shared Function ParseDate(s As String) As Date?
+            Dim d As Date
+            If s.Trim() = "" OrElse Not Date.TryParse(s, Globalization.CultureInfo.CurrentCulture, Globalization.DateTimeStyles.None, d) Then Return Nothing
+            Return New Date(d.Ticks - d.Ticks Mod TimeSpan.TicksPerSecond)
+        End Function
+        ''' <summary>The date a cell holds (a serial number under a date format), to the second, or Nothing.</summary>
+        Private Shared Function CellDate(c As IXLCell) As Date?
+            Dim v = CellVariant(c)
+            If Not TypeOf v Is Date Then Return Nothing
+            Dim d = CDate(v)
+            Return New Date(d.Ticks - d.Ticks Mod TimeSpan.TicksPerSecond)
         End Function
         Private Sub Apply()
             Dim a = _r.A

@@ -136,7 +136,22 @@ Namespace Microsoft.Office.Interop.Excel
         Friend Function CellVariant(c As IXLCell, Optional value2 As Boolean = False) As Object
             Dim fit As Object = Nothing
             If ArrayFit.TryFit(c, fit) Then Return fit
-            Return ToVariant(c.Value, value2)
+            Dim v = c.Value
+            If value2 OrElse (v.Type <> XLDataType.DateTime AndAlso v.Type <> XLDataType.Number) Then Return ToVariant(v, value2)
+            ' Excel keeps a serial number either way; Value gives a Date only while the cell's number format is a date's.
+            Dim serial = If(v.Type = XLDataType.DateTime, v.GetDateTime().ToOADate(), v.GetNumber())
+            If serial >= 0 AndAlso serial < 2958466 AndAlso IsDateFormat(c.Style.NumberFormat) Then Return Date.FromOADate(serial)
+            Return serial
+        End Function
+        Private ReadOnly DateFormats As New Dictionary(Of String, Boolean)
+        ''' <summary>Whether a number format shows a date or time: built-in 14-22 and 45-47, or a custom one with date/time codes.</summary>
+        Friend Function IsDateFormat(nf As IXLNumberFormat) As Boolean
+            Dim f = nf.Format
+            If String.IsNullOrEmpty(f) Then Return (nf.NumberFormatId >= 14 AndAlso nf.NumberFormatId <= 22) OrElse (nf.NumberFormatId >= 45 AndAlso nf.NumberFormatId <= 47)
+            SyncLock DateFormats
+                If Not DateFormats.ContainsKey(f) Then DateFormats(f) = New ExcelNumberFormat.NumberFormat(f).IsDateTimeFormat
+                Return DateFormats(f)
+            End SyncLock
         End Function
 
         ''' <summary>Stores a value as Excel does on assignment: "=..." is a formula, numeric/date text becomes a number.</summary>

@@ -105,6 +105,26 @@ Public Class Investigate1Tests
         Assert.Equal({"Need two Date fields to perform this task."}, a.Messages.ToArray())
     End Sub
 
+    ''' <summary>Days from InvDate to PaidDate: 5 Jan-20 Jan 15, 10 Feb-1 Mar 20 (leap year), 1 Mar-30 May 90; the date columns
+    ''' are read as serial numbers while formatted "0.00" and are dates again afterwards.</summary>
+    <Fact>
+    Public Sub Mnu_StratifyAgingTwoFlds_AddsTheDaysBetweenTheTwoDates()
+        Dim a = Run({New Object() {"Party", "Amount", "InvDate", "PaidDate"}, New Object() {"Acme", 100, #1/5/2024#, #1/20/2024#},
+                     New Object() {"Bolt", 250, #2/10/2024#, #3/1/2024#}, New Object() {"Core", 40, #3/1/2024#, #5/30/2024#}},
+                    "Mnu_StratifyAgingTwoFlds", Sub(f)
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Pri_DateFld"), "InvDate")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Sec_DateFld"), "PaidDate")
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_MinVal").Text = "0"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_MaxVal").Text = "90"
+                                                    AddIn.Ctl(Of TextBox)(f, "Txt_TF_IncVal").Text = "30"
+                                                    AddIn.Ctl(Of Button)(f, "buttonFill1").PerformClick()
+                                                    Click(f, "buttonOK")
+                                                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Compute_DateDiff", "15", "20", "90"}, Enumerable.Range(1, 4).Select(Function(r) CStr(ws.Cells(r, 5).Value)).ToArray())
+        Assert.Equal(#3/1/2024#, ws.Cells(3, 4).Value)
+    End Sub
+
 
     Private Shared Sub Pick(combo As ComboBox, text As String)
         combo.SelectedIndex = combo.Items.Cast(Of Object)().ToList().FindIndex(Function(i) i.ToString() = text)

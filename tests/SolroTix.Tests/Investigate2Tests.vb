@@ -542,6 +542,26 @@ Public Class Investigate2Tests
         Assert.Null(ws.Cells(4, 1).Value)
     End Sub
 
+    ''' <summary>A date picked with the date button goes into the filter as a date with its time; it matches the date cells.</summary>
+    <Fact>
+    Public Sub Mnu_ECE_ListToFilter_OnADate_ExtractsTheRowsOfThatDate()
+        Dim a As New AddIn({"Party", "Dated", "Amount"}, {"Acme", #1/5/2024#, 100}, {"Beta", #2/6/2024#, 200}, {"Gamma", #1/5/2024#, 50})
+        a.Press("Mnu_ECE_ListToFilter",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Dated")
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateTimePicker1").Value = #1/5/2024#
+                    AddIn.Ctl(Of Button)(f, "Btn_DateAdd").PerformClick()
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Exact").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_FilterBasedOnSelection").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractSheet").Checked = True
+                    Click(f, "cmdOK")
+                End Sub)
+        Dim ws = SheetNamed(a, "ListToFilter")
+        Assert.Equal({"Party|Amount", "Acme|100", "Gamma|50", "|"}, Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+        Assert.Equal(#1/5/2024#, ws.Cells(3, 2).Value)
+    End Sub
+
     <Fact>
     Public Sub Mnu_ECE_ListToFilter_NoFieldChosenGivesItsMessage()
         Dim a = Book()
@@ -799,6 +819,40 @@ Public Class Investigate2Tests
                 End Sub)
         ' 5 variables: -6.065 + 0.823 + 0.906 + 0.593 + 0.717 * 2 + 0.107; 8 variables: -4.84 + 0.92 + 0.528 + 0.404 + 0.892 * 2 + 0.115 - 0.172 - 0.327
         Assert.Equal("-2.202 -1.588", scores)
+    End Sub
+
+    Private Shared Function ExistenceDetails(a As AddIn, secondary As String) As List(Of String)
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Existance",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    If secondary IsNot Nothing Then
+                                                        AddIn.Ctl(Of RadioButton)(f, "rb_multipleSheet").Checked = True
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), secondary)
+                                                    End If
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), res, res, res, res)
+        Return found
+    End Function
+
+    ''' <summary>Details of Acme and Gamma (Buyers found among the Sellers): the rows holding the value in both columns, on one
+    ''' sheet and with the Sellers of a second sheet (the drill-down reads both columns of the primary sheet).</summary>
+    <Fact>
+    Public Sub Mnu_Existance_Details_ListTheRowsHoldingTheValueInBothColumns()
+        Dim rows = {New Object() {"Buyer", "Seller", "Amount", "Dated"}, New Object() {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
+                    New Object() {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, New Object() {"Gamma", "Gamma", 50, New DateTime(2024, 3, 7)}, New Object() {"Acme", "Acme", 25, New DateTime(2024, 4, 8)}}
+        Assert.Equal({"Acme|Acme|25", "Gamma|Gamma|50"}, ExistenceDetails(New AddIn(rows), Nothing).OrderBy(Function(x) x).ToArray())
+        Dim a As New AddIn(rows)
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Old"
+        ws.Cells(1, 1).Value = "Seller" : ws.Cells(2, 1).Value = "Acme" : ws.Cells(3, 1).Value = "Zeta"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Assert.Equal({"Acme|Acme|25"}, ExistenceDetails(a, "Old").ToArray())
     End Sub
 
     <Fact>

@@ -74,6 +74,33 @@ Public Class Profile2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Near_OnNumbers_ListsTheRowsWhoseDifferenceIsTheInterval()
+        Dim a As New AddIn({"Booked", "Paid"}, {105, 100}, {100, 100}, {90, 100}, {7, 2})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_Near",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Columns").PerformClick()
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Number").PerformClick()
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_Value1").SelectedItem = "Booked"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_Value2").SelectedItem = "Paid"
+                    AddIn.Ctl(Of NumericUpDown)(f, "Nud_Interval").Value = 5
+                    AddIn.Ctl(Of CheckBox)(f, "Rb_Positive").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Rb_Negative").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Duplicates").Checked = True
+                    Click(f, "btn_OK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        ' Differences 5, 0, -10 and 5: either sign of 5 is True, written as logical values.
+        Assert.Equal({"Difference", "5", "0", "-10", "5"}, Column(a, 3))
+        Assert.Equal({"Result_Difference", "True", "False", "False", "True"}, Column(a, 4))
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Booked|Paid|Result_Difference", "105|100|True", "7|2|True"}, grid)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_Normalize_AddsCleanedColumnNextToEachSelectedColumn()
         Dim a As New AddIn({"Party", "Amount"}, {"  Acme,  Ltd. ", 12.5}, {"Bolt & Co", 50}, {"Müller-Café", 7})
         a.Press("Mnu_Normalize",
@@ -231,10 +258,10 @@ Public Class Profile2Tests
                     Click(f, "Btn_OK")
                 End Sub)
         Assert.Equal({"SS_Date", "5-1-2024", "6-2-2024"}, Column(a, 3))
-        ' The time as a day fraction: 14:30:00 and 08:15:30.
+        ' The time as a day fraction (Value2: under its time format Value gives a Date): 14:30:00 and 08:15:30.
         Assert.Equal("SS_Time", CStr(a.Sheet.Cells(1, 4).Value))
-        Assert.Equal(14.5 / 24, CDbl(a.Sheet.Cells(2, 4).Value), 9)
-        Assert.Equal((8 * 3600 + 15 * 60 + 30) / 86400.0, CDbl(a.Sheet.Cells(3, 4).Value), 9)
+        Assert.Equal(14.5 / 24, CDbl(a.Sheet.Cells(2, 4).Value2), 9)
+        Assert.Equal((8 * 3600 + 15 * 60 + 30) / 86400.0, CDbl(a.Sheet.Cells(3, 4).Value2), 9)
         Assert.Equal({"Amount", "100", "50"}, Column(a, 5))
     End Sub
 
