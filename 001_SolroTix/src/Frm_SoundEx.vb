@@ -297,28 +297,185 @@ Public Class Frm_SoundEx
         End If
     End Sub
 
-    ''' <summary>Writes the four-character SoundEx code of each row of the selected column into a new column.</summary>
+    ''' <summary>
+    ''' Sets the globals of GlobalVariable1.SoundEx from the options of the chosen tab and shows its rows in the result
+    ''' form or on an Excel sheet. The SoundEx codes of the chosen column(s) are first written into new columns of the
+    ''' sheet, which is saved so that the query reads them. Approximate matches by the SoundEx code (of the entered
+    ''' text, when searching), Exact by the entered text itself.
+    ''' </summary>
     Private Sub Btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Ok.Click
-        Dim Cbo As ComboBox = If(Rb_Usertext.Checked, Cbo_UserSelectFld, Cbo_SelectFlds)
+        Dim SoundsLike As Boolean = tabDataTopLast.SelectedTab Is Group
+        Dim User As Boolean = If(SoundsLike, Rb_SL_Usertext.Checked, Rb_Usertext.Checked)
+        Dim Exact As Boolean = If(SoundsLike, Rb_SL_Exact.Checked, Rb_Exact.Checked)
+        Dim Full As Boolean = If(SoundsLike, Rb_SoundsLike_FullString.Checked, Rb_SoundEx_FullString.Checked)
+        Dim Cbo As ComboBox = If(SoundsLike, If(User, Cbo_User_PriFld, Cbo_Def_PriFld), If(User, Cbo_UserSelectFld, Cbo_SelectFlds))
+        Dim Cbo_Sec As ComboBox = If(User, Cbo_User_SecFld, Cbo_Def_SecFld)
+        Dim Txt As String = If(SoundsLike, If(User, Txt_SL_EnterText, Txt_SL_ExactText), If(User, Txt_EnterText, Txt_ExactText)).Text
         If Cbo.SelectedIndex <= 0 Then
-            MsgBox("Please select column name", MsgBoxStyle.Exclamation)
+            MsgBox(If(SoundsLike, "Please select primary column", "Please select column name"), MsgBoxStyle.Exclamation)
             Exit Sub
         End If
+        If SoundsLike And Cbo_Sec.SelectedIndex <= 0 Then
+            MsgBox("Please select secondary column", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+        If Rb_ExcelSheet.Checked = True And ExcelSheetLoc_NewWB = "New_WB" Then
+            If ExcelSheetLoc_WBLocation = Nothing Then
+                MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            If ExcelSheetLoc_WBName = Nothing Then
+                MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        End If
+        Try
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
+            End If
+        Catch ex As Exception
+        End Try
+
+        ' The texts to remove from each cell before its code is taken: the ticked titles or the comma-separated others.
+        Dim Texts As New List(Of String)
+        If If(SoundsLike, Rb_SoundsLike_Ignore, Rb_SoundEx_Ignore).Checked Then
+            For Each Item As Object In If(SoundsLike, Chlb_IgnoreText, Chlb_IgnoreTxt).CheckedItems
+                Texts.Add(Item.ToString)
+            Next
+        ElseIf If(SoundsLike, Rb_SoundsLike_Others, Rb_SoundEx_Others).Checked Then
+            Texts.AddRange(If(SoundsLike, Txt_SL_Others, Txt_Others).Text.Split(","c))
+        End If
+
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        EmptyGlobalVariables()
+        FldVal = Cbo.SelectedItem.ToString
+        gRePeriodType = If(User, "User_", "Default_") & If(Exact, "Exact_", "Appr_")
+        gReFirstFld = WriteSoundExColumn(FldVal, Texts, Full)
+        If SoundsLike Then
+            CellVal.Clear()
+            CellVal.AddRange(AryLstVal)
+            gReSecFld = WriteSoundExColumn(Cbo_Sec.SelectedItem.ToString, Texts, Full)
+            gRePeriodType = gRePeriodType & If(Rb_Cellwise.Checked, "Cellwise", "Colwise")
+            If Exact Then
+                gReFirstFld = FldVal
+                gReSecFld = Cbo_Sec.SelectedItem.ToString
+                gReMinVal = Txt
+                gReMaxVal = Txt
+            Else
+                gReMinVal = SoundExCode(Txt, Full)
+            End If
+        Else
+            gReSecFld = gReFirstFld
+            gRePeriodType = gRePeriodType & If(Rb_SoundExStr.Checked, "Str", If(Rb_Summary.Checked, "Dup_Sum", "Dup_Det"))
+            gReMaxVal = If(Rb_Summary.Checked, "Count(*)>1", "")
+            gReMinVal = "Asc"
+            If Exact Then
+                TextVal = Txt
+                gReActualcond = " Where [" & FldVal & "] = '" & Replace(Txt, "'", "''") & "'"
+                If Rb_SoundExStr.Checked Then gReSecFld = FldVal
+            ElseIf User Then
+                TextVal = SoundExCode(Txt, Full)
+                gReActualcond = " Where [" & gReFirstFld & "] = '" & TextVal & "'"
+            End If
+        End If
+        gReTblNo = gCurrentFileNo
+        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+
+        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        GFName = "SoundEx"
+        Me.Close()
+        EmptyAuditLogVariables()
+        ALgRechkFunc = GFName
+        ALgRetypofFunc = GFName
+        ALgReFirstFld = gReFirstFld
+        ALgReSecFld = gReSecFld
+        ALgReMinVal = gReMinVal
+        ALgReMaxVal = gReMaxVal
+        ALgReIncrVal = gReIncrVal
+        ALgRePeriodType = gRePeriodType
+        ALgReCondtoDisp = gReCondtoDisp
+        ALgReActualcond = gReActualcond
+        ALgReRngFrom = gReRngFrom
+        ALgReRngTo = gReRngTo
+        ALgReintFld = gReintFld
+
+        Dim frm As FrmNavigate = New FrmNavigate
+        STartProgressBar()
+        With frm
+            If FrmResultsEarlyBinding() Then
+                If cDs.Tables(0).Rows.Count = 0 Then
+                    EndProgressBar()
+                    MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Exit Sub
+                End If
+                AddToAuditLog(cDs.Tables(0).Rows.Count)
+                If Rb_ExcelSheet.Checked = True Then
+                    AryClassifyFld.Clear()
+                    AryClassifyDel.Clear()
+                    Globals.ThisAddIn.Application.ScreenUpdating = False
+                    frm.LoadClassify()
+                    frm.ExportToExcel()
+                    Try
+                        ' The result sheet goes into a workbook of its own, saved where the location dialog said.
+                        If ExcelSheetLoc_NewWB = "New_WB" Then
+                            NewFileName = ExcelSheetLoc_WBName
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(AryClassifyFld(0)).Copy()
+                            Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(ExcelSheetLoc_WBLocation & NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                            Globals.ThisAddIn.Application.Sheets(AryClassifyDel(0)).Delete()
+                            Globals.ThisAddIn.Application.Workbooks(NewFileName).Activate()
+                        End If
+                    Catch ex As Exception
+                    End Try
+                    EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Exit Sub
+                End If
+            Else
+                MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Exit Sub
+            End If
+            EndProgressBar()
+            .ShowDialog()
+            .Dispose()
+        End With
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+    End Sub
+
+    ''' <summary>Writes the SoundEx code of each row of the field (the texts removed from it first, without regard to
+    ''' case) into a new column after the used range, adds the column to gCFOrderFields and returns its name. The codes
+    ''' met are kept in AryLstVal, each once.</summary>
+    Private Function WriteSoundExColumn(ByVal Fld As String, ByVal Texts As List(Of String), ByVal Full As Boolean) As String
         Dim Sht = Globals.ThisAddIn.Application.ActiveSheet
-        FldPos = gCFOrderFields.IndexOf(Cbo.SelectedItem.ToString()) + 1
+        FldPos = gCFOrderFields.IndexOf(Fld) + 1
         TotUsed_Rows = Sht.UsedRange.Rows.Count
         LastCol_Position = Sht.UsedRange.Columns.Count
         ChkColName = CheckListOfFieldName("SoundEx")
         Sht.Cells(1, LastCol_Position + 1).Value = ChkColName
+        AryLstVal.Clear()
         For Rnum As Integer = 2 To TotUsed_Rows
-            Sht.Cells(Rnum, LastCol_Position + 1).Value = SoundExCode(CStr(If(Sht.Cells(Rnum, FldPos).Value, "")))
+            Dim Str As String = CStr(If(Sht.Cells(Rnum, FldPos).Value, ""))
+            For Each Txt As String In Texts
+                Str = Replace(Str, Txt, "", Compare:=CompareMethod.Text)
+            Next
+            SE_FinalVal = SoundExCode(Str, Full)
+            Sht.Cells(Rnum, LastCol_Position + 1).Value = SE_FinalVal
+            If Not AryLstVal.Contains(SE_FinalVal) Then AryLstVal.Add(SE_FinalVal)
         Next
-        Me.Close()
-    End Sub
+        gCFOrderFields.Add(ChkColName)
+        Return ChkColName
+    End Function
 
     ''' <summary>First letter, then the digits of the following consonants (same digits in a row, or split only by H/W,
-    ''' count once; vowels split them), padded with 0 to four characters.</summary>
-    Private Shared Function SoundExCode(ByVal Str As String) As String
+    ''' count once; vowels split them), padded with 0 to four characters; cut to four unless Full (the code of the full
+    ''' string).</summary>
+    Private Shared Function SoundExCode(ByVal Str As String, ByVal Full As Boolean) As String
         Const Codes As String = "01230120022455012623010202"
         Str = UCase(System.Text.RegularExpressions.Regex.Replace(Str, "[^A-Za-z]", ""))
         If Str = "" Then Return ""
@@ -329,6 +486,7 @@ Public Class Frm_SoundEx
             If c <> "0"c AndAlso c <> Last Then Result &= c
             If Str(i) <> "H"c AndAlso Str(i) <> "W"c Then Last = c
         Next
-        Return (Result & "000").Substring(0, 4)
+        Result = Result.PadRight(4, "0"c)
+        Return If(Full, Result, Result.Substring(0, 4))
     End Function
 End Class

@@ -37,14 +37,24 @@ Public Class ValidationTests
     End Sub
 
     <Fact>
-    Public Sub Mnu_Soundex_SoundsLike_WritesSoundExCodeOfSelectedColumn()
+    Public Sub Mnu_Soundex_SoundsLike_AllShowsEachRowWithTheSoundExCodeOfSelectedColumn()
         Dim a As New AddIn({"Party", "Region", "Amount"}, {"Robert", "North", 100}, {"Ashcraft", "South", 250}, {"Tymczak", "North", 75})
+        Dim shown As New List(Of String)
+        Dim read As Action(Of Form) = Sub(r)
+                                          If TypeOf r Is SolroTix.FrmNavigate Then
+                                              For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(r, "DataGridView1").Rows
+                                                  If Not row.IsNewRow Then shown.Add(row.Cells(0).Value & "|" & row.Cells(3).Value)
+                                              Next
+                                          End If
+                                          r.Close()
+                                      End Sub
         a.Press("Mnu_Soundex_SoundsLike", Sub(f)
                                               AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFlds").SelectedItem = "Party"
+                                              AddIn.Ctl(Of RadioButton)(f, "Rb_SoundExStr").Checked = True
                                               AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
-                                          End Sub)
+                                          End Sub, read, read)
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal("SoundEx", CStr(ws.Cells(1, 4).Value))
-        Assert.Equal({"R163", "A261", "T522"}, {CStr(ws.Cells(2, 4).Value), CStr(ws.Cells(3, 4).Value), CStr(ws.Cells(4, 4).Value)})
+        Assert.Equal({"Robert|R163", "Ashcraft|A261", "Tymczak|T522"}, shown)
     End Sub
 End Class
