@@ -37,19 +37,23 @@ else
 fi
 # The programs keep their files in %ProgramData% (under Mono /usr/share) and C:\ProgramData (/ProgramData), the same
 # folders for every process: a test's add-in start rewrites files there (the menu list) that another test may be
-# reading. Where this user may make mount namespaces (root), each test sees a ProgramData of its own, as it gets a
-# home of its own: /usr/share with its writes kept apart (overlay) and an empty /ProgramData.
+# reading. Paths such as C:\ProgramData\...\Img1.jpg that are no Unix paths name files in the working folder, the test
+# assembly's folder, where Mono's save dialog of another test hangs over them. Where this user may make mount
+# namespaces (root), each test sees its own copies of these folders, as it gets a home of its own: /usr/share and the
+# test assembly's folder with its writes kept apart (overlay), and an empty /ProgramData.
 isolate=0
 probe=$(mktemp -d); mkdir -p "$probe/up" "$probe/work"
 if mkdir -p /ProgramData 2> /dev/null && unshare -m sh -c "mount -t overlay overlay -o lowerdir=/usr/share,upperdir=$probe/up,workdir=$probe/work /usr/share && mount -t tmpfs tmpfs /ProgramData" 2> /dev/null; then isolate=1; fi
 rm -rf "$probe"
 export isolate slots
-on_own_data() {
+on_own_data() {  # on_own_data TEST_ASSEMBLY_FOLDER COMMAND...
   if [ "$isolate" = 1 ]; then
-    local d; d=$(mktemp -d); mkdir "$d/up" "$d/work"
-    unshare -m sh -c 'mount -t overlay overlay -o "lowerdir=/usr/share,upperdir=$0/up,workdir=$0/work" /usr/share && mount -t tmpfs tmpfs /ProgramData && exec "$@"' "$d" "$@" || true
+    local d; d=$(mktemp -d); mkdir "$d/up" "$d/work" "$d/bin" "$d/binwork"
+    unshare -m sh -c 'mount -t overlay overlay -o "lowerdir=/usr/share,upperdir=$0/up,workdir=$0/work" /usr/share &&
+      mount -t overlay overlay -o "lowerdir=$1,upperdir=$0/bin,workdir=$0/binwork" "$1" && mount -t tmpfs tmpfs /ProgramData &&
+      shift && exec "$@"' "$d" "$(realpath "$1")" "${@:2}" || true
     rm -rf "$d"
-  else "$@" || true; fi
+  else "${@:2}" || true; fi
 }
 export -f on_own_data
 # A test that fails is run once more: Mono's Windows Forms may shut a process down uncleanly, and the add-in's wait
@@ -76,7 +80,7 @@ run_one() {
       sleep 0.2
     done
     (export HOME="$(mktemp -d)" DISPLAY=":$(cat "$logs/display$slot")"
-     on_own_data timeout 300 mono "$RUNNER" "$1" -noshadow -method "$2"
+     on_own_data "$(dirname "$1")" timeout 300 mono "$RUNNER" "$1" -noshadow -method "$2"
      rm -rf "$HOME") > "$out" 2>&1
     exec {lock}>&-
     [ -n "$(passed_in "$out")" ] && break
