@@ -72,6 +72,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
 
                 Try
                     Call Add_Column()
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Catch ex As Exception
 
                 End Try

@@ -172,11 +172,13 @@ Partial Public Class FrmStratifyAgingTwoFlds
 
                             Try
                                 Add_Column()
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                             Catch ex As Exception
                             End Try
                             ' Set only after ALgReFirstFld was copied, so the audit trail holds
                             ' the value from before this assignment.
                             gReFirstFld = "Compute_DateDiff"
+                            gReSecFld = "COUNT(*) AS [Count_Compute_DateDiff]"
                             processThread.Show("Loading """ & MastSheet & """ Results...Please Wait")
                             ' OLE DB reads an Excel sheet as a table named with a trailing "$",
                             ' such as "Sheet1$".

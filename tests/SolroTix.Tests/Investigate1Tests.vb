@@ -105,24 +105,35 @@ Public Class Investigate1Tests
         Assert.Equal({"Need two Date fields to perform this task."}, a.Messages.ToArray())
     End Sub
 
-    ''' <summary>Days from InvDate to PaidDate: 5 Jan-20 Jan 15, 10 Feb-1 Mar 20 (leap year), 1 Mar-30 May 90; the date columns
-    ''' are read as serial numbers while formatted "0.00" and are dates again afterwards.</summary>
-    <Fact>
-    Public Sub Mnu_StratifyAgingTwoFlds_AddsTheDaysBetweenTheTwoDates()
-        Dim a = Run({New Object() {"Party", "Amount", "InvDate", "PaidDate"}, New Object() {"Acme", 100, #1/5/2024#, #1/20/2024#},
-                     New Object() {"Bolt", 250, #2/10/2024#, #3/1/2024#}, New Object() {"Core", 40, #3/1/2024#, #5/30/2024#}},
-                    "Mnu_StratifyAgingTwoFlds", Sub(f)
-                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Pri_DateFld"), "InvDate")
-                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Sec_DateFld"), "PaidDate")
+    ''' <summary>Days from InvDate to DueDate (10, 45, 25, 65, 7) in strata of 30, summed by month of DueDate; also as
+    ''' eLambda runs it, on the workbook and sheet that Frm_SampleFunction lists.</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub Mnu_StratifyAgingTwoFlds_AddsTheDaysBetweenTheTwoDates(viaELambda As Boolean)
+        Dim a As New AddIn({"Party", "Region", "Amount", "Qty", "InvDate", "DueDate"},
+                           {"Acme", "North", 100, 10, #1/15/2024#, #1/25/2024#}, {"Beta", "South", 250, 5, #2/10/2024#, #3/26/2024#},
+                           {"Acme", "South", 600, 2, #3/5/2024#, #3/30/2024#}, {"Gamma", "North", 1200, 3, #1/20/2024#, #3/25/2024#},
+                           {"Beta", "North", 900, 7, #3/25/2024#, #4/1/2024#})
+        Press(a, "Mnu_StratifyAgingTwoFlds", Sub(f)
+                                                    If viaELambda Then
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                                                        SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                    End If
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Pri_DateFld"), "DueDate")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Sec_DateFld"), "InvDate")
                                                     AddIn.Ctl(Of TextBox)(f, "Txt_TF_MinVal").Text = "0"
                                                     AddIn.Ctl(Of TextBox)(f, "Txt_TF_MaxVal").Text = "90"
                                                     AddIn.Ctl(Of TextBox)(f, "Txt_TF_IncVal").Text = "30"
                                                     AddIn.Ctl(Of Button)(f, "buttonFill1").PerformClick()
                                                     Click(f, "buttonOK")
                                                 End Sub)
-        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
-        Assert.Equal({"Compute_DateDiff", "15", "20", "90"}, Enumerable.Range(1, 4).Select(Function(r) CStr(ws.Cells(r, 5).Value)).ToArray())
-        Assert.Equal(#3/1/2024#, ws.Cells(3, 4).Value)
+        Assert.Empty(a.Messages)
+        Assert.Equal(#3/26/2024#, a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(3, 6).Value)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("3D_AgingTwoFldsStratify")
+        Assert.Equal({"Range|Apr 2024|Jan 2024|Mar 2024|Grand Total", "Strata 1 >=0 To <=29|7|10|25|42", "Strata 2 >=30 To <=59|||45|45",
+                      "Strata 3 >=60 To <=89|||65|65", "Grand Total|7|10|135|152"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 5)).ToArray())
     End Sub
 
 
