@@ -58,7 +58,8 @@ on_own_data() {  # on_own_data TEST_ASSEMBLY_FOLDER COMMAND...
 export -f on_own_data
 # A test that fails is run once more: Mono's Windows Forms may shut a process down uncleanly, and the add-in's wait
 # window (its own thread) may take a dialog's answer; a fault of the job fails both runs. A run whose test passed
-# and whose Mono then timed out finalizing the test domain (GDI+ gone at exit) counts as passed.
+# and whose Mono then timed out finalizing the test domain (GDI+ gone at exit) counts as passed. A Mono that crashed
+# natively ("double free") hangs with SIGTERM blocked: 10 s after the 300 s timeout it is killed.
 passed_in() {
   local n
   n=$(grep -Eo 'Total: [0-9]+, Errors: 0, Failed: 0' "$1" | grep -Eo '[0-9]+' | head -1)
@@ -80,7 +81,7 @@ run_one() {
       sleep 0.2
     done
     (export HOME="$(mktemp -d)" DISPLAY=":$(cat "$logs/display$slot")"
-     on_own_data "$(dirname "$1")" timeout 300 mono "$RUNNER" "$1" -noshadow -method "$2"
+     on_own_data "$(dirname "$1")" timeout -k 10 300 mono "$RUNNER" "$1" -noshadow -method "$2"
      rm -rf "$HOME") > "$out" 2>&1
     exec {lock}>&-
     [ -n "$(passed_in "$out")" ] && break
