@@ -13,7 +13,7 @@ Module Alternate_Server_Connections
                             com.ExecuteNonQuery()
                         End Using
                     Catch ex As Exception
-
+                        Throw
                     End Try
                 ElseIf Identity_Insert_status = True Then
                     Try
