@@ -55,11 +55,11 @@ Public Class Charts
                     Next
                 End If
             End If
-            cb_xAxis.SelectedIndex = 0
-            ' With fewer than two fields this throws, and the empty Catch then skips
-            ' AddchartTypes, so the chart type list stays empty.
-            cb_yAxis.SelectedIndex = 1
             AddchartTypes()
+            cb_xAxis.SelectedIndex = 0
+            ' With fewer than two fields this throws, and the empty Catch then leaves the axis
+            ' lists without a full selection.
+            cb_yAxis.SelectedIndex = 1
         Catch ex As Exception
         End Try
     End Sub
@@ -140,7 +140,7 @@ Public Class Charts
         cb_ChartType.SelectedIndex = 0
     End Sub
     ''' <summary>
-    ''' Any failure is swallowed, and the dialog always closes at the end.
+    ''' Any failure is reported in a message, and the dialog always closes at the end.
     ''' </summary>
     Private Sub btn_ok_Click(sender As Object, e As EventArgs) Handles btn_ok.Click
         Try
@@ -362,12 +362,11 @@ Public Class Charts
 
             obj.ChartTitle.Text = TitleName
 
-            ' Index 1 refers to the chart just added only while it is the first chart object on
-            ' the new sheet; its corner goes to column 8, row 6.
-            objShts(sheetname).ChartObjects(1).Left = objShts(sheetname).Columns(8).Left
-            objShts(sheetname).ChartObjects(1).Top = objShts(sheetname).Rows(6).Top
+            ' The chart just added has its corner moved to column 8, row 6.
+            chtObj.Left = objShts(sheetname).Columns(8).Left
+            chtObj.Top = objShts(sheetname).Rows(6).Top
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
         Me.Close()
     End Sub
@@ -394,12 +393,12 @@ Public Class Charts
         ' The added sheet becomes the active sheet, which is why ActiveSheet.Name below names it.
         Globals.ThisAddIn.Application.Sheets.Add(Before:=Globals.ThisAddIn.Application.Sheets(sheet))
         Try
-            sheetname = sheetname
+            sheetname = CleanSheetName(sheetname)
             Globals.ThisAddIn.Application.ActiveSheet.Name = sheetname
         Catch
             ' A duplicate or invalid name gets the current second appended, as "Amount_Date_42";
             ' if that also fails, the exception leaves this function.
-            sheetname = sheetname & "_" & Now.Second
+            sheetname = CleanSheetName(Strings.Left(sheetname, 28) & "_" & Now.Second)
             Globals.ThisAddIn.Application.ActiveSheet.Name = sheetname
         End Try
 
@@ -417,6 +416,14 @@ Public Class Charts
         Dim rng As Excel.Range = Globals.ThisAddIn.Application.Union(xAxisRange, yAxisRange)
         op = Nothing
         Return rng
+    End Function
+
+    Private Function CleanSheetName(ByVal name As String) As String
+        For Each c As Char In "\/?*[]:"
+            name = name.Replace(c, "_"c)
+        Next
+        If name.Length > 31 Then name = name.Substring(0, 31)
+        Return name
     End Function
 
     Private Sub btn_Cancel_Click(sender As Object, e As EventArgs) Handles btn_Cancel.Click
@@ -467,5 +474,6 @@ Public Class Charts
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         Dim objFrm_QuickTip As New Frm_TipOftheDay
         objFrm_QuickTip.ShowDialog()
+        objFrm_QuickTip.Dispose()
     End Sub
 End Class
