@@ -394,13 +394,24 @@ Public Class UtilitiesTests
     <Fact>
     Public Sub Mnu_Updates_WithNoLicenceEndsWithoutAnUpdateOrALicence()
         Dim a = Book()
+        ' The update check is Async: let it run. With no licence key it sends an empty serial number; no server answers
+        ' here, and the message it then shows is read and closed.
+        Dim shown As New List(Of String)
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(m) m.Visible AndAlso m.GetType().Name = "MessageBoxForm").ToList()
+                                   shown.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
+                                   f.Close()
+                               Next
+                           End Sub
         a.Press("Mnu_Updates")
-        ' The update check is Async: let it run (it reads the licence key's serial number, which is missing here).
+        t.Start()
         Dim sw = Diagnostics.Stopwatch.StartNew()
         While sw.ElapsedMilliseconds < 4000
             Application.DoEvents() : Threading.Thread.Sleep(50)
         End While
-        Assert.Empty(a.Messages)
+        t.Stop()
+        Assert.Equal({"Issue in connectivity with server,Please check updates again"}, a.Messages.Concat(shown))
         Assert.Empty(IO.Directory.GetFiles(IO.Path.GetDirectoryName(DataFile("x")), "eCAAT_Setup*"))
         Assert.Null(Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & SolroTix.GlobalVariable1.Reg_Key))
     End Sub

@@ -261,6 +261,8 @@ Public Class Global_DalleVex_Activation
             regkey.DeleteSubKeyTree("eCAAT", False)
         Catch ex As Exception
 
+        Finally
+            If regkey IsNot Nothing Then regkey.Close()
         End Try
 
     End Sub
@@ -293,7 +295,12 @@ Public Class Global_DalleVex_Activation
         Dim regkey As RegistryKey
         regkey = Registry.CurrentUser.OpenSubKey("Software\" & Reg_Key & "", True)
 
-        sKey = regkey.GetValue("SKeyID", "0")
+        If regkey IsNot Nothing Then
+            sKey = regkey.GetValue("SKeyID", "0")
+            regkey.Close()
+        Else
+            sKey = "0"
+        End If
         sKey = DecryprJustMeBoth_Global(gWinPwd, sKey)
 
         Dim json As String = "{""SerialNumber"":""" & sKey & """,""VersionNumber"":""" & myVersion & """,""ProductName"":""" & ProductName & """}"
