@@ -12,8 +12,8 @@ Partial Public Class Frm_ClusterAnalysisResult
 #Region "CONVERT DATATABLE FROM DATAGRIDVIEW"
     ''' <summary>
     ''' Exports the result table of the selected rule tab. Every branch repeats the same steps and
-    ''' differs only in the data set it reads. Any exception, including one from having no selected
-    ''' tab, is swallowed without a message.
+    ''' differs only in the data set it reads. An exception inside a branch is reported and the screen
+    ''' is shown again; one from having no selected tab is swallowed without a message.
     ''' </summary>
     Private Sub Btn_Extract_Click(sender As Object, e As EventArgs) Handles Btn_Extract.Click
         Try
@@ -43,6 +43,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Try
@@ -59,6 +61,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Try
@@ -75,6 +79,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Try
@@ -91,6 +97,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
                 Try
@@ -107,6 +115,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
                 Try
@@ -123,6 +133,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
                 Try
@@ -139,6 +151,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
                 Try
@@ -155,6 +169,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                 Try
@@ -171,6 +187,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                 Try
@@ -188,6 +206,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Me.Close()
                     GlobalVariable1.EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         Catch ex As Exception
