@@ -126,12 +126,14 @@ Public Class FormAnalysisClassify
         gReFirstFld = "[" & cboAnalysisClassifyClassification.SelectedItem & "]"
         Try
             Dim SumDiffQry As String = Nothing
+            DiffQry = Nothing
             ' Each difference row is re-tokenised on spaces. Operators are followed by one space
             ' and other tokens are joined with no separator. For example, "Amount - Tax" becomes
-            ' "Sum(Amount- Tax) As [Amount - Tax]," appended to DiffQry.
+            ' "Sum(Amount- Tax) As [Amount - Tax]," appended to DiffQry. A Difference button pair
+            ' "Amount--->Tax" is read as "Amount - Tax" and keeps its own text as the alias.
             For i As Integer = 0 To lstDifferenceFlds.Items.Count - 1
                 Dim qStr As String = lstDifferenceFlds.Items(i).ToString
-                Dim ary() As String = qStr.Split(New Char() {" "c})
+                Dim ary() As String = qStr.Replace("--->", " - ").Split(New Char() {" "c})
                 SumDiffQry = Nothing
                 For k As Integer = 0 To ary.Count - 1
                     Dim s As String = ary(k)
@@ -283,6 +285,7 @@ Public Class FormAnalysisClassify
                         connection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If
                     connection.Open()
+                    Try
                     Dim command As New OleDb.OleDbCommand(sqlstr, connection)
                     command.CommandType = CommandType.Text
                     Dim reader As OleDb.OleDbDataReader = command.ExecuteReader
@@ -295,7 +298,9 @@ Public Class FormAnalysisClassify
                     End While
                     reader.Close()
                     command.Cancel()
+                    Finally
                     connection.Close()
+                    End Try
 
                 Catch ex As Exception
 
@@ -493,6 +498,7 @@ Public Class FormAnalysisClassify
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         Dim frmToD As New Frm_TipOftheDay()
         frmToD.ShowDialog()
+        frmToD.Dispose()
     End Sub
     Private Sub Btn_Difference_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Difference.Click
 
@@ -592,7 +598,7 @@ Public Class FormAnalysisClassify
                     Exit Sub
                 End If
                 For i As Integer = 0 To lstDifferenceFlds.Items.Count - 1
-                    If lstDifferenceFlds.Items.Item(i).ToString = ListBox1.SelectedItem.ToString & "--->" & ListBox2.SelectedItem.ToString Then
+                    If lstDifferenceFlds.Items.Item(i).ToString = Txt_SelectedComputeCond.Text Then
                         MessageBox.Show("The field selected for difference have already been selected!", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                         Me.DialogResult = Windows.Forms.DialogResult.None
@@ -764,9 +770,12 @@ Public Class FormAnalysisClassify
             If lstAuthSecNumFlds.SelectedItem.ToString.Contains("Total_") Then
             Else
                 ' Every selection of a non-Total_ secondary field in "from results" mode appends
-                ' another Sum term to DisplayFlds and replaces DisplayGrpFlds with the checked
-                ' summed fields.
-                DisplayFlds = DisplayFlds & "Sum(" & lstAuthSecNumFlds.SelectedItem.ToString & ") As " & lstAuthSecNumFlds.SelectedItem.ToString & ","
+                ' its Sum term to DisplayFlds when not already present, and replaces DisplayGrpFlds
+                ' with the checked summed fields.
+                Dim SumTerm As String = "Sum(" & lstAuthSecNumFlds.SelectedItem.ToString & ") As " & lstAuthSecNumFlds.SelectedItem.ToString & ","
+                If DisplayFlds Is Nothing OrElse Not DisplayFlds.Contains(SumTerm) Then
+                    DisplayFlds = DisplayFlds & SumTerm
+                End If
                 DisplayGrpFlds = SCol
             End If
         End If
