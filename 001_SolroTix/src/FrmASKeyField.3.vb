@@ -9,8 +9,10 @@ Partial Public Class FrmASKeyField
     ''' </summary>
     Private Sub FrmASKeyField_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Reads the active workbook's name at load. With no workbook open, ActiveWorkbook is
-        ' Nothing and this throws outside any Try.
-        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        ' Nothing and the name is not read.
+        If Globals.ThisAddIn.Application.ActiveWorkbook IsNot Nothing Then
+            Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        End If
         If eCAAT_BI_SelectState = True Then
             QuickTip = "KeyField Summarize"
         Else
