@@ -71,10 +71,12 @@ Partial Public Class FrmASKeyField
                     ' A new workbook needs both a save location and a name.
                     If ExcelSheetLoc_NewWB = "New_WB" Then
                         If ExcelSheetLoc_WBLocation = Nothing Then
+                            EndProgressBar()
                             MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
                         If ExcelSheetLoc_WBName = Nothing Then
+                            EndProgressBar()
                             MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
@@ -113,6 +115,25 @@ Partial Public Class FrmASKeyField
                     End If
                 Catch ex As Exception
                 End Try
+
+                ' The filter is built here as well, so the totals query below covers the same
+                ' rows as the grouped query.
+                If OptAll.Checked = True And Trim(txtCondition.Text) = Nothing Then
+                    gReActualcond = Nothing
+                ElseIf OptAll.Checked = True And Trim(txtCondition.Text) <> Nothing Then
+                    gReActualcond = " WHERE " & Trim(txtCondition.Text)
+                ElseIf OptRange.Checked = True And Trim(txtCondition.Text) = Nothing Then
+                    gReActualcond = " WHERE  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text & ""
+                ElseIf OptRange.Checked = True And Trim(txtCondition.Text) <> Nothing Then
+                    gReActualcond = " WHERE " & Trim(txtCondition.Text) & " AND  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text & ""
+                End If
+                If Classify_CompareCond <> Nothing Then
+                    If gReActualcond = Nothing Then
+                        gReActualcond = " WHERE " & Classify_CompareCond
+                    Else
+                        gReActualcond = gReActualcond & " AND " & Classify_CompareCond
+                    End If
+                End If
 
                 Try
                     Dim compstr As String
@@ -226,6 +247,7 @@ Partial Public Class FrmASKeyField
 
                             End If
 
+                            Using accesscn
                             accesscn.Open()
                             Dim accescmdAgeing As New OleDb.OleDbCommand(SumCntstr, accesscn)
                             accescmdAgeing.CommandType = CommandType.Text
@@ -238,6 +260,7 @@ Partial Public Class FrmASKeyField
                                 TsumSec = rdAgeing(1)
                             End While
                             rdAgeing.Close()
+                            End Using
                         Catch ex As Exception
                         End Try
 
@@ -257,8 +280,13 @@ Partial Public Class FrmASKeyField
 
                             ' The percentage of count is the group count divided by the grand
                             ' count, times 100. Example: 5 of 20 rows gives 25. TsumSec is
-                            ' concatenated into the SQL as literal text.
-                            keyfldstr = keyfldstr & "((Count(([" & lstAccuSelFlds.CheckedItems(i).ToString & "])))/" & TsumSec & ")" & "*100 As [PercentageOfCount_" & lstAccuSelFlds.CheckedItems(i).ToString & "]" & ","
+                            ' concatenated into the SQL as literal text; without a grand count, or
+                            ' with 0, the percentage column is written as an empty string.
+                            If TsumSec = Nothing Or TsumSec = "0" Then
+                                keyfldstr = keyfldstr & "'' As [PercentageOfCount_" & lstAccuSelFlds.CheckedItems(i).ToString & "]" & ","
+                            Else
+                                keyfldstr = keyfldstr & "((Count(([" & lstAccuSelFlds.CheckedItems(i).ToString & "])))/" & TsumSec & ")" & "*100 As [PercentageOfCount_" & lstAccuSelFlds.CheckedItems(i).ToString & "]" & ","
+                            End If
 
                         End If
 
@@ -281,7 +309,7 @@ Partial Public Class FrmASKeyField
                                 keyfldstr = keyfldstr & "Round(Sum([" & lstAccuSelFlds.CheckedItems(i).ToString & "]),2) as [Total_" & lstAccuSelFlds.CheckedItems(i).ToString & "], '' As [PercentageOf" & lstAccuSelFlds.CheckedItems(i).ToString & "]" & ","
 
                             Else
-                                keyfldstr = keyfldstr & "Round(Sum([" & lstAccuSelFlds.CheckedItems(i).ToString & "]),2) as [Total_" & lstAccuSelFlds.CheckedItems(i).ToString & "], ((Sum([" & lstAccuSelFlds.CheckedItems(i).ToString & "]))/" & TsumFirst & ")" & "*100 As [PercentageOf" & lstAccuSelFlds.CheckedItems(i).ToString & "]" & ","
+                                keyfldstr = keyfldstr & "Round(Sum([" & lstAccuSelFlds.CheckedItems(i).ToString & "]),2) as [Total_" & lstAccuSelFlds.CheckedItems(i).ToString & "], ((Sum([" & lstAccuSelFlds.CheckedItems(i).ToString & "]))/" & CDbl(TsumFirst).ToString(System.Globalization.CultureInfo.InvariantCulture) & ")" & "*100 As [PercentageOf" & lstAccuSelFlds.CheckedItems(i).ToString & "]" & ","
 
                             End If
 
@@ -309,7 +337,7 @@ Partial Public Class FrmASKeyField
 
                             gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 2)
 
-                            OrderFields = OrderFields.Replace(gReFirstFld, "")
+                            OrderFields = OrderFields.Substring(gReFirstFld.Length)
 
                             If OrderFields = "/A" Then
                                 gReintFld = "asc"
@@ -452,6 +480,8 @@ Partial Public Class FrmASKeyField
                                         ' nothing is exported.
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             Exit Sub
                                         End If
@@ -589,6 +619,11 @@ Partial Public Class FrmASKeyField
 
                                                 End If
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                                MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Exit Sub
                                             End Try
 
                                             Try
@@ -652,7 +687,7 @@ Partial Public Class FrmASKeyField
 
                 gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 2)
 
-                OrderFields = OrderFields.Replace(gReFirstFld, "")
+                OrderFields = OrderFields.Substring(gReFirstFld.Length)
 
                 If OrderFields = "/A" Then
                     gReintFld = "asc"
@@ -821,6 +856,11 @@ Partial Public Class FrmASKeyField
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
                                 End Try
 
                                 Try
