@@ -180,6 +180,7 @@ Partial Public Class FrmASKeyField
             Cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         Cn.Open()
+        Try
 
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
@@ -219,6 +220,10 @@ Partial Public Class FrmASKeyField
                 GroupVal_Array.Add(Group_Val_str)
             End If
         End While
+        Dr.Close()
+        Finally
+            Cn.Close()
+        End Try
     End Sub
 
 End Class
