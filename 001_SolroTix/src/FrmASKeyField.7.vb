@@ -148,7 +148,7 @@ Partial Public Class FrmASKeyField
 
             Dim RPriFields As String = Nothing
             Dim RSecFields As String = lstAuthSecNumFlds.SelectedItem.ToString
-            Dim GrpFlds As String
+            Dim GrpFlds As String = ""
 
             For x As Integer = 0 To lstAccuSelFlds.CheckedItems.Count - 1
                 GrpFlds += lstAccuSelFlds.CheckedItems.Item(x).ToString & ","
@@ -239,7 +239,7 @@ Partial Public Class FrmASKeyField
         Dim i As Integer
 
         Dim mydatatable As DataTable = myconn.GetOleDbSchemaTable _
-         (OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+         (OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname, Nothing})
 
         Dim mydatatable1 As DataTable = myconn.GetOleDbSchemaTable _
                   (OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
@@ -248,9 +248,9 @@ Partial Public Class FrmASKeyField
         For j = 0 To mydatatable1.Rows.Count - 1
 
 
-            ' i is never assigned, so every column is checked against the TABLE_TYPE of the first
-            ' schema row.
-            If mydatatable.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            ' The table list is limited to setabname, the table whose columns are read, so its
+            ' own TABLE_TYPE is checked.
+            If mydatatable.Rows.Count > 0 AndAlso mydatatable.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
 
                 Dim datatypeval = mydatatable1.Rows(j)("DATA_TYPE")
 
