@@ -18,11 +18,11 @@ Partial Public Class FrmASKeyField
         cnStudy.Open()
         Dim i As Integer
 
-        Dim dt As DataTable = cnStudy.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Dim dt As DataTable = cnStudy.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
         ' The third restriction limits the columns to the table named by tabname.
         Dim dtCol As DataTable = cnStudy.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
         For k = 0 To dtCol.Rows.Count - 1
-            If dt.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If dt.Rows.Count > 0 AndAlso dt.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
 
                 Dim iType As Object = dtCol.Rows(k)("DATA_TYPE")
 
@@ -107,6 +107,7 @@ Partial Public Class FrmASKeyField
 
     Private Sub ListBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox2.SelectedIndexChanged
         Try
+            If ListBox2.SelectedIndex = -1 Then Exit Sub
             ' The second field is only appended once an operator is in the text, e.g. "Amount -"
             ' then "Amount - Tax".
             If (Txt_SelectedComputeCond.Text.Contains("+")) Or (Txt_SelectedComputeCond.Text.Contains("-")) Or (Txt_SelectedComputeCond.Text.Contains("*")) Or (Txt_SelectedComputeCond.Text.Contains("/")) Then
