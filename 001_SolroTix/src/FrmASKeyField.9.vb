@@ -24,9 +24,8 @@ Partial Public Class FrmASKeyField
         STartProgressBar()
         EmptyGlobalVariables()
         ErrorProvider1.Clear()
-        ' Cleared before the per-field total queries. On the first pass the grand sum and count
-        ' cover every row. On the growth-factor path, later passes use the condition built in the
-        ' previous pass.
+        ' Cleared here and built again below, before the per-field total queries, so the grand
+        ' sum and count cover the same rows as the grouped query.
         gReActualcond = Nothing
         'classify analysis with growth factor
         If Chk_GrowthFactor.Checked = True Then
@@ -54,9 +53,11 @@ Partial Public Class FrmASKeyField
                 ' Saving to a new workbook needs both a location and a name before anything runs.
                 If ExcelSheetLoc_NewWB = "New_WB" Then
                     If ExcelSheetLoc_WBLocation = Nothing Then
+                        EndProgressBar()
                         MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     ElseIf ExcelSheetLoc_WBName = Nothing Then
+                        EndProgressBar()
                         MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -98,6 +99,21 @@ Partial Public Class FrmASKeyField
             Catch ex As Exception
 
             End Try
+
+            If OptAll.Checked = True And Trim(TxtCondition.Text) <> Nothing Then
+                gReActualcond = " WHERE " & Trim(TxtCondition.Text)
+            ElseIf OptRange.Checked = True And Trim(TxtCondition.Text) = Nothing Then
+                gReActualcond = " WHERE  sc_no BETWEEN " & TxtFrom.Text & " AND " & TxtTo.Text
+            ElseIf OptRange.Checked = True And Trim(TxtCondition.Text) <> Nothing Then
+                gReActualcond = " WHERE " & Trim(TxtCondition.Text) & " AND  sc_no BETWEEN " & TxtFrom.Text & " AND " & TxtTo.Text
+            End If
+            If Classify_CompareCond <> Nothing Then
+                If gReActualcond = Nothing Then
+                    gReActualcond = " WHERE " & Classify_CompareCond
+                Else
+                    gReActualcond = gReActualcond & " AND " & Classify_CompareCond
+                End If
+            End If
 
             ''To concatenate the select fields into single string
             Dim QryFields As String = Nothing
@@ -206,12 +222,12 @@ Partial Public Class FrmASKeyField
 
                     Dim NumericFldName As String = Nothing
                     Dim NumericdCountName As String = Nothing
+                    Dim conscore As OleDb.OleDbConnection = Nothing
                     Try
                         ' Grand sum and count of the field over the sheet. These are the
                         ' denominators of the percentage columns below. Any failure is swallowed
                         ' and leaves both values Nothing.
-                        Dim ActiveAllAccuFld As String = "select sum([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]),count(([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])) from [" & tabname & "] " & gReActualcond & ""
-                        Dim conscore As OleDb.OleDbConnection
+                        Dim ActiveAllAccuFld As String = "select sum([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]),count(([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])) from [" & tabname & "] " & gReActualcond & ""
                         If gREeCAATDemo = True Then
                             conscore = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                         Else
@@ -229,46 +245,52 @@ Partial Public Class FrmASKeyField
                         ' The aggregate query returns a single row, so the values read last are
                         ' the sheet totals.
                         While readConscore.Read
-                            NumericFldName = CStr(readConscore.Item(0))
+                            NumericFldName = CDbl(readConscore.Item(0)).ToString(System.Globalization.CultureInfo.InvariantCulture)
                             NumericdCountName = CStr(readConscore.Item(1))
                         End While
                         readConscore.Close()
                     Catch ex As Exception
 
+                    Finally
+                        If conscore IsNot Nothing Then conscore.Dispose()
                     End Try
 
                     'To Generate select Statement to accept all select fields to display
                     If chkBoxFirst.Checked = True Then
                         ' First_ and Last_ are the minimum and maximum of the field, not the first
                         ' or last row by position.
-                        QryFields = QryFields & "Min([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])" & " as [First_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "],"
+                        QryFields = QryFields & "Min([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])" & " as [First_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "],"
                     End If
                     If chkBocLast.Checked = True Then
-                        QryFields = QryFields & " Max([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])" & " as [Last_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "],"
+                        QryFields = QryFields & " Max([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])" & " as [Last_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "],"
                     End If
                     If chkBoxCount.Checked = True Then
                         ' Percentage of count is the group count over the sheet count, times 100.
                         ' Example: 5 of 20 gives 25. The sheet count is pasted into the SQL as
-                        ' text.
-                        QryFields = QryFields & "Count([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]) as [Count_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]" & ",((Count(([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])))/" & NumericdCountName & ")*" & 100 & " As [PercentageOfCount_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]" & ","
+                        ' text; without a sheet count, or with 0, the column is left empty.
+                        If NumericdCountName = Nothing Or NumericdCountName = "0" Then
+                            QryFields = QryFields & "Count([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]) as [Count_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]" & "," & " ''" & " As [PercentageOfCount_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]" & ","
+                        Else
+                            QryFields = QryFields & "Count([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]) as [Count_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]" & ",((Count(([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])))/" & NumericdCountName & ")*" & 100 & " As [PercentageOfCount_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]" & ","
+                        End If
                     End If
                     If chkBoxMin.Checked = True Then
-                        QryFields = QryFields & "Min([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])" & " as [Min_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "],"
+                        QryFields = QryFields & "Min([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])" & " as [Min_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "],"
                     End If
                     If chkBoxMax.Checked = True Then
-                        QryFields = QryFields & "Max([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])" & " as [Max_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "],"
+                        QryFields = QryFields & "Max([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])" & " as [Max_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "],"
                     End If
                     If chkBoxAverage.Checked = True Then
-                        QryFields = QryFields & "Avg([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "])" & " as [Avg_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "],"
+                        QryFields = QryFields & "Avg([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "])" & " as [Avg_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "],"
                     End If
                     If chkBoxTotal.Checked = True Then
                         ' A zero grand total would make the share a division by zero, so the
                         ' percentage column becomes an empty literal instead. Otherwise the value
                         ' is group sum over grand total, times 100. Example: 250 of 1000 gives 25.
                         If NumericFldName = 0 Or NumericFldName = "0" Then
-                            QryFields = QryFields & "Round(Sum([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]),2)" & " as [Total_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]," & " ''" & " As [PercentageOf" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]" & ","
+                            QryFields = QryFields & "Round(Sum([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]),2)" & " as [Total_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]," & " ''" & " As [PercentageOf" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]" & ","
                         Else
-                            QryFields = QryFields & "Round(Sum([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]),2)" & " as [Total_" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]," & " ((Sum([" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]))/" & NumericFldName & ")*" & 100 & " As [PercentageOf" & lstAccuSelFlds.Items(AccumulationFields).ToString & "]" & ","
+                            QryFields = QryFields & "Round(Sum([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]),2)" & " as [Total_" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]," & " ((Sum([" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]))/" & NumericFldName & ")*" & 100 & " As [PercentageOf" & lstAccuSelFlds.CheckedItems(AccumulationFields).ToString & "]" & ","
                         End If
 
                     End If
@@ -286,7 +308,7 @@ Partial Public Class FrmASKeyField
                         gReFirstFld = lstKeySelFlds.SelectedItem
                         OrderFields = gReFirstFld
                         gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 2)
-                        OrderFields = OrderFields.Replace(gReFirstFld, "")
+                        OrderFields = OrderFields.Substring(gReFirstFld.Length)
 
                         ' Option Compare Text makes this comparison case-insensitive, so "/a" and
                         ' "/d" match too.
@@ -587,7 +609,11 @@ Partial Public Class FrmASKeyField
                                                     End If
 
                                                 Catch ex As Exception
-
+                                                    EndProgressBar()
+                                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                    Exit Sub
                                                 End Try
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -609,12 +635,10 @@ Partial Public Class FrmASKeyField
                                                 Catch ex As Exception
 
                                                 End Try
-                                                ' GoTo Skip jumps out of both the sheet loop and the
-                                                ' workbook loop after the first sheet exported to
-                                                ' Excel, and goes on with the next accumulation
-                                                ' field. AddToAuditLog below is not reached on this
-                                                ' path.
-                                                GoTo Skip
+                                                ' GoTo nextSheet goes on with the next listed sheet
+                                                ' once this sheet is exported to Excel.
+                                                ' AddToAuditLog below is not reached on this path.
+                                                GoTo nextSheet
                                             End If
                                         End If
                                     Else
@@ -662,7 +686,7 @@ Skip:
                 gReFirstFld = lstKeySelFlds.SelectedItem
                 OrderFields = gReFirstFld
                 gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 2)
-                OrderFields = OrderFields.Replace(gReFirstFld, "")
+                OrderFields = OrderFields.Substring(gReFirstFld.Length)
 
                 If OrderFields = "/A" Then
                     gReintFld = "asc"
@@ -779,12 +803,12 @@ Skip:
                     Dim Workbookpath As String = eLambda_WorkbookNames(j).ToString
 
                     ' This path expects each listed workbook to be open already and only activates
-                    ' its window. If that fails, the previously active workbook is read instead.
+                    ' its window. If that fails, this workbook is skipped.
                     Try
                         'Activating the workbook window
                         Globals.ThisAddIn.Application.Windows(Workbookpath & "").Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
 
 
@@ -866,7 +890,11 @@ Skip:
                                             End If
 
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Exit Sub
                                         End Try
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
