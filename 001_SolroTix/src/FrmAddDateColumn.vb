@@ -141,8 +141,9 @@ Public Class FrmAddDateColumn
                 ElseIf Txt_NewDataFormat.Text = "FY-D" Then
                     ' With April as the start, 10-5-2014 has month 5 >= 4, so the year is 2015. If
                     ' "1/4/2015" is read as 1 April 2015, that is 326 days away, and 365 - 326 + 1
-                    ' = 40. The start is the literal 1/4, not the month picked in Cbo_Months.
-                    strsql = "Select 365- (DateDiff ('D',[" & DateColumn & "] , ""1/4/"" & IIF(Month([" & DateColumn & "])>=4 , Year([" & DateColumn & "])+1, Year([" & DateColumn & "]))))+1 " &
+                    ' = 40. The start is 1/ followed by the month picked in Cbo_Months.
+                    Dim i As Integer = Cbo_Months.SelectedIndex + 1
+                    strsql = "Select 365- (DateDiff ('D',[" & DateColumn & "] , ""1/" & i & "/"" & IIF(Month([" & DateColumn & "])>=" & i & " , Year([" & DateColumn & "])+1, Year([" & DateColumn & "]))))+1 " &
                         "as [Financial Year] from [" & GlobalVariable1.tabname & "]"
                 Else
                     strsql = "Select format([" & DateColumn & "],""" & datestr & """) from [" & GlobalVariable1.tabname & "]"
@@ -152,6 +153,7 @@ Public Class FrmAddDateColumn
                 cndRecordset123Jet = New ADODB.Recordset
                 cndRecordset123Jet = GetContentFromDB123Jet(GlobalVariable1.s, strsql)
                 NewAddDateColumn(cndRecordset123Jet)
+                If cndRecordset123Jet.State = ADODB.ObjectStateEnum.adStateOpen Then cndRecordset123Jet.Close()
                 Me.Close()
             End If
         End If
@@ -195,7 +197,7 @@ Public Class FrmAddDateColumn
 
         Catch exAny As Exception
         End Try
-        cndConnection.Close()
+        If cndConnection.State = ADODB.ObjectStateEnum.adStateOpen Then cndConnection.Close()
         Return rs
 
     End Function
@@ -211,7 +213,7 @@ Public Class FrmAddDateColumn
 
             ' Application.Version is text such as "16.0"; the part before the first dot gives 16 >
             ' 8. With no dot, InStr returns 0 and Mid gets a length of -1, which raises an error;
-            ' the Catch below absorbs it and nothing is written.
+            ' the Catch below reports it and nothing is written.
             If Val(Mid(Globals.ThisAddIn.Application.Version, 1, InStr(1, Globals.ThisAddIn.Application.Version, ".", vbTextCompare) - 1)) > 8 Then 'office 2003 =11 an upper version
                 ' The header goes one column past the used range, so this assumes the used range
                 ' starts in column A. Writing the header widens UsedRange by one, so the next two
@@ -224,7 +226,8 @@ Public Class FrmAddDateColumn
             Else
             End If
             Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return 0
     End Function
@@ -296,15 +299,17 @@ Public Class FrmAddDateColumn
                     Dim i As Integer
                     ' The list index + 1 gives a month from 1 to 12; with April chosen, i = 4.
                     i = Cbo_Months.SelectedIndex + 1
-                    Server_Connection.gQrySQL = "Select IIF(Month([" & DateColumn & "])>=" & i & " , Year([" & DateColumn & "])+1, Year([" & DateColumn & "])) as [Financial Year] from [" & Server_Connection.Svr_gReTblNo & "]"
+                    Server_Connection.gQrySQL = "Select " & GlobalVariable1.GetCurrentFileFIeldsWithoutSC_NO() & ",IIF(Month([" & DateColumn & "])>=" & i & " , Year([" & DateColumn & "])+1, Year([" & DateColumn & "])) as [" & NewColumnName & "] from [" & Server_Connection.Svr_gReTblNo & "] "
                 ElseIf Txt_NewDataFormat.Text = "DDDD" Then
                     Server_Connection.gQrySQL = "Select " & GlobalVariable1.GetCurrentFileFIeldsWithoutSC_NO() & ",datename(WEEKDAY  ,[" & DateColumn & "]) as [" & NewColumnName & "] from [" & Server_Connection.Svr_gReTblNo & "] "
                 ElseIf Txt_NewDataFormat.Text = "MMMM" Then
                     Server_Connection.gQrySQL = "Select " & GlobalVariable1.GetCurrentFileFIeldsWithoutSC_NO() & ", datename(month  ,[" & DateColumn & "]) as [" & NewColumnName & "] from [" & Server_Connection.Svr_gReTblNo & "] "
                 ElseIf Txt_NewDataFormat.Text = "FY-D" Then
-                    ' The string '04/01/' + year is read as 1 April only under a month-first
-                    ' server date format. With that reading, 10 May 2014 gives 365 - 326 + 1 = 40.
-                    Server_Connection.gQrySQL = "Select *,365-(DATEDIFF (DAY,[" & DateColumn & "],'04/01/' + convert(varchar,IIF(Month([" & DateColumn & "])>=4,year([" & DateColumn & "])+1,year([" & DateColumn & "])))))+1 as [" & NewColumnName & "] from [" & Server_Connection.Svr_gReTblNo & "] "
+                    ' The string 'MM/01/' + year, MM being the month picked in Cbo_Months, is read
+                    ' as the first of that month only under a month-first server date format. With
+                    ' April, 10 May 2014 gives 365 - 326 + 1 = 40.
+                    Dim i As Integer = Cbo_Months.SelectedIndex + 1
+                    Server_Connection.gQrySQL = "Select *,365-(DATEDIFF (DAY,[" & DateColumn & "],'" & i.ToString("00") & "/01/' + convert(varchar,IIF(Month([" & DateColumn & "])>=" & i & ",year([" & DateColumn & "])+1,year([" & DateColumn & "])))))+1 as [" & NewColumnName & "] from [" & Server_Connection.Svr_gReTblNo & "] "
                 ElseIf Txt_NewDataFormat.Text = "WK" Then
                     Server_Connection.gQrySQL = "Select " & GlobalVariable1.GetCurrentFileFIeldsWithoutSC_NO() & ", datepart(WEEK,[" & DateColumn & "]) as [" & NewColumnName & "] from [" & Server_Connection.Svr_gReTblNo & "] "
                 ElseIf Txt_NewDataFormat.Text = "Q" Then
@@ -342,7 +347,8 @@ Public Class FrmAddDateColumn
             End If
 
         Catch ex As Exception
-
+            GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
