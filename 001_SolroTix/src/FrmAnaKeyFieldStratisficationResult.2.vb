@@ -28,10 +28,6 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         QryString = KeyfieldStratification_Two()
                         cDs = FillDataset(QryString, CommandType.Text)
                 End Select
-
-                If cDs.Tables(0).Rows.Count > 0 Then
-                    Call AddToAuditLog(DataGridView1.RowCount)
-                End If
             End If
 
             Me.ResumeLayout()
@@ -45,7 +41,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             Call EndPrb()
 
         Catch ex As Exception
-
+            MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         Call EndPrb()
 
