@@ -34,12 +34,13 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             Dim wherecondBi As String
             Dim wherecondSum As String
             Dim wherecondBis As String
+            Dim conn As OleDbConnection = Nothing
             Try
                 Dim i As Integer
                 i = 0
                 Dim stinser As String
                 Dim cylength As Long
-                Dim sumylength As Long
+                Dim sumylength As Double
                 Dim strsql As String = Nothing
 
                 Dim CBOKeyFieldValueCoversion As String = Nothing
@@ -75,7 +76,6 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
 
 
                 If Svr_sCAAT_Active = False Then
-                    Dim conn As OleDbConnection
                     If gREeCAATDemo Then
                         ' Demo mode reads a fixed Access database; otherwise the workbook at s is
                         ' opened as an Excel source whose first row holds the column names.
@@ -100,9 +100,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                     Dim cmdSum As OleDbCommand = New OleDbCommand(wherecondSum, conn)
                     drB = cmdSum.ExecuteReader()
                     While drB.Read()
-                        ' The SUM is assigned to a Long, so a fractional total such as 1234.56
-                        ' becomes 1235 before it is used as the divisor.
-                        sumylength = (drB(0))
+                        ' The SUM is assigned to a Double, so a fractional total such as 1234.56
+                        ' is kept as the divisor; a null SUM leaves it at 0.
+                        If Not IsDBNull(drB(0)) Then sumylength = (drB(0))
 
                     End While
                     drB.Close()
@@ -117,14 +117,14 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         If length = 0 Then
                             ' Replace with count 1 turns only the first WHERE of the shared
                             ' condition into AND, so it can follow this branch's own WHERE.
-                            wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull(" & LabelIndex.Text & ") " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         Else
                             wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         End If
 
                     Else
                         If length = 0 Then
-                            wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull(" & LabelIndex.Text & ") " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         Else
                             wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         End If
@@ -133,14 +133,14 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         If length = 0 Then
                             ' Values below the first lower bound form their own row, which assumes
                             ' the bounds are in ascending order.
-                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull(" & LabelIndex.Text & ") " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         Else
                             wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         End If
 
                     Else
                         If length = 0 Then
-                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull(" & LabelIndex.Text & ") " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         Else
                             wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
                         End If
@@ -152,7 +152,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             ' as many entries as gLowerBound.
                             For i = 0 To gLowerBound.Count - 1
                                 Dim b = i + 1
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull(" & LabelIndex.Text & ")  " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull([" & LabelIndex.Text & "])  " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
                             Next
 
                         Else
@@ -167,12 +167,12 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                                 ' band. With no bands this index is -1 and the outer Catch closes
                                 ' the form. The ")t" closes the subquery opened by "FROM (" in
                                 ' stinser.
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull(" & LabelIndex.Text & ") )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             Else
                                 ' Ordering uses characters 8-9 of the label: "Strata 12 >=..."
                                 ' gives 12 and "Strata 3 >=..." gives 3. "Blanks", "Lower Bound"
                                 ' and "Upper Bound" give 0, so they sort ahead of the strata.
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             End If
 
                         Else
@@ -180,9 +180,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             ' columns; here it is trimmed because the comma is written explicitly.
                             gReGroupBy = gReGroupBy.TrimEnd(",")
                             If length = 0 Then
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull(" & LabelIndex.Text & "))t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & ")t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
                             Else
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " )t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
                             End If
 
                         End If
@@ -193,7 +193,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         If length = 0 Then
                             For i = 0 To gLowerBound.Count - 1
                                 Dim b = i + 1
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull(" & LabelIndex.Text & ") " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
                             Next
 
                         Else
@@ -204,17 +204,17 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         End If
                         If gReGroupBy = Nothing Then
                             If length = 0 Then
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull(" & LabelIndex.Text & "))t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & ")t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             Else
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             End If
                         Else
                             If length = 0 Then
                                 ' Here gReGroupBy still ends with a comma, which separates it from
                                 ' t.range1 in the GROUP BY.
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull(" & LabelIndex.Text & "))t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & ")t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
                             Else
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " )t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
                             End If
 
                         End If
@@ -233,9 +233,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         ' Count percentage example: 25 of 200 gives 12.5. The Count column uses
                         ' COUNT(*) but the percentage uses COUNT of the field, so the Blanks row
                         ' shows its rows with a 0 percentage.
-                        stinser = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & Firstfldtrim & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & cylength & ")),2) AS [PercentageOfCount_" & Firstfldtrim & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & secondfldTrim & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & sumylength & ")),2) AS [PercentageOfSum_" & secondfldTrim & "] " & " FROM  ( " & wherecondBis
+                        stinser = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & Firstfldtrim & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & cylength & ")),2) AS [PercentageOfCount_" & Firstfldtrim & "],  " & "(SUM(" & gReSecFld & ")) AS [Sum_" & secondfldTrim & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & sumylength.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & secondfldTrim & "] " & " FROM  ( " & wherecondBis
                     Else
-                        stinser = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & Firstfldtrim & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & cylength & ")),2) AS [PercentageOfCount_" & Firstfldtrim & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & secondfldTrim & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & sumylength & ")),2) AS [PercentageOfSum_" & secondfldTrim & "] ," & gReGroupByQry & " FROM  ( " & wherecondBis
+                        stinser = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & Firstfldtrim & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & cylength & ")),2) AS [PercentageOfCount_" & Firstfldtrim & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & secondfldTrim & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & sumylength.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & secondfldTrim & "] ," & gReGroupByQry & " FROM  ( " & wherecondBis
                     End If
                     'Data source
                     'Fill Data grid view
@@ -265,6 +265,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 EndPrb()
 
             Catch ex As Exception
+                If conn IsNot Nothing Then conn.Close()
                 ' On any failure the form closes before the message and the method returns, so the
                 ' grid settings and record label are not applied.
                 EndPrb()
