@@ -47,7 +47,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         Dim ColName As String = Nothing
         Dim ColType As String = Nothing
         Dim Con As OleDb.OleDbConnection
-        Dim res As Integer
+        Dim res As Integer = -1
         ' In demo mode the Access database is read; otherwise the workbook at s is read, with
         ' HDR=YES treating its first row as column names.
         If gREeCAATDemo = True Then
@@ -58,10 +58,16 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         Con.Open()
         Dim ODT As DataTable = Con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object(2) {})
         Dim RDT As DataTable = Con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+        For r As Integer = 0 To ODT.Rows.Count - 1
+            If ODT.Rows(r).Item("TABLE_NAME").ToString = tabname Then
+                res = r
+                Exit For
+            End If
+        Next
 
         For i As Integer = 0 To RDT.Rows.Count - 1
 
-            If (ODT.Rows(res).Item("TABLE_TYPE").ToString = "TABLE") Then
+            If res >= 0 AndAlso (ODT.Rows(res).Item("TABLE_TYPE").ToString = "TABLE") Then
                 Dim p As Object = RDT.Rows(i).Item("DATA_TYPE")
                 ' OLE DB DATA_TYPE codes are grouped into text, Number, Date and Currency; columns
                 ' with other codes are not listed.
