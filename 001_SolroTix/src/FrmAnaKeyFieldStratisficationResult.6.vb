@@ -66,7 +66,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         ' "=" signs, the text after ">" splits at the first "t" into " 100 " and
                         ' "o < 200", and the text after "<" gives " 200". The lower bound must
                         ' contain no "t". A label without ">", "t" or "<" throws here, and the
-                        ' outer Catch ends the extract with no message.
+                        ' outer Catch ends the extract and shows the error.
                         CelValue = CelValue.Replace("=", Nothing)
                         Dim Spstr = CelValue.Split(">")
                         CelValue = Spstr(1)
@@ -81,8 +81,8 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & afin & " and " & gReFirstFld & " <=" & bfin & " " & Replace(gReActualcond, "WHERE", " and ") & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ") & " and " & KeyFilter & ""
                         End If
                     End If
-                    ' A band whose query fails is skipped, and the remaining bands are still read
-                    ' and merged.
+                    ' A band whose query fails is reported and skipped, and the remaining bands are
+                    ' still read and merged.
                     Try
                         AdoCMDDst = New DataSet()
                         AdoCmd = New OleDbCommand(strodbcSQL, objConnXLS)
@@ -100,11 +100,12 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             DrillDataSet.Merge(AdoCMDDst)
                         End If
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 Next
             End If
             ' Tables(0) exists only after at least one band query succeeded. Otherwise this throws
-            ' and the outer Catch ends the method silently.
+            ' and the outer Catch ends the method and shows the error.
             Cntrec = DrillDataSet.Tables(0).Rows.Count
             If Not TotalRec >= 1 Then Exit Sub
             ' Screen updating stays off during the many sheet writes below and is turned back on
@@ -117,7 +118,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                     For Each GRDC As Object In DataGridView2.Columns
                         ' The tag follows the column's value type. Types not listed here get no
                         ' tag.
-                        Select Case CType(GRDC, DataGridViewTextBoxColumn).ValueType.FullName
+                        Select Case CType(GRDC, DataGridViewColumn).ValueType.FullName
                             Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                                 GRDC.tag = "S"
                             Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
@@ -136,7 +137,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 Try : Globals.ThisAddIn.Application.ActiveSheet.Name = ListOfSheetNames(GFName) : Catch : End Try
 
                 For i1 = 0 To DataGridView2.Columns.Count - 1
-                    If DataGridView2.Columns(i1).HeaderText.ToString.Contains("PercentageOf") Then
+                    If DataGridView2.Columns(i1).Name.Contains("PercentageOf") Then
                         Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1 + 1) = DataGridView2.Columns(i1).HeaderText.ToString.Replace("%", "PerCentageOf")
                     Else
                         Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1 + 1) = DataGridView2.Columns(i1).HeaderText.ToString
@@ -187,7 +188,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             EndPrb()
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 End Class
