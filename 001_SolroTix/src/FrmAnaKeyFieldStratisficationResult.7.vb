@@ -98,9 +98,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
         End Select
 
-        ' Every column must be a DataGridViewTextBoxColumn, or the loop throws
-        ' InvalidCastException. A column whose ValueType is Nothing throws on FullName.
-        For Each Column As DataGridViewTextBoxColumn In DataGridView1.Columns
+        ' Every column is tagged from its value type, whatever its column class. A column whose
+        ' ValueType is Nothing throws on FullName.
+        For Each Column As DataGridViewColumn In DataGridView1.Columns
             Select Case Column.ValueType.FullName
                 ' Boolean, Byte and Char columns are tagged as text, so they get string alignment
                 ' and wrapping.
@@ -129,7 +129,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 End If
                 'Format Numeric Data
                 DataGridView1.Columns(col.Index).DefaultCellStyle.Format = GlobalVariable1.gOptionsMainGrid_Numeric
-                col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
             ElseIf col.Tag = "S" Then
@@ -149,7 +149,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 ElseIf GlobalVariable1.gOptionsMainGrid_Case = "Lower Case" Then
 
                 End If
-                col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             ElseIf col.Tag = "D" Then
                 If GlobalVariable1.gOptionsMainGrid_DateAlignment.ToString() = "16" Or GlobalVariable1.gOptionsMainGrid_DateAlignment.ToString() = "Left" Then
                     col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -168,7 +168,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                     DataGridView1.Columns(col.Index).DefaultCellStyle.Format = GlobalVariable1.gOptionsMainGrid_Date
                 End If
 
-                col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
         Next
     End Sub
@@ -290,10 +290,10 @@ GetStatistics:
                         End Try
                         xSum += aValue
                         mSum += bValue
-                        ' Max and min start from row 0. If row 0 does not convert, the seed is 0,
-                        ' so a column of only negative values reports a maximum of 0.
-                        If xNumericMax <= aValue Then xNumericMax = aValue
-                        If xNumericMin >= aValue Then xNumericMin = aValue
+                        ' Max and min start from the first value that converts, and cells that do
+                        ' not convert are not compared.
+                        If bValue = 1 AndAlso (mSum = 1 OrElse xNumericMax <= aValue) Then xNumericMax = aValue
+                        If bValue = 1 AndAlso (mSum = 1 OrElse xNumericMin >= aValue) Then xNumericMin = aValue
                     Next
                     '
                     xAvg = CDec(xSum / mSum)
@@ -346,15 +346,15 @@ GetStatistics:
                         Dim aValue As Date
                         Dim bValue As Double
                         Try
-                            ' A cell that fails conversion becomes Today. It is left out of the
-                            ' count but is still added to today's month and compared for max and
-                            ' min.
+                            ' A cell that fails conversion becomes Today and is then skipped, so it
+                            ' is left out of the count, the months and the max and min.
                             aValue = Me.DataGridView1.Rows(I).Cells(_Column).Value
                             bValue = 1
                         Catch ex As Exception
                             aValue = Today
                             bValue = 0
                         End Try
+                        If bValue = 0 Then Continue For
 
                         ' MMMM gives month names in the current culture. These English names only
                         ' match under an English culture, and otherwise no month is counted.
@@ -387,15 +387,15 @@ GetStatistics:
                         mSum += bValue
                         ' DateDiff by Day compares calendar days only, so a later time on the same
                         ' day does not replace the maximum.
-                        If DateDiff(DateInterval.Day, xNumericDateMax, aValue) > 0 Then
+                        If mSum = 1 OrElse DateDiff(DateInterval.Day, xNumericDateMax, aValue) > 0 Then
                             xNumericDateMax = aValue
                         End If
-                        If DateDiff(DateInterval.Day, xNumericDateMin, aValue) < 0 Then
+                        If mSum = 1 OrElse DateDiff(DateInterval.Day, xNumericDateMin, aValue) < 0 Then
                             xNumericDateMin = aValue
                         End If
                     Next
                     '
-                    Me.lblRecords.Text = "     Count: " & mSum.ToString("#,#") & "" _
+                    Me.lblStat.Text = "     Count: " & mSum.ToString("#,#") & "" _
                                             & "     Max: " & xNumericDateMax.ToString("dd MMMM yyyy") & "        " _
                                             & "Min: " & xNumericDateMin.ToString("dd MMMM yyyy") & "" _
                                             & "    Populations in Jan: " & xJan.ToString("#,#") & "" _
