@@ -30,9 +30,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         Try
                             Dim colIndex As Integer = DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).ColumnIndex
                             If DataGridView1.Rows(selRowNum).Cells(colIndex).Value.ToString = Nothing Then
-                                strWhere = strWhere & arrFields.GetValue(i).ToString & " IS NULL ,"
+                                strWhere = strWhere & arrFields.GetValue(i).ToString & " IS NULL and "
                             Else
-                                strWhere = strWhere & arrFields.GetValue(i).ToString & "='" & Replace(CStr(DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value), "'", "''") & "',"
+                                strWhere = strWhere & arrFields.GetValue(i).ToString & "='" & Replace(CStr(DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value), "'", "''") & "' and "
                             End If
                         Catch ex As Exception
 
@@ -41,14 +41,14 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         Dim strDate As String = DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value
                         ' The grid text is compared against the field formatted as dd/mm/yyyy, so
                         ' the cell must hold a date in exactly that form.
-                        strWhere = strWhere & "format(" & arrFields.GetValue(i).ToString & ",""dd/mm/yyyy"")= '" & Replace(strDate, "'", "''") & "',"
+                        strWhere = strWhere & "format(" & arrFields.GetValue(i).ToString & ",""dd/mm/yyyy"")= '" & Replace(strDate, "'", "''") & "' and "
                     ElseIf isNumericField(arrFields.GetValue(i).ToString) Then
                         ' Numeric values go in unquoted, as the cell prints them.
-                        strWhere = strWhere & arrFields.GetValue(i).ToString & "=" & DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value & ","
+                        strWhere = strWhere & arrFields.GetValue(i).ToString & "=" & DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value & " and "
                     End If
                 End If
             Next
-            strWhere = strWhere.TrimEnd(","c)
+            strWhere = strWhere.Substring(0, strWhere.Length - 5)
             strWhere = " Where " & strWhere
             gDGVcurrentValueGroupBy = strWhere
         End If
@@ -107,9 +107,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                     ' LCase is applied so the Replace call matches "WHERE" in any case. It turns
                     ' the saved condition into an extra " and ..." clause, and it also lowercases
                     ' any literal values inside that condition.
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ") & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
                 End If
             ElseIf gDGVcurrentValue.Trim = "Upper Bound" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
@@ -121,7 +121,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             ElseIf gDGVcurrentValue.Trim = "Blanks" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " "
                 Else
                     MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
                 End If
@@ -162,7 +162,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             ElseIf gDGVcurrentValue = "Blanks" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
                 Else
                     MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
                 End If
@@ -189,6 +189,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         Dim newmakeFirstTable As New FrmDrillDownResult
         DrillQryString = MakeFirstTable
         newmakeFirstTable.ShowDialog()
+        newmakeFirstTable.Dispose()
     End Sub
     Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         lblRecords.Visible = True
@@ -254,6 +255,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             Dim MyPrintPreviewDialog As New PrintPreviewDialog
             MyPrintPreviewDialog.Document = MyPrintDocument
             MyPrintPreviewDialog.ShowDialog()
+            MyPrintPreviewDialog.Dispose()
         End If
     End Sub
     Private Sub MyPrintDocument_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles MyPrintDocument.PrintPage
