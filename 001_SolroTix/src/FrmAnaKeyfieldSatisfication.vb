@@ -13,7 +13,9 @@ Public Class FrmAnaKeyfieldSatisfication
     Dim Cp As String = Nothing
 
     Private Sub FrmAnaKeyfieldSatisfication_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        If Globals.ThisAddIn.Application.ActiveWorkbook IsNot Nothing Then
+            Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        End If
 
         StratifySumOfTwoFlds = Nothing
 
@@ -45,8 +47,8 @@ Public Class FrmAnaKeyfieldSatisfication
                 cboAnalysisStratKeyFieldAvailIndex.Items.Add(gCFAllFields(i) & "/D")
             Next
             cboAnalysisStratKeyFieldAvailIndex.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-            ' This throws if gCFAllFields is empty. The empty Catch then skips the rest of the
-            ' setup without a message.
+            ' This throws if gCFAllFields is empty. The Catch then skips the rest of the setup
+            ' and shows a message.
             cboAnalysisStratKeyFieldAvailIndex.SelectedIndex = 0
             'AVAILABLE GROUP CODE FIELD
 
@@ -89,6 +91,7 @@ Public Class FrmAnaKeyfieldSatisfication
             'GROUP BY TAB
             AddGroupByFieldsPre(lstGrpSelFlds)
         Catch ex As Exception
+            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
@@ -112,6 +115,7 @@ Public Class FrmAnaKeyfieldSatisfication
                 cnn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
             cnn.Open()
+            Try
             Dim cmnd As New OleDbCommand(StrGetRecQr, cnn)
             cmnd.CommandType = System.Data.CommandType.Text
             Dim dr As OleDbDataReader = cmnd.ExecuteReader()
@@ -131,7 +135,9 @@ Public Class FrmAnaKeyfieldSatisfication
                 resultqry = dr(0).ToString()
             End While
             dr.Close()
-            cnn.Close()
+            Finally
+                cnn.Close()
+            End Try
             'Result and Caption
 
             txtResultMaxValue.Text = resultqry
@@ -152,6 +158,10 @@ Public Class FrmAnaKeyfieldSatisfication
             MessageBox.Show("Please enter the increment value.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        If Len(txtResultMinValue.Text.Trim) = 0 Or Len(txtResultMaxValue.Text.Trim) = 0 Then
+            MessageBox.Show("No values available for the selected field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Dim Interval As Integer
         Dim intCounter As Integer
         Dim lintCount As Integer
@@ -160,7 +170,7 @@ Public Class FrmAnaKeyfieldSatisfication
         Interval = 0
         dgIntervals.AllowUserToAddRows = True
         dgIntervals.Rows.Clear()
-        ' The text converts to Integer here. A blank or non-numeric min or max throws, and this
+        ' The text converts to Integer here. A non-numeric min or max throws, and this
         ' handler has no Try.
         Minvalue = txtResultMinValue.Text
         MaxValue = txtResultMaxValue.Text
@@ -179,10 +189,10 @@ Public Class FrmAnaKeyfieldSatisfication
                 i = dgIntervals.Rows.Add
                 lintCount = i
                 intCounter = intCounter + 1
-                ' intCounter already includes the row just added, so the 50th row trips the check.
-                ' At most 49 intervals survive. An increment of 0 never advances the loop, and
+                ' intCounter already includes the row just added, so the 51st row trips the check.
+                ' At most 50 intervals survive. An increment of 0 never advances the loop, and
                 ' this cap is what ends it.
-                If intCounter >= 50 Then
+                If intCounter > 50 Then
                     dgIntervals.Rows.Clear()
                     MessageBox.Show("Stratification cannot be set for more than 50 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
@@ -447,6 +457,7 @@ Public Class FrmAnaKeyfieldSatisfication
                         End If
 
                         cnn.Open()
+                        Try
 
 
                         Dim sql As String = Nothing
@@ -495,7 +506,9 @@ Public Class FrmAnaKeyfieldSatisfication
 
                         End While
 
-                        cnn.Close()
+                        Finally
+                            cnn.Close()
+                        End Try
 
                         eCAATFamily_FuncName = "KeyField"
                         fanaStrat.LoadStrataResults()
@@ -622,6 +635,7 @@ Public Class FrmAnaKeyfieldSatisfication
             ' by hand.
             Rb_StratifySumOfTwoFlds.Checked = False
             Rb_Sum2Flds.Checked = False
+            If Not cboFieldToStratify.Enabled Then ReloadFieldCombos()
             cboFieldToStratify.Enabled = True
             cboFieldToTotal.Enabled = True
         End If
@@ -640,6 +654,10 @@ Public Class FrmAnaKeyfieldSatisfication
             Catch ex As Exception
 
             End Try
+            If StratifySumOfTwoFlds Is Nothing Then
+                Rb_SingleFld.Checked = True
+                Exit Sub
+            End If
             cboFieldToStratify.Items.Clear()
             cboFieldToTotal.Items.Clear()
             cboFieldToStratify.Items.Add(StratifySumOfTwoFlds)
@@ -662,10 +680,26 @@ Public Class FrmAnaKeyfieldSatisfication
         If Rb_Sum2Flds.Checked = True Then
             Rb_SingleFld.Checked = False
             Rb_StratifySumOfTwoFlds.Checked = False
+            If Not cboFieldToStratify.Enabled Then ReloadFieldCombos()
             cboFieldToStratify.Enabled = True
             cboFieldToTotal.Enabled = True
         End If
 
+    End Sub
+
+    Private Sub ReloadFieldCombos()
+        cboFieldToStratify.Items.Clear()
+        cboFieldToTotal.Items.Clear()
+        For j As Integer = 0 To gCFMoney.Count - 1
+            cboFieldToStratify.Items.Add(gCFMoney(j))
+            cboFieldToTotal.Items.Add(gCFMoney(j))
+        Next
+        For j As Integer = 0 To gCFNum.Count - 1
+            cboFieldToStratify.Items.Add(gCFNum(j))
+            cboFieldToTotal.Items.Add(gCFNum(j))
+        Next
+        cboFieldToStratify.SelectedIndex = 0
+        cboFieldToTotal.SelectedIndex = 0
     End Sub
 
     ''' <summary>
@@ -824,10 +858,10 @@ Public Class FrmAnaKeyfieldSatisfication
                 tempWb = eLambda_WorkbookNames(kCounter).ToString
 
                 Try
-                    ' If no window has this name, the Catch leaves whichever workbook was already
-                    ' active in place.
+                    ' If no window has this name, the Catch skips this workbook.
                     Globals.ThisAddIn.Application.Windows(tempWb).Activate()
                 Catch ex As Exception
+                    Continue For
 
                 End Try
 
@@ -867,11 +901,11 @@ Public Class FrmAnaKeyfieldSatisfication
 
                         Dim fanaStrat As New FrmAnaKeyFieldStratisficationResult
 
-                        fanaStrat.LabelIndex.Text = strCol
+                        fanaStrat.LabelIndex.Text = ALgRePeriodType
                         fanaStrat.Label4.Text = cboFieldToStratify.Text
                         fanaStrat.Label5.Text = cboFieldToTotal.Text
 
-                        Dim strFldDataType As String = CompPriFlds(strCol)
+                        Dim strFldDataType As String = CompPriFlds(ALgRePeriodType)
                         Dim cnn As System.Data.OleDb.OleDbConnection
                         If gREeCAATDemo = True Then
                             cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
@@ -880,6 +914,7 @@ Public Class FrmAnaKeyfieldSatisfication
                         End If
 
                         cnn.Open()
+                        Try
 
 
                         Dim sql As String = Nothing
@@ -923,7 +958,9 @@ Public Class FrmAnaKeyfieldSatisfication
 
                         End While
 
-                        cnn.Close()
+                        Finally
+                            cnn.Close()
+                        End Try
 
                         fanaStrat.LoadStrataResults()
                         ' Results go into the workbook through ExcelView instead of a modal
