@@ -4,12 +4,13 @@ Partial Public Class FrmAnaliticalFilter
     Inherits System.Windows.Forms.Form
 
     Private Function DateFilterFieldName(fldname As String, p1 As String, val As Date) As String
-        ' Week bounds counted in whole weeks from day 0. d1 is the start of the current week, d2
-        ' is d1 + 7 days, d3 is d1 - 7 days and d4 is d1 + 14 days.
-        Dim d1 = " DATEADD('ww', DATEDIFF('ww',0,now()), 0) "
-        Dim d2 = " DATEADD('ww', DATEDIFF('ww',0,now()), 7) "
-        Dim d3 = " DATEADD('ww', DATEDIFF('ww',7,now()), 0) "
-        Dim d4 = " DATEADD('ww', DATEDIFF('ww',0,now()), 14) "
+        ' Week bounds: the weeks (Sundays) counted from day 0 are added to day -6, a Sunday. d1 is
+        ' the Sunday that starts the current week, d2 is d1 + 7 days, d3 is d1 - 7 days and d4 is
+        ' d1 + 14 days.
+        Dim d1 = " DATEADD('ww', DATEDIFF('ww',0,now()), -6) "
+        Dim d2 = " DATEADD('ww', DATEDIFF('ww',0,now()), 1) "
+        Dim d3 = " DATEADD('ww', DATEDIFF('ww',7,now()), -6) "
+        Dim d4 = " DATEADD('ww', DATEDIFF('ww',0,now()), 8) "
         ' Brackets let column names with spaces or reserved words be used in the expression.
         fldname = "[" & fldname & "]"
         ' Option Compare Text makes these Case labels match regardless of letter case. Any label
@@ -23,19 +24,19 @@ Partial Public Class FrmAnaliticalFilter
             Case "less than or equals" : Return " " & fldname & " <= CDATE ('" & CStr(val) & "')"
             Case "greater than" : Return " " & fldname & " > CDATE ('" & CStr(val) & "')"
             Case "greater than or equals" : Return " " & fldname & " >= CDATE ('" & CStr(val) & "')"
-            Case "tomorrow" : Return " " & fldname & " >= format(dateadd('y',now(),1),'mm/dd/yyyy')"
-            Case "today" : Return " " & fldname & " >= format(dateadd('y',now(),0),'mm/dd/yyyy')"
-            Case "yesterday" : Return " " & fldname & " >= format(dateadd('y',now(),-1),'mm/dd/yyyy')"
-            Case "next week" : Return fldname & "<= format(" & d2 & ",'mm/dd/yyyy') > format(" & d4 & ",'mm/dd/yyyy')"
-            Case "this week" : Return fldname & "<= format(" & d1 & ",'mm/dd/yyyy') > format(" & d2 & ",'mm/dd/yyyy') "
-            Case "last week" : Return fldname & ">= format(" & d3 & ",'mm/dd/yyyy') > format(" & d1 & ",'mm/dd/yyyy') "
+            Case "tomorrow" : Return " " & fldname & " >= format(dateadd('y',1,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',2,now()),'mm/dd/yyyy')"
+            Case "today" : Return " " & fldname & " >= format(dateadd('y',0,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',1,now()),'mm/dd/yyyy')"
+            Case "yesterday" : Return " " & fldname & " >= format(dateadd('y',-1,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',0,now()),'mm/dd/yyyy')"
+            Case "next week" : Return fldname & ">= format(" & d2 & ",'mm/dd/yyyy') AND " & fldname & " < format(" & d4 & ",'mm/dd/yyyy')"
+            Case "this week" : Return fldname & ">= format(" & d1 & ",'mm/dd/yyyy') AND " & fldname & " < format(" & d2 & ",'mm/dd/yyyy') "
+            Case "last week" : Return fldname & ">= format(" & d3 & ",'mm/dd/yyyy') AND " & fldname & " < format(" & d1 & ",'mm/dd/yyyy') "
             ' Only the month number is compared, so rows from the same month of any year match.
-            Case "next month" : Return "month(" & fldname & ")=month(dateadd('m',now(),+1))"
+            Case "next month" : Return "month(" & fldname & ")=month(dateadd('m',+1,now()))"
             Case "this month" : Return "month(" & fldname & ")=month(now())"
-            Case "last month" : Return "month(" & fldname & ")=month(dateadd('m',now(),-1))"
-            Case "next quarter" : Return "datepart('q'," & fldname & ")=DatePart('q',now())+1"
+            Case "last month" : Return "month(" & fldname & ")=month(dateadd('m',-1,now()))"
+            Case "next quarter" : Return "datepart('q'," & fldname & ")=DatePart('q',dateadd('q',1,now()))"
             Case "this quarter" : Return "datepart('q'," & fldname & ")=DatePart('q',now())"
-            Case "last quarter" : Return "datepart('q'," & fldname & ")=DatePart('q',now())-1"
+            Case "last quarter" : Return "datepart('q'," & fldname & ")=DatePart('q',dateadd('q',-1,now()))"
             Case "next year" : Return "year(" & fldname & ")=year(now())+1"
             Case "this year" : Return "year(" & fldname & ")=year(now())"
             Case "last year" : Return "year(" & fldname & ")=year(now())-1"
