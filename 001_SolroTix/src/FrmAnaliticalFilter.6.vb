@@ -79,11 +79,15 @@ Partial Public Class FrmAnaliticalFilter
                                     strCriteria = strCriteria & DateFilterFieldName(ReplaceChars(CboField1.Text), CboFilter1.Text, CboValue1.Text) & " " & getRadioVal(1) + " "
                                 Else
                                     ' Here an empty value is handed to StringFilterVal instead. A
-                                    ' value that is neither empty nor a date adds nothing for this
-                                    ' row and shows no message, and the loop goes on to the next
-                                    ' row.
+                                    ' value that is neither empty nor a date is rejected and stops
+                                    ' the build, like the other invalid rows.
                                     If CboValue1.Text Is Nothing Or CboValue1.Text Is Nothing Or Len(CboValue1.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField1.Text), CboValue1.Text, CboFilter1.Text) + " " & getRadioVal(1) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue1.Text = Nothing
+                                        CboValue1.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -146,6 +150,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue2.Text Is Nothing Or CboValue2.Text Is Nothing Or Len(CboValue2.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField2.Text), CboValue2.Text, CboFilter2.Text) + " " & getRadioVal(2) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue2.Text = Nothing
+                                        CboValue2.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -197,6 +206,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue3.Text Is Nothing Or CboValue3.Text Is Nothing Or Len(CboValue3.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField3.Text), CboValue3.Text, CboFilter3.Text) + " " & getRadioVal(3) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue3.Text = Nothing
+                                        CboValue3.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -246,6 +260,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue4.Text Is Nothing Or CboValue4.Text Is Nothing Or Len(CboValue4.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField4.Text), CboValue4.Text, CboFilter4.Text) + " " & getRadioVal(4) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue4.Text = Nothing
+                                        CboValue4.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -268,7 +287,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter5.Text <> Nothing Then
                         If CboField5.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue5.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField5.Text) + " ]" & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text + " " & getRadioVal(5) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField5.Text) + "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text + " " & getRadioVal(5) + " "
                             Else
                                 If CboValue5.Text Is Nothing Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) + " " & getRadioVal(5) + " "
@@ -293,10 +312,15 @@ Partial Public Class FrmAnaliticalFilter
                                 If IsDate(CboValue5.Text) Then
                                     strCriteria = strCriteria & DateFilterFieldName(ReplaceChars(CboField5.Text), CboFilter5.Text, CboValue5.Text) & " " & getRadioVal(5) + " "
                                 Else
-                                    ' A date value that is neither empty nor valid adds nothing
-                                    ' here and raises no message, as in row 1.
+                                    ' A date value that is neither empty nor valid is rejected
+                                    ' here and stops the build, as in row 1.
                                     If CboValue5.Text Is Nothing Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) + " " & getRadioVal(5) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue5.Text = Nothing
+                                        CboValue5.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -346,6 +370,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue6.Text Is Nothing Or CboValue6.Text Is Nothing Or Len(CboValue6.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField6.Text), CboValue6.Text, CboFilter6.Text) + " " & getRadioVal(6) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue6.Text = Nothing
+                                        CboValue6.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -368,7 +397,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter7.Text <> Nothing Then
                         If CboField7.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue7.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField7.Text) + " ] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text + " " & getRadioVal(7) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField7.Text) + "] " & NumericFilterVal(CboFilter7.Text) & " " & CboValue7.Text + " " & getRadioVal(7) + " "
                             Else
                                 If CboValue7.Text Is Nothing Or CboValue7.Text Is Nothing Or Len(CboValue7.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) + " " & getRadioVal(7) + " "
@@ -395,6 +424,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue7.Text Is Nothing Or CboValue7.Text Is Nothing Or Len(CboValue7.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField7.Text), CboValue7.Text, CboFilter7.Text) + " " & getRadioVal(7) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue7.Text = Nothing
+                                        CboValue7.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -417,7 +451,7 @@ Partial Public Class FrmAnaliticalFilter
                     If CboFilter8.Text <> Nothing Then
                         If CboField8.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue8.Text) Then
-                                strCriteria = strCriteria & "[" & ReplaceChars(CboField8.Text) + " ] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text + " " & getRadioVal(8) + " "
+                                strCriteria = strCriteria & "[" & ReplaceChars(CboField8.Text) + "] " & NumericFilterVal(CboFilter8.Text) & " " & CboValue8.Text + " " & getRadioVal(8) + " "
                             Else
                                 If CboValue8.Text Is Nothing Or CboValue8.Text Is Nothing Or Len(CboValue8.Text) = 0 Then
                                     strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) + " " & getRadioVal(8) + " "
@@ -444,6 +478,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue8.Text Is Nothing Or CboValue8.Text Is Nothing Or Len(CboValue8.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField8.Text), CboValue8.Text, CboFilter8.Text) + " " & getRadioVal(8) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue8.Text = Nothing
+                                        CboValue8.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -493,6 +532,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue9.Text Is Nothing Or CboValue9.Text Is Nothing Or Len(CboValue9.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField9.Text), CboValue9.Text, CboFilter9.Text) + " " & getRadioVal(9) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue9.Text = Nothing
+                                        CboValue9.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -542,6 +586,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue10.Text Is Nothing Or CboValue10.Text Is Nothing Or Len(CboValue10.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField10.Text), CboValue10.Text, CboFilter10.Text) + " " & getRadioVal(10) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue10.Text = Nothing
+                                        CboValue10.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
@@ -594,6 +643,11 @@ Partial Public Class FrmAnaliticalFilter
                                 Else
                                     If CboValue11.Text Is Nothing Or CboValue11.Text Is Nothing Or Len(CboValue11.Text) = 0 Then
                                         strCriteria = strCriteria & StringFilterVal(ReplaceChars(CboField11.Text), CboValue11.Text, CboFilter11.Text) + " " & getRadioVal(11) + " "
+                                    Else
+                                        MessageBox.Show("Please enter date values", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        CboValue11.Text = Nothing
+                                        CboValue11.Focus()
+                                        Exit Sub
                                     End If
                                 End If
                             Else
