@@ -370,6 +370,7 @@ Public Class FrmAnalysisCumulativeTotal
 
                                         End If
                                     Catch ex As Exception
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                     End Try
                                     Try
@@ -412,6 +413,8 @@ Public Class FrmAnalysisCumulativeTotal
                     .Dispose()
                 End With
             Catch ex As Exception
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 EndProgressBar()
                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -772,6 +775,8 @@ Gotolabel:
             End If
 
         End While
+        reader.Close()
+        Connection.Close()
     End Sub
     ''' <summary>
     ''' Filled by GroupByValidation during query setup and read by Add_GroupBy after export. It
@@ -1009,6 +1014,9 @@ Gotolabel:
 
                     processThread.Show("Loading """ + eLambda_WorksheetName + """ Results...Please Wait")
                     tabname = eLambda_WorksheetName + "$"
+                    If Rb_SubTotal.Checked = True Then
+                        GroupByValidation()
+                    End If
                     Dim objFrmNavigate As New FrmNavigate
                     With objFrmNavigate
 
@@ -1090,7 +1098,7 @@ Gotolabel:
                                         End Try
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
-                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                Globals.ThisAddIn.Application.Windows(CStr(eLambda_WorkbokName)).Activate()
                                                 For countprv As Integer = 0 To AryClassifyDel.Count - 1
                                                     Dim sheets As String = Nothing
                                                     sheets = AryClassifyDel(countprv).ToString
@@ -1110,6 +1118,8 @@ Gotolabel:
                                 ' workbooks unprocessed and this workbook unsaved.
                                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Exit Sub
                             End If
                         End If
@@ -1126,6 +1136,8 @@ NextSheet:
             Next
 
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
