@@ -38,8 +38,8 @@ Partial Public Class FrmAnalysisOutLiers
             End If
         End If
         ' Alerts and screen updating stay off for the whole run and are switched back on only at
-        ' Exit_Sub. The normal end of the loop and the jump at 254 reach it; the Exit Sub
-        ' statements inside the loop return before it.
+        ' Exit_Sub. The normal end of the loop, the failed input checks and the jump at 254 reach
+        ' it; the other Exit Sub statements inside the loop return before it.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         EmptyGlobalVariables()
@@ -47,6 +47,7 @@ Partial Public Class FrmAnalysisOutLiers
         ' form of every query below.
         For OutlierDownloadCurrentIndex = 0 To OutlierSelection.Count - 1
             OutlierType = OutlierSelection(OutlierDownloadCurrentIndex).ToString
+            Dim cnn As OleDbConnection = Nothing
             Try
                 gReFirstFld = Nothing
                 gReSecFld = Nothing
@@ -64,16 +65,16 @@ Partial Public Class FrmAnalysisOutLiers
 
                 If cboAnalysisOutliers.SelectedItem.ToString = CBoGroupBy.SelectedItem.ToString Then
                     MessageBox.Show("Outlier field and Group by field cannot be the same.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit Sub
+                    GoTo Exit_Sub
                 End If
                 ' Trend line mode needs a condition value and a real group field.
                 If TrendLineStatus = True Then
                     If txt_TrConditionVal.Text = "" Then
                         MessageBox.Show("Please enter the condition value.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo Exit_Sub
                     ElseIf (CBoGroupBy.SelectedItem = "None") Then
                         MessageBox.Show("Please select group by field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo Exit_Sub
                     End If
                 End If
 
@@ -108,7 +109,6 @@ Partial Public Class FrmAnalysisOutLiers
                 ' On entry, s and tabname must already name the source file and its $-suffixed
                 ' sheet. The statistics queries below use them before the sheet loops reassign
                 ' them.
-                Dim cnn As OleDbConnection
                 If gREeCAATDemo = True Then
                     cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Else
@@ -116,9 +116,9 @@ Partial Public Class FrmAnalysisOutLiers
                     ' Chr(34) quotes. HDR=YES takes the first sheet row as column names.
                     cnn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
                 End If
-                ' cnn is closed at 136 only in the ungrouped branch. The grouped branch keeps it
-                ' open for the per-group queries at 517. Those queries therefore read the file
-                ' that s names here, not the workbook activated later in the loop.
+                ' cnn is closed at 136 in the ungrouped branch. The grouped branch keeps it open
+                ' for the group query and, outside demo mode, reopens it for each workbook
+                ' activated in the loop, so the per-group queries at 517 read that workbook's file.
                 cnn.Open()
 
 
@@ -158,14 +158,15 @@ Partial Public Class FrmAnalysisOutLiers
                     Dim reader As OleDbDataReader = command.ExecuteReader()
 
                     ' An aggregate query without GROUP BY always returns exactly one row, so Read
-                    ' needs no check. When no rows match, both values are DBNull and ToString
-                    ' yields empty strings.
+                    ' needs no check. When no rows match, both values are DBNull and become
+                    ' empty strings.
                     reader.Read().ToString()
 
                     ' gReMinVal receives the average and gRePeriodType the standard deviation;
-                    ' both are copied into the audit-log variables below.
-                    gReMinVal = reader(0).ToString()
-                    gRePeriodType = reader(1).ToString()
+                    ' both are copied into the audit-log variables below. The outlier query pastes
+                    ' them into its SQL, so they are written with a dot as the decimal separator.
+                    gReMinVal = Convert.ToString(reader(0), System.Globalization.CultureInfo.InvariantCulture)
+                    gRePeriodType = Convert.ToString(reader(1), System.Globalization.CultureInfo.InvariantCulture)
 
                     reader.Close()
                     command.Cancel()
@@ -189,11 +190,13 @@ Partial Public Class FrmAnalysisOutLiers
                         End If
 
                         ' The three lists stay index-aligned: entry i2 of GetGrpVal, GetGrpValAvg
-                        ' and GetGrpValStdevp describes the same group. Values are kept as text
-                        ' because they are concatenated straight into the SQL below.
-                        GetGrpValAvg.Add(reader(1).ToString())
-                        GetGrpValStdevp.Add(reader(2).ToString())
+                        ' and GetGrpValStdevp describes the same group. Values are kept as text,
+                        ' with a dot as the decimal separator whatever the locale, because they
+                        ' are concatenated straight into the SQL below.
+                        GetGrpValAvg.Add(Convert.ToString(reader(1), System.Globalization.CultureInfo.InvariantCulture))
+                        GetGrpValStdevp.Add(Convert.ToString(reader(2), System.Globalization.CultureInfo.InvariantCulture))
                     End While
+                    reader.Close()
                 End If
                 ' gReMaxVal is the multiplier used in the Difference column; NumericUpDown1.Value
                 ' is also the No_Of_Times threshold.
@@ -330,6 +333,7 @@ Partial Public Class FrmAnalysisOutLiers
                                                 .LoadClassify()
                                                 .ExportToExcel()
 
+                                                Dim wbSaved As Boolean = False
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                                         Dim NewFilePath As String = ExcelSheetLoc_WBLocation
@@ -355,26 +359,27 @@ Partial Public Class FrmAnalysisOutLiers
                                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
 
                                                         End Select
-                                                        ' NewFilePath and NewFileName are joined without a
-                                                        ' separator, so the location must end with one.
+                                                        ' NewFilePath and NewFileName are joined as a path,
+                                                        ' so the location may end with or without a separator.
                                                         ' ChDir also changes the process's current
                                                         ' directory. SaveAs writes the .xlsx format and,
                                                         ' with alerts off, replaces an existing file without
                                                         ' asking.
                                                         ChDir(NewFilePath)
-                                                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewFilePath & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
+                                                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(System.IO.Path.Combine(NewFilePath, NewFileName), Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
+                                                        wbSaved = True
 
                                                     End If
                                                 Catch ex As Exception
-
+                                                    MessageBox.Show("Workbook could not be saved to the selected location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 End Try
                                                 Try
-                                                    If ExcelSheetLoc_NewWB = "New_WB" Then
+                                                    If ExcelSheetLoc_NewWB = "New_WB" And wbSaved Then
                                                         ' The export sheets left in Cp are deleted only
-                                                        ' after the copy and SaveAs, so this block must stay
-                                                        ' after them. Alerts are off, so Delete asks for no
-                                                        ' confirmation. An error here, such as a missing
-                                                        ' sheet, is swallowed.
+                                                        ' after the copy and a successful SaveAs, so this
+                                                        ' block must stay after them. Alerts are off, so
+                                                        ' Delete asks for no confirmation. An error here,
+                                                        ' such as a missing sheet, is swallowed.
                                                         Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
                                                         For a As Integer = 0 To AryClassifyDel.Count - 1
                                                             Dim aryclassifyToDel As String
@@ -460,16 +465,21 @@ Partial Public Class FrmAnalysisOutLiers
                         Empty_Gridview_on_page_Load()
                     End If
                     ' The grouped branch opens no workbooks. Each must already be open and is
-                    ' found by its window caption. If one is missing, the current workbook stays
-                    ' active and s names that one.
+                    ' found by its window caption. If one is missing, it is skipped.
                     For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                         Dim eLambda_CurrentWbN As String = eLambda_WorkbookNames(i).ToString
                         Try
                             Globals.ThisAddIn.Application.Windows(eLambda_CurrentWbN & "").Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
 
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                        If gREeCAATDemo = False Then
+                            cnn.Close()
+                            cnn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
+                            cnn.Open()
+                        End If
                         Dim t As New ArrayList
                         Try
                             For Each ws As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
@@ -577,21 +587,21 @@ Partial Public Class FrmAnalysisOutLiers
                                                 ' 20 and multiplier 3, a value of 100 passes 100/2 >
                                                 ' 20 and gives No_Of_Times 5 and Difference 100 - 60
                                                 ' = 40.
-                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & ""
+                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) >= " & NumericUpDown1.Value & ""
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & ""
+                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) <= " & NumericUpDown1.Value & ""
                                             End If
                                         ElseIf gCFNum.Contains(gReSecFld) Then
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & ""
+                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) >= " & NumericUpDown1.Value & ""
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & ""
+                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) <= " & NumericUpDown1.Value & ""
                                             End If
                                         Else
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & ""
+                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) >= " & NumericUpDown1.Value & ""
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & ""
+                                                csql = "Select " & flds & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) <= " & NumericUpDown1.Value & ""
                                             End If
                                         End If
                                     End If
@@ -604,41 +614,41 @@ Partial Public Class FrmAnalysisOutLiers
                                                 ' distinct value appears once with its count. For
                                                 ' gReFirstFld "[Amount]" the count column is named
                                                 ' [CntOfAmount].
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(i2) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(i2) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(i2) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(i2) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             End If
                                         ElseIf gCFNum.Contains(gReSecFld) Then
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             End If
                                         Else
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             End If
                                         End If
                                     ElseIf gReIncrVal = "STDEV" Then
                                         If GetGrpVal(i2) = "Blanks" Then
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             End If
                                         ElseIf gCFNum.Contains(gReSecFld) Then
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & GetGrpVal(i2).ToString() & " " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             End If
                                         Else
                                             If OutlierType = "Outlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             ElseIf OutlierType = "NonOutlier" Then
-                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValAvg(i2) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " "
+                                                csql = "Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(i2) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " & "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(i2) & " and [" & gReSecFld & "]=" & "'" & Replace(GetGrpVal(i2).ToString(), "'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") & " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(i2) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " "
                                             End If
                                         End If
                                     End If
@@ -685,6 +695,7 @@ Partial Public Class FrmAnalysisOutLiers
                                         Globals.ThisAddIn.Application.ScreenUpdating = False
                                         .LoadClassify()
                                         .ExportToExcel()
+                                        Dim wbSaved As Boolean = False
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim NewFilePath As String = ExcelSheetLoc_WBLocation
@@ -706,13 +717,15 @@ Partial Public Class FrmAnalysisOutLiers
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
                                                 End Select
                                                 ChDir(NewFilePath)
-                                                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewFilePath & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
+                                                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(System.IO.Path.Combine(NewFilePath, NewFileName), Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
+                                                wbSaved = True
 
                                             End If
                                         Catch ex As Exception
+                                            MessageBox.Show("Workbook could not be saved to the selected location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                         Try
-                                            If ExcelSheetLoc_NewWB = "New_WB" Then
+                                            If ExcelSheetLoc_NewWB = "New_WB" And wbSaved Then
                                                 Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
                                                 For a As Integer = 0 To AryClassifyDel.Count - 1
                                                     Dim aryclassifyToDel As String
@@ -776,10 +789,12 @@ Next_Sheet:
                 EndProgressBar()
                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                If cnn IsNot Nothing Then cnn.Close()
                 Exit Sub
             End Try
 ' Start of the next result type; the jumps at 317 and 595 land here.
 Continue_Loop:
+            If cnn IsNot Nothing Then cnn.Close()
         Next
         Me.Cursor = Cursors.Default
 Exit_Sub:
