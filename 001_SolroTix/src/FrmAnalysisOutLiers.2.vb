@@ -78,9 +78,8 @@ Partial Public Class FrmAnalysisOutLiers
                 CBoGroupBy.Items.Add(gCFOrderFields(i))
             Next
 
-            ' With no numeric or money field, this throws and the Catch below takes over, so the
-            ' rest of this block does not run.
-            cboAnalysisOutliers.SelectedIndex = 0
+            ' With no numeric or money field, no outlier entry is selected.
+            If cboAnalysisOutliers.Items.Count > 0 Then cboAnalysisOutliers.SelectedIndex = 0
             ' Index 0 is always the "None" entry added above, so the default is no grouping.
             CBoGroupBy.SelectedIndex = 0
             Me.ResumeLayout()
