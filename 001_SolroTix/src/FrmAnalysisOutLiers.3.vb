@@ -70,6 +70,7 @@ Partial Public Class FrmAnalysisOutLiers
             ' both are selected.
             For OutlierLoop = 0 To OutlierSelection.Count - 1
                 OutlierType = OutlierSelection(OutlierLoop).ToString
+                Dim cn1 As OleDbConnection = Nothing
                 Try
 
                     ' These are cleared so values from the previous outlier type do not carry
@@ -93,17 +94,17 @@ Partial Public Class FrmAnalysisOutLiers
                     ' Checked on every pass because the group-by value is read again each time.
                     If cboAnalysisOutliers.SelectedItem.ToString() = CBoGroupBy.SelectedItem.ToString() Then
                         MessageBox.Show("Outlier field and Group by field cannot be the same.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
+                        GoTo RestoreExcel
                     End If
 
                     ' A trendline needs both a condition value and a group-by field.
                     If TrendLineStatus = True Then
                         If txt_TrConditionVal.Text = "" Then
                             MessageBox.Show("Please enter the condition value.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
+                            GoTo RestoreExcel
                         ElseIf CBoGroupBy.SelectedItem = "None" Then
                             MessageBox.Show("Please select group by field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
+                            GoTo RestoreExcel
                         End If
                     End If
 
@@ -136,7 +137,6 @@ Partial Public Class FrmAnalysisOutLiers
                     Dim selfield As New ArrayList
                     Dim DelSheets As String = ""
                     Dim DelSheetRange As String = ""
-                    Dim cn1 As OleDbConnection
 
                     ' Demo mode reads a fixed Access database. Otherwise the source is the
                     ' workbook at s, read as an Excel table with HDR=YES so that the first row
@@ -188,9 +188,10 @@ Partial Public Class FrmAnalysisOutLiers
                         dr.Read()
 
                         ' The aggregates always return one row. A NULL average or deviation
-                        ' becomes an empty string through ToString.
-                        gReMinVal = dr(0).ToString()
-                        gRePeriodType = dr(1).ToString()
+                        ' becomes an empty string. The values are pasted into the SQL later, so
+                        ' they are written with a dot as the decimal separator whatever the locale.
+                        gReMinVal = Convert.ToString(dr(0), System.Globalization.CultureInfo.InvariantCulture)
+                        gRePeriodType = Convert.ToString(dr(1), System.Globalization.CultureInfo.InvariantCulture)
                         dr.Close()
                         cmd.Cancel()
                         cn1.Close()
@@ -210,12 +211,13 @@ Partial Public Class FrmAnalysisOutLiers
                                 GetGrpVal.Add(dr(0).ToString())
                             End If
                             ' The three lists run in parallel and share the same index for each
-                            ' group. Their values are kept as text and pasted straight into the
-                            ' split SQL, and a group with no numeric values yields an empty
-                            ' string.
-                            GetGrpValAvg.Add(dr(1).ToString())
-                            GetGrpValStdevp.Add(dr(2).ToString())
+                            ' group. Their values are kept as text, with a dot as the decimal
+                            ' separator whatever the locale, and pasted straight into the split
+                            ' SQL. A group with no numeric values yields an empty string.
+                            GetGrpValAvg.Add(Convert.ToString(dr(1), System.Globalization.CultureInfo.InvariantCulture))
+                            GetGrpValStdevp.Add(Convert.ToString(dr(2), System.Globalization.CultureInfo.InvariantCulture))
                         End While
+                        dr.Close()
                     End If
 
                     ' The multiplier that both the Times and STDEV tests compare against.
@@ -319,7 +321,7 @@ Partial Public Class FrmAnalysisOutLiers
                                     ElseIf cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                        Exit Sub
+                                        Continue For
                                     Else
                                         If (Rb_ExcelSheet.Checked = True) Then
                                             AryClassifyFld.Clear()
@@ -329,6 +331,7 @@ Partial Public Class FrmAnalysisOutLiers
                                             .LoadClassify()
                                             .ExportToExcel()
                                             Dim wbLoc As String
+                                            Dim wbSaved As Boolean = False
                                             Try
                                                 If (ExcelSheetLoc_NewWB = "New_WB") Then
                                                     wbLoc = ExcelSheetLoc_WBLocation
@@ -350,16 +353,17 @@ Partial Public Class FrmAnalysisOutLiers
                                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
                                                     End Select
                                                     ChDir(wbLoc)
-                                                    ' The location and the name are joined directly, so
-                                                    ' the location must end with a path separator.
-                                                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(wbLoc & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
+                                                    ' The location and the name are joined as a path, so
+                                                    ' the location may end with or without a separator.
+                                                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(System.IO.Path.Combine(wbLoc, NewFileName), FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
+                                                    wbSaved = True
                                                 End If
                                             Catch ex As Exception
-
+                                                MessageBox.Show("Workbook could not be saved to the selected location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             End Try
 
                                             Try
-                                                If (ExcelSheetLoc_NewWB = "New_WB") Then
+                                                If (ExcelSheetLoc_NewWB = "New_WB") And wbSaved Then
                                                     ' Back in the source workbook, the sheets listed in
                                                     ' AryClassifyDel are deleted, and then the new
                                                     ' workbook is brought forward again by name.
@@ -684,18 +688,17 @@ Partial Public Class FrmAnalysisOutLiers
                                     End If
                                 ElseIf gReIncrVal = "STDEV" Then
                                     ' The STDEV branch uses the group's population standard
-                                    ' deviation in No_Of_Times, Difference and the value/2 test.
-                                    ' The closing round() test is written the same way as in the
-                                    ' Times branch.
+                                    ' deviation in No_Of_Times, Difference, the value/2 test and
+                                    ' the closing round() test.
                                     If GetGrpVal(split) = "Blanks" Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
                                                                               "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & "")
+                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
                                                                       "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & "")
+                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
 
 
@@ -703,22 +706,22 @@ Partial Public Class FrmAnalysisOutLiers
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
                                                                        "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & "")
+                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
                                                                    "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                   " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & "")
+                                                                   " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
 
                                     Else
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
                                                                         "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & "")
+                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
                                                                        "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & "")
+                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
                                     End If
                                 End If
@@ -735,33 +738,33 @@ Partial Public Class FrmAnalysisOutLiers
                                             ' column up by that name.
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                              " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                              " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     ElseIf gCFNum.Contains(gReSecFld) Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                      "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                     " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                     " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     Else
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                                 "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                               " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                               " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                       "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                     " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                     " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
                                     End If
                                 ElseIf gReIncrVal = "STDEV" Then
@@ -769,33 +772,33 @@ Partial Public Class FrmAnalysisOutLiers
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                      "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                     " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                     " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     ElseIf gCFNum.Contains(gReSecFld) Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                         "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                               " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                               " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     Else
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                            " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                            " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
                                                                              "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
-                                                                            " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by " & gReSecFld & ", " & gReFirstFld & " ")
+                                                                            " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
                                     End If
                                 End If
@@ -821,6 +824,7 @@ Partial Public Class FrmAnalysisOutLiers
                                 EndProgressBar()
                             End Try
                         Next
+                        cn1.Close()
 
                         ' If no group query succeeded, cDs is Nothing and the row check below
                         ' falls to the outer Catch.
@@ -835,7 +839,7 @@ Partial Public Class FrmAnalysisOutLiers
 
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Exit Sub
+                                GoTo GF
                             Else
                                 If (Rb_ExcelSheet.Checked = True) Then
 
@@ -848,6 +852,7 @@ Partial Public Class FrmAnalysisOutLiers
 
 
                                     Dim wbLoc As String
+                                    Dim wbSaved As Boolean = False
                                     Try
                                         If (ExcelSheetLoc_NewWB = "New_WB") Then
                                             wbLoc = ExcelSheetLoc_WBLocation
@@ -866,14 +871,15 @@ Partial Public Class FrmAnalysisOutLiers
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Copy()
                                             End Select
                                             ChDir(wbLoc)
-                                            Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(wbLoc & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
+                                            Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(System.IO.Path.Combine(wbLoc, NewFileName), FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
+                                            wbSaved = True
                                         End If
                                     Catch ex As Exception
-
+                                        MessageBox.Show("Workbook could not be saved to the selected location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
 
                                     Try
-                                        If (ExcelSheetLoc_NewWB = "New_WB") Then
+                                        If (ExcelSheetLoc_NewWB = "New_WB") And wbSaved Then
                                             Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
                                             For aryLoc = 0 To AryClassifyDel.Count - 1
                                                 Dim actwksht As String = Nothing
@@ -1075,6 +1081,7 @@ GF:
                     End If
 
                 Catch
+                    If cn1 IsNot Nothing Then cn1.Close()
                     ' Any unhandled error ends the whole run with the generic message, and
                     ' remaining outlier types are not processed.
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
@@ -1087,7 +1094,7 @@ GF:
             Next
 
             Me.Cursor = System.Windows.Forms.Cursors.Default
-' Reached after the loop finishes or from the harmonised jump.
+' Reached after the loop finishes, from the harmonised jump or from a failed input check.
 RestoreExcel:
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
