@@ -380,6 +380,7 @@ Partial Public Class FrmAnalysisOutLiers
             EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("The trend report could not be completed: " & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Close()
         End Try
     End Sub
