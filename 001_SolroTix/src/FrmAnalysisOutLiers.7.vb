@@ -176,18 +176,20 @@ Partial Public Class FrmAnalysisOutLiers
 
                 Globals.ThisAddIn.Application.Range("B2:G2").Select
                 ' AutoFill copies the relative formulas down to the last row, so each row
-                ' summarises only its own values.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & CInt(nRows) & ""))
+                ' summarises only its own values. With one data row there is nothing to fill, and
+                ' Excel refuses a fill onto the source range itself.
+                If nRows > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & CInt(nRows) & ""))
                 Globals.ThisAddIn.Application.Range("B2:G" & CInt(nRows) & "").Select
                 Try
                     ' The results are pasted back as values because MVF refers to the Max and Min
                     ' columns. If those were deleted below while still formulas, MVF would turn
-                    ' into #REF!. If this copy fails, the formulas stay in place.
+                    ' into #REF!. If this copy fails, the values are written in place instead.
                     Globals.ThisAddIn.Application.Selection.Copy()
                     Globals.ThisAddIn.Application.Range("B2").Select()
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Microsoft.Office.Interop.Excel.XlPasteType.xlPasteValues, Operation:=Microsoft.Office.Interop.Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
+                    Globals.ThisAddIn.Application.Range("B2:G" & CInt(nRows) & "").Value = Globals.ThisAddIn.Application.Range("B2:G" & CInt(nRows) & "").Value
                 End Try
                 Globals.ThisAddIn.Application.Range("A1").Select
                 Try
@@ -225,7 +227,7 @@ Partial Public Class FrmAnalysisOutLiers
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
 
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & CInt(nRows) & ""))
+                If nRows > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & CInt(nRows) & ""))
                 Globals.ThisAddIn.Application.Range("C2:H" & CInt(nRows) & "").Select()
                 Try
                     Globals.ThisAddIn.Application.Selection.Copy()
@@ -233,6 +235,7 @@ Partial Public Class FrmAnalysisOutLiers
                     Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Microsoft.Office.Interop.Excel.XlPasteType.xlPasteValues, Operation:=Microsoft.Office.Interop.Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                 Catch ex As Exception
+                    Globals.ThisAddIn.Application.Range("C2:H" & CInt(nRows) & "").Value = Globals.ThisAddIn.Application.Range("C2:H" & CInt(nRows) & "").Value
                 End Try
                 Globals.ThisAddIn.Application.Cells(1, 1).Select
                 Try
@@ -309,8 +312,9 @@ Partial Public Class FrmAnalysisOutLiers
 
         End Try
         Try
-            ' Columns B:H cover the statistic columns of either layout.
-            Globals.ThisAddIn.Application.Columns("B:H").Select
+            ' Only the statistic columns that remain are searched: they start at B or C by layout.
+            Dim nStats As Integer = If(Chk_Count.Checked = False, 0, 1) + If(Chk_Sum.Checked = False, 0, 1) + If(Chk_Average.Checked = False, 0, 1) + If(Chk_Minimum.Checked = False, 0, 1) + If(Chk_Maximum.Checked = False, 0, 1) + If(Chk_MVF.Checked = False, 0, 1)
+            Globals.ThisAddIn.Application.ActiveSheet.Columns(If(gReGroupBy = "", 2, 3)).Resize(ColumnSize:=nStats).Select
             Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
         Catch ex As Exception
 
