@@ -54,6 +54,7 @@ Partial Public Class FrmAnalysisOutLiers
             ' 3D reports need at least one date field.
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             End If
             Rb_ResultForm.Checked = False
@@ -232,6 +233,7 @@ Partial Public Class FrmAnalysisOutLiers
             EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
