@@ -115,12 +115,15 @@ Partial Public Class FrmAnalysisOutLiers
         Else
             Dim ColNo As String = Nothing
             ' LookAt xlPart also matches cells that only contain "Grand Total". If no cell
-            ' matches, Find returns Nothing and Select throws.
-            Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlPart, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-            ColNo = Globals.ThisAddIn.Application.Selection.Address
-            ColNo = REMOVEALPHA(ColNo)
-            Globals.ThisAddIn.Application.Columns("" & ColNo & ":" & ColNo & "").Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            ' matches, Find returns Nothing and no column is deleted.
+            Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlPart, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+            If GrandTotalCell IsNot Nothing Then
+                GrandTotalCell.Select()
+                ColNo = Globals.ThisAddIn.Application.Selection.Address
+                ColNo = REMOVEALPHA(ColNo)
+                Globals.ThisAddIn.Application.Columns("" & ColNo & ":" & ColNo & "").Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         End If
 
