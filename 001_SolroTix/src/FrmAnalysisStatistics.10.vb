@@ -110,7 +110,7 @@ Partial Public Class FrmAnalysisStatistics
                 DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "=0" & Replace(LCase(gReActualcond), "where", " and ") & " "
 
             Case "Record No. Of. MAX Value ==>>", "Record No. Of. MIN Value ==>>"
-                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "in (" & gDGVcurrentValue & ")" & Replace(LCase(gReActualcond), "where", " and ") & " "
+                DrillQry = "Select * from [" & tabname & "] where sc_no in (" & gDGVcurrentValue & ")" & Replace(LCase(gReActualcond), "where", " and ") & " "
 
             Case "Maximum Value ==>>"
                 DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & "= " & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
@@ -154,7 +154,7 @@ Partial Public Class FrmAnalysisStatistics
                 DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
 
             Case "Number of Null Value ==>>"
-                DrillQry = "Select * from [" & tabname & "] where Month(" & gReFirstFld & ")=" & gDGVcurrentValue & Replace(LCase(gReActualcond), "where", " and ") & " "
+                DrillQry = "Select * from [" & tabname & "] where " & gReFirstFld & " is null" & Replace(LCase(gReActualcond), "where", " and ") & " "
             Case "Latest Date ==>>"
                 DrillQry = "Select * from [" & tabname & "] where format(" & gReFirstFld & ",""dd mmm yyyy"")='" & EscapeSqlText(gDGVcurrentValue) & "'" & Replace(LCase(gReActualcond), "where", " and ") & " "
 
