@@ -15,9 +15,6 @@ Partial Public Class FrmAnalysisStatistics
         DataGridViewNumStat.DefaultCellStyle.SelectionBackColor = Color.SkyBlue
         DataGridViewNumStat.DefaultCellStyle.SelectionForeColor = Color.Black
         Try
-            ' Widths are measured here, before the option font below is applied, so they are
-            ' computed with the font the grid had on entry.
-            DataGridViewNumStat.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             DataGridViewNumStat.AllowUserToOrderColumns = True
             DataGridViewNumStat.SelectionMode = DataGridViewSelectionMode.CellSelect
             DataGridViewNumStat.AllowUserToAddRows = False
@@ -34,12 +31,15 @@ Partial Public Class FrmAnalysisStatistics
             DataGridViewNumStat.RowHeadersDefaultCellStyle.SelectionForeColor = gOptionsResultsGrid_ForeColor
             DataGridViewNumStat.ForeColor = gOptionsResultsGrid_ForeColor
             DataGridViewNumStat.Font = gOptionsResultsGrid_Font
+            ' Widths are measured here, after the option font above is applied, so they are
+            ' computed with the font the cells are drawn in.
+            DataGridViewNumStat.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
 
             Dim sValue As Single
 
             sValue = gOptionsMainGrid_GridLines
             ' Values 0, 1 and 2 all give Raised borders. Any value outside 0 to 10, including a
-            ' fractional one, falls through to Custom.
+            ' fractional one, falls through to Single.
             If sValue = CSng("0") Then
                 DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf sValue = CSng("1") Then
@@ -63,7 +63,7 @@ Partial Public Class FrmAnalysisStatistics
             ElseIf sValue = CSng("10") Then
                 DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End If
             'Creamos propiedades TAG en las columnas >>para poder saber con que alineacion trabaja.
             For Each dgvColumns In DataGridViewNumStat.Columns
@@ -177,7 +177,6 @@ Partial Public Class FrmAnalysisStatistics
         DataGridViewDateStat.DefaultCellStyle.SelectionBackColor = Color.SkyBlue
         DataGridViewDateStat.DefaultCellStyle.SelectionForeColor = Color.Black
         Try
-            DataGridViewDateStat.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             DataGridViewDateStat.AllowUserToOrderColumns = True
             DataGridViewDateStat.SelectionMode = DataGridViewSelectionMode.CellSelect
             DataGridViewDateStat.AllowUserToAddRows = False
@@ -192,12 +191,13 @@ Partial Public Class FrmAnalysisStatistics
             DataGridViewDateStat.RowHeadersDefaultCellStyle.SelectionForeColor = gOptionsResultsGrid_ForeColor
             DataGridViewDateStat.ForeColor = gOptionsResultsGrid_ForeColor
             DataGridViewDateStat.Font = gOptionsResultsGrid_Font
+            DataGridViewDateStat.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
 
             Dim sValue As Single
 
             sValue = gOptionsMainGrid_GridLines
             ' Values 0, 1 and 2 all give Raised borders. Any value outside 0 to 10 falls through
-            ' to Custom.
+            ' to Single.
             If sValue = CSng("0") Then
                 DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf sValue = CSng("1") Then
@@ -221,7 +221,7 @@ Partial Public Class FrmAnalysisStatistics
             ElseIf sValue = CSng("10") Then
                 DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End If
             'Creamos propiedades TAG en las columnas >>para poder saber con que alineacion trabaja.
             For Each dgvColumns In DataGridViewDateStat.Columns
