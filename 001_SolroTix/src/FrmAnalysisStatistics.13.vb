@@ -31,12 +31,12 @@ Partial Public Class FrmAnalysisStatistics
 
         If GlobalVariable1.ColStatistics_Status.Contains("Numeric") Then
 
-            ' This check comes before the sheet is added, so an empty grid adds no sheet. Exit Sub
-            ' ends the whole method, so the Date and Character blocks below do not run. Sheets
-            ' made by earlier blocks stay.
+            ' This check comes before the sheet is added, so an empty grid adds no sheet. GoTo
+            ' skips only the rest of this block, so the Date and Character blocks below still run.
+            ' Sheets made by earlier blocks stay.
             If DataGridViewNumStat.RowCount = 0 Then
                 MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
+                GoTo DateStatistics
             End If
 
 
@@ -95,7 +95,7 @@ Partial Public Class FrmAnalysisStatistics
                             ' Text with a "." that CDec cannot parse throws here, and the catch
                             ' writes the raw value instead. The formatted text is written back
                             ' into the grid cell itself, so the clipboard copy below picks it up.
-                            Dim Convert As String = CDec(cellText)
+                            Dim Convert As Decimal = CDec(cellText)
                             DataGridViewNumStat.Rows(Rowcount).Cells(ColCount).Value = String.Format("{0:n}", Convert)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(Rowcount + 2, ColCount + 1) = DataGridViewNumStat.Rows(Rowcount).Cells(ColCount).Value
                         Else
@@ -200,13 +200,14 @@ Partial Public Class FrmAnalysisStatistics
         End If
         '/////////////get the Date Statistics to Excel /////////////////////////////////////////////////////////////////
 
+DateStatistics:
         If GlobalVariable1.ColStatistics_Status.Contains("Date") Then
 
-            ' An empty Date grid also stops the Character block below. The Numeric sheet, if made,
-            ' stays.
+            ' An empty Date grid skips only the rest of this block, as in the numeric block. The
+            ' Numeric sheet, if made, stays.
             If DataGridViewDateStat.RowCount = 0 Then
                 MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
+                GoTo CharStatistics
             End If
 
 
@@ -252,7 +253,7 @@ Partial Public Class FrmAnalysisStatistics
                             ' Same parse and write-back as the numeric block. Date text containing
                             ' "." that CDec cannot parse falls to the catch and is written
                             ' unchanged.
-                            Dim Convert As String = CDec(cellText)
+                            Dim Convert As Decimal = CDec(cellText)
                             DataGridViewDateStat.Rows(Rowcount).Cells(ColCount).Value = String.Format("{0:n}", Convert)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(Rowcount + 2, ColCount + 1) = DataGridViewDateStat.Rows(Rowcount).Cells(ColCount).Value
                         Else
@@ -335,6 +336,7 @@ Partial Public Class FrmAnalysisStatistics
         End If
 
 
+CharStatistics:
         If GlobalVariable1.ColStatistics_Status.Contains("Character") Then
 
             ' This is the last block, so exiting here only skips the Character sheet.
@@ -384,7 +386,7 @@ Partial Public Class FrmAnalysisStatistics
 
                         If cellText.Contains(".") Then
                             ' Same parse and write-back as the numeric block.
-                            Dim Convert As String = CDec(cellText)
+                            Dim Convert As Decimal = CDec(cellText)
                             DataGridViewCharStat.Rows(Rowcount).Cells(ColCount).Value = String.Format("{0:n}", Convert)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(Rowcount + 2, ColCount + 1) = DataGridViewCharStat.Rows(Rowcount).Cells(ColCount).Value
                         Else
