@@ -60,12 +60,15 @@ Partial Public Class FrmAnalysisStatistics
                 Me.grp_Sampling.Visible = True
             End If
             STartProgressBar()
-            ' The grids are filled only when Svr_sCAAT_Active is False.
-            If Svr_sCAAT_Active = False Then
-                FillStatistics()
+            Try
+                ' The grids are filled only when Svr_sCAAT_Active is False.
+                If Svr_sCAAT_Active = False Then
+                    FillStatistics()
 
-            End If
-            EndProgressBar()
+                End If
+            Finally
+                EndProgressBar()
+            End Try
             Me.Cursor = Cursors.Default
             Try
                 'Remove null data
@@ -102,6 +105,8 @@ Partial Public Class FrmAnalysisStatistics
 
             End Try
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This is set outside the outer Try, so it is assigned even when the setup above fails.
         GFName = "FieldStatistics"
