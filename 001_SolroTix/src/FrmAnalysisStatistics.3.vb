@@ -106,8 +106,8 @@ Partial Public Class FrmAnalysisStatistics
                                 command = New OleDb.OleDbCommand(selQueryNum, connection)
                                 reader = command.ExecuteReader
                                 While reader.Read()
-                                    ' A result equal to 0 is shown as "NULL" in this top row.
-                                    If reader(0) = 0 Then
+                                    ' A Null result or one equal to 0 is shown as "NULL" in this top row.
+                                    If IsDBNull(reader(0)) OrElse reader(0) = 0 Then
                                         DataGridViewNumStat.Rows(0).Cells(j + 1).Value = "NULL"
                                     Else
                                         DataGridViewNumStat.Rows(0).Cells(j + 1).Value = reader(0).ToString
@@ -569,9 +569,9 @@ Partial Public Class FrmAnalysisStatistics
                             For j As Integer = 0 To gCFStatsFldsNum.Count - 1
                                 selQueryNum = "SELECT "
                                 selQueryNum = selQueryNum & "format(MAX(ABS([" & gCFStatsFldsNum.Item(j) & "])),""#0.00"")"
-                                ' The > 0 filter applies here as well, so negative values take no
-                                ' part in this result.
-                                selQueryNum = selQueryNum & " FROM [" & tabname & "] " & " WHERE [" & gCFStatsFldsNum.Item(j) & "]" & "> 0"
+                                ' The <> 0 filter keeps negative values, so their magnitude counts
+                                ' towards this result.
+                                selQueryNum = selQueryNum & " FROM [" & tabname & "] " & " WHERE [" & gCFStatsFldsNum.Item(j) & "]" & "<> 0"
 
                                 Dim curRowIndex As Integer = Me.DataGridViewNumStat.Rows.Count
                                 command = New OleDb.OleDbCommand(selQueryNum, connection)
@@ -606,11 +606,11 @@ Partial Public Class FrmAnalysisStatistics
                             For j As Integer = 0 To gCFStatsFldsNum.Count - 1
                                 Dim s As String = Nothing
                                 Dim NetResult As Double = 0
-                                ' Value2 is the sum of the negative values, so subtracting it adds
-                                ' their size. Positives 10 and 5 with a negative -3 give 15 - (-3)
-                                ' = 18. If a column has no positive or no negative values, one
-                                ' side is Null, the difference is Null and the cell shows "NULL".
-                                selQueryNum = "Select A.Value1-B.value2 as NetValue from (select sum([" & gCFStatsFldsNum.Item(j) & "]) as Value1 from [" & tabname & "] where [" & gCFStatsFldsNum.Item(j) & "] >0) A,(select sum([" & gCFStatsFldsNum.Item(j) & "]) as Value2 from [" & tabname & "] where [" & gCFStatsFldsNum.Item(j) & "] < 0) B"
+                                ' Value2 is the sum of the negative values, so adding it gives the
+                                ' net sum. Positives 10 and 5 with a negative -3 give 15 + (-3)
+                                ' = 12. If a column has no positive or no negative values, that
+                                ' side is Null and counts as 0.
+                                selQueryNum = "Select IIF(IsNull(A.Value1),0,A.Value1)+IIF(IsNull(B.value2),0,B.value2) as NetValue from (select sum([" & gCFStatsFldsNum.Item(j) & "]) as Value1 from [" & tabname & "] where [" & gCFStatsFldsNum.Item(j) & "] >0) A,(select sum([" & gCFStatsFldsNum.Item(j) & "]) as Value2 from [" & tabname & "] where [" & gCFStatsFldsNum.Item(j) & "] < 0) B"
                                 command = New OleDb.OleDbCommand(selQueryNum, connection)
                                 reader = command.ExecuteReader
                                 While reader.Read()
@@ -779,8 +779,15 @@ Partial Public Class FrmAnalysisStatistics
                                         ' selects the cells that differ. Formulas are compared in
                                         ' their relative (R1C1) form, so a formula copied down
                                         ' counts as the same. If no cell differs, Excel raises an
-                                        ' error, which ends this option without a row.
-                                        Globals.ThisAddIn.Application.Selection.ColumnDifferences(Globals.ThisAddIn.Application.ActiveCell).Select()
+                                        ' error, and this field's cell then shows "NULL".
+                                        Try
+                                            Globals.ThisAddIn.Application.Selection.ColumnDifferences(Globals.ThisAddIn.Application.ActiveCell).Select()
+                                        Catch ex As Exception
+                                            cell = New DataGridViewTextBoxCell
+                                            cell.Value = "NULL"
+                                            row.Cells.Add(cell)
+                                            Continue For
+                                        End Try
                                         Dim getCol As String = Nothing
                                         Dim getRow As String = Nothing
                                         getCol = Globals.ThisAddIn.Application.Selection.Address
@@ -797,9 +804,8 @@ Partial Public Class FrmAnalysisStatistics
                                         If empty1 = True Then
                                             Dim sz() As String = Nothing
                                             Dim rowDiff As Integer = 0
-                                            ' The count is the number of address parts, not of
-                                            ' cells. "$C$5,$C$9:$C$12" splits into "$C$5", "$C$9"
-                                            ' and "$C$12", giving 3.
+                                            ' The count is taken from the selected cells, not from
+                                            ' the address parts, so "$C$5,$C$9:$C$12" gives 5.
                                             sz = getCol.Split(","c)
                                             lst = sz.ToList()
                                             Dim arr4() As String = Nothing
@@ -819,7 +825,7 @@ Partial Public Class FrmAnalysisStatistics
                                                 rowParts = getRow.Split(":"c)
                                             Catch ex As Exception
                                             End Try
-                                            mRowDiff = rowParts.Length
+                                            mRowDiff = Globals.ThisAddIn.Application.Selection.Cells.Count
                                             cell = New DataGridViewTextBoxCell
                                             cell.Value = mRowDiff
                                             ' A count of zero is shown as "NULL", the same as a
@@ -1236,9 +1242,8 @@ Partial Public Class FrmAnalysisStatistics
                         End If
                         Dim addrList() As String = Nothing
                         Dim addrCount As Integer = 0
-                        ' If every row matched, getCol1 is still Nothing. Split then throws, and
-                        ' the Catch below leaves row 31's value unset.
-                        addrList = getCol1.Split(","c)
+                        ' If every row matched, getCol1 is still Nothing and the list stays empty.
+                        If getCol1 IsNot Nothing Then addrList = getCol1.Split(","c) Else addrList = New String() {}
                         Try
                             For j As Integer = 0 To addrList.Length - 1
                                 colm1 = colm1 & addrList(j) & ":"
@@ -1247,7 +1252,7 @@ Partial Public Class FrmAnalysisStatistics
                         Catch ex As Exception
                         End Try
                         Dim cellAddr() As String = Nothing
-                        cellAddr = colm1.Split(":"c)
+                        If colm1 IsNot Nothing Then cellAddr = colm1.Split(":"c) Else cellAddr = New String() {}
                         Dim cellCount As Integer = 0
                         ' "$K$5,$K$9" splits into two parts, so cellCount is 2. Only column 1 of
                         ' row 31 is filled, for the single field analysed.
@@ -1267,9 +1272,9 @@ Partial Public Class FrmAnalysisStatistics
                         Globals.ThisAddIn.Application.ScreenUpdating = False
                         Globals.ThisAddIn.Application.DisplayAlerts = False
                         Dim i As Integer
-                        ' Columns are scanned from 25 down to 1, so a deletion shifts only columns
-                        ' already visited. Helper columns placed beyond column 25 are not reached.
-                        For i = 25 To 1 Step -1
+                        ' Columns are scanned from the last used column down to 1, so a deletion
+                        ' shifts only columns already visited.
+                        For i = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 To 1 Step -1
                             If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value = tPosn Then
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(i).Select()
                                 Globals.ThisAddIn.Application.Selection.Delete()
@@ -1977,6 +1982,7 @@ Partial Public Class FrmAnalysisStatistics
         ' These indices are row positions in the grid as it stands after the sections above. They
         ' are not tied to option names, so changing which rows are added, or their order, changes
         ' which statistic each flag hides.
+        Try
         If Not gStatNumTotRows Then DataGridViewNumStat.Rows(0).Visible = False
 
         If Not gStatNumAvgPos Then DataGridViewNumStat.Rows(1).Visible = False
@@ -1997,9 +2003,12 @@ Partial Public Class FrmAnalysisStatistics
         If Not gStatNumMin Then DataGridViewNumStat.Rows(14).Visible = False
         If Not gStatNumNoOfNull Then DataGridViewNumStat.Rows(15).Visible = False
         If Not gStatNumSum Then DataGridViewNumStat.Rows(16).Visible = False
+        Catch ex As Exception
+        End Try
 
         ' The date grid follows the same positional rule. Index n is whatever row sits at that
         ' position when this line runs, blank rows included.
+        Try
         If Not gStatDateTot Then DataGridViewDateStat.Rows(0).Visible = False
         If Not gStatDateJan Then DataGridViewDateStat.Rows(1).Visible = False
         If Not gStatDateFeb Then DataGridViewDateStat.Rows(2).Visible = False
@@ -2018,11 +2027,16 @@ Partial Public Class FrmAnalysisStatistics
         If Not gStatDateRecEarl Then DataGridViewDateStat.Rows(15).Visible = False
         If Not gStatDateRecLate Then DataGridViewDateStat.Rows(16).Visible = False
         If Not gStatDateEarl Then DataGridViewDateStat.Rows(17).Visible = False
+        Catch ex As Exception
+        End Try
 
+        Try
         If Not gStatCharTot Then DataGridViewCharStat.Rows(0).Visible = False
         If Not gStatCharStart Then DataGridViewCharStat.Rows(1).Visible = False
         If Not gStatCharNoOfNull Then DataGridViewCharStat.Rows(2).Visible = False
         If Not gStatCharEnd Then DataGridViewCharStat.Rows(3).Visible = False
+        Catch ex As Exception
+        End Try
 
         ' Freezing column 0 keeps the statistic names in view while scrolling across many field
         ' columns.
