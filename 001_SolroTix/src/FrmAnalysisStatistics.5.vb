@@ -16,7 +16,7 @@ Partial Public Class FrmAnalysisStatistics
     ''' <summary>
     ''' Builds the A-to-Z rows (rows 5 to 30) of the character grid, then fills one column per field
     ''' in gCFStatsFldsChar with the count of values starting with each letter. Any exception ends
-    ''' the whole run silently and leaves the columns filled so far in place.
+    ''' the whole run with a message and leaves the columns filled so far in place.
     ''' </summary>
     Public Sub CharacterStatistics()
         Try
@@ -176,7 +176,8 @@ Partial Public Class FrmAnalysisStatistics
                 ' "Strata 26 z OR Z" gives "26", Val 26. "Blanks" gives "", Val 0, so Blanks sorts
                 ' first. The order does not affect the grid, which matches rows by label.
                 ' gReActualcond is lowercased, its "where" becomes " and ", the whole text is
-                ' uppercased, and it is appended after the IS NULL test of the Blanks branch only.
+                ' uppercased, and it is appended after the IS NULL test of the Blanks branch and,
+                ' by the Replace below, after the letter test of every other branch.
                 ' For example, "where [Amt] > 0" becomes " AND  [AMT] > 0".
                 query = "SELECT t.Range1, COUNT(*) AS [COUNT_" & gReFld & "] from ( " &
                         "select " & gReFirstFld & ", 'Strata 1 a OR A' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1)='a' OR LEFT(" & gReFirstFld & ",1)='A') " &
@@ -207,9 +208,10 @@ Partial Public Class FrmAnalysisStatistics
                         " union all select " & gReFirstFld & ", 'Strata 26 z OR Z' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1)='z' OR LEFT(" & gReFirstFld & ",1)='Z') " &
                         " Union all select " & gReFirstFld & ", 'Blanks' AS Range1 from [" & tabname & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", , , vbTextCompare)) & ") t GROUP BY t.Range1 order by val(mid(t.range1,8,2))"
 
-                ' FillDataset returns a DataSet with no tables when the query raises an
-                ' OleDbException. ds.Tables(0) below then throws, the outer Catch swallows it, and
-                ' the remaining fields are not processed.
+                query = Replace(query, ")  union all ", ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", , , vbTextCompare)) & "  union all ", , , vbTextCompare)
+
+                ' FillDataset passes on an OleDbException raised by the query. The outer Catch
+                ' reports it, and the remaining fields are not processed.
                 Dim ds As New DataSet
                 ds = FillDataset(query, CommandType.Text, Nothing)
 
@@ -280,13 +282,14 @@ Partial Public Class FrmAnalysisStatistics
                 Next
             Next
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
     ''' <summary>
     ''' Runs cmd against the demo Access database when gREeCAATDemo is True, and otherwise against
-    ''' the workbook at path s. It returns a DataSet with no tables on an OleDbException. Other
-    ''' exceptions from the Try propagate after Finally has disposed the objects.
+    ''' the workbook at path s. An OleDbException, like other exceptions from the Try, propagates
+    ''' after Finally has disposed the objects.
     ''' </summary>
     Public Function FillDataset(ByVal cmd As String, ByVal cmdType As CommandType, ByVal Optional parameters As OleDb.OleDbParameter() = Nothing) As DataSet
         Dim connection As OleDbConnection
@@ -318,6 +321,7 @@ Partial Public Class FrmAnalysisStatistics
             connection.Close()
         Catch ex As Data.OleDb.OleDbException
             connection.Close()
+            Throw
         Finally
             If Not connection Is Nothing Then connection.Dispose()
             If Not command Is Nothing Then command.Dispose()
