@@ -10,8 +10,9 @@ Partial Public Class FrmAnalysisStatistics
 
     ''' <summary>
     ''' This exports each statistic named in ColStatistics_Status to a new sheet, always in the
-    ''' order Numeric, Date, Character. If any chosen grid is empty, the whole export stops at that
-    ''' point. Sheets already made for earlier statistics stay, and the form stays open.
+    ''' order Numeric, Date, Character. An empty Numeric or Date grid skips only its own sheet. An
+    ''' empty Character grid stops the export there; sheets already made stay, and the form stays
+    ''' open.
     ''' </summary>
     Private Sub OK_Button_Click(sender As Object, e As EventArgs) Handles OK_Button.Click
 
@@ -20,6 +21,7 @@ Partial Public Class FrmAnalysisStatistics
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         STartProgressBar()
+        Try
         Dim SheetName As String
         Dim xrow As Integer
         Dim xcol As Integer
@@ -27,14 +29,11 @@ Partial Public Class FrmAnalysisStatistics
         Dim avsht As String = AVSheet
 
         If ColStatistics_Status.Contains("Numeric") Then
-            ' This is an early exit. The settings are restored here because Exit Sub skips the
-            ' restore at the end of the method.
+            ' An empty grid skips only the rest of this block, so the Date and Character exports
+            ' below still run.
             If DataGridViewNumStat.RowCount = 0 Then
                 System.Windows.Forms.MessageBox.Show("No Records meet the set Criteria", "eCAAT", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
-                Globals.ThisAddIn.Application.ScreenUpdating = True
-                Globals.ThisAddIn.Application.DisplayAlerts = True
-                EndProgressBar()
-                Exit Sub
+                GoTo DateStatistics
             End If
 
             ' Worksheets.Add with only the After argument puts the new sheet right after the
@@ -85,7 +84,7 @@ Partial Public Class FrmAnalysisStatistics
                         Finding = DataGridViewNumStat.Rows(xrow).Cells(xcol).Value.ToString()
                         Finding = Finding.Replace(vbCr, "")
                         If Finding.Contains(".") Then
-                            Dim Dec As String = CDec(Finding)
+                            Dim Dec As Decimal = CDec(Finding)
                             DataGridViewNumStat.Rows(xrow).Cells(xcol).Value = String.Format("{0:n}", Dec)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(xrow + 2, xcol + 1) = DataGridViewNumStat.Rows(xrow).Cells(xcol).Value
                         Else
@@ -176,14 +175,12 @@ Partial Public Class FrmAnalysisStatistics
 
         ' This follows the same steps as the Numeric export, using the date grid and a
         ' "Date_Statistics" sheet name.
+DateStatistics:
         If ColStatistics_Status.Contains("Date") Then
 
             If DataGridViewDateStat.RowCount = 0 Then
                 System.Windows.Forms.MessageBox.Show("No Records meet the set Criteria", "eCAAT", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
-                Globals.ThisAddIn.Application.ScreenUpdating = True
-                Globals.ThisAddIn.Application.DisplayAlerts = True
-                EndProgressBar()
-                Exit Sub
+                GoTo CharStatistics
             End If
 
             AddSheet = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(, Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.ActiveSheet.name))
@@ -220,7 +217,7 @@ Partial Public Class FrmAnalysisStatistics
                         Finding = DataGridViewDateStat.Rows(xrow).Cells(xcol).Value.ToString()
                         Finding = Finding.Replace(vbCr, "")
                         If Finding.Contains(".") Then
-                            Dim Dec As String = CDec(Finding)
+                            Dim Dec As Decimal = CDec(Finding)
                             DataGridViewDateStat.Rows(xrow).Cells(xcol).Value = String.Format("{0:n}", Dec)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(xrow + 2, xcol + 1) = DataGridViewDateStat.Rows(xrow).Cells(xcol).Value
                         Else
@@ -293,6 +290,7 @@ Partial Public Class FrmAnalysisStatistics
         End If
         ' This follows the same steps as the Numeric export, using the character grid. It then
         ' adds the Starting and Ending Value alignment below.
+CharStatistics:
         If ColStatistics_Status.Contains("Character") Then
             If DataGridViewCharStat.RowCount = 0 Then
                 System.Windows.Forms.MessageBox.Show("No Records meet the set Criteria", "eCAAT", Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Information)
@@ -336,7 +334,7 @@ Partial Public Class FrmAnalysisStatistics
                         Finding = DataGridViewCharStat.Rows(xrow).Cells(xcol).Value.ToString()
                         Finding = Finding.Replace(vbCr, "")
                         If Finding.Contains(".") Then
-                            Dim Dec As String = CDec(Finding)
+                            Dim Dec As Decimal = CDec(Finding)
                             DataGridViewCharStat.Rows(xrow).Cells(xcol).Value = String.Format("{0:n}", Dec)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(xrow + 2, xcol + 1) = DataGridViewCharStat.Rows(xrow).Cells(xcol).Value
                         Else
@@ -489,6 +487,13 @@ Partial Public Class FrmAnalysisStatistics
             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
 
         End If
+
+        Catch
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            EndProgressBar()
+            Throw
+        End Try
 
         ' This is reached only when every chosen export has finished, so the form closes only on
         ' this path.
