@@ -182,8 +182,8 @@ Public Class FrmAnalysisTotal
         End If
         For i = 0 To lstGrpSelFlds.Items.Count - 1
           If lstGrpSelFlds.GetItemChecked(i) = True Then
-            If gReFirstFld = lstGrpSelFlds.Items(i) Then
-              MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If lstSelFlds.CheckedItems.Contains(lstGrpSelFlds.Items(i)) Then
+              MessageBox.Show("Cannot Group By Field " & lstGrpSelFlds.Items(i).ToString & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
               DialogResult = DialogResult.None
               Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
               Exit Sub
@@ -277,6 +277,7 @@ Public Class FrmAnalysisTotal
                           Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Str_WbLocatin + NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                         End If
                       Catch ex As Exception
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                       End Try
                       Try
                         If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -321,6 +322,8 @@ Public Class FrmAnalysisTotal
         End If
       Catch ex As Exception
         Close()
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
         EndProgressBar()
         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -468,8 +471,8 @@ Public Class FrmAnalysisTotal
       End If
       For i = 0 To lstGrpSelFlds.Items.Count - 1
         If lstGrpSelFlds.GetItemChecked(i) = True Then
-          If gReFirstFld = lstGrpSelFlds.Items(i) Then
-            MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+          If lstSelFlds.CheckedItems.Contains(lstGrpSelFlds.Items(i)) Then
+            MessageBox.Show("Cannot Group By Field " & lstGrpSelFlds.Items(i).ToString & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             DialogResult = DialogResult.None
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Exit Sub
@@ -513,6 +516,7 @@ Public Class FrmAnalysisTotal
         Catch ex As Exception
         End Try
         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         Dim array_ws As New ArrayList
         Try
           ' Sheet names are gathered first so that listed sheets missing from this workbook can be
@@ -601,6 +605,8 @@ Public Class FrmAnalysisTotal
                 Else
                   MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                   EndProgressBar()
+                  Globals.ThisAddIn.Application.DisplayAlerts = True
+                  Globals.ThisAddIn.Application.ScreenUpdating = True
                   Exit Sub
                 End If
               End If
@@ -617,6 +623,8 @@ NextSheet:
       Next
     Catch ex As Exception
       Close()
+      Globals.ThisAddIn.Application.DisplayAlerts = True
+      Globals.ThisAddIn.Application.ScreenUpdating = True
       Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
       EndProgressBar()
       MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
