@@ -37,7 +37,7 @@ Public Class FrmArrangeColumn
         ListArrangeColumn.Items.Clear()
 
         ' In server mode the list comes from gCFAllFields. Otherwise it holds the row-1 headers of
-        ' each column counted in UsedRange.
+        ' columns 1 to the last column of UsedRange.
         If Svr_sCAAT_Active = True Then
             For Each fcell In gCFAllFields
                 ListArrangeColumn.Items.Add(fcell)
@@ -46,7 +46,7 @@ Public Class FrmArrangeColumn
             Dim columns As Object
 
 
-            columns = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            columns = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
             For i = 1 To columns
                 ListArrangeColumn.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
@@ -75,8 +75,9 @@ Public Class FrmArrangeColumn
             ' back on afterwards.
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Try
-                If ListArrangeColumn.SelectedItem = ListArrangeColumn.Items.Item(0) Then
+                If ListArrangeColumn.SelectedIndex = 0 Then
                     System.Windows.Forms.MessageBox.Show("Already on the first column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
                 ' Sheet columns are 1-based and list indexes are 0-based. sel_index is the
@@ -88,6 +89,7 @@ Public Class FrmArrangeColumn
                     Globals.ThisAddIn.Application.Cells(1, sel_index).EntireColumn.Cut()
                     Globals.ThisAddIn.Application.Cells(1, selpos).EntireColumn.Insert(Shift:=Right)
                 Catch
+                    Throw
                 End Try
 
                 ListArrangeColumn.Items.Insert(ListArrangeColumn.SelectedIndex + 1, ListArrangeColumn.Items.Item(ListArrangeColumn.SelectedIndex - 1))
@@ -117,8 +119,9 @@ Public Class FrmArrangeColumn
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Try
                 Dim LastColumn As Integer = ListArrangeColumn.Items.Count - 1
-                If ListArrangeColumn.SelectedItem = ListArrangeColumn.Items.Item(LastColumn) Then
+                If ListArrangeColumn.SelectedIndex = LastColumn Then
                     System.Windows.Forms.MessageBox.Show("Already on the Last column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
                 ListArrangeColumn.Items.Insert(ListArrangeColumn.SelectedIndex, ListArrangeColumn.Items.Item(ListArrangeColumn.SelectedIndex + 1))
@@ -133,6 +136,8 @@ Public Class FrmArrangeColumn
                     Globals.ThisAddIn.Application.Cells(1, sel_index).EntireColumn.Cut()
                     Globals.ThisAddIn.Application.Cells(1, selpos + 1).EntireColumn.Insert(Shift:=Right)
                 Catch
+                    ListArrangeColumn.Items.Insert(ListArrangeColumn.SelectedIndex + 1, ListArrangeColumn.Items.Item(ListArrangeColumn.SelectedIndex - 1))
+                    ListArrangeColumn.Items.RemoveAt(ListArrangeColumn.SelectedIndex - 1)
                 End Try
 
             Catch
@@ -171,13 +176,14 @@ Public Class FrmArrangeColumn
 
                 Dim LastColumn As Integer = ListArrangeColumn.Items.Count - 1
 
-                ' The selected item is inserted at listindex and then the item at SelectedIndex is
-                ' removed. The sheet columns are moved to match.
-                ListArrangeColumn.Items.Insert(listindex, ListArrangeColumn.Items.Item(ListArrangeColumn.SelectedIndex))
-                ListArrangeColumn.Items.RemoveAt(ListArrangeColumn.SelectedIndex)
-
+                ' The sheet columns are moved first, so a failed cut or insert leaves the list as
+                ' it is. The selected item is then inserted at listindex and the item at
+                ' SelectedIndex is removed.
                 Globals.ThisAddIn.Application.Cells(1, sel_index).EntireColumn.Cut()
                 Globals.ThisAddIn.Application.Cells(1, selpos).EntireColumn.Insert(Shift:=Right)
+
+                ListArrangeColumn.Items.Insert(listindex, ListArrangeColumn.Items.Item(ListArrangeColumn.SelectedIndex))
+                ListArrangeColumn.Items.RemoveAt(ListArrangeColumn.SelectedIndex)
 
             Catch
             End Try
@@ -194,6 +200,7 @@ Public Class FrmArrangeColumn
         Dim sel_column_type As String = Nothing
         Dim con As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
         con.Open()
+        Try
         Dim tTbl, tCol As DataTable
         Dim t, count, x As Integer
         Dim dt As Object
@@ -224,8 +231,10 @@ Public Class FrmArrangeColumn
                 Exit For
             End If
         Next
-        con.Close()
-        Return sel_column_type
+            Return sel_column_type
+        Finally
+            con.Close()
+        End Try
     End Function
     Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
         Me.Close()
@@ -290,6 +299,7 @@ Public Class FrmArrangeColumn
         sysconn = Svr_ConnectionString
         sysConn1.ConnectionString = sysconn
         sysConn1.Open()
+        Try
         Dim command1 As New SqlCommand(mysqlstmt1, sysConn1)
         command1.ExecuteNonQuery()
         command1.Cancel()
@@ -342,7 +352,9 @@ Public Class FrmArrangeColumn
             command.Cancel()
         End Using
 
-        sysConn1.Close()
+        Finally
+            sysConn1.Close()
+        End Try
         Return String.Empty
     End Function
 #End Region
