@@ -3,7 +3,7 @@ Public Class FrmArrangeSelectColumn
         Stylize(Me)
 
         Dim Max As Object
-        Max = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+        Max = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
         ListArrangeColumn.Items.Clear()
         Dim i As Object = Nothing
