@@ -117,7 +117,7 @@ Public Class FrmAuthentication
                         Case 7, 133, 135, 131
                             lstAuthSecNumFlds.Items.Add(dt.Rows(i)("COLUMN_NAME").ToString)
                         Case 6
-                            lstAuthSecFlds.Items.Add(dt.Rows(i)("COLUMN_NAME").ToString)
+                            lstAuthSecNumFlds.Items.Add(dt.Rows(i)("COLUMN_NAME").ToString)
                     End Select
                 End If
 
@@ -125,6 +125,7 @@ Public Class FrmAuthentication
             cnn.Close()
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         Try
@@ -159,6 +160,8 @@ Public Class FrmAuthentication
         schemaTable = cnn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
         dt = cnn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+        SecColName.Clear()
+        SecColType.Clear()
 
         For i = 0 To dt.Rows.Count - 1
             If schemaTable.Rows(j)("TABLE_TYPE").ToString = "TABLE" Then
@@ -320,6 +323,9 @@ Public Class FrmAuthentication
         Next
 
         lstAuthMatchingFlds.Items.Add(MatchTxt)
+        If lstAuthMatchingFlds.Items.Count >= 1 And lstAuthMatchingNumFlds.Items.Count >= 1 Then
+            buttonOK.Enabled = True
+        End If
         If pColType = "Number" Then
             gReFirstFld = lstAuthPriFlds.SelectedItem
             gReSecFld = lstAuthSecFlds.SelectedItem
