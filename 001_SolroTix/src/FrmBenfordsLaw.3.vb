@@ -32,6 +32,7 @@ Partial Public Class FrmBenfordsLaw
         ' and deleting show no prompts or flicker. Both are set back on at the end of this method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         Dim gSheetName As String
         Dim gReSelFld As String
@@ -829,7 +830,10 @@ Partial Public Class FrmBenfordsLaw
             End If
 
         Catch ex As Exception
-
+            ' A failed copy or save leaves the result sheets in the source workbook: the deletes
+            ' below are skipped.
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
 
         Try
@@ -870,9 +874,13 @@ Partial Public Class FrmBenfordsLaw
         End Try
 
 
-        ' These are the settings turned off at the start of the run.
+        Finally
+        ' These are the settings turned off at the start of the run, and the form's wait cursor;
+        ' they are set back on every way out of this method.
+        Me.Cursor = Cursors.Default
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
 
     End Sub
 
