@@ -54,7 +54,7 @@ Partial Public Class FrmBenfordsLaw
                                     ' A value with "." that cannot be converted to Decimal is
                                     ' written unchanged by the inner Catch.
                                     Try
-                                        Dim rcel As String = CType(xr, Decimal)
+                                        Dim rcel As Decimal = CType(xr, Decimal)
 
                                         frm.DataGridView1.Rows(j).Cells(i).Value = String.Format("{0:n}", rcel)
                                         Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = frm.DataGridView1.Rows(j).Cells(i).Value
