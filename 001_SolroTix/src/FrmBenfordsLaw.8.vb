@@ -21,6 +21,7 @@ Partial Public Class FrmBenfordsLaw
         ' written.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         Try
             ' Output to a new workbook needs a name. Without one, the error is shown beside
@@ -133,13 +134,12 @@ Partial Public Class FrmBenfordsLaw
             For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                 Try
-                    ' Application.Windows is indexed by window caption, which equals the workbook
-                    ' name only while that workbook has a single window. Everything below reads
+                    ' Workbooks is indexed by workbook name. Everything below reads
                     ' ActiveWorkbook, so this activation decides which workbook is scanned,
-                    ' queried and saved.
-                    Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                    ' queried and saved. A workbook that cannot be activated is skipped.
+                    CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 ' s is shared state and is overwritten with the active workbook's full path on
                 ' every workbook pass.
@@ -250,9 +250,9 @@ Partial Public Class FrmBenfordsLaw
             For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                 Try
-                    Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                    CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -322,9 +322,9 @@ Partial Public Class FrmBenfordsLaw
             For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                 Try
-                    Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                    CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -394,9 +394,9 @@ Partial Public Class FrmBenfordsLaw
             For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                 Try
-                    Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                    CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -465,9 +465,9 @@ Partial Public Class FrmBenfordsLaw
             For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                 Try
-                    Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                    CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -535,9 +535,9 @@ Partial Public Class FrmBenfordsLaw
             For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                 Try
-                    Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                    CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -611,9 +611,9 @@ Partial Public Class FrmBenfordsLaw
                 For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                     Try
-                        Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                        CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -678,9 +678,9 @@ Partial Public Class FrmBenfordsLaw
                 For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                     Try
-                        Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                        CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -743,9 +743,9 @@ Partial Public Class FrmBenfordsLaw
                 For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                     Try
-                        Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                        CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -808,9 +808,9 @@ Partial Public Class FrmBenfordsLaw
                 For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                     Try
-                        Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                        CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -871,9 +871,9 @@ Partial Public Class FrmBenfordsLaw
                 For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                     Try
-                        Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                        CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -934,9 +934,9 @@ Partial Public Class FrmBenfordsLaw
                 For iRowCount As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim tempwb As String = eLambda_WorkbookNames.Item(iRowCount).ToString
                     Try
-                        Globals.ThisAddIn.Application.Windows(tempwb).Activate()
+                        CType(Globals.ThisAddIn.Application.Workbooks(tempwb), _Workbook).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -993,8 +993,12 @@ Partial Public Class FrmBenfordsLaw
         Me.Close()
         EndProgressBar()
 
-        ' Restores the Excel settings turned off at the start of the method.
+        Finally
+        ' Restores the Excel settings turned off at the start of the method, and the form's wait
+        ' cursor, on every way out of it.
+        Me.Cursor = Cursors.Default
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 End Class
