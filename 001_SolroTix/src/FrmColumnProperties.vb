@@ -55,9 +55,10 @@ Public Class FrmColumnProperties
                     Chk_SelectAll.Checked = True
                 End If
             Catch ex As Exception
-                ' A failure is swallowed, so the list may stay partly filled. EndProgressBar also
+                ' A failure is reported, and the list may stay partly filled. EndProgressBar also
                 ' runs again after the Try.
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             EndProgressBar()
         ElseIf Svr_sCAAT_Active = False Then
@@ -81,6 +82,7 @@ Public Class FrmColumnProperties
 
             Catch ex As Exception
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             EndProgressBar()
         End If
@@ -256,6 +258,7 @@ Public Class FrmColumnProperties
                 cnn.Close()
             Catch ex As Exception
                 cnn.Close()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
 
@@ -356,19 +359,20 @@ Public Class FrmColumnProperties
                 End If
             Next
             For i = 0 To SelFields_ColPro.Count - 1
-                ' The checked positions are used as indexes into gCFOrderFields. Item i of
-                ' Clb_Fields must therefore be the same field as gCFOrderFields(i).
-                OrderCol_Name.Add(gCFOrderFields(SelFields_ColPro(i).ToString))
+                ' The checked positions are used as indexes into Clb_Fields, so the field
+                ' names come from the list the user actually checked.
+                Dim FldName As String = Clb_Fields.Items(CInt(SelFields_ColPro(i))).ToString
+                OrderCol_Name.Add(FldName)
                 ' A field found in none of the four type lists adds nothing here.
                 ' OrderCol_DataType can then be shorter than OrderCol_Name and out of step with
                 ' it.
-                If gCFNum.Contains(gCFOrderFields(SelFields_ColPro(i).ToString)) Then
+                If gCFNum.Contains(FldName) Then
                     OrderCol_DataType.Add("Number")
-                ElseIf gCFMoney.Contains(gCFOrderFields(SelFields_ColPro(i).ToString)) Then
+                ElseIf gCFMoney.Contains(FldName) Then
                     OrderCol_DataType.Add("Currency")
-                ElseIf gCFDate.Contains(gCFOrderFields(SelFields_ColPro(i).ToString)) Then
+                ElseIf gCFDate.Contains(FldName) Then
                     OrderCol_DataType.Add("Date")
-                ElseIf gCFStr.Contains(gCFOrderFields(SelFields_ColPro(i).ToString)) Then
+                ElseIf gCFStr.Contains(FldName) Then
                     OrderCol_DataType.Add("Character")
                 End If
             Next
@@ -480,7 +484,7 @@ Public Class FrmColumnProperties
                         Globals.ThisAddIn.Application.Cells(1, k) = Dgv_ColProperties.Columns(k - 1).HeaderText
                         ' The grid indexer takes (column, row). Data starts in row 2 because row 1
                         ' holds the headers.
-                        Globals.ThisAddIn.Application.Cells(i + 2, j + 1) = Dgv_ColProperties(j, i).Value.ToString()
+                        Globals.ThisAddIn.Application.Cells(i + 2, j + 1) = Convert.ToString(Dgv_ColProperties(j, i).Value)
                     Next
                 Next
             Next
