@@ -144,13 +144,53 @@ Partial Public Class AnalyseTests
     Private Shared ReadOnly Amounts As Object()() = {New Object() {"Party", "Amount"}, New Object() {"Acme", 1}, New Object() {"Beta ", 2},
         New Object() {"", 4}, New Object() {"Acme", 7}, New Object() {"Gamma", 100}}
 
-    <Fact>
-    Public Sub Mnu_Outliers_ListsAmountsBeyondTimesTheAverage()
+    ''' <summary>Also under a locale whose decimal separator is a comma (de-DE): the average goes into the SQL.</summary>
+    <Theory>
+    <InlineData("")>
+    <InlineData("de-DE")>
+    Public Sub Mnu_Outliers_ListsAmountsBeyondTimesTheAverage(culture As String)
         Dim a As New AddIn(Amounts)
-        Run(a, "Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        If culture <> "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Try
+            Run(a, "Mnu_Outliers", Answer(Sub(f) AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount", "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
         ' Average 22.8; 100 is more than 4 times it, 77 above it.
         Assert.Equal("Outliers_Details", CStr(a.Excel.ActiveWorkbook.Worksheets(2).Name))
         Assert.Equal({"Gamma|100|4|77"}, ResultRows(a, 4))
+    End Sub
+
+    ''' <summary>Grouped by a field whose name has a space, 3 times the group's average (Summary) or its standard
+    ''' deviation (Details): North averages 20.8 (StDevP 35.4), South 10.7 (StDevP 13.7); also as eLambda runs it, and
+    ''' under a locale whose decimal separator is a comma.</summary>
+    <Theory>
+    <InlineData(False, False, "", "North|100,South|30")>
+    <InlineData(True, False, "", "F|North|100")>
+    <InlineData(False, True, "de-DE", "North|100,South|30")>
+    <InlineData(True, True, "de-DE", "F|North|100")>
+    Public Sub Mnu_Outliers_GroupedByCostCentre_ListsEachGroupsOutliers(stdev As Boolean, viaELambda As Boolean, culture As String, expected As String)
+        Dim a As New AddIn({"Party", "Cost Centre", "Amount"}, {"A", "North", 5}, {"B", "North", 5}, {"C", "North", 5}, {"D", "North", 5},
+                           {"E", "North", 5}, {"F", "North", 100}, {"G", "South", 1}, {"H", "South", 1}, {"I", "South", 30})
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        If culture <> "" Then Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Try
+            Run(a, "Mnu_Outliers", Answer(Sub(f)
+                                              SolroTix.GlobalVariable1.eLambda_Status = viaELambda.ToString()
+                                              SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                                              SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                                              AddIn.Ctl(Of ComboBox)(f, "cboAnalysisOutliers").Text = "Amount"
+                                              AddIn.Ctl(Of ComboBox)(f, "CBoGroupBy").Text = "Cost Centre"
+                                              AddIn.Ctl(Of NumericUpDown)(f, "NumericUpDown1").Value = 3
+                                              AddIn.Ctl(Of RadioButton)(f, If(stdev, "RadioSTD", "Rb_Summary")).Checked = True
+                                          End Sub, "Rb_ExcelSheet", "cmdOK"), AddressOf ExistingWorkbook)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        ' South's 30 is 2.8 times its average but only 2.2 times its deviation.
+        Assert.Equal(expected.Split(","c), ResultRows(a, If(stdev, 3, 2)))
     End Sub
 
     <Fact>
