@@ -125,4 +125,23 @@ Public Class BenfordTests
                                                        End Sub))
         Assert.Equal({"Please select at least one Digit Option", "Please select a Field from Select Fields."}, a.Messages)
     End Sub
+
+    ''' <summary>Benford's law as eLambda runs it, over the workbooks and sheets Frm_SampleFunction lists: a listed
+    ''' workbook that is not open is skipped, so the open one gets its one result sheet.</summary>
+    <Fact>
+    Public Sub Mnu_BenfordsLaw_ViaELambda_SkipsAListedWorkbookThatIsNotOpen()
+        Dim a = Amounts()
+        Run(a, "Mnu_BenfordsLaw", Sub(f) f.BeginInvoke(Sub()
+                                                           SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                           SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add("Closed.xlsx")
+                                                           SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                                                           SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                           AddIn.Ctl(Of Button)(f, "btnGenerate").PerformClick()
+                                                           If f.Visible Then f.Close()
+                                                       End Sub))
+        Dim sheets = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).ToArray()
+        Assert.Equal({"Sheet1", "Benfords Law"}, sheets)
+        ' Five of the ten amounts start with 1: 50% against 30.1%.
+        Assert.Equal("1|30.1|50", String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(a.Excel.ActiveWorkbook.Worksheets("Benfords Law").Cells(2, c).Value))))
+    End Sub
 End Class
