@@ -79,7 +79,7 @@ Public Class StatisticsTests
         Dim num As List(Of String) = Nothing, dates As List(Of String) = Nothing, text As List(Of String) = Nothing
         a.Press("Mnu_Statistics", Answers(
                 Sub(f)
-                    Check(f, "cb_NTotalRows", "Chk_AvgAllRecords", "cb_NNumberPositive", "cb_NNumberZeroValue", "cb_NRange", "Chk_DateFld", "Chk_CharacterFld")
+                    Check(f, "cb_NTotalRows", "Chk_AvgAllRecords", "cb_NNumberPositive", "cb_NNumberZeroValue", "cb_NRange", "cb_NNetvalue", "Chk_DateFld", "Chk_CharacterFld")
                     Click(f, "btn_Ok")
                 End Sub,
                 WhenLoaded(Sub(f)
@@ -89,11 +89,12 @@ Public Class StatisticsTests
                            End Sub)))
         Assert.True(num IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
         ' Amount 10, -4, 0, 30 and a blank: averages, sums and counts as Access gives them; maximum, minimum and range
-        ' are taken over the values above zero (30, 10, 20).
+        ' are taken over the values above zero (30, 10, 20); the net value is positives plus negatives (40 - 4).
         Assert.Equal({"STATISTICS|Amount", "Average of Positive Records|20.00", "Average of Negative Records|-4.00",
                       "Average of All Records|9.00", "No. of Positive Records ==>>|2", "Total No. of Records|5",
                       "No. of Null Value Records ==>>|1", "No. of Zero Value Records ==>>|1", "Sum of Negative Records|-4.00",
-                      "Sum of All Records|36.00", "Maximum Value ==>>|30.00", "Minimum Value ==>>|10.00", "Range|20.00"}, num)
+                      "Sum of All Records|36.00", "Maximum Value ==>>|30.00", "Minimum Value ==>>|10.00", "Netvalue|36",
+                      "Range|20.00"}, num)
         ' 5 Jan (Fri), 5 Feb (Mon), 5 Mar (Tue), 9 Mar (Sat), 10 Apr (Wed); the saved defaults tick these months and days.
         Assert.Equal({"STATISTICS|Booked", "Total No of Records|5", "Number of Null Value ==>>|0", "Earliest Date ==>>|05 Jan 2024",
                       "Latest Date ==>>|10 Apr 2024", "April ==>>|1", "October ==>>|0", "Monday ==>>|1", "Tuesday ==>>|1",
@@ -156,6 +157,45 @@ Public Class StatisticsTests
         Assert.True(sample IsNot Nothing, "no extraction result; messages: " & String.Join(" / ", a.Messages))
         ' Positives are 10 (Acme) and 30 (Cyan); the blank amount is Dyne's, the zero one Acme's.
         Assert.Equal({"Acme|10", "Cyan|30", "Dyne|", "Acme|0"}, sample.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
+    End Sub
+
+    ''' <summary>The null-value row of a date field samples the records whose date is blank; with the number type ticked
+    ''' but no number field, the export still adds the date sheet.</summary>
+    <Fact>
+    Public Sub Statistics_BlankDates_AreSampledByTheNullRowAndExported()
+        Dim a As New AddIn({"Party", "Booked"}, {"Acme", #2024-01-05#}, {"Bolt", Nothing}, {"Cyan", #2024-03-09#})
+        Dim until = Date.Now.AddSeconds(3)
+        While Date.Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        End While
+        Dim sample As List(Of String) = Nothing
+        a.Press("Mnu_Sampl_Statistics", Answers(
+                Sub(f)
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Numeric").Checked = False
+                    Check(f, "Chk_DateFld")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f) AddIn.Ctl(Of Button)(f, "btn_Sampling").PerformClick()),
+                Sub(f)
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                    g.Rows.Cast(Of DataGridViewRow).First(Function(r) CStr(r.Cells(0).Value) = "Number of Null Value ==>>").Cells("SamplingSize").Value = "1"
+                    Click(f, "ExtractButton")
+                End Sub,
+                Sub(f)
+                    sample = GridRows(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(sample IsNot Nothing, "no extraction result; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Bolt"}, sample.Skip(1).Select(Function(r) r.Split("|"c)(0)))
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        a.Press("Mnu_Statistics", Answers(
+                Sub(f)
+                    Check(f, "Chk_DateFld")
+                    Click(f, "btn_Ok")
+                End Sub,
+                WhenLoaded(Sub(f) AddIn.Ctl(Of Button)(f, "OK_Button").PerformClick())))
+        Assert.Contains("Date_Statistics", a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object).Select(Function(w) CStr(w.Name)))
     End Sub
 
     ''' <summary>With only the date type ticked, the result opens on the date tab; the number grid gets no statistics.</summary>
