@@ -54,6 +54,52 @@ Public Class ProfileTests
         Assert.Equal(3, grid.Count)
     End Sub
 
+    ''' <summary>Classify with a condition built in the filter dialog (the fx button): a date period, or a numeric row
+    ''' below the first, selects just its rows (weeks start on Sunday).</summary>
+    <Theory>
+    <InlineData(1, "Booked (D)", "today", "")>
+    <InlineData(1, "Booked (D)", "this week", "")>
+    <InlineData(1, "Booked (D)", "last week", "")>
+    <InlineData(1, "Booked (D)", "next month", "")>
+    <InlineData(5, "Amount (N)", "greater than", "30")>
+    Public Sub Mnu_Classify_WithAFilterDialogCondition_CountsOnlyTheRowsItSelects(row As Integer, field As String, op As String, value As String)
+        Dim t = Date.Today, sun = Date.Today.AddDays(1 - Weekday(Date.Today))
+        Dim days = {t, t.AddDays(1), t.AddDays(-1), sun, sun.AddDays(6), sun.AddDays(7), sun.AddDays(-1), t.AddMonths(1)}
+        Dim a As New AddIn({New Object() {"Party", "Amount", "Booked"}}.Concat(days.Select(Function(d, i) New Object() {"P" & i, 10 * i, d})).ToArray())
+        Dim want = days.Select(Function(d, i)
+                                   Select Case op
+                                       Case "today" : Return d = t
+                                       Case "this week" : Return d >= sun AndAlso d < sun.AddDays(7)
+                                       Case "last week" : Return d >= sun.AddDays(-7) AndAlso d < sun
+                                       Case "next month" : Return d.Month = t.AddMonths(1).Month
+                                       Case Else : Return 10 * i > 30
+                                   End Select
+                               End Function).ToArray()
+        Dim grid As List(Of String) = Nothing, condition As String = Nothing
+        a.Press("Mnu_Classify", Answers(
+                "Temp_Frm_Classify", Sub(f) f.BeginInvoke(Sub()
+                                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                                                                 AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "ConditionRange")
+                                                                 AddIn.Ctl(Of Button)(f, "CmdFX").PerformClick()
+                                                                 condition = AddIn.Ctl(Of TextBox)(f, "txtCondition").Text
+                                                                 Click(f, "cmdOK")
+                                                             End Sub),
+                "FrmAnaliticalFilter", Sub(f)
+                                           AddIn.Ctl(Of ComboBox)(f, "CboField" & row).SelectedItem = field
+                                           AddIn.Ctl(Of ComboBox)(f, "CboFilter" & row).SelectedItem = op
+                                           AddIn.Ctl(Of ComboBox)(f, "CboValue" & row).Text = value
+                                           Click(f, "buttonOK")
+                                       End Sub,
+                "FrmNavigate", Sub(f)
+                                   grid = GridRows(f)
+                                   f.Close()
+                               End Sub))
+        Assert.True(grid IsNot Nothing, condition & " gave no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal(Enumerable.Range(0, 8).Where(Function(i) want(i)).Select(Function(i) "P" & i).ToArray(),
+                     grid.Skip(1).Select(Function(l) l.Split("|"c)(0)).ToArray())
+    End Sub
+
     ''' <summary>The character-field jobs refuse a sheet with no character column, with the handler's own message.</summary>
     <Fact>
     Public Sub CharacterJobs_NoCharacterColumn_SayNoCharacterFieldAvailable()
@@ -159,6 +205,38 @@ Public Class ProfileTests
         Assert.Equal(3, grid.Count)
     End Sub
 
+    ''' <summary>A key value picked in the result re-stratifies that value's rows under the condition, as shares of the
+    ''' condition's count (4) and sum (230.4); South's 500 lies outside it, so no Upper Bound row.</summary>
+    <Theory>
+    <InlineData("Acme", "Strata 1 >=0 to <= 99|1|25|10.4|4.51/Strata 2 >=100 to <= 199|1|25|150|65.1")>
+    <InlineData("", "Strata 1 >=0 to <= 99|1|25|20|8.68")>
+    Public Sub Mnu_SatKeyfield_AKeyValue_CountsAndSumsItsRowsUnderTheCondition(key As String, expected As String)
+        Dim a As New AddIn({"Party Name", "Region", "Amount"}, {"Acme", "North", 10.4}, {"Bolt", "North", 50},
+                           {"Acme", "North", 150}, {"Acme", "South", 500}, {Nothing, "North", 20})
+        Dim grid As List(Of String) = Nothing
+        Dim first As List(Of String) = Nothing
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisStratKeyFieldAvailIndex").SelectedItem = "Party Name/A"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Region]='North'"
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    first = GridRows(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CBOKeyField").SelectedItem = key
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' The first grid, before a key value is picked, also keeps to the condition: no Upper Bound row, shares of 230.4.
+        Assert.Equal({"Strata 1 >=0 to <= 99|3|75|80.4|34.9", "Strata 2 >=100 to <= 199|1|25|150|65.1"}, first.Skip(1).ToArray())
+        Assert.Equal(expected.Split("/"c), grid.Skip(1).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Aging_TwoFld_CountsAndSumsEachDayBand()
         Dim a As New AddIn({"Party", "Billed", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
@@ -199,8 +277,11 @@ Public Class ProfileTests
         Assert.Equal({"Amount|Cnt_Amount|Sum_Amount", "10|1|10", "50|2|100", "100|2|200"}, grid)
     End Sub
 
-    <Fact>
-    Public Sub Mnu_KeyFiledSummarise_CountsAndTotalsPerKey()
+    ''' <summary>With a condition, counts, totals and shares cover only the rows that meet it.</summary>
+    <Theory>
+    <InlineData("", "Acme|3|60|130|68.42", "Bolt|2|40|60|31.57")>
+    <InlineData("Region = 'North'", "Acme|2|66.6666666666667|105|91.30", "Bolt|1|33.3333333333333|10|8.69")>
+    Public Sub Mnu_KeyFiledSummarise_CountsAndTotalsPerKey(condition As String, acme As String, bolt As String)
         Dim a As New AddIn(Rows())
         Dim grid As List(Of String) = Nothing
         a.Press("Mnu_KeyFiledSummarise",
@@ -209,6 +290,7 @@ Public Class ProfileTests
                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstAccuSelFlds"), "Amount")
                     AddIn.Ctl(Of CheckBox)(f, "chkBoxCount").Checked = True
                     AddIn.Ctl(Of CheckBox)(f, "chkBoxTotal").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = condition
                     Click(f, "buttonOK")
                 End Sub,
                 Sub(f)
@@ -216,9 +298,31 @@ Public Class ProfileTests
                     f.Close()
                 End Sub)
         Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
-        Assert.StartsWith("Acme|3|60|130|68.42", grid(1))
-        Assert.StartsWith("Bolt|2|40|60|31.57", grid(2))
+        Assert.StartsWith(acme, grid(1))
+        Assert.StartsWith(bolt, grid(2))
         Assert.Equal(3, grid.Count)
+    End Sub
+
+    ''' <summary>As eLambda runs it on the listed workbook and sheet: only the second numeric field, Qty, is ticked, and
+    ''' the shares are of the rows that meet the condition.</summary>
+    <Fact>
+    Public Sub Mnu_KeyFiledSummarise_ViaELambda_SumsTheTickedFieldUnderTheCondition()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 100, 1}, {"Bolt", 50, 2}, {"Acme", 25, 3})
+        a.Press("Mnu_KeyFiledSummarise",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstKeySelFlds"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstAccuSelFlds"), "Qty")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Qty > 1"
+                    Click(f, "buttonOK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("KeySummarise")
+        ' Qty > 1: Acme 3, Bolt 2; of 2 rows and 5.
+        Assert.Equal({"Party|Count_Qty|PercentageOfCount_Qty|Total_Qty|PercentageOfQty", "Acme|1|50|3|60", "Bolt|1|50|2|40"},
+                     Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
     <Fact>
@@ -272,6 +376,44 @@ Public Class ProfileTests
         Assert.Equal({"Party|Region|Amount|RunningTotal", "Acme|North|100|100", "Bolt|South|50|150", "Acme|South|25|175", "Bolt|North|10|185", "Acme|North|5|190"}, grid)
     End Sub
 
+    ''' <summary>A batch (eLambda) subtotal with growth factor on Sheet2, while Sheet1 (other regions) is active: the
+    ''' growth factor restarts at 1 on the first row of each of Sheet2's regions.</summary>
+    <Fact>
+    Public Sub Mnu_CumulativeTotal_BatchSubTotal_RestartsGrowthFactorAtEachGroupOfTheListedSheet()
+        Dim a As New AddIn(Rows())
+        Dim ws2 = a.Excel.ActiveWorkbook.Worksheets.Add(After:=a.Excel.ActiveWorkbook.Worksheets(1))
+        ws2.Name = "Sheet2"
+        Dim data = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "East", 10}, New Object() {"Bolt", "East", 20},
+                    New Object() {"Acme", "West", 40}, New Object() {"Bolt", "West", 60}}
+        For r = 0 To 4
+            For c = 0 To 2
+                ws2.Cells(r + 1, c + 1).Value = data(r)(c)
+            Next
+        Next
+        a.Excel.ActiveWorkbook.Save()
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        a.Press("Mnu_CumulativeTotal",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet2")
+                    f.BeginInvoke(Sub()
+                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisCumulativeTotal").SelectedItem = "Amount"
+                                      AddIn.Ctl(Of ComboBox)(f, "cboSortingOrder").SelectedItem = "Region/A"
+                                      AddIn.Ctl(Of CheckBox)(f, "Chk_GrowthFactor").Checked = True ' opens the sheet-location dialog
+                                      Click(f, "buttonOK")
+                                  End Sub)
+                End Sub,
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("CumulativeTotal")
+        ' Party|Region|Amount|RunningTotal|GrowthFactor: West's first row is 1, not 1 + (40 - 20) / 20.
+        Assert.Equal({"Acme|East|10|10|1", "Bolt|East|20|30|2", "Acme|West|40|40|1", "Bolt|West|60|100|1.5"},
+                     Enumerable.Range(2, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Column_Properties_CountsValidBlankAndUniqueCells()
         Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {"Bolt", Nothing, 50}, {"Acme", "South", 25})
@@ -288,6 +430,18 @@ Public Class ProfileTests
         Assert.True(grid IsNot Nothing, "no form; messages: " & String.Join(" / ", a.Messages))
         ' No., name, type, total, valid, blank, distinct (a blank counts as one distinct value).
         Assert.Equal({"1|Party|Character|3|3|0|2", "2|Region|Character|3|2|1|3", "3|Amount|Number|3|3|0|3"}, grid)
+        ' A yes/no column is no listed field, so the list holds Party and Amount: the grid shows the ticked fields.
+        a = New AddIn({"Party", "Paid", "Amount"}, {"Acme", True, 100}, {"Bolt", False, 50})
+        grid = Nothing
+        a.Press("Mnu_Column_Properties",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Clb_Fields"), "Party", "Amount")
+                    AddIn.Ctl(Of Button)(f, "Btn_LoadDetails").PerformClick()
+                    grid = AddIn.Ctl(Of DataGridView)(f, "Dgv_ColProperties").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                        Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Take(3).Select(Function(c) Convert.ToString(c.Value)))).ToList()
+                    f.Close()
+                End Sub)
+        Assert.Equal({"1|Party|Character", "2|Amount|Number"}, grid)
     End Sub
 
     <Fact>
