@@ -38,7 +38,7 @@ Partial Public Class FrmAnaliticalFilter
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
 
         ' Each comma-separated type list becomes an array of names, one per entry.
