@@ -176,6 +176,37 @@ Public Class Sampling2Tests
         Assert.Equal({"North|4|1000|18.1818181818182", "South|6|4500|81.8181818181818"}, got.Select(Function(r) String.Join("|", r)).ToArray())
     End Sub
 
+    ''' <summary>A pair added with the Difference button gives a column of the sum of Amount less Tax per group, once,
+    ''' also after an OK refused for having no summed field ticked.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_Classify_DifferencePairAddsTheSumOfTheDifference()
+        Dim a = Settled(New AddIn({"Region", "Amount", "Tax"}, {"North", 100, 10}, {"South", 50, 5}, {"North", 30, 3}))
+        Dim got As List(Of String()) = Nothing
+        a.Press("Mnu_Sampling_Classify", Then_(
+                Sub(f)
+                    Dim t As New Timer With {.Interval = 50}
+                    AddHandler t.Tick, Sub()
+                                           t.Stop()
+                                           Dim summed = AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds")
+                                           AddIn.Tick(summed, "Amount", "Tax")
+                                           summed.SelectedIndex = 0 ' refills the pick lists with the ticked fields
+                                           AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage3")
+                                           AddIn.Ctl(Of ListBox)(f, "ListBox1").SelectedItem = "Amount"
+                                           AddIn.Ctl(Of ListBox)(f, "ListBox2").SelectedItem = "Tax"
+                                           AddIn.Ctl(Of Button)(f, "Btn_Difference").PerformClick()
+                                           summed.SetItemChecked(0, False) : summed.SetItemChecked(1, False)
+                                           AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick() ' refused: no summed field
+                                           summed.SetItemChecked(0, True)
+                                           AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                       End Sub
+                    t.Start()
+                End Sub, "FrmNavigate",
+                Sub(f) got = Rows(f)))
+        Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
+        ' North: 130 - 13; South: 50 - 5.
+        Assert.Equal({"North|2|130|72.2222222222222|117", "South|1|50|27.7777777777778|45"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
     ''' <summary>Aging sampling buckets each amount by its age in days at the aging date.</summary>
     <Fact>
     Public Sub Mnu_Sampling_AgingSummary_SumsAmountsPerAgeBucket()
