@@ -8,7 +8,6 @@ Partial Public Class FrmAnalysisStatistics
         Me.DataGridViewCharStat.DefaultCellStyle.SelectionForeColor = Drawing.Color.Black
         Try
 
-            Me.DataGridViewCharStat.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             Me.DataGridViewCharStat.AllowUserToOrderColumns = True
             Me.DataGridViewCharStat.SelectionMode = DataGridViewSelectionMode.CellSelect
             Me.DataGridViewCharStat.AllowUserToAddRows = False
@@ -24,11 +23,12 @@ Partial Public Class FrmAnalysisStatistics
 
             Me.DataGridViewCharStat.ForeColor = gOptionsResultsGrid_ForeColor
             Me.DataGridViewCharStat.Font = gOptionsResultsGrid_Font
+            Me.DataGridViewCharStat.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
 
             Dim Line As Single
             Line = gOptionsMainGrid_GridLines
             ' Line is a Single, so each string here is compared as a number; 0, 1 and 2 all give
-            ' Raised, and any value outside 0 to 10 gives Custom.
+            ' Raised, and any value outside 0 to 10 gives Single.
             If Line = "0" Then
                 Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf Line = "1" Then
@@ -52,7 +52,7 @@ Partial Public Class FrmAnalysisStatistics
             ElseIf Line = "10" Then
                 Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End If
 
             ' Each column is cast to DataGridViewTextBoxColumn, so a column of another class, or

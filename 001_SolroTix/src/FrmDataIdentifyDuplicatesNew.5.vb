@@ -311,6 +311,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
 		If Chk_3DReports.Checked = True Then
 			If gCFDate.Count = 0 Then
 				MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+				Chk_3DReports.Checked = False
 			Else
 				Rb_ResultForm.Checked = False
 				Rb_ResultForm.Enabled = False

@@ -75,13 +75,16 @@ Partial Class FrmDataIdentifyDuplicatesNew
         Else
             GrandTotalAddress = Nothing
             ' xlPart matches any cell that contains "Grand Total". The search starts after A1, so
-            ' A1 itself is checked last.
-            Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlPart _
-                               , LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-            GrandTotalAddress = Globals.ThisAddIn.Application.Selection.Address ' Check for Cells with contents, merged and formatted
-            GrandTotalAddress = GlobalVariable1.REMOVEALPHA(GrandTotalAddress)
-            Globals.ThisAddIn.Application.Columns(GrandTotalAddress & ":" & GrandTotalAddress & "").Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            ' A1 itself is checked last. With no match no column is deleted.
+            Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlPart _
+                               , LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+            If GrandTotalCell IsNot Nothing Then
+                GrandTotalCell.Select()
+                GrandTotalAddress = Globals.ThisAddIn.Application.Selection.Address ' Check for Cells with contents, merged and formatted
+                GrandTotalAddress = GlobalVariable1.REMOVEALPHA(GrandTotalAddress)
+                Globals.ThisAddIn.Application.Columns(GrandTotalAddress & ":" & GrandTotalAddress & "").Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         End If
 

@@ -322,6 +322,11 @@ Public Class FrmDataIdentifyUniquesNew
                                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(SheetFileName & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
                                 End Try
 
                                 Try
@@ -458,9 +463,10 @@ Public Class FrmDataIdentifyUniquesNew
     End Sub
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then
-            ' Returning here leaves the box checked with the result options unchanged.
+            ' Without a date field the box is unchecked again.
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             End If
 
@@ -960,7 +966,11 @@ Public Class FrmDataIdentifyUniquesNew
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(SheetFileName & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                                                 End If
                                             Catch ex As Exception
-
+                                                EndProgressBar()
+                                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                                MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Exit Sub
                                             End Try
 
                                             Try

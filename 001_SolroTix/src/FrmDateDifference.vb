@@ -660,6 +660,7 @@ RestoreExcelSettings:
         If Me.Chk_3DReports.Checked = True Then 'Invoke Form 3DMonthly- business decision-Add to Saved Template 
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
             Else
                 Rb_ResultForm.Checked = False
                 Rb_ResultForm.Enabled = False
@@ -956,12 +957,15 @@ RestoreExcelSettings:
         Else
             Dim dfcol As String = Nothing
             ' LookAt xlPart also matches any header that contains "Grand Total". If nothing
-            ' matches, Find returns Nothing and Select throws into the Catch of PivotTableMacro.
-            Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlPart, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False).Select()
-            dfcol = Globals.ThisAddIn.Application.Selection.Address
-            dfcol = REMOVEALPHA(dfcol)
-            Globals.ThisAddIn.Application.Columns("" & dfcol & ":" & dfcol & "").Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            ' matches, Find returns Nothing and no column is deleted.
+            Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlPart, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False)
+            If GrandTotalCell IsNot Nothing Then
+                GrandTotalCell.Select()
+                dfcol = Globals.ThisAddIn.Application.Selection.Address
+                dfcol = REMOVEALPHA(dfcol)
+                Globals.ThisAddIn.Application.Columns("" & dfcol & ":" & dfcol & "").Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         End If
 

@@ -350,7 +350,11 @@ Public Class FrmGAPSCharacter
                                     End If
 
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
                                 End Try
                                 Try
 
@@ -761,7 +765,11 @@ ylp:
                                                 End If
 
                                             Catch ex As Exception
-
+                                                EndProgressBar()
+                                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                                MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Exit Sub
                                             End Try
                                             Try
 

@@ -626,11 +626,10 @@ linkmethod:
                 eLamb_WBName = eLambda_WorkbookNames(eLambdaCount).ToString()
 
                 Try
-                    ' If no window has this name, the previous workbook stays active and is the
-                    ' one processed.
+                    ' If no window has this name, the workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(eLamb_WBName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 ' s is the connection source for the queries, so it must point at the workbook
                 ' whose sheets are read next.

@@ -141,7 +141,7 @@ Partial Public Class FrmNavigate
                             ' fails, the raw value is written.
                             If Str2.Contains(".") Then
                                 Try
-                                    Dim st As String = CDec(Str2)
+                                    Dim st As Decimal = CDec(Str2)
                                     DataGridView1.Rows(iCtr).Cells(iCtr2).Value = String.Format("{0:n}", st)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(iCtr + 2, iCtr2 + 1) = DataGridView1.Rows(iCtr).Cells(iCtr2).Value
                                 Catch ex As Exception

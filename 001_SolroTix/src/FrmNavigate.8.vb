@@ -211,7 +211,7 @@ Partial Public Class FrmNavigate
                         ' copy below picks that up.
                         If vl.Contains(".") Then
 
-                            Dim sd1 As String = CDec(vl)
+                            Dim sd1 As Decimal = CDec(vl)
                             DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", sd1)
 
                             ' These cell-by-cell writes cover the same range as the paste below,

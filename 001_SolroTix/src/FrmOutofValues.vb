@@ -236,7 +236,11 @@ GoTolblEnd:
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(ToPath & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
                                 End If
                             Catch ex As Exception
-
+                                EndProgressBar()
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
                             End Try
                             Try
                                 If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -427,6 +431,7 @@ GoTolblEnd: 'GotoLabel to end program
         If Chk_3DReports.Checked = True Then
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             End If
             Rb_ResultForm.Checked = False
@@ -801,7 +806,11 @@ Lblend:
                                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(ToPath & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
                                         End If
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Exit Sub
                                     End Try
                                     Try
                                         If ExcelSheetLoc_NewWB = "New_WB" Then

@@ -837,6 +837,7 @@ Public Class FrmQueryByValues
         If Chk_3DReports.Checked = True Then
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             Else
                 Dim Frm3D As New Frm_3DMonthlyReports
@@ -1088,12 +1089,15 @@ Public Class FrmQueryByValues
                      SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext,
                      MatchCase:=False,
                      SearchFormat:=False)
-            findCell.Select()
+            ' With no match, Find returns Nothing and no column is deleted.
+            If findCell IsNot Nothing Then
+                findCell.Select()
 
-            StartAddress = Globals.ThisAddIn.Application.Selection.Address
-            StartAddress = REMOVEALPHA(StartAddress)
-            Globals.ThisAddIn.Application.Columns(StartAddress & ":" & StartAddress & "").Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=Microsoft.Office.Interop.Excel.XlDirection.xlToLeft)
+                StartAddress = Globals.ThisAddIn.Application.Selection.Address
+                StartAddress = REMOVEALPHA(StartAddress)
+                Globals.ThisAddIn.Application.Columns(StartAddress & ":" & StartAddress & "").Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=Microsoft.Office.Interop.Excel.XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         End If
 

@@ -200,12 +200,16 @@ Public Class FrmSequence
 
                                     End If
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Exit Sub
                                 End Try
                                 ' Switches back to the source workbook by name to delete the
                                 ' listed sheets, with alerts off to skip Excel's confirmation.
                                 ' Then the exported workbook is activated again. Failures in
-                                ' either block are swallowed so the resets below still run.
+                                ' this block are swallowed so the resets below still run.
                                 Try
                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                         Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
@@ -747,7 +751,11 @@ Public Class FrmSequence
 
                                             End If
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Exit Sub
                                         End Try
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then

@@ -1212,6 +1212,7 @@ Public Class FrmSplitSheetByDate
                 Try
                     Globals.ThisAddIn.Application.Windows(WorkbookName).Activate()
                 Catch Ex As Exception
+                    Continue For
                 End Try
 
 

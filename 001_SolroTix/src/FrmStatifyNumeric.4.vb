@@ -42,10 +42,10 @@ Partial Public Class FrmStatifyNumeric
                     X = dgIntervals.Rows.Add()
                     I0 = X
                     Count = Count + 1
-                    ' The 50th row clears the grid and aborts, so a completed fill holds at most
-                    ' 49 bands. This cap also ends the loop when a zero increment never advances
+                    ' The 51st row clears the grid and aborts, so a completed fill holds at most
+                    ' 50 bands. This cap also ends the loop when a zero increment never advances
                     ' i.
-                    If (Count >= 50) Then
+                    If (Count > 50) Then
                         dgIntervals.Rows.Clear()
                         MessageBox.Show("Stratification cannot be set for more than 50 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub

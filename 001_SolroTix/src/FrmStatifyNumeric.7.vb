@@ -121,14 +121,18 @@ Partial Public Class FrmStatifyNumeric
             If Chk_ColumnTotal.Checked = True Then
             Else
                 Dim UsedRangeFirstColumn As String
-                ' Without counts there is a single "Grand Total" column to remove.
-                Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", after:=Globals.ThisAddIn.Application.ActiveCell,
+                ' Without counts there is a single "Grand Total" column to remove. If no cell
+                ' matches, Find returns Nothing and no column is deleted.
+                Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", after:=Globals.ThisAddIn.Application.ActiveCell,
                        LookIn:=XlFindLookIn.xlFormulas, lookat:=XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows,
-                       searchdirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-                UsedRangeFirstColumn = Globals.ThisAddIn.Application.Selection.Address
-                UsedRangeFirstColumn = REMOVEALPHA(UsedRangeFirstColumn)
-                Globals.ThisAddIn.Application.Columns(UsedRangeFirstColumn & ":" & UsedRangeFirstColumn & "").Select()
-                Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+                       searchdirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If GrandTotalCell IsNot Nothing Then
+                    GrandTotalCell.Select()
+                    UsedRangeFirstColumn = Globals.ThisAddIn.Application.Selection.Address
+                    UsedRangeFirstColumn = REMOVEALPHA(UsedRangeFirstColumn)
+                    Globals.ThisAddIn.Application.Columns(UsedRangeFirstColumn & ":" & UsedRangeFirstColumn & "").Select()
+                    Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+                End If
                 Globals.ThisAddIn.Application.Range("A1").Select()
             End If
         End If

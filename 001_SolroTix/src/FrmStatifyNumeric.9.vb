@@ -179,10 +179,10 @@ Partial Public Class FrmStatifyNumeric
             For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim eLambda_WorkbookName As String = eLambda_WorkbookNames.Item(i).ToString
                 Try
-                    ' If activation fails, the error is ignored and s takes whichever workbook is
-                    ' active.
+                    ' If activation fails, the workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(eLambda_WorkbookName & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim sheets As New ArrayList

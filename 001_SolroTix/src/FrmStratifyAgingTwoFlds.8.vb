@@ -143,12 +143,15 @@ Partial Public Class FrmStratifyAgingTwoFlds
                 Dim RAddress As String = Nothing
 
                 ' The first match by rows from A1 decides which column is deleted. A "Grand
-                ' Total" text higher up wins over the intended one.
-                Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-                RAddress = Globals.ThisAddIn.Application.Selection.Address()
-                RAddress = REMOVEALPHA(RAddress)
-                Globals.ThisAddIn.Application.Columns(RAddress & ":" & RAddress & "").Select()
-                Globals.ThisAddIn.Application.Selection.Delete(Shift:=Microsoft.Office.Interop.Excel.XlDirection.xlToLeft)
+                ' Total" text higher up wins over the intended one. With no match none is.
+                Dim GrandTotalCell As Microsoft.Office.Interop.Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If GrandTotalCell IsNot Nothing Then
+                    GrandTotalCell.Select()
+                    RAddress = Globals.ThisAddIn.Application.Selection.Address()
+                    RAddress = REMOVEALPHA(RAddress)
+                    Globals.ThisAddIn.Application.Columns(RAddress & ":" & RAddress & "").Select()
+                    Globals.ThisAddIn.Application.Selection.Delete(Shift:=Microsoft.Office.Interop.Excel.XlDirection.xlToLeft)
+                End If
                 Globals.ThisAddIn.Application.Range("A1").Select()
             End If
         End If

@@ -145,10 +145,10 @@ Partial Public Class FrmStratifyAgingTwoFlds
                     For ms As Integer = 0 To eLambda_WorkbookNames.Count - 1
                         Dim wbkname As String = eLambda_WorkbookNames(ms).ToString
                         Try
-                            ' If activation fails, the steps below act on whichever workbook is
-                            ' active.
+                            ' If activation fails, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(wbkname).Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim wsn As New ArrayList

@@ -159,7 +159,9 @@ Partial Public Class FrmTopToLastXRecords
                 ' A minimum of 0 yields #DIV/0!, which the Replace step further down turns into 0.
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(("B2:G" & lastrow) & ""))
+                ' With one data row there is nothing to fill, and Excel refuses a fill onto the
+                ' source range itself.
+                If lastrow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(("B2:G" & lastrow) & ""))
                 Globals.ThisAddIn.Application.Range(("B2:G" & lastrow) & "").Select()
                 Try
                     ' Replacing the formulas with their values keeps the results fixed when
@@ -239,10 +241,15 @@ Partial Public Class FrmTopToLastXRecords
 
         '' '' ''Apply function to replace #DIV/0
         Try
-            Globals.ThisAddIn.Application.Columns("B:H").Select()
-            Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", LookAt:=Excel.XlLookAt.xlPart, _
-                SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, _
-                SearchFormat:=False, ReplaceFormat:=False)
+            ' Only the statistic columns that remain, from B on, are searched. Without a group-by
+            ' there are none.
+            If gReGroupBy <> "" Then
+                Dim nStats As Integer = If(Chk_Count.Checked = False, 0, 1) + If(Chk_Sum.Checked = False, 0, 1) + If(Chk_Average.Checked = False, 0, 1) + If(Chk_Minimum.Checked = False, 0, 1) + If(Chk_Maximum.Checked = False, 0, 1) + If(Chk_MVF.Checked = False, 0, 1)
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(2).Resize(ColumnSize:=nStats).Select()
+                Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", LookAt:=Excel.XlLookAt.xlPart, _
+                    SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, _
+                    SearchFormat:=False, ReplaceFormat:=False)
+            End If
         Catch ex As Exception
 
         End Try
@@ -321,6 +328,7 @@ Partial Public Class FrmTopToLastXRecords
             If GlobalVariable1.gCFDate.Count = 0 Then
                 System.Windows.Forms.MessageBox.Show("No Date Field Available", "eCAAT", _
                               MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             End If
             Dim FrmMonth As New Frm_3DMonthlyReports

@@ -135,15 +135,18 @@ Partial Public Class FrmTopToLastXRecords
         Else
             Dim ColAddress As String
             ColAddress = Nothing
-            ' A cell containing "Grand Total" must exist, because xlPart also matches longer text
-            ' and Find gives Nothing when nothing matches.
-            Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart,
+            ' xlPart also matches longer text. Find gives Nothing when nothing matches, and then
+            ' no column is deleted.
+            Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart,
             LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows,
-            SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-            ColAddress = Globals.ThisAddIn.Application.Selection.Address
-            ColAddress = REMOVEALPHA(ColAddress)
-            Globals.ThisAddIn.Application.Columns(ColAddress & ":" & ColAddress & "").Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+            SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+            If GrandTotalCell IsNot Nothing Then
+                GrandTotalCell.Select()
+                ColAddress = Globals.ThisAddIn.Application.Selection.Address
+                ColAddress = REMOVEALPHA(ColAddress)
+                Globals.ThisAddIn.Application.Columns(ColAddress & ":" & ColAddress & "").Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         End If
 

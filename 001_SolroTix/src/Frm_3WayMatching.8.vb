@@ -64,7 +64,7 @@ Partial Public Class Frm_3WayMatching
                     If ColStr.Contains(".") = True Then
                         ' Text with a "." that CDec cannot parse also lands in the Catch. This
                         ' branch overwrites the grid cell itself, not only the sheet.
-                        Dim DecimalVal As String = CDec(ColStr)
+                        Dim DecimalVal As Decimal = CDec(ColStr)
                         DataGridView2.Rows(i).Cells(KE).Value = String.Format("{0:n}", DecimalVal)
                         Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, KE + 1) = DataGridView2.Rows(i).Cells(KE).Value
                     Else

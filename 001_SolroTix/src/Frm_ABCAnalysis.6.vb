@@ -52,6 +52,13 @@ Partial Public Class Frm_ABCAnalysis
             Ary_Min.Clear()
             Ary_Max.Clear()
 
+            ' Variances needs a numeric threshold; without one no group can be compared.
+            If Chk_Variances.Checked = True AndAlso Not IsNumeric(txt_Resultcondition.Text) Then
+                MessageBox.Show("Enter a numeric threshold for Variances.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                FinResult.Tables.Add(SamplingDataAdapter)
+                Return FinResult
+            End If
+
             'This helps to get the value of the selected field
             For r As Integer = 0 To (DataGridView1.Rows.Count) - 1
 

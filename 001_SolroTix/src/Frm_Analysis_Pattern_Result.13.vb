@@ -55,7 +55,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                             Try
                                 ' Only values containing "." are tried as decimals. If conversion
                                 ' fails, the Catch writes the value unchanged.
-                                Dim Value As String = CDec(special_char)
+                                Dim Value As Decimal = CDec(special_char)
                                 DataGridView10.Rows(Row).Cells(x).Value = String.Format("{0:n}", Value)
 
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(Row + 2, x + 1) = DataGridView10.Rows(Row).Cells(x).Value

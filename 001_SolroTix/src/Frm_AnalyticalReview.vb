@@ -544,11 +544,10 @@ Public Class Frm_AnalyticalReview
                 Dim WorkBookName As String = eLambda_WorkbookNames(NMP).ToString
                 Try
 
-                    ' If activation fails, the error is ignored and whichever workbook is already
-                    ' active gets processed.
+                    ' If activation fails, the workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(WorkBookName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim eListWorkBook As New ArrayList

@@ -8,10 +8,10 @@ Partial Public Class Frm_CharacterAnalysis
 
     Private Sub Chk_3DReports_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then
-            ' With no date field the box stays checked but the output options are left as they
-            ' were.
+            ' With no date field the box is unchecked again.
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             End If
             Rb_ResultForm.Checked = False

@@ -137,16 +137,19 @@ Partial Public Class Frm_CharacterAnalysis
 
         Dim GrandTotalColumnHead As String = Nothing
         ' The search starts after A1 and matches partial text. Find returns Nothing when no cell
-        ' matches, so "Grand Total" must be present.
-        Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, _
+        ' matches, and then no column is deleted.
+        Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, _
              LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, _
              SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, _
-            SearchFormat:=False).Select()
-        GrandTotalColumnHead = Globals.ThisAddIn.Application.Selection.Address
-        GrandTotalColumnHead = REMOVEALPHA(GrandTotalColumnHead)
+            SearchFormat:=False)
+        If GrandTotalCell IsNot Nothing Then
+            GrandTotalCell.Select()
+            GrandTotalColumnHead = Globals.ThisAddIn.Application.Selection.Address
+            GrandTotalColumnHead = REMOVEALPHA(GrandTotalColumnHead)
 
-        Globals.ThisAddIn.Application.Columns("" & GrandTotalColumnHead & ":" & GrandTotalColumnHead & "").Select()
-        Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+            Globals.ThisAddIn.Application.Columns("" & GrandTotalColumnHead & ":" & GrandTotalColumnHead & "").Select()
+            Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlToLeft)
+        End If
         Globals.ThisAddIn.Application.Range("A1").Select()
 SkipTime:
 

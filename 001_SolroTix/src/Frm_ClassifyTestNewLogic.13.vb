@@ -61,6 +61,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
     Private Sub ListBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox2.SelectedIndexChanged
         Try
+            If ListBox2.SelectedIndex = -1 Then Exit Sub
             ' A second field is accepted only once the text holds an operator; any operator
             ' anywhere in the text passes, not just the last token.
             If Txt_SelectedComputeCond.Text.Contains("+") = True Or Txt_SelectedComputeCond.Text.Contains("-") = True Or Txt_SelectedComputeCond.Text.Contains("*") = True Or Txt_SelectedComputeCond.Text.Contains("/") = True Then

@@ -342,14 +342,13 @@ Partial Public Class Frm_ClusterAnalysis
 
                     End Try
 
-                    ' If activating the window fails, the error is ignored and the workbook that
-                    ' was already active is processed instead.
+                    ' If activating the window fails, that workbook is skipped.
                     For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                         Dim wbn As String = eLambda_WorkbookNames(i).ToString
                         Try
                             Globals.ThisAddIn.Application.Windows(wbn).Activate()
                         Catch ex As Exception
-
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim wkcArrayList As New ArrayList

@@ -52,7 +52,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                             ' writing the raw cell value.
                             If ExtCellText.Contains(".") Then
                                 Try
-                                    Dim ExtCellText1 As String = CDec(ExtCellText)
+                                    Dim ExtCellText1 As Decimal = CDec(ExtCellText)
                                     DataGridView10.Rows(xx).Cells(iii).Value = String.Format("{0:n}", ExtCellText1)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells((xx) + 2, iii + 1) = DataGridView10.Rows(xx).Cells(iii).Value
                                 Catch ex As Exception

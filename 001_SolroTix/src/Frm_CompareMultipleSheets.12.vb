@@ -107,7 +107,7 @@ Partial Public Class Frm_CompareMultipleSheets
 
                             If myCell.Contains(".") Then
                                 Try
-                                    Dim cc As String = CDec(myCell)
+                                    Dim cc As Decimal = CDec(myCell)
                                     newFrmNavigate.DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", cc)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, j + 1) = newFrmNavigate.DataGridView1.Rows(i).Cells(j).Value
                                 Catch ex As Exception

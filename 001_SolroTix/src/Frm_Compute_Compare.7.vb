@@ -126,6 +126,7 @@ Partial Public Class Frm_Compute_Compare
 
     Private Sub ListBox2_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox2.SelectedIndexChanged
         Try
+            If ListBox2.SelectedIndex = -1 Then Exit Sub
             ' Operands from ListBox2 are accepted only once the expression contains at least one
             ' of + - * /.
             If (Txt_SelectedComputeCond.Text.Contains("+")) Or (Txt_SelectedComputeCond.Text.Contains("-")) Or (Txt_SelectedComputeCond.Text.Contains("*")) Or (Txt_SelectedComputeCond.Text.Contains("/")) Then

@@ -252,10 +252,10 @@ Partial Public Class Frm_ExceptionReport
 
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked Then
-            ' Monthly 3D reports need a date field. Without one, the box stays checked and the
-            ' output options are not changed.
+            ' Monthly 3D reports need a date field. Without one, the box is unchecked again.
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             Else
                 ' 3D reports always write to a worksheet, so both output choices are locked to

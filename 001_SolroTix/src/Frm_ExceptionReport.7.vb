@@ -50,14 +50,17 @@ Partial Public Class Frm_ExceptionReport
         Else
             Dim strColumn As String = Nothing
             ' The search starts after the A1 cell and runs by rows, so a match in the header row
-            ' is found before any in the data rows.
-            Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:= _
+            ' is found before any in the data rows. With no match no column is deleted.
+            Dim GrandTotalCell As Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:= _
         XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:= _
-        XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-            strColumn = Globals.ThisAddIn.Application.Selection.Address
-            strColumn = REMOVEALPHA(strColumn)
-            Globals.ThisAddIn.Application.Columns(strColumn & ":" & strColumn).Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+        XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+            If GrandTotalCell IsNot Nothing Then
+                GrandTotalCell.Select()
+                strColumn = Globals.ThisAddIn.Application.Selection.Address
+                strColumn = REMOVEALPHA(strColumn)
+                Globals.ThisAddIn.Application.Columns(strColumn & ":" & strColumn).Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         End If
         Dim strUsedRange As String = Nothing

@@ -735,10 +735,10 @@ RestoreAlerts:
             Dim SelWb_ToBind As String = eLambda_WorkbookNames(t).ToString
 
             Try
-                ' If activation fails, the loop goes on with whichever workbook is active.
+                ' If activation fails, the workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(SelWb_ToBind).Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
 
 

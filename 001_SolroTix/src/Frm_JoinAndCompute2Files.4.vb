@@ -305,6 +305,7 @@ Partial Public Class Frm_JoinAndCompute2Files
 
     Private Sub ListBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox2.SelectedIndexChanged
         Try
+            If ListBox2.SelectedIndex = -1 Then Exit Sub
             ' Any operator anywhere in the text is enough, so an operator must be added before a B
             ' term, e.g. "A.Total_Amount - B.Total_Amount".
             If Txt_SelectedComputeCond.Text.Contains("+") Or Txt_SelectedComputeCond.Text.Contains("-") Or Txt_SelectedComputeCond.Text.Contains("*") Or Txt_SelectedComputeCond.Text.Contains("/") Then

@@ -68,14 +68,17 @@ Partial Public Class Frm_MIS_3D
 
             If Chk_SummarizedFlds.CheckedItems.Count = 1 Then
                 ' Searches formulas for a partial, case-insensitive match starting after the
-                ' active cell. If the text is absent, Find returns Nothing and the Select call
-                ' raises an error.
-                Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
-                 SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-                ActCell = Globals.ThisAddIn.Application.Selection.Address
-                ActCell = REMOVEALPHA(ActCell)
-                Globals.ThisAddIn.Application.Columns(ActCell & ":" & ActCell).Select()
-                Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+                ' active cell. If the text is absent, Find returns Nothing and no column is
+                ' deleted.
+                Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas,
+                 SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If GrandTotalCell IsNot Nothing Then
+                    GrandTotalCell.Select()
+                    ActCell = Globals.ThisAddIn.Application.Selection.Address
+                    ActCell = REMOVEALPHA(ActCell)
+                    Globals.ThisAddIn.Application.Columns(ActCell & ":" & ActCell).Select()
+                    Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+                End If
                 Globals.ThisAddIn.Application.Range("A1").Select()
 
             Else

@@ -69,6 +69,13 @@ Partial Public Class Frm_MVF
             Ary_Min.Clear()
             Ary_Max.Clear()
 
+            ' Variances needs a numeric threshold; without one no group can be compared.
+            If Chk_Variances.Checked = True AndAlso Not IsNumeric(txt_Resultcondition.Text) Then
+                MessageBox.Show("Enter a numeric threshold for Variances.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
+                Return Extract_Result_from_CDs
+            End If
+
             For i = 0 To DataGridView1.Rows.Count - 1
                 CelValue = DataGridView1.Rows(i).Cells(0).Value
                 Dim CntValue = DataGridView1.Rows(i).Cells(0).Value

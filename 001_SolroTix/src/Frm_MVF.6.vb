@@ -137,8 +137,9 @@ Partial Public Class Frm_MVF
 
             Globals.ThisAddIn.Application.Range("B2:G2").Select()
 
-            ' Relative R1C1 references make each filled row read only its own data.
-            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & LastRow & ""))
+            ' Relative R1C1 references make each filled row read only its own data. With one data
+            ' row there is nothing to fill, and Excel refuses a fill onto the source range itself.
+            If LastRow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & LastRow & ""))
 
             Globals.ThisAddIn.Application.Range("B2:G" & LastRow & "").Select()
             Try
@@ -199,7 +200,9 @@ Partial Public Class Frm_MVF
         End Try
         Try
             'Replace "#DIV/0!" by "0"
-            Globals.ThisAddIn.Application.Columns("B:H").Select()
+            ' Only the statistic columns that remain, from B on, are searched.
+            Dim nStats As Integer = If(Chk_Count.Checked = False, 0, 1) + If(Chk_Sum.Checked = False, 0, 1) + If(Chk_Average.Checked = False, 0, 1) + If(Chk_Minimum.Checked = False, 0, 1) + If(Chk_Maximum.Checked = False, 0, 1) + If(Chk_MVF.Checked = False, 0, 1)
+            Globals.ThisAddIn.Application.ActiveSheet.Columns(2).Resize(ColumnSize:=nStats).Select()
             ' AVERAGE of a row with no numbers, and MVF with a zero minimum, leave #DIV/0!. With
             ' xlPart, any cell containing that text becomes 0.
             Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", _

@@ -141,10 +141,10 @@ Partial Public Class Frm_NumberAnalysis
 
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then
-            ' 3D reports need at least one date field. Without one, the box stays checked but the
-            ' output options are left as they were.
+            ' 3D reports need at least one date field. Without one, the box is unchecked again.
             If gCFDate.Count = 0 Then
                 MessageBox.Show("No Date Field Available", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Chk_3DReports.Checked = False
                 Exit Sub
             End If
             Rb_ResultForm.Checked = False

@@ -384,6 +384,7 @@ Partial Public Class Frm_NumericAnalysis
         If Rb_SingleFld.Checked = True Then
             Rb_StratifySumOfTwoFlds.Checked = False
             Rb_Sum2Flds.Checked = False
+            If Not cboFieldToStratify.Enabled Then ReloadFieldCombos()
             cboFieldToStratify.Enabled = True
             cboFieldToTotal.Enabled = True
         End If
@@ -396,8 +397,8 @@ Partial Public Class Frm_NumericAnalysis
             Rb_SingleFld.Checked = False
             Rb_Sum2Flds.Checked = False
 
-            ' Errors from the dialog are ignored, so the combos are still reduced to the single
-            ' combined field.
+            ' Errors from the dialog are ignored. If it set no combined field, the form goes back
+            ' to a single field.
             Try
 
                 Dim Frm As New Frm_StratifySumOfTwoFlds
@@ -406,6 +407,10 @@ Partial Public Class Frm_NumericAnalysis
             Catch ex As Exception
 
             End Try
+            If StratifySumOfTwoFlds Is Nothing Then
+                Rb_SingleFld.Checked = True
+                Exit Sub
+            End If
 
             cboFieldToStratify.Items.Clear()
             cboFieldToTotal.Items.Clear()
@@ -437,10 +442,28 @@ Partial Public Class Frm_NumericAnalysis
         If Rb_Sum2Flds.Checked = True Then
             Rb_SingleFld.Checked = False
             Rb_StratifySumOfTwoFlds.Checked = False
+            If Not cboFieldToStratify.Enabled Then ReloadFieldCombos()
             cboFieldToStratify.Enabled = True
             cboFieldToTotal.Enabled = True
         End If
 
+    End Sub
+
+    Private Sub ReloadFieldCombos()
+        cboFieldToStratify.Items.Clear()
+        cboFieldToTotal.Items.Clear()
+        cboFieldToStratify.Items.Add("None")
+        For I As Integer = 0 To gCFMoney.Count - 1
+            cboFieldToStratify.Items.Add(gCFMoney.Item(I))
+            cboFieldToTotal.Items.Add(gCFMoney.Item(I))
+        Next
+        cboFieldToTotal.Items.Add("None")
+        For I As Integer = 0 To gCFNum.Count - 1
+            cboFieldToStratify.Items.Add(gCFNum.Item(I))
+            cboFieldToTotal.Items.Add(gCFNum.Item(I))
+        Next
+        cboFieldToStratify.SelectedIndex = 0
+        cboFieldToTotal.SelectedIndex = 0
     End Sub
 
 

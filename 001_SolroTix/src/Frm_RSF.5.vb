@@ -72,6 +72,14 @@ Partial Public Class Frm_RSF
             Ary_Avg.Clear()
             Ary_Min.Clear()
             Ary_Max.Clear()
+
+            ' Variances needs a numeric threshold; without one no group can be compared.
+            If Chk_Variances.Checked = True AndAlso Not IsNumeric(txt_Resultcondition.Text) Then
+                MessageBox.Show("Enter a numeric threshold for Variances.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
+                Return Extract_Result_from_CDs
+            End If
+
             For s As Integer = 0 To DataGridView1.Rows.Count - 1
                 CelValue = DataGridView1.Rows(s).Cells(0).Value
                 Dim aryValue As Object = DataGridView1.Rows(s).Cells(0).Value

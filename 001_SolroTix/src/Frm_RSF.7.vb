@@ -112,8 +112,9 @@ Partial Public Class Frm_RSF
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
             Globals.ThisAddIn.Application.Range("B2:G2").Select()
             ' The row-2 formulas are filled down to every used row; their relative references
-            ' follow each row.
-            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & rowcount))
+            ' follow each row. With one data row there is nothing to fill, and Excel refuses a
+            ' fill onto the source range itself.
+            If rowcount > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & rowcount))
             Globals.ThisAddIn.Application.Range("B2:G" & rowcount).Select()
             Try
                 ' Formulas become values here so that deleting summary columns later cannot turn
@@ -166,9 +167,9 @@ Partial Public Class Frm_RSF
         Catch ex As Exception
         End Try
         Try
-            ' B:H covers the summary columns. After deletions it can also cover data columns that
-            ' have moved left.
-            Globals.ThisAddIn.Application.Columns("B:H").Select()
+            ' Only the summary columns that remain, from B on, are searched.
+            Dim nStats As Integer = If(Chk_Count.Checked = False, 0, 1) + If(Chk_Sum.Checked = False, 0, 1) + If(Chk_Average.Checked = False, 0, 1) + If(Chk_Minimum.Checked = False, 0, 1) + If(Chk_Maximum.Checked = False, 0, 1) + If(Chk_MVF.Checked = False, 0, 1)
+            Globals.ThisAddIn.Application.ActiveSheet.Columns(2).Resize(ColumnSize:=nStats).Select()
             Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:= _
                         Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, _
                         ReplaceFormat:=False)

@@ -991,7 +991,7 @@ SaveWorkbook:
                             sVal = f1.DataGridView1.Rows(i).Cells(j).Value.ToString
                             If sVal.Contains(".") Then
                                 Try
-                                    Dim tt As String = CDec(sVal)
+                                    Dim tt As Decimal = CDec(sVal)
                                     f1.DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", tt)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, j + 1).value = f1.DataGridView1.Rows(i).Cells(j).Value
                                 Catch ex As Exception

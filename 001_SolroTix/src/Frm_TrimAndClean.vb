@@ -303,10 +303,10 @@ Public Class Frm_TrimAndClean
                     '''''''''''''''''''ACTIVE WORKBOOK''''''''''''''''''''''''''''''''''''''''
                     Try
                         ' The workbook is reached through its window name. If no window has this
-                        ' name, the error is swallowed and the code below works on whichever
-                        ' workbook is active.
+                        ' name, the workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(wname & "").Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     '''''''''''''''''''''''''Active Workbook Existing WorkSheet ''''''''''''''''''''''

@@ -1503,13 +1503,13 @@ Public Class Frm_Validate_Totals
 
 
             ' Runs the same choices over each workbook named in eLambda_WorkbookNames. If a window
-            ' cannot be activated, the error is ignored and the run goes on against whichever
-            ' workbook is active.
+            ' cannot be activated, that workbook is skipped.
             For iWbooks As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim Tmp_Workbook = eLambda_WorkbookNames(iWbooks).ToString()
                 Try
                     Globals.ThisAddIn.Application.Windows(If(Tmp_Workbook, "")).Activate()
                 Catch as1 As Exception
+                    Continue For
                 End Try
                 ' s is refreshed for each workbook because the ACE connections open the file at
                 ' this path.
@@ -1575,6 +1575,7 @@ Public Class Frm_Validate_Totals
                 Try
                     Globals.ThisAddIn.Application.Windows(If(Tmp_Workbook, "")).Activate()
                 Catch as1 As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

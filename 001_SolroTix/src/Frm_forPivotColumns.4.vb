@@ -55,14 +55,18 @@ Partial Public Class Frm_forPivotColumns
         c = Nothing
         ' A single checked item has one "Grand Total" column. Several items have one "Total Sum of
         ' X" column each, and each is removed by its own search. Each delete shifts later columns
-        ' left, so the column is looked up again on every pass rather than stored.
+        ' left, so the column is looked up again on every pass rather than stored. With no
+        ' "Grand Total" cell, Find returns Nothing and no column is deleted.
         If cb_TransposeColumn.CheckedItems.Count = 1 Then
-            Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:= _
-        XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-            c = Globals.ThisAddIn.Application.Selection.Address()
-            c = REMOVEALPHA(c)
-            Globals.ThisAddIn.Application.Columns(c & ":" & c & "").Select()
-            Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+            Dim GrandTotalCell As Excel.Range = Globals.ThisAddIn.Application.Cells.Find(What:="Grand Total", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:= _
+        XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+            If GrandTotalCell IsNot Nothing Then
+                GrandTotalCell.Select()
+                c = Globals.ThisAddIn.Application.Selection.Address()
+                c = REMOVEALPHA(c)
+                Globals.ThisAddIn.Application.Columns(c & ":" & c & "").Select()
+                Globals.ThisAddIn.Application.Selection.Delete(Shift:=XlDirection.xlToLeft)
+            End If
             Globals.ThisAddIn.Application.Range("A1").Select()
         Else
             For icount As Integer = 0 To cb_TransposeColumn.CheckedItems.Count - 1

@@ -58,6 +58,7 @@ Partial Public Class Temp_Frm_Classify
 
     Private Sub ListBox2_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListBox2.SelectedIndexChanged
         Try
+            If ListBox2.SelectedIndex = -1 Then Exit Sub
             ' An operand from ListBox2 is accepted only once the text already holds an operator.
             ' For example, "A +" can then become "A + B".
             If (Txt_SelectedComputeCond.Text.Contains("+") Or Txt_SelectedComputeCond.Text.Contains("-") Or Txt_SelectedComputeCond.Text.Contains("*") Or Txt_SelectedComputeCond.Text.Contains("/")) = False Then
