@@ -166,6 +166,10 @@ Namespace Microsoft.Office.Interop.Excel
                 If s.Equals("TRUE", StringComparison.OrdinalIgnoreCase) OrElse s.Equals("FALSE", StringComparison.OrdinalIgnoreCase) Then c.Value = (s.Length = 4) : Return
                 Dim d As Double
                 If s.Trim() <> "" AndAlso Double.TryParse(s, NumberStyles.Float, CultureInfo.CurrentCulture, d) Then c.Value = d : Return
+                ' Excel also reads "1,234.50" (the digits in groups of three) as a number.
+                Dim nf = CultureInfo.CurrentCulture.NumberFormat
+                If Regex.IsMatch(s, "^\s*-?\d{1,3}(" & Regex.Escape(nf.NumberGroupSeparator) & "\d{3})+(" & Regex.Escape(nf.NumberDecimalSeparator) & "\d+)?\s*$") AndAlso
+                    Double.TryParse(s, NumberStyles.Float Or NumberStyles.AllowThousands, CultureInfo.CurrentCulture, d) Then c.Value = d : Return
                 Dim dt As Date
                 If DateLike.IsMatch(s) AndAlso Date.TryParse(s, CultureInfo.CurrentCulture, DateTimeStyles.None, dt) Then c.Value = dt : Return
                 c.Value = s
