@@ -138,6 +138,7 @@ Partial Public Class FrmASKeyField
                 Try
                     Dim compstr As String
                     compstr = Nothing
+                    DiffQry = Nothing
                     ' Each computed field is a space-separated expression. Operators pass through,
                     ' and every operand is wrapped in IIF(IsNull(x),0,x) so that a null operand
                     ' counts as 0 instead of making the whole result null. Example: "(A + B) * C"

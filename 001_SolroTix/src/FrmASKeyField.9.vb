@@ -119,6 +119,7 @@ Partial Public Class FrmASKeyField
             Dim QryFields As String = Nothing
 
             Dim CreateQry As String = Nothing
+            DiffQry = Nothing
             For d = 0 To lstDifferenceFlds.Items.Count - 1
 
 

@@ -42,10 +42,12 @@ Partial Public Class Frm_AgingAnalysisResult
                     ' Close does not end this handler, so the menu update below still runs after
                     ' the screen is closed.
                     Me.Close()
-                    ' If any earlier step in this branch throws, the rest is skipped without a
-                    ' message, including this menu update.
+                    ' If any earlier step in this branch throws, the rest is skipped, including
+                    ' this menu update; the Catch reports it and shows the screen again.
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Try
@@ -60,6 +62,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Try
@@ -74,6 +78,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Try
@@ -88,6 +94,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
                 Try
@@ -102,6 +110,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
                 Try
@@ -116,6 +126,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
                 Try
@@ -130,6 +142,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
                 Try
@@ -144,6 +158,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                 Try
@@ -158,6 +174,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                 Try
@@ -173,6 +191,8 @@ Partial Public Class Frm_AgingAnalysisResult
                     Me.Close()
                     Call EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         Catch ex As Exception

@@ -32,6 +32,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Try
@@ -47,6 +49,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Try
@@ -62,6 +66,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
@@ -78,6 +84,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
@@ -94,6 +102,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
@@ -110,6 +120,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
@@ -126,6 +138,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
@@ -142,6 +156,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
@@ -158,6 +174,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
@@ -174,6 +192,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             End If

@@ -146,9 +146,9 @@ Partial Public Class Frm_AuthenticationCheck
             For i As Integer = 0 To dbtabsch.Rows.Count - 1
                 If dbtab.Rows(rcounts)("TABLE_TYPE").ToString = "TABLE" Then
 
-                    ' DATA_TYPE codes in the first group and code 6 go to the text list, and the
-                    ' other listed codes go to the numeric list. A column with any other code
-                    ' appears in neither list.
+                    ' DATA_TYPE codes in the first group go to the text list, and the other
+                    ' listed codes, code 6 (currency) too, go to the numeric list. A column with any
+                    ' other code appears in neither list.
                     Dim colnames = dbtabsch.Rows(i)("DATA_TYPE")
                     If colnames = 130 OrElse colnames = 201 OrElse colnames = 129 OrElse colnames = 202 Then
                         lstAuthSecFlds.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
@@ -160,7 +160,7 @@ Partial Public Class Frm_AuthenticationCheck
                                 lstAuthSecNumFlds.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
                             Else
                                 If (colnames = 6) Then
-                                    lstAuthSecFlds.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
+                                    lstAuthSecNumFlds.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
                                 End If
 
                             End If
@@ -173,7 +173,7 @@ Partial Public Class Frm_AuthenticationCheck
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         End Try
         Try
@@ -256,7 +256,7 @@ Partial Public Class Frm_AuthenticationCheck
                                 lstAuthSecNumFlds1.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
                             Else
                                 If (colnames = 6) Then
-                                    lstAuthSecFlds1.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
+                                    lstAuthSecNumFlds1.Items.Add(dbtabsch.Rows(i)("COLUMN_NAME").ToString)
                                 End If
 
                             End If
@@ -269,7 +269,7 @@ Partial Public Class Frm_AuthenticationCheck
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
         End Try
         Try

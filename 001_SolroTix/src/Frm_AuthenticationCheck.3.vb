@@ -11,6 +11,8 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim TFlds As String = Nothing
         Dim FType As String = Nothing
+        SecColName.Clear()
+        SecColType.Clear()
 
         ' HDR=YES makes the first sheet row supply the COLUMN_NAME values that the field lists
         ' show.
@@ -251,6 +253,9 @@ Partial Public Class Frm_AuthenticationCheck
             End If
         Next
         lstAuthMatchingFlds.Items.Add(arCriteria)
+        If lstAuthMatchingFlds.Items.Count >= 1 And lstAuthMatchingNumFlds.Items.Count >= 1 Then
+            buttonOK.Enabled = True
+        End If
 
         ' pColType comes from the last secondary-field selection. Only numeric pairs are copied
         ' into gReFirstFld and gReSecFld.
@@ -287,6 +292,9 @@ Partial Public Class Frm_AuthenticationCheck
             End If
         Next
         lstAuthMatchingFlds1.Items.Add(arCriteria)
+        If lstAuthMatchingFlds1.Items.Count >= 1 And lstAuthMatchingNumFlds1.Items.Count >= 1 Then
+            buttonOK.Enabled = True
+        End If
 
 
         If pColType = "Number" Then

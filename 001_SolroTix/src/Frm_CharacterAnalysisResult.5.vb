@@ -6,8 +6,8 @@ Partial Public Class Frm_CharacterAnalysisResult
 
     ''' <summary>
     ''' Exports the table behind the selected tab, then closes this window. Every branch runs the
-    ''' same steps and differs only in which table is placed in Ds_Export. Failures are swallowed,
-    ''' so a failed export shows no message.
+    ''' same steps and differs only in which table is placed in Ds_Export. A failure in a branch is
+    ''' reported and the window is shown again; one from having no selected tab shows no message.
     ''' </summary>
     Private Sub Btn_Extract_Click(sender As Object, e As EventArgs) Handles Btn_Extract.Click
         Try
@@ -39,6 +39,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                 Try
@@ -55,6 +57,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                 Try
@@ -71,6 +75,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Try
@@ -87,6 +93,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
 
@@ -104,6 +112,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
 
@@ -121,6 +131,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
 
@@ -138,6 +150,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
 
@@ -155,6 +169,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
 
@@ -172,6 +188,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
@@ -192,6 +210,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 

@@ -17,7 +17,7 @@ Partial Public Class Frm_DateAnalysisResult
             ' throws, the outer Try catches it, and the click does nothing.
             If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                 ' If any step throws, the rest of this branch is skipped and the exception is
-                ' discarded. If it throws after Hide, the window stays hidden.
+                ' reported. If it throws after Hide, the window is shown again.
                 Try
                     ' Ds_Export is set before the export screen is created, so that screen sees
                     ' the chosen table even in its constructor.
@@ -38,6 +38,8 @@ Partial Public Class Frm_DateAnalysisResult
                     ' This runs after this window has been closed, once the export screen is done.
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -53,6 +55,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -68,6 +72,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
@@ -83,6 +89,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
@@ -98,6 +106,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
@@ -113,6 +123,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
@@ -128,6 +140,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
@@ -143,6 +157,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
@@ -158,6 +174,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
@@ -175,6 +193,8 @@ Partial Public Class Frm_DateAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
         Catch ex As Exception

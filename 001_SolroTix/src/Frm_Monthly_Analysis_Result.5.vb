@@ -25,9 +25,9 @@ Partial Public Class Frm_Monthly_Analysis_Result
     Private Sub Btn_Extract_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Extract.Click
 
 
-        ' Every failure is swallowed here or in the inner Try, so the button then just stops. If
-        ' SelectedTab is Nothing, or DsN holds no tables so Tables(0) throws, the failure comes
-        ' before Me.Hide and the form stays visible and unchanged.
+        ' A failure in the inner Try is reported and the form is shown again; one caught here is
+        ' swallowed, so the button then just stops. If SelectedTab is Nothing, or DsN holds no
+        ' tables so Tables(0) throws, the failure comes before Me.Hide and the form stays visible.
         Try
             ' Option Compare Text makes these tab-name tests case-insensitive. A tab whose Name
             ' matches none of the eight strings makes the button do nothing.
@@ -52,6 +52,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     ' Cancel skips it.
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -67,6 +69,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -82,6 +86,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
@@ -97,6 +103,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
@@ -112,6 +120,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
@@ -127,6 +137,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
@@ -142,6 +154,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
@@ -157,6 +171,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             End If

@@ -14,8 +14,8 @@ Partial Public Class Frm_NumericAnalysisResult
         Try
             'Rule1
             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-                ' Any exception in these steps is discarded without a message, and the steps after
-                ' it are skipped, so this form can stay hidden.
+                ' Any exception in these steps is reported, the steps after it are skipped, and
+                ' this form is shown again if it was hidden.
                 Try
                     Ds_Export = New DataTable
                     ' This copies only the reference, so the export window works on the same DT1
@@ -35,6 +35,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -54,6 +56,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -72,6 +76,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -90,6 +96,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -108,6 +116,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -126,6 +136,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -145,6 +157,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -163,6 +177,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -181,6 +197,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -201,6 +219,8 @@ Partial Public Class Frm_NumericAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 

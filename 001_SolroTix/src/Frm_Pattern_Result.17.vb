@@ -9,7 +9,8 @@ Partial Public Class Frm_Pattern_Result
     ''' <summary>
     ''' Only the ten rule tabs are matched, so pressing this on the Chart tab does nothing. Each
     ''' branch hides this window, blocks in ShowDialog until the export screen closes, then shows
-    ''' and closes this window before updating the menus.
+    ''' and closes this window before updating the menus. An exception in a branch is reported and
+    ''' the window is shown again; one from having no tab left is swallowed without a message.
     ''' </summary>
     Private Sub Btn_Extract_Click(sender As Object, e As EventArgs) Handles Btn_Extract.Click
         Try
@@ -130,6 +131,8 @@ Partial Public Class Frm_Pattern_Result
                 EnableDisableMenuAfterExcelView()
             End If
         Catch ex As Exception
+            If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+            If TabControl1.SelectedTab IsNot Nothing Then MessageBox.Show(ex.Message)
 
         End Try
     End Sub

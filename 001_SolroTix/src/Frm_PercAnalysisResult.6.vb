@@ -28,8 +28,8 @@ Partial Public Class Frm_PercAnalysisResult
             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                 Try
                     ' The rows that CopyToDataTable copies land in a new table. If the slice is
-                    ' empty, CopyToDataTable throws, the empty Catch swallows it, and this form
-                    ' stays open with no export screen.
+                    ' empty, CopyToDataTable throws, the Catch reports it, and this form stays
+                    ' open with no export screen.
                     Ds_Export = New DataTable
                     Ds_Export = cDs.Tables(0)
                     Dim Row1 As Int32 = 0
@@ -50,6 +50,8 @@ Partial Public Class Frm_PercAnalysisResult
                     ' this form has closed.
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -74,6 +76,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -107,6 +111,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
@@ -132,6 +138,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
@@ -157,6 +165,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -184,6 +194,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -214,6 +226,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -245,6 +259,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -276,6 +292,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -309,6 +327,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -329,6 +349,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 

@@ -47,7 +47,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' Open the Export Result form to display the extracted rows and allow the user to export the data.
                     Me.Hide()
                     ' Reached only when the copy succeeded. For an empty slice CopyToDataTable
-                    ' throws, the Catch below swallows it, and no export window opens; this window
+                    ' throws, the Catch below reports it, and no export window opens; this window
                     ' stays visible because Hide has not run yet.
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
@@ -62,6 +62,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     Me.Close()
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
 
@@ -102,6 +104,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     Me.Close()
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -142,6 +146,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     Me.Close()
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Try
@@ -183,6 +189,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
@@ -229,6 +237,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
@@ -274,6 +284,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
@@ -321,6 +333,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
@@ -371,6 +385,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
@@ -423,6 +439,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
@@ -478,6 +496,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "All" Then
@@ -504,6 +524,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     Me.Close()
                     EnableDisableMenuAfterExcelView()          ' Enable or disable buttons/menu after viewing Excel.
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             End If

@@ -18,8 +18,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             ' Ds5.
             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
 
-                ' An error in this branch, such as Ds1 having no tables, is swallowed and no
-                ' message is shown.
+                ' An error in this branch, such as Ds1 having no tables, is reported and the
+                ' form is shown again if it was hidden.
                 Try
 
                     Ds_Export = New DataTable
@@ -44,6 +44,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Call EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -66,6 +68,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Call EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -88,6 +92,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Call EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -110,6 +116,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Call EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -132,6 +140,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Call EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 

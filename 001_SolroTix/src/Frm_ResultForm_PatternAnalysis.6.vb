@@ -29,6 +29,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then      '-- Second Tabpage--
                 Try
@@ -45,6 +47,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then      '-- Third Tabpage--
                 Try
@@ -61,6 +65,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then      '-- Fourth Tabpage--
                 Try
@@ -77,6 +83,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then    '-- Fifth Tabpage--
                 Try
@@ -94,6 +102,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             End If
 

@@ -19,7 +19,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 #Region "Extract"
     ''' <summary>
     ''' Exports the selected rule tab's table through Frm_ExportResult and then closes this window.
-    ''' Any exception is swallowed without a message.
+    ''' An exception inside a branch is reported and the window is shown again; one from having no
+    ''' selected tab is swallowed without a message.
     ''' </summary>
     Private Sub Btn_Extract_Click(sender As System.Object, e As System.EventArgs) Handles Btn_Extract.Click
         Try
@@ -47,6 +48,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -64,6 +67,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -80,6 +85,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -97,6 +104,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
 
@@ -114,6 +123,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     EnableDisableMenuAfterExcelView()
 
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
 
                 End Try
             End If

@@ -162,8 +162,9 @@ Partial Class Frm_TransposeSpecial
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
                 ' AutoFill copies the relative formulas down, so each row summarizes its own
-                ' values.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Globals.ThisAddIn.Application.Range("B2:G" & lastColumnNumber & ""))
+                ' values. With one data row there is nothing to fill, and Excel refuses a fill
+                ' onto the source range itself.
+                If lastColumnNumber > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Globals.ThisAddIn.Application.Range("B2:G" & lastColumnNumber & ""))
                 Globals.ThisAddIn.Application.Range("B2:G" & lastColumnNumber & "").Select()
 
                 Try
@@ -215,7 +216,7 @@ Partial Class Frm_TransposeSpecial
                 Globals.ThisAddIn.Application.Range("H2").Select()
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Globals.ThisAddIn.Application.Range("C2:H" & lastColumnNumber & ""))
+                If lastColumnNumber > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Globals.ThisAddIn.Application.Range("C2:H" & lastColumnNumber & ""))
                 Globals.ThisAddIn.Application.Range("C2:H" & lastColumnNumber & "").Select()
 
                 Try

@@ -41,6 +41,7 @@ MessageBoxIcon.Warning)
                                     Catch Er As Exception
                                     End Try
                                 End If
+                                objAffinity.Close()
                             End If
 
                             Try
@@ -54,6 +55,7 @@ MessageBoxIcon.Warning)
 
                         If Not objAffinity Is Nothing Then
                             objAffinity.SetValue("Upds", EncryptJustMeBoth_Global(gWinPwd, "1"))
+                            objAffinity.Close()
                             Globals.Ribbons.Ribbon1.eCAATEnt.Visible = True
                             Globals.Ribbons.Ribbon1.Group_Curate.Visible = False
                             Globals.Ribbons.Ribbon1.Group_Profile.Visible = False
@@ -84,6 +86,7 @@ MessageBoxIcon.Warning)
                                     Catch Er As Exception
                                     End Try
                                 End If
+                                objAffinity.Close()
                             End If
                             Try
                                 Process.Start(startupPath)

@@ -1105,6 +1105,8 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             Me.Close()
             EnableDisableMenuAfterExcelView()
         Catch ex As Exception
+            If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+            MessageBox.Show(ex.Message)
 
         End Try
     End Sub

@@ -149,6 +149,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -172,6 +174,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
 
@@ -197,6 +201,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                 Try
@@ -224,6 +230,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "TabPage1" Then
 
@@ -240,6 +248,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Me.Close()
                     EnableDisableMenuAfterExcelView()
                 Catch ex As Exception
+                    If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+                    MessageBox.Show(ex.Message)
                 End Try
 
             End If

@@ -896,6 +896,8 @@ Public Class Temp_Frm_ParatoAnalysisResult
             Me.Close()
             EnableDisableMenuAfterExcelView()
         Catch ex As Exception
+            If Not Me.IsDisposed AndAlso Not Me.Visible Then Me.Show()
+            MessageBox.Show(ex.Message)
 
         End Try
 

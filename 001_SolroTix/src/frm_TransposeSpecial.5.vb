@@ -336,6 +336,12 @@ Partial Public Class Frm_TransposeSpecial
             Catch ex As Exception
             End Try
             SamplingDataAdapter = New DataTable
+            ' Variances needs a numeric threshold; without one no group can be compared.
+            If Chk_Variances.Checked = True AndAlso Not IsNumeric(txt_Resultcondition.Text) Then
+                MessageBox.Show("Enter a numeric threshold for Variances.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Ds.Tables.Add(SamplingDataAdapter)
+                Return Ds
+            End If
             For rws = 0 To DataGridView1.Rows.Count - 1
                 CelValue = DataGridView1.Rows(rws).Cells(0).Value
                 Dim DgvCurrentValue As Object = DataGridView1.Rows(rws).Cells(0).Value
