@@ -435,8 +435,7 @@ Partial Public Class FrmASKeyField
 
                         GFName = "KeySummarise"
                         ' The workbook active at the start is remembered by name. It is never
-                        ' reopened or closed here, and it is reactivated before the exported
-                        ' sheets are deleted.
+                        ' reopened or closed here.
                         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                         For j As Integer = 0 To eLambda_WorkbookNames.Count - 1
                             Dim Workbookpath As String = eLambda_WorkbookNames(j).ToString
@@ -621,7 +620,7 @@ Partial Public Class FrmASKeyField
                                                         ' The sheets listed for deletion are in the source
                                                         ' workbook, so it is activated first. DisplayAlerts
                                                         ' is off so Delete does not prompt for confirmation.
-                                                        Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                        Globals.ThisAddIn.Application.Workbooks(Workbookpath).Activate()
                                                         'Deleting All the Fields
                                                         For K As Integer = 0 To AryClassifyDel.Count - 1
                                                             Dim delete As String = Nothing
@@ -815,6 +814,7 @@ Skip:
 
                     'Getting the path from the opened workbook
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                    Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                     'to add already existing sheet name
                     Dim Str As New ArrayList
                     Try

@@ -634,6 +634,7 @@ linkmethod:
                 ' s is the connection source for the queries, so it must point at the workbook
                 ' whose sheets are read next.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
                 Dim list As ArrayList
                 list = New ArrayList()

@@ -750,6 +750,7 @@ Lblend:
 
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 Dim FullWorksheetNames As New ArrayList
                 Try
                     For Each ws In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets

@@ -682,6 +682,7 @@ Public Class FrmSequence
                 ' The connection path s follows the active workbook, so each query reads that
                 ' file.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 Dim arrSheets As New ArrayList()
                 Try
                     For Each sheet In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets

@@ -115,10 +115,12 @@ Partial Public Class Frm_Add_Remarks
     ''' field. Labels here have no leading space, unlike those in DateFilterVal.
     ''' </summary>
     Private Function DateFilterFieldName(ByVal fldname As String, ByVal p1 As String, ByVal val As Date) As String
-        Dim ThisWeekStart As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 0) "
-        Dim ThisWeekEnd As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 7) "
-        Dim LastWeekStart As String = " DATEADD('ww', DATEDIFF('ww',7,now()), 0) "
-        Dim NextWeekEnd As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 14) "
+        ' The weeks (Sundays) counted from day 0 are added to day -6, a Sunday, so ThisWeekStart
+        ' is the Sunday that starts the current week and the others are 7 days apart.
+        Dim ThisWeekStart As String = " DATEADD('ww', DATEDIFF('ww',0,now()), -6) "
+        Dim ThisWeekEnd As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 1) "
+        Dim LastWeekStart As String = " DATEADD('ww', DATEDIFF('ww',7,now()), -6) "
+        Dim NextWeekEnd As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 8) "
         ' The brackets let field names containing spaces or reserved words be used as column
         ' references.
         fldname = "[" & fldname & "]"
@@ -138,31 +140,30 @@ Partial Public Class Frm_Add_Remarks
             Case "greater than or equals"
                 Return " " & fldname & " >= CDATE ('" & val & "')"
             Case "tomorrow"
-                Return " " & fldname & " >= format(dateadd('y',now(),1),'mm/dd/yyyy')"
-            ' This is only a lower bound, so the fragment matches the given day and every later
-            ' date.
+                Return " " & fldname & " >= format(dateadd('y',1,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',2,now()),'mm/dd/yyyy')"
+            ' Each day filter has a lower and an upper bound, so it matches that one day only.
             Case "today"
-                Return " " & fldname & " >= format(dateadd('y',now(),0),'mm/dd/yyyy')"
+                Return " " & fldname & " >= format(dateadd('y',0,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',1,now()),'mm/dd/yyyy')"
             Case "yesterday"
-                Return " " & fldname & " >= format(dateadd('y',now(),-1),'mm/dd/yyyy')"
+                Return " " & fldname & " >= format(dateadd('y',-1,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',0,now()),'mm/dd/yyyy')"
             Case "next week"
-                Return "" & fldname & "<= format(" & ThisWeekEnd & ",'mm/dd/yyyy') > format(" & NextWeekEnd & ",'mm/dd/yyyy')"
+                Return "" & fldname & ">= format(" & ThisWeekEnd & ",'mm/dd/yyyy') AND " & fldname & " < format(" & NextWeekEnd & ",'mm/dd/yyyy')"
             Case "this week"
-                Return "" & fldname & "<= format(" & ThisWeekStart & ",'mm/dd/yyyy') > format(" & ThisWeekEnd & ",'mm/dd/yyyy') "
+                Return "" & fldname & ">= format(" & ThisWeekStart & ",'mm/dd/yyyy') AND " & fldname & " < format(" & ThisWeekEnd & ",'mm/dd/yyyy') "
             Case "last week"
-                Return "" & fldname & ">= format(" & LastWeekStart & ",'mm/dd/yyyy') > format(" & ThisWeekStart & ",'mm/dd/yyyy') "
+                Return "" & fldname & ">= format(" & LastWeekStart & ",'mm/dd/yyyy') AND " & fldname & " < format(" & ThisWeekStart & ",'mm/dd/yyyy') "
             Case "next month"
-                Return "month(" & fldname & ")=month(dateadd('m',now(),+1))"
+                Return "month(" & fldname & ")=month(dateadd('m',+1,now()))"
             Case "this month"
                 Return "month(" & fldname & ")=month(now())"
             Case "last month"
-                Return "month(" & fldname & ")=month(dateadd('m',now(),-1))"
+                Return "month(" & fldname & ")=month(dateadd('m',-1,now()))"
             Case "next quarter"
-                Return "datepart('q'," & fldname & ")=DatePart('q',now())+1"
+                Return "datepart('q'," & fldname & ")=DatePart('q',dateadd('q',1,now()))"
             Case "this quarter"
                 Return "datepart('q'," & fldname & ")=DatePart('q',now())"
             Case "last quarter"
-                Return "datepart('q'," & fldname & ")=DatePart('q',now())-1"
+                Return "datepart('q'," & fldname & ")=DatePart('q',dateadd('q',-1,now()))"
             Case "next year"
                 Return "year(" & fldname & ")=year(now())+1"
             Case "this year"

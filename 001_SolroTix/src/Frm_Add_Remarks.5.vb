@@ -439,15 +439,14 @@ Partial Public Class Frm_Add_Remarks
                         End If
                     End If
 
-                ' Row 5 reads the controls numbered 5. Its (N) branch places the closing bracket
-                ' before a space rather than after it, unlike the other rows.
+                ' Row 5 reads the controls numbered 5.
                 Case 5
                     If CboFilter5.Text <> Nothing Then
 
                         If CboField5.Text.Contains(" (N)") Then
                             If IsNumeric(CboValue5.Text) Then
-                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & " ]" & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
-                                Cond = "[" & ReplaceChars(CboField5.Text) & " ]" & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ""
+                                mulcond = "Switch([" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"
+                                Cond = "[" & ReplaceChars(CboField5.Text) & "] " & NumericFilterVal(CboFilter5.Text) & " " & CboValue5.Text & ""
 
                             ElseIf CboValue5.Text Is Nothing Or CboValue5.Text Is Nothing Or Len(CboValue5.Text) = 0 Then
                                 mulcond = "Switch([" & StringFilterVal(ReplaceChars(CboField5.Text), CboValue5.Text, CboFilter5.Text) & ",'" & Txt_Remark5.Text.Replace("'", "''") & "')"

@@ -8,14 +8,15 @@ Partial Public Class Frm_Compute4Conditions
     ''' labels are worked out against now() when the query runs, not when the criterion is built.
     ''' </summary>
     Private Function DateFilterFieldName(fldname As String, p1 As String, val As DateTime) As String
-        ' The last DATEADD argument is the base day, so the offsets 7 and 14 put the result one
-        ' and two weeks after the current week start. Counting DATEDIFF from 7 instead of 0 gives
-        ' one week fewer, which moves the result back one week.
-        Dim _startofweek As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 0) "
+        ' The weeks (Sundays) counted from day 0 are added to the base day -6, a Sunday, so
+        ' _startofweek is the Sunday that starts the current week. The bases 1 and 8 put the result
+        ' one and two weeks later. Counting DATEDIFF from 7 instead of 0 gives one week fewer,
+        ' which moves the result back one week.
+        Dim _startofweek As String = " DATEADD('ww', DATEDIFF('ww',0,now()), -6) "
 
-        Dim _nextweek_Start As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 7) "
-        Dim _lastweek_Start As String = " DATEADD('ww', DATEDIFF('ww',7,now()), 0) "
-        Dim _Nextweek_En As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 14) "
+        Dim _nextweek_Start As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 1) "
+        Dim _lastweek_Start As String = " DATEADD('ww', DATEDIFF('ww',7,now()), -6) "
+        Dim _Nextweek_En As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 8) "
 
         ' Square brackets let a field name that contains spaces or is a reserved word be used in
         ' the criterion.
@@ -40,34 +41,34 @@ Partial Public Class Frm_Compute4Conditions
                 Return " " + fldname + " >= CDATE ('" + val + "')"
 
             Case "tomorrow"
-                Return " " + fldname + " >= format(dateadd('y',now(),1),'mm/dd/yyyy')"
+                Return " " + fldname + " >= format(dateadd('y',1,now()),'mm/dd/yyyy') AND " + fldname + " < format(dateadd('y',2,now()),'mm/dd/yyyy')"
             Case "today"
-                Return " " + fldname + " >= format(dateadd('y',now(),0),'mm/dd/yyyy')"
+                Return " " + fldname + " >= format(dateadd('y',0,now()),'mm/dd/yyyy') AND " + fldname + " < format(dateadd('y',1,now()),'mm/dd/yyyy')"
             Case "yesterday"
-                Return " " + fldname + " >= format(dateadd('y',now(),-1),'mm/dd/yyyy')"
+                Return " " + fldname + " >= format(dateadd('y',-1,now()),'mm/dd/yyyy') AND " + fldname + " < format(dateadd('y',0,now()),'mm/dd/yyyy')"
 
             Case "next week"
-                Return fldname + "<= format(" + _nextweek_Start + ",'mm/dd/yyyy') > format(" + _Nextweek_En + ",'mm/dd/yyyy')"
+                Return fldname + ">= format(" + _nextweek_Start + ",'mm/dd/yyyy') AND " + fldname + " < format(" + _Nextweek_En + ",'mm/dd/yyyy')"
             Case "this week"
-                Return fldname + "<= format(" + _startofweek + ",'mm/dd/yyyy') > format(" + _nextweek_Start + ",'mm/dd/yyyy') "
+                Return fldname + ">= format(" + _startofweek + ",'mm/dd/yyyy') AND " + fldname + " < format(" + _nextweek_Start + ",'mm/dd/yyyy') "
             Case "last week"
-                Return fldname + ">= format(" + _lastweek_Start + ",'mm/dd/yyyy') > format(" + _startofweek + ",'mm/dd/yyyy') "
+                Return fldname + ">= format(" + _lastweek_Start + ",'mm/dd/yyyy') AND " + fldname + " < format(" + _startofweek + ",'mm/dd/yyyy') "
 
             Case "next month"
                 ' Only the month number is compared here, so a row from any year whose month
                 ' matches is selected.
-                Return "month(" + fldname + ")=month(dateadd('m',now(),+1))"
+                Return "month(" + fldname + ")=month(dateadd('m',+1,now()))"
             Case "this month"
                 Return "month(" + fldname + ")=month(now())"
             Case "last month"
-                Return "month(" + fldname + ")=month(dateadd('m',now(),-1))"
+                Return "month(" + fldname + ")=month(dateadd('m',-1,now()))"
 
             Case "next quarter"
-                Return "datepart('q'," + fldname + ")=DatePart('q',now())+1"
+                Return "datepart('q'," + fldname + ")=DatePart('q',dateadd('q',1,now()))"
             Case "this quarter"
                 Return "datepart('q'," + fldname + ")=DatePart('q',now())"
             Case "last quarter"
-                Return "datepart('q'," + fldname + ")=DatePart('q',now())-1"
+                Return "datepart('q'," + fldname + ")=DatePart('q',dateadd('q',-1,now()))"
 
             Case "next year"
                 Return "year(" + fldname + ")=year(now())+1"

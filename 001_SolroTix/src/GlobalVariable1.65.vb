@@ -324,9 +324,9 @@ Partial Public Class GlobalVariable1
             '  (Ex:. A1 B2 C3 D4...... Etc)
             gCFOrderFields.Clear()
             Dim fn As Object
-            ' gCFOrderFields holds the row-1 headers in sheet order. Blank header cells are
-            ' skipped, so the list can be shorter than UsedRange.Columns.Count.
-            For fn = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            ' gCFOrderFields holds the row-1 headers in sheet order, up to the last used column.
+            ' Blank header cells are skipped, so the list can be shorter than that column number.
+            For fn = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
                 If (Globals.ThisAddIn.Application.ActiveSheet.Cells(1, fn).value) IsNot Nothing Then
                     Dim strCharcter As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, fn).value
