@@ -358,7 +358,7 @@ Partial Public Class FrmExtractSamplingSize
                     col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                 End If
                 DataGridView1.Columns(col.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             ElseIf col.Tag = "S" Then
                 If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                     col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -375,7 +375,7 @@ Partial Public Class FrmExtractSamplingSize
                 ElseIf gOptionsMainGrid_Case = "Lower Case" Then
 
                 End If
-                col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             ElseIf col.Tag = "D" Then
                 If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                     col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -393,7 +393,7 @@ Partial Public Class FrmExtractSamplingSize
                 Else
                     DataGridView1.Columns(col.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                 End If
-                col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
         Next
         ' For FieldStatistics, every column except the first is right-aligned.

@@ -183,14 +183,14 @@ Partial Public Class FrmTopToLastXRecords
 
         con.Open()
         Dim i As Integer
-        Dim tbl As DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Dim tbl As DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
         ' Only columns of the table named by tabname are read.
         Dim col As DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
         Dim j As Integer
         ' PriColName and PriColType are appended in step so one index pairs a name with its type;
         ' they are not cleared, so repeated calls add more entries.
         For j = 0 To col.Rows.Count - 1
-            If tbl.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+            If tbl.Rows.Count > 0 AndAlso tbl.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
                 Dim temptype As Object = col.Rows(j)("DATA_TYPE")
                 ' A type code outside every branch adds nothing, so that column is never found and
                 ' Nothing is returned.

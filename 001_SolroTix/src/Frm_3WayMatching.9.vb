@@ -87,7 +87,7 @@ Partial Public Class Frm_3WayMatching
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
                     DataGridView2.Columns(col.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf col.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -102,7 +102,7 @@ Partial Public Class Frm_3WayMatching
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf col.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -120,7 +120,7 @@ Partial Public Class Frm_3WayMatching
                     Else
                         DataGridView2.Columns(col.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch

@@ -21,7 +21,7 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim i As Integer
 
-        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname, Nothing})
 
         ' The restriction array follows catalog, schema, table, column. Only setabname is fixed,
         ' so every column of that sheet is returned.
@@ -29,7 +29,7 @@ Partial Public Class Frm_AuthenticationCheck
 
         For j As Integer = 0 To dr.Rows.Count - 1
 
-            If Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If Table.Rows.Count > 0 AndAlso Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
 
                 Dim ColType = dr.Rows(j)("DATA_TYPE")
 
@@ -82,13 +82,13 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim i As Integer
 
-        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
 
         Dim dr As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
         For j As Integer = 0 To dr.Rows.Count - 1
 
-            If Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If Table.Rows.Count > 0 AndAlso Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
 
                 Dim ColType = dr.Rows(j)("DATA_TYPE")
 

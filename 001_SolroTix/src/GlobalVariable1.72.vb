@@ -320,17 +320,17 @@ Outt:
         conn.Open()
 
         Dim i As Integer
-        ' Get the metadata for the complete database
+        ' Get the metadata for the table named in tabname
         Dim tbl As DataTable
         ' The third restriction limits the column schema to the table named in tabname.
-        tbl = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object(2) {})
+        tbl = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
         Dim tblColumns As DataTable = conn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
         Dim rowIndex As Integer
 
 
         For rowIndex = 0 To tblColumns.Rows.Count - 1
-            If tbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If tbl.Rows.Count > 0 AndAlso tbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
                 Dim strType As Object = tblColumns.Rows(rowIndex)("DATA_TYPE")
                 ' DATA_TYPE holds OLE DB type codes, sorted here into text, Number, Date and
                 ' Currency. The groups are tested in order, so a code listed in two groups takes

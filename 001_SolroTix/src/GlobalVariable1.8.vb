@@ -26,7 +26,7 @@ Partial Public Class GlobalVariable1
         Dim sSumQry As String
         Dim sStrataQry As String
         Dim lTotalCnt As Long
-        Dim lTotalSum As Long
+        Dim lTotalSum As Double
         Dim lStrataCnt As Integer
 
         Dim ConnectionCount As OleDbConnection
@@ -56,7 +56,7 @@ Partial Public Class GlobalVariable1
             If (readerCount(0) Is DBNull.Value) Then
                 lTotalSum = 0
             Else
-                lTotalSum = CLng(readerCount(0))
+                lTotalSum = CDbl(readerCount(0))
             End If
 
         End While
@@ -84,9 +84,9 @@ Partial Public Class GlobalVariable1
                 sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & lStrataCnt & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 
@@ -97,9 +97,9 @@ Partial Public Class GlobalVariable1
                 sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & lStrataCnt & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 
@@ -117,7 +117,7 @@ Partial Public Class GlobalVariable1
                 If lTotalSum = 0 Or lTotalSum = "0" Then
                     sResult = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & bGroupFieldName & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " '' AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 Else
-                    sResult = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & bGroupFieldName & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
+                    sResult = "SELECT t.range1 AS [Range], " & " COUNT(*) AS [Count_" & bGroupFieldName & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 End If
             ElseIf Stratify_CountStatus = "True" Then
                 If lTotalSum = 0 Or lTotalSum = "0" Then
@@ -130,7 +130,7 @@ Partial Public Class GlobalVariable1
                 If lTotalSum = 0 Or lTotalSum = "0" Then
                     sResult = "SELECT t.range1 AS [Range], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " '' AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 Else
-                    sResult = "SELECT t.range1 AS [Range], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
+                    sResult = "SELECT t.range1 AS [Range], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 End If
 
             End If
@@ -139,7 +139,7 @@ Partial Public Class GlobalVariable1
                 If lTotalSum = 0 Or lTotalSum = "0" Then
                     sResult = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & bGroupFieldName & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " '' AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 Else
-                    sResult = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & bGroupFieldName & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
+                    sResult = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", COUNT(*) AS [Count_" & bGroupFieldName & "], " & " round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 End If
             ElseIf Stratify_CountStatus = "True" Then
                 If lTotalSum = 0 Or lTotalSum = "0" Then
@@ -152,7 +152,7 @@ Partial Public Class GlobalVariable1
                 If lTotalSum = 0 Or lTotalSum = "0" Then
                     sResult = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " '' AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 Else
-                    sResult = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
+                    sResult = "SELECT t.range1 AS [Range], " & gReGroupByQry & ", round((((COUNT(" & gReFirstFld & ")*100)/" & lTotalCnt & ")),2) AS [PercentageOfCount_" & bGroupFieldName & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & nGroupFieldName & "], " & " round(((((SUM(" & gReSecFld & "))*100)/" & lTotalSum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & nGroupFieldName & "] " & " FROM " & " ( " & sStrataQry
                 End If
             End If
         End If

@@ -8,7 +8,7 @@ Partial Public Class GlobalVariable1
         Dim STR As String = Nothing  'to Store The Strata
         Dim Count1 As Integer = 0
         Dim A As Long
-        Dim Sum As Long
+        Dim Sum As Double
         Dim pData As Integer
         Dim SQ1 As String
         Dim Str1 As String
@@ -64,10 +64,10 @@ Partial Public Class GlobalVariable1
             Next
 
             If GlobalVariable1.gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                 '***Code added on 3Feb2020 ***'
             Else
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
                 '***CODE ADDED UPTO HERE ***'
             End If
         End If
@@ -79,9 +79,9 @@ Partial Public Class GlobalVariable1
             Next
 
             If GlobalVariable1.gReGroupBy = Nothing Then
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                Str1 = Str1 & " SELECT " & GlobalVariable1.gReGroupBy & " " & GlobalVariable1.gReFirstFld & ", " & GlobalVariable1.gReSecFld & ", 'Upper Bound' as range1 FROM [" & GlobalVariable1.tabname & "] where " & GlobalVariable1.gReFirstFld & ">" & GlobalVariable1.gUpperBound(pData - 1) & " " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") & " )t  GROUP BY " & GlobalVariable1.gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 
@@ -101,7 +101,7 @@ Partial Public Class GlobalVariable1
                 If Sum = 0 Or Sum = "0" Then
                     STR = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & backpart & "],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  '' AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 Else
-                    STR = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & backpart & "],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))*100))/" & Sum & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
+                    STR = "SELECT t.range1 AS [Range],  COUNT(*) AS [Count_" & backpart & "],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))*100))/" & Sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 End If
             ElseIf Stratify_CountStatus = "True" Then
                 If Sum = 0 Or Sum = "0" Then
@@ -113,7 +113,7 @@ Partial Public Class GlobalVariable1
                 If Sum = 0 Or Sum = "0" Then
                     STR = "SELECT t.range1 AS [Range],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  '' AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 Else
-                    STR = "SELECT t.range1 AS [Range],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))*100))/" & Sum & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
+                    STR = "SELECT t.range1 AS [Range],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))*100))/" & Sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 End If
             End If
         Else
@@ -122,7 +122,7 @@ Partial Public Class GlobalVariable1
                 If Sum = 0 Or Sum = "0" Then
                     STR = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & backpart & "],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  '' AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 Else
-                    STR = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & backpart & "],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & ")))*100)/" & Sum & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
+                    STR = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", COUNT(*) AS [Count_" & backpart & "],  round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & ")))*100)/" & Sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 End If
             ElseIf Stratify_CountStatus = "True" Then
                 If Sum = 0 Or Sum = "0" Then
@@ -134,7 +134,7 @@ Partial Public Class GlobalVariable1
                 If Sum = 0 Or Sum = "0" Then
                     STR = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  '' AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 Else
-                    STR = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & ")))*100)/" & Sum & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
+                    STR = "SELECT t.range1 AS [Range], " & GlobalVariable1.gReGroupByQry & ", round((((COUNT(" & GlobalVariable1.gReFirstFld & ")*100)/" & A & ")),2) AS [PercentageOfCount_" & backpart & "],  (SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & "))) AS [Sum_" & backpart1 & "],  round(((((SUM((" & GlobalVariable1.gReFirstFld & ") * (" & GlobalVariable1.gReSecFld & ")))*100)/" & Sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")),2) AS [PercentageOfSum_" & backpart1 & "]  FROM  ( " & Str1
                 End If
             End If
         End If
