@@ -11,6 +11,8 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim TFlds As String = Nothing
         Dim FType As String = Nothing
+        SecColName.Clear()
+        SecColType.Clear()
 
         ' HDR=YES makes the first sheet row supply the COLUMN_NAME values that the field lists
         ' show.
@@ -19,7 +21,7 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim i As Integer
 
-        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, setabname, Nothing})
 
         ' The restriction array follows catalog, schema, table, column. Only setabname is fixed,
         ' so every column of that sheet is returned.
@@ -27,7 +29,7 @@ Partial Public Class Frm_AuthenticationCheck
 
         For j As Integer = 0 To dr.Rows.Count - 1
 
-            If Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If Table.Rows.Count > 0 AndAlso Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
 
                 Dim ColType = dr.Rows(j)("DATA_TYPE")
 
@@ -80,13 +82,13 @@ Partial Public Class Frm_AuthenticationCheck
 
         Dim i As Integer
 
-        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Dim Table As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tabname, Nothing})
 
         Dim dr As DataTable = CN.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
         For j As Integer = 0 To dr.Rows.Count - 1
 
-            If Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If Table.Rows.Count > 0 AndAlso Table.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
 
                 Dim ColType = dr.Rows(j)("DATA_TYPE")
 
@@ -251,6 +253,9 @@ Partial Public Class Frm_AuthenticationCheck
             End If
         Next
         lstAuthMatchingFlds.Items.Add(arCriteria)
+        If lstAuthMatchingFlds.Items.Count >= 1 And lstAuthMatchingNumFlds.Items.Count >= 1 Then
+            buttonOK.Enabled = True
+        End If
 
         ' pColType comes from the last secondary-field selection. Only numeric pairs are copied
         ' into gReFirstFld and gReSecFld.
@@ -287,6 +292,9 @@ Partial Public Class Frm_AuthenticationCheck
             End If
         Next
         lstAuthMatchingFlds1.Items.Add(arCriteria)
+        If lstAuthMatchingFlds1.Items.Count >= 1 And lstAuthMatchingNumFlds1.Items.Count >= 1 Then
+            buttonOK.Enabled = True
+        End If
 
 
         If pColType = "Number" Then
