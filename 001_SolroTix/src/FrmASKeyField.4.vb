@@ -118,22 +118,7 @@ Partial Public Class FrmASKeyField
 
                 ' The filter is built here as well, so the totals query below covers the same
                 ' rows as the grouped query.
-                If OptAll.Checked = True And Trim(txtCondition.Text) = Nothing Then
-                    gReActualcond = Nothing
-                ElseIf OptAll.Checked = True And Trim(txtCondition.Text) <> Nothing Then
-                    gReActualcond = " WHERE " & Trim(txtCondition.Text)
-                ElseIf OptRange.Checked = True And Trim(txtCondition.Text) = Nothing Then
-                    gReActualcond = " WHERE  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text & ""
-                ElseIf OptRange.Checked = True And Trim(txtCondition.Text) <> Nothing Then
-                    gReActualcond = " WHERE " & Trim(txtCondition.Text) & " AND  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text & ""
-                End If
-                If Classify_CompareCond <> Nothing Then
-                    If gReActualcond = Nothing Then
-                        gReActualcond = " WHERE " & Classify_CompareCond
-                    Else
-                        gReActualcond = gReActualcond & " AND " & Classify_CompareCond
-                    End If
-                End If
+                SetTotalsCondition()
 
                 Try
                     Dim compstr As String
@@ -918,4 +903,26 @@ Partial Public Class FrmASKeyField
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
+
+    ''' <summary>Builds gReActualcond from the condition, the sc_no range and the matching-field
+    ''' conditions, as the grouped query does, for the totals queries that run before it.</summary>
+    Private Sub SetTotalsCondition()
+        If OptAll.Checked = True And Trim(txtCondition.Text) = Nothing Then
+            gReActualcond = Nothing
+        ElseIf OptAll.Checked = True And Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text)
+        ElseIf OptRange.Checked = True And Trim(txtCondition.Text) = Nothing Then
+            gReActualcond = " WHERE  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text & ""
+        ElseIf OptRange.Checked = True And Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text) & " AND  sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text & ""
+        End If
+        If Classify_CompareCond <> Nothing Then
+            If gReActualcond = Nothing Then
+                gReActualcond = " WHERE " & Classify_CompareCond
+            Else
+                gReActualcond = gReActualcond & " AND " & Classify_CompareCond
+            End If
+        End If
+    End Sub
+
 End Class

@@ -100,20 +100,7 @@ Partial Public Class FrmASKeyField
 
             End Try
 
-            If OptAll.Checked = True And Trim(TxtCondition.Text) <> Nothing Then
-                gReActualcond = " WHERE " & Trim(TxtCondition.Text)
-            ElseIf OptRange.Checked = True And Trim(TxtCondition.Text) = Nothing Then
-                gReActualcond = " WHERE  sc_no BETWEEN " & TxtFrom.Text & " AND " & TxtTo.Text
-            ElseIf OptRange.Checked = True And Trim(TxtCondition.Text) <> Nothing Then
-                gReActualcond = " WHERE " & Trim(TxtCondition.Text) & " AND  sc_no BETWEEN " & TxtFrom.Text & " AND " & TxtTo.Text
-            End If
-            If Classify_CompareCond <> Nothing Then
-                If gReActualcond = Nothing Then
-                    gReActualcond = " WHERE " & Classify_CompareCond
-                Else
-                    gReActualcond = gReActualcond & " AND " & Classify_CompareCond
-                End If
-            End If
+            SetTotalsCondition()
 
             ''To concatenate the select fields into single string
             Dim QryFields As String = Nothing
