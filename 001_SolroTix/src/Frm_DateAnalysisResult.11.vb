@@ -10,6 +10,7 @@ Partial Public Class Frm_DateAnalysisResult
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView8_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView8.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -30,22 +31,24 @@ Partial Public Class Frm_DateAnalysisResult
                 Exit Sub
             ElseIf Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
 
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     Private Sub DataGridView9_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView9.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -66,21 +69,23 @@ Partial Public Class Frm_DateAnalysisResult
                 Exit Sub
             ElseIf Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
     Private Sub DataGridView10_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView10.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -100,22 +105,23 @@ Partial Public Class Frm_DateAnalysisResult
                 Exit Sub
             ElseIf Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
 
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Function SqlNumberLiteral(ByVal value As Object) As String
-        If IsNumeric(value) Then Return value & ""
+        If IsNumeric(value) Then Return CDbl(value).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         Return "'" & Replace(value & "", "'", "''") & "'"
     End Function
 
@@ -137,6 +143,7 @@ Partial Public Class Frm_DateAnalysisResult
                 Btn_Extract.Visible = False
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
