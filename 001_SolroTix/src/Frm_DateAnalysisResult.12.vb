@@ -380,11 +380,12 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Dim gStorPer As Double
                 ' Count share is band rows * 100 / total rows, rounded to 2 decimals. Example: 25
-                ' of 200 rows gives 12.5. Double division by zero does not throw. An empty
-                ' DataGridView10 therefore puts NaN or Infinity in the cell instead of leaving it
-                ' blank.
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(0).Cells(2).Value = Round(gStorPer, 2)
+                ' of 200 rows gives 12.5. Double division by zero does not throw but gives NaN or
+                ' Infinity, so the share is left blank when the total is zero.
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(0).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -398,8 +399,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(0).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(0).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -416,8 +419,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(1).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(1).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -428,8 +433,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(1).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(1).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -446,8 +453,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(2).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(2).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -458,8 +467,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(2).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(2).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -476,8 +487,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(3).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(3).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -488,8 +501,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(3).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(3).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -506,8 +521,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(4).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(4).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -518,8 +535,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(4).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(4).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -536,8 +555,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(5).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(5).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -548,8 +569,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(5).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(5).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -566,8 +589,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(6).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(6).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -578,8 +603,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(6).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(6).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -596,8 +623,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(7).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(7).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -608,8 +637,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(7).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(7).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -626,8 +657,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(8).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(8).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -638,8 +671,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(8).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(8).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -659,8 +694,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = DataGridView10.RowCount
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(9).Cells(2).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(9).Cells(2).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -671,8 +708,10 @@ Partial Public Class Frm_DateAnalysisResult
                 Dim gStor3 As Double = Round(gStor10Population)
 
                 Dim gStorPer As Double
-                gStorPer = (gStor2 * 100) / gStor3
-                DataGridView11.Rows(9).Cells(4).Value = Round(gStorPer, 2)
+                If gStor3 <> 0 Then
+                    gStorPer = (gStor2 * 100) / gStor3
+                    DataGridView11.Rows(9).Cells(4).Value = Round(gStorPer, 2)
+                End If
 
             Catch ex As Exception
 
@@ -711,8 +750,7 @@ Partial Public Class Frm_DateAnalysisResult
             Try
 
                 ' A row is hidden only when its count, both shares and its amount are all zero.
-                ' NaN never equals 0.0, so a band stays visible when its share was computed
-                ' against a zero total.
+                ' A share left blank against a zero total counts as zero here.
                 For k = 0 To DataGridView11.Rows.Count - 1
                     If _
         DataGridView11.Rows(k).Cells(1).Value = 0 _
