@@ -17,13 +17,13 @@ Partial Public Class Frm_DateAnalysisResult
         ' handler. Tab names match without regard to case because of Option Compare Text. A name
         ' that matches no branch changes no chart, but both timers still start.
         If Cbo_LoadTab.SelectedItem.ToString = "DateStrata-All" Then
-            ' Any exception from here to End Try is dropped without a message. The chart may then
-            ' be partly updated, and the timers still start.
+            ' Any exception from here to End Try is shown in a message box, and the handler then
+            ' returns without starting the timers. The chart may then be partly updated.
             Try
 
                 ' Under Option Compare Text this test ignores case, so "Amount" and "AMOUNT" count
                 ' as the same column. If either SelectedItem is Nothing, ToString throws here. The
-                ' Catch below swallows that, and the handler still goes on to start both timers.
+                ' Catch below reports that and returns without starting the timers.
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     ' The message box is modal, so the handler waits for OK before it returns,
                     ' without changing the chart.
@@ -43,7 +43,7 @@ Partial Public Class Frm_DateAnalysisResult
                         ' SelectedItem is an Object and is converted implicitly to this String
                         ' property, which depends on Option Strict Off. If the next line throws, X
                         ' already points at the new column while Y keeps the old one, and the
-                        ' empty Catch leaves that mixed state in place.
+                        ' Catch reports the error and leaves that mixed state in place.
                         Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         ' YValueMembers takes a comma-separated list of columns. Only one column
                         ' is passed here, so every chart type gets a single Y value per point.
@@ -115,7 +115,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-1" Then
             ' DateStrata-1 maps to Chart2, one chart number above the stratum number. The steps
@@ -194,6 +195,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart2.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-2" Then
 
@@ -269,7 +272,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart3.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-3" Then
 
@@ -344,7 +348,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart4.Series("Series1").IsXValueIndexed = True
                 Chart4.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-4" Then
@@ -420,6 +425,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart5.Series("Series1").IsXValueIndexed = True
                 Chart5.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-5" Then
             ' DateStrata-5 maps to Chart6. The steps match the other branches.
@@ -493,6 +500,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart6.Series("Series1").IsXValueIndexed = True
                 Chart6.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-6" Then
             ' DateStrata-6 maps to Chart7. The steps match the other branches.
@@ -567,6 +576,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart7.Series("Series1").IsXValueIndexed = True
                 Chart7.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-7" Then
             ' DateStrata-7 maps to Chart8. The steps match the other branches.
@@ -641,6 +652,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart8.Series("Series1").IsXValueIndexed = True
                 Chart8.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-8" Then
             ' DateStrata-8 maps to Chart9. The steps match the other branches.
@@ -715,6 +728,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart9.Series("Series1").IsXValueIndexed = True
                 Chart9.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-9" Then
             ' DateStrata-9 maps to Chart10, the last of the stratum charts.
@@ -789,6 +804,8 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart10.Series("Series1").IsXValueIndexed = True
                 Chart10.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' The Statistics tab maps to Chart11. It is bound and sorted exactly like the stratum
@@ -868,14 +885,16 @@ Partial Public Class Frm_DateAnalysisResult
                 ' starts below.
                 Chart11.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
-        ' Runs after every branch, including when no branch matched or an exception was swallowed.
-        ' Only the equal-axes Exit Sub skips it. Calling Start on a Windows Forms timer that is
-        ' already enabled does not restart its interval.
+        ' Runs after every branch, including when no branch matched. The equal-axes Exit Sub and
+        ' the error exits skip it. Calling Start on a Windows Forms timer that is already enabled
+        ' does not restart its interval.
         Timer1.Start()
-        ' Always started together with Timer1 by this handler. The equal-axes exit skips both
-        ' timers, never just one.
+        ' Always started together with Timer1 by this handler. The equal-axes and error exits
+        ' skip both timers, never just one.
         Timer2.Start()
     End Sub
 End Class
