@@ -269,56 +269,78 @@ Partial Public Class Frm_DateAnalysisResult
             Dim bm As New Drawing.Bitmap(mstream)
             ' True keeps the image on the clipboard after this application exits.
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-1" Then
             Dim mstream As New MemoryStream()
             Chart2.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-2" Then
             Dim mstream As New MemoryStream()
             Chart3.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-3" Then
             Dim mstream As New MemoryStream()
             Chart4.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-4" Then
             Dim mstream As New MemoryStream()
             Chart5.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-5" Then
             Dim mstream As New MemoryStream()
             Chart6.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-6" Then
             Dim mstream As New MemoryStream()
             Chart7.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-7" Then
             Dim mstream As New MemoryStream()
             Chart8.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-8" Then
             Dim mstream As New MemoryStream()
             Chart9.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "DateStrata-9" Then
             Dim mstream As New MemoryStream()
             Chart10.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             Dim mstream As New MemoryStream()
             Chart11.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bm As New Drawing.Bitmap(mstream)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            mstream.Dispose()
         End If
 
     End Sub
