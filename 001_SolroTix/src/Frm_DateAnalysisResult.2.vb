@@ -69,15 +69,15 @@ Partial Public Class Frm_DateAnalysisResult
             If Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     ' Both ends of the band are inclusive. The bounds are put into the text for
-                    ' CDate to parse. The WHERE in gReActualcond is turned into " and " so the
-                    ' extra condition is added to the date filter.
-                    Sql_stmt = "Select " & stdate & " from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & P_Re1 & "') and " & gReFirstFld & " <= CDate('" & P_Re2 & "') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                    ' CDate to parse. The first WHERE in gReActualcond is turned into " and " so
+                    ' the extra condition is added to the date filter.
+                    Sql_stmt = "Select " & stdate & " from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & P_Re1 & "') and " & gReFirstFld & " <= CDate('" & P_Re2 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     ' The grouped query returns one row per group value and date. Brackets are
                     ' stripped from the field name for the aliases, so [Amount] gives Count_Amount
                     ' and Sum_Amount. The "Count" prefix is what the column formatting below
                     ' relies on.
-                    Sql_stmt = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [" & "Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [" & "Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & P_Re1 & "') and " & gReFirstFld & " <= CDate('" & P_Re2 & "')" & (Replace(gReActualcond, "WHERE", " and ")) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
+                    Sql_stmt = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [" & "Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [" & "Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & P_Re1 & "') and " & gReFirstFld & " <= CDate('" & P_Re2 & "')" & (Replace(gReActualcond, "WHERE", " and ", 1, 1)) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
                 End If
             End If
             Ds = New DataSet()
@@ -107,17 +107,22 @@ Partial Public Class Frm_DateAnalysisResult
                 Else
                     MyConn10 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
-                MyConn10.Open()
-                ssqltable = New System.Data.OleDb.OleDbCommand
-                ssqltable.Connection = MyConn10
-                ssqltable.CommandText = Sql_stmt
-                Dim myReader1 As OleDbDataReader = ssqltable.ExecuteReader()
-                myData = New System.Data.OleDb.OleDbDataAdapter(Sql_stmt, MyConn10)
-                ' Fill creates Ds.Tables(0), which the band switch below reads. It leaves the
-                ' already-open connection open, so the Close below is still needed.
-                myData.Fill(Ds)
-                ssqltable.Cancel()
-                MyConn10.Close()
+                Dim myReader1 As OleDbDataReader = Nothing
+                Try
+                    MyConn10.Open()
+                    ssqltable = New System.Data.OleDb.OleDbCommand
+                    ssqltable.Connection = MyConn10
+                    ssqltable.CommandText = Sql_stmt
+                    myReader1 = ssqltable.ExecuteReader()
+                    myData = New System.Data.OleDb.OleDbDataAdapter(Sql_stmt, MyConn10)
+                    ' Fill creates Ds.Tables(0), which the band switch below reads. It leaves the
+                    ' already-open connection open, so the Close below is still needed.
+                    myData.Fill(Ds)
+                    ssqltable.Cancel()
+                Finally
+                    If myReader1 IsNot Nothing Then myReader1.Close()
+                    MyConn10.Close()
+                End Try
             End If
 
             ' Only bands 0 to 8 get a grid, a table and a combo entry. A tenth or later band is
@@ -305,7 +310,7 @@ Partial Public Class Frm_DateAnalysisResult
         For Each col As Object In DataGridView1.Columns
             ' Each grid's columns are tagged "S", "c" or "D" by value type, and numbers and dates
             ' are right-aligned.
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -336,7 +341,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView2.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -360,7 +365,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView3.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -383,7 +388,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView4.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -406,7 +411,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView5.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -429,7 +434,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView6.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -452,7 +457,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView7.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -475,7 +480,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView8.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -498,7 +503,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView9.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -521,7 +526,7 @@ Partial Public Class Frm_DateAnalysisResult
 
         Next
         For Each col As Object In DataGridView10.Columns
-            Dim st As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim st As String = CType(col, DataGridViewColumn).ValueType.FullName
             Select Case st
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
@@ -546,30 +551,28 @@ Partial Public Class Frm_DateAnalysisResult
 
         Try
             ' This runs after the type-based loops so that columns 0 and 1 are right-aligned
-            ' whatever their type. All the lines share one Try. A grid with fewer than two
-            ' columns, such as one for a band that was never reached, throws and skips every line
-            ' after it. With three bands, only columns 0 of grids 1 to 3 are set, and no column 1
-            ' is.
-            DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            ' whatever their type. A grid without such a column, such as one for a band that was
+            ' never reached, is left as it is for that column.
+            If DataGridView1.Columns.Count > 0 Then DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView2.Columns.Count > 0 Then DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView3.Columns.Count > 0 Then DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView4.Columns.Count > 0 Then DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView5.Columns.Count > 0 Then DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView6.Columns.Count > 0 Then DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView7.Columns.Count > 0 Then DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView8.Columns.Count > 0 Then DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView9.Columns.Count > 0 Then DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView10.Columns.Count > 0 Then DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView1.Columns.Count > 1 Then DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView2.Columns.Count > 1 Then DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView3.Columns.Count > 1 Then DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView4.Columns.Count > 1 Then DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView5.Columns.Count > 1 Then DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView6.Columns.Count > 1 Then DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView7.Columns.Count > 1 Then DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView8.Columns.Count > 1 Then DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView9.Columns.Count > 1 Then DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView10.Columns.Count > 1 Then DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
 
         Catch ex As Exception
         End Try
