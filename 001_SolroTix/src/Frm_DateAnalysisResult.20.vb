@@ -204,7 +204,7 @@ Partial Public Class Frm_DateAnalysisResult
     ''' changed while the dialog was open.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(sender As Object, e As EventArgs) Handles Btn_Excel_Chart.Click
-        ' Any exception from the sheet load, the globals or the dialog ends the handler without a
+        ' Any exception from the sheet load, the globals or the dialog ends the handler with a
         ' message, and the save is then skipped.
         Try
             Load_to_Excel_Sheet()
@@ -214,16 +214,17 @@ Partial Public Class Frm_DateAnalysisResult
             Dim Ofrm As Charts
             Ofrm = New Charts
             Ofrm.ShowDialog()
+            Ofrm.Dispose()
             Try
                 ' ActiveWorkbook is read at save time, after the dialog has closed, so the save
-                ' applies to whichever workbook is active at that moment. A failed save is caught
+                ' applies to whichever workbook is active at that moment. A failed save is reported
                 ' here and does not undo the sheet load or the dialog.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
-
+                MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Catch ex As Exception
-
+            MessageBox.Show("The results could not be exported: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
