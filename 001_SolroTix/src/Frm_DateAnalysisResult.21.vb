@@ -23,6 +23,8 @@ Partial Public Class Frm_DateAnalysisResult
         End If
         If DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         Else
             ' The new sheet is inserted before the active sheet and becomes the active sheet, so
             ' every later ActiveSheet reference points at it.
@@ -54,7 +56,7 @@ Partial Public Class Frm_DateAnalysisResult
                             X = DataGridView1.Rows(R1).Cells(C1).Value.ToString
                             If X.Contains(".") Then
                                 Try
-                                    Dim dbl As String
+                                    Dim dbl As Decimal
                                     ' A value containing "." that is not numeric makes CDec throw.
                                     ' The catch then writes the cell unchanged.
                                     dbl = CDec(X)
