@@ -85,18 +85,18 @@ Partial Public Class Frm_DateAnalysisResult
 
             If Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    ' Replace turns every WHERE in the saved condition into " and ", matching any
-                    ' letter case, so it extends the date filter. For example, "WHERE [Amt] > 0"
+                    ' Replace turns the first WHERE in the saved condition into " and ", matching
+                    ' any letter case, so it extends the date filter. For example, "WHERE [Amt] > 0"
                     ' becomes " and  [Amt] > 0". Both range ends are inclusive.
                     sSQL = "Select " & tabsel & " from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & P_Re1 & "') and " _
-                            & gReFirstFld & " <= CDate('" & P_Re2 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & " "
+                            & gReFirstFld & " <= CDate('" & P_Re2 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
 
                 Else
                     ' Bracket stripping builds the alias names. A second field of "[Amount]" gives
                     ' [Count_Amount] and [Sum_Amount]. Rows are grouped by the group-by field plus
                     ' the date, so each date within a group gets its own count and sum.
                     sSQL = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & P_Re1 & "') and " _
-                                & gReFirstFld & " <= CDate('" & P_Re2 & "')" & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
+                                & gReFirstFld & " <= CDate('" & P_Re2 & "')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
 
                 End If
             End If
@@ -136,17 +136,21 @@ Partial Public Class Frm_DateAnalysisResult
                 End If
 
                 cn.Open()
+                Dim dr As OleDb.OleDbDataReader = Nothing
+                Try
+                    cm = New OleDb.OleDbCommand()
+                    cm.Connection = cn
+                    cm.CommandText = sSQL
 
-                cm = New OleDb.OleDbCommand()
-                cm.Connection = cn
-                cm.CommandText = sSQL
+                    dr = cm.ExecuteReader
+                    da = New OleDb.OleDbDataAdapter(sSQL, cn)
+                    da.Fill(Ds)
 
-                Dim dr As OleDb.OleDbDataReader = cm.ExecuteReader
-                da = New OleDb.OleDbDataAdapter(sSQL, cn)
-                da.Fill(Ds)
-
-                cm.Cancel()
-                cn.Close()
+                    cm.Cancel()
+                Finally
+                    If dr IsNot Nothing Then dr.Close()
+                    cn.Close()
+                End Try
 
             End If
 
@@ -635,30 +639,30 @@ Partial Public Class Frm_DateAnalysisResult
         Next
 
         ' The first two columns are forced right-aligned whatever their type. In the grouped query
-        ' these are the group-by field and the date. A grid with fewer than two columns throws
-        ' here, and every line after it in this block is skipped.
+        ' these are the group-by field and the date. A grid without such a column is left as it
+        ' is for that column.
         Try
-            DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView1.Columns.Count > 0 Then DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView2.Columns.Count > 0 Then DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView3.Columns.Count > 0 Then DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView4.Columns.Count > 0 Then DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView5.Columns.Count > 0 Then DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView6.Columns.Count > 0 Then DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView7.Columns.Count > 0 Then DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView8.Columns.Count > 0 Then DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView9.Columns.Count > 0 Then DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView10.Columns.Count > 0 Then DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
 
-            DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView1.Columns.Count > 1 Then DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView2.Columns.Count > 1 Then DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView3.Columns.Count > 1 Then DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView4.Columns.Count > 1 Then DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView5.Columns.Count > 1 Then DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView6.Columns.Count > 1 Then DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView7.Columns.Count > 1 Then DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView8.Columns.Count > 1 Then DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView9.Columns.Count > 1 Then DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView10.Columns.Count > 1 Then DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
 
         Catch ex As Exception
 
