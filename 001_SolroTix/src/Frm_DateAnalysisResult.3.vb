@@ -247,7 +247,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView2.SelectAll()
                 Dim str As String = TryCast(DataGridView2.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & CStr(DataGridView2.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & CStr(DataGridView2.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -352,7 +352,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView3.SelectAll()
                 Dim str As String = TryCast(DataGridView3.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & CStr(DataGridView3.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & CStr(DataGridView3.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -459,7 +459,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView4.SelectAll()
                 Dim str As String = TryCast(DataGridView4.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & CStr(DataGridView4.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & CStr(DataGridView4.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -567,7 +567,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView5.SelectAll()
                 Dim str As String = TryCast(DataGridView5.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & CStr(DataGridView5.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & CStr(DataGridView5.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -672,7 +672,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView6.SelectAll()
                 Dim str As String = TryCast(DataGridView6.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & CStr(DataGridView6.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & CStr(DataGridView6.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -775,7 +775,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView7.SelectAll()
                 Dim str As String = TryCast(DataGridView7.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & CStr(DataGridView7.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & CStr(DataGridView7.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -879,7 +879,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView8.SelectAll()
                 Dim str As String = TryCast(DataGridView8.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & CStr(DataGridView8.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & CStr(DataGridView8.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
@@ -984,7 +984,7 @@ Partial Public Class Frm_DateAnalysisResult
                 DataGridView9.SelectAll()
                 Dim str As String = TryCast(DataGridView9.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(str, TextDataFormat.UnicodeText)
-                xlRng1.Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & CStr(DataGridView9.RowCount), xlRng2).Select()
+                xlRng1.Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & CStr(DataGridView9.RowCount + 1), xlRng2).Select()
                 xlRng1.Paste()
 
                 Clipboard.Clear()
