@@ -30,6 +30,7 @@ Partial Public Class Frm_DateAnalysisResult
                     ' re-show and close below run only after that. This window stays hidden the
                     ' whole time the export screen is open.
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     ' Every export path ends by closing this window, so one click exports at most
@@ -50,6 +51,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -67,6 +69,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -84,6 +87,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -101,6 +105,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -118,6 +123,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -135,6 +141,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -152,6 +159,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -169,6 +177,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -188,6 +197,7 @@ Partial Public Class Frm_DateAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
