@@ -32,7 +32,7 @@ Partial Public Class Frm_DateAnalysisResult
         End Try
     End Sub
     ''' <summary>
-    ''' Returns the value as SQL text. It is left bare when Double.TryParse accepts it, so "42"
+    ''' Returns the value as SQL text. It is written bare in invariant form when Double.TryParse accepts it, so "42"
     ''' gives 42. Otherwise it is quoted with embedded quotes doubled, so "O'Brien" gives
     ''' 'O''Brien'. Parsing uses the current culture.
     ''' </summary>
@@ -42,7 +42,7 @@ Partial Public Class Frm_DateAnalysisResult
         Dim Text As String = Value & ""
         Dim Parsed As Double
         If Double.TryParse(Text, Parsed) Then
-            Return Text
+            Return Parsed.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(Text, "'", "''") & "'"
     End Function
@@ -56,9 +56,13 @@ Partial Public Class Frm_DateAnalysisResult
             If Svr_sCAAT_Active = False Then
                 DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             End If
-            ' When the fill is skipped or throws, the count stays 0.
+            ' When the fill is skipped, the count stays 0. A failed fill is reported below.
             RowsCount = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            If Svr_sCAAT_Active = False Then
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
+            Exit Sub
         End Try
         ResultFormName = "Pattern Analysis"
         If RowsCount >= 1 Then
@@ -235,6 +239,7 @@ Partial Public Class Frm_DateAnalysisResult
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Option Compare Text makes this match regardless of case, and "Details" results never
             ' drill down.
@@ -252,7 +257,7 @@ Partial Public Class Frm_DateAnalysisResult
                 select_qry = select_qry & "[" & gRESelFld_ToDis(SF).ToString() & "],"
             Next
             ' With an empty gRESelFld_ToDis, select_qry stays Nothing. TrimEnd then throws, and
-            ' the Catch below ends the handler without a drill-down.
+            ' the Catch below reports it and ends the handler without a drill-down.
             select_qry = select_qry.TrimEnd(","c)
             ' Column 0 holds the group value and column 1 the date value. Both are read from the
             ' current cell's row.
@@ -274,26 +279,27 @@ Partial Public Class Frm_DateAnalysisResult
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                         ' Even in the numeric branches, NumericLiteral falls back to a quoted
                         ' literal when a cell value does not parse as a number.
-                        QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        ' Every WHERE in gReActualcond becomes " and ", so the stored condition
+                        ' The first WHERE in gReActualcond becomes " and ", so the stored condition
                         ' extends these predicates. For example, "WHERE [Amt] > 0" becomes " and
                         ' [Amt] > 0".
-                        QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
 
                         If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                            QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         Else
-                            QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & select_qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     End If
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
