@@ -77,6 +77,8 @@ Public Class Frm_Date_Validation
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 ShtName = Globals.ThisAddIn.Application.ActiveSheet.Name
 
+                cb_MulSht_PrimarySht.Items.Clear()
+                cb_MulSht_SecSht.Items.Clear()
                 cb_MulSht_PrimarySht.Items.Add(ShtName)
                 cb_MulSht_PrimarySht.SelectedIndex = 0
 
@@ -101,6 +103,7 @@ Public Class Frm_Date_Validation
     ''' </summary>
     Private Sub cb_singleShtDateCol_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cb_singleShtPriDateCol.SelectedIndexChanged
         'Set the Minimum and Maximum DateTime Range as Primary Column
+        Dim oleConn As OleDb.OleDbConnection = Nothing
         Try
             Dim minDate As String = ""
             Dim maxDate As String = ""
@@ -109,8 +112,6 @@ Public Class Frm_Date_Validation
             Dim SelectedField As String = ""
             SelectedField = cb_singleShtPriDateCol.SelectedItem.ToString
             qrystring = "Select min([" & SelectedField & "]) From [" & tabname & "]"
-
-            Dim oleConn As OleDb.OleDbConnection
             If gREeCAATDemo = True Then
                 oleConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb" & ";Jet OLEDB:Database Password=" & "" & ";")
             Else
@@ -146,6 +147,8 @@ Public Class Frm_Date_Validation
             dtp_SingleShtPriTo.Text = maxDate
         Catch ex As Exception
 
+        Finally
+            If oleConn IsNot Nothing Then oleConn.Close()
         End Try
 
         ' Runs outside the Try, so the list is rebuilt even when the range queries fail. Under
@@ -217,6 +220,7 @@ Public Class Frm_Date_Validation
     Private Sub cb_MulSht_PrimarySht_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cb_MulSht_PrimarySht.SelectedIndexChanged
         Try
             Dim l As Integer
+            cb_MulSht_PriDateCol.Items.Clear()
             For l = 0 To gCFDate.Count - 1
                 cb_MulSht_PriDateCol.Items.Add(gCFDate.Item(l))
             Next l
@@ -357,10 +361,11 @@ Public Class Frm_Date_Validation
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                ' Exit Sub leaves the whole handler, so with both options checked,
-                                ' an empty outlier result means the within-date check does not
+                                F.Dispose()
+                                ' Exit Try leaves only this check, so with both options checked,
+                                ' an empty outlier result still lets the within-date check
                                 ' run.
-                                Exit Sub
+                                Exit Try
                             Else
                                 Try
                                     F.DataGridView1.DataSource = cDs.Tables(0)
@@ -452,6 +457,9 @@ Public Class Frm_Date_Validation
                                         Dim xlSheet As Object = xlActiveSheet
 
                                         xlSheet.Range("A1", misValue).EntireRow.Font.Bold = True
+                                        For c As Integer = 0 To F.DataGridView1.ColumnCount - 1
+                                            xlSheet.Cells(1, c + 1).Value = F.DataGridView1.Columns(c).HeaderText
+                                        Next c
                                         ' Header text is left out of the copy, so only row values
                                         ' reach the clipboard.
                                         F.DataGridView1.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
@@ -475,6 +483,7 @@ Public Class Frm_Date_Validation
                                         ' cleared before that reference is released.
                                         xlSheet = Nothing
                                         releaseObject1(xlActiveSheet)
+                                        F.Dispose()
                                     Else
                                         F.ShowDialog()
                                         F.Dispose()
@@ -527,6 +536,7 @@ Public Class Frm_Date_Validation
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                F.Dispose()
                                 Exit Sub
                             Else
                                 Try
@@ -600,6 +610,9 @@ Public Class Frm_Date_Validation
                                         Dim xlSheet As Object = xlActiveSheet
 
                                         xlSheet.Range("A1", misValue).EntireRow.Font.Bold = True
+                                        For c As Integer = 0 To F.DataGridView1.ColumnCount - 1
+                                            xlSheet.Cells(1, c + 1).Value = F.DataGridView1.Columns(c).HeaderText
+                                        Next c
                                         F.DataGridView1.ClipboardCopyMode = DataGridViewClipboardCopyMode.EnableWithoutHeaderText
                                         F.DataGridView1.SelectAll()
                                         Dim s As String = TryCast(F.DataGridView1.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
@@ -612,6 +625,7 @@ Public Class Frm_Date_Validation
 
                                         xlSheet = Nothing
                                         releaseObject1(xlActiveSheet)
+                                        F.Dispose()
                                     Else
                                         F.ShowDialog()
                                         F.Dispose()
