@@ -44,10 +44,14 @@ Partial Public Class Frm_DayofWeek_Analysis
                 If GlobalVariable1.ExcelSheetLoc_NewWB = "New_WB" Then
                     If GlobalVariable1.ExcelSheetLoc_WBLocation = Nothing Then
                         MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     If GlobalVariable1.ExcelSheetLoc_WBName = Nothing Then
                         MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
 
@@ -58,6 +62,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                 ' "None" is the date combo's entry for no field chosen.
                 If cboMISDate.SelectedItem.ToString() = "None" Then
                     MessageBox.Show("Please select fields to Perform Day of Week Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
@@ -79,10 +85,16 @@ Partial Public Class Frm_DayofWeek_Analysis
             ActiveSheet = Globals.ThisAddIn.Application.ActiveSheet.Name ' taking active sheet name
             AryBenfordFld.Add(ActiveSheet)
 
-            ' The condition is cleared before the loop, so the sum and count queries below run
-            ' with no WHERE clause. Percentages are therefore taken against whole-table totals,
-            ' not the filtered rows.
+            ' The condition is built before the loop from the condition box and the range, so the
+            ' sum and count queries below run on the same rows as the analysis. Percentages are
+            ' therefore taken against the filtered totals.
             GlobalVariable1.gReActualcond = Nothing
+            If Trim(txtCondition.Text) <> Nothing Then
+                GlobalVariable1.gReActualcond = " WHERE " & Trim(txtCondition.Text)
+            End If
+            If OptRange.Checked = True Then
+                GlobalVariable1.gReActualcond = If(GlobalVariable1.gReActualcond = Nothing, " WHERE ", GlobalVariable1.gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+            End If
             GlobalVariable1.gReFirstFld = ""
             GlobalVariable1.gReSecFld = ""
             GlobalVariable1.gRePeriodType = ""
@@ -95,6 +107,8 @@ Partial Public Class Frm_DayofWeek_Analysis
             Try
                 If lstSelFlds.CheckedItems.Count = 0 Then
                     MessageBox.Show("Please select a field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     DialogResult = Windows.Forms.DialogResult.None
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
@@ -123,13 +137,13 @@ Partial Public Class Frm_DayofWeek_Analysis
                         If Server_Connection.Svr_sCAAT_Active = False Then
                             ' Any failure while reading totals is ignored, which leaves both
                             ' totals as Nothing.
+                            Dim eConn1 As OleDb.OleDbConnection = Nothing
                             Try
 
                                 ''To get sum and count for given field
                                 Dim str As Object = "select sum([" + row.Cells(0).Value + "]),count(*) from [" +
                                                     GlobalVariable1.tabname & "] " &
                                                       GlobalVariable1.gReActualcond & ""
-                                Dim eConn1 As OleDb.OleDbConnection
                                 ' The demo flag reads from the fixed database file. Otherwise the
                                 ' ACE Excel driver reads the workbook at GlobalVariable1.s, and
                                 ' HDR=YES makes the first row supply the column names used in
@@ -155,6 +169,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                                 End While
                                 eRs.Close()
                             Catch ex As Exception
+                            Finally
+                                If eConn1 IsNot Nothing Then eConn1.Dispose()
                             End Try
                         End If
                         ' Grid columns 1 to 5 are the Count, Sum, Avg, Max and Min tick boxes.
@@ -162,13 +178,13 @@ Partial Public Class Frm_DayofWeek_Analysis
                         ' the trailing comma is removed after the loop.
                         If row.Cells(1).Value = True Then
                             ' IsNull returns True or False for every row, so this Count includes
-                            ' rows where the field is empty. The percentage divides by the table
+                            ' rows where the field is empty. The percentage divides by the filtered
                             ' row count, so 40 rows in a group out of 200 gives 20.
                             GlobalVariable1.gRePeriodType = GlobalVariable1.gRePeriodType + "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & FieldName & "], " &
                             "((Count(isnull([" & row.Cells(0).Value & "])))/" & FieldPewCount & ")*100 As [PercentageOfCount_" & FieldName & "],"
                         End If
                         If row.Cells(2).Value = True Then
-                            ' The percentage divides the group sum by the table sum; a group
+                            ' The percentage divides the group sum by the filtered sum; a group
                             ' summing 2500 out of a total of 10000 gives 25. The alias is
                             ' PercentageOf plus the name, unlike the Count alias, which has a
                             ' trailing underscore pattern.
@@ -207,6 +223,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                                 ' Text makes this match ignore case.
                                 If cboMISDate.SelectedItem.ToString() = lstGrpSelFlds.Items(i) Then
                                     MessageBox.Show("Cannot Group By Field " & cboMISDate.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
                                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
 
                                     Exit Sub
@@ -342,8 +360,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                                     numSheets = GlobalVariable1.AryClassifyFld.Count
                                     ' Copying a group of sheets with no destination creates a new
                                     ' workbook, which becomes active and is then saved by SaveAs.
-                                    ' Only counts from 1 to 15 are handled; with 0 or more than 15
-                                    ' sheets, nothing is copied.
+                                    ' Counts above 15 are copied as one array; with 0 sheets,
+                                    ' nothing is copied or saved.
                                     Select Case numSheets
                                         Case 1
                                             ' The sheets are selected and the first one activated
@@ -408,6 +426,16 @@ Partial Public Class Frm_DayofWeek_Analysis
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0), GlobalVariable1.AryClassifyFld(1), GlobalVariable1.AryClassifyFld(2), GlobalVariable1.AryClassifyFld(3), GlobalVariable1.AryClassifyFld(4), GlobalVariable1.AryClassifyFld(5), GlobalVariable1.AryClassifyFld(6), GlobalVariable1.AryClassifyFld(7), GlobalVariable1.AryClassifyFld(8), GlobalVariable1.AryClassifyFld(9), GlobalVariable1.AryClassifyFld(10), GlobalVariable1.AryClassifyFld(11), GlobalVariable1.AryClassifyFld(12), GlobalVariable1.AryClassifyFld(13), GlobalVariable1.AryClassifyFld(14)}).Select()
                                             Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0), GlobalVariable1.AryClassifyFld(1), GlobalVariable1.AryClassifyFld(2), GlobalVariable1.AryClassifyFld(3), GlobalVariable1.AryClassifyFld(4), GlobalVariable1.AryClassifyFld(5), GlobalVariable1.AryClassifyFld(6), GlobalVariable1.AryClassifyFld(7), GlobalVariable1.AryClassifyFld(8), GlobalVariable1.AryClassifyFld(9), GlobalVariable1.AryClassifyFld(10), GlobalVariable1.AryClassifyFld(11), GlobalVariable1.AryClassifyFld(12), GlobalVariable1.AryClassifyFld(13), GlobalVariable1.AryClassifyFld(14)}).Copy()
+                                        Case Is > 15
+                                            Dim AllSheets(numSheets - 1) As String
+                                            For k As Integer = 0 To numSheets - 1
+                                                AllSheets(k) = GlobalVariable1.AryClassifyFld(k)
+                                            Next
+                                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(AllSheets).Select()
+                                            Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
+                                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(AllSheets).Copy()
+                                        Case Else
+                                            Exit Try
                                     End Select
 
                                     ' The path is built as Location + WBName with no separator
@@ -433,6 +461,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                                     Globals.ThisAddIn.Application.Workbooks(WBName).Activate()
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
 
                             ' The progress bar is ended and alerts and screen updating restored
@@ -461,6 +491,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                 Me.Close()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 GlobalVariable1.EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Exit Sub
