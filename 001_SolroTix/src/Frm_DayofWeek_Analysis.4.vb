@@ -125,17 +125,20 @@ Partial Public Class Frm_DayofWeek_Analysis
                 Else
                     ledb = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
-                ledb.Open()
-                Dim lcmd As New OleDbCommand(ls_SQLString, ledb)
-                lcmd.CommandType = CommandType.Text
-                Dim LdbRdr As OleDbDataReader = lcmd.ExecuteReader
-                While LdbRdr.Read
-                    ls_Min = LdbRdr.Item(0)
-                    ls_Max = LdbRdr.Item(1)
-                End While
-                LdbRdr.Close()
-                lcmd.Cancel()
-                ledb.Close()
+                Using ledb
+                    ledb.Open()
+                    Dim lcmd As New OleDbCommand(ls_SQLString, ledb)
+                    lcmd.CommandType = CommandType.Text
+                    Using LdbRdr As OleDbDataReader = lcmd.ExecuteReader
+                        While LdbRdr.Read
+                            ls_Min = LdbRdr.Item(0)
+                            ls_Max = LdbRdr.Item(1)
+                        End While
+                        LdbRdr.Close()
+                    End Using
+                    lcmd.Cancel()
+                    ledb.Close()
+                End Using
             End If
         Catch EX As Exception
 
