@@ -34,9 +34,13 @@ Partial Public Class Frm_DayofWeek_Analysis
                 If ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT",
                     MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 ElseIf ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -49,6 +53,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                 MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -65,6 +71,12 @@ Partial Public Class Frm_DayofWeek_Analysis
         AryBenfordFld.Add(ActiveSheet)
 
         gReActualcond = Nothing
+        If Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text)
+        End If
+        If OptRange.Checked = True Then
+            gReActualcond = If(gReActualcond = Nothing, " WHERE ", gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        End If
         gReFirstFld = ""
         gReSecFld = ""
         gRePeriodType = ""
@@ -79,6 +91,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                 MessageBox.Show("Please select a field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -109,17 +123,20 @@ Partial Public Class Frm_DayofWeek_Analysis
                             Else
                                 oledbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                             End If
-                            oledbConnection.Open()
-                            Dim oledbcommand As OleDbCommand = New OleDbCommand(strsec, oledbConnection)
-                            oledbcommand.CommandType = CommandType.Text
-                            Dim oreader As OleDbDataReader = oledbcommand.ExecuteReader()
+                            Using oledbConnection
+                                oledbConnection.Open()
+                                Dim oledbcommand As OleDbCommand = New OleDbCommand(strsec, oledbConnection)
+                                oledbcommand.CommandType = CommandType.Text
+                                Using oreader As OleDbDataReader = oledbcommand.ExecuteReader()
 
-                            While oreader.Read()
-                                AmountMIS = oreader(0)
-                                countMIS = oreader(1)
-                            End While
+                                    While oreader.Read()
+                                        AmountMIS = oreader(0)
+                                        countMIS = oreader(1)
+                                    End While
 
-                            oreader.Close()
+                                    oreader.Close()
+                                End Using
+                            End Using
 
                         Catch ex As Exception
 
@@ -167,6 +184,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                             MessageBox.Show("Cannot Group By Field " & cboMISDate.SelectedItem & "", "eCAAT",
                             MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
 
@@ -294,7 +313,7 @@ Partial Public Class Frm_DayofWeek_Analysis
 
                         If Result_Form = "ResultForm" Then
                             DayofWeek_Analysis_Result.ShowDialog()
-                            Exit Try
+                            GoTo LineNextWorksheet
                         ElseIf Result_Form = "ExcelSheet" Then
                             Call STartProgressBar()
 
@@ -398,6 +417,18 @@ Partial Public Class Frm_DayofWeek_Analysis
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld.Item(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
 
+                                        Case Is > 15
+                                            Dim allSheets(AryClassifyFld.Count - 1) As String
+                                            For ia As Integer = 0 To AryClassifyFld.Count - 1
+                                                allSheets(ia) = AryClassifyFld(ia).ToString
+                                            Next
+                                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(allSheets).Select()
+                                            Globals.ThisAddIn.Application.Sheets(AryClassifyFld.Item(0)).Activate()
+                                            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(allSheets).Copy()
+
+                                        Case Else
+                                            Exit Try
+
                                     End Select
 
                                     ChDir(WB_Location_New)
@@ -420,6 +451,7 @@ Partial Public Class Frm_DayofWeek_Analysis
                                 End If
 
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
 
                         End If
@@ -440,6 +472,8 @@ LineNextWorksheet:
             Call EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
 
         End Try
