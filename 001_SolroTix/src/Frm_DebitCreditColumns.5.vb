@@ -28,12 +28,11 @@ Partial Public Class Frm_DebitCreditColumns
         For winCount = 0 To eLambda_WorkbookNames.Count - 1
             Dim winTitle As String = eLambda_WorkbookNames(winCount).ToString
             Try
-                ' If activation fails, the error is swallowed and whichever workbook is active
-                ' gets processed.
+                ' If activation fails, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(If(winTitle Is Nothing, "", winTitle)).Activate()
 
             Catch ex As Exception
-
+                Continue For
             End Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             Dim SheetList As New ArrayList
@@ -54,6 +53,10 @@ Partial Public Class Frm_DebitCreditColumns
                 Else
                     GoTo L1
                 End If
+                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(WorkSheetTitle).Activate()
+                ' Counted again for this sheet, as the form's Load counts the sheet it opened on.
+                row = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                column = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
                 Call WINCER_PF.processThread.Show("Loading """ & WorkSheetTitle & """ Results...Please Wait")
                 tabname = WorkSheetTitle & "$"
                 ' This runs before the used range is counted for the new columns, so any trimming
@@ -96,10 +99,8 @@ Partial Public Class Frm_DebitCreditColumns
                             For i = 1 To column - 1
                                 ' The header row is compared in lower case. There is no Exit For,
                                 ' so the last matching header wins. If none matches, n keeps its
-                                ' earlier value. An empty header cell throws on ToString, and the
-                                ' Catch at the end of the split block sends control straight to
-                                ' L2.
-                                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(column_Name) Then
+                                ' earlier value. An empty header cell is read as an empty string.
+                                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(column_Name) Then
                                     n = i
                                 End If
 
@@ -135,7 +136,7 @@ Partial Public Class Frm_DebitCreditColumns
                                         Dim sheetindex_count_Demo As Integer = 0
 
                                         For row_count = 2 To row
-                                            sheetindex_count_Demo = winCount
+                                            sheetindex_count_Demo = winCount + 1
                                             Try
                                                 ' Application.Cells refers to the active sheet. An
                                                 ' empty amount cell throws on ToString, and the
@@ -227,7 +228,7 @@ Partial Public Class Frm_DebitCreditColumns
                                             Dim sheetindex_count_Demo As Integer = 0
 
                                             For row_count = 2 To row
-                                                sheetindex_count_Demo = winCount
+                                                sheetindex_count_Demo = winCount + 1
                                                 Try
 
                                                     Dim val1 As String = Globals.ThisAddIn.Application.Cells(row_count, n).value.ToString
@@ -427,7 +428,7 @@ L2:
                             ' Here the first matching header wins. If none matches, d_n keeps its
                             ' earlier value.
                             For i = 1 To column
-                                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(DebitcolumnName) Then
+                                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(DebitcolumnName) Then
                                     d_n = i
 
                                     Exit For
@@ -435,7 +436,7 @@ L2:
 
                             Next
                             For i = 1 To column
-                                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(creditcolumnName) Then
+                                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(creditcolumnName) Then
                                     c_n = i
 
                                     Exit For
@@ -445,11 +446,10 @@ L2:
 
                             For row_count = 2 To row
                                 ' An empty cell converts to 0. A cell that cannot convert to
-                                ' Double throws outside the inner Try, so the outer Catch ends the
-                                ' whole row loop and skips the save below.
-                                Dim val1 As Double = Globals.ThisAddIn.Application.Cells(row_count, d_n).value
-                                Dim val2 As Double = Globals.ThisAddIn.Application.Cells(row_count, c_n).value
+                                ' Double throws inside the Try, so only that row is skipped.
                                 Try
+                                    Dim val1 As Double = Globals.ThisAddIn.Application.Cells(row_count, d_n).value
+                                    Dim val2 As Double = Globals.ThisAddIn.Application.Cells(row_count, c_n).value
                                     If Rb_minusdebit.Checked = True Then
                                         ' When both values are non-zero, the row holds debit minus
                                         ' credit: 100 and 30 give 70. When one value is zero, the
@@ -541,6 +541,12 @@ L2:
                         TotColCnt = totalColCount / 2
                         If remainder = 0 Then
                         Else
+                            Globals.ThisAddIn.Application.DisplayAlerts = False
+                            Globals.ThisAddIn.Application.ActiveSheet.Delete()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Call EndPrb() : Call EndProgressBar()
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                             MessageBox.Show("Selected range columns are not even number.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
@@ -558,21 +564,20 @@ L2:
 
                         End Try
 
+                        Dim Dr_ColNo As Integer = Globals.ThisAddIn.Application.Range(Dr_oneC & "1").Column
                         For i = 1 To TotColCnt
 
-                            ' Column letters are stepped by character code from the first
-                            ' character only, so each pair covers single-letter columns. For
-                            ' example, a start of "B" gives B/C, then D/E.
-                            Dr_oneC = Chr(Asc(Dr_oneC))
+                            ' Column numbers are stepped from the first column of the range, so
+                            ' each pair covers the next two columns. For example, a start of "B"
+                            ' gives B/C, then D/E.
                             ' The header of each pair is placed in debitCol1 and creditCol1 before
                             ' Combine_Multiple_Column is called.
-                            debitCol1 = Globals.ThisAddIn.Application.Range(Dr_oneC & "1").Value
+                            debitCol1 = Globals.ThisAddIn.Application.Cells(1, Dr_ColNo).Value
 
-                            Cr_oneC = Chr(Asc(Dr_oneC) + 1)
-                            creditCol1 = Globals.ThisAddIn.Application.Range(Cr_oneC & "1").Value
+                            creditCol1 = Globals.ThisAddIn.Application.Cells(1, Dr_ColNo + 1).Value
                             Call Combine_Multiple_Column()
 
-                            Dr_oneC = Chr(Asc(Cr_oneC) + 1)
+                            Dr_ColNo = Dr_ColNo + 2
                         Next
                         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                         Globals.ThisAddIn.Application.DisplayAlerts = False
