@@ -70,6 +70,7 @@ Public Class Frm_DeleteColumns
 
             STartProgressBar()
             Dim ColumnIndex As Object
+            Dim CopySht As Object = Nothing
             SelectedColumns = Nothing
 
             For iCount = 0 To Chlb_SelectColumns.CheckedItems.Count - 1
@@ -78,7 +79,7 @@ Public Class Frm_DeleteColumns
 
             ' Each checked item was prefixed with a comma, so strip the first one. For example,
             ' checked "A" and "B" give ",A,B", which becomes "A,B".
-            SelectedColumns = SelectedColumns.TrimStart(",")
+            SelectedColumns = If(SelectedColumns, String.Empty).TrimStart(",")
 
             Try
                 Act_ShtName = Globals.ThisAddIn.Application.ActiveSheet.Name
@@ -87,6 +88,7 @@ Public Class Frm_DeleteColumns
                 ' The copy goes right after the source sheet and becomes the active sheet.
                 ' Everything below works on that copy, so the original sheet is left untouched.
                 Globals.ThisAddIn.Application.Sheets(Act_ShtName).Copy(After:=Globals.ThisAddIn.Application.Worksheets(Act_ShtName))
+                CopySht = Globals.ThisAddIn.Application.ActiveSheet
                 Globals.ThisAddIn.Application.ActiveSheet.Name = "Extract_" & Act_ShtName
                 ShtName = Globals.ThisAddIn.Application.ActiveSheet.Name
 
@@ -94,21 +96,22 @@ Public Class Frm_DeleteColumns
                 ' Walk from the last used column back to column 1, because deleting a column
                 ' shifts every later column left. Going downward keeps the indices still to be
                 ' visited valid.
-                For ColumnIndex = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count To 1 Step -1
+                For ColumnIndex = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 To 1 Step -1
                     If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ColumnIndex).value Is Nothing Then
                     Else
                         Dim R As String = Nothing
                         R = CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ColumnIndex).value)
 
-                        ' A column is deleted when its header text appears anywhere within the
-                        ' comma-joined list. Columns with blank headers are skipped by the test
+                        ' A column is deleted when its header text exactly matches one of the
+                        ' checked columns. Columns with blank headers are skipped by the test
                         ' above and always kept.
-                        If SelectedColumns.Contains(R) Then
+                        If Chlb_SelectColumns.CheckedItems.Contains(R) Then
                             Globals.ThisAddIn.Application.ActiveSheet.Columns(ColumnIndex).Select()
                             Globals.ThisAddIn.Application.Selection.Delete()
                         End If
                     End If
                 Next ColumnIndex
+                CopySht = Nothing
 
                 If Rb_New_Workbook.Checked = True Then
                     Globals.ThisAddIn.Application.Sheets(ShtName).Select()
@@ -129,6 +132,9 @@ Public Class Frm_DeleteColumns
 
             Catch ex As Exception
                 Call EndProgressBar()
+                ' A copy left half done by the failure is removed, so only the source sheet stays.
+                If CopySht IsNot Nothing Then CopySht.Delete()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Call EndProgressBar()
@@ -259,7 +265,7 @@ Public Class Frm_DeleteColumns
                 con.Close()
             End Using
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Reached after a table is created and also after any error caught above.
         Me.Close()
