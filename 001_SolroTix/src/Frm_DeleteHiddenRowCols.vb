@@ -35,8 +35,8 @@ Public Class Frm_DeleteHiddenRowCols
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Dim i2 As Integer = 0, k1 As Integer = 0
             If Rb_EntireSheet.Checked = True Then
-                i2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                k1 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
+                i2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
+                k1 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
                 If Chk_HiddenColumns.Checked = True Then
                     ' Deletion runs from the last index down to 1, so removing a column never
                     ' shifts the columns still to be checked. Counting upward would skip the
@@ -80,6 +80,7 @@ Public Class Frm_DeleteHiddenRowCols
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Catch ex As Exception
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Screen updating is restored on every path, and the dialog closes after success or
         ' failure.
