@@ -86,9 +86,11 @@ Public Class Frm_Documents_Available_on_server
 
         Try
             ' Runs on the UI thread after DoWork. If DoWork threw, e.Error holds the exception and
-            ' the table holds only rows added before the throw. A failed connection leaves it
-            ' empty, so the latest-version branch runs.
-            If temp_Latest_updates_table.Rows.Count > 0 Then
+            ' the table holds only rows added before the throw. A failed check reports the error
+            ' when asked from the ribbon and never claims the latest version.
+            If e.Error IsNot Nothing Then
+                If Navigating_from_Ribbon_Menu_Updates_Btn Then MessageBox.Show("Unable to check for updates." & Environment.NewLine & e.Error.Message, "WinCAAT Update", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            ElseIf temp_Latest_updates_table.Rows.Count > 0 Then
 
                 Dim result As DialogResult = MessageBox.Show("Lastest updates available. Would you like to download now?", "WinCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                 If result = DialogResult.Yes Then
@@ -165,6 +167,7 @@ Public Class Frm_Documents_Available_on_server
             Dim setup_file_name As String = Nothing
             Call frmactivation.Set_My_Version()
             Dim Build_version_Feteched_from_file_from_server As String = Nothing
+            Dim Server_Version_Dotted As String = Nothing
             Using_version_of_wincAAT_on_Local_system = myVersion.Replace(".", "")
             For i As Integer = 0 To Latest_Docs.Count - 1
                 ' String.Contains is ordinal, so the server file name must hold this prefix in
@@ -178,15 +181,15 @@ Public Class Frm_Documents_Available_on_server
                     ' three characters leaves "252". This relies on the name ending in a
                     ' three-letter extension.
                     Using_version_of_wincAAT_on_Server = Build_version_Feteched_from_file_from_server.Substring(0, Build_version_Feteched_from_file_from_server.Length - 3)
+                    Server_Version_Dotted = IO.Path.GetFileNameWithoutExtension(Latest_Docs(i).ToString.Remove(0, 18))
                     Exit For
                 End If
 
             Next
-            ' Both sides are dot-free strings compared with Option Compare Text ordering. The
-            ' comparison goes character by character, not numerically: local "251" against server
-            ' "252" offers the setup. A server version still Nothing compares as empty and never
-            ' offers it.
-            If Using_version_of_wincAAT_on_Local_system < Using_version_of_wincAAT_on_Server Then
+            ' Both sides are dotted versions compared part by part numerically: local "2.5.10"
+            ' against server "2.5.9" does not offer the setup. A server version still Nothing
+            ' never offers it.
+            If Is_Version_Older(myVersion, Server_Version_Dotted) Then
                 temp_Latest_updates_table.Rows.Add(Nothing, setup_file_name, "eCAAT Setup file (.exe)", myVersion, setup_file_name, "17 MB")
             End If
         Catch ex As Exception
@@ -194,6 +197,15 @@ Public Class Frm_Documents_Available_on_server
         End Try
 
     End Sub
+
+    Private Function Is_Version_Older(ByVal Local_Version As String, ByVal Server_Version As String) As Boolean
+        Dim local_v As Version = Nothing
+        Dim server_v As Version = Nothing
+        If Version.TryParse(If(Local_Version, ""), local_v) AndAlso Version.TryParse(If(Server_Version, ""), server_v) Then
+            Return local_v.CompareTo(server_v) < 0
+        End If
+        Return If(Local_Version, "").Replace(".", "") < If(Server_Version, "").Replace(".", "")
+    End Function
 
     Private Sub Check_for_Latest_Help_files_Available()
 
