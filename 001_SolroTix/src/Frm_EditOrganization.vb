@@ -75,7 +75,11 @@ Public Class Frm_EditOrganization
             End While
             DR.Close()
             OledbCmd.Cancel()
+            OledbConn.Close()
         Catch ex As Exception
+            OledbConn.Close()
+            btn_OK.Enabled = False
+            MessageBox.Show("Details could not be loaded", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
