@@ -97,13 +97,14 @@ Public Class Frm_ExactFormula
     Private Sub Btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Dim strRestore As String = Nothing
 
         Try
             If Rb_SelectedFields.Checked = True Then 'Check whether the fields are selected
                 If Chk_SelectFlds.CheckedItems.Count = 0 Then
                     MessageBox.Show("Please select atleast one field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    ' Exiting inside the Try skips the restore at the end, so alerts and screen
-                    ' updating stay off until OK runs to completion or Cancel is clicked.
+                    ' Exiting inside the Try still runs the Finally block, which turns alerts and
+                    ' screen updating back on.
                     Exit Sub
                 End If
             End If
@@ -161,6 +162,7 @@ Public Class Frm_ExactFormula
                 ' into "=" by the restore.
                 Globals.ThisAddIn.Application.Selection.Replace(What:="=", Replacement:="[]", LookAt:=XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, _
                 MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+                strRestore = strQuery
 
                 'Step-1 copy and paste values to paste to (single cell)
                 Globals.ThisAddIn.Application.Selection.Copy()
@@ -186,6 +188,7 @@ Public Class Frm_ExactFormula
                 Globals.ThisAddIn.Application.Range("" & Trim(Txt_StartingRange.Text) & ":" & Trim(Txt_EndingRange.Text) & "").Select()
                 Globals.ThisAddIn.Application.Selection.Replace(What:="=", Replacement:="[]", LookAt:=XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, _
                 MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+                strRestore = Trim(Txt_StartingRange.Text) & ":" & Trim(Txt_EndingRange.Text)
 
                 'Step-1 copy and paste values to paste to (single cell)
                 Globals.ThisAddIn.Application.Selection.Copy()
@@ -205,7 +208,15 @@ Public Class Frm_ExactFormula
 
             End If
         Catch ex As Exception
-
+            If strRestore IsNot Nothing Then
+                Globals.ThisAddIn.Application.Range("" & strRestore & "").Replace(What:="[]", Replacement:="=", LookAt:=XlLookAt.xlPart, _
+                SearchOrder:=XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
+            End If
+            GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
         Me.Close()
         GlobalVariable1.EndProgressBar()
