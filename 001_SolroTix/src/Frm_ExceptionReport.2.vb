@@ -67,7 +67,7 @@ Partial Public Class Frm_ExceptionReport
 
             ' Selecting index 0 raises cmb_column1_SelectedIndexChanged, which selects index 0 in
             ' column 2, which in turn fills column 3. All three levels are populated here. With no
-            ' fields, or fewer than three columns, one step throws, and the empty Catch leaves the
+            ' fields, or fewer than two columns, one step throws, and the empty Catch leaves the
             ' form with whatever was already filled.
             cmb_column1.SelectedIndex = 0
         Catch ex As Exception
@@ -356,8 +356,8 @@ Partial Public Class Frm_ExceptionReport
             cmb_Action2.Items.Add("Contains")
         End If
 
-        ' For a money column the action list is not rebuilt, so it keeps the entries from the
-        ' previous selection. Column 3 behaves the same way.
+        ' For a money column the action list is rebuilt with the numeric comparisons. Column 3
+        ' behaves the same way.
         If gCFMoney.Contains(Sel_index) Then
             Try
                 rbtn_Value2.Checked = True
@@ -372,10 +372,23 @@ Partial Public Class Frm_ExceptionReport
                 End If
                 cmb_Con2.Items.Add(gCFMoney(i))
             Next
+            cmb_Action2.Items.Clear()
+            cmb_Action2.Items.Add("Is between")
+            cmb_Action2.Items.Add("Is not between")
+            cmb_Action2.Items.Add("Is equal")
+            cmb_Action2.Items.Add("Is not equal")
+            cmb_Action2.Items.Add("Is greater than")
+            cmb_Action2.Items.Add("Is less than")
+            cmb_Action2.Items.Add("Is greater than or equal")
+            cmb_Action2.Items.Add("Is less than or equal")
+            cmb_Action2.Items.Add("Is blank")
+            cmb_Action2.Items.Add("Is not blank")
         End If
         ' This raises the column 3 handler. Column 3 is built from column 2's list minus its
         ' selection, so it excludes both earlier picks.
-        cmb_column3.SelectedIndex = 0
+        If cmb_column3.Items.Count > 0 Then
+            cmb_column3.SelectedIndex = 0
+        End If
     End Sub
 
     Private Sub cmb_column3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_column3.SelectedIndexChanged
@@ -481,6 +494,17 @@ Partial Public Class Frm_ExceptionReport
                 End If
                 cmb_Con3.Items.Add(gCFMoney(i))
             Next
+            cmb_Action3.Items.Clear()
+            cmb_Action3.Items.Add("Is between")
+            cmb_Action3.Items.Add("Is not between")
+            cmb_Action3.Items.Add("Is equal")
+            cmb_Action3.Items.Add("Is not equal")
+            cmb_Action3.Items.Add("Is greater than")
+            cmb_Action3.Items.Add("Is less than")
+            cmb_Action3.Items.Add("Is greater than or equal")
+            cmb_Action3.Items.Add("Is less than or equal")
+            cmb_Action3.Items.Add("Is blank")
+            cmb_Action3.Items.Add("Is not blank")
         End If
     End Sub
 
@@ -519,11 +543,12 @@ Partial Public Class Frm_ExceptionReport
     Private Sub rbtn_Column2_CheckedChanged(sender As Object, e As EventArgs) Handles rbtn_Column2.CheckedChanged
 
         If rbtn_Column2.Checked = True Then
+            If cmb_column2.SelectedItem Is Nothing Then Exit Sub
             selected_item = cmb_column2.SelectedItem.ToString
             If gCFDate.Contains(selected_item) = True Then
                 If cmb_Con2.Items.Count = 0 Then
                     MessageBox.Show("This operation cannot be performed as there is only one Date field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    rbtn_Value1.Checked = True
+                    rbtn_Dates2.Checked = True
                     Exit Sub
                 Else
                     tb_Between2.Visible = False
@@ -537,7 +562,7 @@ Partial Public Class Frm_ExceptionReport
             If gCFNum.Contains(selected_item) = True Then
                 If cmb_Con2.Items.Count = 0 Then
                     MessageBox.Show("This operation cannot be performed as there is only one Numeric field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    rbtn_Value1.Checked = True
+                    rbtn_Value2.Checked = True
                     Exit Sub
                 Else
                     tb_Between2.Visible = False
@@ -551,7 +576,7 @@ Partial Public Class Frm_ExceptionReport
             If gCFStr.Contains(selected_item) Then
                 If cmb_Con2.Items.Count = 0 Then
                     MessageBox.Show("This operation cannot be performed as there is only one Text field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    rbtn_Value1.Checked = True
+                    rbtn_Value2.Checked = True
                     Exit Sub
                 Else
                     tb_Between2.Visible = False
@@ -611,11 +636,12 @@ Partial Public Class Frm_ExceptionReport
     Private Sub rbtn_Column3_CheckedChanged(sender As Object, e As EventArgs) Handles rbtn_Column3.CheckedChanged
 
         If rbtn_Column3.Checked = True Then
+            If cmb_column3.SelectedItem Is Nothing Then Exit Sub
             selected_item = cmb_column3.SelectedItem.ToString
             If gCFDate.Contains(selected_item) = True Then
                 If cmb_Con3.Items.Count = 0 Then
                     MessageBox.Show("This operation cannot be performed as there is only one Date field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    rbtn_Value1.Checked = True
+                    rbtn_Dates3.Checked = True
                     Exit Sub
                 Else
                     tb_Between3.Visible = False
@@ -629,7 +655,7 @@ Partial Public Class Frm_ExceptionReport
             If gCFNum.Contains(selected_item) = True Then
                 If cmb_Con3.Items.Count = 0 Then
                     MessageBox.Show("This operation cannot be performed as there is only one Numeric field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    rbtn_Value1.Checked = True
+                    rbtn_Value3.Checked = True
                     Exit Sub
                 Else
                     tb_Between3.Visible = False
@@ -643,7 +669,7 @@ Partial Public Class Frm_ExceptionReport
             If gCFStr.Contains(selected_item) Then
                 If cmb_Con3.Items.Count = 0 Then
                     MessageBox.Show("This operation cannot be performed as there is only one Text field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    rbtn_Value1.Checked = True
+                    rbtn_Value3.Checked = True
                     Exit Sub
                 Else
                     tb_Between3.Visible = False
