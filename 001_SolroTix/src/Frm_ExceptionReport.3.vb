@@ -94,12 +94,14 @@ Partial Public Class Frm_ExceptionReport
     Private Sub rbtn_and1_Click(sender As Object, e As EventArgs) Handles rbtn_and1.CheckedChanged, rbtn_or1.CheckedChanged
         If rbtn_and1.Checked = True Or rbtn_or1.Checked = True Then
             grp_2.Enabled = True
-            grp_3.Enabled = True
+            grp_3.Enabled = rbtn_and2.Checked Or rbtn_or2.Checked
             rbtn_and2.Enabled = True
             rbtn_or2.Enabled = True
             rbtn_DSecond2.Enabled = True
 
-            rbtn_Value2.Checked = True
+            If rbtn_Column2.Checked = False And rbtn_Dates2.Checked = False Then
+                rbtn_Value2.Checked = True
+            End If
 
         Else
             grp_2.Enabled = False
