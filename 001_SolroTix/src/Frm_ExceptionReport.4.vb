@@ -135,6 +135,10 @@ Partial Public Class Frm_ExceptionReport
                 End If
             End If
         ElseIf rbtn_Column1.Checked Then
+            If cmb_Action1.SelectedItem = Nothing Then
+                ErrorProvider1.SetError(cmb_Action1, "Please Select the Condition")
+                Exit Sub
+            End If
             If cmb_Con1.SelectedItem = Nothing Then
                 ErrorProvider1.SetError(cmb_Con1, "Please select the Condition Field")
                 Exit Sub
@@ -208,9 +212,13 @@ Partial Public Class Frm_ExceptionReport
                     Exit Sub
                 Else
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                    res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & cmb_Con2.SelectedItem.ToString & ""
+                    res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con2.SelectedItem.ToString & "]"
                 End If
             ElseIf rbtn_Dates2.Checked Then
+                If cmb_Action2.SelectedItem = Nothing Then
+                    ErrorProvider1.SetError(cmb_Action2, "Please Select the Condition")
+                    Exit Sub
+                End If
                 If cmb_Action2.SelectedItem.ToString = "Is between" Or cmb_Action2.SelectedItem.ToString = "Is not between" Then
                     If cmb_Action2.SelectedItem = Nothing Then
                         ErrorProvider1.SetError(cmb_Action2, "Please Select the Condition")
@@ -322,9 +330,13 @@ Partial Public Class Frm_ExceptionReport
                     Exit Sub
                 Else
                     Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                    res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & cmb_Con2.SelectedItem.ToString & ""
+                    res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con2.SelectedItem.ToString & "]"
                 End If
             ElseIf rbtn_Dates2.Checked Then
+                If cmb_Action2.SelectedItem = Nothing Then
+                    ErrorProvider1.SetError(cmb_Action2, "Please Select the Condition")
+                    Exit Sub
+                End If
                 If cmb_Action2.SelectedItem.ToString = "Is between" Or cmb_Action2.SelectedItem.ToString = "Is not between" Then
                     If cmb_Action2.SelectedItem = Nothing Then
                         ErrorProvider1.SetError(cmb_Action2, "Please Select the Condition")
@@ -432,7 +444,7 @@ Partial Public Class Frm_ExceptionReport
                         Exit Sub
                     Else
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & cmb_Con3.SelectedItem.ToString & ""
+                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con3.SelectedItem.ToString & "]"
                     End If
                 ElseIf rbtn_Dates3.Checked Then
                     If cmb_Action3.SelectedItem.ToString = "Is between" Or cmb_Action3.SelectedItem.ToString = "Is not between" Then
@@ -538,7 +550,7 @@ Partial Public Class Frm_ExceptionReport
                         Exit Sub
                     Else
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & cmb_Con3.SelectedItem.ToString & ""
+                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con3.SelectedItem.ToString & "]"
                     End If
                 ElseIf rbtn_Dates3.Checked Then
                     If cmb_Action3.SelectedItem.ToString = "Is between" Or cmb_Action3.SelectedItem.ToString = "Is not between" Then
@@ -588,11 +600,13 @@ Partial Public Class Frm_ExceptionReport
         End If
 
         If rbtn_and1.Checked And rbtn_or2.Checked Then
-            If res1.Contains("and") Then
+            If res1 IsNot Nothing AndAlso res1.Contains("and") Then
                 Str = res1
                 Str = Str.Insert(4, "(")
+                QryString = res & Str & res2 & ")"
+            Else
+                QryString = res & res1 & res2
             End If
-            QryString = res & Str & res2 & ")"
         ElseIf rbtn_or1.Checked And rbtn_and2.Checked Then
             Dim loc As Integer = 0
             loc = res.IndexOf("where")
@@ -630,11 +644,13 @@ Partial Public Class Frm_ExceptionReport
                 If FrmResultsEarlyBinding() = True Then
                     If HarmoniseSheetStatus = "HarmonisedTrue" Then
                         Me.Close()
+                        NF.Dispose()
                         GoTo Last
                     End If
                     If (cDs.Tables(0).Rows.Count = 0) Then
                         EndProgressBar()
                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        NF.Dispose()
                         Exit Sub
                     End If
                     If Rb_ExcelSheet.Checked = True Then
@@ -651,11 +667,13 @@ Partial Public Class Frm_ExceptionReport
                         EndProgressBar()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
+                        NF.Dispose()
                         Exit Sub
                     End If
                 Else
                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     EndProgressBar()
+                    NF.Dispose()
                     Exit Sub
                 End If
             End If
