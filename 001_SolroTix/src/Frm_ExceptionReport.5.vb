@@ -36,7 +36,7 @@ Partial Public Class Frm_ExceptionReport
             Case "Is like"
                 Return "like"
             Case "Is not like"
-                Return "="
+                Return "not like"
             Case "Is blank"
                 Return "IS NULL"
             Case "Is not blank"
@@ -62,9 +62,10 @@ Partial Public Class Frm_ExceptionReport
     End Function
 
     Private Sub cmb_Action1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Action1.SelectedIndexChanged
-        ' This is re-enabled on every change so that leaving "Is blank" or "Is not blank" makes it
+        ' These are re-enabled on every change so that leaving "Is blank" or "Is not blank" makes them
         ' editable again.
         tb_Con1.Enabled = True
+        tb_Between1.Enabled = True
         ' The second value box appears only in Value or Dates mode. Comparing against a column
         ' takes a single column, so between keeps it hidden.
         If cmb_Action1.SelectedItem = "Is between" Or cmb_Action1.SelectedItem = "Is not between" Then
@@ -89,6 +90,7 @@ Partial Public Class Frm_ExceptionReport
 
     Private Sub cmb_Action2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Action2.SelectedIndexChanged
         tb_Con2.Enabled = True
+        tb_Between2.Enabled = True
         If cmb_Action2.SelectedItem = "Is between" Or cmb_Action2.SelectedItem = "Is not between" Then
             If rbtn_Value2.Checked = True Or rbtn_Dates2.Checked = True Then
                 tb_Between2.Visible = True
@@ -111,6 +113,7 @@ Partial Public Class Frm_ExceptionReport
 
     Private Sub cmb_Action3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Action3.SelectedIndexChanged
         tb_Con3.Enabled = True
+        tb_Between3.Enabled = True
         If cmb_Action3.SelectedItem = "Is between" Or cmb_Action3.SelectedItem = "Is not between" Then
             If rbtn_Value3.Checked = True Or rbtn_Dates3.Checked = True Then
                 tb_Between3.Visible = True
@@ -150,8 +153,8 @@ Partial Public Class Frm_ExceptionReport
 
     Private Sub rbtn_Column1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtn_Column1.CheckedChanged
         If rbtn_Column1.Checked = True Then
-            ' A column must already be selected in cmb_column1, because ToString on a Nothing
-            ' SelectedItem throws.
+            ' Nothing more is done until a column is selected in cmb_column1.
+            If cmb_column1.SelectedItem Is Nothing Then Exit Sub
             selected_item = cmb_column1.SelectedItem.ToString
             ' The column's name is checked against the date, numeric and text field lists in turn.
             ' If it appears in more than one, the last matching list sets the actions.
