@@ -55,7 +55,7 @@ Partial Public Class Frm_ExportResult
         Return dr(strCommonColumnName).ToString()
     End Function
     Public Function AryToString(ary As String()) As String
-        Return String.Join(vbNewLine, ToArray(DrillDataSet.Tables(0)))
+        Return String.Join(vbNewLine, ary)
 
     End Function
 
@@ -128,12 +128,12 @@ Partial Public Class Frm_ExportResult
                 Case Else
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
             End Select
-            ' The cast throws for any column that is not a text box column, such as a check box
-            ' column. The empty Catch then stops tagging, so later columns keep whatever Tag they
-            ' already had.
+            ' Each column is read through the base column type, so check box columns are tagged
+            ' by value type too. An error here stops tagging, so later columns keep whatever Tag
+            ' they already had.
             Try
                 For Each mCol As Object In DataGridView2.Columns
-                    Select Case CType(mCol, DataGridViewTextBoxColumn).ValueType.FullName
+                    Select Case CType(mCol, DataGridViewColumn).ValueType.FullName
                         Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                             mCol.tag = "S"
                         Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
