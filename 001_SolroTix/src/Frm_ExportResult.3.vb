@@ -124,31 +124,31 @@ Partial Public Class Frm_ExportResult
                             isNotNULLValue = 0
                         End Try
 
-                        ' Months are matched by English name inside the culture-formatted date.
+                        ' Months are matched by the month number of the date.
                         ' ElseIf keeps the first match only.
-                        If currentVal.ToString("dd MMMM yyyy").Contains("January") Then
+                        If currentVal.Month = 1 Then
                             JanCount = JanCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf currentVal.Month = 2 Then
                             FebCount = FebCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf currentVal.Month = 3 Then
                             MarCount = MarCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf currentVal.Month = 4 Then
                             AprCount = AprCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf currentVal.Month = 5 Then
                             MayCount = MayCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf currentVal.Month = 6 Then
                             JunCount = JunCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf currentVal.Month = 7 Then
                             JulCount = JulCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf currentVal.Month = 8 Then
                             AugCount = AugCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf currentVal.Month = 9 Then
                             SepCount = SepCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf currentVal.Month = 10 Then
                             OctCount = OctCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf currentVal.Month = 11 Then
                             AovCount = AovCount + 1
-                        ElseIf currentVal.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf currentVal.Month = 12 Then
                             DecCount = DecCount + 1
                         End If
                         Count = Count + isNotNULLValue
@@ -165,7 +165,7 @@ Partial Public Class Frm_ExportResult
                         End If
                     Next
 
-                    lblRecords.Text = "     Count: " + Count.ToString("#,#") + "     Min: " & minVal.ToString("dd MMMM yyyy") & "        Max: " & maxVal.ToString("dd MMMM yyyy") & "    Populations in Jan: " + JanCount.ToString("#,#") + "    Feb: " + FebCount.ToString("#,#") + "    March: " + MarCount.ToString("#,#") + "    April: " + AprCount.ToString("#,#") + "    May: " + MayCount.ToString("#,#") + "    June: " + JunCount.ToString("#,#") + "    July: " + JulCount.ToString("#,#") + "    August: " + AugCount.ToString("#,#") + "    September: " + SepCount.ToString("#,#") + "    October: " + OctCount.ToString("#,#") + "    November: " + AovCount.ToString("#,#") + "    December: " + DecCount.ToString("#,#")
+                    lblStat.Text = "     Count: " + Count.ToString("#,#") + "     Min: " & minVal.ToString("dd MMMM yyyy") & "        Max: " & maxVal.ToString("dd MMMM yyyy") & "    Populations in Jan: " + JanCount.ToString("#,#") + "    Feb: " + FebCount.ToString("#,#") + "    March: " + MarCount.ToString("#,#") + "    April: " + AprCount.ToString("#,#") + "    May: " + MayCount.ToString("#,#") + "    June: " + JunCount.ToString("#,#") + "    July: " + JulCount.ToString("#,#") + "    August: " + AugCount.ToString("#,#") + "    September: " + SepCount.ToString("#,#") + "    October: " + OctCount.ToString("#,#") + "    November: " + AovCount.ToString("#,#") + "    December: " + DecCount.ToString("#,#")
                     lblStat.Visible = True
                 Catch ex As Exception
                 End Try
@@ -269,10 +269,12 @@ Partial Public Class Frm_ExportResult
             Dim i As Integer
             For i = 0 To 0 + (GrpByMainFields.Count() - 1)
                 tmpReGroupByDrillDownClause = Nothing
+                Dim CntValue As Object = ""
                 Try
-                    ' If the lookup fails, CntValue keeps whatever it held before, since it is a
-                    ' form-level field.
-                    CntValue = Grp_DataGridView1.Rows(selRowNum).Cells(tmpWhereClause.GetValue(i).ToString).Value
+                    ' If the lookup fails, CntValue stays empty. A null cell keeps DBNull, so the
+                    ' IS NULL tests below see it.
+                    Dim CellValue As Object = Grp_DataGridView1.Rows(selRowNum).Cells(tmpWhereClause.GetValue(i).ToString).Value
+                    If IsDBNull(CellValue) Then CntValue = CellValue Else CntValue = If(CStr(CellValue), "")
                 Catch ex As Exception
                 End Try
                 ' Character values are lowercased on both sides so the match ignores case. Single
@@ -311,8 +313,8 @@ Partial Public Class Frm_ExportResult
                     If IsDBNull(CntValue) Then
                         tmpReGroupByDrillDownClause = tmpReGroupByDrillDownClause + "" & GrpByMainFields.GetValue(i).ToString & " IS NULL"
                     Else
-                        ' Numeric values are appended unquoted, exactly as the cell text.
-                        tmpReGroupByDrillDownClause = tmpReGroupByDrillDownClause + "" & GrpByMainFields.GetValue(i).ToString & "=" + "" + "" + "" + "" + CntValue + "" & ","
+                        ' Numeric values are appended unquoted, in the invariant culture.
+                        tmpReGroupByDrillDownClause = tmpReGroupByDrillDownClause + "" & GrpByMainFields.GetValue(i).ToString & "=" + "" + "" + "" + "" + ToSqlLiteral(CntValue) + "" & ","
                     End If
                 End If
                 ' A field matching none of the three types leaves the piece as Nothing. TrimEnd
