@@ -142,8 +142,10 @@ Partial Public Class Frm_ExportResult
             Dim ArrFieldName() As String = gReGroupBy.Split(",")
             For i = 0 To ArrFieldName.Count - 1
                 selWhereClause = Nothing
+                Dim CntValue As Object = ""
                 Try
-                    CntValue = DataGridView2.Rows(selRowNum).Cells(arr.GetValue(i).ToString).Value
+                    Dim CellValue As Object = DataGridView2.Rows(selRowNum).Cells(arr.GetValue(i).ToString).Value
+                    If IsDBNull(CellValue) Then CntValue = CellValue Else CntValue = If(CStr(CellValue), "")
                 Catch ex As Exception
                 End Try
 
@@ -239,14 +241,21 @@ Partial Public Class Frm_ExportResult
     End Sub
 
     ''' <summary>
-    ''' Text that parses as a number or Boolean goes out unquoted. Other text is quoted with inner
-    ''' quotes doubled. For example, 12.5 stays 12.5 and O'Neil becomes 'O''Neil'. Double.TryParse
-    ''' uses the current culture.
+    ''' Empty text goes out as ''. Text that parses as a number or Boolean goes out unquoted, a
+    ''' number in the invariant culture. Other text is quoted with inner quotes doubled. For
+    ''' example, 12.5 stays 12.5 (12,5 under a comma culture also gives 12.5) and O'Neil becomes
+    ''' 'O''Neil'. Double.TryParse uses the current culture.
     ''' </summary>
     Private Shared Function ToSqlLiteral(ByVal value As String) As String
         Dim number As Double
         Dim flag As Boolean
-        If String.IsNullOrEmpty(value) OrElse Double.TryParse(value, number) OrElse Boolean.TryParse(value, flag) Then
+        If String.IsNullOrEmpty(value) Then
+            Return "''"
+        End If
+        If Double.TryParse(value, number) Then
+            Return number.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
+        End If
+        If Boolean.TryParse(value, flag) Then
             Return value
         End If
         Return "'" & value.Replace("'", "''") & "'"
