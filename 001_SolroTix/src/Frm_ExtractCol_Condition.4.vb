@@ -75,6 +75,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -112,7 +113,9 @@ Partial Public Class Frm_ExtractCol_Condition
             ' only if neither reader returned a row.
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
 
             ' Row 1 puts the earliest date in DateTimePicker1 and the latest in DateTimePicker2.
@@ -181,6 +184,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -208,7 +212,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
             ' Earliest date goes in the even picker and latest in the odd one, the reverse of row
             ' 1.
             Me.DateTimePicker4.Text = d1
@@ -274,6 +280,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -301,7 +308,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
             Me.DateTimePicker6.Text = d1
             Me.DateTimePicker5.Text = d2
@@ -366,6 +375,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -393,7 +403,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
             Me.DateTimePicker8.Text = d1
             Me.DateTimePicker7.Text = d2
@@ -456,6 +468,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -483,7 +496,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
 
             Me.DateTimePicker10.Text = d1
@@ -548,6 +563,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -573,7 +589,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
 
             Me.DateTimePicker12.Text = d1
@@ -639,6 +657,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -666,7 +685,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
 
             Me.DateTimePicker14.Text = d1
@@ -734,6 +755,7 @@ Partial Public Class Frm_ExtractCol_Condition
 
             End If
             mycnn1.Open()
+            Try
 
 
             '--- Query X
@@ -761,7 +783,9 @@ Partial Public Class Frm_ExtractCol_Condition
             myReader2.Close()
             d2 = resultqry
 
-            mycnn1.Close()
+            Finally
+                mycnn1.Close()
+            End Try
 
 
             Me.DateTimePicker16.Text = d1
