@@ -376,11 +376,11 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this handler is wired to CboField1. Sender is therefore the field combo
-    ''' box, and val is the chosen field's text. The value combo is hidden when that text equals "In
+    ''' This handler is wired to CboFilter1. Sender is therefore the filter combo
+    ''' box, and val is the chosen filter's text. The value combo is hidden when that text equals "In
     ''' between", compared case-insensitively under Option Compare Text.
     ''' </summary>
-    Private Sub CboFilter1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField1.SelectedIndexChanged
+    Private Sub CboFilter1_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter1.SelectedIndexChanged
 
         ' Sender is typed as Object, so .name and .text are late-bound and compile only with
         ' Option Strict Off.
@@ -400,9 +400,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 2. It is wired to CboField2 and hides or shows CboValue2.
+    ''' This follows the same rule for row 2. It is wired to CboFilter2 and hides or shows CboValue2.
     ''' </summary>
-    Private Sub Cbofilter2_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField2.SelectedIndexChanged
+    Private Sub Cbofilter2_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter2.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
@@ -420,9 +420,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 3. It is wired to CboField3 and hides or shows CboValue3.
+    ''' This follows the same rule for row 3. It is wired to CboFilter3 and hides or shows CboValue3.
     ''' </summary>
-    Private Sub Cbofilter3_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField3.SelectedIndexChanged
+    Private Sub Cbofilter3_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter3.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
@@ -440,9 +440,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 4. It is wired to CboField4 and hides or shows CboValue4.
+    ''' This follows the same rule for row 4. It is wired to CboFilter4 and hides or shows CboValue4.
     ''' </summary>
-    Private Sub Cbofilter4_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField4.SelectedIndexChanged
+    Private Sub Cbofilter4_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter4.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
@@ -460,9 +460,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 5. It is wired to CboField5 and hides or shows CboValue5.
+    ''' This follows the same rule for row 5. It is wired to CboFilter5 and hides or shows CboValue5.
     ''' </summary>
-    Private Sub Cbofilter5_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField5.SelectedIndexChanged
+    Private Sub Cbofilter5_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter5.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
@@ -480,9 +480,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 6. It is wired to CboField6 and hides or shows CboValue6.
+    ''' This follows the same rule for row 6. It is wired to CboFilter6 and hides or shows CboValue6.
     ''' </summary>
-    Private Sub Cbofilter6_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField6.SelectedIndexChanged
+    Private Sub Cbofilter6_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter6.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
@@ -500,9 +500,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 7. It is wired to CboField7 and hides or shows CboValue7.
+    ''' This follows the same rule for row 7. It is wired to CboFilter7 and hides or shows CboValue7.
     ''' </summary>
-    Private Sub Cbofilter7_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField7.SelectedIndexChanged
+    Private Sub Cbofilter7_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter7.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
@@ -520,9 +520,9 @@ Partial Public Class Frm_ExtractCol_Condition
     End Sub
 
     ''' <summary>
-    ''' This follows the same rule for row 8. It is wired to CboField8 and hides or shows CboValue8.
+    ''' This follows the same rule for row 8. It is wired to CboFilter8 and hides or shows CboValue8.
     ''' </summary>
-    Private Sub Cbofilter8_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboField8.SelectedIndexChanged
+    Private Sub Cbofilter8_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles CboFilter8.SelectedIndexChanged
 
         Dim ctl As String = sender.name
         Dim val As String = sender.text
