@@ -8,15 +8,15 @@ Partial Public Class Frm_ExtractCol_Condition
     ''' </summary>
     Private Function DateFilterFieldName(ByVal fldname As String, ByVal p1 As String, ByVal val As Date) As String
         ' These week strings are date expressions evaluated by the database when the query runs,
-        ' so now() is read there, not in .NET. The third DATEADD argument is the base date serial:
-        ' with n weeks counted, thisweek is serial 0 plus n weeks, nextweek is serial 7 plus n
-        ' weeks and nextweek2 is serial 14 plus n weeks, that is one and two weeks later.
-        Dim thisweek As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 0) "
-        Dim nextweek As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 7) "
+        ' so now() is read there, not in .NET. The weeks (Sundays) counted from day 0 are added to
+        ' the base day -6, a Sunday, so thisweek is the Sunday that starts the current week; the
+        ' bases 1 and 8 give nextweek and nextweek2, one and two weeks later.
+        Dim thisweek As String = " DATEADD('ww', DATEDIFF('ww',0,now()), -6) "
+        Dim nextweek As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 1) "
         ' Counting weeks from serial 7 instead of 0 yields one week fewer, so lastweek lands
         ' exactly a week before thisweek.
-        Dim lastweek As String = " DATEADD('ww', DATEDIFF('ww',7,now()), 0) "
-        Dim nextweek2 As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 14) "
+        Dim lastweek As String = " DATEADD('ww', DATEDIFF('ww',7,now()), -6) "
+        Dim nextweek2 As String = " DATEADD('ww', DATEDIFF('ww',0,now()), 8) "
         ' The brackets let names containing spaces or reserved words be read as one column.
         fldname = "[" & fldname & "]"
 
@@ -39,34 +39,34 @@ Partial Public Class Frm_ExtractCol_Condition
                 Return " " & fldname & " >= CDATE ('" & val & "')"
 
             Case "tomorrow"
-                Return " " & fldname & " >= format(dateadd('y',now(),1),'mm/dd/yyyy')"
+                Return " " & fldname & " >= format(dateadd('y',1,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',2,now()),'mm/dd/yyyy')"
             Case "today"
-                Return " " & fldname & " >= format(dateadd('y',now(),0),'mm/dd/yyyy')"
+                Return " " & fldname & " >= format(dateadd('y',0,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',1,now()),'mm/dd/yyyy')"
             Case "yesterday"
-                Return " " & fldname & " >= format(dateadd('y',now(),-1),'mm/dd/yyyy')"
+                Return " " & fldname & " >= format(dateadd('y',-1,now()),'mm/dd/yyyy') AND " & fldname & " < format(dateadd('y',0,now()),'mm/dd/yyyy')"
 
             Case "next week"
-                Return fldname & "<= format(" & nextweek & ",'mm/dd/yyyy') > format(" & nextweek2 & ",'mm/dd/yyyy')"
+                Return fldname & " >= format(" & nextweek & ",'mm/dd/yyyy') AND " & fldname & " < format(" & nextweek2 & ",'mm/dd/yyyy')"
             Case "this week"
-                Return fldname & "<= format(" & thisweek & ",'mm/dd/yyyy') > format(" & nextweek & ",'mm/dd/yyyy') "
+                Return fldname & " >= format(" & thisweek & ",'mm/dd/yyyy') AND " & fldname & " < format(" & nextweek & ",'mm/dd/yyyy') "
             Case "last week"
-                Return fldname & ">= format(" & lastweek & ",'mm/dd/yyyy') > format(" & thisweek & ",'mm/dd/yyyy') "
+                Return fldname & " >= format(" & lastweek & ",'mm/dd/yyyy') AND " & fldname & " < format(" & thisweek & ",'mm/dd/yyyy') "
 
             Case "next month"
-                Return "month(" & fldname & ")=month(dateadd('m',now(),+1))"
+                Return "month(" & fldname & ")=month(dateadd('m',+1,now()))"
             Case "this month"
                 ' Only the month number is compared, so rows from that month in every year match.
                 Return "month(" & fldname & ")=month(now())"
             Case "last month"
-                Return "month(" & fldname & ")=month(dateadd('m',now(),-1))"
+                Return "month(" & fldname & ")=month(dateadd('m',-1,now()))"
 
 
             Case "next quarter"
-                Return "datepart('q'," & fldname & ")=DatePart('q',now())+1"
+                Return "datepart('q'," & fldname & ")=DatePart('q',dateadd('q',1,now()))"
             Case "this quarter"
                 Return "datepart('q'," & fldname & ")=DatePart('q',now())"
             Case "last quarter"
-                Return "datepart('q'," & fldname & ")=DatePart('q',now())-1"
+                Return "datepart('q'," & fldname & ")=DatePart('q',dateadd('q',-1,now()))"
 
 
             Case "next year"
