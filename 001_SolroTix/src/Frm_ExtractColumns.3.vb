@@ -45,10 +45,12 @@ Partial Public Class Frm_ExtractColumns
         NumField.Clear()
         charFields.Clear()
         DateField.Clear()
+        AccField.Clear()
         allFields.Clear()
         OrderFields.Clear()
         Schemadt.Rows.Clear()
         chkl_SelectFields.Items.Clear()
+        ExtractFlds.Clear()
         Try
             If rb_CurrentWorkbook.Checked = True Then
                 pathname = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -99,8 +101,8 @@ Partial Public Class Frm_ExtractColumns
 
                 End Try
                 EndProgressBar()
-                Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ScreenUpdating = False
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End If
 
             Try
@@ -179,6 +181,7 @@ Partial Public Class Frm_ExtractColumns
         ' The order list is rebuilt from the checked items in checklist order on every selection,
         ' so manual reordering is lost.
         lb_OrderFields.Items.Clear()
+        ExtractFlds.Clear()
         Try
             Dim IndexSelect As Integer = 0
             IndexSelect = chkl_SelectFields.SelectedIndex
