@@ -62,6 +62,7 @@ Partial Public Class Frm_ExtractColumns
 
                     End If
                     cnExcel.Open()
+                    Try
                     Dim unicom As New OleDbCommand(sql, cnExcel)
                     unicom.CommandType = CommandType.Text
 
@@ -94,7 +95,9 @@ Partial Public Class Frm_ExtractColumns
 
                     End While
                     myreader1.Close()
+                    Finally
                     cnExcel.Close()
+                    End Try
                     cb_NumberTo.Text = resultqry
                 ElseIf charFields.Contains(FieldName) = True Then
                     FieldType = "C"
@@ -135,6 +138,7 @@ Partial Public Class Frm_ExtractColumns
 
                     End If
                     cnExcel.Open()
+                    Try
                     Dim unicom As New OleDbCommand(sql, cnExcel)
                     unicom.CommandType = CommandType.Text
 
@@ -165,7 +169,9 @@ Partial Public Class Frm_ExtractColumns
                     End While
                     myreader1.Close()
                     Str2 = resultqry
+                    Finally
                     cnExcel.Close()
+                    End Try
                     ' The pickers parse the text returned by the engine. Text that does not parse
                     ' throws into the empty Catch, which leaves the pickers unchanged.
                     DateTimePicker1.Text = Str1
@@ -188,6 +194,8 @@ Partial Public Class Frm_ExtractColumns
             ' lb_OrderFields.
             If chkl_SelectFields.CheckedItems.Count <= 0 Then
                 System.Windows.Forms.MessageBox.Show("Select Fields to be extracted.", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -268,7 +276,7 @@ Partial Public Class Frm_ExtractColumns
                 ElseIf (NumField.Contains(FieldName) = True Or AccField.Contains(FieldName) = True) And Rb_Selection.Checked = True Then
                     ' The bounds are inserted unquoted, and BETWEEN includes both ends. For
                     ' example, Amount with 100 and 500 gives "Amount BETWEEN 100 AND 500".
-                    Condition = FieldName + " BETWEEN " & cb_NumberValFrom.Text & " AND " & cb_NumberTo.Text
+                    Condition = "[" + FieldName + "] BETWEEN " & cb_NumberValFrom.Text & " AND " & cb_NumberTo.Text
                     ExtractSQL = "select " & SelectedFields & " FROM" & " [" + cb_SelectWorksheet.SelectedItem.ToString + "$]" & " Where " & Condition & ""
                     ExtractFields(ExtractSQL)
 
@@ -276,7 +284,7 @@ Partial Public Class Frm_ExtractColumns
                 ElseIf DateField.Contains(FieldName) = True And Rb_Selection.Checked = True Then
                     ' Each date bound goes through CDate in the query, so it is parsed from the
                     ' picker's displayed format.
-                    Condition = FieldName + " BETWEEN CDate('" & DateTimePicker1.Text & "') AND " & "CDATE('" & DateTimePicker2.Text & "')"
+                    Condition = "[" + FieldName + "] BETWEEN CDate('" & DateTimePicker1.Text & "') AND " & "CDATE('" & DateTimePicker2.Text & "')"
                     ExtractSQL = "select " & SelectedFields & " FROM" & " [" + cb_SelectWorksheet.SelectedItem.ToString + "$]" & " Where " & Condition & ""
                     ExtractFields(ExtractSQL)
 
@@ -310,6 +318,7 @@ Partial Public Class Frm_ExtractColumns
                 End If
             Catch ex As Exception
                 EndProgressBar()
+                System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Try
@@ -324,13 +333,13 @@ Partial Public Class Frm_ExtractColumns
 
         Catch ex As Exception
             EndProgressBar()
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
         EndProgressBar()
 
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
 End Class
