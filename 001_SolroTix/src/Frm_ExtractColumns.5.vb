@@ -36,14 +36,15 @@ Partial Public Class Frm_ExtractColumns
                   If File.Exists(txt_BrowseFolderPath.Text & "\" & Txt_WorkBookname.Text & ".xlsx") Then
                      ' An existing file is not overwritten. The current second (0–59) is added to
                      ' the name, so "Audit" saved at 42 seconds becomes "Audit42.xlsx". Any SaveAs
-                     ' failure is ignored and the workbook stays unsaved.
+                     ' failure is reported to the user and the extraction stops.
                      Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(txt_BrowseFolderPath.Text & "\" & Txt_WorkBookname.Text & Second(Now()) & ".xlsx")
                   Else
                      Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(txt_BrowseFolderPath.Text & "\" & Txt_WorkBookname.Text & ".xlsx")
                   End If
 
                Catch ex As Exception
-
+                  MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                  Return res
                End Try
             End If
             GFName = Trim(cb_SelectWorksheet.SelectedItem.ToString)
@@ -71,10 +72,9 @@ Partial Public Class Frm_ExtractColumns
 
             End Try
 
-            ' The range is also applied when the criteria field is a character field, even if
-            ' Rb_Range is off. Non-numeric range text makes CInt throw, and the outer Catch then
-            ' skips all the formatting and the save.
-            If Rb_Range.Checked = True Or charFields.Contains(Columname) Then
+            ' The range is applied only when Rb_Range is on. Non-numeric range text makes CInt
+            ' throw, and the outer Catch then skips all the formatting and the save.
+            If Rb_Range.Checked = True Then
 
                Dim RangeFrom As Integer = 0
                Dim RangeTo As Integer = 0
@@ -98,8 +98,8 @@ Partial Public Class Frm_ExtractColumns
                EndTotalRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count + 1
                Dim NextnewRow As Integer = 0
                ' Rows are counted after the top trim. With RangeFrom 5 and RangeTo 10, rows 2 to
-               ' 10 stay and every row from 11 to the end of the used range goes.
-               NextnewRow = RangeTo + 1
+               ' 7 stay and every row from 8 to the end of the used range goes.
+               NextnewRow = RangeTo + 1 - Math.Max(Rwe, 0)
                'Delete New Range
                Globals.ThisAddIn.Application.ActiveSheet.Rows((NextnewRow) & ":" & EndTotalRowCount).EntireRow.Delete()
             End If
@@ -124,7 +124,7 @@ Partial Public Class Frm_ExtractColumns
             Globals.ThisAddIn.Application.ActiveSheet.columns.autofit
          End If
       Catch ex As Exception
-
+         MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
       End Try
       Return res
    End Function
