@@ -3,12 +3,20 @@ Option Compare Text
 Partial Public Class Frm_ExtractColumns
     Inherits System.Windows.Forms.Form
 
+    Private Function SheetNameTaken(ByVal name As String) As Boolean
+        For Each sht As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            If CStr(sht.Name) = name Then Return True
+        Next
+        Return False
+    End Function
+
     Private Sub RangeToExtract()
         Dim NewshtName As String = Nothing
         Try
-            NewshtName = "Extract_" & cb_SelectWorksheet.SelectedItem.ToString
+            NewshtName = Strings.Left("Extract_" & cb_SelectWorksheet.SelectedItem.ToString, 31)
+            If SheetNameTaken(NewshtName) Then Throw New ArgumentException(NewshtName)
         Catch ex As Exception
-            NewshtName = "Extract_" & cb_SelectWorksheet.SelectedItem.ToString & Now.Second()
+            NewshtName = Strings.Left("Extract_" & cb_SelectWorksheet.SelectedItem.ToString, 29) & Now.Second()
         End Try
         Dim rngFrom As Integer
         Dim rngTo As Integer
@@ -56,8 +64,8 @@ Partial Public Class Frm_ExtractColumns
                 ' back on.
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 ' Columns are checked from right to left, so a deletion shifts only columns
-                ' already checked. Only columns 1 to 7 are ever examined.
-                For Colc = 7 To 1 Step -1
+                ' already checked. Every column up to the last used one is examined.
+                For Colc = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 To 1 Step -1
                     For ctr = 0 To gCFAllFields.Count - 1
                         ' The two lists are paired by index. Where they match, the field is kept;
                         ' otherwise the field named in gCFAllFields is removed. flds needs at
@@ -75,6 +83,7 @@ Partial Public Class Frm_ExtractColumns
                     Next
                 Next
             Catch ex As Exception
+                Throw
             End Try
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         ElseIf rb_Newworkbook.Checked = True Then
@@ -87,9 +96,9 @@ Partial Public Class Frm_ExtractColumns
             Globals.ThisAddIn.Application.Sheets(cb_SelectWorksheet.SelectedItem.ToString).Select()
             Globals.ThisAddIn.Application.CutCopyMode = False
             Globals.ThisAddIn.Application.Range("A1").Select()
-            ' Here the start row is used as typed: a From of 2 and a To of 10 copies sheet rows 2
+            ' As above, row 1 is the header, so a From of 1 and a To of 10 copies sheet rows 2
             ' to 11.
-            Globals.ThisAddIn.Application.ActiveSheet.Rows(Txt_RangeFrom.Text & ":" & Txt_RangeTo.Text + 1).Select()
+            Globals.ThisAddIn.Application.ActiveSheet.Rows(rngFrom + 1 & ":" & rngTo + 1).Select()
             Globals.ThisAddIn.Application.Selection.Copy()
             Globals.ThisAddIn.Application.Sheets(NewshtName).Select()
             Globals.ThisAddIn.Application.Range("A2").Select()
@@ -104,7 +113,7 @@ Partial Public Class Frm_ExtractColumns
             Try
                 Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
                 Globals.ThisAddIn.Application.ScreenUpdating = False
-                For Colc = 7 To 1 Step -1
+                For Colc = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 To 1 Step -1
                     For ctr = 0 To gCFAllFields.Count - 1
                         If gCFAllFields.Item(ctr).ToString = flds.Item(ctr).ToString Then
                             Continue For
@@ -118,14 +127,16 @@ Partial Public Class Frm_ExtractColumns
                     Next
                 Next
             Catch ex As Exception
+                Throw
             End Try
-            ' Saving before the move means the workbook is stored with the extract sheet still in
-            ' it. Only the copy in memory loses the sheet when it is moved out.
-            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+            ' The source workbook is saved after the move, so it is stored without the extract
+            ' sheet.
+            Dim srcWorkbook As Object = Globals.ThisAddIn.Application.ActiveWorkbook
             Globals.ThisAddIn.Application.Sheets(NewshtName).Select()
             ' Move with no destination puts the sheet into a new workbook, which becomes active.
             ' The SaveAs below therefore writes that workbook, not the source.
             Globals.ThisAddIn.Application.Sheets(NewshtName).Move()
+            srcWorkbook.Save()
             ' The trimmed folder and workbook name are joined by a backslash and .xlsx is
             ' appended. For example, C:\Audit and Sales give C:\Audit\Sales.xlsx.
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Trim(txt_BrowseFolderPath.Text) & "\" & Trim(Txt_WorkBookname.Text) & ".xlsx")
