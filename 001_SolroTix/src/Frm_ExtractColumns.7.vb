@@ -1,8 +1,23 @@
 Partial Public Class Frm_ExtractColumns
     Inherits System.Windows.Forms.Form
 
+    ''' <summary>
+    ''' The workbook the last browse opened, or Nothing when the chosen file was open already. It is
+    ''' closed when another file is browsed or the current workbook is chosen again.
+    ''' </summary>
+    Dim BrowsedWorkbook As Object = Nothing
+
+    Private Sub CloseBrowsedWorkbook()
+        Try
+            If BrowsedWorkbook IsNot Nothing Then BrowsedWorkbook.Close(False)
+        Catch ex As Exception
+        End Try
+        BrowsedWorkbook = Nothing
+    End Sub
+
     Private Sub CmdFX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFX.Click
         If rb_SelectWorkbook.Checked = True Then
+            If txt_WorkbookPath.Text = "" OrElse cb_SelectWorksheet.SelectedItem Is Nothing Then Exit Sub
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.Workbooks.Open(txt_WorkbookPath.Text)
@@ -19,8 +34,8 @@ Partial Public Class Frm_ExtractColumns
             ' Closes the active workbook, which is expected to be the file opened above. With
             ' DisplayAlerts off, no save prompt appears.
             Globals.ThisAddIn.Application.ActiveWorkbook.Close()
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         Else
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -29,8 +44,8 @@ Partial Public Class Frm_ExtractColumns
             Dim fc As New Frm_ExtractCol_Condition
             fc.ShowDialog()
             txtCondition.Text = GlobalVariable1.gSoAPAnalyticalFilter
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End If
 
     End Sub
@@ -68,7 +83,13 @@ Partial Public Class Frm_ExtractColumns
             Try
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.Workbooks.Open(filname)
+                CloseBrowsedWorkbook()
+                Dim wasOpen As Boolean = False
+                For Each wbk As Object In Globals.ThisAddIn.Application.Workbooks
+                    If wbk.FullName = filname Then wasOpen = True
+                Next
+                Dim wb As Object = Globals.ThisAddIn.Application.Workbooks.Open(filname)
+                If Not wasOpen Then BrowsedWorkbook = wb
                 ' ShtName receives the opened workbook's file name.
                 ShtName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' Only worksheets are listed, so chart sheets never appear in the combo.
@@ -81,6 +102,10 @@ Partial Public Class Frm_ExtractColumns
                 cb_SelectWorksheet.SelectedIndex = 0
             Catch ex As Exception
                 GlobalVariable1.EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             GlobalVariable1.EndProgressBar()
@@ -159,6 +184,7 @@ Partial Public Class Frm_ExtractColumns
             Dim result As String = Nothing
             result = Nothing
             result = cell.Value
+            If result Is Nothing Then result = String.Empty
             Dim r = New System.Text.RegularExpressions.Regex("^[a-zA-Z0-9_]*$")
             If r.IsMatch(result) = True Then
             Else
