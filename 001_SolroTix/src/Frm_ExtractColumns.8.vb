@@ -27,6 +27,10 @@ Partial Public Class Frm_ExtractColumns
             GlobalVariable1.LoadGlobalVariables()
 
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            GlobalVariable1.LoadGlobalVariables()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -37,6 +41,12 @@ Partial Public Class Frm_ExtractColumns
     Private Sub rb_CurrentWorkbook_CheckedChanged(sender As Object, e As EventArgs) Handles rb_CurrentWorkbook.CheckedChanged
         txt_WorkbookPath.Visible = False
         btn_BrowseWorkbook.Visible = False
+        ' The workbook a browse opened is closed, and its path dropped so that Cancel does not
+        ' close the current workbook in its place.
+        If rb_CurrentWorkbook.Checked = True AndAlso BrowsedWorkbook IsNot Nothing Then
+            CloseBrowsedWorkbook()
+            txt_WorkbookPath.Text = ""
+        End If
     End Sub
 
 
