@@ -66,7 +66,11 @@ Public Class Frm_ExtractCompareNColumnMultiple
             End Using
         Catch ex2 As Exception
             Dgv_Unique.DataSource = myDs
+            MessageBox.Show(ex2.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
+        Cbo_PrimarySheet.Items.Clear()
+        Cbo_PrimarySheet.Items.Add("-Select Primary Sheet-")
+        Cbo_PrimarySheet.SelectedIndex = 0
 
         Chlb_ExtractData.Items.Clear()
         ' AllowUserToAddRows is False, so the grid has no extra new row. An empty result gives -1
@@ -84,8 +88,6 @@ Public Class Frm_ExtractCompareNColumnMultiple
     End Sub
 
     Private Sub buttonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonOK.Click
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         Try
 
             ' The three radio buttons share GroupBox1 and one starts checked, so one of these
@@ -117,13 +119,15 @@ Public Class Frm_ExtractCompareNColumnMultiple
                     Exit Sub
                 End If
 
-
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                Globals.ThisAddIn.Application.ScreenUpdating = False
                 Dim wsName As String = Globals.ThisAddIn.Application.ActiveSheet.Name
                 Dim lstRow As Integer = 0
                 ' The row count equals the last row only when the used range starts at row 1.
                 lstRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
                 STartProgressBar()
                 Dim Fld_No As String = ""
+                Dim PrimarySheet As Object = Nothing
                 Try
 
                     ' Fld_No is the 1-based position of the chosen field in gCFOrderFields, for
@@ -143,10 +147,10 @@ Public Class Frm_ExtractCompareNColumnMultiple
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select
 
-                    ' This searches row 1 for the header. xlPart matches any header that contains
+                    ' This searches row 1 for the header. xlWhole matches only a header equal to
                     ' the field name, starting after the active cell.
                     Globals.ThisAddIn.Application.Selection.Find(What:=Cbo_ActiveSheetFlds.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:= _
-                    XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:= _
+                    XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:= _
                     XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select
                     Dim Analysiscolumn As String
                     Analysiscolumn = Globals.ThisAddIn.Application.Selection.Address
@@ -171,6 +175,7 @@ Public Class Frm_ExtractCompareNColumnMultiple
                                 ' The new sheet is added after the source sheet and becomes
                                 ' active, so Paste lands on it.
                                 Globals.ThisAddIn.Application.Sheets.Add(, Globals.ThisAddIn.Application.Sheets(Globals.ThisAddIn.Application.ActiveSheet.Name), , )
+                                If Chlb_ExtractData.CheckedItems(i).ToString = Cbo_PrimarySheet.SelectedItem.ToString Then PrimarySheet = Globals.ThisAddIn.Application.ActiveSheet
                                 Globals.ThisAddIn.Application.ActiveSheet.Paste()
                                 Globals.ThisAddIn.Application.ActiveSheet.name = ws_newname
                                 Globals.ThisAddIn.Application.CutCopyMode = False
@@ -178,7 +183,13 @@ Public Class Frm_ExtractCompareNColumnMultiple
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                             Catch ex2 As Exception
-
+                                Globals.ThisAddIn.Application.CutCopyMode = False
+                                ' A sheet that got no data is removed; one whose renaming failed keeps
+                                ' the rows under its default name.
+                                If Globals.ThisAddIn.Application.ActiveSheet.Name <> wsName AndAlso Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.UsedRange) = 0 Then
+                                    Globals.ThisAddIn.Application.ActiveSheet.Delete()
+                                End If
+                                MessageBox.Show(ex2.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
                         Catch ex1 As Exception
 
@@ -198,7 +209,7 @@ Public Class Frm_ExtractCompareNColumnMultiple
                 ' Calling AutoFilter with no arguments on a filtered range removes the filter and
                 ' shows every row again.
                 Globals.ThisAddIn.Application.Selection.AutoFilter()
-                Globals.ThisAddIn.Application.Sheets(Cbo_PrimarySheet.SelectedItem.ToString).Select
+                PrimarySheet.Select
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save() ' the extracted sheets are read next through OleDb, from the file
 
             End If
@@ -206,7 +217,10 @@ Public Class Frm_ExtractCompareNColumnMultiple
             Me.Close()
             EndProgressBar()
         Catch ex As Exception
-
+            EndProgressBar()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -216,8 +230,8 @@ Public Class Frm_ExtractCompareNColumnMultiple
 
     ''' <summary>
     ''' ItemCheck fires before the check state changes, so the item being clicked is not yet Checked
-    ''' in this scan. The SelectedIndexChanged handler runs the same scan after the click. Values
-    ''' are only ever added to the primary list, never removed when unchecked.
+    ''' in this scan. The SelectedIndexChanged handler runs the same scan after the click. Unticking
+    ''' removes the value from the primary list.
     ''' </summary>
     Private Sub Chlb_ExtractData_ItemCheck(ByVal sender As Object, ByVal e As System.Windows.Forms.ItemCheckEventArgs) Handles Chlb_ExtractData.ItemCheck
         Try
@@ -234,6 +248,10 @@ Public Class Frm_ExtractCompareNColumnMultiple
 
                 End If
             Next
+            If e.NewValue = CheckState.Unchecked Then
+                Cbo_PrimarySheet.Items.Remove(Chlb_ExtractData.Items(e.Index).ToString)
+                If Cbo_PrimarySheet.SelectedIndex = -1 Then Cbo_PrimarySheet.SelectedIndex = 0
+            End If
         Catch ex As Exception
 
         End Try
