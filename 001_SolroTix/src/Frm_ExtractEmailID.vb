@@ -247,7 +247,11 @@ Public Class Frm_ExtractEmailID
                     ' Match runs again for every column because each earlier insert shifts
                     ' positions to the right. If a header is not found, Match raises and the outer
                     ' Catch skips every remaining column.
-                    ColPosi = Globals.ThisAddIn.Application.WorksheetFunction.Match(Column, Globals.ThisAddIn.Application.Sheets(ShtName).Rows(1), 0)
+                    Try
+                        ColPosi = Globals.ThisAddIn.Application.WorksheetFunction.Match(Column, Globals.ThisAddIn.Application.Sheets(ShtName).Rows(1), 0)
+                    Catch ex As Exception
+                        ColPosi = Globals.ThisAddIn.Application.WorksheetFunction.Match(Column.Replace("#", "."), Globals.ThisAddIn.Application.Sheets(ShtName).Rows(1), 0)
+                    End Try
                     Dim rng1 As Range
                     With Globals.ThisAddIn.Application.Worksheets(ShtName).Select
                         ' rng1 is taken before the insert at ColPosi + 1. The insert lies to the
@@ -337,7 +341,8 @@ Public Class Frm_ExtractEmailID
 
                     Next
                     If rb_resultForm.Checked = True Then
-                        MultipleColumns("Email_" + Column)
+                        MultipleColumns("EmailId_" + Column)
+                        TotColumnName(TotColumnName.Count - 1) = "EmailId_" + Column + "1"
                     End If
                 Next
 
@@ -574,6 +579,10 @@ Public Class Frm_ExtractEmailID
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.DisplayAlerts = True
             Catch ex As Exception
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                GlobalVariable1.EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             GlobalVariable1.EndProgressBar()
         Catch ex As Exception
@@ -583,7 +592,7 @@ Public Class Frm_ExtractEmailID
 
     Private Function ExtractEmailAddressesFromString(ByVal source As String) As String()
         Dim matches As MatchCollection = Regex. _
-            Matches(source, "([a-zA-Z0-9_\-\.]+)@([a-zA-Z0-9_\-\.]+)\.([a-zA-Z]{2,5})")
+            Matches(source, "([a-zA-Z0-9_\-\.]+)@([a-zA-Z0-9_\-\.]+)\.([a-zA-Z]{2,})")
         Dim addresses(matches.Count - 1) As String
         For i As Integer = 0 To addresses.Length - 1 Step 1
             addresses(i) = matches(i).Value
@@ -671,7 +680,7 @@ Public Class Frm_ExtractEmailID
             ' yet. Columns whose CountA is 1 hold only a header.
             For lngFinalPro As Long = lNGNoOfColumn To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(lngFinalPro)) = 1 Then
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, lngFinalPro).value Is DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, lngFinalPro).value Is Nothing Then
                     Else
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(lngFinalPro).EntireColumn.Delete()
                     End If
