@@ -150,7 +150,7 @@ Public Class Frm_ExtractNumericCharacter
                             ' The month number becomes an abbreviated month name so the
                             ' "dd-MMM-yyyy" parse below can read it. When mo is not a month
                             ' number, the exception is swallowed and mo is kept as it stands.
-                            mo = New Date(1, CInt(mo), 1).ToString("MMM")
+                            mo = New Date(1, CInt(mo), 1).ToString("MMM", Globalization.CultureInfo.InvariantCulture)
                         Catch ex As Exception
 
                         End Try
@@ -256,7 +256,7 @@ Public Class Frm_ExtractNumericCharacter
                     Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlDirection.xlToRight)
                     Globals.ThisAddIn.Application.CutCopyMode = False
 
-                    Globals.ThisAddIn.Application.Cells(1, (Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count + 1)).Select
+                    Globals.ThisAddIn.Application.Cells(1, (Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count)).Select
                     ' The header is the field name plus "_Ext", and the Find below searches for
                     ' exactly this text.
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Me.Chk_SelectFlds.CheckedItems.Item(i).ToString + "_Ext"
@@ -794,9 +794,9 @@ Public Class Frm_ExtractNumericCharacter
         If d6 > LengthOfMask Then
             ErrorProvider1.SetError(txt_YearTo, "The position cannot be greater than the length of the Mask")
         Else
-            ' This handler compares against DayTo, MonthFrom and MonthTo by number, and against
+            ' This handler compares against DayFrom, DayTo, MonthFrom and MonthTo by number, and against
             ' YearFrom by its text.
-            If d6 = d2 Then
+            If d6 = d1 Or d6 = d2 Then
                 ErrorProvider1.SetError(txt_YearTo, "The position is already entered.")
             Else
                 If d6 = d3 Then
@@ -818,8 +818,8 @@ Public Class Frm_ExtractNumericCharacter
     End Sub
 
     ''' <summary>
-    ''' The preview uses the same 1-based inclusive positions as OK, but builds the date with CDate
-    ''' on "day/month/year", which follows the current culture. It refreshes only when the format
+    ''' The preview uses the same 1-based inclusive positions as OK, and reads "day/month/year"
+    ''' in day-first order whatever the current culture. It refreshes only when the format
     ''' changes. Any failure leaves txt_op empty.
     ''' </summary>
     Private Sub cb_DateFormat_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cb_DateFormat.SelectedIndexChanged
@@ -832,7 +832,7 @@ Public Class Frm_ExtractNumericCharacter
 
             Dim d As Date = #1/1/0001#
 
-            d = CDate(cd1 + "/" + cd2 + "/" + cd3)
+            d = Date.ParseExact(cd1 + "/" + cd2 + "/" + cd3, {"d/M/yyyy", "d/MMM/yyyy", "d/M/yy", "d/MMM/yy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None)
 
             Dim s As String
             s = cb_DateFormat.SelectedItem.ToString()
