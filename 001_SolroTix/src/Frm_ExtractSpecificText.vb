@@ -73,7 +73,7 @@ Public Class Frm_ExtractSpecificText
                 EndProgressBar()
             End Try
             EndProgressBar()
-            cb_SelectWorksheet.SelectedIndex = 0
+            If cb_SelectWorksheet.Items.Count > 0 Then cb_SelectWorksheet.SelectedIndex = 0
         Else
             ' Cancelling the file dialog switches back to the active workbook.
             rb_CurrentWorkbook.Checked = True
@@ -127,7 +127,7 @@ Public Class Frm_ExtractSpecificText
                 Globals.ThisAddIn.Application.ActiveSheet.Name = ActualSheet
             Catch ex As Exception
             End Try
-            Sheetname = ActualSheet
+            Sheetname = Globals.ThisAddIn.Application.ActiveSheet.Name
 
             Globals.ThisAddIn.Application.Worksheets(Sheetname).Select()
             Dim ListOfSelectedFields As New List(Of String)
@@ -146,7 +146,12 @@ Public Class Frm_ExtractSpecificText
                     nameofheader = ListOfSelectedFields(y).ToString
                     ' Match type 0 needs an exact header match in row 1. The result is a 1-based
                     ' position in the row, so it equals the column number.
-                    Dim n As Object = Globals.ThisAddIn.Application.WorksheetFunction.Match(nameofheader, Globals.ThisAddIn.Application.Sheets(Sheetname).Rows(1), 0)
+                    Dim n As Object
+                    Try
+                        n = Globals.ThisAddIn.Application.WorksheetFunction.Match(nameofheader, Globals.ThisAddIn.Application.Sheets(Sheetname).Rows(1), 0)
+                    Catch ex As Exception
+                        n = Globals.ThisAddIn.Application.WorksheetFunction.Match(nameofheader.Replace("#", "."), Globals.ThisAddIn.Application.Sheets(Sheetname).Rows(1), 0)
+                    End Try
                     Dim rng As Excel.Range
                     With Globals.ThisAddIn.Application.Worksheets(Sheetname).Select
                         rng = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(2, n), Globals.ThisAddIn.Application.Cells(nRows, n))
@@ -195,10 +200,13 @@ Public Class Frm_ExtractSpecificText
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Close()
             Catch ex As Exception
-
+                Throw
             End Try
         Catch ex As Exception
-
+            EndPrb()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT,", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -320,7 +328,7 @@ Public Class Frm_ExtractSpecificText
             ' shift columns still to be checked.
             For col1 = c1 To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(col1)) = 1 Then
-                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, col1).value Is DBNull.Value Then
+                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, col1).value Is Nothing Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(col1).EntireColumn.Delete()
                     End If
                 End If
@@ -337,6 +345,7 @@ Public Class Frm_ExtractSpecificText
 
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
         If Trim(txt_WorkbookPath.Text) = "" Then
+        ElseIf Globals.ThisAddIn.Application.ActiveWorkbook.FullName <> Trim(txt_WorkbookPath.Text) Then
         Else
             ShtName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' This closes whichever workbook is active. Once a path has been chosen, that is
