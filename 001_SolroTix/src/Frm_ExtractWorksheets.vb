@@ -89,8 +89,8 @@ Public Class Frm_ExtractWorksheets
         ' pathname is set before the open, so it holds the picked file even if opening it fails.
         pathname = strSelectedFile
         Try
-            ' ScreenUpdating and DisplayAlerts stay False when this handler ends, whether the open
-            ' works or not. Only btn_Cancel_Click and btn_Ok_Click turn them back on.
+            ' ScreenUpdating and DisplayAlerts are off while the picked workbook is read, and are
+            ' turned back on before this handler ends, whether the open works or not.
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.Workbooks.Open(strSelectedFile)
@@ -100,21 +100,23 @@ Public Class Frm_ExtractWorksheets
                 chkl_SelectWorksheets.Items.Add(sh.Name)
             Next
             Globals.ThisAddIn.Application.ActiveWorkbook.Close()
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Try
         End Try
         chk_SelectAll.Checked = True
     End Sub
 
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
-        If Trim(txt_WorkbookPath.Text) = "" Then
+        If Trim(txt_WorkbookPath.Text) = "" OrElse Globals.ThisAddIn.Application.ActiveWorkbook.FullName <> txt_WorkbookPath.Text Then
         Else
             ShtName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Globals.ThisAddIn.Application.Workbooks(ShtName).Close()
         End If
-        ' Turns back on the alerts and screen updating that OpenFileDialog1_FileOk leaves off.
+        ' Turns alerts and screen updating back on.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
         Me.Close()
@@ -167,11 +169,20 @@ Public Class Frm_ExtractWorksheets
                 str_filename = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             ElseIf rb_SelectWorkbook.Checked = True Then
                 str_filename = txt_WorkbookPath.Text
+                If Trim(str_filename) = "" Then
+                    ErrorProvider1.SetError(Me.txt_WorkbookPath, "Select the workbook.")
+                    Exit Sub
+                End If
                 ' OpenFileDialog1_FileOk closed the picked workbook after reading its names, so it
                 ' is opened again here. Workbooks.Open makes it the active workbook, which the
                 ' copy below reads from. Its Name is kept so it can be closed by name once the
                 ' copy exists.
-                Globals.ThisAddIn.Application.Workbooks.Open(pathname)
+                Try
+                    Globals.ThisAddIn.Application.Workbooks.Open(str_filename)
+                Catch ex As Exception
+                    MessageBox.Show("The selected workbook could not be opened.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End Try
                 New_Wb_Name = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             End If
             Try
@@ -531,6 +542,7 @@ Public Class Frm_ExtractWorksheets
                     ' open in Excel afterwards.
                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WorkBookPath & WorkBookName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                 Catch ex As Exception
+                    MessageBox.Show("The workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 ' The source is closed by the name stored when it was opened, not through
                 ' ActiveWorkbook, because after Copy the active workbook is the new copy. A
@@ -542,7 +554,7 @@ Public Class Frm_ExtractWorksheets
                     End Try
                 End If
                 EndPrb()
-                ' Restores the settings turned off in this handler and in OpenFileDialog1_FileOk.
+                ' Restores the settings turned off in this handler.
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Me.Close()
@@ -569,10 +581,10 @@ Public Class Frm_ExtractWorksheets
             If recsetWs.BOF And recsetWs.EOF Then
                 MessageBox.Show("No Records met the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
-                ' The new sheet is added after Worksheets(Sheets.Count) and becomes the active
+                ' The new sheet is added after Sheets(Sheets.Count) and becomes the active
                 ' sheet. Every later line in this function writes to ActiveSheet, so nothing may
                 ' activate another sheet before the formatting is done.
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add(, Globals.ThisAddIn.Application.Worksheets(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count))
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add(, Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count))
                 Try
                     ' Renaming fails when the name is already used in the workbook or breaks
                     ' Excel's sheet name rules. The fallback adds an underscore and the current
