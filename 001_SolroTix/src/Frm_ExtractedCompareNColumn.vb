@@ -58,13 +58,20 @@ Public Class Frm_ExtractedCompareNColumn
             End Using
         Catch ex As Exception
             Dgv_Unique.DataSource = ds
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
+        Cbo_PrimarySheet.Items.Clear()
+        Cbo_SecondarySheet.Items.Clear()
+        Cbo_PrimarySheet.Items.Add("-Select Primary Sheet-")
+        Cbo_SecondarySheet.Items.Add("-Select Secondary Sheet-")
+        Cbo_PrimarySheet.SelectedIndex = 0
+        Cbo_SecondarySheet.SelectedIndex = 0
         Chlb_ExtractData.Items.Clear()
         ' AllowUserToAddRows is False, so Rows.Count has no blank new-row entry and equals the
         ' number of distinct values.
         For i As Integer = 0 To Dgv_Unique.Rows.Count - 1
             Try
-                Dim itemName As String = CStr(Dgv_Unique.Rows(i).Cells(0).Value)
+                Dim itemName As String = Convert.ToString(Dgv_Unique.Rows(i).Cells(0).Value)
                 Chlb_ExtractData.Items.Add(itemName)
             Catch ex As Exception
                 Dim itemName As String = CStr(Dgv_Unique.Rows(i).Cells(1).Value)
@@ -75,8 +82,6 @@ Public Class Frm_ExtractedCompareNColumn
     End Sub
 
     Private Sub buttonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonOK.Click
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         If Cbo_ActiveSheetFlds.SelectedItem = "--Please select field--" Then
             MessageBox.Show("Please select valid field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -100,6 +105,8 @@ Public Class Frm_ExtractedCompareNColumn
             Exit Sub
         End If
 
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
         Dim ActSht As String = Globals.ThisAddIn.Application.ActiveSheet.Name
         Dim Lr As Integer = 0
         ' Lr is read before any sheet is added. It equals the last row only when the used range
@@ -108,6 +115,7 @@ Public Class Frm_ExtractedCompareNColumn
         STartProgressBar()
         Try
             Dim FldPosition As String = ""
+            Dim NewSheets As New Dictionary(Of String, Object)
             Try
                 ' FldPosition is 1-based to match Excel's AutoFilter Field numbering, which counts
                 ' from column A of the filter range. This holds only while gCFOrderFields lists
@@ -122,11 +130,11 @@ Public Class Frm_ExtractedCompareNColumn
             End Try
             For i As Integer = 0 To Chlb_ExtractData.CheckedItems.Count - 1
 
-                ' xlPart matches any row 1 header that contains the field name. The first such
+                ' xlWhole matches a row 1 header equal to the field name. The first such
                 ' cell after the active cell is selected.
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
                 Globals.ThisAddIn.Application.Selection.Find(What:=Cbo_ActiveSheetFlds.SelectedItem.ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt _
-                                                      :=XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection _
+                                                      :=XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection _
                                                       :=XlSearchDirection.xlNext, MatchCase:=False, _
                                                       SearchFormat:=False).Select()
 
@@ -148,6 +156,7 @@ Public Class Frm_ExtractedCompareNColumn
                             ' it. If renaming throws, the catch leaves the pasted sheet with its
                             ' default name.
                             Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(Globals.ThisAddIn.Application.ActiveSheet.Name))
+                            NewSheets(Chlb_ExtractData.CheckedItems(i).ToString) = Globals.ThisAddIn.Application.ActiveSheet
                             Globals.ThisAddIn.Application.ActiveSheet.Paste()
                             Globals.ThisAddIn.Application.ActiveSheet.name = NewTabName
                             Globals.ThisAddIn.Application.CutCopyMode = False
@@ -171,15 +180,19 @@ Public Class Frm_ExtractedCompareNColumn
             Globals.ThisAddIn.Application.Range("A1").Select()
             Globals.ThisAddIn.Application.Selection.AutoFilter()
 
-            ' The primary and secondary combos hold the raw checked values, so this lookup finds
-            ' the new sheet only when it was named with that same text.
-            Globals.ThisAddIn.Application.Sheets(Cbo_PrimarySheet.SelectedItem.ToString).Select()
-            CompareNColumn_SecSheetName = Cbo_SecondarySheet.SelectedItem.ToString
+            ' The primary and secondary combos hold the raw checked values, so the sheets created
+            ' for them are looked up by that value.
+            NewSheets(Cbo_PrimarySheet.SelectedItem.ToString).Select()
+            CompareNColumn_SecSheetName = NewSheets(Cbo_SecondarySheet.SelectedItem.ToString).Name
             Globals.ThisAddIn.Application.ActiveWorkbook.Save() ' the extracted sheets are read next through OleDb, from the file
 
             Me.Close()
             EndProgressBar()
         Catch ex As Exception
+            EndProgressBar()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -190,7 +203,7 @@ Public Class Frm_ExtractedCompareNColumn
     ''' <summary>
     ''' ItemCheck fires before the check state changes, so GetItemCheckState still shows the old
     ''' state here and the item just being ticked is not seen yet. The SelectedIndexChanged handler
-    ''' below repeats the scan after the click. Unticking never removes a name from either combo.
+    ''' below repeats the scan after the click. Unticking removes the name from both combos.
     ''' Contains keeps each value listed once.
     ''' </summary>
     Private Sub Chlb_ExtractData_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles Chlb_ExtractData.ItemCheck
@@ -213,6 +226,12 @@ Public Class Frm_ExtractedCompareNColumn
 
                 End If
             Next
+            If e.NewValue = CheckState.Unchecked Then
+                Cbo_PrimarySheet.Items.Remove(Chlb_ExtractData.Items(e.Index).ToString)
+                Cbo_SecondarySheet.Items.Remove(Chlb_ExtractData.Items(e.Index).ToString)
+                If Cbo_PrimarySheet.SelectedIndex = -1 Then Cbo_PrimarySheet.SelectedIndex = 0
+                If Cbo_SecondarySheet.SelectedIndex = -1 Then Cbo_SecondarySheet.SelectedIndex = 0
+            End If
         Catch ex As Exception
         End Try
     End Sub
