@@ -140,9 +140,9 @@ Public Class Frm_Fill_With_Leading_Zeros
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
-                ' The name is split at dots and "_undo" is added to the first part, e.g.
+                ' The name is split at its last dot and "_undo" is added to the first part, e.g.
                 ' "Book1.xlsx" becomes "Book1_undo.xlsx".
-                Dim UnFileNames_ As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim UnFileNames_ As String() = {Path.GetFileNameWithoutExtension(UndoFileName), Path.GetExtension(UndoFileName).Substring(1)}
                 UnFileNames_(0) = UnFileNames_(0) & "_undo"
 
                 ' An earlier undo copy is removed before saving. Any error in this block skips the
@@ -225,6 +225,8 @@ Public Class Frm_Fill_With_Leading_Zeros
 
             End If
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         Me.Close()
         EndProgressBar()
