@@ -55,7 +55,10 @@ Public Class Frm_FillfromAbove
                     End If
                 Next
                 If l_col.Count = 0 Then
+                    EndProgressBar()
                     MessageBox.Show("Select columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Exit Sub
                 Else
 
@@ -182,13 +185,15 @@ Public Class Frm_FillfromAbove
                             ' that case always lands in the Catch below and closes the form. The
                             ' formula =R[-1]C points at the cell directly above, so a run of
                             ' blanks chains down from the last filled cell.
-                            Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
+                            Globals.ThisAddIn.Application.Intersect(rng2, Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks)).Select()
                             Globals.ThisAddIn.Application.Selection.ClearContents()
                             Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
                             ' Writing each value back over itself turns the new formulas into
                             ' fixed values, so the filled cells no longer depend on the cells
                             ' above.
-                            rng2.Value = rng2.Value
+                            For Each ar As Excel.Range In Globals.ThisAddIn.Application.Selection.Areas
+                                ar.Value = ar.Value
+                            Next
 
                             ' The selection is still only the cells that were blank, so only the
                             ' filled cells get the saved format.
@@ -254,12 +259,14 @@ Public Class Frm_FillfromAbove
                         End Try
 
                         Try
-                            Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
+                            Globals.ThisAddIn.Application.Intersect(rng, Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks)).Select()
                             Globals.ThisAddIn.Application.Selection.ClearContents()
                             Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
                             ' This path reapplies no number format, so the cells cleared above
                             ' lose their format.
-                            rng.Value = rng.Value
+                            For Each ar As Excel.Range In Globals.ThisAddIn.Application.Selection.Areas
+                                ar.Value = ar.Value
+                            Next
                         Catch ex As Exception
                             Globals.ThisAddIn.Application.ActiveSheet.Range("A1:A1").select
                             EndProgressBar()
@@ -285,6 +292,7 @@ Public Class Frm_FillfromAbove
             EndProgressBar()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         End Try
 

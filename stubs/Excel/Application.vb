@@ -185,7 +185,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim d = dest.A
             Dim n = rows.Count, m = cols.Count
             Dim tr = If(transpose, m, n), tc = If(transpose, n, m)
-            If what = XlPasteType.xlPasteAll AndAlso Not transpose AndAlso Not skipBlanks AndAlso Not cut AndAlso src.Areas.Count = 1 AndAlso
+            If what = XlPasteType.xlPasteAll AndAlso Not transpose AndAlso Not skipBlanks AndAlso Not cut AndAlso src.AreaList.Count = 1 AndAlso
                src.Sheet.Parent Is dest.Sheet.Parent Then
                 src.XLRange(New Area(rows(0), cols(0), rows(n - 1), cols(m - 1))).CopyTo(dest.Cell(d.R1, d.C1))
             Else
@@ -201,7 +201,7 @@ Namespace Microsoft.Office.Interop.Excel
                     Next
                 Next
                 If cut Then
-                    For Each x In src.Areas
+                    For Each x In src.AreaList
                         Dim cx = src.Clip(x)
                         If cx.HasValue Then src.XLRange(cx.Value).Clear(XLClearOptions.All)
                     Next
@@ -247,12 +247,22 @@ Namespace Microsoft.Office.Interop.Excel
             r.Select()
         End Sub
         Public Function Union(Arg1 As Range, Arg2 As Range, ParamArray More() As Object) As Range
-            Dim list As New List(Of Area)(Arg1.Areas)
-            list.AddRange(Arg2.Areas)
+            Dim list As New List(Of Area)(Arg1.AreaList)
+            list.AddRange(Arg2.AreaList)
             For Each o In More
-                If TypeOf o Is Range Then list.AddRange(DirectCast(o, Range).Areas)
+                If TypeOf o Is Range Then list.AddRange(DirectCast(o, Range).AreaList)
             Next
             Return New Range(Arg1.Sheet, list)
+        End Function
+        ''' <summary>The cells that lie in every range given; Nothing when they share none.</summary>
+        Public Function Intersect(Arg1 As Range, Arg2 As Range, ParamArray More() As Object) As Range
+            Dim list = Arg1.AreaList
+            For Each r In New Range() {Arg2}.Concat(More.OfType(Of Range)())
+                list = (From x In list From y In r.AreaList
+                        Where x.R1 <= y.R2 AndAlso y.R1 <= x.R2 AndAlso x.C1 <= y.C2 AndAlso y.C1 <= x.C2
+                        Select New Area(Math.Max(x.R1, y.R1), Math.Max(x.C1, y.C1), Math.Min(x.R2, y.R2), Math.Min(x.C2, y.C2))).ToList()
+            Next
+            Return If(list.Count = 0, Nothing, New Range(Arg1.Sheet, list))
         End Function
         ''' <summary>Excel's InputBox: the answer, False on Cancel, a Range for Type:=8.</summary>
         Public Function InputBox(Prompt As String, Optional Title As Object = Nothing, Optional [Default] As Object = Nothing,

@@ -607,7 +607,7 @@ Namespace Microsoft.Office.Interop.Excel
             _ws = ws : _r = r
         End Sub
         Private Function List() As List(Of SparklineGroup)
-            Return _ws.SparkList.Where(Function(g) g.Location.Areas.Any(Function(x) _r.Areas.Any(Function(y) x.R1 <= y.R2 AndAlso y.R1 <= x.R2 AndAlso x.C1 <= y.C2 AndAlso y.C1 <= x.C2))).ToList()
+            Return _ws.SparkList.Where(Function(g) g.Location.AreaList.Any(Function(x) _r.AreaList.Any(Function(y) x.R1 <= y.R2 AndAlso y.R1 <= x.R2 AndAlso x.C1 <= y.C2 AndAlso y.C1 <= x.C2))).ToList()
         End Function
         Public Function Add(Type As XlSparkType, SourceData As String) As SparklineGroup
             Dim g = New SparklineGroup(_ws) With {.Type = Type, .SourceData = SourceData, .Location = _r}

@@ -12,20 +12,26 @@ Namespace Microsoft.Office.Interop.Excel
         Implements IEnumerable, IConvertible
 
         Friend ReadOnly Sheet As Worksheet
-        Friend ReadOnly Areas As List(Of Area)
+        Friend ReadOnly AreaList As List(Of Area)
         ''' <summary>0 = cells, 1 = rows (from .Rows/.EntireRow), 2 = columns: decides Count, Item(i) and For Each.</summary>
         Friend ReadOnly Mode As Integer
 
         Friend Sub New(sheet As Worksheet, areas As List(Of Area), Optional mode As Integer = 0)
-            Me.Sheet = sheet : Me.Areas = areas : Me.Mode = mode
+            Me.Sheet = sheet : Me.AreaList = areas : Me.Mode = mode
         End Sub
         Friend Sub New(sheet As Worksheet, a As Area, Optional mode As Integer = 0)
             Me.New(sheet, New List(Of Area) From {a}, mode)
         End Sub
 
+        ''' <summary>Each rectangle of the range as a Range of its own.</summary>
+        Public ReadOnly Property Areas As List(Of Range)
+            Get
+                Return AreaList.Select(Function(x) New Range(Sheet, x)).ToList()
+            End Get
+        End Property
         Friend ReadOnly Property A As Area
             Get
-                Return Areas(0)
+                Return AreaList(0)
             End Get
         End Property
         Friend ReadOnly Property XL As IXLWorksheet
@@ -99,27 +105,27 @@ Namespace Microsoft.Office.Interop.Excel
         End Property
         Public ReadOnly Property Cells As Range
             Get
-                Return New Range(Sheet, Areas, 0)
+                Return New Range(Sheet, AreaList, 0)
             End Get
         End Property
         Public ReadOnly Property Rows As Range
             Get
-                Return New Range(Sheet, Areas, 1)
+                Return New Range(Sheet, AreaList, 1)
             End Get
         End Property
         Public ReadOnly Property Columns As Range
             Get
-                Return New Range(Sheet, Areas, 2)
+                Return New Range(Sheet, AreaList, 2)
             End Get
         End Property
         Public ReadOnly Property EntireRow As Range
             Get
-                Return New Range(Sheet, Areas.Select(Function(x) New Area(x.R1, 1, x.R2, MaxC)).ToList(), 1)
+                Return New Range(Sheet, AreaList.Select(Function(x) New Area(x.R1, 1, x.R2, MaxC)).ToList(), 1)
             End Get
         End Property
         Public ReadOnly Property EntireColumn As Range
             Get
-                Return New Range(Sheet, Areas.Select(Function(x) New Area(1, x.C1, MaxR, x.C2)).ToList(), 2)
+                Return New Range(Sheet, AreaList.Select(Function(x) New Area(1, x.C1, MaxR, x.C2)).ToList(), 2)
             End Get
         End Property
 
@@ -147,7 +153,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public ReadOnly Property Count As Integer
             Get
                 Dim n As Long = 0
-                For Each x In Areas
+                For Each x In AreaList
                     n += If(Mode = 1, x.Rows, If(Mode = 2, x.Cols, CLng(x.Rows) * x.Cols))
                 Next
                 Return CInt(Math.Min(n, Integer.MaxValue))
@@ -170,7 +176,7 @@ Namespace Microsoft.Office.Interop.Excel
             Get
                 Dim ra = ArgBool(RowAbsolute, True), ca = ArgBool(ColumnAbsolute, True)
                 Dim parts As New List(Of String)
-                For Each x In Areas
+                For Each x In AreaList
                     If ReferenceStyle = XlReferenceStyle.xlR1C1 Then
                         parts.Add("R" & x.R1 & "C" & x.C1 & If(x.Rows > 1 OrElse x.Cols > 1, ":R" & x.R2 & "C" & x.C2, ""))
                     Else
@@ -185,7 +191,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         Public Function Offset(Optional RowOffset As Object = Nothing, Optional ColumnOffset As Object = Nothing) As Range
             Dim dr = ArgInt(RowOffset, 0), dc = ArgInt(ColumnOffset, 0)
-            Return New Range(Sheet, Areas.Select(Function(x) New Area(x.R1 + dr, x.C1 + dc, x.R2 + dr, x.C2 + dc)).ToList(), Mode)
+            Return New Range(Sheet, AreaList.Select(Function(x) New Area(x.R1 + dr, x.C1 + dc, x.R2 + dr, x.C2 + dc)).ToList(), Mode)
         End Function
         Public Function Resize(Optional RowSize As Object = Nothing, Optional ColumnSize As Object = Nothing) As Range
             Return New Range(Sheet, New Area(A.R1, A.C1, A.R1 + ArgInt(RowSize, A.Rows) - 1, A.C1 + ArgInt(ColumnSize, A.Cols) - 1))
@@ -256,7 +262,7 @@ Namespace Microsoft.Office.Interop.Excel
         Public Function SpecialCells(Type As XlCellType, Optional Value As Object = Nothing) As Range
             Dim lr = Math.Max(Sheet.LastRow, 1), lc = Math.Max(Sheet.LastCol, 1)
             If Type = XlCellType.xlCellTypeLastCell Then Return At(lr, lc)
-            Dim src = If(Count = 1, Sheet.UsedRange.Areas, Areas)
+            Dim src = If(Count = 1, Sheet.UsedRange.AreaList, AreaList)
             Dim found As New List(Of Area)
             For Each x0 In src
                 Dim cx = Clip(x0)
@@ -311,7 +317,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim cmp = DirectCast(Comparison, Range)
             Dim refText = Cell(A.R1, cmp.A.C1).GetFormattedString()
             Dim found As New List(Of Area)
-            For Each x In Areas
+            For Each x In AreaList
                 Dim cx = Clip(x)
                 If Not cx.HasValue Then Continue For
                 For cc = cx.Value.C1 To cx.Value.C2
@@ -381,7 +387,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Next
                 Return
             End If
-            For Each x In Areas
+            For Each x In AreaList
                 If x.Rows = 1 AndAlso x.Cols = 1 Then
                     SetCell(Cell(x.R1, x.C1), v)
                 ElseIf v Is Nothing Then
@@ -444,7 +450,7 @@ Namespace Microsoft.Office.Interop.Excel
             Set(value As Object)
                 Dim s = If(value, "").ToString()
                 If Not s.StartsWith("=") OrElse s.Length = 1 Then PutValues(value, True) : Return
-                For Each x In Areas
+                For Each x In AreaList
                     For rr = x.R1 To x.R2
                         For cc = x.C1 To x.C2
                             Cell(rr, cc).FormulaR1C1 = s.Substring(1)
@@ -473,7 +479,7 @@ Namespace Microsoft.Office.Interop.Excel
 
         ''' <summary>Runs a style change over each area (whole rows/columns through ClosedXML's row/column styles).</summary>
         Friend Sub ApplyStyle(act As Action(Of IXLStyle))
-            For Each x In Areas
+            For Each x In AreaList
                 If x.FullCols AndAlso x.FullRows Then
                     act(XL.Style)
                 ElseIf x.FullRows Then
@@ -501,7 +507,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return True
         End Function
         Private Sub ClearWith(o As XLClearOptions)
-            For Each x In Areas
+            For Each x In AreaList
                 Dim cx = Clip(x)
                 If cx.HasValue Then XLRange(cx.Value).Clear(o)
             Next
@@ -511,16 +517,16 @@ Namespace Microsoft.Office.Interop.Excel
             ' Rows and columns past the last used one are empty: deleting them changes nothing, so they are skipped.
             Dim lastR = If(XL.LastRowUsed(XLCellsUsedOptions.All)?.RowNumber(), 0)
             Dim lastC = If(XL.LastColumnUsed(XLCellsUsedOptions.All)?.ColumnNumber(), 0)
-            If Areas.All(Function(x) x.FullRows) Then
-                For Each rs In Runs(Areas.SelectMany(Function(x) Enumerable.Range(x.R1, Math.Max(0, Math.Min(x.R2, lastR) - x.R1 + 1))).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
+            If AreaList.All(Function(x) x.FullRows) Then
+                For Each rs In Runs(AreaList.SelectMany(Function(x) Enumerable.Range(x.R1, Math.Max(0, Math.Min(x.R2, lastR) - x.R1 + 1))).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
                     XL.Rows(rs.Item1, rs.Item2).Delete()
                 Next
-            ElseIf Areas.All(Function(x) x.FullCols) Then
-                For Each cs In Runs(Areas.SelectMany(Function(x) Enumerable.Range(x.C1, Math.Max(0, Math.Min(x.C2, lastC) - x.C1 + 1))).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
+            ElseIf AreaList.All(Function(x) x.FullCols) Then
+                For Each cs In Runs(AreaList.SelectMany(Function(x) Enumerable.Range(x.C1, Math.Max(0, Math.Min(x.C2, lastC) - x.C1 + 1))).Distinct().OrderBy(Function(n) n).ToList()).AsEnumerable().Reverse()
                     XL.Columns(cs.Item1, cs.Item2).Delete()
                 Next
             Else
-                For Each x In Areas.OrderByDescending(Function(q) q.R1).ThenByDescending(Function(q) q.C1)
+                For Each x In AreaList.OrderByDescending(Function(q) q.R1).ThenByDescending(Function(q) q.C1)
                     Dim up = If(IsMissing(Shift), x.Rows <= x.Cols, CInt(Shift) = XlDeleteShiftDirection.xlShiftUp)
                     XLRange(x).Delete(If(up, XLShiftDeletedCells.ShiftCellsUp, XLShiftDeletedCells.ShiftCellsLeft))
                 Next
@@ -579,13 +585,13 @@ Namespace Microsoft.Office.Interop.Excel
         Friend ReadOnly Property PasteRows As List(Of Integer)
             Get
                 Dim lr = Math.Max(Sheet.LastRow, 1)
-                Return Areas.SelectMany(Function(x) Enumerable.Range(x.R1, Math.Max(1, Math.Min(x.R2, If(x.FullCols, lr, x.R2)) - x.R1 + 1))).Distinct().OrderBy(Function(n) n).ToList()
+                Return AreaList.SelectMany(Function(x) Enumerable.Range(x.R1, Math.Max(1, Math.Min(x.R2, If(x.FullCols, lr, x.R2)) - x.R1 + 1))).Distinct().OrderBy(Function(n) n).ToList()
             End Get
         End Property
         Friend ReadOnly Property PasteCols As List(Of Integer)
             Get
                 Dim lc = Math.Max(Sheet.LastCol, 1)
-                Return Areas.SelectMany(Function(x) Enumerable.Range(x.C1, Math.Max(1, Math.Min(x.C2, If(x.FullRows, lc, x.C2)) - x.C1 + 1))).Distinct().OrderBy(Function(n) n).ToList()
+                Return AreaList.SelectMany(Function(x) Enumerable.Range(x.C1, Math.Max(1, Math.Min(x.C2, If(x.FullRows, lc, x.C2)) - x.C1 + 1))).Distinct().OrderBy(Function(n) n).ToList()
             End Get
         End Property
 
@@ -661,7 +667,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return True
         End Function
         Public Function FillDown() As Object
-            For Each x In Areas
+            For Each x In AreaList
                 For cc = x.C1 To x.C2
                     Dim top = Cell(x.R1, cc)
                     For rr = x.R1 + 1 To x.R2
@@ -728,7 +734,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim st = Sheet.Application.FindState
             Dim rx = WildcardRegex(st.What, st.LookAt = XlLookAt.xlWhole, st.MatchCase)
             Dim hits As New List(Of Tuple(Of Integer, Integer))
-            For Each x In Areas
+            For Each x In AreaList
                 Dim cx = Clip(x)
                 If Not cx.HasValue Then Continue For
                 For Each c In XLRange(cx.Value).CellsUsed(XLCellsUsedOptions.Contents)
@@ -758,7 +764,7 @@ Namespace Microsoft.Office.Interop.Excel
             Dim whole = ArgInt(LookAt, XlLookAt.xlPart) = XlLookAt.xlWhole
             Dim rx = WildcardRegex(If(What, "").ToString(), whole, ArgBool(MatchCase, False))
             Dim rep = If(Replacement, "").ToString().Replace("$", "$$")
-            For Each x In Areas
+            For Each x In AreaList
                 Dim cx = Clip(x)
                 If Not cx.HasValue Then Continue For
                 For Each c In XLRange(cx.Value).CellsUsed(XLCellsUsedOptions.Contents).ToList()
@@ -833,7 +839,7 @@ Namespace Microsoft.Office.Interop.Excel
             End Set
         End Property
         Public Sub Merge(Optional Across As Object = Nothing)
-            For Each x In Areas
+            For Each x In AreaList
                 If ArgBool(Across, False) Then
                     For rr = x.R1 To x.R2
                         XL.Range(rr, x.C1, rr, x.C2).Merge()
@@ -844,7 +850,7 @@ Namespace Microsoft.Office.Interop.Excel
             Next
         End Sub
         Public Sub UnMerge()
-            For Each x In Areas
+            For Each x In AreaList
                 XLRange(x).Unmerge()
             Next
         End Sub
@@ -854,7 +860,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.Column(A.C1).Width
             End Get
             Set(value As Object)
-                For Each x In Areas
+                For Each x In AreaList
                     XL.Columns(x.C1, x.C2).Width = CDbl(value)
                 Next
             End Set
@@ -864,7 +870,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return XL.Row(A.R1).Height
             End Get
             Set(value As Object)
-                For Each x In Areas
+                For Each x In AreaList
                     XL.Rows(x.R1, x.R2).Height = CDbl(value)
                 Next
             End Set
@@ -874,7 +880,7 @@ Namespace Microsoft.Office.Interop.Excel
                 Return If(A.FullCols AndAlso Not A.FullRows, XL.Column(A.C1).IsHidden, XL.Row(A.R1).IsHidden)
             End Get
             Set(value As Object)
-                For Each x In Areas
+                For Each x In AreaList
                     If x.FullCols AndAlso Not x.FullRows Then
                         If CBool(value) Then XL.Columns(x.C1, x.C2).Hide() Else XL.Columns(x.C1, x.C2).Unhide()
                     Else
@@ -1074,7 +1080,7 @@ Namespace Microsoft.Office.Interop.Excel
             Return True
         End Function
         Friend Function Contains(r As Integer, c As Integer) As Boolean
-            Return Areas.Any(Function(x) r >= x.R1 AndAlso r <= x.R2 AndAlso c >= x.C1 AndAlso c <= x.C2)
+            Return AreaList.Any(Function(x) r >= x.R1 AndAlso r <= x.R2 AndAlso c >= x.C1 AndAlso c <= x.C2)
         End Function
         Public Function Show() As Object
             Return True
@@ -1096,7 +1102,7 @@ Namespace Microsoft.Office.Interop.Excel
         ' ---------- enumeration ----------
         ''' <summary>For Each: cells, rows or columns (by Mode), limited to the sheet's used part.</summary>
         Public Iterator Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            For Each x In Areas
+            For Each x In AreaList
                 Dim last = Clip(x)
                 Dim lr = If(last.HasValue, last.Value.R2, x.R1), lc = If(last.HasValue, last.Value.C2, x.C1)
                 If Mode = 1 Then

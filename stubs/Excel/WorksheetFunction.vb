@@ -15,7 +15,7 @@ Namespace Microsoft.Office.Interop.Excel
             For Each a In args
                 If TypeOf a Is Range Then
                     Dim r = DirectCast(a, Range)
-                    For Each x In r.Areas
+                    For Each x In r.AreaList
                         Dim cx = r.Clip(x)
                         If Not cx.HasValue Then Continue For
                         For rr = cx.Value.R1 To cx.Value.R2
@@ -63,7 +63,7 @@ Namespace Microsoft.Office.Interop.Excel
         End Function
         Public Function CountBlank(Arg1 As Range) As Double
             Dim total As Double = 0
-            For Each x In Arg1.Areas
+            For Each x In Arg1.AreaList
                 total += CDbl(x.Rows) * x.Cols
             Next
             Return total - Values({Arg1}).Count(Function(v) Not (TypeOf v Is String AndAlso CStr(v) = ""))
