@@ -4,10 +4,6 @@ Partial Public Class Frm_FilterAndExtractVch
     Inherits System.Windows.Forms.Form
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
-        ' Alerts and screen repaint are suppressed while the sheet is edited in bulk, and both are
-        ' turned back on at the end of this handler.
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         ' Option Compare Text makes this comparison case-insensitive.
         If Cbo_SelectFldToFilter.SelectedItem.ToString = "--Please select field--" Then
             MessageBox.Show("Please select valid field to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
@@ -21,6 +17,10 @@ Partial Public Class Frm_FilterAndExtractVch
         If AryCommonFlds.Contains(Cbo_SelectFldToFilter.SelectedItem.ToString) Then
             MessageBox.Show("Select common fields already available in field to filter option.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
         End If
+        ' Alerts and screen repaint are suppressed while the sheet is edited in bulk, and both are
+        ' turned back on at the end of this handler.
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
         STartProgressBar()
         ' These lists are shared with the extract routines and are filled by appending, so they
         ' are cleared here to stop values from an earlier run mixing in.
@@ -46,7 +46,7 @@ Partial Public Class Frm_FilterAndExtractVch
             ' HDR=YES makes the sheet's first row act as column names, so the bracketed field
             ' names must match row-1 headers. OLE DB reads the workbook file at FullName on disk,
             ' not the open in-memory copy.
-            Dim con As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using con As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
             con.Open()
             Dim Cmd As New OleDb.OleDbCommand
             Dim FilterFld As String = Nothing
@@ -59,7 +59,7 @@ Partial Public Class Frm_FilterAndExtractVch
                     ' everything else as text, e.g. [Ledger] = 'Cash'. A column holding numbers
                     ' stored as text therefore will not match a numeric-looking value.
                     If IsNumeric(tempFilterArg) Then
-                        CriteriaFld = CriteriaFld & "[" & FilterFld & "]" & " = " & tempFilterArg & " Or "
+                        CriteriaFld = CriteriaFld & "[" & FilterFld & "]" & " = " & CDbl(tempFilterArg).ToString(System.Globalization.CultureInfo.InvariantCulture) & " Or "
                     Else
                         ' Doubling single quotes keeps a value such as O'Neil inside the string
                         ' literal: 'O''Neil'.
@@ -85,7 +85,7 @@ Partial Public Class Frm_FilterAndExtractVch
                 Next
                 ' This strips the trailing " Or " the same way as the exact-match branch. If the
                 ' value list is empty, CriteriaFld is still Nothing, so TrimEnd throws. The outer
-                ' Catch then swallows it and no rows are read.
+                ' Catch then reports it and no rows are read.
                 CriteriaFld = CriteriaFld.TrimEnd(" ")
                 CriteriaFld = CriteriaFld.TrimEnd("r")
                 CriteriaFld = CriteriaFld.TrimEnd("O")
@@ -404,11 +404,16 @@ Partial Public Class Frm_FilterAndExtractVch
             Next
             Cmd.Cancel()
             con.Close()
+            End Using
         Catch ex As Exception
+            EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
         End Try
         Try
             ' A first list holding 40 or fewer entries goes to one routine, and 41 or more goes to
-            ' the other. If the query failed above, the lists were cleared and the count is 0.
+            ' the other. The lists were cleared above, so only rows from this query are counted.
             If Ary_SelectedFld1.Count < 41 Then
                 FilterAndExtractFor40Conditions()
             Else
