@@ -37,11 +37,13 @@ Partial Public Class Frm_FilterAndExtractVch
             _DateExistCount = 0
             Dim _ExistDate As Date
             For Loopx = 0 To Lst_SelectEnterValue.Items.Count - 1
-                ' Each item is converted to Date. A text item such as "Blanks" throws, and the
-                ' empty Catch then ends the click without adding the date.
-                _ExistDate = Lst_SelectEnterValue.Items.Item(Loopx)
-                If _ExistDate = DateTimePicker1.Value.Date Then
-                    _DateExistCount = _DateExistCount + 1
+                ' Each item that holds a date is converted to Date. A text item such as "Blanks"
+                ' is skipped.
+                If IsDate(Lst_SelectEnterValue.Items.Item(Loopx)) Then
+                    _ExistDate = Lst_SelectEnterValue.Items.Item(Loopx)
+                    If _ExistDate = DateTimePicker1.Value.Date Then
+                        _DateExistCount = _DateExistCount + 1
+                    End If
                 End If
             Next
             If _DateExistCount <> 0 Then
