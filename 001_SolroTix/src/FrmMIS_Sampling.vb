@@ -143,6 +143,12 @@ Public Class FrmMIS_Sampling
         End Try
 
         gReActualcond = Nothing
+        If Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text)
+        End If
+        If OptRange.Checked = True Then
+            gReActualcond = If(gReActualcond = Nothing, " WHERE ", gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        End If
         gReFirstFld = ""
         gReSecFld = ""
         gRePeriodType = ""

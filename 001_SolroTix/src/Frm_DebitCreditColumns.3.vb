@@ -67,10 +67,10 @@ Partial Public Class Frm_DebitCreditColumns
                         End If
                         column_Name = cmb_AmountColumn.SelectedItem.ToString
                         ' The search stops before the new Credit_ column. It has no Exit For, so
-                        ' the last header that matches wins. A blank header cell makes ToString
-                        ' throw, and the outer Catch then jumps straight to the save.
+                        ' the last header that matches wins. A blank header cell is read as an empty
+                        ' string.
                         For C1 = 1 To column - 1
-                            If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, C1).value.ToString) = LCase(column_Name) Then
+                            If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, C1).value)) = LCase(column_Name) Then
                                 n = C1
                             End If
                         Next
@@ -362,13 +362,13 @@ lbl_End:
                             ' result column is not searched. If no header matches, d_n or c_n
                             ' keeps its previous value.
                             For C1 = 1 To column
-                                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, C1).value.ToString) = LCase(strDebitCol) Then
+                                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, C1).value)) = LCase(strDebitCol) Then
                                     d_n = C1
                                     Exit For
                                 End If
                             Next
                             For C1 = 1 To column
-                                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, C1).value.ToString) = LCase(strCreditCol) Then
+                                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, C1).value)) = LCase(strCreditCol) Then
                                     c_n = C1
                                     Exit For
                                 End If
@@ -376,13 +376,11 @@ lbl_End:
                             ' row is not reassigned in this branch and the demo cap is not applied
                             ' here, so the loop uses whatever row currently holds.
                             For i = 2 To row
-                                ' CDbl is outside the per-row Try. An empty cell converts to 0,
-                                ' but non-numeric text throws into the outer Catch. The loop then
-                                ' stops, rows already written stay, and the workbook is not saved.
-                                Dim dtdebit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, d_n).value)
-                                Dim dtcredit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, c_n).value)
-
+                                ' An empty cell converts to 0. Non-numeric text throws inside the
+                                ' per-row Try, so only that row is skipped.
                                 Try
+                                    Dim dtdebit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, d_n).value)
+                                    Dim dtcredit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, c_n).value)
                                     If Rb_minusdebit.Checked Then
                                         ' Minus-debit rule. With debit 100 and credit 40 the
                                         ' result is 60. With debit 0 and credit 40 it is 40. With
@@ -462,6 +460,12 @@ lbl_End:
                     If [rem] = 0 Then
 
                     Else
+                        Globals.ThisAddIn.Application.DisplayAlerts = False
+                        Globals.ThisAddIn.Application.ActiveSheet.Delete()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Call EndPrb()
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                         MessageBox.Show("Selected range columns are not even number.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -478,18 +482,16 @@ lbl_End:
                     Catch ex As Exception
 
                     End Try
+                    Dim debitColNo As Integer = Globals.ThisAddIn.Application.Range(debit_ & "1").Column
                     For c1 = 1 To TotColCnt
-                        ' Only the first character is used, and letters advance by character code.
-                        ' Pairs are therefore single letters: B:G gives B/C, D/E, F/G. Stepping
-                        ' past Z yields a non-letter and Range throws.
-                        debit_ = Chr(Asc(debit_))
-                        ' Application.Range refers to the active sheet, which is the copy. Row 1
+                        ' Column numbers are stepped from the first column of the range, so pairs
+                        ' follow on: B:G gives B/C, D/E, F/G, and AA:AD gives AA/AB, AC/AD.
+                        ' Application.Cells refers to the active sheet, which is the copy. Row 1
                         ' supplies the header names for each pair.
-                        debitCol1 = Globals.ThisAddIn.Application.Range(debit_ & "1").Value
-                        credit_ = Chr(Asc(debit_) + 1)
-                        creditCol1 = Globals.ThisAddIn.Application.Range(credit_ & "1").Value
+                        debitCol1 = Globals.ThisAddIn.Application.Cells(1, debitColNo).Value
+                        creditCol1 = Globals.ThisAddIn.Application.Cells(1, debitColNo + 1).Value
                         Call Combine_Multiple_Column()
-                        debit_ = Chr(Asc(credit_) + 1)
+                        debitColNo = debitColNo + 2
                     Next
                     Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                     Globals.ThisAddIn.Application.DisplayAlerts = False

@@ -120,16 +120,15 @@ Partial Public Class Frm_DebitCreditColumns
 
             totalCol1 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
             For i As Integer = 1 To column1 'find debit column no.
-                ' The header match ignores case. An empty header cell met before a match makes
-                ' ToString throw, which ends the whole run in the outer Catch without saving.
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(debitCol1) Then
+                ' The header match ignores case. An empty header cell is read as an empty string.
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(debitCol1) Then
                     d_n1 = i
                     Exit For
                 End If
             Next
 
             For j As Integer = 1 To column1
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).value.ToString) = LCase(creditCol1) Then ' find credit column no.
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).value)) = LCase(creditCol1) Then ' find credit column no.
                     c_n1 = j
                     Exit For
                 End If

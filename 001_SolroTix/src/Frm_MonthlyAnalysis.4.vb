@@ -70,6 +70,12 @@ Partial Public Class Frm_MonthlyAnalysis
         ActiveSheet = CStr(Globals.ThisAddIn.Application.ActiveSheet.Name)
         AryBenfordFld.Add(ActiveSheet)
         gReActualcond = Nothing
+        If Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text)
+        End If
+        If OptRange.Checked = True Then
+            gReActualcond = If(gReActualcond = Nothing, " WHERE ", gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        End If
         gReFirstFld = ""
         gReSecFld = ""
         gRePeriodType = ""
@@ -103,8 +109,8 @@ Partial Public Class Frm_MonthlyAnalysis
                     Dim TotalRecords As String = Nothing
                     If Svr_sCAAT_Active = False Then
                         Try
-                            ' Runs before the filter is built: gReActualcond was reset to Nothing
-                            ' above, so the sum and row count cover the whole sheet. Both values
+                            ' gReActualcond holds the condition and range built above, so the
+                            ' sum and row count cover the filtered rows. Both values
                             ' feed the percentage columns below. tabname and s are only assigned
                             ' later in the loop, so this query uses whatever values they held on
                             ' entry.

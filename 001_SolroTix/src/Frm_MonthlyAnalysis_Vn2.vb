@@ -90,10 +90,16 @@ Partial Public Class Frm_MonthlyAnalysis
         Cur_WB_Name = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         ActiveSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
         AryBenfordFld.Add(ActiveSheet)
-        ' Because gReActualcond is reset here and only set again after the loop, the totals query
-        ' at 118 always runs with no condition or range. So the percentages below are measured
-        ' against totals over every row of tabname.
+        ' The condition and range are built here, before the loop, so the totals query runs on
+        ' the same rows as the analysis and the percentages below are measured against the
+        ' filtered totals.
         gReActualcond = Nothing
+        If Microsoft.VisualBasic.Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Microsoft.VisualBasic.Trim(txtCondition.Text)
+        End If
+        If OptRange.Checked = True Then
+            gReActualcond = If(gReActualcond = Nothing, " WHERE ", gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        End If
         gReFirstFld = ""
         gReSecFld = ""
         gRePeriodType = ""
@@ -138,7 +144,7 @@ Partial Public Class Frm_MonthlyAnalysis
                             ' to remove extra zero in the result
                             Try
                                 ' This returns a single row with the column total and the row
-                                ' count of the whole source, which the percentage columns divide
+                                ' count of the filtered rows, which the percentage columns divide
                                 ' by.
                                 Dim assetcommand = "select sum([" + row_DGV.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                                 Dim assetConn As OleDbConnection

@@ -78,6 +78,12 @@ Partial Public Class Frm_QuarterlyAnalysis
         ActiveSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
         AryBenfordFld.Add(ActiveSheet)
         gReActualcond = Nothing
+        If Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text)
+        End If
+        If OptRange.Checked = True Then
+            gReActualcond = If(gReActualcond = Nothing, " WHERE ", gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        End If
         gReFirstFld = ""
         gReSecFld = ""
         gRePeriodType = ""
@@ -114,8 +120,8 @@ Partial Public Class Frm_QuarterlyAnalysis
                     Dim gre_fillcount As String = Nothing
 
                     ' The totals query gives each field's overall sum and row count, which are the
-                    ' denominators of the percentage columns. gReActualcond was set to Nothing
-                    ' above, so the totals cover the whole table and not the filter built later.
+                    ' denominators of the percentage columns. gReActualcond holds the condition
+                    ' and range built above, so the totals cover the filtered rows.
                     ' Any failure is swallowed and leaves both values Nothing.
                     If Svr_sCAAT_Active = False Then
                         Try

@@ -60,10 +60,16 @@ Partial Public Class Frm_QuarterlyAnalysis
         ActiveSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
         AryBenfordFld.Add(ActiveSheet)
 
-        ' The condition is cleared before the row loop and set only after it. The SUM and COUNT(*)
-        ' totals queried inside the loop therefore cover the whole table, so the percentages
-        ' compare each group with unfiltered totals.
+        ' The condition and range are built before the row loop, so the SUM and COUNT(*) totals
+        ' queried inside the loop cover the filtered rows, and the percentages compare each group
+        ' with the filtered totals.
         gReActualcond = Nothing
+        If Trim(txtCondition.Text) <> Nothing Then
+            gReActualcond = " WHERE " & Trim(txtCondition.Text)
+        End If
+        If OptRange.Checked = True Then
+            gReActualcond = If(gReActualcond = Nothing, " WHERE ", gReActualcond & " AND ") & " sc_no BETWEEN " & txtFrom.Text & " AND " & txtTo.Text
+        End If
         gReFirstFld = ""
         gReSecFld = ""
         gRePeriodType = ""
@@ -139,7 +145,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                             gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & Row.Cells(0).Value & "]))) As [Count_" & ToColumn & "], ((Count(isnull([" & Row.Cells(0).Value & "])))/" & CounFld & ")*100 As [PercentageOfCount_" & ToColumn & "],"
                         End If
                         If Row.Cells(2).Value = True Then
-                            ' The group sum over the table sum, times 100. For example, 500 in a
+                            ' The group sum over the filtered sum, times 100. For example, 500 in a
                             ' quarter out of a total of 2000 gives 25.
                             gRePeriodType = gRePeriodType & "" & "(Sum([" & Row.Cells(0).Value & "])) As [Sum_" & ToColumn & "],((Sum([" & Row.Cells(0).Value & "]))/" & SumFld & ")*100 As [PercentageOf" & ToColumn & "],"
                         End If

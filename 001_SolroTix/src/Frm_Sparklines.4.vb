@@ -164,14 +164,14 @@ Partial Public Class Frm_Sparklines
 
             ' Headers are matched without regard to case, and the first matching column wins.
             For i = 1 To column
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(debitCol) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(debitCol) Then
                     d_n = i
                     Exit For
                 End If
             Next i
 
             For i = 1 To column
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(creditCol) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(creditCol) Then
                     c_n = i
                     Exit For
                 End If
@@ -256,14 +256,14 @@ Partial Public Class Frm_Sparklines
             totalCol1 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
 
             For i = 1 To column1
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(debitCol1) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(debitCol1) Then
                     d_n1 = i
                     Exit For
                 End If
             Next i
 
             For i = 1 To column1
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(creditCol1) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(creditCol1) Then
                     c_n1 = i
                     Exit For
                 End If

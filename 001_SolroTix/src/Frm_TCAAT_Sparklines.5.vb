@@ -122,16 +122,15 @@ Partial Public Class Frm_TCAAT_Sparklines
             debitCol = cmb_DebitColumn.SelectedItem.ToString
             creditCol = cmb_CreditColumn.SelectedItem.ToString
             ' The search covers only the columns that existed before the new header was added, so
-            ' the output column can never match. A blank header cell in front of the match throws
-            ' on ToString and ends the combine.
+            ' the output column can never match. A blank header cell is read as an empty string.
             For i = 1 To column
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(debitCol) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(debitCol) Then
                     d_n = i
                     Exit For
                 End If
             Next
             For i = 1 To column
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(creditCol) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(creditCol) Then
                     c_n = i
                     Exit For
                 End If
@@ -220,13 +219,13 @@ Partial Public Class Frm_TCAAT_Sparklines
             totalCol1 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
 
             For i = 1 To column1
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(debitCol1) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(debitCol1) Then
                     d_n1 = i
                     Exit For
                 End If
             Next
             For i = 1 To column1
-                If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(creditCol1) Then
+                If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(creditCol1) Then
                     c_n1 = i
                     Exit For
                 End If

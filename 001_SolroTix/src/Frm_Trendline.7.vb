@@ -85,13 +85,13 @@ Partial Public Class Frm_Trendline
                 debitCol = DB_Trendline2
                 creditCol = DB_Trendline3
                 For i = 1 To column
-                    If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(debitCol) Then
+                    If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(debitCol) Then
                         d_n = i
                         Exit For
                     End If
                 Next
                 For i = 1 To column
-                    If LCase(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString) = LCase(creditCol) Then
+                    If LCase(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value)) = LCase(creditCol) Then
                         c_n = i
                         Exit For
                     End If
