@@ -161,9 +161,9 @@ Partial Public Class Frm_Data_Aggregation1
 #Region "Delete Column Which is empty"
     ''' <summary>
     ''' Works on the active sheet. Columns are scanned right to left, so deleting a column never
-    ''' renumbers one still to be visited. A column is deleted when it holds exactly one non-empty
-    ''' cell. Column numbers run from 1 to the used-range width, so the scan lines up with the data
-    ''' only when the used range starts in column A. Any error ends the scan silently.
+    ''' renumbers one still to be visited. A column is deleted when its one non-empty cell is the
+    ''' header in row 1. Column numbers run from 1 to the used-range width, so the scan lines up
+    ''' with the data only when the used range starts in column A. Any error ends the scan silently.
     ''' </summary>
     Private Sub EmpCol() ' for delete empty column
         Try
@@ -177,7 +177,7 @@ Partial Public Class Frm_Data_Aggregation1
                 'Here one row count is there Any Value Of The Column that indicate its not empty 
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(x)) = 1 Then
                     'if cell 1,x is not null then
-                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, x).value Is DBNull.Value Then
+                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, x).value Is Nothing Then
                         'Delete the column
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(x).EntireColumn.Delete()
                     End If

@@ -322,9 +322,8 @@ Public Class Frm_FixDates
                 Dim YearString As String = DateString.Substring(CInt(txt_YearFrom.Text) - 1, CInt(txt_YearTo.Text) - CInt(Me.txt_YearFrom.Text) + 1)
 
                 Dim delivery As DateTime = Nothing
-                ' CDate reads the joined string with the current culture, so an all-number day and
-                ' month are ordered as that culture's date pattern expects.
-                delivery = CDate(DayString & "/" & MonthString & "/" & YearString)
+                ' The joined string is read day first whatever the current culture, as OK reads it.
+                delivery = Date.ParseExact(DayString & "/" & MonthString & "/" & YearString, {"d/M/yyyy", "d/MMM/yyyy", "d/M/yy", "d/MMM/yy"}, CultureInfo.InvariantCulture, DateTimeStyles.None)
                 Dim selectedformat As String = cb_DateFormat.SelectedItem.ToString()
                 txt_op.Text = delivery.ToString(selectedformat, System.Globalization.CultureInfo.InvariantCulture)
             ElseIf (Rb_MSPFormat.Checked = True) Then
@@ -631,7 +630,7 @@ Public Class Frm_FixDates
                                 ' the dd-MMM-yyyy parse below. A month that is already text makes
                                 ' CInt throw and is kept unchanged.
                                 Try
-                                    month = New DateTime(1, CInt(month), 1).ToString("MMM")
+                                    month = New DateTime(1, CInt(month), 1).ToString("MMM", CultureInfo.InvariantCulture)
                                 Catch ex As Exception
 
                                 End Try
@@ -696,7 +695,7 @@ Public Class Frm_FixDates
                                 month = datecol.Substring(CInt(Me.txt_MonthFrom.Text) - 1, CInt(txt_MonthTo.Text) - CInt(Me.txt_MonthFrom.Text) + 1)
                                 year = datecol.Substring(CInt(Me.txt_YearFrom.Text) - 1, CInt(txt_YearTo.Text) - CInt(Me.txt_YearFrom.Text) + 1)
                                 Try
-                                    month = New DateTime(1, CInt(month), 1).ToString("MMM")
+                                    month = New DateTime(1, CInt(month), 1).ToString("MMM", CultureInfo.InvariantCulture)
                                 Catch ex As Exception
 
                                 End Try

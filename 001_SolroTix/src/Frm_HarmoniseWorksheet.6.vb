@@ -228,7 +228,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                     For n = LastColumn To 1 Step -1
                         ' check count if include 1 not blank in first row
                         If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(n)) = 1 Then
-                            If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, n).value Is DBNull.Value Then
+                            If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, n).value Is Nothing Then
                                 'Delete
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(n).EntireColumn.Delete()
                             End If

@@ -221,10 +221,10 @@ Partial Public Class Frm_PANValidation
             ' Columns are walked from right to left so that deleting one does not shift columns
             ' still waiting to be checked.
             For I = MyLastColumn To 1 Step -1
-                ' A column with exactly one filled cell is treated as holding only its header, and
-                ' is deleted.
+                ' A column whose one filled cell is its header holds only that header, and is
+                ' deleted.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(I)) = 1 Then
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, I).value Is DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, I).value Is Nothing Then
                     Else
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(I).EntireColumn.Delete()

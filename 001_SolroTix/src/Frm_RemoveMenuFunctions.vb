@@ -819,10 +819,9 @@ Public Class Frm_RemoveMenuFunctions
                     Globals.ThisAddIn.Application.ActiveSheet.Columns(col).EntireColumn.Delete()
                 Else
                     If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(col)) = 1 Then
-                        ' Excel returns Nothing for an empty cell, not DBNull.Value, so this test
-                        ' passes. Any column with exactly one non-empty cell is deleted, such as a
-                        ' column holding only its header.
-                        If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, col).value Is DBNull.Value Then
+                        ' Excel returns Nothing for an empty cell, so a column is deleted only when
+                        ' its one non-empty cell is the header, a column holding only its header.
+                        If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, col).value Is Nothing Then
                             Globals.ThisAddIn.Application.ActiveSheet.Columns(col).EntireColumn.Delete()
                         End If
 

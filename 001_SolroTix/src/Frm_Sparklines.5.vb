@@ -133,10 +133,10 @@ Partial Public Class Frm_Sparklines
         Try
             Dim ColumnCnt As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
             For i = ColumnCnt To 1 Step -1
-                ' This deletes columns that hold exactly one non-empty cell, unless the row-1
-                ' value is DBNull.Value.
+                ' This deletes columns that hold exactly one non-empty cell, when that cell is
+                ' the row-1 header.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 1 Then
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value Is DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value Is Nothing Then
 
                     Else
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete

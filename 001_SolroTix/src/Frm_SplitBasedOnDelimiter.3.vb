@@ -449,11 +449,11 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                     Dim Lastcolumn1 As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                     Dim i1 As Long
                     ' Walks right to left so that deleting a column does not shift the ones still
-                    ' to be checked. Any column of the sheet with exactly one non-empty cell is
-                    ' deleted, including existing columns that hold only a header.
+                    ' to be checked. Any column of the sheet whose one non-empty cell is its header
+                    ' is deleted, including existing columns that hold only a header.
                     For i1 = Lastcolumn1 To 1 Step -1
                         If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i1)) = 1 Then
-                            If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1).value Is DBNull.Value Then
+                            If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1).value Is Nothing Then
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(i1).EntireColumn.Delete()
                             End If
 
@@ -865,7 +865,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             ' The same right-to-left removal of single-entry columns runs over the
                             ' whole sheet after each listed column.
                             If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i1)) = 1 Then
-                                If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1).value Is DBNull.Value Then
+                                If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1).value Is Nothing Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Columns(i1).EntireColumn.Delete()
                                 End If
 
