@@ -25,6 +25,7 @@ Partial Public Class Frm_DateAnalysisResult
     End Function
 
     Private Sub DataGridView5_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         ' Any exception from this check is ignored and the drill-down continues.
         Try
             ' Option Compare Text makes this match "Details" in any letter case.
@@ -34,8 +35,8 @@ Partial Public Class Frm_DateAnalysisResult
         Catch ex As Exception
 
         End Try
-        ' Every exception while building or running the drill-down is swallowed, so a failure
-        ' leaves the form unchanged with no message.
+        ' Any exception while building or running the drill-down is shown in a message box, and
+        ' the form is left unchanged.
         Try
             Dim ToSelect As String = Nothing
             For iSelCol As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -44,7 +45,7 @@ Partial Public Class Frm_DateAnalysisResult
                 ToSelect = ToSelect & "[" & gRESelFld_ToDis(iSelCol).ToString & "],"
             Next
             ' If gRESelFld_ToDis is empty, ToSelect stays Nothing and TrimEnd throws. The Catch
-            ' below then ends the handler without showing anything.
+            ' below then reports it and ends the handler.
             ToSelect = ToSelect.TrimEnd(",")
             ' Cell 0 holds the group value and cell 1 holds the date. The row comes from
             ' CurrentCell, not from e.RowIndex.
@@ -66,21 +67,21 @@ Partial Public Class Frm_DateAnalysisResult
                         ' gReGroupBy and gReFirstFld. Numeric values go through SqlNumber. Text
                         ' values are quoted with apostrophes doubled before being passed to cdate
                         ' or compared.
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                     ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "') " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "') " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                     ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                     End If
                 End If
                 DrillDownResult(QryStr)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -89,6 +90,7 @@ Partial Public Class Frm_DateAnalysisResult
     ''' Same drill-down as DataGridView5, reading this grid's current row.
     ''' </summary>
     Private Sub DataGridView6_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView6.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If (gRePeriodType = "Details") Then
                 Exit Sub
@@ -111,21 +113,21 @@ Partial Public Class Frm_DateAnalysisResult
             Else
                 If (Svr_sCAAT_Active = False) Then
                     If (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                     ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "') " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "') " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                     ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                     End If
                 End If
                 DrillDownResult(QryStr)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -134,6 +136,7 @@ Partial Public Class Frm_DateAnalysisResult
     ''' Same drill-down as DataGridView5, reading this grid's current row.
     ''' </summary>
     Private Sub DataGridView7_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView7.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If (gRePeriodType = "Details") Then
                 Exit Sub
@@ -156,21 +159,21 @@ Partial Public Class Frm_DateAnalysisResult
             Else
                 If (Svr_sCAAT_Active = False) Then
                     If (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                     ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "') " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "') " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                     ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False) Then
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, vbTextCompare) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & ToSelect & "  From " & "[" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                     End If
                 End If
                 DrillDownResult(QryStr)
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -436,10 +436,9 @@ Partial Public Class Frm_ListToDelete
             Dim ct As Integer = 0
 
             For i As Integer = 0 To ListBox1.Items.Count - 1
-                ' Every list item must convert with CDate for this check to finish. A pasted
-                ' non-date string such as "Blanks" throws, and the empty Catch ends the handler
-                ' without adding anything.
-                If CDate(ListBox1.Items.Item(i)) = CDate(DateTimePicker1.Value) Then
+                ' Only items that hold a date are compared; a pasted non-date string such as
+                ' "Blanks" is skipped.
+                If IsDate(ListBox1.Items.Item(i)) AndAlso CDate(ListBox1.Items.Item(i)) = CDate(DateTimePicker1.Value) Then
                     ct = ct + 1
                 End If
             Next

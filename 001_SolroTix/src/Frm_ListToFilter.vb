@@ -389,9 +389,8 @@ Public Class Frm_ListToFilter
         Try
             Dim CountNo As Integer = 0
             For i As Integer = 0 To Lst_SelectEnterValue.Items.Count - 1
-                ' CDate throws on an item it cannot parse, such as "Blanks" from a paste. The
-                ' catch then ends the handler and the date is not added.
-                If CDate(Lst_SelectEnterValue.Items.Item(i)) = DateTimePicker1.Value.Date Then
+                ' An item that is no date, such as "Blanks" from a paste, is skipped.
+                If IsDate(Lst_SelectEnterValue.Items.Item(i)) AndAlso CDate(Lst_SelectEnterValue.Items.Item(i)) = DateTimePicker1.Value.Date Then
                     CountNo = CountNo + 1
                 End If
             Next

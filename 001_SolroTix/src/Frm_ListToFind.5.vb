@@ -455,10 +455,9 @@ Partial Public Class Frm_ListToFind
         Try
             Dim countFlag As Integer = 0
             For i As Integer = 0 To ListBox1.Items.Count - 1
-                ' Each item is converted to Date for the comparison. A pasted text item that is
-                ' not a date, such as Blanks, makes the conversion throw, and the empty catch
-                ' leaves the list unchanged.
-                If DateTime.Compare(ListBox1.Items(i), DateTimePicker1.Value) = 0 Then
+                ' Each item that holds a date is converted to Date for the comparison. A pasted
+                ' text item that is not a date, such as Blanks, is skipped.
+                If IsDate(ListBox1.Items(i)) AndAlso DateTime.Compare(ListBox1.Items(i), DateTimePicker1.Value) = 0 Then
                     countFlag = countFlag + 1
                 End If
             Next
