@@ -112,7 +112,7 @@ Public Class Frm_MoveNegativeSign
                 ' For example, "Book1.xlsx" gives an undo copy named "Book1_undo.xlsx". If the
                 ' name has no dot, FILNM(1) throws, UndoFileLocation stays Nothing, and conversion
                 ' still runs.
-                Dim FILNM() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim FILNM() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 FILNM(0) = FILNM(0) & "_undo"
                 File.Delete(Fpth & "\" & FILNM(0) & "." & FILNM(1))
                 UndoFileLocation = Fpth & "\" & FILNM(0) & "." & FILNM(1) & ""

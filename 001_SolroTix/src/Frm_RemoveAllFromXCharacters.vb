@@ -121,13 +121,13 @@ Public Class Frm_RemoveAllFromXCharacters
             Try
                 Dim sUndoFileLocation As String
                 sUndoFileLocation = Nothing
-                ' The undo copy is the workbook name with "_undo" before the first dot, e.g.
+                ' The undo copy is the workbook name with "_undo" before the last dot, e.g.
                 ' "Audit.xlsx" becomes "Audit_undo.xlsx". Any older copy is deleted first. Any
                 ' failure here is swallowed and the trim still runs.
                 sUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 Dim ActWkBk() As String
-                ActWkBk = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                ActWkBk = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 ActWkBk(0) = ActWkBk(0) & "_undo"
                 File.Delete(sUndoFileLocation & "\" & ActWkBk(0) & "." & ActWkBk(1))
                 UndoFileLocation = sUndoFileLocation & "\" & ActWkBk(0) & "." & ActWkBk(1) & ""

@@ -115,7 +115,7 @@ Public Class Frm_RemoveAllSpaces
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' "Audit.xlsx" becomes "Audit_undo.xlsx". For a name with no dot, index 1 throws,
                 ' no undo copy is saved, and UndoFileLocation stays Nothing.
-                CurrentFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                CurrentFileName = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 CurrentFileName(0) = CurrentFileName(0) & "_undo"
                 ' The old undo copy is removed first, so each run keeps only the latest copy of
                 ' this workbook.

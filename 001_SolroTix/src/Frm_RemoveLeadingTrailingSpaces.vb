@@ -116,7 +116,7 @@ Public Class Frm_RemoveLeadingTrailingSpaces
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' "Book1.xlsx" gives the undo copy "Book1_undo.xlsx" in the per-user UndoFiles
                 ' folder. It is saved before any cell changes.
-                filename = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                filename = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 filename(0) = filename(0) & "_undo"
                 ' File.Delete does not throw for a missing file but does for a missing folder. In
                 ' that case UndoFileLocation stays Nothing and no copy is saved.

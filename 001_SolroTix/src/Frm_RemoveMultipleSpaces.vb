@@ -110,7 +110,7 @@ Public Class Frm_RemoveMultipleSpaces
                 Dim UndoFloderName As String = Nothing
                 UndoFloderName = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-                Dim FileWithoutExtend As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim FileWithoutExtend As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 FileWithoutExtend(0) = FileWithoutExtend(0) & "_undo"
                 System.IO.File.Delete(UndoFloderName & "\" & FileWithoutExtend(0) & "." & FileWithoutExtend(1))
                 UndoFileLocation = UndoFloderName & "\" & FileWithoutExtend(0) & "." & FileWithoutExtend(1)

@@ -119,7 +119,7 @@ Public Class Frm_RemoveNonAlphaNumericCharacter
                 Dim undo_dir As String = Nothing
                 undo_dir = "C:\ProgramData\PRISAREX\eCAAT\" + System.Environment.UserName + "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-                gCurrentFileName_undo = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                gCurrentFileName_undo = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 gCurrentFileName_undo(0) = gCurrentFileName_undo(0) + "_undo"
                 ' The old undo copy is deleted first so SaveCopyAs writes a fresh one.
                 File.Delete(undo_dir + "\" + gCurrentFileName_undo(0) + "." + gCurrentFileName_undo(1))

@@ -112,10 +112,10 @@ Public Class Frm_RemoveNonNumericCharacters
                 Dim undofile As String = Nothing
                 undofile = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-                ' Book.xlsx becomes Book_undo.xlsx. Only the first two dot parts are used, so
-                ' a.b.xlsx becomes a_undo.b. A name with no dot, as an unsaved workbook has,
+                ' Book.xlsx becomes Book_undo.xlsx. The name is split at its last dot, so
+                ' a.b.xlsx becomes a.b_undo.xlsx. A name with no dot, as an unsaved workbook has,
                 ' throws here and no undo copy is saved.
-                Dim sdfsdf As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim sdfsdf As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 sdfsdf(0) = sdfsdf(0) & "_undo"
                 ' Any earlier undo copy with the same name is deleted so SaveCopyAs writes a fresh
                 ' one.

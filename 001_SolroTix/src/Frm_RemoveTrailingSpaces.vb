@@ -111,7 +111,7 @@ Public Class Frm_RemoveTrailingSpaces
                 Folder = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' A workbook name without a dot has no wbname(1), so no undo copy is made for it.
-                Dim wbname() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim wbname() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 wbname(0) = wbname(0) & "_undo"
                 ' Delete does nothing if the file is absent, but it throws if the folder is
                 ' missing. UndoFileLocation then stays Nothing and no undo copy is written.

@@ -133,7 +133,7 @@ Public Class Frm_Remove_EndingXCharacters
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 ' For example, "Book1.xlsx" gives "Book1_undo.xlsx". A name with no dot makes
                 ' sFiles(1) throw, and the empty Catch then skips the undo copy.
-                Dim sFiles() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim sFiles() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 sFiles(0) = sFiles(0) & "_undo"
                 ' An earlier undo copy with the same name is removed before the new one is
                 ' written.

@@ -112,7 +112,7 @@ Public Class Frm_Remove_LeadingXCharacters
                 UndoFileLocation_Folder = "C:\ProgramData\PRISAREX\eCAAT" & "\" & Environment.UserName & "\UndoFiles"
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-                Dim arrUndo() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim arrUndo() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 ' For example, "Book.xlsx" becomes "Book_undo.xlsx" in the per-user UndoFiles
                 ' folder, and any earlier backup is deleted.
                 arrUndo(0) = arrUndo(0) & "_undo"

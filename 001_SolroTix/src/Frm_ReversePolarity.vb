@@ -121,9 +121,9 @@ Public Class Frm_ReversePolarity
 
                 UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
-                ' Only the first two dot-separated parts are kept. A name without a dot throws at
+                ' The name is split at its last dot. A name without a dot throws at
                 ' index 1, and no undo copy is made.
-                Dim stUndoFileName() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim stUndoFileName() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 stUndoFileName(0) = stUndoFileName(0) & "_undo"
 
                 ' Deleting a file that is absent does nothing, but a missing folder throws and

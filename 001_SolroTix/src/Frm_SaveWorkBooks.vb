@@ -28,9 +28,9 @@ Public Class Frm_SaveWorkBooks
 
                         filesave = Nothing
                         filesave = Globals.ThisAddIn.Application.ActiveWorkbook.Path
-                        ' Only the text before the first dot is stamped and only the part after it
-                        ' is kept as the extension.
-                        Dim FileNameArray As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                        ' The text before the last dot is stamped and the part after it is kept
+                        ' as the extension.
+                        Dim FileNameArray As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                         ' Appends day_month_year_hour_minute_second without zero padding, so
                         ' "Audit.xlsx" gets the stamp after "Audit"; a second save within the same
                         ' second reuses the name.

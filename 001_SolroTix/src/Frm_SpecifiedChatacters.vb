@@ -117,7 +117,7 @@ Public Class Frm_SpecifiedChatacters
                 Dim UndoFileNameArr As Array
                 ' "Book1.xlsx" gives "Book1_undo.xlsx". A name without a dot makes index 1 throw,
                 ' so no undo copy is saved.
-                UndoFileNameArr = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                UndoFileNameArr = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 UndoFileNameArr(0) = UndoFileNameArr(0) & "_undo"
                 ' File.Delete does not throw when the file is absent. Removing the old file first
                 ' lets the new copy replace it.

@@ -27,10 +27,10 @@ Partial Public Class GlobalFunctions
 
             varPath = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            ' Split(".") breaks at every dot, so "Ledger.xlsx" becomes "Ledger_undo.xlsx". A name
+            ' The name is split at its last dot, so "Ledger.xlsx" becomes "Ledger_undo.xlsx". A name
             ' without a dot has no strArry(1), and the empty Catch leaves UndoFileLocation as
             ' Nothing.
-            Dim strArry() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strArry() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strArry(0) = strArry(0) & "_undo"
             ' File.Delete does not throw when the file is absent. It clears any old undo copy so
             ' SaveCopyAs writes a fresh one.
@@ -130,7 +130,7 @@ Partial Public Class GlobalFunctions
 
             varPath = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strArry() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strArry() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strArry(0) = strArry(0) & "_undo"
             System.IO.File.Delete(varPath & "\" & strArry(0) & "." & strArry(1))
             GlobalVariable1.UndoFileLocation = varPath & "\" & strArry(0) & "." & strArry(1) & ""
@@ -158,7 +158,7 @@ Partial Public Class GlobalFunctions
 
             varPath = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strArry() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strArry() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strArry(0) = strArry(0) & "_undo"
             System.IO.File.Delete(varPath & "\" & strArry(0) & "." & strArry(1))
             GlobalVariable1.UndoFileLocation = varPath & "\" & strArry(0) & "." & strArry(1) & ""
@@ -187,7 +187,7 @@ Partial Public Class GlobalFunctions
 
             varPath = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strArry() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strArry() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' The time stamp makes each run write a separate file, so the Delete above only
             ' matches a file from the same second. Hour, minute and second are not zero-padded, so
             ' 9:05:07 gives "_9_5_7".
@@ -239,7 +239,7 @@ Partial Public Class GlobalFunctions
 
             varPath = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strArry() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strArry() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strArry(0) = strArry(0) & "_undo"
             System.IO.File.Delete(varPath & "\" & strArry(0) & "." & strArry(1))
             GlobalVariable1.UndoFileLocation = varPath & "\" & strArry(0) & "." & strArry(1) & ""
@@ -268,7 +268,7 @@ Partial Public Class GlobalFunctions
 
             varPath = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strArry() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strArry() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strArry(0) = strArry(0) & "_undo"
             System.IO.File.Delete(varPath & "\" & strArry(0) & "." & strArry(1))
             GlobalVariable1.UndoFileLocation = varPath & "\" & strArry(0) & "." & strArry(1) & ""

@@ -18,10 +18,10 @@ Partial Public Class GlobalFunctions
             directorylocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim strArr() As String = Nothing
-            ' Only the text before the first dot and the part after it are kept, so "Report.xlsx"
+            ' The text before the last dot and the part after it are kept, so "Report.xlsx"
             ' becomes "Report_undo.xlsx". A name with no dot makes strArr(1) fail, which ends this
             ' block without saving a copy.
-            strArr = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            strArr = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strArr(0) = strArr(0) & "_undo"
             ' This removes an earlier undo copy with the same name. File.Delete does not throw
             ' when the file is absent.
@@ -230,7 +230,7 @@ Partial Public Class GlobalFunctions
             directorylocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim strArr() As String = Nothing
-            strArr = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            strArr = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' The time is appended so each run keeps its own undo copy. The delete only clears a
             ' copy made in the same second.
             strArr(0) = strArr(0) & "_undo" & (Date.Now.Date) & "_" & (Date.Now.Hour) & "_" & (Date.Now.Minute) & "_" & (Date.Now.Second)
@@ -263,7 +263,7 @@ Partial Public Class GlobalFunctions
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Dim filepath As String = Globals.ThisAddIn.Application.ActiveWorkbook.Path & "\"
                 Dim strArr() As String = Nothing
-                strArr = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                strArr = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 ' The extension is dropped and the parts are not zero-padded. At 14:05:09,
                 ' "Book.xlsx" gives "Book" + day_month_year + "_14_5_9.pdf".
                 strArr(0) = strArr(0) & (Date.Now.Day) & "_" & (Date.Now.Month) & "_" & (Date.Now.Year) & "_" & (Date.Now.Hour) & "_" & (Date.Now.Minute) & "_" & (Date.Now.Second) & ".pdf"

@@ -13,8 +13,8 @@ Partial Public Class GlobalFunctions
 
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strFname() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
-            ' The part before the first dot gets "_undo" plus date and time parts, and the text
+            Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
+            ' The part before the last dot gets "_undo" plus date and time parts, and the text
             ' after that dot is used as the extension. This keeps backups from separate runs
             ' apart.
             strFname(0) = strFname(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
@@ -57,7 +57,7 @@ Partial Public Class GlobalFunctions
             Dim UndoFileDirectory As String = Nothing
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strFname() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strFname(0) = strFname(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))
             UndoFileLocation = UndoFileDirectory + "\" + strFname(0) + "." + strFname(1) + ""
@@ -183,7 +183,7 @@ Partial Public Class GlobalFunctions
             Dim UndoFileDirectory As String = Nothing
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strFname() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strFname(0) = strFname(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))
             UndoFileLocation = UndoFileDirectory + "\" + strFname(0) + "." + strFname(1) + ""
@@ -216,7 +216,7 @@ Partial Public Class GlobalFunctions
             Dim UndoFileDirectory As String = Nothing
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strFname() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' No timestamp is added here, so every run on the same workbook reuses one undo file
             ' name.
             strFname(0) = strFname(0) & "_undo"
@@ -252,7 +252,7 @@ Partial Public Class GlobalFunctions
             Dim UndoFileDirectory As String = Nothing
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strFname() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strFname(0) = strFname(0) & "_undo"
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))
             UndoFileLocation = UndoFileDirectory + "\" + strFname(0) + "." + strFname(1) + ""
@@ -284,7 +284,7 @@ Partial Public Class GlobalFunctions
             Dim UndoFileDirectory As String = Nothing
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strFname() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strFname(0) = strFname(0) & "_undo"
 
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))

@@ -14,7 +14,7 @@ Partial Public Class GlobalFunctions
             Dim strUndoFileLocation As String = Nothing
             strUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strOriginalFileName() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strOriginalFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' A workbook named "Ledger.xlsx" gives the undo copy "Ledger_undo.xlsx". Each run
             ' overwrites the one undo file for that workbook name.
             strOriginalFileName(0) = strOriginalFileName(0) & "_undo"
@@ -53,7 +53,7 @@ Partial Public Class GlobalFunctions
             Dim strUndoFileLocation As String = Nothing
             strUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strOriginalFileName() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strOriginalFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             strOriginalFileName(0) = strOriginalFileName(0) & "_undo"
             System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1))
             UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1) & ""
@@ -234,7 +234,7 @@ Partial Public Class GlobalFunctions
             Dim strUndoFileLocation As String = Nothing
             strUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strOriginalFileName() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim strOriginalFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' Unlike the other commands, the time stamp gives each rename its own undo copy
             ' instead of overwriting one.
             strOriginalFileName(0) = strOriginalFileName(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second

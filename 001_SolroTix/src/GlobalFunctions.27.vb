@@ -24,10 +24,10 @@ Partial Public Class GlobalFunctions
             Dim BaseupDir As String = Nothing
             BaseupDir = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            ' The name is split on every dot, and only the first two pieces are used. "Book1.xlsx"
+            ' The name is split at its last dot. "Book1.xlsx"
             ' becomes "Book1_undo.xlsx". A name with no dot throws here, the error is swallowed,
             ' and no undo copy is made.
-            Dim u_xplFileName() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim u_xplFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             u_xplFileName(0) = u_xplFileName(0) & "_undo"
             ' Any previous undo copy is removed first. If the folder does not exist, this throws
             ' and the copy is skipped, but the swap still runs.

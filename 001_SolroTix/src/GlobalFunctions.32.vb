@@ -257,10 +257,10 @@ Partial Public Class GlobalFunctions
         Try
             Dim UndoLoc As String = Nothing
             UndoLoc = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
-            Dim FileNamearr() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim FileNamearr() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
 
             ' For "Ledger.xlsx" the copy is "Ledger_undo.xlsx" in UndoFiles. Only the text before
-            ' the first dot and the part after it are used. A name with no dot fails on index 1.
+            ' the last dot and the part after it are used. A name with no dot fails on index 1.
             ' That error is caught and UndoFileLocation stays Nothing, but the sort still runs.
             FileNamearr(0) = FileNamearr(0) & "_undo"
             ' Removes an earlier undo copy with the same name. File.Delete does not raise for a

@@ -187,9 +187,9 @@ Partial Public Class GlobalFunctions
             undofilepath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
 
-            ' "Book.xlsx" splits into "Book" and "xlsx", and only those first two parts are used.
+            ' "Book.xlsx" splits at its last dot into "Book" and "xlsx".
             ' A name with no dot has no second element, so the Catch skips the backup.
-            Dim undo_notate As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim undo_notate As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' Unlike the print commands, this backup name carries a time stamp, so each run writes
             ' a new file.
             undo_notate(0) = undo_notate(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
@@ -239,7 +239,7 @@ Partial Public Class GlobalFunctions
             undofilepath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
 
-            Dim undo_notate As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim undo_notate As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             undo_notate(0) = undo_notate(0) & "_undo"
             File.Delete(undofilepath & "\" & undo_notate(0) & "." & undo_notate(1))
 
@@ -280,7 +280,7 @@ Partial Public Class GlobalFunctions
             undofilepath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
 
-            Dim undo_notate As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim undo_notate As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             undo_notate(0) = undo_notate(0) & "_undo"
             File.Delete(undofilepath & "\" & undo_notate(0) & "." & undo_notate(1))
             UndoFileLocation = (undofilepath & "\" & undo_notate(0) & "." & undo_notate(1)) & ""
@@ -318,7 +318,7 @@ Partial Public Class GlobalFunctions
             undofilepath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
 
-            Dim undo_notate As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim undo_notate As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             undo_notate(0) = undo_notate(0) & "_undo"
             File.Delete(undofilepath & "\" & undo_notate(0) & "." & undo_notate(1))
             UndoFileLocation = (undofilepath & "\" & undo_notate(0) & "." & undo_notate(1)) & ""
@@ -355,7 +355,7 @@ Partial Public Class GlobalFunctions
             undofilepath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
 
-            Dim undo_notate As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim undo_notate As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             undo_notate(0) = undo_notate(0) & "_undo"
             File.Delete(undofilepath & "\" & undo_notate(0) & "." & undo_notate(1))
             UndoFileLocation = (undofilepath & "\" & undo_notate(0) & "." & undo_notate(1)) & ""
@@ -416,7 +416,7 @@ Partial Public Class GlobalFunctions
                 End If
                 Dim filepath As String = Nothing
                 filepath = Globals.ThisAddIn.Application.ActiveWorkbook.Path
-                Dim FileNames As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+                Dim FileNames As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
                 ' The suffix is day_month_year_hour_minute_second without zero padding, appended
                 ' directly after the name with no separator.
                 FileNames(0) = FileNames(0) & Date.Now.Day & "_" & Date.Now.Month & "_" & Date.Now.Year & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second

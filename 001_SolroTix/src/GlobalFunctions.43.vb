@@ -177,10 +177,10 @@ Partial Public Class GlobalFunctions
             Dim UndoDir As String = Nothing
             UndoDir = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            ' The name is split at every dot, and only the first two parts are used. "Sales.xlsx"
-            ' gives "Sales_undo.xlsx", but "Q1.Sales.xlsx" gives "Q1_undo.Sales". A name with no
+            ' The name is split at its last dot. "Sales.xlsx"
+            ' gives "Sales_undo.xlsx", and "Q1.Sales.xlsx" gives "Q1.Sales_undo.xlsx". A name with no
             ' dot (an unsaved "Book1") has no arr(1), so the catch skips the undo copy.
-            Dim arr() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim arr() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             arr(0) = arr(0) + "_undo"
             ' An older undo copy with the same name is removed before the new copy is saved.
             System.IO.File.Delete(UndoDir & "\" + arr(0) + "." + arr(1))
@@ -347,7 +347,7 @@ Partial Public Class GlobalFunctions
             Dim UndoDir As String = Nothing
             UndoDir = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim arr() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim arr() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             arr(0) = arr(0) + "_undo"
             System.IO.File.Delete(UndoDir & "\" + arr(0) + "." + arr(1))
             UndoFileLocation = UndoDir & "\" + arr(0) + "." + arr(1) & ""

@@ -151,7 +151,7 @@ Partial Public Class GlobalFunctions
         Try
             Dim ufl As String = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim wkbn() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim wkbn() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             wkbn(0) = wkbn(0) + "_undo"
             System.IO.File.Delete(ufl + "\" + wkbn(0) & "." & wkbn(1))
             UndoFileLocation = ufl + "\" + wkbn(0) & "." & wkbn(1)

@@ -41,9 +41,9 @@ Partial Public Class Ribbon1
             UndoFileFolderLocation = "C:\ProgramData" & "\" & "PRISAREX\eCAAT" & "\" & Environment.UserName & "\" & "UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim arrtemp() As String
-            ' Builds the undo file name from the first two dot-separated parts of the name. For
+            ' Builds the undo file name from the name split at its last dot. For
             ' example, "Audit.xlsx" becomes "Audit_undo.xlsx" in the per-user UndoFiles folder.
-            arrtemp = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            arrtemp = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             arrtemp(0) = arrtemp(0) & "_undo"
             ' Deleting first makes each run replace the previous undo copy. If the UndoFiles
             ' folder does not exist, this throws and no copy is saved.

@@ -240,10 +240,9 @@ Partial Public Class Ribbon1
 
             path_for_default_folder = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
 
-            ' Splitting on "." turns "Ledger.xlsx" into "Ledger_undo.xlsx". Only the first two
-            ' pieces are used. A name with no dot, such as an unsaved "Book1", fails at index 1
+            ' Splitting at the last "." turns "Ledger.xlsx" into "Ledger_undo.xlsx". A name with no dot, such as an unsaved "Book1", fails at index 1
             ' and no undo copy is taken.
-            backup_final_undo_file_name = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            backup_final_undo_file_name = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             backup_final_undo_file_name(0) = backup_final_undo_file_name(0) + "_undo"
 
             ' File.Delete does not fail when the file is absent, so only the earlier undo copy is

@@ -285,7 +285,7 @@ Partial Public Class Ribbon1
             GlobalVariable1.UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' A name with no dot has no Undofile(1); the exception is caught and UndoFileLocation
             ' stays Nothing.
-            Dim Undofile() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim Undofile() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' Hour, minute and second are not zero-padded: "Book1.xlsx" at 14:05:09 gives
             ' "Book1_undo" & Now.Date & "_14_5_9".
             Undofile(0) = Undofile(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second

@@ -242,9 +242,9 @@ Partial Public Class Ribbon1
             ' machine do not overwrite each other's copies.
             ufl = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            ' Splitting on "." keeps only the first two parts, so "Sales.xlsx" gives the undo copy
+            ' Splitting at the last "." gives two parts, so "Sales.xlsx" gives the undo copy
             ' "Sales_undo.xlsx" in the per-user UndoFiles folder.
-            Dim wkbn() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim wkbn() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             wkbn(0) = wkbn(0) + "_undo"
             ' SaveCopyAs writes to this path, so any earlier undo copy of the same workbook is
             ' removed first and only the state just before this run is kept. File.Delete does not
@@ -321,7 +321,7 @@ Partial Public Class Ribbon1
             Dim ufl As String = Nothing
             ufl = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim wkbn() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim wkbn() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             wkbn(0) = wkbn(0) + "_undo"
             File.Delete(ufl + "\" + wkbn(0) & "." & wkbn(1))
             UndoFileLocation = ufl + "\" + wkbn(0) & "." & wkbn(1) & "" : Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)

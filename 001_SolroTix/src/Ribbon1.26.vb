@@ -28,10 +28,10 @@ Partial Public Class Ribbon1
             Dim filelocation As String = Nothing
             filelocation = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            ' The name is split at every dot and only the first two pieces are used. "Audit.xlsx"
+            ' The name is split at its last dot. "Audit.xlsx"
             ' gives "Audit_undo.xlsx". A name with no dot makes NameArry(1) throw, so no undo copy
             ' is saved.
-            Dim NameArry As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim NameArry As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             NameArry(0) = NameArry(0) & "_undo"
             ' This removes an earlier undo copy with the same name. If the UndoFiles folder does
             ' not exist, Delete throws, and the catch skips the copy.
@@ -328,7 +328,7 @@ Partial Public Class Ribbon1
             Dim filelocation As String = Nothing
             filelocation = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim NameArry As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split(".")
+            Dim NameArry As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             NameArry(0) = NameArry(0) & "_undo"
             System.IO.File.Delete(filelocation & "\" & NameArry(0) & "." & NameArry(1))
             UndoFileLocation = filelocation & "\" & NameArry(0) & "." & NameArry(1) & ""
