@@ -341,6 +341,33 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_FillFromAbove_KeepsFormulasOfTheColumn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"Beta", 3}, {Nothing, 4})
+        a.Sheet.Cells(4, 1).Formula = "=""Be""&""ta"""
+        Press(a, "Mnu_FillFromAbove", Sub(f)
+                                          AddIn.Ctl(Of RadioButton)(f, "rb_SelectColumn").Checked = True
+                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_SelectCol"), "Party")
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub)
+        Assert.True({"Acme", "Acme", "Beta", "Beta"}.SequenceEqual(Col(a, 1)), Dump(a))
+        Assert.True(CBool(a.Sheet.Cells(4, 1).HasFormula), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_FillFromAbove_LastRowTheOnlyBlank_FillsOnlyTheChosenColumn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"Beta", Nothing})
+        Press(a, "Mnu_FillFromAbove", Sub(f)
+                                          AddIn.Ctl(Of RadioButton)(f, "rb_SelectColumn").Checked = True
+                                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_SelectCol"), "Amount")
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub)
+        Assert.Equal({"1", "2", "2", Nothing}, Col(a, 2))
+        Assert.Equal({"Acme", Nothing, "Beta", Nothing}, Col(a, 1))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_HighlightBlankwithInvisibleSpace_ColoursBlankAndSpaceCells()
         Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"  ", 3})
         Press(a, "Mnu_HighlightBlankwithInvisibleSpace", Sub(f)

@@ -278,6 +278,42 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_ECE_FilterAndExtract_AmountWithThousandsSeparatorFindsItsVouchers()
+        Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"V1", "Cash", 1000}, {"V1", "Acme", -1000}, {"V2", "Bank", 50},
+                           {"V2", "Beta", -50})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_ECE_FilterAndExtract",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Amount")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("1,000")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectCommonFlds"), "Voucher")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, res, res, res)
+        Assert.Equal({"V1|Cash|1000", "V1|Acme|-1000"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_FilterAndExtract_AddsADateAfterAPastedBlank()
+        Dim a As New AddIn({"Voucher", "Ledger", "Dated"}, {"V1", "Cash", #1/5/2024#}, {"V2", "Acme", #2/5/2024#})
+        Dim items As New List(Of String)
+        a.Press("Mnu_ECE_FilterAndExtract",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Dated")
+                    Dim list = AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue")
+                    list.Items.Add("Blanks") ' as a pasted empty line leaves it
+                    AddIn.Ctl(Of DateTimePicker)(f, "DateTimePicker1").Value = #1/5/2024#
+                    AddIn.Ctl(Of Button)(f, "Btn_DateAdd").PerformClick()
+                    items.AddRange(list.Items.Cast(Of Object)().Select(Function(x) x.ToString()))
+                    f.Close()
+                End Sub)
+        Assert.Equal(2, items.Count)
+        Assert.Equal(#1/5/2024#, CDate(items(1)))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_QueryByValues_ExtractsTheRowsMeetingTheBuiltCondition()
         Dim a = Book()
         Dim condition As String = Nothing
@@ -733,6 +769,31 @@ Public Class Investigate2Tests
         Assert.Equal("Credit_Amount", CStr(ws.Cells(1, 4).Value))
         Assert.Equal({"", "-50", ""}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
         Assert.Equal({"100", "", "30"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
+    End Sub
+
+    ''' <summary>As eLambda runs it on two listed sheets: each sheet gets its own Debit_ and Credit_ columns.</summary>
+    <Fact>
+    Public Sub Mnu_DebitCredit_ViaELambda_SplitsEachListedSheet()
+        Dim a = TwoSheets({"Party", "Amount"}, {"X", -20}, {"Y", 40})
+        a.Press("Mnu_DebitCredit",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Rates")
+                    AddIn.Ctl(Of RadioButton)(f, "rad_OptionSplit").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_AmountColumn"), "Amount")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Symbol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Debit").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Amount", "Debit_Amount", "Credit_Amount"}, Enumerable.Range(3, 3).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+        Assert.Null(ws.Cells(1, 6).Value)
+        Dim rs = a.Excel.ActiveWorkbook.Worksheets("Rates")
+        Assert.Equal({"Debit_Amount", "Credit_Amount"}, {CStr(rs.Cells(1, 3).Value), CStr(rs.Cells(1, 4).Value)})
+        Assert.Equal({"-20", ""}, {CStr(rs.Cells(2, 3).Value), CStr(rs.Cells(3, 3).Value)})
+        Assert.Equal({"", "40"}, {CStr(rs.Cells(2, 4).Value), CStr(rs.Cells(3, 4).Value)})
     End Sub
 
     <Fact>

@@ -613,6 +613,25 @@ Public Class ProfileTests
         Assert.Equal("Acme", CStr(a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(2, 1).Value))
     End Sub
 
+    ''' <summary>Multiple Columns: each address of a cell gets a column of its own; a top-level domain of more than five
+    ''' letters is kept whole.</summary>
+    <Fact>
+    Public Sub Mnu_Extract_EmailID_MultipleColumns_PutsEachAddressInAColumnOfItsOwn()
+        Dim a As New AddIn({"Party", "Contact", "Amount"}, {"Acme", "mail ann@acme.com now", 10}, {"Bolt", "none", 90},
+                           {"Cyan", "x bob@cyan.org, eve@cyan.agency", 50})
+        a.Press("Mnu_Extract_EmailID",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_SelectCols"), "Contact")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ValidateDomain").Checked = False ' the domain check needs DNS
+                    AddIn.Ctl(Of RadioButton)(f, "rb_resultForm").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Email_Sheet1")
+        Assert.Equal({"Party|Contact|EmailId_Contact1|EmailId_Contact2|Amount", "Acme|mail ann@acme.com now|ann@acme.com||10",
+                      "Cyan|x bob@cyan.org, eve@cyan.agency|bob@cyan.org|eve@cyan.agency|50"},
+                     Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Extract_EmailID_NoColumnTicked_SaysSelectTheColumn()
         Dim a As New AddIn({"Party", "Contact"}, {"Acme", "ann@acme.com"})
