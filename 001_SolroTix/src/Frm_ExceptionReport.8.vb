@@ -180,6 +180,10 @@ CheckDateTab:
         ElseIf rbtn_Column1.Checked = True Then
             ' Column mode compares two columns of the same row; cmb_Con1 names the second
             ' column.
+            If cmb_Action1.SelectedItem = Nothing Then
+                ErrorProvider1.SetError(cmb_Action1, "Please Select the Condition")
+                Exit Sub
+            End If
             If cmb_Con1.SelectedItem = Nothing Then
 
                 ErrorProvider1.SetError(cmb_Con1, "Please select the Condition Field")
@@ -266,7 +270,7 @@ CheckAndTab:
                         Exit Sub
                     Else
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & cmb_Con2.SelectedItem.ToString & ""
+                        res1 = " and [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con2.SelectedItem.ToString & "]"
                     End If
                 End If
             ElseIf rbtn_Dates2.Checked = True Then
@@ -408,7 +412,7 @@ CheckOrTab:
                         Exit Sub
                     Else
                         Condition = ConvertConditionVal(cmb_Action2.SelectedItem.ToString)
-                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " " & cmb_Con2.SelectedItem.ToString & ""
+                        res1 = " or [" & cmb_column2.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con2.SelectedItem.ToString & "]"
                     End If
                 End If
             ElseIf rbtn_Dates2.Checked = True Then
@@ -543,7 +547,7 @@ CheckAndTabBetween:
                         Exit Sub
                     Else
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & cmb_Con3.SelectedItem.ToString & ""
+                        res2 = " and [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con3.SelectedItem.ToString & "]"
                     End If
                 ElseIf rbtn_Dates3.Checked = True Then
                     ' In date mode a range is only built for gCFDate columns; other columns
@@ -662,7 +666,7 @@ CheckOrTabBetween:
                         Exit Sub
                     Else
                         Condition = ConvertConditionVal(cmb_Action3.SelectedItem.ToString)
-                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " " & cmb_Con3.SelectedItem.ToString & ""
+                        res2 = " or [" & cmb_column3.SelectedItem.ToString & "]" & Condition & " [" & cmb_Con3.SelectedItem.ToString & "]"
                     End If
                 ElseIf rbtn_Dates3.Checked = True Then
                     If cmb_Action3.SelectedItem.ToString = "Is between" Or cmb_Action3.SelectedItem.ToString = "Is not between" Then
@@ -718,16 +722,18 @@ CheckOrTabBetween:
         ' A mixed and/or pair is bracketed so that the "or" binds tighter. "and" then "or"
         ' gives A and (B or C); "or" then "and" gives (A or B) and C.
         If rbtn_and1.Checked = True And rbtn_or2.Checked = True Then
-            ' Str is assigned only when res1 contains "and". String.Contains is
-            ' case-sensitive. Otherwise the earlier value of Str is used.
-            If res1.Contains("and") Then
+            ' The bracket is added only when res1 contains "and". String.Contains is
+            ' case-sensitive. Otherwise the conditions are joined as they are.
+            If res1 IsNot Nothing AndAlso res1.Contains("and") Then
                 Str = res1
                 ' Index 4 is just after the leading " and", so " and [B]..." becomes " and(
                 ' [B]...". The matching ")" is added after res2, giving "... where [A] = 1
                 ' and( [B] = 2 or [C] = 3)".
                 Str = Str.Insert(4, "(")
+                QryString = res + Str + res2 + ")"
+            Else
+                QryString = res + res1 + res2
             End If
-            QryString = res + Str + res2 + ")"
         ElseIf rbtn_or1.Checked = True And rbtn_and2.Checked = True Then
             Dim _n As Integer = 0
             ' "where" has five characters, so the "(" lands right after it: "... where( [A] =
@@ -820,6 +826,7 @@ CheckOrTabBetween:
                                 ' DisplayAlerts and ScreenUpdating.
                                 If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                     Me.Close()
+                                    frm.Dispose()
                                     GoTo Final
                                 End If
                                 ' cDs is read only after FrmResultsEarlyBinding returns True.
@@ -851,11 +858,13 @@ CheckOrTabBetween:
                             Else
                                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
+                                frm.Dispose()
                                 Exit Sub
                             End If
 
                         End If
                     End With
+                    frm.Dispose()
                 End If
                 ' Runs for every name in eLambda_WorksheetNames, including names not found in
                 ' this workbook.
