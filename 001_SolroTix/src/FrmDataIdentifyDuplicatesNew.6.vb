@@ -143,6 +143,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
 
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub CreateNewSheet()

@@ -620,11 +620,12 @@ Public Class FrmDataIdentifyUniquesNew
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
             EndProgressBar()
         Catch ex As Exception
-            ' A failure leaves any sheets already added or renamed in place. Only the progress bar
-            ' and the Excel flags are reset.
+            ' A failure leaves any sheets already added or renamed in place. The progress bar and
+            ' the Excel flags are reset and the error is shown.
             EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -834,6 +834,7 @@ RestoreExcelSettings:
             GlobalVariable1.EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try 'Err Trap Blk Ends Here
     End Sub
 

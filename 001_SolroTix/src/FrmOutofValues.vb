@@ -550,6 +550,7 @@ GoTolblEnd: 'GotoLabel to end program
             EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub CreateNewSheet()

@@ -125,6 +125,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
             EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     '===================================================================================================================================

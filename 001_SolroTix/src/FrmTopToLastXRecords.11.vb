@@ -208,6 +208,7 @@ Partial Public Class FrmTopToLastXRecords
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 

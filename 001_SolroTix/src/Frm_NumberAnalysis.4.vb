@@ -298,11 +298,12 @@ Partial Public Class Frm_NumberAnalysis
 
             Call GlobalVariable1.EndProgressBar()
         Catch ex As Exception
-            ' On failure the progress bar, alerts and screen updating are reset. The error is not
-            ' reported, and the pivot and source sheets are left in place.
+            ' On failure the progress bar, alerts and screen updating are reset. The error is
+            ' shown, and the pivot and source sheets are left in place.
             Call GlobalVariable1.EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
