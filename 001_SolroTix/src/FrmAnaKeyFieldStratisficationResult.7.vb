@@ -356,31 +356,30 @@ GetStatistics:
                         End Try
                         If bValue = 0 Then Continue For
 
-                        ' MMMM gives month names in the current culture. These English names only
-                        ' match under an English culture, and otherwise no month is counted.
-                        If aValue.ToString("dd MMMM yyyy").Contains("January") Then
+                        ' The month is read from the date's month number, so any culture counts it.
+                        If aValue.Month = 1 Then
                             xJan += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf aValue.Month = 2 Then
                             xFeb += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf aValue.Month = 3 Then
                             xMar += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf aValue.Month = 4 Then
                             xApri += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf aValue.Month = 5 Then
                             xMay += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf aValue.Month = 6 Then
                             xJune += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf aValue.Month = 7 Then
                             xJuly += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf aValue.Month = 8 Then
                             xAug += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf aValue.Month = 9 Then
                             xSeps += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf aValue.Month = 10 Then
                             xOct += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf aValue.Month = 11 Then
                             xNov += 1
-                        ElseIf aValue.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf aValue.Month = 12 Then
                             xDecs += 1
                         End If
                         '

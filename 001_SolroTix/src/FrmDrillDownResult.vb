@@ -531,38 +531,37 @@ Public Class FrmDrillDownResult
                         'Check the value is date or not
                         Try
                             MyValue = DataGridView1.Rows(r).Cells(lbl).Value
-                            ' Months are matched by their English names in the current culture's
-                            ' "MMMM" text. Under a culture with other month names, no month count
-                            ' increases.
+                            ' Months are matched by the date's month number, whatever the culture's
+                            ' month names.
                             MyCount = 1
                         Catch ex As Exception
                             MyValue = Today
                             MyCount = 0
                         End Try
                         'check month of the date
-                        If MyValue.ToString("dd MMMM yyyy").Contains("January") Then
+                        If MyValue.Month = 1 Then
                             m1Count = m1Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf MyValue.Month = 2 Then
                             m2Count = m2Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf MyValue.Month = 3 Then
                             m3Count = m3Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf MyValue.Month = 4 Then
                             m4Count = m4Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf MyValue.Month = 5 Then
                             m5Count = m5Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf MyValue.Month = 6 Then
                             m6Count = m6Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf MyValue.Month = 7 Then
                             m7Count = m7Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf MyValue.Month = 8 Then
                             m8Count = m8Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf MyValue.Month = 9 Then
                             m9Count = m9Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf MyValue.Month = 10 Then
                             m10Count = m10Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf MyValue.Month = 11 Then
                             m11Count = m11Count + 1
-                        ElseIf MyValue.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf MyValue.Month = 12 Then
                             m12Count = m12Count + 1
                         End If
                         gNullCount = gNullCount + MyCount

@@ -279,29 +279,29 @@ Public Class FrmDynamicFilter
                             IsN = 0
                         End Try
                         '--MONTHS ANALYSIS--
-                        If MYV.ToString("dd MMMM yyyy").Contains("January") = True Then
+                        If MYV.Month = 1 Then
                             JanCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("February") = True Then
+                        ElseIf MYV.Month = 2 Then
                             FebCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("March") = True Then
+                        ElseIf MYV.Month = 3 Then
                             MarCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("April") = True Then
+                        ElseIf MYV.Month = 4 Then
                             AprCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("May") = True Then
+                        ElseIf MYV.Month = 5 Then
                             MayCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("June") = True Then
+                        ElseIf MYV.Month = 6 Then
                             JunCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("July") = True Then
+                        ElseIf MYV.Month = 7 Then
                             JuLCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("August") = True Then
+                        ElseIf MYV.Month = 8 Then
                             AugCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("September") = True Then
+                        ElseIf MYV.Month = 9 Then
                             SepCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("October") = True Then
+                        ElseIf MYV.Month = 10 Then
                             OctCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("November") = True Then
+                        ElseIf MYV.Month = 11 Then
                             NovCount += 1
-                        ElseIf MYV.ToString("dd MMMM yyyy").Contains("December") = True Then
+                        ElseIf MYV.Month = 12 Then
                             DecCount += 1
                         End If
                         '---END MONTHS ANALYSIS---

@@ -108,32 +108,31 @@ Partial Public Class FrmExtractSamplingSize
                         Catch ex As Exception
                             BlankValue = Today : BlankCount = 0d
                         End Try
-                        ' The month is found by matching English month names in the formatted
-                        ' date. The tally therefore depends on the current culture formatting
-                        ' "MMMM" in English.
-                        If BlankValue.ToString("dd MMMM yyyy").Contains("January") Then
+                        ' The month is found by the date's month number, so the tally does not
+                        ' depend on the current culture.
+                        If BlankValue.Month = 1 Then
                             JanCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf BlankValue.Month = 2 Then
                             FebCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf BlankValue.Month = 3 Then
                             MarchCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf BlankValue.Month = 4 Then
                             AprilCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf BlankValue.Month = 5 Then
                             MayCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf BlankValue.Month = 6 Then
                             JunCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf BlankValue.Month = 7 Then
                             JulyCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf BlankValue.Month = 8 Then
                             AugCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf BlankValue.Month = 9 Then
                             SeptCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf BlankValue.Month = 10 Then
                             OctCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf BlankValue.Month = 11 Then
                             NovCount += 1
-                        ElseIf BlankValue.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf BlankValue.Month = 12 Then
                             DecCount += 1
                         End If
                         CountOfValues += BlankCount

@@ -376,31 +376,30 @@ Partial Public Class FrmNavigate
                         bol = Today()
                         bs = 0
                     End Try
-                    ' Month names from "MMMM" follow the current culture. These checks match
-                    ' English names only, so under other cultures every month stays at 0.
-                    If bol.ToString("dd MMMM yyyy").Contains("January") Then
+                    ' These checks read the month number, so every culture fills the months.
+                    If bol.Month = 1 Then
                         Jan = Jan + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("February") Then
+                    ElseIf bol.Month = 2 Then
                         Feb = Feb + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("March") Then
+                    ElseIf bol.Month = 3 Then
                         Mar = Mar + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("April") Then
+                    ElseIf bol.Month = 4 Then
                         Apr = Apr + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("May") Then
+                    ElseIf bol.Month = 5 Then
                         May = May + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("June") Then
+                    ElseIf bol.Month = 6 Then
                         Jun = Jun + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("July") Then
+                    ElseIf bol.Month = 7 Then
                         Jul = Jul + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("August") Then
+                    ElseIf bol.Month = 8 Then
                         Aug = Aug + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("September") Then
+                    ElseIf bol.Month = 9 Then
                         Sep = Sep + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("October") Then
+                    ElseIf bol.Month = 10 Then
                         Oct = Oct + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("November") Then
+                    ElseIf bol.Month = 11 Then
                         Nov = Nov + 1
-                    ElseIf bol.ToString("dd MMMM yyyy").Contains("December") Then
+                    ElseIf bol.Month = 12 Then
                         Dec = Dec + 1
                     End If
                     Cnt += bs

@@ -425,31 +425,30 @@ Mtd:
                             CpTmp = 0
                         End Try
 
-                        ' Month names follow the current culture, so these English names match
-                        ' only under an English culture.
-                        If CTmp.ToString("dd MMMM yyyy").Contains("January") Then
+                        ' The month number is tested, so this works under any culture.
+                        If CTmp.Month = 1 Then
                             Jancnt = Jancnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf CTmp.Month = 2 Then
                             Febcnt = Febcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf CTmp.Month = 3 Then
                             Marcnt = Marcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf CTmp.Month = 4 Then
                             Aprcnt = Aprcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf CTmp.Month = 5 Then
                             Maycnt = Maycnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf CTmp.Month = 6 Then
                             Juncnt = Juncnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf CTmp.Month = 7 Then
                             Julcnt = Julcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf CTmp.Month = 8 Then
                             Augcnt = Augcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf CTmp.Month = 9 Then
                             Sepcnt = Sepcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf CTmp.Month = 10 Then
                             Octcnt = Octcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf CTmp.Month = 11 Then
                             Novcnt = Novcnt + 1
-                        ElseIf CTmp.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf CTmp.Month = 12 Then
                             Deccnt = Deccnt + 1
                         End If
 

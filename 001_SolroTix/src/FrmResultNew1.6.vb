@@ -215,31 +215,30 @@ ReportD:
                             pnumber6 = 0
                         End Try
 
-                        ' Month names come from the current culture. Under a non-English culture
-                        ' no branch matches and every month count stays 0.
-                        If value6.ToString("dd MMMM yyyy").Contains("January") Then
+                        ' The month number is tested, so the counts fill under any culture.
+                        If value6.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf value6.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf value6.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf value6.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf value6.Month = 5 Then
                             May = May + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf value6.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf value6.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf value6.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf value6.Month = 9 Then
                             [Sep] = [Sep] + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf value6.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf value6.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf value6.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf value6.Month = 12 Then
                             Dec = Dec + 1
                         End If
 

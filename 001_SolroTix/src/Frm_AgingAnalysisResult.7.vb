@@ -548,34 +548,30 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            ' MMMM gives the month name of the current culture, so these English names match only
-            ' under an English culture; under another culture no name may match and the tallies
-            ' stay 0. String.Contains here is ordinal and case-sensitive.
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            ' The month number of the date picks the tally, so any culture fills them.
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
-              ' "May" does not occur inside any other English month name, so this test cannot pick
-              ' up a date from another month.
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -600,29 +596,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -643,29 +639,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -686,29 +682,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -730,29 +726,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -773,29 +769,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -816,29 +812,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -859,29 +855,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -902,29 +898,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 
@@ -945,29 +941,29 @@ Partial Public Class Frm_AgingAnalysisResult
               xCount = 0.0
             End Try
 
-            If xValue.ToString("dd MMMM yyyy").Contains("January") Then
+            If xValue.Month = 1 Then
               xJanCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("February") Then
+            ElseIf xValue.Month = 2 Then
               xFebCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("March") Then
+            ElseIf xValue.Month = 3 Then
               xMarCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("April") Then
+            ElseIf xValue.Month = 4 Then
               xAprCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("May") Then
+            ElseIf xValue.Month = 5 Then
               xMayCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("June") Then
+            ElseIf xValue.Month = 6 Then
               xJunCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("July") Then
+            ElseIf xValue.Month = 7 Then
               xJulCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("August") Then
+            ElseIf xValue.Month = 8 Then
               xAugCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("September") Then
+            ElseIf xValue.Month = 9 Then
               xSepCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("October") Then
+            ElseIf xValue.Month = 10 Then
               xOctCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("November") Then
+            ElseIf xValue.Month = 11 Then
               xNovCount += 1
-            ElseIf xValue.ToString("dd MMMM yyyy").Contains("December") Then
+            ElseIf xValue.Month = 12 Then
               xDecCount += 1
             End If
 

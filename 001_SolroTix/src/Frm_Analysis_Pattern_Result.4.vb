@@ -741,37 +741,32 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
-                                ' Months are found by searching the formatted date for English
-                                ' month names. The format uses the current culture, so the twelve
-                                ' counters fill only when that culture writes month names in
-                                ' English; under any other culture every counter stays 0.
-                                ' String.Contains is ordinal and case-sensitive, and Option
-                                ' Compare Text does not affect it. No month name contains another,
-                                ' so the order of these tests does not change which counter is
-                                ' chosen.
+                            If datevalue.Month = 1 Then
+                                ' Months are found by the date's month number, so the twelve
+                                ' counters fill under any culture, and each date goes to one
+                                ' counter.
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -809,29 +804,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -860,29 +855,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -911,29 +906,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -962,29 +957,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -1013,29 +1008,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -1064,29 +1059,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -1115,29 +1110,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -1166,29 +1161,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------
@@ -1217,29 +1212,29 @@ HERE10:
                                 countrecoards = 0
                             End Try
                             '-------------------------------------
-                            If datevalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If datevalue.Month = 1 Then
                                 Jan += 1    'هاي إنو يشمل من فهرس 1 - 12
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf datevalue.Month = 2 Then
                                 Feg += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf datevalue.Month = 3 Then
                                 Mar += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf datevalue.Month = 4 Then
                                 Avr += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf datevalue.Month = 5 Then
                                 May += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf datevalue.Month = 6 Then
                                 Jun += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf datevalue.Month = 7 Then
                                 Jul += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf datevalue.Month = 8 Then
                                 Aug += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf datevalue.Month = 9 Then
                                 Sep += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf datevalue.Month = 10 Then
                                 Oct += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf datevalue.Month = 11 Then
                                 Nov += 1
-                            ElseIf datevalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf datevalue.Month = 12 Then
                                 Dec += 1
                             End If
                             '-------------------------------------

@@ -859,35 +859,31 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
-                            ' The month is found by searching the formatted text for an English
-                            ' month name. String.Contains is ordinal and case-sensitive, and MMMM
-                            ' uses the current culture's month names. Under a culture with other
-                            ' names no branch matches, so the row is in no monthly tally but is
-                            ' still counted. No English month name contains another, so the branch
-                            ' order does not affect which tally a row joins.
+                        If val01.Month = 1 Then
+                            ' The month is found by the date's month number, so each row joins
+                            ' one monthly tally under any culture.
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -943,29 +939,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1013,29 +1009,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1083,29 +1079,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1153,29 +1149,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1223,29 +1219,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1293,29 +1289,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1364,29 +1360,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1435,29 +1431,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 
@@ -1506,29 +1502,29 @@ Partial Public Class Frm_CharacterAnalysisResult
                         '----------------------------------------------------
                         '-----Populations in Data
                         '---------------------------------------------------
-                        If val01.ToString("dd MMMM yyyy").Contains("January") Then
+                        If val01.Month = 1 Then
                             int_jan = int_jan + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf val01.Month = 2 Then
                             int_feb = int_feb + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf val01.Month = 3 Then
                             int_mar = int_mar + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf val01.Month = 4 Then
                             int_apr = int_apr + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf val01.Month = 5 Then
                             int_may = int_may + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf val01.Month = 6 Then
                             int_jun = int_jun + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf val01.Month = 7 Then
                             int_jul = int_jul + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf val01.Month = 8 Then
                             int_aug = int_aug + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf val01.Month = 9 Then
                             int_sep = int_sep + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf val01.Month = 10 Then
                             int_oct = int_oct + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf val01.Month = 11 Then
                             int_nov = int_nov + 1
-                        ElseIf val01.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf val01.Month = 12 Then
                             int_dec = int_dec + 1
                         End If
 

@@ -526,11 +526,8 @@ Partial Public Class Frm_ClusterAnalysisResult
 
                     '
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-                        ' Months are matched by name in the "dd MMMM yyyy" text, which uses the
-                        ' current culture's month names. The English names below therefore match
-                        ' only under an English-language culture, and a value whose month matches
-                        ' none of them moves no counter. The If/ElseIf chain credits each row to
-                        ' at most one month.
+                        ' Months are matched by the month number of the value, under any
+                        ' culture. The If/ElseIf chain credits each row to one month.
                         For ii As Integer = 0 To DataGridView1.RowCount - 1
                             Dim myvalue As Date
                             Dim mycount As Double
@@ -546,29 +543,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -601,29 +598,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -649,29 +646,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -697,29 +694,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -744,29 +741,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -791,29 +788,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -838,29 +835,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -885,29 +882,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -932,29 +929,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount
@@ -979,29 +976,29 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                             End Try
                             '
-                            If myvalue.ToString("dd MMMM yyyy").Contains("January") Then
+                            If myvalue.Month = 1 Then
                                 Jan_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf myvalue.Month = 2 Then
                                 Feb_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf myvalue.Month = 3 Then
                                 Mar_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf myvalue.Month = 4 Then
                                 Apr_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf myvalue.Month = 5 Then
                                 May_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf myvalue.Month = 6 Then
                                 June_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf myvalue.Month = 7 Then
                                 July_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf myvalue.Month = 8 Then
                                 Aug_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf myvalue.Month = 9 Then
                                 Sep_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf myvalue.Month = 10 Then
                                 Oct_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf myvalue.Month = 11 Then
                                 Nov_Count += 1
-                            ElseIf myvalue.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf myvalue.Month = 12 Then
                                 Dec_Count += 1
                             End If
                             Count += mycount

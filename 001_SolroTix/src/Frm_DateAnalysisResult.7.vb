@@ -684,12 +684,8 @@ tryCaseNumber:
             Case "D", "System.DateTime", "System.TimeSpan"
 
 
-                ' A month is found by searching for its English name in ToString("dd MMMM
-                ' yyyy"), which uses the current culture's month names. Under a culture with
-                ' other month names no check matches and every counter stays 0. Contains is
-                ' case-sensitive as well. Each date raises at most one counter. No English
-                ' month name contains another, so the order of the checks does not change the
-                ' result.
+                ' A month is found by the date's month number, under any culture. Each date
+                ' raises one counter.
                 Dim CountOfDatesInJAN As Integer = 0
                 Dim CountOfDatesInFEB As Integer = 0
                 Dim CountOfDatesInMARCH As Integer = 0
@@ -810,29 +806,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             ' CountingEnable is 1 only when the conversion above did not
@@ -871,29 +867,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -925,29 +921,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -979,29 +975,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -1033,29 +1029,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -1087,29 +1083,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -1141,29 +1137,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -1195,29 +1191,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -1249,29 +1245,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
@@ -1303,29 +1299,29 @@ tryCaseNumber:
                             End Try
 
                             'To count Dates in months 
-                            If ColVal_As_Date.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If ColVal_As_Date.Month = 1 Then
                                 CountOfDatesInJAN += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf ColVal_As_Date.Month = 2 Then
                                 CountOfDatesInFEB += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf ColVal_As_Date.Month = 3 Then
                                 CountOfDatesInMARCH += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf ColVal_As_Date.Month = 4 Then
                                 CountOfDatesInAPRIL += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf ColVal_As_Date.Month = 5 Then
                                 CountOfDatesInMAY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf ColVal_As_Date.Month = 6 Then
                                 CountOfDatesInJUNE += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf ColVal_As_Date.Month = 7 Then
                                 CountOfDatesInJULY += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf ColVal_As_Date.Month = 8 Then
                                 CountOfDatesInAUGUST += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf ColVal_As_Date.Month = 9 Then
                                 CountOfDatesInSEPT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf ColVal_As_Date.Month = 10 Then
                                 CountOfDatesInOCT += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf ColVal_As_Date.Month = 11 Then
                                 CountOfDatesInNOV += 1
-                            ElseIf ColVal_As_Date.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf ColVal_As_Date.Month = 12 Then
                                 CountOfDatesInDEC += 1
                             End If
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable

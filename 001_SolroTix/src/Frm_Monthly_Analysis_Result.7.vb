@@ -214,8 +214,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 'End Getting Max and Min Values
             Case "D", "System.DateTime", "System.TimeSpan"
 #Region "DateTime"
-                ' Every row reaches a month bucket, including rows replaced by Today, so under an
-                ' English culture the bucket total equals the row count and can exceed Count.
+                ' Every row reaches a month bucket, including rows replaced by Today, so the bucket
+                ' total equals the row count and can exceed Count.
                 Dim countJan As Integer = 0
                 Dim countFeb As Integer = 0
                 Dim countMar As Integer = 0
@@ -314,34 +314,31 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            ' The month is found by its full name in the current culture's format.
-                            ' The names tested are English, so under a culture with other month
-                            ' names no bucket is incremented, while Count, Min and Max still are.
-                            ' Each formatted date holds exactly one month name, so the ElseIf
-                            ' order does not matter.
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            ' The month is found by the date's month number, under any culture.
+                            ' Each date has one month, so the ElseIf order does not matter.
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -372,29 +369,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -420,29 +417,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -468,29 +465,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -515,29 +512,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -563,29 +560,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -611,29 +608,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
@@ -658,29 +655,29 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.ToString("dd MMMM yyyy").Contains("January") = True Then
+                            If CurrentValue.Month = 1 Then
                                 countJan += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("February") = True Then
+                            ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("March") = True Then
+                            ElseIf CurrentValue.Month = 3 Then
                                 countMar += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("April") = True Then
+                            ElseIf CurrentValue.Month = 4 Then
                                 countApr += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("May") = True Then
+                            ElseIf CurrentValue.Month = 5 Then
                                 countMay += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("June") = True Then
+                            ElseIf CurrentValue.Month = 6 Then
                                 countJun += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("July") = True Then
+                            ElseIf CurrentValue.Month = 7 Then
                                 countJul += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("August") = True Then
+                            ElseIf CurrentValue.Month = 8 Then
                                 countAug += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("September") = True Then
+                            ElseIf CurrentValue.Month = 9 Then
                                 countSep += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("October") = True Then
+                            ElseIf CurrentValue.Month = 10 Then
                                 countOct += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("November") = True Then
+                            ElseIf CurrentValue.Month = 11 Then
                                 countNov += 1
-                            ElseIf CurrentValue.ToString("dd MMMM yyyy").Contains("December") = True Then
+                            ElseIf CurrentValue.Month = 12 Then
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant

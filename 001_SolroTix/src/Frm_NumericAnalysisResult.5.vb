@@ -294,33 +294,31 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     ' Month names come from the current culture's "MMMM" format, so these English
-                     ' names match only where months are written in English. A date that matches
-                     ' no branch goes into no month counter. The "dd" and "yyyy" parts are digits
-                     ' and can never match a month name.
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     ' The month number of the date picks the counter, whatever the culture's month
+                     ' names.
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
                      Count = Count + count_Date
@@ -352,29 +350,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -401,29 +399,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -449,29 +447,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -498,29 +496,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -547,29 +545,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
                      Count = Count + count_Date
@@ -595,29 +593,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         count_Date = 0
                      End Try
 
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -643,29 +641,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         CV_Date = Today
                         count_Date = 0
                      End Try
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -690,29 +688,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         CV_Date = Today
                         count_Date = 0
                      End Try
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 
@@ -737,29 +735,29 @@ Partial Public Class Frm_NumericAnalysisResult
                         CV_Date = Today
                         count_Date = 0
                      End Try
-                     If CV_Date.ToString("dd MMMM yyyy").Contains("January") Then
+                     If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("February") Then
+                     ElseIf CV_Date.Month = 2 Then
                         Pop_Feb = Pop_Feb + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("March") Then
+                     ElseIf CV_Date.Month = 3 Then
                         Pop_Mar = Pop_Mar + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("April") Then
+                     ElseIf CV_Date.Month = 4 Then
                         Pop_April = Pop_April + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("May") Then
+                     ElseIf CV_Date.Month = 5 Then
                         Pop_May = Pop_May + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("June") Then
+                     ElseIf CV_Date.Month = 6 Then
                         Pop_June = Pop_June + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("July") Then
+                     ElseIf CV_Date.Month = 7 Then
                         Pop_July = Pop_July + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("August") Then
+                     ElseIf CV_Date.Month = 8 Then
                         Pop_Aug = Pop_Aug + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("September") Then
+                     ElseIf CV_Date.Month = 9 Then
                         Pop_Sept = Pop_Sept + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("October") Then
+                     ElseIf CV_Date.Month = 10 Then
                         Pop_Oct = Pop_Oct + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("November") Then
+                     ElseIf CV_Date.Month = 11 Then
                         Pop_Nov = Pop_Nov + 1
-                     ElseIf CV_Date.ToString("dd MMMM yyyy").Contains("December") Then
+                     ElseIf CV_Date.Month = 12 Then
                         Pop_Dec = Pop_Dec + 1
                      End If
 

@@ -836,32 +836,30 @@ reset:          lblStat.Text = Nothing
                                 xx = 0
                             End Try
 
-                            ' "MMMM" gives the month name of the current culture. These English
-                            ' names match only where that culture uses English month names;
-                            ' elsewhere every month count stays 0.
-                            If (dateval.ToString("dd MMMM yyyy").Contains("January")) Then
+                            ' The month number is tested, so the counts fill under any culture.
+                            If (dateval.Month = 1) Then
                                 ipopJanN = ipopJanN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dateval.Month = 2) Then
                                 ipopFebN = ipopFebN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dateval.Month = 3) Then
                                 ipopMarchN = ipopMarchN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dateval.Month = 4) Then
                                 ipopAprilN = ipopAprilN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dateval.Month = 5) Then
                                 ipopMayN = ipopMayN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dateval.Month = 6) Then
                                 ipopJuneN = ipopJuneN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dateval.Month = 7) Then
                                 ipopJulyN = ipopJulyN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dateval.Month = 8) Then
                                 ipopAugN = ipopAugN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dateval.Month = 9) Then
                                 ipopSepN = ipopSepN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dateval.Month = 10) Then
                                 ipopOctN = ipopOctN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dateval.Month = 11) Then
                                 ipopNovN = ipopNovN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dateval.Month = 12) Then
                                 ipopDecN = ipopDecN + 1
                             End If
 
@@ -888,29 +886,29 @@ reset:          lblStat.Text = Nothing
                             End Try
 
 
-                            If (dateval.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dateval.Month = 1) Then
                                 ipopJanN = ipopJanN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dateval.Month = 2) Then
                                 ipopFebN = ipopFebN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dateval.Month = 3) Then
                                 ipopMarchN = ipopMarchN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dateval.Month = 4) Then
                                 ipopAprilN = ipopAprilN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dateval.Month = 5) Then
                                 ipopMayN = ipopMayN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dateval.Month = 6) Then
                                 ipopJuneN = ipopJuneN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dateval.Month = 7) Then
                                 ipopJulyN = ipopJulyN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dateval.Month = 8) Then
                                 ipopAugN = ipopAugN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dateval.Month = 9) Then
                                 ipopSepN = ipopSepN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dateval.Month = 10) Then
                                 ipopOctN = ipopOctN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dateval.Month = 11) Then
                                 ipopNovN = ipopNovN + 1
-                            ElseIf (dateval.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dateval.Month = 12) Then
                                 ipopDecN = ipopDecN + 1
                             End If
 

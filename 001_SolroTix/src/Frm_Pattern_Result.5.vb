@@ -320,33 +320,31 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              ' MMMM renders the month in the current culture's language. String.Contains matches
-              ' case-sensitively whatever Option Compare Text says. The counters move only when
-              ' the culture gives these English names. Each formatted date holds exactly one month
-              ' name, so the order of the tests does not change the result.
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              ' The month number of the date picks the counter, under any culture, and each date
+              ' moves exactly one counter.
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -377,29 +375,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -427,29 +425,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -477,29 +475,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -527,29 +525,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -577,29 +575,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -627,29 +625,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -677,29 +675,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -727,29 +725,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 
@@ -777,29 +775,29 @@ Partial Public Class Frm_Pattern_Result
                 cspercent = 0.00
               End Try
 
-              If CellValue.ToString("dd MMMM yyyy").Contains("January") Then
+              If CellValue.Month = 1 Then
                 janpop = janpop + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("February") Then
+              ElseIf CellValue.Month = 2 Then
                 feb = feb + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("March") Then
+              ElseIf CellValue.Month = 3 Then
                 mar = mar + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("April") Then
+              ElseIf CellValue.Month = 4 Then
                 apr = apr + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("May") Then
+              ElseIf CellValue.Month = 5 Then
                 may = may + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("June") Then
+              ElseIf CellValue.Month = 6 Then
                 jun = jun + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("July") Then
+              ElseIf CellValue.Month = 7 Then
                 jul = jul + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("August") Then
+              ElseIf CellValue.Month = 8 Then
                 aug = aug + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("September") Then
+              ElseIf CellValue.Month = 9 Then
                 sep = sep + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("October") Then
+              ElseIf CellValue.Month = 10 Then
                 oct = oct + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("November") Then
+              ElseIf CellValue.Month = 11 Then
                 nov = nov + 1
-              ElseIf CellValue.ToString("dd MMMM yyyy").Contains("December") Then
+              ElseIf CellValue.Month = 12 Then
                 dec = dec + 1
               End If
 

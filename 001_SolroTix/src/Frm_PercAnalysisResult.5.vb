@@ -674,10 +674,8 @@ Partial Public Class Frm_PercAnalysisResult
                         ' The per-row rules here are repeated in every tab's copy below, so a
                         ' change to one loop has to be made in all eleven.
                         For i As Integer = 0 To Me.DataGridView1.RowCount - 1
-                            ' Month names come from the current culture's "MMMM" pattern and are
-                            ' matched against English names with String.Contains, which is ordinal
-                            ' and case-sensitive. Under a culture with other month names no month
-                            ' counter rises, while Count still does.
+                            ' Months are matched by the date's month number, so the month counters
+                            ' rise under any culture.
                             Dim dtmDate As Date
                             Dim intCount As Double
                             Try
@@ -697,29 +695,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             ' DateDiff by Day truncates to whole days. A date under 24 hours from
@@ -752,29 +750,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -803,29 +801,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -854,29 +852,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -905,29 +903,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -956,29 +954,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -1007,29 +1005,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -1058,29 +1056,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -1109,29 +1107,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -1160,29 +1158,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount
@@ -1211,29 +1209,29 @@ Partial Public Class Frm_PercAnalysisResult
                             End Try
 
                             'Count how many populations are in each month
-                            If (dtmDate.ToString("dd MMMM yyyy").Contains("January")) Then
+                            If (dtmDate.Month = 1) Then
                                 dblJan = dblJan + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("February")) Then
+                            ElseIf (dtmDate.Month = 2) Then
                                 dblFeb = dblFeb + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("March")) Then
+                            ElseIf (dtmDate.Month = 3) Then
                                 dblMar = dblMar + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("April")) Then
+                            ElseIf (dtmDate.Month = 4) Then
                                 dblApr = dblApr + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("May")) Then
+                            ElseIf (dtmDate.Month = 5) Then
                                 dblMay = dblMay + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("June")) Then
+                            ElseIf (dtmDate.Month = 6) Then
                                 dblJun = dblJun + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("July")) Then
+                            ElseIf (dtmDate.Month = 7) Then
                                 dblJul = dblJul + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("August")) Then
+                            ElseIf (dtmDate.Month = 8) Then
                                 dblAug = dblAug + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("September")) Then
+                            ElseIf (dtmDate.Month = 9) Then
                                 dblSep = dblSep + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("October")) Then
+                            ElseIf (dtmDate.Month = 10) Then
                                 dblOct = dblOct + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("November")) Then
+                            ElseIf (dtmDate.Month = 11) Then
                                 dblNov = dblNov + 1
-                            ElseIf (dtmDate.ToString("dd MMMM yyyy").Contains("December")) Then
+                            ElseIf (dtmDate.Month = 12) Then
                                 dblDec = dblDec + 1
                             End If
                             dblCount += intCount

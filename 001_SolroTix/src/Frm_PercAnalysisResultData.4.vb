@@ -720,34 +720,31 @@ Partial Public Class Frm_PercAnalysisResultData
                             IsOneValue = 0
                         End Try
 
-                        ' The month name comes from the "MMMM" part, formatted with the current
-                        ' culture. The day and year parts are digits, so only the name can match.
-                        ' String.Contains is ordinal and case-sensitive. With ElseIf each value
-                        ' adds to at most one month, and no English month name contains another,
-                        ' so the order of the tests does not change the tally.
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        ' The month is the date's month number, whatever the culture. With ElseIf
+                        ' each value adds to one month.
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -778,29 +775,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -826,29 +823,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
                         CountOfRecordsRemained += IsOneValue
@@ -872,29 +869,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -920,29 +917,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -967,29 +964,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -1014,29 +1011,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
                         CountOfRecordsRemained += IsOneValue
@@ -1060,29 +1057,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
                         CountOfRecordsRemained += IsOneValue
@@ -1106,29 +1103,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -1153,29 +1150,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
 
@@ -1201,29 +1198,29 @@ Partial Public Class Frm_PercAnalysisResultData
                             Value = Date.Today
                             IsOneValue = 0
                         End Try
-                        If Value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If Value.Month = 1 Then
                             Jan = Jan + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf Value.Month = 2 Then
                             Feb = Feb + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf Value.Month = 3 Then
                             Mar = Mar + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf Value.Month = 4 Then
                             Apr = Apr + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf Value.Month = 5 Then
                             May = May + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf Value.Month = 6 Then
                             Jun = Jun + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf Value.Month = 7 Then
                             Jul = Jul + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf Value.Month = 8 Then
                             Aug = Aug + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf Value.Month = 9 Then
                             Sep = Sep + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf Value.Month = 10 Then
                             Oct = Oct + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf Value.Month = 11 Then
                             Nov = Nov + 1
-                        ElseIf Value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf Value.Month = 12 Then
                             Dec = Dec + 1
                         End If
                         CountOfRecordsRemained += IsOneValue

@@ -473,32 +473,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 value = Today
                                 num2 = 0
                             End Try
-                            ' Month buckets are found by looking for English month names in the
-                            ' formatted date. They only fill when the current culture writes
-                            ' months in English, e.g. "05 March" matches March.
-                            If value.ToString("dd MMMM yyyy").Contains("January") Then
+                            ' Month buckets are found by the date's month number, e.g. 05 March
+                            ' 2021 goes to March, under any culture.
+                            If value.Month = 1 Then
                                 JanCount = JanCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf value.Month = 2 Then
                                 FebCount = FebCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf value.Month = 3 Then
                                 MarchCount = MarchCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf value.Month = 4 Then
                                 AprCount = AprCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf value.Month = 5 Then
                                 MyCount = MyCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf value.Month = 6 Then
                                 JunCount = JunCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf value.Month = 7 Then
                                 JulCount = JulCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf value.Month = 8 Then
                                 AugCount = AugCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf value.Month = 9 Then
                                 SepCount = SepCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf value.Month = 10 Then
                                 OctCount = OctCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf value.Month = 11 Then
                                 NovCount = NovCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf value.Month = 12 Then
                                 DecCount = DecCount + 1
                             End If
 
@@ -529,29 +528,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                                 num2 = 0
                             End Try
-                            If value.ToString("dd MMMM yyyy").Contains("January") Then
+                            If value.Month = 1 Then
                                 JanCount = JanCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf value.Month = 2 Then
                                 FebCount = FebCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf value.Month = 3 Then
                                 MarchCount = MarchCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf value.Month = 4 Then
                                 AprCount = AprCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf value.Month = 5 Then
                                 MyCount = MyCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf value.Month = 6 Then
                                 JunCount = JunCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf value.Month = 7 Then
                                 JulCount = JulCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf value.Month = 8 Then
                                 AugCount = AugCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf value.Month = 9 Then
                                 SepCount = SepCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf value.Month = 10 Then
                                 OctCount = OctCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf value.Month = 11 Then
                                 NovCount = NovCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf value.Month = 12 Then
                                 DecCount = DecCount + 1
                             End If
                             count += num2
@@ -576,29 +575,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 value = Today
                                 num2 = 0
                             End Try
-                            If value.ToString("dd MMMM yyyy").Contains("January") Then
+                            If value.Month = 1 Then
                                 JanCount = JanCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf value.Month = 2 Then
                                 FebCount = FebCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf value.Month = 3 Then
                                 MarchCount = MarchCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf value.Month = 4 Then
                                 AprCount = AprCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf value.Month = 5 Then
                                 MyCount = MyCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf value.Month = 6 Then
                                 JunCount = JunCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf value.Month = 7 Then
                                 JulCount = JulCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf value.Month = 8 Then
                                 AugCount = AugCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf value.Month = 9 Then
                                 SepCount = SepCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf value.Month = 10 Then
                                 OctCount = OctCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf value.Month = 11 Then
                                 NovCount = NovCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf value.Month = 12 Then
                                 DecCount = DecCount + 1
                             End If
                             count += num2
@@ -625,29 +624,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 value = Today
                                 num2 = 0
                             End Try
-                            If value.ToString("dd MMMM yyyy").Contains("January") Then
+                            If value.Month = 1 Then
                                 JanCount = JanCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf value.Month = 2 Then
                                 FebCount = FebCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf value.Month = 3 Then
                                 MarchCount = MarchCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf value.Month = 4 Then
                                 AprCount = AprCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf value.Month = 5 Then
                                 MyCount = MyCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf value.Month = 6 Then
                                 JunCount = JunCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf value.Month = 7 Then
                                 JulCount = JulCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf value.Month = 8 Then
                                 AugCount = AugCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf value.Month = 9 Then
                                 SepCount = SepCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf value.Month = 10 Then
                                 OctCount = OctCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf value.Month = 11 Then
                                 NovCount = NovCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf value.Month = 12 Then
                                 DecCount = DecCount + 1
                             End If
                             count += num2
@@ -674,29 +673,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 value = Today
                                 num2 = 0
                             End Try
-                            If value.ToString("dd MMMM yyyy").Contains("January") Then
+                            If value.Month = 1 Then
                                 JanCount = JanCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf value.Month = 2 Then
                                 FebCount = FebCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf value.Month = 3 Then
                                 MarchCount = MarchCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf value.Month = 4 Then
                                 AprCount = AprCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf value.Month = 5 Then
                                 MyCount = MyCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf value.Month = 6 Then
                                 JunCount = JunCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf value.Month = 7 Then
                                 JulCount = JulCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf value.Month = 8 Then
                                 AugCount = AugCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf value.Month = 9 Then
                                 SepCount = SepCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf value.Month = 10 Then
                                 OctCount = OctCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf value.Month = 11 Then
                                 NovCount = NovCount + 1
-                            ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf value.Month = 12 Then
                                 DecCount = DecCount + 1
                             End If
                             count += num2

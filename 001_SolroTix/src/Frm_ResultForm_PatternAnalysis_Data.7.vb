@@ -436,33 +436,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 _InLine = 0
                             End Try
 
-                            ' The month is found by searching the formatted text for an English
-                            ' month name. Month names follow the current culture, so a culture
-                            ' with other names matches none of these tests and no month counter
-                            ' grows. The ElseIf chain adds each row to at most one month.
-                            If _FieldVal.ToString("dd MMMM yyyy").Contains("January") Then
+                            ' The month is found by the date's month number, under any culture. The
+                            ' ElseIf chain adds each row to one month.
+                            If _FieldVal.Month = 1 Then
                                 _January += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf _FieldVal.Month = 2 Then
                                 _February += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf _FieldVal.Month = 3 Then
                                 _March += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf _FieldVal.Month = 4 Then
                                 _April += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf _FieldVal.Month = 5 Then
                                 _May += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf _FieldVal.Month = 6 Then
                                 _June += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf _FieldVal.Month = 7 Then
                                 _July += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf _FieldVal.Month = 8 Then
                                 _August += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf _FieldVal.Month = 9 Then
                                 _September += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf _FieldVal.Month = 10 Then
                                 _October += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf _FieldVal.Month = 11 Then
                                 _November += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf _FieldVal.Month = 12 Then
                                 _December += 1
                         End If
 
@@ -504,29 +502,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 _InLine = 0
                             End Try
 
-                            If _FieldVal.ToString("dd MMMM yyyy").Contains("January") Then
+                            If _FieldVal.Month = 1 Then
                                 _January += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf _FieldVal.Month = 2 Then
                                 _February += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf _FieldVal.Month = 3 Then
                                 _March += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf _FieldVal.Month = 4 Then
                                 _April += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf _FieldVal.Month = 5 Then
                                 _May += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf _FieldVal.Month = 6 Then
                                 _June += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf _FieldVal.Month = 7 Then
                                 _July += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf _FieldVal.Month = 8 Then
                                 _August += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf _FieldVal.Month = 9 Then
                                 _September += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf _FieldVal.Month = 10 Then
                                 _October += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf _FieldVal.Month = 11 Then
                                 _November += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf _FieldVal.Month = 12 Then
                                 _December += 1
                         End If
 
@@ -562,29 +560,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 _InLine = 0
                             End Try
 
-                            If _FieldVal.ToString("dd MMMM yyyy").Contains("January") Then
+                            If _FieldVal.Month = 1 Then
                                 _January += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf _FieldVal.Month = 2 Then
                                 _February += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf _FieldVal.Month = 3 Then
                                 _March += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf _FieldVal.Month = 4 Then
                                 _April += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf _FieldVal.Month = 5 Then
                                 _May += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf _FieldVal.Month = 6 Then
                                 _June += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf _FieldVal.Month = 7 Then
                                 _July += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf _FieldVal.Month = 8 Then
                                 _August += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf _FieldVal.Month = 9 Then
                                 _September += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf _FieldVal.Month = 10 Then
                                 _October += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf _FieldVal.Month = 11 Then
                                 _November += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf _FieldVal.Month = 12 Then
                                 _December += 1
                         End If
 
@@ -619,29 +617,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 _InLine = 0
                             End Try
 
-                            If _FieldVal.ToString("dd MMMM yyyy").Contains("January") Then
+                            If _FieldVal.Month = 1 Then
                                 _January += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf _FieldVal.Month = 2 Then
                                 _February += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf _FieldVal.Month = 3 Then
                                 _March += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf _FieldVal.Month = 4 Then
                                 _April += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf _FieldVal.Month = 5 Then
                                 _May += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf _FieldVal.Month = 6 Then
                                 _June += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf _FieldVal.Month = 7 Then
                                 _July += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf _FieldVal.Month = 8 Then
                                 _August += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf _FieldVal.Month = 9 Then
                                 _September += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf _FieldVal.Month = 10 Then
                                 _October += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf _FieldVal.Month = 11 Then
                                 _November += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf _FieldVal.Month = 12 Then
                                 _December += 1
                         End If
 
@@ -677,29 +675,29 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 _InLine = 0
                             End Try
 
-                            If _FieldVal.ToString("dd MMMM yyyy").Contains("January") Then
+                            If _FieldVal.Month = 1 Then
                                 _January += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf _FieldVal.Month = 2 Then
                                 _February += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf _FieldVal.Month = 3 Then
                                 _March += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf _FieldVal.Month = 4 Then
                                 _April += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf _FieldVal.Month = 5 Then
                                 _May += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf _FieldVal.Month = 6 Then
                                 _June += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf _FieldVal.Month = 7 Then
                                 _July += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf _FieldVal.Month = 8 Then
                                 _August += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf _FieldVal.Month = 9 Then
                                 _September += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf _FieldVal.Month = 10 Then
                                 _October += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf _FieldVal.Month = 11 Then
                                 _November += 1
-                            ElseIf _FieldVal.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf _FieldVal.Month = 12 Then
                                 _December += 1
                         End If
 

@@ -737,29 +737,29 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                             cval = Today
                             cont = 0
                         End Try
-                        If cval.ToString("dd MMMM yyyy").Contains("January") Then
+                        If cval.Month = 1 Then
                             jancnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf cval.Month = 2 Then
                             febcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf cval.Month = 3 Then
                             marcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf cval.Month = 4 Then
                             aprcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf cval.Month = 5 Then
                             maycnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf cval.Month = 6 Then
                             juncnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf cval.Month = 7 Then
                             julcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf cval.Month = 8 Then
                             augcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf cval.Month = 9 Then
                             sepcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf cval.Month = 10 Then
                             octcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf cval.Month = 11 Then
                             novcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf cval.Month = 12 Then
                             deccnt += 1
                         End If
                         ValCnt += cont
@@ -786,29 +786,29 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                             cval = Today
                             cont = 0
                         End Try
-                        If cval.ToString("dd MMMM yyyy").Contains("January") Then
+                        If cval.Month = 1 Then
                             jancnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf cval.Month = 2 Then
                             febcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf cval.Month = 3 Then
                             marcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf cval.Month = 4 Then
                             aprcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf cval.Month = 5 Then
                             maycnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf cval.Month = 6 Then
                             juncnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf cval.Month = 7 Then
                             julcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf cval.Month = 8 Then
                             augcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf cval.Month = 9 Then
                             sepcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf cval.Month = 10 Then
                             octcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf cval.Month = 11 Then
                             novcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf cval.Month = 12 Then
                             deccnt += 1
                         End If
                         ValCnt += cont

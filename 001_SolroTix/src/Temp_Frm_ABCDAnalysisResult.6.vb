@@ -464,45 +464,42 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             End Try
 
 
-                            ' Months are matched by English names with an ordinal, case-sensitive
-                            ' Contains, while "MMMM" writes the current culture's month names.
-                            ' Under a culture with other month names, no counter moves. Each
-                            ' formatted date holds one month name, so at most one counter rises
-                            ' per row.
-                            If dte.ToString("dd MMMM yyyy").Contains("January") Then
+                            ' Months are matched by the date's month number, under any culture, so
+                            ' one counter rises per row.
+                            If dte.Month = 1 Then
                                 jan = jan + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf dte.Month = 2 Then
                                 feb = feb + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf dte.Month = 3 Then
                                 mar = mar + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf dte.Month = 4 Then
                                 apr = apr + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf dte.Month = 5 Then
                                 may = may + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf dte.Month = 6 Then
                                 jun = jun + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf dte.Month = 7 Then
                                 jul = jul + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf dte.Month = 8 Then
                                 aug = aug + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf dte.Month = 9 Then
                                 sep = sep + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf dte.Month = 10 Then
                                 oct = oct + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf dte.Month = 11 Then
                                 nov = nov + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf dte.Month = 12 Then
                                 dec = dec + 1
 
                             End If
@@ -540,40 +537,40 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             End Try
 
 
-                            If dte.ToString("dd MMMM yyyy").Contains("January") Then
+                            If dte.Month = 1 Then
                                 jan = jan + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf dte.Month = 2 Then
                                 feb = feb + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf dte.Month = 3 Then
                                 mar = mar + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf dte.Month = 4 Then
                                 apr = apr + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf dte.Month = 5 Then
                                 may = may + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf dte.Month = 6 Then
                                 jun = jun + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf dte.Month = 7 Then
                                 jul = jul + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf dte.Month = 8 Then
                                 aug = aug + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf dte.Month = 9 Then
                                 sep = sep + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf dte.Month = 10 Then
                                 oct = oct + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf dte.Month = 11 Then
                                 nov = nov + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf dte.Month = 12 Then
                                 dec = dec + 1
 
                             End If
@@ -606,40 +603,40 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             End Try
 
 
-                            If dte.ToString("dd MMMM yyyy").Contains("January") Then
+                            If dte.Month = 1 Then
                                 jan = jan + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf dte.Month = 2 Then
                                 feb = feb + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf dte.Month = 3 Then
                                 mar = mar + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf dte.Month = 4 Then
                                 apr = apr + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf dte.Month = 5 Then
                                 may = may + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf dte.Month = 6 Then
                                 jun = jun + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf dte.Month = 7 Then
                                 jul = jul + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf dte.Month = 8 Then
                                 aug = aug + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf dte.Month = 9 Then
                                 sep = sep + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf dte.Month = 10 Then
                                 oct = oct + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf dte.Month = 11 Then
                                 nov = nov + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf dte.Month = 12 Then
                                 dec = dec + 1
 
                             End If
@@ -672,40 +669,40 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             End Try
 
 
-                            If dte.ToString("dd MMMM yyyy").Contains("January") Then
+                            If dte.Month = 1 Then
                                 jan = jan + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("February") Then
+                            ElseIf dte.Month = 2 Then
                                 feb = feb + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("March") Then
+                            ElseIf dte.Month = 3 Then
                                 mar = mar + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("April") Then
+                            ElseIf dte.Month = 4 Then
                                 apr = apr + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("May") Then
+                            ElseIf dte.Month = 5 Then
                                 may = may + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("June") Then
+                            ElseIf dte.Month = 6 Then
                                 jun = jun + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("July") Then
+                            ElseIf dte.Month = 7 Then
                                 jul = jul + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("August") Then
+                            ElseIf dte.Month = 8 Then
                                 aug = aug + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("September") Then
+                            ElseIf dte.Month = 9 Then
                                 sep = sep + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("October") Then
+                            ElseIf dte.Month = 10 Then
                                 oct = oct + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("November") Then
+                            ElseIf dte.Month = 11 Then
                                 nov = nov + 1
 
-                            ElseIf dte.ToString("dd MMMM yyyy").Contains("December") Then
+                            ElseIf dte.Month = 12 Then
                                 dec = dec + 1
 
                             End If

@@ -601,29 +601,29 @@ Public Class Temp_Frm_ParatoAnalysisResult
                             value = Today
                             count1 = 0
                         End Try
-                        If value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If value.Month = 1 Then
                             JanCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf value.Month = 2 Then
                             FebCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf value.Month = 3 Then
                             MarCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf value.Month = 4 Then
                             AprCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf value.Month = 5 Then
                             MayCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf value.Month = 6 Then
                             JuneCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf value.Month = 7 Then
                             JulyCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf value.Month = 8 Then
                             AugCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf value.Month = 9 Then
                             SepCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf value.Month = 10 Then
                             OctCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf value.Month = 11 Then
                             NovCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf value.Month = 12 Then
                             DecCount += 1
                         End If
 
@@ -652,29 +652,29 @@ Public Class Temp_Frm_ParatoAnalysisResult
                             value = Today
                             count1 = 0
                         End Try
-                        If value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If value.Month = 1 Then
                             JanCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf value.Month = 2 Then
                             FebCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf value.Month = 3 Then
                             MarCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf value.Month = 4 Then
                             AprCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf value.Month = 5 Then
                             MayCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf value.Month = 6 Then
                             JuneCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf value.Month = 7 Then
                             JulyCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf value.Month = 8 Then
                             AugCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf value.Month = 9 Then
                             SepCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf value.Month = 10 Then
                             OctCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf value.Month = 11 Then
                             NovCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf value.Month = 12 Then
                             DecCount += 1
                         End If
 

@@ -392,31 +392,30 @@ Partial Public Class FrmResultMain
                             RMX = 0
                         End Try
 
-                        ' MMMM gives month names in the current culture; under a non-English
-                        ' culture no branch matches and every month count stays 0.
-                        If RMtmp.ToString("dd MMMM yyyy").Contains("January") Then
+                        ' The month number is tested, so the counts fill under any culture.
+                        If RMtmp.Month = 1 Then
                             RMJanCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf RMtmp.Month = 2 Then
                             RMFebCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf RMtmp.Month = 3 Then
                             RMMarCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf RMtmp.Month = 4 Then
                             RMAprCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf RMtmp.Month = 5 Then
                             RMMayCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf RMtmp.Month = 6 Then
                             RMJunCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf RMtmp.Month = 7 Then
                             RMJulCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf RMtmp.Month = 8 Then
                             RMAugCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf RMtmp.Month = 9 Then
                             RMSepCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf RMtmp.Month = 10 Then
                             RMOctCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf RMtmp.Month = 11 Then
                             RMNovCount += 1
-                        ElseIf RMtmp.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf RMtmp.Month = 12 Then
                             RMDecCount += 1
                         End If
 
