@@ -326,6 +326,57 @@ Public Class SamplingTests
                 End Sub))
         Assert.Equal({"Party|Region|Amount|Posted", "P8|South|800|08 Jan 2024", "P9|South|900|09 Jan 2024", "P10|South|1000|10 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
     End Sub
+
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_IsNotLike_WritesTheRowsOfTheOtherValues()
+        Dim a = Book()
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Region"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is not like"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "South"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Region|Amount|Posted", "P1|North|100|01 Jan 2024", "P2|North|200|02 Jan 2024", "P3|North|300|03 Jan 2024", "P4|North|400|04 Jan 2024"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+
+    ''' <summary>Two fields leave no third column to pick; choosing the other field for condition 1 still works.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_OnASheetOfTwoFields_TakesTheSecondFieldForCondition1()
+        Dim a = Settled(New AddIn({"Party", "Amount"}, {"P1", 100}, {"P2", 200}, {"P3", 300}))
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is greater than"
+                    AddIn.Ctl(Of TextBox)(f, "tb_Con1").Text = "150"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond1").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Amount", "P2|200", "P3|300"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
+
+    ''' <summary>Condition 2 compares Amount with another column, one whose name has a space.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Exceptions_ComparesWithAColumnWhoseNameHasASpace()
+        Dim a = Settled(New AddIn({"Party", "Amount", "Credit Limit"}, {"P1", 100, 150}, {"P2", 200, 150}, {"P3", 300, 500}))
+        a.Press("Mnu_Sampl_Exceptions", OnlyTo("Frm_ExceptionReport",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column1").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Value1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action1").SelectedItem = "Is not blank"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_and1").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_column2").SelectedItem = "Amount"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_Column2").Checked = True
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Action2").SelectedItem = "Is greater than"
+                    AddIn.Ctl(Of ComboBox)(f, "cmb_Con2").SelectedItem = "Credit Limit"
+                    AddIn.Ctl(Of RadioButton)(f, "rbtn_DSecond2").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub))
+        Assert.Equal({"Party|Amount|Credit Limit", "P2|200|150"}, SheetRows(a, "Exceptions_Sampling"))
+    End Sub
     ''' <summary>Sampling hides the details/summary choice and keeps the summary: the listed values grouped, with the
     ''' statistics of the numeric field chosen.</summary>
     <Fact>
