@@ -143,7 +143,7 @@ Partial Public Class Frm_AppendFiles
                         Try
                             ' SpecialCells throws when no blanks exist, and the Catch then skips
                             ' the fill-down.
-                            Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
+                            Globals.ThisAddIn.Application.Intersect(rng1, Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks)).Select()
                             Globals.ThisAddIn.Application.Selection.ClearContents()
                             ' Each blank takes the value of the cell above it, so labels fill down
                             ' through their block from top to bottom.

@@ -207,7 +207,7 @@ Partial Public Class Frm_AppendFiles
 
                     ' SpecialCells throws when no blank cell exists, and the Catch then skips the
                     ' fill.
-                    Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks).Select()
+                    Globals.ThisAddIn.Application.Intersect(tRng1, Globals.ThisAddIn.Application.Selection.SpecialCells(Excel.XlCellType.xlCellTypeBlanks)).Select()
 
                     Globals.ThisAddIn.Application.Selection.ClearContents()
 

@@ -311,15 +311,15 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                 ' All blanks get "=R[-1]C" in one step, so a run of blanks chains
                                 ' down from the last value above it. SpecialCells raises an error
                                 ' when there are no blanks, and the Catch then skips this column.
-                                Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks).Select()
+                                Globals.ThisAddIn.Application.Intersect(PasterRange, Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks)).Select()
                                 Globals.ThisAddIn.Application.Selection.ClearContents()
                                 Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
-                                With PasterRange
-                                    ' Writing Value back over itself turns the formulas into
-                                    ' constants, so the filled cells no longer depend on the cells
-                                    ' above them.
-                                    .Value = PasterRange.Value
-                                End With
+                                ' Writing Value back over itself turns the fill formulas into
+                                ' constants, so the filled cells no longer depend on the cells
+                                ' above them.
+                                For Each ar As Range In Globals.ThisAddIn.Application.Selection.Areas
+                                    ar.Value = ar.Value
+                                Next
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = OrgNumFormat
                                 Globals.ThisAddIn.Application.Cells(1, 1).select()
                             Catch ex As Exception
@@ -709,12 +709,12 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             PasterRange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(BlankEmptyRowNo, rowCount), Globals.ThisAddIn.Application.Cells(lastRow1, rowCount))
                             PasterRange.Select()
                             Try
-                                Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks).Select()
+                                Globals.ThisAddIn.Application.Intersect(PasterRange, Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks)).Select()
                                 Globals.ThisAddIn.Application.Selection.ClearContents()
                                 Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
-                                With PasterRange
-                                    .Value = PasterRange.Value
-                                End With
+                                For Each ar As Range In Globals.ThisAddIn.Application.Selection.Areas
+                                    ar.Value = ar.Value
+                                Next
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = OrgNumFormat
                                 Globals.ThisAddIn.Application.Cells(1, 1).select()
                             Catch ex As Exception

@@ -355,7 +355,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                     Try
                                         ' SpecialCells raises an error when the range has no
                                         ' blanks; the catch then leaves the column unchanged.
-                                        Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks).Select()
+                                        Globals.ThisAddIn.Application.Intersect(sa, Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks)).Select()
                                         Globals.ThisAddIn.Application.Selection.ClearContents()
                                         ' One R1C1 formula written to all selected blanks makes
                                         ' each refer to the cell directly above, so a run of
@@ -363,10 +363,12 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                         ' "X" with D4 and D5 blank gives D4 "=D3" and D5 "=D4",
                                         ' both showing "X".
                                         Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
-                                        ' Writing the range's values back over itself turns the
-                                        ' formulas into constants, so later changes above no
+                                        ' Writing the filled cells' values back over themselves turns
+                                        ' the fill formulas into constants, so later changes above no
                                         ' longer alter them.
-                                        sa.Value = sa.Value
+                                        For Each ar As Excel.Range In Globals.ThisAddIn.Application.Selection.Areas
+                                            ar.Value = ar.Value
+                                        Next
                                         ' The selection is still the former blanks, so only they
                                         ' get the saved number format.
                                         Globals.ThisAddIn.Application.Selection.NumberFormat = Numformat
@@ -814,10 +816,12 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                 End With
                                 sa.Select()
                                 Try
-                                    Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks).Select()
+                                    Globals.ThisAddIn.Application.Intersect(sa, Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks)).Select()
                                     Globals.ThisAddIn.Application.Selection.ClearContents()
                                     Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
-                                    sa.Value = sa.Value
+                                    For Each ar As Excel.Range In Globals.ThisAddIn.Application.Selection.Areas
+                                        ar.Value = ar.Value
+                                    Next
                                     Globals.ThisAddIn.Application.Selection.NumberFormat = Numformat
                                     Globals.ThisAddIn.Application.Cells(1, 1).select()
                                 Catch ex As Exception
