@@ -344,6 +344,27 @@ Public Class Investigate2Tests
                      Enumerable.Range(1, 8).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 4).Value).ToArray())
     End Sub
 
+    ''' <summary>A first sheet of one data row: only the label column is filled down, a blank cell of the data stays blank.</summary>
+    <Fact>
+    Public Sub Mnu_Appand_OneRowFirstSheet_FillsOnlyTheLabelColumn()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Rates"
+        ws.Range("A1:C3").Value = New Object(,) {{"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", Nothing, 20}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_Appand",
+                Dialog("Frm_AppendFiles", Sub(f)
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "ChkLB_AppendFiles"), "Rates")
+                                              Click(f, "buttonOK")
+                                          End Sub), none, none, none)
+        Dim res = SheetNamed(a, "AppendFiles")
+        Assert.Equal({"Sheet1|Acme|North|100", "Rates|Delta|East|10", "Rates|Acme||20"},
+                     Enumerable.Range(2, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(res.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_UnmatchedColumn_AppendsWithTheColumnsOfBothSheets()
         Dim a = TwoSheets({"Party", "Amount", "Note"}, {"Delta", 10, "late"}, {"Acme", 20, "ok"})

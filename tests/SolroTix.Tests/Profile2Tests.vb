@@ -249,6 +249,21 @@ Public Class Profile2Tests
         Assert.Equal({"Code", "IN,MH,Pune", "IN,KA", "US"}, Column(a, 1, a.Excel.ActiveWorkbook.Worksheets("Sheet1")))
     End Sub
 
+    ''' <summary>One data row split into rows: the new row gets only the ticked column filled from above.</summary>
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_IntoRowsOfOneDataRowFillsOnlyTheTickedColumn()
+        Dim a As New AddIn({"Code", "Party", "Amount"}, {"IN,KA", "Acme", 100})
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Rows").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_SelectFillFromAboveCols"), "Party")
+                    Click(f, "btn_OK")
+                End Sub)
+        Assert.Equal({"IN,KA|IN|Acme|100", "|KA|Acme|"}, DataRows(a.Excel.ActiveWorkbook.Worksheets("Sheet1_c")))
+    End Sub
+
     <Fact>
     Public Sub Mnu_By_DateTime_AddsDateAndTimeColumnsNextToTheInput()
         Dim a As New AddIn({"Party", "Stamp", "Amount"}, {"Acme", #2024-01-05 14:30:00#, 100}, {"Bolt", #2024-02-06 08:15:30#, 50})
