@@ -159,6 +159,44 @@ Public Class StatisticsTests
         Assert.Equal({"Acme|10", "Cyan|30", "Dyne|", "Acme|0"}, sample.Skip(1).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
     End Sub
 
+    ''' <summary>Clicking the date column's header on the extraction result counts its dates per month, also under a
+    ''' locale whose month names are not English (de-DE).</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Statistics_DateHeaderOfTheExtractionCountsTheMonthsUnderAGermanLocale()
+        Dim a = Book()
+        Dim stat As String = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Sampl_Statistics", Answers(
+                    Sub(f)
+                        Check(f, "cb_NNumberPositive")
+                        Click(f, "btn_Ok")
+                    End Sub,
+                    WhenLoaded(Sub(f)
+                                   AddIn.Ctl(Of ComboBox)(f, "cb_SelectSamplingCol").SelectedItem = "Amount"
+                                   AddIn.Ctl(Of Button)(f, "btn_Sampling").PerformClick()
+                               End Sub),
+                    Sub(f)
+                        AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("SamplingSize").Value = "5" ' No. of Positive Records
+                        Click(f, "ExtractButton")
+                    End Sub,
+                    Sub(f)
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+                        Dim header As New DataGridViewCellMouseEventArgs(g.Columns("Booked").Index, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                        g.GetType().GetMethod("OnColumnHeaderMouseClick", flags).Invoke(g, {header})
+                        stat = CType(f.GetType().GetProperty("lblRecords", flags).GetValue(f), ToolStripStatusLabel).Text
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(stat IsNot Nothing, "no extraction result; messages: " & String.Join(" / ", a.Messages))
+        ' The positive amounts are Acme's of 5 Jan and Cyan's of 9 Mar.
+        Assert.Contains("Populations in Jan: 1    Feb:     March: 1    April: ", stat)
+    End Sub
+
     ''' <summary>The null-value row of a date field samples the records whose date is blank; with the number type ticked
     ''' but no number field, the export still adds the date sheet.</summary>
     <Fact>
