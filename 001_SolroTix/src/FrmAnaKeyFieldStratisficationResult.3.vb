@@ -117,32 +117,32 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         If length = 0 Then
                             ' Replace with count 1 turns only the first WHERE of the shared
                             ' condition into AND, so it can follow this branch's own WHERE.
-                            wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         Else
-                            wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         End If
 
                     Else
                         If length = 0 Then
-                            wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         Else
-                            wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         End If
                     End If
                     If LCase(gReFirstFld) = LCase(gReSecFld) Then
                         If length = 0 Then
                             ' Values below the first lower bound form their own row, which assumes
                             ' the bounds are in ascending order.
-                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         Else
-                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         End If
 
                     Else
                         If length = 0 Then
-                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         Else
-                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " Union all"
+                            wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " Union all"
                         End If
                     End If
 
@@ -152,13 +152,13 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             ' as many entries as gLowerBound.
                             For i = 0 To gLowerBound.Count - 1
                                 Dim b = i + 1
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull([" & LabelIndex.Text & "])  " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull([" & LabelIndex.Text & "])  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " union all"
                             Next
 
                         Else
                             For i = 0 To gLowerBound.Count - 1
                                 Dim b = i + 1
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " union all"
                             Next
                         End If
                         If gReGroupBy = Nothing Then
@@ -167,12 +167,12 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                                 ' band. With no bands this index is -1 and the outer Catch closes
                                 ' the form. The ")t" closes the subquery opened by "FROM (" in
                                 ' stinser.
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             Else
                                 ' Ordering uses characters 8-9 of the label: "Strata 12 >=..."
                                 ' gives 12 and "Strata 3 >=..." gives 3. "Blanks", "Lower Bound"
                                 ' and "Upper Bound" give 0, so they sort ahead of the strata.
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             End If
 
                         Else
@@ -180,9 +180,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             ' columns; here it is trimmed because the comma is written explicitly.
                             gReGroupBy = gReGroupBy.TrimEnd(",")
                             If length = 0 Then
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & ")t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & ")t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
                             Else
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " )t  GROUP BY " & gReGroupBy & ", t.range1 order by val(mid(t.range1,8,2))"
                             End If
 
                         End If
@@ -193,28 +193,28 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         If length = 0 Then
                             For i = 0 To gLowerBound.Count - 1
                                 Dim b = i + 1
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " union all"
                             Next
 
                         Else
                             For i = 0 To gLowerBound.Count - 1
                                 Dim b = i + 1
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & "  " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " union all"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & b & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " union all"
                             Next
                         End If
                         If gReGroupBy = Nothing Then
                             If length = 0 Then
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & ")t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & ")t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             Else
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
                             End If
                         Else
                             If length = 0 Then
                                 ' Here gReGroupBy still ends with a comma, which separates it from
                                 ' t.range1 in the GROUP BY.
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", , , 1) & ")t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and isnull([" & LabelIndex.Text & "]) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & ")t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
                             Else
-                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", , , 1) & " )t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
+                                wherecondBis = wherecondBis & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " and [" & LabelIndex.Text & "]=" & CBOKeyFieldValueCoversion & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " )t  GROUP BY " & gReGroupBy & " " & "t.range1 order by val(mid(t.range1,8,2))"
                             End If
 
                         End If

@@ -42,24 +42,24 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                     If LCase(CelValue) = LCase("Blanks") Then
                         If gReGroupBy = Nothing Then
                             ' The stored condition begins with WHERE. Replacing it with "and" lets
-                            ' it follow this WHERE clause, and every "WHERE" in it is replaced the
-                            ' same way.
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ") & " and " & KeyFilter
+                            ' it follow this WHERE clause. Only that first "WHERE" is replaced,
+                            ' so a WHERE in a text value stays.
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " and " & KeyFilter
                         Else
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ") & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ") & " and " & KeyFilter
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1) & " and " & KeyFilter
                         End If
                     ElseIf LCase(CelValue) = LCase("Lower Bound") Then
                         If gReGroupBy = Nothing Then
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " < " & gmin & " " & Replace(gReActualcond, "WHERE", " and ") & "  and " & KeyFilter
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " < " & gmin & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  and " & KeyFilter
                         Else
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " < " & gmin & " " & Replace(gReActualcond, "WHERE", " and ") & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ") & " and " & KeyFilter
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " < " & gmin & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1) & " and " & KeyFilter
                         End If
                     ElseIf CelValue = "Upper Bound" Then
                         Dim Cntt As Integer = gUpperBound.Count - 1
                         If gReGroupBy = Nothing Then
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ") & "  and " & KeyFilter
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  and " & KeyFilter
                         Else
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ") & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ") & " and " & KeyFilter
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1) & " and " & KeyFilter
                         End If
                     Else
                         ' Band labels are parsed by their characters. ">= 100 to <= 200" loses its
@@ -76,9 +76,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         Dim Spstr1 = CelValue.Split("<")
                         Dim bfin = Spstr1(1)
                         If gReGroupBy = Nothing Then
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & afin & " and " & gReFirstFld & " <=" & bfin & " " & Replace(gReActualcond, "WHERE", " and ") & "  and " & KeyFilter & ""
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & afin & " and " & gReFirstFld & " <=" & bfin & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  and " & KeyFilter & ""
                         Else
-                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & afin & " and " & gReFirstFld & " <=" & bfin & " " & Replace(gReActualcond, "WHERE", " and ") & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ") & " and " & KeyFilter & ""
+                            strodbcSQL = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & afin & " and " & gReFirstFld & " <=" & bfin & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1) & " and " & KeyFilter & ""
                         End If
                     End If
                     ' A band whose query fails is reported and skipped, and the remaining bands are

@@ -180,13 +180,13 @@ Partial Public Class FrmAnalysisOutLiers
                 If Svr_sCAAT_Active = False Then
                     ' An empty group value matches empty-string rows and takes no parameters.
                     If CelValue.ToString = Nothing Then
-                        qryvarlue0 = "Select " & strFields & " from [" & tabname & "] WHERE " & gReSecFld & " = '' " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " " & gDGVcurrentValueGroupBy & " "
+                        qryvarlue0 = "Select " & strFields & " from [" & tabname & "] WHERE " & gReSecFld & " = '' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & " "
                     Else
                         ' Group value is inlined with single quotes doubled; the first field's
                         ' value goes in as the one positional "?" parameter, with Nothing sent as
                         ' DBNull. The filter's WHERE (any case) becomes " and " so it extends this
                         ' WHERE clause, e.g. "WHERE x>1" gives " and  x>1".
-                        qryvarlue0 = "Select " & strFields & " from [" & tabname & "] WHERE " & gReSecFld & "= '" & Replace(CelValue.ToString, "'", "''") & "' And " & gReFirstFld & "= ?" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " " & gDGVcurrentValueGroupBy & " "
+                        qryvarlue0 = "Select " & strFields & " from [" & tabname & "] WHERE " & gReSecFld & "= '" & Replace(CelValue.ToString, "'", "''") & "' And " & gReFirstFld & "= ?" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & " "
                         qryParams = New OleDbParameter() {New OleDbParameter("?", If(CelValue1 Is Nothing, DBNull.Value, CelValue1))}
                     End If
                 End If

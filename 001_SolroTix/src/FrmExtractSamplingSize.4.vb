@@ -354,7 +354,7 @@ Partial Public Class FrmExtractSamplingSize
                     End If
                     SqlString = "Select " & temp_Sel_Fld & " from [" & tabname & "]"
                     If Trim(Condition) <> "" Then
-                        SqlString = SqlString & " WHERE " & Condition & " " & Replace(gReActualcond, "WHERE", " and ")
+                        SqlString = SqlString & " WHERE " & Condition & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1)
                     Else
                         SqlString = SqlString & " " & gReActualcond
                     End If

@@ -47,9 +47,9 @@ Partial Public Class FrmResultForm
 
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue.ToString = Nothing Then
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
             Else
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "='" & QuoteLiteral(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "='" & QuoteLiteral(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
             End If
         ElseIf GFName = "SNumeric" Then
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
@@ -58,16 +58,16 @@ Partial Public Class FrmResultForm
             If LCase(CelValue) = LCase("Lower Bound") Then
 
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             ElseIf CelValue = "Upper Bound" Then
                 Dim Ubnd As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
 
                 End If
@@ -84,9 +84,9 @@ Partial Public Class FrmResultForm
                 tmqry = CelValue.Split("<")
                 Dim ed = tmqry(1)
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & strt & " and " & gReFirstFld & " <=" & ed & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & strt & " and " & gReFirstFld & " <=" & ed & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & strt & " and " & gReFirstFld & " <=" & ed & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= " & strt & " and " & gReFirstFld & " <=" & ed & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
 
                 End If
@@ -98,42 +98,42 @@ Partial Public Class FrmResultForm
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue = "Lower Bound" Then
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             Else
                 Dim gStr1 As String = CelValue.Substring(CelValue.Length - 1)
                 Dim gStr2 As String = QuoteLiteral(LCase(gStr1))
                 Dim gstr3 As String = QuoteLiteral(UCase(gStr1))
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & gStr2 & "' or left(" & gReFirstFld & ",1)='" & gstr3 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & gStr2 & "' or left(" & gReFirstFld & ",1)='" & gstr3 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & gStr2 & "' or left(" & gReFirstFld & ",1)='" & gstr3 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & gStr2 & "' or left(" & gReFirstFld & ",1)='" & gstr3 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             End If
         ElseIf GFName = "SDate" Then
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue = "Lower Bound" Then
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             ElseIf CelValue = "Upper Bound" Then
                 Dim Ubnd As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
                 End If
             ElseIf CelValue = "Blanks" Then
                 Dim Ubnd As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "" & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             Else
                 Dim tmqry
@@ -150,9 +150,9 @@ Partial Public Class FrmResultForm
                 tmqry = CelValue.Split("<")
                 Dim ed = QuoteLiteral(tmqry(1))
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & strt & "') and " & gReFirstFld & " <= CDate('" & ed & "') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & strt & "') and " & gReFirstFld & " <= CDate('" & ed & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & strt & "') and " & gReFirstFld & " <= CDate('" & ed & "')" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " >= CDate('" & strt & "') and " & gReFirstFld & " <= CDate('" & ed & "')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
                 End If
 
@@ -186,10 +186,10 @@ Partial Public Class FrmResultForm
                 strtDt = CelValue.Split("<")
                 CelValue = strtDt(1)
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
 
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
                 End If
             ElseIf CelValue.Contains("Upper Bound") Then
@@ -197,17 +197,17 @@ Partial Public Class FrmResultForm
                 CelValue = tmp1(1)
                 Dim Ubnd As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
                 End If
             ElseIf CelValue = "Blanks" Then
                 Dim Ubnd As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             Else
                 CelValue = CelValue.Replace("=", Nothing)
@@ -221,10 +221,10 @@ Partial Public Class FrmResultForm
 
                 If gReGroupBy = Nothing Then
 
-                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & strtDt1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & strtDt2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & strtDt1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & strtDt2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
 
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & strtDt1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & strtDt2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & strtDt1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & strtDt2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
 
                 End If
             End If
@@ -234,43 +234,43 @@ Partial Public Class FrmResultForm
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     Dim CelValue2 = DataGridView1.Rows(selRowNum).Cells(1).Value
                     If gReGroupBy = Nothing Then
-                        Qry = "Select * from [" & tabname & "] WHERE format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteLiteral(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                        Qry = "Select * from [" & tabname & "] WHERE format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteLiteral(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
 
-                        Qry = "Select * from [" & tabname & "] WHERE format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteLiteral(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                        Qry = "Select * from [" & tabname & "] WHERE format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteLiteral(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                     End If
                 Case "Day"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     If gReGroupBy = Nothing Then
 
 
-                        Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteLiteral(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                        Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteLiteral(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
 
-                        Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = CDATE('" & QuoteLiteral(CelValue) & "') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                        Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = CDATE('" & QuoteLiteral(CelValue) & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                     End If
                 Case "Year"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     If gReGroupBy = Nothing Then
-                        Qry = "Select * from [" & tabname & "] WHERE datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteLiteral(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                        Qry = "Select * from [" & tabname & "] WHERE datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteLiteral(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        Qry = "Select * from [" & tabname & "] WHERE datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteLiteral(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                        Qry = "Select * from [" & tabname & "] WHERE datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteLiteral(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                     End If
                 Case "Quarter"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     Dim CelValue2 = DataGridView1.Rows(selRowNum).Cells(1).Value
                     If gReGroupBy = Nothing Then
-                        Qry = "Select * from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteLiteral(CelValue) & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                        Qry = "Select * from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteLiteral(CelValue) & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        Qry = "Select * from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteLiteral(CelValue) & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                        Qry = "Select * from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteLiteral(CelValue) & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteLiteral(CelValue2) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                     End If
             End Select
         ElseIf GFName = "QuickSummarise" Then
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue.ToString = Nothing Then
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
             Else
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & CelValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & CelValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
 
             End If
 
@@ -300,9 +300,9 @@ Partial Public Class FrmResultForm
             End If
 
             If CelValue.ToString = Nothing Then
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
             Else
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & FValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & FValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
             End If
 
         ElseIf GFName = "Count" Then
@@ -315,9 +315,9 @@ Partial Public Class FrmResultForm
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("a")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("n")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
-                    Qry = "Select * from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare)
+                    Qry = "Select * from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare)
                 Else
-                    Qry = "Select * from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare)
+                    Qry = "Select * from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare)
 
                 End If
             End If
@@ -331,9 +331,9 @@ Partial Public Class FrmResultForm
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("a")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("n")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
-                    Qry = "Select * from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare)
+                    Qry = "Select * from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare)
                 Else
-                    Qry = "Select * from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare)
+                    Qry = "Select * from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare)
 
                 End If
             End If
@@ -369,12 +369,12 @@ Partial Public Class FrmResultForm
                 FValue2 = FVal2
             End If
             If gReGroupBy = Nothing Then
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " and " & gReSecFld & "=" & FValue2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & ""
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " and " & gReSecFld & "=" & FValue2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & ""
             Else
                 If gReActualcond = Nothing Then
-                    Qry = "Select * from [" & tabname & "]  WHERE " & gReFirstFld & "=" & Fvalue1 & " and " & gReSecFld & "=" & FValue2 & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "]  WHERE " & gReFirstFld & "=" & Fvalue1 & " and " & gReSecFld & "=" & FValue2 & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " and " & gReSecFld & "=" & FValue2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " and " & gReSecFld & "=" & FValue2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             End If
         ElseIf GFName = "SummarizeDuplicatesSingle" Then
@@ -397,12 +397,12 @@ Partial Public Class FrmResultForm
                 Fvalue1 = FVal1
             End If
             If gReGroupBy = Nothing Then
-                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & ""
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & ""
             Else
                 If gReActualcond = Nothing Then
-                    Qry = "Select * from [" & tabname & "]  WHERE " & gReFirstFld & "=" & Fvalue1 & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "]  WHERE " & gReFirstFld & "=" & Fvalue1 & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 Else
-                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, , vbTextCompare) & ""
+                    Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & Fvalue1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                 End If
             End If
 

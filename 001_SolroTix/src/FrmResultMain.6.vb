@@ -66,9 +66,9 @@ Partial Public Class FrmResultMain
 
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If (CelValue.ToString = Nothing) Then
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "='" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & gDGVcurrentValueGroupBy & ""
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "='" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & gDGVcurrentValueGroupBy & ""
             End If
         ElseIf GFName = "TopLastRecord" Then
             If gCFTopLastOptions = "Summary" Then
@@ -88,16 +88,16 @@ Partial Public Class FrmResultMain
             CelValue = CelValue.trim
             If LCase(CelValue) = LCase("Lower Bound") Then
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             ElseIf CelValue = "Upper Bound" Then
                 Dim j As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > " & gmax & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             Else
                 CelValue = CelValue.Replace("=", Nothing)
@@ -110,52 +110,52 @@ Partial Public Class FrmResultMain
                 Dim num2 As Object = sp2(1)
 
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= " & num1 & " and " & gReFirstFld & " <=" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= " & num1 & " and " & gReFirstFld & " <=" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= " & num1 & " and " & gReFirstFld & " <=" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= " & num1 & " and " & gReFirstFld & " <=" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             End If
         ElseIf GFName = "SCharacter" Then
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue = "Lower Bound" Then
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             Else
                 Dim substr As String = CelValue.Substring(CelValue.Length - 1)
                 Dim sbstlcase As String = QuoteSqlText(LCase(substr))
                 Dim sbstUcase As String = QuoteSqlText(UCase(substr))
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & sbstlcase & "' or left(" & gReFirstFld & ",1)='" & sbstUcase & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & sbstlcase & "' or left(" & gReFirstFld & ",1)='" & sbstUcase & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & sbstlcase & "' or left(" & gReFirstFld & ",1)='" & sbstUcase & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "] WHERE (left(" & gReFirstFld & ",1)='" & sbstlcase & "' or left(" & gReFirstFld & ",1)='" & sbstUcase & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             End If
         ElseIf GFName = "SDate" Then
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue = "Lower Bound" Then
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             ElseIf CelValue = "Upper Bound" Then
                 Dim aurw As Integer = gUpperBound.Count - 1
 
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
 
             ElseIf CelValue = "Blanks" Then
                 Dim aurw As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             Else
                 CelValue = CelValue.Replace("=", Nothing)
@@ -167,9 +167,9 @@ Partial Public Class FrmResultMain
                 Dim sp2 As Object = CelValue.Split("<")
                 Dim num2 As Object = sp2(1)
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= CDate('" & num1 & "') and " & gReFirstFld & " <= CDate('" & num2 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= CDate('" & num1 & "') and " & gReFirstFld & " <= CDate('" & num2 & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= CDate('" & num1 & "') and " & gReFirstFld & " <= CDate('" & num2 & "')" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " >= CDate('" & num1 & "') and " & gReFirstFld & " <= CDate('" & num2 & "')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             End If
         ElseIf GFName = "Ageing" Then
@@ -193,26 +193,26 @@ Partial Public Class FrmResultMain
                 Dim sp2 As Object = CelValue.Split("<")
                 CelValue = sp2(1)
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & UCase(Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text))
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & UCase(Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text))
                 End If
             ElseIf CelValue.Contains("Upper Bound") Then
                 Dim splitval As Object = CelValue.Split(">=")
                 CelValue = splitval(1)
                 Dim j As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "(DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & UCase(Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text))
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "(DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >" & CelValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & UCase(Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text))
                 End If
 
             ElseIf CelValue = "Blanks" Then
                 Dim j As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & UCase(Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text))
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & UCase(Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text))
                 End If
             Else
                 CelValue = CelValue.Replace("=", Nothing)
@@ -221,9 +221,9 @@ Partial Public Class FrmResultMain
                 Dim num1 As Object = splnum(0).Replace("and", "")
                 Dim num2 As Object = splnum(1)
                 If gReGroupBy = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & num1 & " and " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & num1 & " and " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & num1 & " and " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text) & ""
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & num1 & " and " & "DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & num2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
                 End If
             End If
         ElseIf GFName = "MIS" Then
@@ -232,31 +232,31 @@ Partial Public Class FrmResultMain
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     Dim gridfd As Object = DataGridView1.Rows(selRowNum).Cells(1).Value
                     If gReGroupBy = Nothing Then
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteSqlText(CelValue) & "'" & " and " & "datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteSqlText(CelValue) & "'" & " and " & "datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteSqlText(CelValue) & "'" & " and " & "datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text) & ""
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & QuoteSqlText(CelValue) & "'" & " and " & "datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
                     End If
                 Case "Day"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     If gReGroupBy = Nothing Then
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = CDATE('" & QuoteSqlText(CelValue) & "') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text) & ""
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = CDATE('" & QuoteSqlText(CelValue) & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
                     End If
                 Case "Year"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     If gReGroupBy = Nothing Then
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteSqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteSqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteSqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text) & ""
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & QuoteSqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
                     End If
                 Case "Quarter"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                     Dim gridfd As Object = DataGridView1.Rows(selRowNum).Cells(1).Value
                     If gReGroupBy = Nothing Then
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteSqlText(CelValue) & "' " & " and " & "datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteSqlText(CelValue) & "' " & " and " & "datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteSqlText(CelValue) & "' " & " and " & "datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text) & ""
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & QuoteSqlText(CelValue) & "' " & " and " & "datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & QuoteSqlText(gridfd) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
                     End If
                 Case "WeekDay"
                     Dim output As String = Nothing
@@ -302,9 +302,9 @@ Partial Public Class FrmResultMain
             str_list = str_list.TrimEnd("N")
             str_list = str_list.TrimEnd("A")
             If CelValue.ToString = Nothing Then
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & str_list & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & str_list & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & str_list & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & gDGVcurrentValueGroupBy & ""
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & str_list & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & gDGVcurrentValueGroupBy & ""
             End If
         ElseIf GFName = "KeySummarise" Then
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
@@ -335,9 +335,9 @@ Partial Public Class FrmResultMain
                 End If
             End If
             If CelValue.ToString = Nothing Then
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & cd & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " " & gDGVcurrentValueGroupBy & ""
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & cd & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & gDGVcurrentValueGroupBy & ""
             End If
         ElseIf GFName = "Count" Then
 
@@ -350,9 +350,9 @@ Partial Public Class FrmResultMain
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("a")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("n")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
-                    l = "Select " & gridfld & " from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             End If
         ElseIf GFName = "Total" Then
@@ -364,9 +364,9 @@ Partial Public Class FrmResultMain
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("a")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("n")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
-                    l = "Select " & gridfld & " from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]  WHERE " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "] " & gReActualcond & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             End If
 
@@ -416,12 +416,12 @@ Partial Public Class FrmResultMain
             End If
 
             If gReGroupBy = Nothing Then
-                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & cd & " and " & gReSecFld & "=" & d & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & cd & " and " & gReSecFld & "=" & d & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text)
             Else
                 If gReActualcond = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & "  WHERE " & gReFirstFld & "=" & cd & " and " & gReSecFld & "=" & d & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & "  WHERE " & gReFirstFld & "=" & cd & " and " & gReSecFld & "=" & d & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & cd & " and " & gReSecFld & "=" & d & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, -1, CompareMethod.Text)
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & cd & " and " & gReSecFld & "=" & d & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text)
                 End If
             End If
         ElseIf GFName = "SummarizeDuplicatesSingle" Then
@@ -493,16 +493,16 @@ Partial Public Class FrmResultMain
             If DataGridView1.CurrentCell.ColumnIndex = 1 Then
                 CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                 If CelValue.ToString = Nothing Then
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             ElseIf DataGridView1.CurrentCell.ColumnIndex = 2 Then
                 CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                 If CelValue.ToString = Nothing Then
-                    l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             End If
 

@@ -55,57 +55,57 @@ Partial Public Class FrmTopToLastXRecords
                     If gReMinVal = Nothing Then
                         If CelValue = Nothing Then
                             If gReIncrVal = "Bottom" Then
-                                Cel0Value = "Select  " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                Cel0Value = "Select  " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                             ElseIf gReIncrVal = "Top" Then
-                                Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                             End If
                         Else
                             If gReIncrVal = "Bottom" Then
-                                Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & "='" & CelValueText & "'  " + Replace(gReActualcond, "WHERE", " and ") + "Order By " + gReFirstFld + " Desc "
+                                Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & "='" & CelValueText & "'  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "Order By " + gReFirstFld + " Desc "
                             ElseIf gReIncrVal = "Top" Then
-                                Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & "='" & CelValueText & "' " + Replace(gReActualcond, "WHERE", " and ") + "   Order By " + gReFirstFld + " Asc"
+                                Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & "='" & CelValueText & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                             End If
                         End If
                     Else
                         If CelValue = Nothing Then
                             If IsDate(CelValue1) Then
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                                 End If
 
                             ElseIf IsNumeric(CelValue1) Then
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                                 End If
                             Else
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "='" & CelValue1Text & "'   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and  " & gReFirstFld & "='" & CelValue1Text & "'   Order By " + gReFirstFld + " Desc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "='" & CelValue1Text & "'   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ") + " "
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReMinVal & " is Null and " & gReFirstFld & "='" & CelValue1Text & "'   Order By " + gReFirstFld + " Asc" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                                 End If
                             End If
                         Else
                             If IsDate(CelValue1) Then
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + "    Order By " + gReFirstFld + " Desc"
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "    Order By " + gReFirstFld + " Desc"
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + "   Order By " + gReFirstFld + " Asc"
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue1Text & "',""dd/mm/yyyy"")   " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                                 End If
                             ElseIf IsNumeric(CelValue1) Then
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + "    Order By " + gReFirstFld + " Desc"
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "    Order By " + gReFirstFld + " Desc"
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + "   Order By " + gReFirstFld + " Asc"
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "=" & NumericLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                                 End If
                             Else
                                 If gReIncrVal = "Bottom" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue1Text & "'  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + "    Order By " + gReFirstFld + " Desc"
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue1Text & "'  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "    Order By " + gReFirstFld + " Desc"
                                 ElseIf gReIncrVal = "Top" Then
-                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue1Text & "'  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + "   Order By " + gReFirstFld + " Asc"
+                                    Cel0Value = "Select   " + selFlds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue1Text & "'  " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "   Order By " + gReFirstFld + " Asc"
                                 End If
                             End If
                         End If

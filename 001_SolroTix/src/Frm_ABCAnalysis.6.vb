@@ -80,41 +80,41 @@ Partial Public Class Frm_ABCAnalysis
                 If Svr_sCAAT_Active = False Then
                     If gRePeriodType = "Summary" Then
                         If CelValue.ToString = Nothing Then
-                            SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
-                                SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                             ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     ElseIf gRePeriodType = "Details" Then
 
                         If CelValue.ToString = Nothing Then
-                            SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     Else
                         If CelValue.ToString = Nothing Then
-                            SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                             Else
-                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                                SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     End If

@@ -27,6 +27,7 @@ Partial Public Class Frm_AgingAnalysisResult
     End Function
 
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Option Compare Text makes this match case-insensitive.
             If gRePeriodType = "Details" Then Exit Sub
@@ -59,13 +60,13 @@ Partial Public Class Frm_AgingAnalysisResult
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
                     ' The WHERE in gReActualcond is replaced with " and ", so the saved filter is
                     ' appended to this WHERE clause.
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 End If
             End If
             DrillDownResult(QryStr)
@@ -78,6 +79,7 @@ Partial Public Class Frm_AgingAnalysisResult
     ''' handlers belongs in all of them.
     ''' </summary>
     Private Sub DataGridView6_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView6.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -99,13 +101,13 @@ Partial Public Class Frm_AgingAnalysisResult
 
             If Not Svr_sCAAT_Active Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -119,6 +121,7 @@ Partial Public Class Frm_AgingAnalysisResult
     ''' handlers belongs in all of them.
     ''' </summary>
     Private Sub DataGridView7_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView7.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -140,13 +143,13 @@ Partial Public Class Frm_AgingAnalysisResult
 
             If Not Svr_sCAAT_Active Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FCol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 

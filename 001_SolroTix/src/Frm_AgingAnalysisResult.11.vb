@@ -25,6 +25,7 @@ Partial Public Class Frm_AgingAnalysisResult
     ''' change to one must be repeated in the other two.
     ''' </summary>
     Private Sub DataGridView8_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView8.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         ' Option Compare Text makes this comparison case-insensitive, so "details" also exits. An
         ' exception here is swallowed and the handler carries on.
         Try
@@ -62,18 +63,18 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' stripped, is in gCFNum. Listed fields are emitted as bare numbers and others as
                 ' escaped '...' literals.
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    ' Every "WHERE" in the stored filter, in any case, becomes " and ", so the
+                    ' The first "WHERE" in the stored filter, in any case, becomes " and ", so the
                     ' filter can be appended after the two equality tests. For example, with group
                     ' field [Region] = 3 and date field [InvDate] = 45000, the filter "WHERE [Amt]
                     ' > 0" yields "... where [Region] = 3 and [InvDate] = cdate(45000 )  and
                     ' [Amt] > 0 Order By [InvDate]".
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -84,6 +85,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
     End Sub
     Private Sub DataGridView9_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView9.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
 
@@ -109,13 +111,13 @@ Partial Public Class Frm_AgingAnalysisResult
             If gReGroupBy = Nothing Then MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
             If Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -127,6 +129,7 @@ Partial Public Class Frm_AgingAnalysisResult
     End Sub
 
     Private Sub DataGridView10_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
 
@@ -151,13 +154,13 @@ Partial Public Class Frm_AgingAnalysisResult
             If gReGroupBy = Nothing Then MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
             If Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & FirstFld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlText(CelValue1) & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 

@@ -61,9 +61,9 @@ Partial Public Class Frm_AgingAnalysisResult
 
             If Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    sSql1 = "Select " & grpby & " from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                    sSql1 = "Select " & grpby & " from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    sSql1 = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "]" & ",Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " Group By " & gReGroupBy & "," & gReFirstFld & ""
+                    sSql1 = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "]" & ",Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By " & gReGroupBy & "," & gReFirstFld & ""
                 End If
             End If
             Ds = New DataSet

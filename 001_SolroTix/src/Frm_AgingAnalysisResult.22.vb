@@ -70,9 +70,9 @@ Partial Public Class Frm_AgingAnalysisResult
 
             If Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    AccessCmd = "Select " & Fstring & " from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                    AccessCmd = "Select " & Fstring & " from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    AccessCmd = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " Group By " & gReGroupBy & "," & gReFirstFld & ""
+                    AccessCmd = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & P_Re1 & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By " & gReGroupBy & "," & gReFirstFld & ""
                 End If
 
             End If

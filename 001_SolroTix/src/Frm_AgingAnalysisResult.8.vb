@@ -311,6 +311,7 @@ Partial Public Class Frm_AgingAnalysisResult
     ''' first-field value (cell 1). It then passes that query to DrillDownResult.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Under Option Compare Text this also matches "details". A Nothing value compares as
             ' an empty string and does not throw.
@@ -352,17 +353,17 @@ Partial Public Class Frm_AgingAnalysisResult
                     ' Replacing WHERE with " and " appends the saved condition to the drill
                     ' filter. Example: "WHERE [Amt] > 0" becomes " and  [Amt] > 0". An empty
                     ' condition adds nothing.
-                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & ToNumericLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & ToNumericLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & ToNumericLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & ToNumericLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 Else
 
 
-                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SelectFields & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                 End If
 

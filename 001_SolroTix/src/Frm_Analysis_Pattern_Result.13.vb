@@ -316,7 +316,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             sSQL = sSQL & "Select 'C " & (i + 1) & ".1 To C " & (i + 1) & ".9' as C_Identifier" & GroupFld & ", " _
                 & "Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld, Sum (" & gReSecFld & ") As Sum_Sec_Fld " _
                 & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & Bounds(2 * i) & " and " & gReFirstFld & " <= " & Bounds(2 * i + 1) & " " _
-                & Replace(gReActualcond, "WHERE", " and ") & If(gReMinVal = Nothing, "", " Group By " & gReMinVal)
+                & Replace(gReActualcond, "WHERE", " and ", 1, 1) & If(gReMinVal = Nothing, "", " Group By " & gReMinVal)
         Next
         Ds = New DataSet
         Try

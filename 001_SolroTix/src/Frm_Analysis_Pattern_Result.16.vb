@@ -91,7 +91,7 @@ Partial Class Frm_Analysis_Pattern_Result
 
             ' All query parts are built only when Svr_sCAAT_Active is False. Otherwise every part
             ' stays Nothing, no query runs, and DataGridView1 keeps its earlier contents. The user
-            ' condition is spliced into each WHERE by turning every WHERE in it, in any letter
+            ' condition is spliced into each WHERE by turning its first WHERE, in any letter
             ' case, into " and ". For example, "WHERE Amt > 0" is appended as " and  Amt > 0".
             If Server_Connection.Svr_sCAAT_Active = False Then
                 'Updated on 02-Apr-2022
@@ -99,7 +99,7 @@ Partial Class Frm_Analysis_Pattern_Result
                        "Count (" & gReFirstFld & ") As Count_PS, " &
                        "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                        "Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] " &
-                       "Where (" & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
+                       "Where (" & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
 
                 ' Upperbound uses > and Lowerbound uses <, both against the smallest interval
                 ' minimum. So a row falls in neither if a field equals Ary_Min or Ary_Min1, or if
@@ -110,7 +110,7 @@ Partial Class Frm_Analysis_Pattern_Result
                        "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                        "Sum (" & gReSecFld & ") As Sum_Sec_Fld " &
                        "from [" & tabname & "] " &
-                       "Where (" & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
+                       "Where (" & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
 
                 ' These bounds are read when this text is built. So P_Re1 and P_Re2 here still
                 ' hold their values from before the loop below, which overwrites them for each
@@ -133,7 +133,7 @@ Partial Class Frm_Analysis_Pattern_Result
                        "And (" & gReSecFld & " not between " & S_Re5 & " AND " & S_Re6 & ") And (" & gReSecFld & " not between " & S_Re7 & " AND " & S_Re8 & ") " &
                        "And (" & gReSecFld & " not between " & S_Re9 & " AND " & S_Re10 & ") And (" & gReSecFld & " not between " & S_Re11 & " AND " & S_Re12 & ") " &
                        "And (" & gReSecFld & " not between " & S_Re13 & " AND " & S_Re14 & ") And (" & gReSecFld & " not between " & S_Re15 & " AND " & S_Re16 & ") " &
-                       "And (" & gReSecFld & " not between " & S_Re17 & " AND " & S_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
+                       "And (" & gReSecFld & " not between " & S_Re17 & " AND " & S_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
             End If
 
             Dim numi51 As Integer = 0
@@ -157,7 +157,7 @@ Partial Class Frm_Analysis_Pattern_Result
                             "Or (" & gReSecFld & " between " & S_Re5 & " and " & S_Re6 & ") or (" & gReSecFld & " between " & S_Re7 & " and " & S_Re8 & ") " &
                             "or (" & gReSecFld & " between " & S_Re9 & " and " & S_Re10 & ") or (" & gReSecFld & " between " & S_Re11 & " and " & S_Re12 & ") " &
                             "or (" & gReSecFld & " between " & S_Re13 & " and " & S_Re14 & ") or (" & gReSecFld & " between " & S_Re15 & " and " & S_Re16 & ") " &
-                            "or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
+                            "or (" & gReSecFld & " between " & S_Re17 & " and " & S_Re18 & ")) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Union All "
                 End If
                 ' & treats Nothing as an empty string. So when Svr_sCAAT_Active is True the text
                 ' becomes empty rather than Nothing, and the trims below do not throw.
@@ -523,49 +523,49 @@ Partial Class Frm_Analysis_Pattern_Result
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                          "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld " &
                                          "From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " &
-                                         gReSecFld & " >= " & S_Re1 & " And " & gReSecFld & " <= " & S_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " " &
+                                         gReSecFld & " >= " & S_Re1 & " And " & gReSecFld & " <= " & S_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " " &
                                          "Group By [" & gReMinVal & "] Union All " &
                                          "Select 'C " & numi + 1 & ".2' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                            "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                          "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld " &
                                              "From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " &
-                                             gReSecFld & " >= " & S_Re3 & " And " & gReSecFld & " <= " & S_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "] Union All " &
+                                             gReSecFld & " >= " & S_Re3 & " And " & gReSecFld & " <= " & S_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "] Union All " &
                                              "Select 'C " & numi + 1 & ".3' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re5 & " And " & gReSecFld & " <= " & S_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "] Union All Select " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re5 & " And " & gReSecFld & " <= " & S_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "] Union All Select " &
                                              "'C " & numi + 1 & ".4' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re7 & " And " & gReSecFld & " <= " & S_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re7 & " And " & gReSecFld & " <= " & S_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
                                              "Select 'C " & numi + 1 & ".5' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                              gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re9 & " And " & gReSecFld & " <= " & S_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
+                                              gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re9 & " And " & gReSecFld & " <= " & S_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
                                              "Select 'C " & numi + 1 & ".6' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re11 & " And " & gReSecFld & " <= " & S_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re11 & " And " & gReSecFld & " <= " & S_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
                                              "Select 'C " & numi + 1 & ".7' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re13 & " And " & gReSecFld & " <= " & S_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re13 & " And " & gReSecFld & " <= " & S_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
                                              "Select 'C " & numi + 1 & ".8' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re15 & " And " & gReSecFld & " <= " & S_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re15 & " And " & gReSecFld & " <= " & S_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]" & " Union All " &
                                              "Select 'C " & numi + 1 & ".9' As C_Identifier," & gReMinVal & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re17 & " And " & gReSecFld & " <= " & S_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]"
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re17 & " And " & gReSecFld & " <= " & S_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]"
                         Else
 
                             'Updated on 02-Apr-2022
@@ -574,49 +574,49 @@ Partial Class Frm_Analysis_Pattern_Result
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                          "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld " &
                                          "From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " &
-                                         gReSecFld & " >= " & S_Re1 & " And " & gReSecFld & " <= " & S_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " " &
+                                         gReSecFld & " >= " & S_Re1 & " And " & gReSecFld & " <= " & S_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " " &
                                          "Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                          "Select 'C " & numi + 1 & ".2' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                            "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                          "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld " &
                                              "From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " &
-                                             gReSecFld & " >= " & S_Re3 & " And " & gReSecFld & " <= " & S_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
+                                             gReSecFld & " >= " & S_Re3 & " And " & gReSecFld & " <= " & S_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                              "Select 'C " & numi + 1 & ".3' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re5 & " And " & gReSecFld & " <= " & S_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All Select " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re5 & " And " & gReSecFld & " <= " & S_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All Select " &
                                              "'C " & numi + 1 & ".4' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re7 & " And " & gReSecFld & " <= " & S_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re7 & " And " & gReSecFld & " <= " & S_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                              "Select 'C " & numi + 1 & ".5' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                              gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re9 & " And " & gReSecFld & " <= " & S_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
+                                              gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re9 & " And " & gReSecFld & " <= " & S_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                              "Select 'C " & numi + 1 & ".6' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re11 & " And " & gReSecFld & " <= " & S_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re11 & " And " & gReSecFld & " <= " & S_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                              "Select 'C " & numi + 1 & ".7' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re13 & " And " & gReSecFld & " <= " & S_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re13 & " And " & gReSecFld & " <= " & S_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                              "Select 'C " & numi + 1 & ".8' As C_Identifier," & gReMinVal & "," & gReGroupBy.TrimEnd(","c) & ", Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re15 & " And " & gReSecFld & " <= " & S_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re15 & " And " & gReSecFld & " <= " & S_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " Union All " &
                                              "Select 'C " & numi + 1 & ".9' As C_Identifier," & gReMinVal & ", " & gReGroupBy.TrimEnd(","c) & ",Count (" & gReFirstFld & ") As Count_PS, " &
                                              "Sum (" & gReFirstFld & ") As Sum_Pri_Fld," &
                                             "Sum (" & gReSecFld & ") As Sum_Sec_Fld, " &
                                              "Sum (" & gReFirstFld & " * " & gReSecFld & ") As Product_Pri_Sec_Fld From [" & tabname & "] where " &
-                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re17 & " And " & gReSecFld & " <= " & S_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, -1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " "
+                                             gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " And ( " & gReSecFld & " >= " & S_Re17 & " And " & gReSecFld & " <= " & S_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text) & " Group By [" & gReMinVal & "]," & gReGroupBy.TrimEnd(","c) & " "
                         End If
 
                         ' This is the same source selection as in the FreeInterval path, repeated

@@ -38,6 +38,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' as having no current cell, ends the handler with no message.
     ''' </summary>
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Option Compare Text makes this test case-insensitive. Its own Try keeps a failure
             ' here from blocking the drill-down.
@@ -59,8 +60,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                 SeleFiel = SeleFiel & "[" & gRESelFld_ToDis(k).ToString & "]" + ","
             Next
             SeleFiel = SeleFiel.TrimEnd(",")
-            ' Reads the current cell's row rather than e.RowIndex, so a header double-click uses
-            ' whichever row is current.
+            ' Reads the current cell's row rather than e.RowIndex; a header double-click has
+            ' already left the handler.
             CelValue = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(0).Value
             CelValue1 = Nothing
             CelValue1 = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value
@@ -80,13 +81,13 @@ Partial Public Class Frm_CharacterAnalysisResult
                         ' Replace follows Option Compare Text, so the active filter's WHERE in any
                         ' letter case becomes an AND that extends this condition; an empty filter
                         ' adds nothing.
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
                 End If
                 DrillDownResult(QryStr)
@@ -101,6 +102,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' Same drill-down as DataGridView5_CellDoubleClick, reading this grid's current row.
     ''' </summary>
     Private Sub DataGridView6_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView6.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
                 Exit Sub
@@ -128,13 +130,13 @@ Partial Public Class Frm_CharacterAnalysisResult
             Else
                 If Svr_sCAAT_Active = False Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
                 End If
                 DrillDownResult(QryStr)
@@ -149,6 +151,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     ''' Same drill-down as DataGridView5_CellDoubleClick, reading this grid's current row.
     ''' </summary>
     Private Sub DataGridView7_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView7.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
                 Exit Sub
@@ -177,13 +180,13 @@ Partial Public Class Frm_CharacterAnalysisResult
             Else
                 If Svr_sCAAT_Active = False Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber_10(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber_10(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & SeleFiel2 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "' " & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
                 End If
                 DrillDownResult(QryStr)

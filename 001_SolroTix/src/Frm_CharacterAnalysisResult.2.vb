@@ -79,17 +79,17 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    ' Replace turns each uppercase "WHERE" in gReActualcond into " and ", which
+                    ' Replace turns the first uppercase "WHERE" in gReActualcond into " and ", which
                     ' ANDs the user's filter onto the letter filter. gReActualcond must therefore
                     ' be empty or start with "WHERE". Replace uses a binary compare by default, so
                     ' a lowercase "where" is left as is.
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
                     ' Grouped mode returns the group field, the first field, and a count and sum
                     ' of gReSecFld per pair, ordered by the first field only. Brackets are
                     ' stripped from the alias, so a second field of "[Amount]" yields columns
                     ' named Count_Amount and Sum_Amount. Sum needs gReSecFld to be numeric.
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
 
@@ -160,9 +160,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -215,9 +215,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I')) " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I')) " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -273,9 +273,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -330,9 +330,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -387,9 +387,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -444,9 +444,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -501,9 +501,9 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet
@@ -562,9 +562,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                     ' The last stratum covers only Y and Z. A record whose first character is a
                     ' digit, a space, punctuation or a non-Latin letter falls into none of the
                     ' nine strata. It never appears in any tab or in the merged view.
-                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & str & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc"
                 Else
-                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sqlstring = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] " & "from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
                 Ds = New DataSet

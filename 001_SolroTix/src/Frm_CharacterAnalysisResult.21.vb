@@ -50,11 +50,11 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
 
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='a' or left(" & gReFirstFld & ",1)='A') Or (left(" & gReFirstFld & ",1)='b' or left(" & gReFirstFld & ",1)='B') Or (left(" & gReFirstFld & ",1)='c' or left(" & gReFirstFld & ",1)='C')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -105,10 +105,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='d' or left(" & gReFirstFld & ",1)='D') Or (left(" & gReFirstFld & ",1)='e' or left(" & gReFirstFld & ",1)='E') Or (left(" & gReFirstFld & ",1)='f' or left(" & gReFirstFld & ",1)='F'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -160,10 +160,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='g' or left(" & gReFirstFld & ",1)='G') Or (left(" & gReFirstFld & ",1)='h' or left(" & gReFirstFld & ",1)='H') Or (left(" & gReFirstFld & ",1)='i' or left(" & gReFirstFld & ",1)='I'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -214,10 +214,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='j' or left(" & gReFirstFld & ",1)='J') Or (left(" & gReFirstFld & ",1)='k' or left(" & gReFirstFld & ",1)='K') Or (left(" & gReFirstFld & ",1)='l' or left(" & gReFirstFld & ",1)='L'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -270,10 +270,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='m' or left(" & gReFirstFld & ",1)='M') Or (left(" & gReFirstFld & ",1)='n' or left(" & gReFirstFld & ",1)='N') Or (left(" & gReFirstFld & ",1)='o' or left(" & gReFirstFld & ",1)='O'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -325,10 +325,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='p' or left(" & gReFirstFld & ",1)='P') Or (left(" & gReFirstFld & ",1)='q' or left(" & gReFirstFld & ",1)='Q') Or (left(" & gReFirstFld & ",1)='r' or left(" & gReFirstFld & ",1)='R'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -380,10 +380,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='s' or left(" & gReFirstFld & ",1)='S') Or (left(" & gReFirstFld & ",1)='t' or left(" & gReFirstFld & ",1)='T') Or (left(" & gReFirstFld & ",1)='u' or left(" & gReFirstFld & ",1)='U')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -435,10 +435,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='v' or left(" & gReFirstFld & ",1)='V') Or (left(" & gReFirstFld & ",1)='w' or left(" & gReFirstFld & ",1)='W') Or (left(" & gReFirstFld & ",1)='x' or left(" & gReFirstFld & ",1)='X'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If
@@ -490,10 +490,10 @@ Partial Public Class Frm_CharacterAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z')) " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & " Asc "
+                    sql = "Select " & Querystring & " from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z')) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & " Asc "
 
                 Else
-                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z'))  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
+                    sql = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE ((left(" & gReFirstFld & ",1)='y' or left(" & gReFirstFld & ",1)='Y') Or (left(" & gReFirstFld & ",1)='z' or left(" & gReFirstFld & ",1)='Z'))  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By " & gReGroupBy & "," & gReFirstFld & " Order By " & gReFirstFld & " Asc"
                 End If
 
             End If

@@ -255,6 +255,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Detail-level results have nothing further to open, so a double-click does nothing.
             If gRePeriodType = "Details" Then
@@ -293,13 +294,13 @@ Partial Public Class Frm_CharacterAnalysisResult
                     ' quoted with each ' doubled, so O'Neil becomes 'O''Neil'. Strings.Replace
                     ' compares case-sensitively by default, whatever Option Compare says. Example:
                     ' "WHERE [Year] = 2020" becomes " and  [Year] = 2020".
-                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = '" & CStr(CelValue1 & "").Replace("'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToSqlNumber(CelValue) & " and " & gReFirstFld & " = '" & CStr(CelValue1 & "").Replace("'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & CStr(CelValue & "").Replace("'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & CStr(CelValue & "").Replace("'", "''") & "' and " & gReFirstFld & " = " & ToSqlNumber(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & CStr(CelValue & "").Replace("'", "''") & "' and " & gReFirstFld & " = '" & CStr(CelValue1 & "").Replace("'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & fld1 & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & CStr(CelValue & "").Replace("'", "''") & "' and " & gReFirstFld & " = '" & CStr(CelValue1 & "").Replace("'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 

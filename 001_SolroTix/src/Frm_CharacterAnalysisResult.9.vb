@@ -33,6 +33,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If GlobalVariable1.gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -67,6 +68,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     End Sub
 
     Private Sub DataGridView3_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If GlobalVariable1.gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -101,6 +103,7 @@ Partial Public Class Frm_CharacterAnalysisResult
     End Sub
 
     Private Sub DataGridView4_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If GlobalVariable1.gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception

@@ -38,20 +38,20 @@ Partial Public Class Frm_ClusterAnalysisResult
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
 
                             QryStr = "Select " & ColList & ", 'C 5.1 to C 5.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = " _
-                                                         & CelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                                         & CelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReMinVal1) = True Then
 
                             QryStr = "Select " & ColList & ", 'C 5.1 to C 5.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = '" _
-                                                         & QuoteText(CelValue1) & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                                         & QuoteText(CelValue1) & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = False Then
                             QryStr = "Select " & ColList & ", 'C 5.1 to C 5.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & QuoteText(CelValue) & "' and [" & gReFirstFld & "] = " _
-                                                         & CelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                                         & CelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         Else
                             QryStr = "Select " & ColList & ", 'C 5.1 to C 5.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & QuoteText(CelValue) & "' and [" & gReFirstFld & "] = '" _
-                                                                                                         & QuoteText(CelValue1) & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                                                                                         & QuoteText(CelValue1) & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     ElseIf gCFClusterOptions = "Summary_FreeInterval" Then
                         If CelValue = "Upperbound" Then

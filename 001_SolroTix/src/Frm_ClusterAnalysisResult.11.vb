@@ -60,16 +60,16 @@ Partial Public Class Frm_ClusterAnalysisResult
                         CelValue1 = DataGridView6.Rows(DataGridView6.CurrentCell.RowIndex).Cells(1).Value
 
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = False Then
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         Else
-                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & ComOpt_Value & ", 'C 6.1 to C 6.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                         End If
 

@@ -41,14 +41,14 @@ Partial Public Class Frm_ClusterAnalysisResult
 
 
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = " & CelValue1 & "" & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = " & CelValue1 & "" & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf Not gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = '" & EscapeSqlLiteral(CelValue1) & "'" & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = '" & EscapeSqlLiteral(CelValue1) & "'" & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) And Not gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = '" & EscapeSqlLiteral(CelValue) & "' and [" & gReFirstFld & "] = " & CelValue1 & "" & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = '" & EscapeSqlLiteral(CelValue) & "' and [" & gReFirstFld & "] = " & CelValue1 & "" & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         Else
-                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = '" & EscapeSqlLiteral(CelValue) & "' and [" & gReFirstFld & "] = '" & EscapeSqlLiteral(CelValue1) & "'" & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & GroupbyFld & ", 'C 7.1 to C 7.9' As Type From [" & Tabname & "] where" & "   [" & gReMinVal1 & "] = '" & EscapeSqlLiteral(CelValue) & "' and [" & gReFirstFld & "] = '" & EscapeSqlLiteral(CelValue1) & "'" & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
 
 

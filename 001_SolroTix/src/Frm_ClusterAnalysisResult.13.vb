@@ -64,16 +64,16 @@ Partial Public Class Frm_ClusterAnalysisResult
                             ' gReActualcond has its WHERE turned into " and ", so the saved filter
                             ' is appended to the conditions already built.
                             QryStr = "Select " & DrillSelectFld & ", 'C 8.1 to C 8.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumCelValue & " and [" & gReFirstFld & "] = " & NumCelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ",
-                               1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                               1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReMinVal1) = True Then
                             QryStr = "Select " & DrillSelectFld & ", 'C 8.1 to C 8.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumCelValue & " and [" & gReFirstFld & "] = '" & SafeCelValue1 & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ",
-                               1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                               1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = False Then
                             QryStr = "Select " & DrillSelectFld & ", 'C 8.1 to C 8.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & SafeCelValue & "' and [" & gReFirstFld & "] = " & NumCelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ",
-                               1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                               1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                         Else
                             QryStr = "Select " & DrillSelectFld & ", 'C 8.1 to C 8.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & SafeCelValue & "' and [" & gReFirstFld & "] = '" & SafeCelValue1 & "'   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ",
-                               1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                               1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                         End If
                     ElseIf gCFClusterOptions = "Summary_FreeInterval" Then
                         ' Option Compare Text makes these label comparisons case-insensitive. The

@@ -26,14 +26,14 @@ Partial Public Class Frm_ClusterAnalysisResult
                     If gCFClusterOptions = "Details" Then
                         CelValue1 = DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = " & CelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = " & CelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf Not gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = '" & EscapeQuotes(CelValue1) & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & CelValue & " and [" & gReFirstFld & "] = '" & EscapeQuotes(CelValue1) & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) And Not gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & EscapeQuotes(CelValue) & "' and [" & gReFirstFld & "] = " & CelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & EscapeQuotes(CelValue) & "' and [" & gReFirstFld & "] = " & CelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         Else
-                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & EscapeQuotes(CelValue) & "' and [" & gReFirstFld & "] = '" & EscapeQuotes(CelValue1) & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & gtempcfillup & ", 'C 4.1 to C 4.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & EscapeQuotes(CelValue) & "' and [" & gReFirstFld & "] = '" & EscapeQuotes(CelValue1) & "'    " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     ElseIf gCFClusterOptions = "Summary_FreeInterval" Then
                         If CelValue = "Upperbound" Then

@@ -49,7 +49,7 @@ Public Class Frm_ClusterResult
             If i < Perc_Ary_StartVal.Count AndAlso i < Perc_Ary_EndVal.Count Then
                 Dim Keys As String = If(gCFClusterOptions = "Details", Grp & Fld, Grp)
                 If Keys <> Nothing Then Keys = Keys.TrimEnd(","c)
-                Dim Sql As String = "Select " & If(Keys = Nothing, "", Keys & ",") & "Count(" & Fld & ") As Count_PS,Round(Sum(" & Fld & "),2) As Sum_Pri_Fld,'C " & (i + 1) & "' As C_Identifier From [" & tabname & "] Where " & Fld & " >= ? And " & Fld & " <= ? " & Replace(gReActualcond, "WHERE", " and ") &
+                Dim Sql As String = "Select " & If(Keys = Nothing, "", Keys & ",") & "Count(" & Fld & ") As Count_PS,Round(Sum(" & Fld & "),2) As Sum_Pri_Fld,'C " & (i + 1) & "' As C_Identifier From [" & tabname & "] Where " & Fld & " >= ? And " & Fld & " <= ? " & Replace(gReActualcond, "WHERE", " and ", 1, 1) &
                     If(Keys = Nothing, "", " Group By " & Keys) & " Having Count(" & Fld & ") > 0" & If(Keys = Nothing, "", " Order By " & If(gCFClusterOptions = "Details", Fld, Keys))
                 Tables(i) = FillDataset(Sql, CommandType.Text, {New OleDbParameter("@Lower", CDbl(Perc_Ary_StartVal(i))), New OleDbParameter("@Upper", CDbl(Perc_Ary_EndVal(i)))}).Tables(0)
                 If Tables(i).Rows.Count > 0 Then Tables(9).Merge(Tables(i))

@@ -87,15 +87,15 @@ Partial Public Class Frm_MVF
 
                 If Not Server_Connection.Svr_sCAAT_Active Then
                     If CelValue.ToString = Nothing Then
-                        wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & "=" & ToSqlNumber(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                            wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & "=" & ToSqlNumber(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                         ElseIf gCFDate.Contains(gReFirstFld) Then
 
-                            wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"") = Format('" & CStr(CelValue).Replace("'", "''") & "',""dd/mm/yyyy"") " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                            wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"") = Format('" & CStr(CelValue).Replace("'", "''") & "',""dd/mm/yyyy"") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                         Else
-                            wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & "='" & CStr(CelValue).Replace("'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                            wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & "='" & CStr(CelValue).Replace("'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                         End If
                     End If
                 End If

@@ -13,6 +13,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' swallowed without a message.
     ''' </summary>
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         ' This check has its own Try so that a failure here falls through to the drill-down
         ' instead of ending the handler.
         Try
@@ -60,16 +61,16 @@ Partial Public Class Frm_Monthly_Analysis_Result
                         ' Replacing WHERE with " and " turns the report's saved filter into extra
                         ' conditions on this WHERE clause, so the detail rows match the same
                         ' filter as the summary.
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & NumericLiteral(CelValue1) & " " & ")" & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & NumericLiteral(CelValue1) & " " & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
 
                     ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & " " & NumericLiteral(CelValue1) & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & " " & NumericLiteral(CelValue1) & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
                     End If
                 End If
@@ -87,6 +88,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' Same steps as DataGridView5_CellDoubleClick, reading the row from DataGridView6.
     ''' </summary>
     Private Sub DataGridView6_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView6.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
 
@@ -115,14 +117,14 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Else
                 If Not Svr_sCAAT_Active Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & NumericLiteral(CelValue1) & " " & ")" & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & NumericLiteral(CelValue1) & " " & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
                     ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & " " & NumericLiteral(CelValue1) & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & " " & NumericLiteral(CelValue1) & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
                     Else
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
                     End If
                 End If
@@ -140,6 +142,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' Same steps as DataGridView5_CellDoubleClick, reading the row from DataGridView7.
     ''' </summary>
     Private Sub DataGridView7_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView7.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
 
@@ -168,14 +171,14 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Else
                 If Not Svr_sCAAT_Active Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & NumericLiteral(CelValue1) & " " & ")" & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & NumericLiteral(CelValue1) & " " & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
                     ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "" & NumericLiteral(CelValue) & "" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & " " & NumericLiteral(CelValue1) & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & " " & NumericLiteral(CelValue1) & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
                     Else
-                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ") & "  " & "Order By" & " " & gReFirstFld & ""
+                        QryStr = "Select " & SelFldfrmDis & "  From " & "[" & tabname & "]" & " " & "where " & "  " & gReGroupBy & " = " & "'" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & " " & "and" & " " & gReFirstFld & " = " & "cdate(" & "'" & Replace(Convert.ToString(CelValue1), "'", "''") & "'" & " " & ")" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "Order By" & " " & gReFirstFld & ""
 
                     End If
                 End If

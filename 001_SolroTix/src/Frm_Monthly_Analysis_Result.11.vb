@@ -10,6 +10,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView8_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView8.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Option Compare Text makes this comparison, and the tab-name checks below,
             ' case-insensitive. "Details" results have no drill-down.
@@ -43,13 +44,13 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' Columns listed in gCFNum are compared as invariant numeric literals. Other
                 ' columns are quoted, with embedded single quotes doubled.
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumber(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False) And (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ") & " " & " Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumber(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                 ElseIf (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False) Then
-                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumber(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & SlctAcdfld & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 

@@ -94,7 +94,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' index 12 is "All".
                 Dim Condition As String
                 If m < 12 Then
-                    Condition = " WHERE format(" & gReFirstFld & ",'mmm') = ? " & Replace(gReActualcond, "WHERE", " and ")
+                    Condition = " WHERE format(" & gReFirstFld & ",'mmm') = ? " & Replace(gReActualcond, "WHERE", " and ", 1, 1)
                 Else
                     Condition = " " & gReActualcond
                 End If

@@ -333,6 +333,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' The "Details" period type has no drill-down. The Try keeps an error while reading
             ' gRePeriodType from stopping the handler.
@@ -369,15 +370,15 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' values go in unquoted through ToNumericLiteral; text values are quoted with
                 ' every ' doubled.
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    ' Every "WHERE" in gReActualcond, in any case, becomes " and ", so the saved
+                    ' The first "WHERE" in gReActualcond, in any case, becomes " and ", so the saved
                     ' filter narrows this WHERE clause instead of opening a second one.
-                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & ToNumericLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & ToNumericLiteral(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = " & ToNumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & ToNumericLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & ToNumericLiteral(CelValue1) & " )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & T_Qry & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
 
             End If

@@ -15,6 +15,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' message.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
             ' Option Compare Text makes this check case-insensitive, so "details" also stops the
@@ -58,16 +59,16 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' Any other value is put in single quotes, with embedded quotes doubled. The four
                 ' branches cover each combination for the group and period columns.
                 If (gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    ' Replace turns every WHERE in gReActualcond, in any letter case, into " and
+                    ' Replace turns the first WHERE in gReActualcond, in any letter case, into " and
                     ' ", so the original filter chains onto the group and period conditions. An
                     ' empty condition adds nothing.
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericSqlValue(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericSqlValue(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf (Not gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')" & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')" & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf (gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (Not gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericSqlValue(CelValue1) & " )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericSqlValue(CelValue1) & " )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -82,6 +83,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' Same steps as DataGridView2_CellDoubleClick, reading the row from DataGridView3.
     ''' </summary>
     Private Sub DataGridView3_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
             If gRePeriodType = "Details" Then
@@ -109,13 +111,13 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
             If Not Svr_sCAAT_Active Then
                 If (gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericSqlValue(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericSqlValue(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf (Not gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')" & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')" & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf (gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (Not gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericSqlValue(CelValue1) & " )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericSqlValue(CelValue1) & " )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -130,6 +132,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     ''' Same steps as DataGridView2_CellDoubleClick, reading the row from DataGridView4.
     ''' </summary>
     Private Sub DataGridView4_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
             If gRePeriodType = "Details" Then
@@ -157,13 +160,13 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
             If Not Svr_sCAAT_Active Then
                 If (gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericSqlValue(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericSqlValue(CelValue1) & " ) " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf (Not gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')" & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericSqlValue(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')" & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf (gCFNum.Contains((gReFirstFld.Replace("[", "")).Replace("]", ""))) And (Not gCFNum.Contains((gReGroupBy.Replace("[", "")).Replace("]", ""))) Then
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericSqlValue(CelValue1) & " )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericSqlValue(CelValue1) & " )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & ColumnsSelect & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )" & " " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
 

@@ -84,11 +84,11 @@ Partial Public Class Frm_NumericAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gReGroupBy = Nothing Then
-                    sSqlQuery = "Select " & QryFld & " from [" & tabname & "] WHERE  " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & "<= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                    sSqlQuery = "Select " & QryFld & " from [" & tabname & "] WHERE  " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & "<= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                 Else
 
-                    sSqlQuery = "Select " & gReGroupBy & ", " & gReFirstFld & ", Count(" & gReFirstFld & ") as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "]," & "Sum(" & gReFirstFld & ") as [Sum_" & gReFirstFld.Replace("[", "").Replace("]", "") & "]" & " from [" & tabname & "] WHERE  " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & "<= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " Group By " & gReGroupBy & "," & gReFirstFld & " "
+                    sSqlQuery = "Select " & gReGroupBy & ", " & gReFirstFld & ", Count(" & gReFirstFld & ") as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "]," & "Sum(" & gReFirstFld & ") as [Sum_" & gReFirstFld.Replace("[", "").Replace("]", "") & "]" & " from [" & tabname & "] WHERE  " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & "<= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
 
 
                 End If

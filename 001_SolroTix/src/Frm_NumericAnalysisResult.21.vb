@@ -97,18 +97,18 @@ Partial Public Class Frm_NumericAnalysisResult
 
             If Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    ' Both bounds are inclusive. Every "WHERE" in gReActualcond, matched without
+                    ' Both bounds are inclusive. The first "WHERE" in gReActualcond, matched without
                     ' regard to case, becomes " and ", so the extra condition is appended to the
                     ' range filter. For example, bounds 100 and 500 with "WHERE [Qty] > 0" give
                     ' "... [Amt] >= 100 and [Amt] <= 500  and  [Qty] > 0".
-                    RE_Qry = "Select " & sSelFLD & " from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    RE_Qry = "Select " & sSelFLD & " from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                 Else
                     ' Grouping by the field itself as well as gReGroupBy gives one row per
                     ' distinct value within each group. The aliases strip brackets from the field
                     ' name, so "[Amt]" yields the columns [Count_Amt] and [Sum_Amt]. The "Count_"
                     ' prefix is what keeps the count column out of N2 formatting below.
-                    RE_Qry = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReFirstFld & ") as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReFirstFld & ") as [Sum_" & gReFirstFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
+                    RE_Qry = "Select " & gReGroupBy & "," & gReFirstFld & ", Count(" & gReFirstFld & ") as [Count_" & gReFirstFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReFirstFld & ") as [Sum_" & gReFirstFld.Replace("[", "").Replace("]", "") & "] from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group By " & gReGroupBy & "," & gReFirstFld & " "
                 End If
 
             End If

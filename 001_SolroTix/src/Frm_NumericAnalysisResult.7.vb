@@ -4,6 +4,7 @@ Partial Public Class Frm_NumericAnalysisResult
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Option Compare Text makes this match in any case. This Try only guards the check;
             ' any error in it falls through to the drill-down.
@@ -39,15 +40,15 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' gCFNum holds bare column names, so brackets are stripped before the lookup.
                 ' Numeric columns get unquoted literals; the other branches quote the cell value.
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    ' Appends the analysis filter by replacing every WHERE, in any case, with
+                    ' Appends the analysis filter by replacing the first WHERE, in any case, with
                     ' "and". For example, "WHERE [Amt] > 100" becomes " and  [Amt] > 100".
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
 
             End If
@@ -62,6 +63,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' Same drill-down as the DataGridView2 handler, applied to the row of DataGridView3.
     ''' </summary>
     Private Sub DataGridView3_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -83,13 +85,13 @@ Partial Public Class Frm_NumericAnalysisResult
             If Svr_sCAAT_Active = False Then
 
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
 
             End If
@@ -103,6 +105,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' Same drill-down as the DataGridView2 handler, applied to the row of DataGridView4.
     ''' </summary>
     Private Sub DataGridView4_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -123,13 +126,13 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             If Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = " & SqlNumberLiteral(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " & selcol & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CStr(CelValue & ""), "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CStr(CelValue1 & ""), "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
             DrillDownResult(QryStr)

@@ -40,6 +40,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' filter.
     ''' </summary>
     Private Sub DataGridView5_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Under Option Compare Text this matches "Details" in any case. Detail-level results
             ' are not drilled into.
@@ -75,13 +76,13 @@ Partial Public Class Frm_NumericAnalysisResult
                     ' The WHERE keyword in the active condition is replaced case-insensitively
                     ' with " and ", so the existing filter narrows the drill-down further. An
                     ' empty condition adds nothing.
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
             Call DrillDownResult(QryStr)
@@ -94,6 +95,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' Same drill-down as the DataGridView5 handler, reading the current row of DataGridView6.
     ''' </summary>
     Private Sub DataGridView6_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView6.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -116,13 +118,13 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             If Not Svr_sCAAT_Active Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
             Call DrillDownResult(QryStr)
@@ -135,6 +137,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' Same drill-down as the DataGridView5 handler, reading the current row of DataGridView7.
     ''' </summary>
     Private Sub DataGridView7_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView7.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then Exit Sub
         Catch ex As Exception
@@ -157,13 +160,13 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             If Not Svr_sCAAT_Active Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf Not (gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", ""))) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = " & NumericLiteral_8(CelValue) & " and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not (gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", ""))) Then
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = " & NumericLiteral_8(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + gsReSelect + "  From [" & tabname & "] where   " & gReGroupBy & " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = '" & Replace(CelValue1 & "", "'", "''") & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                 End If
             End If
             Call DrillDownResult(QryStr)

@@ -9,6 +9,7 @@ Partial Public Class Frm_NumericAnalysisResult
 #Region "Drill-Down"
 
     Private Sub DataGridView8_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView8.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         ' This check has its own Try, so a failure while reading gRePeriodType is swallowed and
         ' the drill-down still goes on.
         Try
@@ -48,16 +49,16 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' gCFNum is matched on bare names, so brackets are stripped first. Each of the two
                 ' fields gets a numeric or a quoted literal on its own, which gives four branches.
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    ' Every "WHERE" in the saved filter, in any case, becomes " and " so it chains
+                    ' The first "WHERE" in the saved filter, in any case, becomes " and " so it chains
                     ' onto this clause. For example "WHERE [Amt] > 100" becomes " and  [Amt] >
                     ' 100".
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace("" & CelValue1, "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace("" & CelValue1, "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & "'" & Replace("" & CelValue1, "'", "''") & "'  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & "'" & Replace("" & CelValue1, "'", "''") & "'  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -72,6 +73,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' Same drill-down as DataGridView8, reading this grid's current row.
     ''' </summary>
     Private Sub DataGridView9_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView9.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
                 Exit Sub
@@ -98,13 +100,13 @@ Partial Public Class Frm_NumericAnalysisResult
 
             If Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace("" & CelValue1, "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace("" & CelValue1, "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & "'" & Replace("" & CelValue1, "'", "''") & "'  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & "'" & Replace("" & CelValue1, "'", "''") & "'  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 End If
             End If
 
@@ -117,6 +119,7 @@ Partial Public Class Frm_NumericAnalysisResult
     ''' Same drill-down as DataGridView8, reading this grid's current row.
     ''' </summary>
     Private Sub DataGridView10_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView10.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
                 Exit Sub
@@ -143,13 +146,13 @@ Partial Public Class Frm_NumericAnalysisResult
 
             If Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 ElseIf Not gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace("" & CelValue1, "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & NumericSqlLiteral(CelValue) & " and " & gReFirstFld & " = '" & Replace("" & CelValue1, "'", "''") & "' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And Not gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & NumericSqlLiteral(CelValue1) & "  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 Else
-                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & "'" & Replace("" & CelValue1, "'", "''") & "'  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
+                    QryStr = "Select " & TmpField & "" & "  From [" & tabname & "] " & "where " & "  " & gReGroupBy & " = " & "'" & Replace("" & CelValue, "'", "''") & "'" & " and " & gReFirstFld & " = " & "'" & Replace("" & CelValue1, "'", "''") & "'  " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  " & "Order By " & gReFirstFld & ""
                 End If
             End If
 

@@ -58,91 +58,91 @@ Partial Public Class Frm_Pattern_Result
                     If gCFClusterOptions = "Summary_FreeInterval" Then
 
                         If CelValue = "Upperbound" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ")" & " and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ")" & " and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
 
                         ElseIf CelValue = "Lowerbound" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ")" & " and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ")" & " and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "OutOfRange" Then
 
 
-                            QryStr = "Select " & Val & " from [" & tabname & "] WHERE (" & gReFirstFld & " not between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReFirstFld & " not between " & P_Re3 & " AND " & P_Re4 & ") And (" & gReFirstFld & " not between " & P_Re5 & " AND " & P_Re6 & ") and (" & gReFirstFld & " not between " & P_Re7 & " AND " & P_Re8 & ") And (" & gReFirstFld & " not between " & P_Re9 & " AND " & P_Re10 & ") and (" & gReFirstFld & " not between " & P_Re11 & " AND " & P_Re12 & ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] WHERE (" & gReFirstFld & " not between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReFirstFld & " not between " & P_Re3 & " AND " & P_Re4 & ") And (" & gReFirstFld & " not between " & P_Re5 & " AND " & P_Re6 & ") and (" & gReFirstFld & " not between " & P_Re7 & " AND " & P_Re8 & ") And (" & gReFirstFld & " not between " & P_Re9 & " AND " & P_Re10 & ") and (" & gReFirstFld & " not between " & P_Re11 & " AND " & P_Re12 & ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
 
                         ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
 
                         ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
-                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & Val & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
 
                     ElseIf gCFClusterOptions = "Details" Then
 
                         If gReMinVal1 = Nothing Then
                             If CelValue = "C 4.1" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.2" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.3" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.4" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.5" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.6" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.7" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 4.8" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.9" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
                         Else
                             If CelValue = "C 4.1" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 4.2" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.3" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.4" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.5" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.6" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.7" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.8" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.9" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
 
                             End If
                         End If
@@ -150,45 +150,45 @@ Partial Public Class Frm_Pattern_Result
 
                     ElseIf gReMinVal1 = Nothing Then
                         If CelValue = "C 4.1" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.2" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.3" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.4" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.5" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.6" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.7" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.8" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.9" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         End If
                     Else
                         If CelValue = "C 4.1" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 4.2" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.3" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.4" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.5" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.6" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.7" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.8" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.9" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
 
                         End If
                     End If

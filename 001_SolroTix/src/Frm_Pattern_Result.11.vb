@@ -46,42 +46,42 @@ Partial Public Class Frm_Pattern_Result
                     If gCFClusterOptions = "Summary_FreeInterval" Then
                         If CelValue = "Upperbound" Then
 
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "Lowerbound" Then
 
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "OutOfRange" Then
 
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] WHERE (" & gReFirstFld & " not between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReFirstFld & " not between " & P_Re3 & " AND " & P_Re4 & ") And (" & gReFirstFld & " not between " & P_Re5 & " AND " & P_Re6 & ") and (" & gReFirstFld & " not between " & P_Re7 & " AND " & P_Re8 & ") And (" & gReFirstFld & " not between " & P_Re9 & " AND " & P_Re10 & ") and (" & gReFirstFld & " not between " & P_Re11 & " AND " & P_Re12 & ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] WHERE (" & gReFirstFld & " not between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReFirstFld & " not between " & P_Re3 & " AND " & P_Re4 & ") And (" & gReFirstFld & " not between " & P_Re5 & " AND " & P_Re6 & ") and (" & gReFirstFld & " not between " & P_Re7 & " AND " & P_Re8 & ") And (" & gReFirstFld & " not between " & P_Re9 & " AND " & P_Re10 & ") and (" & gReFirstFld & " not between " & P_Re11 & " AND " & P_Re12 & ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
-                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & S_ary & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         End If
 
@@ -89,62 +89,62 @@ Partial Public Class Frm_Pattern_Result
 
                         If gReMinVal1 = Nothing Then
                             If CelValue = "C 5.1" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.2" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.3" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.4" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.5" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.6" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.7" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.8" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.9" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
                         Else
 
                             If CelValue = "C 5.1" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.2" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
 
                             ElseIf CelValue = "C 5.3" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.4" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.5" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.6" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.7" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.8" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.9" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                             End If
                         End If
@@ -152,59 +152,59 @@ Partial Public Class Frm_Pattern_Result
                 Else
                     If gReMinVal1 = Nothing Then
                         If CelValue = "C 5.1" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.2" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.3" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.4" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.5" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.6" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.7" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.8" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.9" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                         End If
                     Else
                         If CelValue = "C 5.1" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.2" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.3" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.4" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.5" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.6" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.7" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.8" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 5.9" Then
-                            QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re9 & " And " & gReFirstFld & " <= " & P_Re10 & " and [" & gReMinVal1 & "] = '" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
 
                         End If
                     End If

@@ -56,12 +56,12 @@ Partial Public Class Frm_Pattern_Result
                         If CelValue = "Upperbound" Then
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] Where (" _
                                 & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " _
-                                    & Replace(gReActualcond, "WHERE", " and ") & " "
+                                    & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "Lowerbound" Then
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] Where (" _
                                 & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " _
-                                       & Replace(gReActualcond, "WHERE", " and ") & " "
+                                       & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "OutOfRange" Then
 
@@ -75,54 +75,54 @@ Partial Public Class Frm_Pattern_Result
                                   " And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ")" &
                                      " and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ")" &
                                    " And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " _
-                                    & Replace(gReActualcond, "WHERE", " and ") & " "
+                                    & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
 
                             QryStr = "Select " & strSelectedFields & " from [" & GlobalVariable1.tabname & "] where (" _
                                    & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " _
-                                  & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         End If
                     ElseIf gCFClusterOptions = "Details" Then
@@ -130,31 +130,31 @@ Partial Public Class Frm_Pattern_Result
 
                             If CelValue = "C 7.1" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.1' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.2" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.2' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.3" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.3' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.4" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.4' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.5" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.5' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.6" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.6' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.7" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.7' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.8" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.8' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.9" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.9' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
 
@@ -162,31 +162,31 @@ Partial Public Class Frm_Pattern_Result
 
                             If CelValue = "C 7.1" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.1' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.2" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.2' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.3" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.3' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.4" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.4' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.5" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.5' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.6" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.6' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.7" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.7' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.8" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.8' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.9" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.9' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
 
 
                             End If
@@ -199,31 +199,31 @@ Partial Public Class Frm_Pattern_Result
 
                             If CelValue = "C 7.1" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.1' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.2" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.2' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.3" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.3' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.4" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.4' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.5" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.5' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.6" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.6' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.7" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.7' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.8" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.8' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.9" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.9' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
 
@@ -231,31 +231,31 @@ Partial Public Class Frm_Pattern_Result
 
                             If CelValue = "C 7.1" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.1' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.2" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.2' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.3" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.3' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.4" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.4' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.5" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.5' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.6" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.6' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.7" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.7' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.8" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.8' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.9" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.9' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
 
                             End If
 

@@ -65,32 +65,32 @@ Partial Public Class Frm_Pattern_Result
                             ' replaced, so the stored condition can be appended to the built
                             ' clause. Upperbound uses strict > on both fields, so a value equal to
                             ' Ary_Min or Ary_Min1 matches neither this branch nor Lowerbound.
-                            QryStr = "Select " + Fld + " from [" & tabname & "] Where (" + gReFirstFld + " > " & Ary_Min & ") and (" + gReSecFld + " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] Where (" + gReFirstFld + " > " & Ary_Min & ") and (" + gReSecFld + " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "Lowerbound" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] Where (" + gReFirstFld + " < " & Ary_Min & ") and (" + gReSecFld + " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] Where (" + gReFirstFld + " < " & Ary_Min & ") and (" + gReSecFld + " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "OutOfRange" Then
                             ' A row counts as out of range only when gReFirstFld lies outside all
                             ' nine P_Re pairs. BETWEEN includes its ends, so a value equal to any
                             ' bound is not out of range.
-                            QryStr = "Select " + Fld + " from [" & tabname & "] WHERE (" + gReFirstFld + " not between " & P_Re1 & " AND " & P_Re2 & ") and (" + gReFirstFld + " not between " & P_Re3 & " AND " & P_Re4 & ") And (" + gReFirstFld + " not between " & P_Re5 & " AND " & P_Re6 & ") and (" + gReFirstFld + " not between " & P_Re7 & " AND " & P_Re8 & ") And (" + gReFirstFld + " not between " & P_Re9 & " AND " & P_Re10 & ") and (" + gReFirstFld + " not between " & P_Re11 & " AND " & P_Re12 & ") And (" + gReFirstFld + " not between " & P_Re13 & " AND " & P_Re14 & ") and (" + gReFirstFld + " not between " & P_Re15 & " AND " & P_Re16 & ") And (" + gReFirstFld + " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] WHERE (" + gReFirstFld + " not between " & P_Re1 & " AND " & P_Re2 & ") and (" + gReFirstFld + " not between " & P_Re3 & " AND " & P_Re4 & ") And (" + gReFirstFld + " not between " & P_Re5 & " AND " & P_Re6 & ") and (" + gReFirstFld + " not between " & P_Re7 & " AND " & P_Re8 & ") And (" + gReFirstFld + " not between " & P_Re9 & " AND " & P_Re10 & ") and (" + gReFirstFld + " not between " & P_Re11 & " AND " & P_Re12 & ") And (" + gReFirstFld + " not between " & P_Re13 & " AND " & P_Re14 & ") and (" + gReFirstFld + " not between " & P_Re15 & " AND " & P_Re16 & ") And (" + gReFirstFld + " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then
-                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " + Fld + " from [" & tabname & "] where (" + gReFirstFld + " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
 
                     ElseIf gCFClusterOptions = "Details" Then
@@ -102,23 +102,23 @@ Partial Public Class Frm_Pattern_Result
                             ' differs, so a changed label text must be changed in both the test
                             ' and the literal.
                             If CelValue = "C 8.1" Then
-                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.2" Then
-                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.3" Then
-                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.4" Then
-                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.5" Then
-                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.6" Then
-                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.7" Then
-                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.8" Then
-                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.9" Then
-                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
                         Else
@@ -127,23 +127,23 @@ Partial Public Class Frm_Pattern_Result
                                 ' by that column plus every selected field collapses identical
                                 ' rows into one. C_Identifier is a constant, so it does not need
                                 ' to appear in the Group By.
-                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.2" Then
-                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.3" Then
-                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.4" Then
-                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.5" Then
-                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.6" Then
-                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.7" Then
-                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.8" Then
-                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.9" Then
-                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
 
                             End If
                         End If
@@ -152,45 +152,45 @@ Partial Public Class Frm_Pattern_Result
                         ' nine labels are used, but the range is P_Re15 to P_Re16.
                         If gReMinVal1 = Nothing Then
                             If CelValue = "C 8.1" Then
-                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.2" Then
-                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.3" Then
-                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.4" Then
-                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.5" Then
-                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.6" Then
-                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.7" Then
-                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.8" Then
-                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.9" Then
-                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                             End If
                         Else
                             If CelValue = "C 8.1" Then
                                 ' Same filter and grouping as the Details branch, with the P_Re15
                                 ' to P_Re16 range.
-                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.2" Then
-                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.3" Then
-                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.4" Then
-                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.5" Then
-                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.6" Then
-                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.7" Then
-                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.8" Then
-                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.9" Then
-                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             End If
                         End If
                     End If

@@ -117,47 +117,47 @@ Partial Public Class Frm_Pattern_Result
                     sSQL = "Select 'C 1.1 To C 1.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 2.1 To C 2.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re3 & " and " & gReFirstFld & " <= " & P_Re4 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re3 & " and " & gReFirstFld & " <= " & P_Re4 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 3.1 To C 3.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re5 & " and " & gReFirstFld & " <= " & P_Re6 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re5 & " and " & gReFirstFld & " <= " & P_Re6 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 4.1 To C 4.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re7 & " and " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re7 & " and " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 5.1 To C 5.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re9 & " and " & gReFirstFld & " <= " & P_Re10 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re9 & " and " & gReFirstFld & " <= " & P_Re10 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 6.1 To C 6.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re11 & " and " & gReFirstFld & " <= " & P_Re12 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re11 & " and " & gReFirstFld & " <= " & P_Re12 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 7.1 To C 7.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re13 & " and " & gReFirstFld & " <= " & P_Re14 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re13 & " and " & gReFirstFld & " <= " & P_Re14 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 8.1 To C 8.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re15 & " and " & gReFirstFld & " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re15 & " and " & gReFirstFld & " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Union All " _
                         & "Select 'C 9.1 To C 9.9' as C_Identifier, " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re17 & " and " & gReFirstFld & " <= " & P_Re18 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re17 & " and " & gReFirstFld & " <= " & P_Re18 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " "
 
                 Else
@@ -165,55 +165,55 @@ Partial Public Class Frm_Pattern_Result
                     sSQL = "Select 'C 1.1 To C 1.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re1 & " and " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & " Union All " _
                         & "Select 'C 2.1 To C 2.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re3 & " and " & gReFirstFld & " <= " & P_Re4 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re3 & " and " & gReFirstFld & " <= " & P_Re4 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 3.1 To C 3.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re5 & " and " & gReFirstFld & " <= " & P_Re6 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re5 & " and " & gReFirstFld & " <= " & P_Re6 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 4.1 To C 4.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re7 & " and " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re7 & " and " & gReFirstFld & " <= " & P_Re8 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 5.1 To C 5.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re9 & " and " & gReFirstFld & " <= " & P_Re10 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re9 & " and " & gReFirstFld & " <= " & P_Re10 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 6.1 To C 6.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re11 & " and " & gReFirstFld & " <= " & P_Re12 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re11 & " and " & gReFirstFld & " <= " & P_Re12 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 7.1 To C 7.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re13 & " and " & gReFirstFld & " <= " & P_Re14 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re13 & " and " & gReFirstFld & " <= " & P_Re14 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 8.1 To C 8.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re15 & " and " & gReFirstFld & " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re15 & " and " & gReFirstFld & " <= " & P_Re16 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1 & " " _
                         & "Union All " _
                         & "Select 'C 9.1 To C 9.9' as C_Identifier," & gReMinVal & ", " _
                         & "Count (" & gReFirstFld & ") As Count_PS, " _
                         & "Sum (" & gReFirstFld & ") As Sum_Pri_Fld " _
-                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re17 & " and " & gReFirstFld & " <= " & P_Re18 & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                        & "from [" & tabname & "] WHERE " & gReFirstFld & " >= " & P_Re17 & " and " & gReFirstFld & " <= " & P_Re18 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                         & " Group By " & gReMinVal1
 
                 End If

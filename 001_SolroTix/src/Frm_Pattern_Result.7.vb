@@ -68,11 +68,11 @@ Partial Public Class Frm_Pattern_Result
                     If CelValue = "Upperbound" Then
                         QryStr = "Select " & Timp & " from [" & tabname &
                                "] Where (" & gReFirstFld & " > " & Ary_Min & ") and (" &
-                                 gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                 gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "Lowerbound" Then
                         QryStr = "Select " & Timp & " from [" & tabname &
                                  "] Where (" & gReFirstFld & " < " & Ary_Min & ") and (" &
-                                  gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "OutOfRange" Then
                         ' This returns rows lying in none of the nine bands. NOT BETWEEN excludes
                         ' both endpoints, so a value equal to a band bound counts as inside that
@@ -87,29 +87,29 @@ Partial Public Class Frm_Pattern_Result
                                   ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 &
                                   ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 &
                                   ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 &
-                                  ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                  ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re1 & " - " & P_Re2 & "" Then 'Range-1
                         ' The expected label is rebuilt from the same bounds, e.g. P_Re1 = 0 and
                         ' P_Re2 = 100 give "C 0 - 100". The grid text must match that form
                         ' exactly, case aside. If two bands share bounds, the first matching
                         ' branch wins. BETWEEN includes both ends.
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re1 & " AND " & P_Re2 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re3 & " - " & P_Re4 & "" Then 'Range-2
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re3 & " AND " & P_Re4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re5 & " - " & P_Re6 & "" Then 'Range-3
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re5 & " AND " & P_Re6 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re7 & " - " & P_Re8 & "" Then 'Range-4
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re7 & " AND " & P_Re8 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re9 & " - " & P_Re10 & "" Then 'Range-5
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re9 & " AND " & P_Re10 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re11 & " - " & P_Re12 & "" Then 'Range-6
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re11 & " AND " & P_Re12 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re13 & " - " & P_Re14 & "" Then 'Range-7
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re13 & " AND " & P_Re14 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re15 & " - " & P_Re16 & "" Then 'Range-8
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re15 & " AND " & P_Re16 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf CelValue = "C " & P_Re17 & " - " & P_Re18 & "" Then 'Range-9
-                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & Timp & " from [" & tabname & "] where (" & gReFirstFld & " BETWEEN " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 ElseIf gCFClusterOptions = "Details" Then
                     ' Without a grouping column, the band is the only extra condition. With one,
@@ -120,46 +120,46 @@ Partial Public Class Frm_Pattern_Result
                             ' Only the C_Identifier literal differs, and it tags each returned row
                             ' with the clicked label. gReFirstFld is inserted without brackets, so
                             ' it must already be a usable column reference.
-                            QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.2" Then
-                            QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.3" Then
-                            QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.4" Then
-                            QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.5" Then
-                            QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.6" Then
-                            QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.7" Then
-                            QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.8" Then
-                            QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.9" Then
-                            QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     Else
                         If CelValue = "C 1.1" Then
                             ' There is no aggregate, so every selected column must also appear in
                             ' the GROUP BY. Grouping by the key column plus all of Timp collapses
                             ' fully identical rows into one.
-                            QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.2" Then
-                            QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.3" Then
-                            QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.4" Then
-                            QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.5" Then
-                            QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.6" Then
-                            QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.7" Then
-                            QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.8" Then
-                            QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.9" Then
-                            QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                         End If
                     End If
                 End If
@@ -168,46 +168,46 @@ Partial Public Class Frm_Pattern_Result
                 ' Details option, with the same range for every label.
                 If gReMinVal1 = Nothing Then
                     If CelValue = "C 1.1" Then
-                        QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.2" Then
-                        QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.3" Then
-                        QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.4" Then
-                        QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.5" Then
-                        QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.6" Then
-                        QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.7" Then
-                        QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.8" Then
-                        QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.9" Then
-                        QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ") & "   Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   Order By " & gReFirstFld & ""
                     End If
                 Else
                     If CelValue = "C 1.1" Then
                         ' This matches the local grouped form above. The grouping column is
                         ' compared to the escaped cell text and repeated in the GROUP BY together
                         ' with all of Timp.
-                        QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.2" Then
-                        QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.3" Then
-                        QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.4" Then
-                        QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.5" Then
-                        QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.6" Then
-                        QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.7" Then
-                        QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.8" Then
-                        QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "C 1.9" Then
-                        QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
                     End If
                 End If
             End If

@@ -39,38 +39,38 @@ Partial Public Class Frm_PercAnalysisResult
             If Svr_sCAAT_Active = False Then
                 If DisplayType = "Summary" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If
@@ -100,38 +100,38 @@ Partial Public Class Frm_PercAnalysisResult
             If Svr_sCAAT_Active = False Then
                 If DisplayType = "Summary" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If

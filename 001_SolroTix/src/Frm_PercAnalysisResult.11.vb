@@ -27,50 +27,50 @@ Partial Public Class Frm_PercAnalysisResult
 
                 If DisplayType = "Summary" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
                 Else
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
@@ -112,51 +112,51 @@ Partial Public Class Frm_PercAnalysisResult
 
                 If DisplayType = "Summary" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
 
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
                 Else
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ",,, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If

@@ -44,14 +44,14 @@ Partial Public Class Frm_PercAnalysisResult
                 If DisplayType = "Summary" Then
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else 'Alpha-Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
 
                     End If
@@ -59,15 +59,15 @@ Partial Public Class Frm_PercAnalysisResult
                 ElseIf DisplayType = "Details" Then
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else 'Alpha-Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                         End If
                     End If
@@ -77,14 +77,14 @@ Partial Public Class Frm_PercAnalysisResult
             Else
 
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else 'Alpha-Numeric Field
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
                 End If
 
@@ -121,14 +121,14 @@ Partial Public Class Frm_PercAnalysisResult
                 If DisplayType = "Summary" Then
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else 'Alpha-Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
 
                     End If
@@ -136,15 +136,15 @@ Partial Public Class Frm_PercAnalysisResult
                 ElseIf DisplayType = "Details" Then
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else 'Alpha-Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
                     End If
 
@@ -153,14 +153,14 @@ Partial Public Class Frm_PercAnalysisResult
             Else
 
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else 'Alpha-Numeric Field
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
                 End If
 

@@ -46,16 +46,16 @@ Partial Public Class Frm_PercAnalysisResult
                         ' The active filter's WHERE is replaced with "and" so that it extends this
                         ' WHERE clause. This replacement is case-sensitive, so only an upper-case
                         ' WHERE is rewritten.
-                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
                             ' Both sides are formatted as dd/MM/yyyy, so only the day, month and
                             ' year are compared.
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
 
@@ -63,14 +63,14 @@ Partial Public Class Frm_PercAnalysisResult
                     If CelValue.ToString = Nothing Then
                         ' In Details mode the row's column 1 value also pins gReSecFld, so the
                         ' drill-down narrows to one pair of values.
-                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If
@@ -78,14 +78,14 @@ Partial Public Class Frm_PercAnalysisResult
                 ' When Svr_sCAAT_Active is set, DisplayType is ignored and only gReFirstFld is
                 ' matched.
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If

@@ -376,13 +376,13 @@ Partial Public Class Frm_PercAnalysisResult
 
             If DisplayType = "Summary" Then
                 ' gReActualcond is expected to start with WHERE. Replacing it with " and " appends
-                ' the rule's own filter after the key terms. Every occurrence of WHERE in it is
-                ' replaced, not just the first. If gReActualcond is empty, nothing is appended.
-                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ") & " "
+                ' the rule's own filter after the key terms. Only the first WHERE in it is
+                ' replaced, so a WHERE inside a text value stays. If gReActualcond is empty, nothing is appended.
+                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             ' This replaces cDs, the table Btn_Sampling_Click later slices by grid row counts.

@@ -101,14 +101,14 @@ Partial Public Class Frm_PercAnalysisResult
             Flds = Flds.TrimEnd(",")
 
             If DisplayType = "Summary" Then
-                ' Replace changes every WHERE in the stored extra condition, in any case, to " and
+                ' Replace changes the first WHERE in the stored extra condition, in any case, to " and
                 ' ". A condition saved as "WHERE x=1" therefore joins the key list as " and x=1".
                 ' All three branches build the same text.
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
 
             ' If the query fails, the Catch below swallows the error and the grid's previous
@@ -187,11 +187,11 @@ Partial Public Class Frm_PercAnalysisResult
             Next
             Flds = Flds.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
@@ -275,11 +275,11 @@ Partial Public Class Frm_PercAnalysisResult
             Next
             Flds = Flds.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()

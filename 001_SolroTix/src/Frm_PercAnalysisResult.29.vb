@@ -83,12 +83,12 @@ Partial Public Class Frm_PercAnalysisResult
 
             SelFld_ToDisplay = SelFld_ToDisplay.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text)
             Me.ResumeLayout()
@@ -162,12 +162,12 @@ Partial Public Class Frm_PercAnalysisResult
 
             SelFld_ToDisplay = SelFld_ToDisplay.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text)
             Me.ResumeLayout()
@@ -241,12 +241,12 @@ Partial Public Class Frm_PercAnalysisResult
 
             SelFld_ToDisplay = SelFld_ToDisplay.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text)
             Me.ResumeLayout()

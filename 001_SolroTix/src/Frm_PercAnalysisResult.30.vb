@@ -110,11 +110,11 @@ Partial Public Class Frm_PercAnalysisResult
                 ' The leading WHERE of the current condition is replaced with " and ", so that
                 ' condition joins the grid filter in one WHERE clause. For example, "WHERE [X]>5"
                 ' becomes " and  [X]>5".
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             ' cDs is replaced on every call. If the query or binding throws, the empty Catch
             ' leaves the grid showing its previous rows.
@@ -196,11 +196,11 @@ Partial Public Class Frm_PercAnalysisResult
             selFlds = selFlds.TrimEnd(",")
 
             If DisplayType = "Summary" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
@@ -278,11 +278,11 @@ Partial Public Class Frm_PercAnalysisResult
             selFlds = selFlds.TrimEnd(",")
 
             If DisplayType = "Summary" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()

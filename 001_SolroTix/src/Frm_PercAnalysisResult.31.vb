@@ -102,11 +102,11 @@ Partial Public Class Frm_PercAnalysisResult
             If DisplayType = "Summary" Then
                 ' The stored condition starts with WHERE, so replacing it with " and " appends it
                 ' to the row filter.
-                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             Else
-                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()

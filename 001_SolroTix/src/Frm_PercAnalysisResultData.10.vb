@@ -24,44 +24,44 @@ Partial Public Class Frm_PercAnalysisResultData
             If Svr_sCAAT_Active = False Then
                 If gReMinVal1 = Nothing Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
 
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
 
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         Else
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If

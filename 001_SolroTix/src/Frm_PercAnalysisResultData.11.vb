@@ -39,40 +39,40 @@ Partial Public Class Frm_PercAnalysisResultData
             If Svr_sCAAT_Active = False Then
                 If gReMinVal1 = Nothing Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + " is Null  " + Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + " is Null  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
 
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue) & " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
                     End If
                 Else
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + " is Null and [" + gReMinVal1 + "]" + "=" & CelValue & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + " is Null and [" + gReMinVal1 + "]" + "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
 
                     End If

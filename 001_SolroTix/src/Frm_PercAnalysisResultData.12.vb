@@ -9,6 +9,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
 
     Private Sub DataGridView5_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
 
@@ -32,52 +33,52 @@ Partial Public Class Frm_PercAnalysisResultData
             If Svr_sCAAT_Active = False Then
                 If gReMinVal1 = Nothing Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & " is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & " is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         Else
 
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         End If
                     End If
                 Else
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & " is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & " is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
 
                         If (gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If

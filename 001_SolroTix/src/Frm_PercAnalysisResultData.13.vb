@@ -24,40 +24,40 @@ Partial Public Class Frm_PercAnalysisResultData
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReMinVal1 = Nothing Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                        QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         Else
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         End If
                     End If
 
 
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                        QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         Else
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
 
                         End If
                     End If

@@ -21,6 +21,7 @@ Partial Public Class Frm_PercAnalysisResultData
         Throw New FormatException("Value is not numeric.")
     End Function
     Private Sub DataGridView8_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView8.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
         Catch ex As Exception
@@ -50,49 +51,49 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' A DBNull cell gives "" from ToString, so it matches "= Nothing" and selects
                     ' rows where the field is Null.
                     If CelValue.ToString = Nothing Then
-                        ' Every WHERE in the stored condition becomes " and ", in any letter case,
+                        ' The first WHERE in the stored condition becomes " and ", in any letter case,
                         ' so the condition is appended, e.g. "WHERE [Amt]>100" becomes " and
                         ' [Amt]>100".
-                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
                             ' Both sides are formatted as dd/MM/yyyy, so rows match on the day and
                             ' any time of day is ignored.
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         Else
                             ' Quotes are doubled so a value such as it's becomes 'it''s' inside
                             ' the literal.
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         Else
                             ' Any type pairing not matched above ends here: the first value is
                             ' quoted as text and the second is passed through SqlNumber_15.
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         End If
                     End If
                 End If

@@ -34,38 +34,38 @@ Partial Public Class Frm_PercAnalysisResultData
             If Svr_sCAAT_Active = False Then
                 If gReMinVal1 = Nothing Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If

@@ -4,6 +4,7 @@ Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView10_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView10.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
         Catch ex As Exception
 
@@ -21,38 +22,38 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 If gReMinVal1 = vbNullString Then
                     If CelValue.ToString = vbNullString Then
-                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null  " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null  " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue & " " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = vbNullString Then
-                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" + gReMinVal1 + "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" + gReMinVal1 + "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         End If
                     End If
                 End If

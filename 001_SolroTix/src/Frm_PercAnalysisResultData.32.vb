@@ -133,12 +133,12 @@ Aft:
             Next
             Fld = Fld.TrimEnd(",")
             If gReMinVal1 = Nothing Then
-                ' Every "WHERE" in gReActualcond, matched without regard to case, becomes " and ",
+                ' The first "WHERE" in gReActualcond, matched without regard to case, becomes " and ",
                 ' so the analysis filter is added after the key condition. For example, "WHERE
                 ' [Amt] > 100" becomes " and  [Amt] > 100".
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             End If
             cDs = FillDataset(QryStr, Data.CommandType.Text, Nothing)
@@ -234,10 +234,10 @@ Aft:
             Next
             Fld = Fld.TrimEnd(",")
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             Else
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             End If
             cDs = FillDataset(QryStr, Data.CommandType.Text, Nothing)

@@ -84,9 +84,9 @@ Line1:
             Next
             QryFld = QryFld.TrimEnd(",")
             If gReMinVal1 = vbNullString Then
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
@@ -166,9 +166,9 @@ Line1:
             Next
             QryFld = QryFld.TrimEnd(",")
             If gReMinVal1 = vbNullString Then
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)

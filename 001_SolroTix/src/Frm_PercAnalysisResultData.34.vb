@@ -120,9 +120,9 @@ pass:
             gRESelFldstr = gRESelFldstr.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
             End If
 
@@ -233,9 +233,9 @@ pass:
             gRESelFldstr = gRESelFldstr.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
             End If
 

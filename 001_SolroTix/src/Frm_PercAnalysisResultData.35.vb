@@ -112,10 +112,10 @@ SkipLoop:
                 ' Replace uses binary compare by default. Only the uppercase WHERE in
                 ' gReActualcond becomes " and ", so it can be appended to this WHERE.
                 QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
                 QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
@@ -208,10 +208,10 @@ SkipLoop:
             If gReMinVal1 = Nothing Then
                 ' Only an uppercase WHERE in gReActualcond is turned into " and ".
                 QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
                 QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)

@@ -141,9 +141,9 @@ Nxt:
             str1 = str1.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             Else
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             End If
 
 
@@ -269,9 +269,9 @@ Nxt:
             str1 = str1.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             Else
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ") + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             End If
 
 

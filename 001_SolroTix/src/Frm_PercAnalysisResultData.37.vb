@@ -85,9 +85,9 @@ Partial Public Class Frm_PercAnalysisResultData
             Next
             selcst = selcst.TrimEnd(New Char() {","c})
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE " & objWhere & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE " & objWhere & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE " & objWhere & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE " & objWhere & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()

@@ -163,7 +163,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     ' must either start with WHERE or be empty.
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
                        & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))=?  and datepart('yyyy',dateadd('q',0," _
-                       & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ") & " "
+                       & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     ' Grouping is by the group field and the raw date, so each distinct date
                     ' within a group gets its own row. Brackets are stripped from the alias name,
@@ -173,7 +173,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld _
                                 & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," _
                                 & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE " _
-                                & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                                & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                                 & "Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
@@ -241,14 +241,14 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 If gReGroupBy = Nothing Then
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
                        & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))=?  and datepart('yyyy',dateadd('q',0," _
-                       & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ") & " "
+                       & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     ExceptionSql1 = "Select " & gReGroupBy & " ," & gReFirstFld _
                                 & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld _
                                 & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," _
                                 & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE " _
                                 & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2'  " _
-                                & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                                & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                                 & "Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
@@ -306,13 +306,13 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 If gReGroupBy = Nothing Then
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
                           & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))=?  and datepart('yyyy',dateadd('q',0," _
-                          & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ") & " "
+                          & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     ExceptionSql1 = "Select " & gReGroupBy & " ," & gReFirstFld _
                             & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld _
                             & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," _
                             & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE " _
-                            & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                            & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                             & "Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
@@ -372,14 +372,14 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 If gReGroupBy = Nothing Then
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
                           & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))=?  and datepart('yyyy',dateadd('q',0," _
-                          & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ") & " "
+                          & gReFirstFld & ")) = ? " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     ExceptionSql1 = "Select " & gReGroupBy & " ," & gReFirstFld _
                             & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld _
                             & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," _
                             & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE " _
                             & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4' " _
-                            & " " & Replace(gReActualcond, "WHERE", " and ") & " " _
+                            & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                             & "Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
 
@@ -439,7 +439,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 If gReGroupBy = Nothing Then
                     ' The All query has no quarter filter, so no quarter parameters are added to
                     ' it.
-                    ExceptionSql1 = "Select " & myselect & " From [" & tabname & "]" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    ExceptionSql1 = "Select " & myselect & " From [" & tabname & "]" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     ' Same grouped shape as the quarter queries, without the quarter test. Quarter
                     ' is still returned as a column so each row shows its quarter.
@@ -447,7 +447,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                           & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld _
                           & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld _
                           & "),'q')) as [Quarter] " _
-                          & "From [" & tabname & "]" & Replace(gReActualcond, "WHERE", " and ") & " " _
+                          & "From [" & tabname & "]" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
                           & "Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If

@@ -129,16 +129,16 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 If gReGroupBy = Nothing Then
                     ' Selects the detail rows whose quarter label and year match the summary row.
                     ' dateadd with 0 leaves the date unchanged, so only format(..., 'q') matters
-                    ' here. Replace turns every "WHERE" in the stored filter into " and ", matched
+                    ' here. Replace turns the first "WHERE" in the stored filter into " and ", matched
                     ' case-insensitively, so that the filter extends this WHERE clause instead of
                     ' opening a second one.
-                    SqlStr = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    SqlStr = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
                     ' The grouped form filters on the quarter label alone and does not filter on
                     ' the year, so this tab covers the first quarter of every year in the data.
                     ' Brackets are stripped from the summed field so that the aliases read as
                     ' Count_Name and Sum_Name rather than nesting brackets.
-                    SqlStr = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
+                    SqlStr = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
             ' A new DataSet each time makes Tables(0) hold only this query's rows. The second Fill
@@ -194,9 +194,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Dim YearValue As Object = DataGridView6.Rows(1).Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    sqlstr2 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    sqlstr2 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    sqlstr2 = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2'   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
+                    sqlstr2 = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
 
@@ -248,9 +248,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Dim YearValue As Object = DataGridView6.Rows(2).Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    sqlstr3 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    sqlstr3 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    sqlstr3 = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
+                    sqlstr3 = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
             Ds = New DataSet
@@ -301,9 +301,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Dim YearValue As Object = DataGridView6.Rows(3).Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
-                    sqlstr4 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " "
+                    sqlstr4 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 Else
-                    sqlstr4 = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'   " & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
+                    sqlstr4 = "Select " & gReGroupBy & " ," & gReFirstFld & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q')) as [Quarter] from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
             Ds = New DataSet

@@ -91,15 +91,15 @@ Partial Public Class Frm_RSF
                 RE_Query = Nothing
                 If Svr_sCAAT_Active = False Then
                     If CelValue.ToString = "" Then
-                        RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         Dim NumCelValue As Double
                         If gCFNum.Contains(gReFirstFld) = True AndAlso Double.TryParse(CelValue.ToString, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, NumCelValue) Then
-                            RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & "=" & NumCelValue.ToString("R", Globalization.CultureInfo.InvariantCulture) & " " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                            RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & "=" & NumCelValue.ToString("R", Globalization.CultureInfo.InvariantCulture) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                         ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                            RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"") = Format('" & Replace(CelValue.ToString, "'", "''") & "',""dd/mm/yyyy"") " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                            RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE format(" & gReFirstFld & ",""dd/mm/yyyy"") = Format('" & Replace(CelValue.ToString, "'", "''") & "',""dd/mm/yyyy"") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                         Else
-                            RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & "='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                            RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & "='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                         End If
                     End If
                 End If

@@ -139,6 +139,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gCFPatternOptions = "Details" Then
                 MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -162,38 +163,38 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
             If DisplayType = "Summary" Then
                 If CelValue1.ToString = Nothing Then
-                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue1.ToString = Nothing Then
-                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     End If
                 End If
             Else
                 If CelValue1.ToString = Nothing Then
-                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     End If
 
                 End If

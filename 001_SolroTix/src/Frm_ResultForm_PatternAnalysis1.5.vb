@@ -10,6 +10,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
     ''' row, and Cond_Quadrant2 is appended to it.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
 
         Try
@@ -49,22 +50,22 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     ' The saved filter starts with WHERE. Turning it into " and ..." lets it
                     ' extend this WHERE clause. For example, "WHERE [Amt]>0" becomes " and
                     ' [Amt]>0".
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant2 + Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant2 + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
                     ' Numeric fields get an unquoted literal, date fields are compared by day, and
                     ' all other fields get a quoted string.
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         ' Both sides are formatted as dd/MM/yyyy, so any time part is ignored. The
                         ' comparison is on the calendar day the summary row shows.
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                     Else
                         ' Apostrophes are doubled so the value stays one SQL string. For example,
                         ' O'Neil becomes 'O''Neil'.
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                     End If
                 End If
@@ -73,34 +74,34 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
 
 
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
 
                 End If
             Else
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant2 + Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant2 + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
 
 
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant2 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
 
                 End If
@@ -118,6 +119,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
     ''' grid's quadrant.
     ''' </summary>
     Private Sub DataGridView3_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
             If gCFPatternOptions = "Details" Then
@@ -145,16 +147,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant3 + Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant3 + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                     End If
                 End If
@@ -163,34 +165,34 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
 
 
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
 
                 End If
             Else
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant3 + Replace(gReActualcond, "WHERE", " and ") + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null " + Cond_Quadrant3 + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
 
 
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
-                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "]='" & Replace(CStr(CelValue1), "'", "''") & "' " & Cond_Quadrant3 & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     End If
 
                 End If

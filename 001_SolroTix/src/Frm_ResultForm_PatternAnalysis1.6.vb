@@ -10,6 +10,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
     'Handles the DoubleClick of the DataGridView4
     Private Sub DataGridView4_CellDoubleClick(sender As System.Object, e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
             ' A "Details" pattern option means the grid holds detail rows only, so the handler
@@ -44,21 +45,21 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                 ' cell, whose ToString is empty, therefore gets an IS NULL condition instead of an
                 ' equality test.
                 If CelValue1.ToString = Nothing Then
-                    ' Every "WHERE" in the active filter, in any letter case, becomes " and ", so
+                    ' The first "WHERE" in the active filter, in any letter case, becomes " and ", so
                     ' the filter joins as an extra condition. For example, "WHERE [Amt]>100"
                     ' becomes " and  [Amt]>100".
-                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null " & Cond_Quadrant4 & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " ")
+                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null " & Cond_Quadrant4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " ")
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         ' Both sides are formatted as dd/MM/yyyy, so the match is on the calendar
                         ' day and any time part is ignored.
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     Else
                         ' Single quotes are doubled to keep the text literal intact. For example,
                         ' it's becomes 'it''s'.
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
 
                     End If
                 End If
@@ -70,28 +71,28 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                     ' This branch does not append Cond_Quadrant4. The leading space of " and "
                     ' separates the filter from the value.
-                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     Else
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' and [" & (gReSecFld) & "]=" & NumericLiteral_6(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     End If
                 End If
 
 
             Else
                 If CelValue1.ToString = Nothing Then
-                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null " & Cond_Quadrant4 & Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " ")
+                    QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "] is Null " & Cond_Quadrant4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " ")
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]=" & NumericLiteral_6(CelValue1) & " " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE format([" & (gReFirstFld) & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue1), "'", "''") & "','dd/MM/yyyy') " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     Else
-                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, , vbTextCompare) & " "))
+                        QryStr = ("Select " & (listcolumn) & " from [" & (tabname) & "] WHERE [" & (gReFirstFld) & "]='" & Replace(CelValue1.ToString, "'", "''") & "' " & Cond_Quadrant4 & (Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "))
                     End If
                 End If
             End If

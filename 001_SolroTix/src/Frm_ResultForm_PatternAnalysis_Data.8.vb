@@ -81,6 +81,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
     End Function
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
 
@@ -101,35 +102,35 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
 
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & SqlNumberText(CelValue) & " and [" & gReFirstFld & "]" & " " & "=" & " " & SqlNumberText(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & SqlNumberText(CelValue) & " and [" & gReFirstFld & "]" & " " & "=" & " " & SqlNumberText(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
 
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & SqlNumberText(CelValue) & " and [" & gReFirstFld & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & SqlNumberText(CelValue) & " and [" & gReFirstFld & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
 
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue) & "'" & " and [" & gReFirstFld & "]" & " " & "=" & " " & SqlNumberText(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue) & "'" & " and [" & gReFirstFld & "]" & " " & "=" & " " & SqlNumberText(CelValue1) & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                     Else
 
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue) & "'" & " and [" & gReFirstFld & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.1 to Q 1.4' As Type From [" & tabname & "]" & " " & "where   [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue) & "'" & " and [" & gReFirstFld & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                     End If
 
                 ElseIf gCFPatternOptions = "Summary" Then
 
                     If CelValue = "Q 1.1" Then
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.1' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.1' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
 
                     ElseIf CelValue = "Q 1.2" Then
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.2' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.2' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
 
                     ElseIf CelValue = "Q 1.3" Then
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.3' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.3' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
 
                     ElseIf CelValue = "Q 1.4" Then
-                        QryStr = "Select " & strQuery & ", " & "'Q 1.4' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strQuery & ", " & "'Q 1.4' As Type From [" & tabname & "]" & " " & "where " & gReFirstFld & " >= " & gReMinVal & " And " & gReFirstFld & " < " & Pri_Q1_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "]" & " " & "=" & " " & "'" & EscapeSqlText(CelValue1) & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strQuery & " Order By " & gReFirstFld & ""
 
                     End If
 

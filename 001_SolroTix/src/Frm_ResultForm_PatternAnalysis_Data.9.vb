@@ -12,6 +12,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim frmonl As String = Nothing
 
@@ -34,13 +35,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     ' 'O''Neil'.
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
                         ' The saved filter is appended by turning its WHERE into an extra AND.
-                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
-                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & frmonl & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     End If
                 Else
                     If gCFPatternOptions = "Summary" Then
@@ -48,13 +49,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             ' Bands are half-open on the secondary field, so a boundary value
                             ' falls in exactly one quartile. Only Q 2.4 closes its upper end so
                             ' the maximum is included.
-                            QryStr = "Select " & frmonl & ", 'Q 2.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & frmonl & ", 'Q 2.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "Q 2.2" Then
-                            QryStr = "Select " & frmonl & ", 'Q 2.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & frmonl & ", 'Q 2.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "Q 2.3" Then
-                            QryStr = "Select " & frmonl & ", 'Q 2.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & frmonl & ", 'Q 2.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
                         ElseIf CelValue = "Q 2.4" Then
-                            QryStr = "Select " & frmonl & ", 'Q 2.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & frmonl & ", 'Q 2.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = '" & Replace(CelValue1 & "", "'", "''") & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & frmonl & " Order By " & gReFirstFld & ""
                         End If
                     End If
                 End If

@@ -8,6 +8,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
 
     Private Sub DataGridView4_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim S1 As String = Nothing
             For k As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -24,23 +25,23 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             If Svr_sCAAT_Active = False Then
                 If gCFPatternOptions = "Details" Then
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & NumericLiteral_11(CelValue) & " and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = " & NumericLiteral_11(CelValue1) & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1 to Q 4.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & CelText & "' and [" & gReFirstFld & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     End If
                 ElseIf gCFPatternOptions = "Summary" Then
                     If CelValue = "Q 4.1" Then
-                        QryStr = "Select " & S1 & ", 'Q 4.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "Q 4.2" Then
-                        QryStr = "Select " & S1 & ", 'Q 4.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "Q 4.3" Then
-                        QryStr = "Select " & S1 & ", 'Q 4.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "Q 4.4" Then
-                        QryStr = "Select " & S1 & ", 'Q 4.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & S1 & ", 'Q 4.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q3_Value & " And " & gReFirstFld & " <= " & Pri_Q4_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = '" & CelText1 & "'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Group By [" & gReIncrVal & "]," & S1 & " Order By " & gReFirstFld & ""
                     End If
                 End If
             End If

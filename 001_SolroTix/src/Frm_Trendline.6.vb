@@ -129,15 +129,15 @@ Partial Public Class Frm_Trendline
                 End Try
                 Try
                     If CelValue = Nothing Then
-                        SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " Is Null " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                        SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " Is Null " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy
                     Else
                         If IsDate(CelValue) Then
-                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue & "',""dd/mm/yyyy"")" & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE  format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & CelValue & "',""dd/mm/yyyy"")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy
                         ElseIf IsNumeric(CelValue) Then
-                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " = " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " = " & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy
                         Else
 
-                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " = '" & Convert.ToString(CelValue).Replace("'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ") & " " & gDGVcurrentValueGroupBy
+                            SqlString = "Select  " & ExtractString & " from [" & tabname & "] WHERE " & gReFirstFld & " = '" & Convert.ToString(CelValue).Replace("'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy
                         End If
                     End If
 

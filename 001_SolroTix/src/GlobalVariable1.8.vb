@@ -81,12 +81,12 @@ Partial Public Class GlobalVariable1
             For i = 0 To gLowerBound.Count - 1
                 lStrataCnt = i + 1
                 '  array index is starting with 0 so add 1 to the string no. 
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & lStrataCnt & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " union all"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & lStrataCnt & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 
@@ -94,12 +94,12 @@ Partial Public Class GlobalVariable1
             For i = 0 To gLowerBound.Count - 1
                 lStrataCnt = i + 1
                 '  array index is starting with 0 so add 1 to the string no. 
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & lStrataCnt & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " union all"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & lStrataCnt & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", , , CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                sStrataQry = sStrataQry & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 

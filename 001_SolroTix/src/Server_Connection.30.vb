@@ -124,7 +124,7 @@ Partial Public Class Server_Connection
             For i = 0 To (gLowerBound.Count - 1)
                 Dim r As Integer = i + 1
 
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ") & " union all"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " union all"
             Next
             If gReGroupBy = Nothing Then
                 Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"
@@ -138,7 +138,7 @@ Partial Public Class Server_Connection
             For i = 0 To (gLowerBound.Count - 1)
                 Dim r As Integer = i + 1
 
-                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ") & " union all"
+                Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & r & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & Svr_gReTblNo & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " union all"
             Next
             If gReGroupBy = Nothing Then
                 Str1 = Str1 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & Svr_gReTblNo & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " )t  GROUP BY t.range1 order by substring(t.range1,8,2)"

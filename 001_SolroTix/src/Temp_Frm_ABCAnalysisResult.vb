@@ -898,6 +898,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
             Dim SelStr As String = Nothing
@@ -908,38 +909,38 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             CelValue = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -950,6 +951,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
     End Sub
 
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim SelStr As String = Nothing
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -959,38 +961,38 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             CelValue = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -1001,6 +1003,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
     End Sub
 
     Private Sub DataGridView3_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim SelStr As String = Nothing
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -1010,38 +1013,38 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             CelValue = DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If

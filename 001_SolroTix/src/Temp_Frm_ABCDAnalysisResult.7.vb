@@ -184,6 +184,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
     ''' and nothing opens.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' When gRePeriodType is "Details", double-clicking does nothing.
             If gRePeriodType = "Details" Then
@@ -215,19 +216,19 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     ' Only the first WHERE in the saved condition becomes " and ", so it joins
                     ' this clause. For example " WHERE [Amt]>0" is appended as "  and  [Amt]>0".
                     ' An empty condition appends nothing.
-                    QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                    QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                 Else
                     ' Field kind decides quoting: numbers go through SqlNumber, dates are compared
                     ' as formatted text, and everything else becomes a quoted string.
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         ' Both sides are formatted as day/month/year text, so the match is by
                         ' calendar day only and any time part is ignored.
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     Else
                         ' Quotes in the cell text are doubled, so O'Neil is sent as 'O''Neil'.
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
 
                     End If
                 End If
@@ -235,26 +236,26 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 If (CelValue.ToString = Nothing) Then
                     ' In Details mode column 1 holds the second field's value, which is always
                     ' matched as a number.
-                    QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                    QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     Else
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     End If
                 End If
             Else
                 If (CelValue.ToString = Nothing) Then
-                    QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                    QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     Else
-                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", , , 1) & " "
+                        QryStr = "Select " & MyStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, 1) & " "
                     End If
                 End If
             End If

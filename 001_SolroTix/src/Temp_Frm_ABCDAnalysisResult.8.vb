@@ -25,6 +25,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
     ''' exception below is swallowed and no drill-down opens.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             ' Drill-down is off when gRePeriodType is "Details". If reading it throws, the error
             ' is ignored and the query is still built.
@@ -51,45 +52,45 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 ' vbNullString is Nothing, which VB's "=" treats as "". A DBNull or empty cell
                 ' therefore becomes an "is Null" test. A cell value of Nothing throws on ToString.
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         ' Both sides go through the same dd/MM/yyyy pattern, so a time part on the
                         ' stored value does not prevent a match. Single quotes in the cell text
                         ' are doubled to keep the literal intact, for example O'Brien becomes
                         ' 'O''Brien'.
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = vbNullString Then
                     ' The second key, from column 1, always goes through NumericLiteral, whatever
                     ' its field type. A non-numeric second key stops the drill-down.
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             Else
                 ' Any DisplayType other than Summary or Details builds the same query as Summary.
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             End If
@@ -104,6 +105,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
     ''' be made in both handlers.
     ''' </summary>
     Private Sub DataGridView3_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             If gRePeriodType = "Details" Then
                 Exit Sub
@@ -121,38 +123,38 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
             CelValue = DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                    QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
-                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", , , vbTextCompare) & " "
+                        QryStr = "Select " & SqlStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     End If
                 End If
             End If

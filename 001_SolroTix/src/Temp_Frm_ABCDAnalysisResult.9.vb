@@ -6,6 +6,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView4_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView4.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Dim DrilQuery As String = Nothing
         Try
             ' Drill-down is disabled for the "Details" period type.
@@ -28,19 +29,19 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 If Not CelValue.ToString = Nothing Then
 
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        ' Replace swaps every "WHERE" in the stored filter, case-insensitively,
+                        ' Replace swaps the first "WHERE" in the stored filter, case-insensitively,
                         ' for " and ", so the analysis filter is appended to the drill-down
                         ' condition. An empty filter adds nothing.
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
                         ' Both sides are formatted as dd/MM/yyyy, so the match compares dates only
                         ' and ignores the time of day.
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     End If
                 Else
-                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             ElseIf DisplayType = "Details" Then
                 If Not CelValue.ToString = Nothing Then
@@ -49,14 +50,14 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         ' In Details mode the second grid column holds the gReSecFld value, which
                         ' is always passed through SqlNumberLiteral. Non-numeric values still come
                         ' out quoted.
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     End If
                 Else
-                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumberLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             Else
                 ' Any DisplayType other than "Summary" or "Details" builds the same single-field
@@ -64,14 +65,14 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 If Not CelValue.ToString = Nothing Then
 
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumberLiteral(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                        QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     End If
                 Else
-                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " "
+                    QryStr = "Select " & DrilQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             End If
             ' Any error while building the query is swallowed, and no drill-down opens.

@@ -261,9 +261,9 @@ Partial Public Class Temp_Frm_Classify
                 Dim sql As String = Nothing
                 If Svr_sCAAT_Active = False Then
                     If CelValue.ToString = Nothing Then
-                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & " is Null Or " & gReFirstFld & " = ''" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & " is Null Or " & gReFirstFld & " = ''" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue.ToString.Replace("'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue.ToString.Replace("'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
 

@@ -751,6 +751,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim qry As String = Nothing
             For h As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -761,34 +762,34 @@ Public Class Temp_Frm_ParatoAnalysisResult
             CelValue = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             ElseIf DisplayType = "Details" Then  ' first Column comparsion
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             Else
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -800,6 +801,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
     End Sub
 
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim qry As String = Nothing
             For h As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -811,34 +813,34 @@ Public Class Temp_Frm_ParatoAnalysisResult
             If DisplayType = "Summary" Then
 
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             ElseIf DisplayType = "Details" Then  ' first Column comparsion
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             Else
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If

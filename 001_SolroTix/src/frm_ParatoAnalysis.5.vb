@@ -213,38 +213,38 @@ Partial Public Class Frm_ParatoAnalysis
                 If Svr_sCAAT_Active = False Then
                     If gRePeriodType = "Summary" Then
                         If CelValue.ToString = Nothing Then
-                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy')  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy')  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "'  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "'  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     ElseIf gRePeriodType = "Details" Then
                         If CelValue.ToString = Nothing Then
-                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     Else
                         If CelValue.ToString = Nothing Then
-                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null   " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                            Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null   " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             ElseIf gCFDate.Contains(gReFirstFld) Then
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy')   " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue.ToString.Replace("'", "''") & "','dd/MM/yyyy')   " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             Else
-                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "'   " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " "
+                                Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & CelValue.ToString.Replace("'", "''") & "'   " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                             End If
                         End If
                     End If
