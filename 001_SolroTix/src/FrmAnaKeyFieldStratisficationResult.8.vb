@@ -107,23 +107,23 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                     ' LCase is applied so the Replace call matches "WHERE" in any case. It turns
                     ' the saved condition into an extra " and ..." clause, and it also lowercases
                     ' any literal values inside that condition.
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ") & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 End If
             ElseIf gDGVcurrentValue.Trim = "Upper Bound" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ") & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 End If
             ElseIf gDGVcurrentValue.Trim = "Blanks" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 End If
             Else
                 ' The band label in column 0 must have the shape ">= min to <= max". After "=" is
@@ -140,31 +140,31 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 ed = gDGVcurrentValue.Split("<"c)
                 gMaxValue = ed(1)
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ") & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 End If
             End If
         Else
             If gDGVcurrentValue = "Lower Bound" Then
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " < " & gmin & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 End If
             ElseIf gDGVcurrentValue = "Upper Bound" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " > " & gmax & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 End If
             ElseIf gDGVcurrentValue = "Blanks" Then
                 Dim upperCount As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 End If
             Else
                 gDGVcurrentValue = gDGVcurrentValue.Replace("=", Nothing)
@@ -176,9 +176,9 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                 ed = gDGVcurrentValue.Split("<"c)
                 gMaxValue = ed(1)
                 If gReGroupBy = Nothing Then
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ") & " and [" & strKeyField.ToString & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " and [" & strKeyField.ToString & "]=" & KeyValue & " "
                 Else
-                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & " and [" & strKeyField & "]=" & KeyValue & " "
+                    MakeFirstTable = "Select " & GetCurrentFileFIeldsWithoutSC_NO() & " from [" & tabname & "] where " & gReFirstFld & " >= " & gMinValue & " and " & gReFirstFld & " <=" & gMaxValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & " and [" & strKeyField & "]=" & KeyValue & " "
                 End If
             End If
         End If

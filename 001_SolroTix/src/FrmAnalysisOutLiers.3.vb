@@ -648,7 +648,7 @@ Partial Public Class FrmAnalysisOutLiers
                                             ' 100, round(3.4) = 3 >= 3, so the row is kept with
                                             ' No_Of_Times 3 and Difference 40.
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                      "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                      "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                       " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             ' NonOutlier mirrors the Outlier test with both
@@ -657,18 +657,18 @@ Partial Public Class FrmAnalysisOutLiers
                                             ' 100, multiplier 3, value 120 gives 60 < 100 and
                                             ' round(1.2) = 1 <= 3, so the row is kept.
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                    "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                    "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                     " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
 
                                     ElseIf gCFNum.Contains(gReSecFld) Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                                       "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                                       "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                                        " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                               "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                               "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                                " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
 
@@ -678,11 +678,11 @@ Partial Public Class FrmAnalysisOutLiers
                                         ' literal.
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                                  "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                                  "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                                  " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                       "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                       "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
                                     End If
@@ -693,11 +693,11 @@ Partial Public Class FrmAnalysisOutLiers
                                     If GetGrpVal(split) = "Blanks" Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                              "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                               " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                      "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                      "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
 
@@ -705,22 +705,22 @@ Partial Public Class FrmAnalysisOutLiers
                                     ElseIf gCFNum.Contains(gReSecFld) Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                       "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                       "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                        " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                   "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                   "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                    " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
 
                                     Else
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                        "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                        "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                        " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & "")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select " & strqueryfld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference from " &
-                                                                       "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                       "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                       " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & "")
                                         End If
                                     End If
@@ -737,33 +737,33 @@ Partial Public Class FrmAnalysisOutLiers
                                             ' CntOfAmount. The trendline filter below looks the
                                             ' column up by that name.
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                               "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                               "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "] IS NULL " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                               " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     ElseIf gCFNum.Contains(gReSecFld) Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                     "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                     "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     Else
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                                "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                                "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                                " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValAvg(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                      "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                      "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValAvg(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValAvg(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
                                     End If
@@ -771,33 +771,33 @@ Partial Public Class FrmAnalysisOutLiers
                                     If GetGrpVal(split) = "Blanks" Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                               " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                     "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                     "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "] IS NULL  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                      " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     ElseIf gCFNum.Contains(gReSecFld) Then
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                              " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                        "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                        "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]=" & GetGrpVal(split).ToString & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
 
                                     Else
                                         If OutlierType = "Outlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                             "[" & tabname & "] where " & gReFirstFld & "/2>" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) >= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         ElseIf OutlierType = "NonOutlier" Then
                                             strquery = ("Select [" & gReSecFld & "]," & gReFirstFld & ",round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")  As No_Of_Times, round(" & gReFirstFld & "-" & GetGrpValStdevp(split) & "*" & gReMaxVal & ") as Difference,Count(" & gReFirstFld & ") as [CntOf" & gReFirstFld.TrimStart("[").TrimEnd("]") & "] from " &
-                                                                             "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ") &
+                                                                             "[" & tabname & "] where " & gReFirstFld & "/2<" & GetGrpValStdevp(split) & " and [" & gReSecFld & "]='" & GetGrpVal(split).ToString.Replace("'", "''") & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) &
                                                                             " and (round(" & gReFirstFld & "/" & GetGrpValStdevp(split) & ")) <= " & NumericUpDown1.Value & " Group by [" & gReSecFld & "], " & gReFirstFld & " ")
                                         End If
                                     End If

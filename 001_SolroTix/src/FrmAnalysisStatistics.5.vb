@@ -206,9 +206,9 @@ Partial Public Class FrmAnalysisStatistics
                         " union all select " & gReFirstFld & ", 'Strata 24 x OR X' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1)='x' OR LEFT(" & gReFirstFld & ",1)='X') " &
                         " union all select " & gReFirstFld & ", 'Strata 25 y OR Y' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1)='y' OR LEFT(" & gReFirstFld & ",1)='Y') " &
                         " union all select " & gReFirstFld & ", 'Strata 26 z OR Z' AS Range1 from [" & tabname & "] where (LEFT(" & gReFirstFld & ",1)='z' OR LEFT(" & gReFirstFld & ",1)='Z') " &
-                        " Union all select " & gReFirstFld & ", 'Blanks' AS Range1 from [" & tabname & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", , , vbTextCompare)) & ") t GROUP BY t.Range1 order by val(mid(t.range1,8,2))"
+                        " Union all select " & gReFirstFld & ", 'Blanks' AS Range1 from [" & tabname & "] where " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, vbTextCompare)) & ") t GROUP BY t.Range1 order by val(mid(t.range1,8,2))"
 
-                query = Replace(query, ")  union all ", ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", , , vbTextCompare)) & "  union all ", , , vbTextCompare)
+                query = Replace(query, ")  union all ", ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, vbTextCompare)) & "  union all ", , , vbTextCompare)
 
                 ' FillDataset passes on an OleDbException raised by the query. The outer Catch
                 ' reports it, and the remaining fields are not processed.

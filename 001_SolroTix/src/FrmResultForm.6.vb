@@ -39,7 +39,7 @@ Partial Public Class FrmResultForm
         Dim Qry As String = vbNullString
         selRowNum = DataGridView1.CurrentCell.RowIndex
         AddGroupByClauseForDrillDown()
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, , vbTextCompare)
+        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, vbTextCompare)
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, , vbTextCompare)
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, , vbTextCompare)
         Dim RowCount As Integer

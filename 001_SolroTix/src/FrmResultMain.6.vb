@@ -57,7 +57,7 @@ Partial Public Class FrmResultMain
         End Try
 
         AddGroupByClauseForDrillDown()
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, -1, CompareMethod.Text)
+        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, -1, CompareMethod.Text)
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, -1, CompareMethod.Text)
 
@@ -76,11 +76,11 @@ Partial Public Class FrmResultMain
                 CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                 If IsDate(CelValue) Then
                     CelValue = CDate(CelValue)
-                    l = "select " & gridfld & " from [" & tabname & "] where format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(CelValue) & "',""dd/mm/yyyy"")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text))
+                    l = "select " & gridfld & " from [" & tabname & "] where format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(CelValue) & "',""dd/mm/yyyy"")" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                 ElseIf IsNumeric(CelValue) = True Then
-                    l = "select " & gridfld & " from [" & tabname & "] where " & gReFirstFld & "= " & CelValue & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & ""
+                    l = "select " & gridfld & " from [" & tabname & "] where " & gReFirstFld & "= " & CelValue & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & ""
                 Else
-                    l = "select " & gridfld & " from [" & tabname & "] where " & gReFirstFld & "= '" & QuoteSqlText(CelValue) & "'" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text))
+                    l = "select " & gridfld & " from [" & tabname & "] where " & gReFirstFld & "= '" & QuoteSqlText(CelValue) & "'" & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                 End If
             End If
         ElseIf GFName = "SNumeric" Then
@@ -280,9 +280,9 @@ Partial Public Class FrmResultMain
                         output = "Sunday"
                     End If
                     If gReGroupBy = Nothing Then
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " where  Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday')='" & output & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text) & " "
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " where  Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday')='" & output & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " where  Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday')='" & output & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " where  Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday')='" & output & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
                     End If
             End Select
         ElseIf GFName = "QuickSummarise" Then
@@ -464,27 +464,27 @@ Partial Public Class FrmResultMain
                 FinalArray = FinalArray.TrimEnd("n")
                 FinalArray = FinalArray.TrimEnd("a")
                 l = Nothing
-                l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & FinalArray & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)
+                l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & FinalArray & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)
             Else
                 Dim SRBfArray As String = SRBfirst
                 l = Nothing
                 If gReGroupBy = Nothing Then
                     If IsDate(SRBfArray) Then
                         SRBfArray = CDate(SRBfArray)
-                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(SRBfArray) & "',""dd/mm/yyyy"")" & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(SRBfArray) & "',""dd/mm/yyyy"")" & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)
                     ElseIf IsNumeric(SRBfArray) Then
-                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= " & SRBfArray & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= " & SRBfArray & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)
                     Else
-                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= '" & QuoteSqlText(SRBfArray) & "'" & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= '" & QuoteSqlText(SRBfArray) & "'" & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)
                     End If
                 Else
                     If IsDate(SRBfArray) Then
                         SRBfArray = CDate(SRBfArray)
-                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(SRBfArray) & "',""dd/mm/yyyy"")" & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where format(" & gReFirstFld & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(SRBfArray) & "',""dd/mm/yyyy"")" & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
                     ElseIf IsNumeric(SRBfArray) Then
-                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= " & SRBfArray & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= " & SRBfArray & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
                     Else
-                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= '" & QuoteSqlText(SRBfArray) & "'" & Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, -1, CompareMethod.Text)
+                        l = "select " & AddSQLQuotes(GetCurrentFileFIeldsWithoutSC_NO()) & " from [" & tabname & "] where " & gReFirstFld & "= '" & QuoteSqlText(SRBfArray) & "'" & Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
                     End If
                 End If
             End If

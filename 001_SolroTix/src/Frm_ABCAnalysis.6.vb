@@ -69,7 +69,7 @@ Partial Public Class Frm_ABCAnalysis
                 'To build a gGroupBy clause for drill down to obtain the groupby clause
                 AddGroupByClauseForDrillDown_Pareto_ABC_ABCD(DataGridView1, r)
 
-                gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ") & ""
                 gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ") & ""
 

@@ -283,7 +283,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                 Dim celValueChk As Object = DataGridView1.Rows(i).Cells(0).Value
 
                 AddGroupByClauseForDrillDown(i, DataGridView1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 Dim fstrQuery As String = Nothing

@@ -24,7 +24,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Try
 
             AddGroupByClauseForDrillDown(DataGridView5, DataGridView5.CurrentCell.RowIndex)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 

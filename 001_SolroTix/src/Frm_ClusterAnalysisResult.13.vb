@@ -36,7 +36,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' lowers the whole clause, literal values included. The result starts with " and ", so
             ' it can follow an existing WHERE condition. Example: "where a='x',b='y'" becomes "
             ' and  a='x' and b='y'".
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, -1, CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, -1, CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, -1, CompareMethod.Text)
 

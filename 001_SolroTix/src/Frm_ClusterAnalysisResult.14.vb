@@ -57,7 +57,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' become " , ", so the commas made from periods are not turned into "and" as well. For
             ' example, "where a=1,b=2" becomes " and  a=1 and b=2", which can then follow an
             ' existing WHERE condition. Every step lowercases the whole clause, values included.
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", , , Microsoft.VisualBasic.CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , Microsoft.VisualBasic.CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , Microsoft.VisualBasic.CompareMethod.Text)
             Try

@@ -35,7 +35,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Try
 
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 

@@ -80,7 +80,7 @@ Partial Public Class Frm_MVF
                 CelValue = DataGridView1.Rows(i).Cells(0).Value
                 Dim CntValue = DataGridView1.Rows(i).Cells(0).Value
                 AddGroupByClauseForDrillDown(DataGridView1, i)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 Dim wResultCond As String = Nothing

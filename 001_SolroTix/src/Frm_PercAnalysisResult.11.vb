@@ -19,7 +19,7 @@ Partial Public Class Frm_PercAnalysisResult
             CelValue = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(0).Value
             AddGroupByClauseForDrillDown(Me.DataGridView5, Me.DataGridView5.CurrentCell.RowIndex)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", , , CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , CompareMethod.Text)
 
@@ -104,7 +104,7 @@ Partial Public Class Frm_PercAnalysisResult
             CelValue = DataGridView6.Rows(DataGridView6.CurrentCell.RowIndex).Cells(0).Value
             AddGroupByClauseForDrillDown(Me.DataGridView6, Me.DataGridView6.CurrentCell.RowIndex)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", , , CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , CompareMethod.Text)
 

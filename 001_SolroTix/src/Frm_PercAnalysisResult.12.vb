@@ -35,7 +35,7 @@ Partial Public Class Frm_PercAnalysisResult
             AddGroupByClauseForDrillDown(DataGridView7, DataGridView7.CurrentCell.RowIndex)
             Dim celValueSql As String = Replace(Convert.ToString(CelValue), "'", "''")
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
@@ -112,7 +112,7 @@ Partial Public Class Frm_PercAnalysisResult
             Dim celValueSql As String = Replace(Convert.ToString(CelValue), "'", "''")
 
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 

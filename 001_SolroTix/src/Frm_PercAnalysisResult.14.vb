@@ -31,7 +31,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Replace compares case-sensitively by default, so the clause is lowercased first to
             ' catch any casing of "where". The lowercasing also applies to any values inside the
             ' clause.
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             ' Commas must become "and" before periods are rewritten. Otherwise the commas produced
             ' by the next line would also be turned into "and".
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")

@@ -219,7 +219,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             AddGroupByClauseForDrillDown(DataGridView1, DataGridView1.CurrentCell.RowIndex)
             ' Order matters: commas become " and " before periods become " , ", so the commas
             ' produced here survive. "where a=1,b=2" becomes " and  a=1 and b=2".
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             ' A String compared with = Nothing is also True for "", so an empty group-by field
@@ -278,7 +278,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             CelValue1 = Nothing
             CelValue1 = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value
             AddGroupByClauseForDrillDown(DataGridView2, DataGridView2.CurrentCell.RowIndex)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             If gReGroupBy = Nothing Then

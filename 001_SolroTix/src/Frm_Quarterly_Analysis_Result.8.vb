@@ -45,7 +45,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
             ' These three replacements run in this order because the commas added by the "." step
             ' must not be turned into " and ". LCase also lowercases any values inside the clause.
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
@@ -113,7 +113,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
             AddGroupByClauseForDrillDown(Me.DataGridView4, DataGridView4.CurrentCell.RowIndex)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 

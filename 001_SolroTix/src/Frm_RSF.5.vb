@@ -84,7 +84,7 @@ Partial Public Class Frm_RSF
                 CelValue = DataGridView1.Rows(s).Cells(0).Value
                 Dim aryValue As Object = DataGridView1.Rows(s).Cells(0).Value
                 AddGroupByClauseForDrillDown(DataGridView1, s)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 Dim RE_Query As String

@@ -37,7 +37,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
 
             'Query For Details Data
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, , CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
             ' The comma-to-AND step must run before the dot step, or the commas that step inserts
             ' would also turn into AND.
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, , CompareMethod.Text)

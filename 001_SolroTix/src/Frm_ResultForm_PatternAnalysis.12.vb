@@ -25,7 +25,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Dim CelLiteral1 As String = EscapeSqlLiteral(CelValue1)
             AddGroupByClauseForDrillDown(DataGridView5, DataGridView5.CurrentCell.RowIndex)
             '6/11/2024
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             If Svr_sCAAT_Active = False Then

@@ -31,7 +31,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
             AddGroupByClauseForDrillDown(DataGridView2, DataGridView2.CurrentCell.RowIndex)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
 

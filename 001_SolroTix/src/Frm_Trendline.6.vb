@@ -121,7 +121,7 @@ Partial Public Class Frm_Trendline
 
                 Call AddGroupByClauseForDrillDown(rws, DataGridView1)
 
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 Try
                     CelValue = CelValue.trim

@@ -74,42 +74,42 @@ Partial Public Class GlobalVariable1
         FirstCond = FirstCond & gReFirstFld & "<" & gUpperBound(l - 1) & " "
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Union_Cmnd = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all"
+            Union_Cmnd = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            Union_Cmnd = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Strata Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all "
+            Union_Cmnd = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Strata Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata OutOfRange' as range1 from [" & tabname & "] where " & FirstCond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all"
+            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata OutOfRange' as range1 from [" & tabname & "] where " & FirstCond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Strata OutOfRange' as range1 from [" & tabname & "] where " & FirstCond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all "
+            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Strata OutOfRange' as range1 from [" & tabname & "] where " & FirstCond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all"
+            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Strata Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all "
+            Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Strata Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
             For m = 0 To gLowerBound.Count - 1
                 cntr = m + 1
-                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & cntr & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " union all"
+                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & cntr & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
             Next
             If gReGroupBy = Nothing Then
-                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " )t GROUP BY t.range1"
+                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1"
             Else
-                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1"
+                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1"
             End If
 
         End If
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
             For m = 0 To gLowerBound.Count - 1
                 cntr = m + 1
-                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & cntr & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  union all"
+                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & cntr & " >=" & gLowerBound(m) & " to <= " & gUpperBound(m) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(m) & " AND " & gReFirstFld & "<=" & gUpperBound(m) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all"
             Next
             If gReGroupBy = Nothing Then
-                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " )t  GROUP BY t.range1"
+                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1"
             Else
-                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1"
+                Union_Cmnd = Union_Cmnd & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Strata Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(m - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1"
             End If
 
         End If

@@ -69,22 +69,22 @@ Partial Public Class GlobalVariable1
 
         Dim tablename As String
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            tablename = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all"
+            tablename = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            tablename = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all "
+            tablename = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
 
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from " & "[" & tabname & "] where " & wherecond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all"
+            tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from " & "[" & tabname & "] where " & wherecond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from " & "[" & tabname & "] where " & wherecond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all "
+            tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from " & "[" & tabname & "] where " & wherecond & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " <" & gLowerBound.Item(0) & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all"
+            tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " <" & gLowerBound.Item(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " <" & gLowerBound.Item(0) & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all "
+            tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " <" & gLowerBound.Item(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
 
 
@@ -92,13 +92,13 @@ Partial Public Class GlobalVariable1
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
             For i = 0 To gLowerBound.Count - 1
                 j = i + 1
-                tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Strata " & j & " >=" & gLowerBound.Item(i) & " to <= " & gUpperBound.Item(i) & "' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound.Item(i) & " AND " & gReFirstFld & "<=" & gUpperBound.Item(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all"
+                tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Strata " & j & " >=" & gLowerBound.Item(i) & " to <= " & gUpperBound.Item(i) & "' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound.Item(i) & " AND " & gReFirstFld & "<=" & gUpperBound.Item(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
             Next
             'values above the upper bound
             If gReGroupBy = Nothing Then
-                tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                tablename = tablename & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
 
         End If
@@ -106,12 +106,12 @@ Partial Public Class GlobalVariable1
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
             For i = 0 To gLowerBound.Count - 1
                 j = i + 1
-                tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Strata " & j & " >=" & gLowerBound.Item(i) & " to <= " & gUpperBound.Item(i) & "' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound.Item(i) & " AND " & gReFirstFld & "<=" & gUpperBound.Item(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  union all"
+                tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Strata " & j & " >=" & gLowerBound.Item(i) & " to <= " & gUpperBound.Item(i) & "' as range1 from " & "[" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound.Item(i) & " AND " & gReFirstFld & "<=" & gUpperBound.Item(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all"
             Next
             If gReGroupBy = Nothing Then
-                tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & "," & "'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                tablename = tablename & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & "," & "'Upper Bound' as range1 FROM " & "[" & tabname & "] where " & gReFirstFld & ">" & gUpperBound.Item(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         field = gReFirstFld

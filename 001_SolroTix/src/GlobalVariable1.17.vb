@@ -53,30 +53,30 @@ Partial Public Class GlobalVariable1
 
         '---Blanks record
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sql = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql = sql & "  Union all"
         Else
-            sql = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql = sql & "  Union all "
         End If
 
         '---Empty Record
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sql = sql & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Empty' as range1 from [" & tabname & "] where " & gReFirstFld & " = 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql = sql & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Empty' as range1 from [" & tabname & "] where " & gReFirstFld & " = 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql = sql & "  Union all"
         Else
-            sql = sql & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Empty' as range1 from [" & tabname & "] where " & gReFirstFld & " = 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql = sql & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Empty' as range1 from [" & tabname & "] where " & gReFirstFld & " = 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql = sql & "  Union all "
 
         End If
 
         'Out Of Range records 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sql2 = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & outofrangeexp & " " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql2 = " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & outofrangeexp & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql2 = sql & sql2
             sql2 = sql2 & "  Union all"
         Else
-            sql2 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & outofrangeexp & " " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql2 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & outofrangeexp & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql2 = sql & sql2
             sql2 = sql2 & "  Union all "
         End If
@@ -84,11 +84,11 @@ Partial Public Class GlobalVariable1
 
         '--- Lower Bound
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sql5 = " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Lower Bound < " & gLowerBound(0) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql5 = " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Lower Bound < " & gLowerBound(0) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql5 = sql2 & sql5
             sql5 = sql5 & "  Union all"
         Else
-            sql5 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", " & "'Lower Bound < " & gLowerBound(0) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and "))
+            sql5 = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", " & "'Lower Bound < " & gLowerBound(0) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
             sql5 = sql2 & sql5
             sql5 = sql5 & "  Union all "
         End If
@@ -97,15 +97,15 @@ Partial Public Class GlobalVariable1
             For i = 0 To gLowerBound.Count - 1
                 SNo = i + 1
 
-                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Strata " & SNo & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Strata " & SNo & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
                 sql5 = sql5 & " union all"
             Next
 
 
             If gReGroupBy = Nothing Then
-                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Upper Bound > " & gUpperBound(i - 1) & "'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t" & " GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReSecFld & ", " & "'Upper Bound > " & gUpperBound(i - 1) & "'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t" & " GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound > " & gUpperBound(i - 1) & "'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  )  t " & " GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound > " & gUpperBound(i - 1) & "'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t " & " GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 
@@ -113,14 +113,14 @@ Partial Public Class GlobalVariable1
             For i = 0 To gLowerBound.Count - 1
                 SNo = i + 1
 
-                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Strata " & SNo & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and "))
+                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Strata " & SNo & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "'" & " as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1))
                 sql5 = sql5 & "  union all"
             Next
 
             If gReGroupBy = Nothing Then
-                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Upper Bound'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t " & " GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", " & "'Upper Bound'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t " & " GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t " & " GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                sql5 = sql5 & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound'" & " as range1 FROM [" & tabname & "]" & " where " & gReFirstFld & ">" & gUpperBound(i - 1) & " And " & gReFirstFld & " <> 1597536987412 " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t " & " GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         Dim s1, s2 As String

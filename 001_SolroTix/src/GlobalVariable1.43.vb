@@ -171,7 +171,7 @@ Partial Public Class GlobalVariable1
         End If
 
         If gReGroupBy = Nothing Then
-            SQLString = "Select " & gReIncrVal & " FROM [" & tabname & "] " & " where [" & gReFirstFld & "] in(Select [" & gReFirstFld & "] FROM [" & tabname & "] " & gReActualcond & " group by [" & gReFirstFld & "] having count(*)>1) " & Strings.Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text) & " order by [" & gReFirstFld & "] " & gReMinVal
+            SQLString = "Select " & gReIncrVal & " FROM [" & tabname & "] " & " where [" & gReFirstFld & "] in(Select [" & gReFirstFld & "] FROM [" & tabname & "] " & gReActualcond & " group by [" & gReFirstFld & "] having count(*)>1) " & Strings.Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text) & " order by [" & gReFirstFld & "] " & gReMinVal
         Else
             If gReActualcond = Nothing Then
                 SQLString = "Select " & gReFirstFld & "," & gReGroupByQry & " FROM [" & tabname & "]  " & gReActualcond & " where [" & gReFirstFld & "] in(Select [" & gReFirstFld & "] FROM [" & tabname & "] group by [" & gReFirstFld & "]," & gReGroupBy & " having count(*)>1) Group By [" & gReFirstFld & "]," & gReGroupBy & " order by [" & gReFirstFld & "] " & gReMinVal

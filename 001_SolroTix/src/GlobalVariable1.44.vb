@@ -67,7 +67,7 @@ Partial Public Class GlobalVariable1
             str = "select " & AddSQLQuotes(gReIncrVal) & " From [" & tabname & "] where " & str2 & ""
         Else
             If gRePeriodType = "Summary" Then
-                str = "SELECT Top " & gCFTotalRows & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups " & " " & " FROM  [" & tabname & "] where " & str2 & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
+                str = "SELECT Top " & gCFTotalRows & " " & gReFirstFld & ", Count(isnull(" & gReSecFld & ")) AS NumberOfDups " & " " & " FROM  [" & tabname & "] where " & str2 & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " GROUP BY " & gReFirstFld & " HAVING (" & gReMaxVal & ") order by  " & gReSecFld & " " & gReMinVal
             End If
         End If
         GFName = "Duplicates In Same Rows"
@@ -188,7 +188,7 @@ Partial Public Class GlobalVariable1
         Try
             Dim Cmmd As New OleDbCommand
             Dim QQRy As String
-            QQRy = "SELECT DISTINCT fix(" + gReFirstFld + ") AS SEQ, fix(" + gReFirstFld + ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] FROM [" + tabname + "] WHERE fix(" + gReFirstFld + ") is not null and fix(" + gReFirstFld + ") between Cdbl(" & TotalR & ")  and Cdbl(" & TotalPvtR & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+            QQRy = "SELECT DISTINCT fix(" + gReFirstFld + ") AS SEQ, fix(" + gReFirstFld + ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] FROM [" + tabname + "] WHERE fix(" + gReFirstFld + ") is not null and fix(" + gReFirstFld + ") between Cdbl(" & TotalR & ")  and Cdbl(" & TotalPvtR & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
             Cmmd = New OleDbCommand(QQRy, Con)
             Cmmd.ExecuteNonQuery()
             Cmmd.Cancel()
@@ -329,7 +329,7 @@ Partial Public Class GlobalVariable1
             CharacterGaps_Without_GrpBy = " SELECT distinct " & LRec & " + 1 AS [From], " & " (SELECT MIN(" & LRec & ") FROM [Char_Gaps] T1 WHERE T1." & LRec & " > T." & LRec & " ) - 1 AS [To], ([To]-[From]+1/" & gRePeriodType & ") as [Range] FROM [Char_Gaps] T WHERE NOT EXISTS ( SELECT * FROM [Char_Gaps] T1 WHERE T1." & LRec & " = T." & LRec & " + 1) AND " & LRec & " < (Select MAX(" & LRec & ") from [Char_Gaps] )"
         Else
             gReActualcond = gReActualcond.Replace("l.", Nothing)
-            CharacterGaps_Without_GrpBy = " SELECT distinct " & LRec & " + 1 AS [From], " & " (SELECT MIN(" & LRec & ") FROM [Char_Gaps] T1 WHERE T1." & LRec & " > T." & LRec & "  " + (Replace(LCase(gReActualcond), "where", " and ")) & " ) - 1 AS [To], ([To]-[From]+1/" & gRePeriodType & ") as [Range] FROM [Char_Gaps] T WHERE NOT EXISTS ( SELECT * FROM [Char_Gaps] T1 WHERE T1." & LRec & " = T." & LRec & " + 1)  " + (Replace(LCase(gReActualcond), "where", " and ")) & "  AND " & LRec & " < (Select MAX(" & LRec & ") from [Char_Gaps] )"
+            CharacterGaps_Without_GrpBy = " SELECT distinct " & LRec & " + 1 AS [From], " & " (SELECT MIN(" & LRec & ") FROM [Char_Gaps] T1 WHERE T1." & LRec & " > T." & LRec & "  " + (Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " ) - 1 AS [To], ([To]-[From]+1/" & gRePeriodType & ") as [Range] FROM [Char_Gaps] T WHERE NOT EXISTS ( SELECT * FROM [Char_Gaps] T1 WHERE T1." & LRec & " = T." & LRec & " + 1)  " + (Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  AND " & LRec & " < (Select MAX(" & LRec & ") from [Char_Gaps] )"
         End If
     End Function
 #End Region
@@ -375,7 +375,7 @@ Partial Public Class GlobalVariable1
 
             Dim Cmmd As New OleDbCommand
             Dim QQRy As String
-            QQRy = "select distinct datevalue(" + gReFirstFld + ") as SEQ, datevalue(" + gReFirstFld + ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" + tabname + "] Where " + gReFirstFld + " is not null  and datevalue(" + gReFirstFld + ") between cdate('" & GTotalR & "') and cdate('" & GTotalPvtR & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+            QQRy = "select distinct datevalue(" + gReFirstFld + ") as SEQ, datevalue(" + gReFirstFld + ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" + tabname + "] Where " + gReFirstFld + " is not null  and datevalue(" + gReFirstFld + ") between cdate('" & GTotalR & "') and cdate('" & GTotalPvtR & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
             Cmmd = New OleDbCommand(QQRy, Con)
             Cmmd.ExecuteNonQuery()
             Cmmd.Cancel()

@@ -62,16 +62,16 @@ Partial Public Class GlobalVariable1
 
                 If LGroup.Item(j) = Nothing Then
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     Else
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     End If
                 Else
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " = ? " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " = ? " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                         DTGrpHasValueParam = True
                     Else
-                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " ='" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        DTGrpMVSQL = " SELECT min(" & gReFirstFld & ")" & "," & "max(" & gReFirstFld & ")" & " FROM [" & tabname & "] where " & gReGroupBy & " ='" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     End If
                 End If
                 DTGrpCmd = New OleDb.OleDbCommand(DTGrpMVSQL, aConnection2)
@@ -100,13 +100,13 @@ Partial Public Class GlobalVariable1
                                     "FROM [" & tabname & "] " & _
                                     "WHERE " & gReGroupBy & " is null " & _
                                     " And fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
-                                    UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                                    UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     Else
                         selsql = "SELECT DISTINCT fix(" & gReFirstFld & ") AS SEQ, fix(" & gReFirstFld & ")+1 AS SEQP INTO [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] " & _
                                     "FROM [" & tabname & "] " & _
                                     "WHERE " & gReGroupBy & " = '" & Replace(CStr(LGroup.Item(j)), "'", "''") & "' " & _
                                     " And fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
-                                    UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                                    UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                     End If
 
 
@@ -291,7 +291,7 @@ Partial Public Class GlobalVariable1
                             "FROM [" & tabname & "] " & _
                             "WHERE " & _
                             " fix(" & gReFirstFld & ") is not null and fix(" & gReFirstFld & ") between Cdbl(" & Mnv & ") " & " and Cdbl(" & Mxv & ") " & _
-                            UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                            UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
 
                 cmd1 = New OleDb.OleDbCommand(selsql, aConnection)
 

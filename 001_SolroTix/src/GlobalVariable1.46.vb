@@ -140,9 +140,9 @@ Partial Public Class GlobalVariable1
                     gReActualcond = gReActualcond.Replace("l.", Nothing)
 
                     str = " SELECT distinct " + str88 + " + 1 AS [From], " + _
-                        " (SELECT MIN(" + str88 + ") FROM [Char_Gaps] T1 WHERE T1." + str88 + " > T." + str88 + "  " & Replace(LCase(gReActualcond), "where", " and ") & " ) - 1 AS [To], ([To]-[From]+1/" + gRePeriodType + ") as [Range] FROM [Char_Gaps] T " + _
+                        " (SELECT MIN(" + str88 + ") FROM [Char_Gaps] T1 WHERE T1." + str88 + " > T." + str88 + "  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " ) - 1 AS [To], ([To]-[From]+1/" + gRePeriodType + ") as [Range] FROM [Char_Gaps] T " + _
                         "WHERE NOT EXISTS " + _
-                        "( SELECT * FROM [Char_Gaps] T1 WHERE T1." + str88 + " = T." + str88 + " + 1)  " & Replace(LCase(gReActualcond), "where", " and ") & "  AND " + str88 + " < (Select MAX(" + str88 + ") from [Char_Gaps] )"
+                        "( SELECT * FROM [Char_Gaps] T1 WHERE T1." + str88 + " = T." + str88 + " + 1)  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  AND " + str88 + " < (Select MAX(" + str88 + ") from [Char_Gaps] )"
                 End If
 
 
@@ -257,9 +257,9 @@ Partial Public Class GlobalVariable1
                 gReActualcond = gReActualcond.Replace("l.", Nothing)
 
                 str = " SELECT distinct " + str88 + " + 1 AS [From], " + _
-                    " (SELECT MIN(" + str88 + ") FROM [Char_Gaps] T1 WHERE T1." + str88 + " > T." + str88 + "  " & Replace(LCase(gReActualcond), "where", " and ") & " ) - 1 AS [To], ([To]-[From]+1/" + gRePeriodType + ") as [Range] FROM [Char_Gaps] T " + _
+                    " (SELECT MIN(" + str88 + ") FROM [Char_Gaps] T1 WHERE T1." + str88 + " > T." + str88 + "  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " ) - 1 AS [To], ([To]-[From]+1/" + gRePeriodType + ") as [Range] FROM [Char_Gaps] T " + _
                     "WHERE NOT EXISTS " + _
-                    "( SELECT * FROM [Char_Gaps] T1 WHERE T1." + str88 + " = T." + str88 + " + 1)  " & Replace(LCase(gReActualcond), "where", " and ") & "  AND " + str88 + " < (Select MAX(" + str88 + ") from [Char_Gaps] )"
+                    "( SELECT * FROM [Char_Gaps] T1 WHERE T1." + str88 + " = T." + str88 + " + 1)  " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  AND " + str88 + " < (Select MAX(" + str88 + ") from [Char_Gaps] )"
             End If
 
             Dim dtCollectiongg2 As New DataTable

@@ -57,17 +57,17 @@ Partial Public Class GlobalVariable1
                 Dim grpVal As Object = Nothing
                 If filist(idx) = Nothing Then
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                     Else
-                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                     End If
 
                 Else
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " = ?  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " = ?  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                         grpVal = filist(idx)
                     Else
-                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " = ?  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                        sfi = " SELECT  min(" & gReFirstFld & "), max(" & gReFirstFld & ") FROM [" & tabname & "] Where " & gReGroupBy & " = ?  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                         grpVal = CStr(filist(idx))
                     End If
 
@@ -93,9 +93,9 @@ Partial Public Class GlobalVariable1
                 Try
                     Dim cmd1 As New OleDbCommand
                     If filist(idx) = Nothing Then
-                        sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReGroupBy & "  is null and " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                        sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReGroupBy & "  is null and " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                     Else
-                        sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReGroupBy & " = ? and " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                        sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReGroupBy & " = ? and " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                     End If
 
                     cmd1 = New OleDbCommand(sfi, cn)
@@ -247,7 +247,7 @@ Partial Public Class GlobalVariable1
             cmd.Cancel()
             Try
                 Dim cmd1 As New OleDbCommand
-                sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " "
+                sfi = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate(?) and cdate(?) " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " "
                 cmd1 = New OleDbCommand(sfi, cn)
                 cmd1.Parameters.AddWithValue("@from", sF)
                 cmd1.Parameters.AddWithValue("@to", lF)

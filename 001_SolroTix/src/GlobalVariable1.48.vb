@@ -81,16 +81,16 @@ Partial Public Class GlobalVariable1
             Dim stExecute As String
             If MyArray(index) = Nothing Then
                If (gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy)) Then
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text))
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                Else
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text))
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                End If
 
             Else
                If (gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy)) Then
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " =  ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text)) & ""
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " =  ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & ""
                Else
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " = ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text)) & ""
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " = ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & ""
                End If
 
             End If
@@ -301,16 +301,16 @@ Partial Public Class GlobalVariable1
             Dim stExecute As String
             If MyArray(index) = Nothing Then
                If (gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy)) Then
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text))
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                Else
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text))
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " is null " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))
                End If
 
             Else
                If (gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy)) Then
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " =  ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text)) & ""
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " =  ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & ""
                Else
-                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " = ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, , CompareMethod.Text)) & ""
+                  stExecute = "select [" + gReFirstFld + "] FROM [" + tabname + "] where " + gReGroupBy + " = ? " + UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & ""
                End If
 
             End If

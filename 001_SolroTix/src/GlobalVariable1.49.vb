@@ -63,7 +63,7 @@ Partial Public Class GlobalVariable1
 
             Dim cmdGapSQL As New OleDbCommand()
 
-            sql_str = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate('" & stdate & "') and cdate('" & endt & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " "
+            sql_str = "select distinct datevalue(" & gReFirstFld & ") as SEQ, datevalue(" & gReFirstFld & ")+1 as SEQP into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[PkGap_1] from [" & tabname & "] Where " & gReFirstFld & " is not null  and datevalue(" & gReFirstFld & ") between cdate('" & stdate & "') and cdate('" & endt & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
 
             cmdGapSQL = New OleDbCommand(sql_str, Gapcon)
 

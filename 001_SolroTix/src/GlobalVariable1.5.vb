@@ -69,21 +69,21 @@ Partial Public Class GlobalVariable1
         ' When both fields are the same column, each branch selects it once, so the derived table
         ' t has no duplicate column name.
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            ' The condition is lowercased, every "where" becomes " and " so it can be appended to
+            ' The condition is lowercased, its first "where" becomes " and " so it can be appended to
             ' this WHERE, and the result is upper-cased.
-            str2d = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all"
+            str2d = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            str2d = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all "
+            str2d = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all"
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all "
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & str & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all"
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  Union all "
+            str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
 
@@ -92,7 +92,7 @@ Partial Public Class GlobalVariable1
             ' counted in both.
             For i = 0 To gLowerBound.Count - 1
                 stratano = i + 1
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " union all"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
             Next
 
             ' Comparing a String with Nothing is also True for "", so an empty group-by counts as
@@ -101,9 +101,9 @@ Partial Public Class GlobalVariable1
                 ' ")t" closes the "( " that the outer query places after FROM. Characters 8-9 of
                 ' "Strata 3 >=..." give "3 " and Val gives 3, while Blanks, OutOfRange and the two
                 ' bound rows give 0 and sort first.
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         If LCase(gReFirstFld) <> LCase(gReSecFld) Then
@@ -111,14 +111,14 @@ Partial Public Class GlobalVariable1
 
             For i = 0 To gLowerBound.Count - 1
                 stratano = i + 1
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & "  union all"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & stratano & " >=" & gLowerBound(i) & " to <= " & gUpperBound(i) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(i) & " AND " & gReFirstFld & "<=" & gUpperBound(i) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all"
             Next
 
 
             If gReGroupBy = Nothing Then
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                str2d = str2d & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(i - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
         Dim firstfield, secondfield As String

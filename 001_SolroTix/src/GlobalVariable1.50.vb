@@ -64,11 +64,11 @@ Partial Public Class GlobalVariable1
                     Dim groupValue As Object = Nothing
 
                     If gCFNum.Contains(gReGroupBy) Or gCFMoney.Contains(gReGroupBy) Then
-                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where  " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where  " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                         groupValue = al(iii)
 
                     Else
-                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " "
+                        dd = ("select * into [;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[DateDifference] from [" & tabname & "] where " & gReGroupBy & " = ?") & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " "
                         groupValue = CStr(al(iii))
 
                     End If

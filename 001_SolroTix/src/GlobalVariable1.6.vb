@@ -110,7 +110,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Sql1N = "select " & gReFirstFld & ",  'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5N & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                    Sql1N = "select " & gReFirstFld & ",  'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5N & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     Sql2N = Sql2N & Sql1N
                 Next
                 Try
@@ -158,12 +158,12 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2N = Sql2N & " select " & gReFirstFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' BLANK
+                    Sql2N = Sql2N & " select " & gReFirstFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6N = Nothing Then
-                        Sql2N = Sql2N & " select " & gReFirstFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6N & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' Lower Bound
+                        Sql2N = Sql2N & " select " & gReFirstFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6N & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Lower Bound
                     End If
                     If Not SqlNullN = Nothing Then
-                        Sql2N = Sql2N & " select " & gReFirstFld & ",  'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNullN & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' Upper Bound
+                        Sql2N = Sql2N & " select " & gReFirstFld & ",  'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNullN & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Upper Bound
                     End If
                     Try
                         Dim ii As String = Nothing
@@ -176,7 +176,7 @@ Partial Public Class GlobalVariable1
                         If p2 = 0 And q2 = 25 Then
 
                         Else
-                            Sql2N = Sql2N & " select " & gReFirstFld & ", 'OutOfRange' AS Range1 from [" & tabname & "] where (" & Sql3N & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' Out of Range
+                            Sql2N = Sql2N & " select " & gReFirstFld & ", 'OutOfRange' AS Range1 from [" & tabname & "] where (" & Sql3N & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Out of Range
                         End If
 
                     Catch ex As Exception
@@ -238,7 +238,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Sql1NG = "select " & gReGroupBy & " " & gReFirstFld & ", 'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5NG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                    Sql1NG = "select " & gReGroupBy & " " & gReFirstFld & ", 'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5NG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     Sql2NG = Sql2NG & Sql1NG
                 Next
                 Try
@@ -286,12 +286,12 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",   'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' BLANK
+                    Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",   'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6NG = Nothing Then
-                        Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",  'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6NG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                        Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",  'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6NG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     End If
                     If Not SqlNullNG = Nothing Then
-                        Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",   'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNullNG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                        Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",   'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNullNG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     End If
                     Try
                         Dim ii As String = Nothing
@@ -304,7 +304,7 @@ Partial Public Class GlobalVariable1
                         If p2 = 0 And q2 = 25 Then
 
                         Else
-                            Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",  'OutOfRange' AS Range1 from [" & tabname & "] where  (" & Sql3NG & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                            Sql2NG = Sql2NG & " select " & gReGroupBy & " " & gReFirstFld & ",  'OutOfRange' AS Range1 from [" & tabname & "] where  (" & Sql3NG & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                         End If
 
                     Catch ex As Exception
@@ -378,7 +378,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Sql1 = "select " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5 & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                    Sql1 = "select " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5 & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     Sql2 = Sql2 & Sql1
                 Next
                 Try
@@ -426,12 +426,12 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' BLANK
+                    Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]' Or  " & gReFirstFld & " is null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6 = Nothing Then
-                        Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6 & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' Lower Bound
+                        Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6 & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Lower Bound
                     End If
                     If Not SqlNull = Nothing Then
-                        Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNull & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' Upper Bound
+                        Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNull & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Upper Bound
                     End If
                     Try
                         Dim ii As String = Nothing
@@ -444,7 +444,7 @@ Partial Public Class GlobalVariable1
                         If p2 = 0 And q2 = 25 Then
 
                         Else
-                            Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'OutOfRange' AS Range1 from [" & tabname & "] where (" & Sql3 & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' Out of Range
+                            Sql2 = Sql2 & " select " & gReFirstFld & ", " & gReSecFld & ", 'OutOfRange' AS Range1 from [" & tabname & "] where (" & Sql3 & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' Out of Range
                         End If
 
                     Catch ex As Exception
@@ -518,7 +518,7 @@ Partial Public Class GlobalVariable1
                     Catch ex As Exception
 
                     End Try
-                    Sql1G = "select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5G & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                    Sql1G = "select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & i + 1 & " " & LowerVal & " OR " & UpperVal & "' AS Range1 from [" & tabname & "] where (" & Sql5G & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     Sql2G = Sql2G & Sql1G
                 Next
                 Try
@@ -566,12 +566,12 @@ Partial Public Class GlobalVariable1
                 Catch ex As Exception
                 End Try
                 Try
-                    Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all " ' BLANK
+                    Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Null' AS Range1 from [" & tabname & "] where LEFT(" & gReFirstFld & ",1) not like '[A-Za-z]'  Or  " & gReFirstFld & " is null  " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all " ' BLANK
                     If Not Sql6G = Nothing Then
-                        Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6G & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                        Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Lower Bound' AS Range1 from [" & tabname & "] where (" & Sql6G & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     End If
                     If Not SqlNullG = Nothing Then
-                        Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNullG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                        Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' AS Range1 from [" & tabname & "] where (" & SqlNullG & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                     End If
                     Try
                         Dim ii As String = Nothing
@@ -584,7 +584,7 @@ Partial Public Class GlobalVariable1
                         If p2 = 0 And q2 = 25 Then
 
                         Else
-                            Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'OutOfRange' AS Range1 from [" & tabname & "] where  (" & Sql3G & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all "
+                            Sql2G = Sql2G & " select " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'OutOfRange' AS Range1 from [" & tabname & "] where  (" & Sql3G & ") And LEFT(" & gReFirstFld & ",1) like '[A-Za-z]' and  " & gReFirstFld & " is not null " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all "
                         End If
 
                     Catch ex As Exception

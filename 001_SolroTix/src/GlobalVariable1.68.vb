@@ -87,33 +87,33 @@ Partial Public Class GlobalVariable1
         Dim strFld2 As String
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            GT = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all"
+            GT = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            GT = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all "
+            GT = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from [" & tabname & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & sLoopVar & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all"
+            GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & sLoopVar & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & sLoopVar & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all "
+            GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'OutOfRange' as range1 from [" & tabname & "] where " & sLoopVar & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all"
+            GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all"
         Else
-            GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  Union all "
+            GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from [" & tabname & "] where " & gReFirstFld & " <" & gLowerBound(0) & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
 
             For k = 0 To gLowerBound.Count - 1
                 j = k + 1  'Strata
-                GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & j & " >=" & gLowerBound(k) & " to <= " & gUpperBound(k) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(k) & " AND " & gReFirstFld & "<=" & gUpperBound(k) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all"
+                GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Strata " & j & " >=" & gLowerBound(k) & " to <= " & gUpperBound(k) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(k) & " AND " & gReFirstFld & "<=" & gUpperBound(k) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all"
             Next
 
             If gReGroupBy = Nothing Then
-                GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                GT = GT & " SELECT " & gReGroupBy & " " & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  )  t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 
@@ -122,13 +122,13 @@ Partial Public Class GlobalVariable1
             For k = 0 To gLowerBound.Count - 1
 
                 j = k + 1  'Strata
-                GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & j & " >=" & gLowerBound(k) & " to <= " & gUpperBound(k) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(k) & " AND " & gReFirstFld & "<=" & gUpperBound(k) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & "  union all"
+                GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Strata " & j & " >=" & gLowerBound(k) & " to <= " & gUpperBound(k) & "' as range1 from [" & tabname & "] where " & gReFirstFld & " >=" & gLowerBound(k) & " AND " & gReFirstFld & "<=" & gUpperBound(k) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & "  union all"
             Next
 
             If gReGroupBy = Nothing Then
-                GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
+                GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & ", " & gReSecFld & ", 'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY t.range1 order by val(mid(t.range1,8,2))"
             Else
-                GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
+                GT = GT & " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Upper Bound' as range1 FROM [" & tabname & "] where " & gReFirstFld & ">" & gUpperBound(k - 1) & " " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " )t  GROUP BY " & gReGroupBy & " t.range1 order by val(mid(t.range1,8,2))"
             End If
         End If
 

@@ -70,7 +70,7 @@ Partial Public Class GlobalVariable1
             For j = 0 To gLowerBound.Count - 1
                 ' The condition is lowercased first so that "where" in any case is turned into
                 ' "and" and appended to the band filter.
-                q1 = q1 & "select " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'" & "Strata " & CStr(j + 1) & " >=" & gLowerBound(j) & " - <= " & gUpperBound(j) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(j) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(j) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all  "
+                q1 = q1 & "select " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'" & "Strata " & CStr(j + 1) & " >=" & gLowerBound(j) & " - <= " & gUpperBound(j) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(j) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(j) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
             Next
 
             q1 = q1 & "SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') union all  "
@@ -114,7 +114,7 @@ Partial Public Class GlobalVariable1
             q1 = "SELECT " & gReGroupBy & " " & gReFirstFld & ", 'Lower Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(Flg) & "') union all  "
 
             For j = 0 To gLowerBound.Count - 1
-                q1 = q1 & "select " & gReGroupBy & " " & gReFirstFld & ",'" & "Strata " & CStr(j + 1) & " >=" & gLowerBound(j) & " - <= " & gUpperBound(j) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(j) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(j) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all  "
+                q1 = q1 & "select " & gReGroupBy & " " & gReFirstFld & ",'" & "Strata " & CStr(j + 1) & " >=" & gLowerBound(j) & " - <= " & gUpperBound(j) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(j) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(j) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
             Next
 
             q1 = q1 & "SELECT " & gReGroupBy & " " & gReFirstFld & ", 'Upper Bound' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') union all  "

@@ -138,7 +138,7 @@ Partial Public Class GlobalVariable1
                 ' parallel lists of the same length. gReActualcond must be empty or begin with
                 ' WHERE: "WHERE amt > 0" becomes " AND AMT > 0", and the whole condition is
                 ' upper-cased.
-                unifiedstring = unifiedstring & "select " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Strata " & (i + 1) & " >=" & gLowerBound(i) & " - <= " & gUpperBound(i) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(i) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(i) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all  "
+                unifiedstring = unifiedstring & "select " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ",'Strata " & (i + 1) & " >=" & gLowerBound(i) & " - <= " & gUpperBound(i) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(i) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(i) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
             Next
 
             '*For Upper Bound Values
@@ -250,7 +250,7 @@ Partial Public Class GlobalVariable1
 
             For i = 0 To gLowerBound.Count - 1
 
-                unifiedstring = unifiedstring & "select " & gReGroupBy & " " & gReFirstFld & ",'Strata " & (i + 1) & " >=" & gLowerBound(i) & " - <= " & gUpperBound(i) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(i) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(i) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ")) & " union all  "
+                unifiedstring = unifiedstring & "select " & gReGroupBy & " " & gReFirstFld & ",'Strata " & (i + 1) & " >=" & gLowerBound(i) & " - <= " & gUpperBound(i) & "' as Range1 from [" & tabname & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(i) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(i) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1)) & " union all  "
 
 
             Next

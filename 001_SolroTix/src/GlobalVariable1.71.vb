@@ -10,16 +10,16 @@ Partial Public Class GlobalVariable1
     Public Shared Function DrilDown() As String
         Dim qrySQL As String = Nothing
         AddGroupByClauseForDrillDown()
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
         If GFName = "Classify" Then
             CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
             If CelValue = Nothing Then
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ") & " "
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
             Else
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "='" & SqlText(CelValue) & "'" & Replace(LCase(gReActualcond), "where", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "='" & SqlText(CelValue) & "'" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
 
@@ -47,9 +47,9 @@ Partial Public Class GlobalVariable1
             If LCase(CelValue) = LCase("Lower Bound") Then
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
 
             ElseIf CelValue = "Upper Bound" Then
@@ -57,9 +57,9 @@ Partial Public Class GlobalVariable1
                 Dim UpBound As Integer = gUpperBound.Count - 1
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
 
             Else
@@ -76,9 +76,9 @@ Partial Public Class GlobalVariable1
                 Dim num2 = char1(1)
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
 
             End If
@@ -108,9 +108,9 @@ Partial Public Class GlobalVariable1
             If LCase(CelValue) = LCase("Lower Bound") Then
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
 
             ElseIf CelValue = "Upper Bound" Then
@@ -118,9 +118,9 @@ Partial Public Class GlobalVariable1
                 Dim UpBound As Integer = gUpperBound.Count - 1
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
 
             Else
@@ -137,9 +137,9 @@ Partial Public Class GlobalVariable1
                 Dim num2 = char1(1)
 
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -167,18 +167,18 @@ Partial Public Class GlobalVariable1
             If CelValue = "Lower Bound" Then
 #Enable Warning BC42016 ' Implicit conversion from 'Object' to 'String'.
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             Else
                 Dim c As String = CelValue.Substring(CelValue.Length - 1)
                 Dim FC = SqlText(LCase(c))
                 Dim FCU = SqlText(UCase(c))
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -203,23 +203,23 @@ Partial Public Class GlobalVariable1
             Select Case CelValue
                 Case "Lower Bound"
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                     End If
                 Case "Upper Bound"
                     Dim UpBound As Integer = gUpperBound.Count - 1
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
                 Case "Blanks"
                     Dim Blank As Integer = gUpperBound.Count - 1
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ")
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1)
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
                 Case Else
                     CelValue = CelValue.Replace("=", Nothing)
@@ -231,9 +231,9 @@ Partial Public Class GlobalVariable1
                     Dim char1 = CelValue.Split("<")
                     Dim num2 = char1(1)
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "')" & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "')" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
             End Select
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -279,9 +279,9 @@ Partial Public Class GlobalVariable1
                 DCont = CelValue.Split("<")
                 CelValue = DCont(1)
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             ElseIf CelValue.Contains("Upper Bound") Then
                 Dim DCont
@@ -289,18 +289,18 @@ Partial Public Class GlobalVariable1
                 CelValue = DCont(1)
                 Dim UpBound As Integer = gUpperBound.Count - 1
                 If gReGroupBy = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & ") " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & ") " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             Else
                 If CelValue = "Blanks" Then
 
                     Dim Blank As Integer = gUpperBound.Count - 1
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ")
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1)
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
                 Else
 
@@ -311,9 +311,9 @@ Partial Public Class GlobalVariable1
                     Dim num2 = char2(1)
 
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
                 End If
             End If
@@ -344,34 +344,34 @@ Partial Public Class GlobalVariable1
                     CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
                     celValue2 = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 2).value
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
 
                 Case "Day"
 
                     CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('y', 0," & gReFirstFld & "),'mm/dd/yyyy') = format('" & SqlText(CelValue) & "','mm/dd/yyyy') " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('y', 0," & gReFirstFld & "),'mm/dd/yyyy') = format('" & SqlText(CelValue) & "','mm/dd/yyyy') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where dateadd('d', 0," & gReFirstFld & ") = CDATE('" & SqlText(CelValue) & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where dateadd('d', 0," & gReFirstFld & ") = CDATE('" & SqlText(CelValue) & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
                 Case "Year"
                     CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
                 Case "Quarter"
                     Dim celValue2
                     CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
                     celValue2 = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 2).value
                     If gReGroupBy = Nothing Then
-                        qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                     End If
             End Select
 
@@ -398,9 +398,9 @@ Partial Public Class GlobalVariable1
 
             CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
             If CelValue = Nothing Then
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ") & " "
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
             Else
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & SqlNumber(CelValue) & Replace(LCase(gReActualcond), "where", " and ") & " " & gDGVcurrentValueGroupBy & ""
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & SqlNumber(CelValue) & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
             End If
 
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -444,9 +444,9 @@ Partial Public Class GlobalVariable1
                 tmpcell = SqlNumber(CelValue)
             End If
             If CelValue = Nothing Then
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ") & " "
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
             Else
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & Replace(LCase(gReActualcond), "where", " and ") & " " & gDGVcurrentValueGroupBy & "" + ""
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & "" + ""
 
             End If
 
@@ -503,9 +503,9 @@ Partial Public Class GlobalVariable1
                 tmpcell = SqlNumber(CelValue)
             End If
             If CelValue = Nothing Then
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ") & " "
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is Null" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " "
             Else
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & Replace(LCase(gReActualcond), "where", " and ") & " " & gDGVcurrentValueGroupBy & "" + ""
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & "" + ""
 
             End If
 
@@ -577,12 +577,12 @@ Partial Public Class GlobalVariable1
             End If
 
             If gReGroupBy = Nothing Then
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ")
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1)
             Else
                 If gReActualcond = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ") & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -634,12 +634,12 @@ Partial Public Class GlobalVariable1
             End If
 
             If gReGroupBy = Nothing Then
-                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell + " " + Replace(LCase(gReActualcond), "where", " and ")
+                qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1)
             Else
                 If gReActualcond = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gReActualcond), "where", " and ") & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -670,9 +670,9 @@ Partial Public Class GlobalVariable1
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("n")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
 
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 End If
             End If
 
@@ -708,9 +708,9 @@ Partial Public Class GlobalVariable1
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
 
 
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 End If
             End If
 
@@ -763,9 +763,9 @@ Partial Public Class GlobalVariable1
                     If LCase(CelValue) = LCase("Lower Bound") Then
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ") & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -781,9 +781,9 @@ Partial Public Class GlobalVariable1
                         Dim UpBound As Integer = gUpperBound.Count - 1
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ") & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -808,9 +808,9 @@ Partial Public Class GlobalVariable1
                         num2 = char1(1)
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ") & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ") & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -887,9 +887,9 @@ Partial Public Class GlobalVariable1
                     If CelValue = "Lower Bound" Then
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " + Replace(LCase(gReActualcond), "where", " and ") & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" + Replace(LCase(gReActualcond), "where", " and ") + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -903,9 +903,9 @@ Partial Public Class GlobalVariable1
 
                         Dim UpBound As Integer = gUpperBound.Count - 1
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ") + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -919,9 +919,9 @@ Partial Public Class GlobalVariable1
 
                         Dim Blank As Integer = gUpperBound.Count - 1
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ") + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -942,9 +942,9 @@ Partial Public Class GlobalVariable1
                         num2 = char1(1)
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "') " + Replace(LCase(gReActualcond), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "')" + Replace(LCase(gReActualcond), "where", " and ") + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -1022,9 +1022,9 @@ Partial Public Class GlobalVariable1
 #Enable Warning BC42016 ' Implicit conversion from 'Object' to 'String'.
 
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ") & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time())"
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time())"
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ") & " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
 
@@ -1040,9 +1040,9 @@ Partial Public Class GlobalVariable1
                         Dim FC0 = SqlText(LCase(c0))
                         Dim FCU0 = SqlText(UCase(c0))
                         If gReGroupBy = Nothing Then
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ") & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ") + " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ") + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
                         End If
 
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)

@@ -66,15 +66,15 @@ Partial Public Class GlobalVariable1
         ConnectionCount.Close()
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "]" & " where isnull(" & gReFirstFld & ") " & (UCase(Replace(LCase(gReActualcond), "where", " and ", , , CompareMethod.Text))) & "  Union all"
+            sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "]" & " where isnull(" & gReFirstFld & ") " & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
         Else
-            sStrataQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "]" & " where isnull(" & gReFirstFld & ") " & (UCase(Replace(LCase(gReActualcond), "where", " and ", , , CompareMethod.Text))) & "  Union all "
+            sStrataQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks' as range1 from " & "[" & tabname & "]" & " where isnull(" & gReFirstFld & ") " & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then
-            sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", , , CompareMethod.Text))) & "  Union all"
+            sStrataQry = "SELECT " & gReGroupBy & " " & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all"
         Else
-            sStrataQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", , , CompareMethod.Text))) & "  Union all "
+            sStrataQry = " SELECT " & gReGroupBy & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as range1 from " & "[" & tabname & "]" & " where " & gReFirstFld & " <" & gLowerBound(0) & "" & (UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text))) & "  Union all "
         End If
 
         If LCase(gReFirstFld) = LCase(gReSecFld) Then

@@ -96,15 +96,15 @@ Partial Public Class Server_Connection
                 Else
                     StgWeek = "SELECT t.WeekNum  AS [WeekNumber],t.[Week_StartingDate],t.[Week_EndingDate], " & gRePeriodType & gReComma & gReGroupByQry & " FROM ( "
                 End If
-                SqlStrg = "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(0) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " union all " & " "
-                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Lower Bound' as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & "< CDate('" & gLowerBound(0) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Blanks'  as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] where isnull(" & gReFirstFld & ") " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
 
 
-                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound'  as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " union all " & " "
+                SqlStrg = SqlStrg & "SELECT " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ", 'Upper Bound'  as [WeekNum],"""" as [Week_StartingDate],"""" as [Week_EndingDate] from [" & Svr_gReTblNo & "] where " & gReFirstFld & "> CDate('" & gUpperBound(gUpperBound.Count - 1) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all " & " "
 
                 Do
                     For y As Integer = i To gLowerBound.Count - 1
-                        SqlStrg = SqlStrg + "select " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ",'Weeknum " & y + 1 & "' as [WeekNum],('" & gLowerBound(y) & "') as [Week_StartingDate], ('" & gUpperBound(y) & "') as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(y) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(y) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, -1, CompareMethod.Text)) & " union all "
+                        SqlStrg = SqlStrg + "select " & gSecGroupbyFld & " " & gReFirstFld & "," & gReSecFld & ",'Weeknum " & y + 1 & "' as [WeekNum],('" & gLowerBound(y) & "') as [Week_StartingDate], ('" & gUpperBound(y) & "') as [Week_EndingDate] from [" & Svr_gReTblNo & "] WHERE " & gReFirstFld & " >=CDate('" & gLowerBound(y) & "') AND " & gReFirstFld & "<=CDate('" & gUpperBound(y) & "') " & UCase(Replace(LCase(gReActualcond), "where", " and ", 1, 1, CompareMethod.Text)) & " union all "
                         i = i + 1
                         count = count + 1
                         If count = 39 Then

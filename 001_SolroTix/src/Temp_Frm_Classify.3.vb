@@ -254,7 +254,7 @@ Partial Public Class Temp_Frm_Classify
                 WVar_cond = DataGridView1.Rows(r).Cells(0).Value
                 'New built query
                 AddGroupByClauseForDrillDown(r, DataGridView1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 

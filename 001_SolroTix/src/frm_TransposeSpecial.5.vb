@@ -349,7 +349,7 @@ Partial Public Class Frm_TransposeSpecial
 
                 Call AddGroupByClauseForDrillDown(rws, DataGridView1)
 
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 Try
                     CelValue = CelValue.trim
