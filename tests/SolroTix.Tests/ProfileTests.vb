@@ -237,6 +237,31 @@ Public Class ProfileTests
         Assert.Equal(expected.Split("/"c), grid.Skip(1).ToArray())
     End Sub
 
+    ''' <summary>A condition whose text value holds the word "where" keeps that value when a key value is picked: only
+    ''' Acme's North row (of the rows 10 and 50 that meet it) is stratified, not its Somewhere row.</summary>
+    <Fact>
+    Public Sub Mnu_SatKeyfield_AKeyValue_KeepsAWhereInsideTheConditionsText()
+        Dim a As New AddIn({"Party Name", "Region", "Amount"}, {"Acme", "North", 10}, {"Acme", "Somewhere", 150}, {"Bolt", "North", 50})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisStratKeyFieldAvailIndex").SelectedItem = "Party Name/A"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Region]<>'Somewhere'"
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CBOKeyField").SelectedItem = "Acme"
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Strata 1 >=0 to <= 99|1|50|10|16.67"}, grid.Skip(1).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Aging_TwoFld_CountsAndSumsEachDayBand()
         Dim a As New AddIn({"Party", "Billed", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
