@@ -36,6 +36,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     ' ShowDialog blocks until the export screen closes, so the lines below run
                     ' only after that.
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     ' Show and then Close run in this order, so this screen closes only after the
@@ -56,6 +57,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -74,6 +76,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -92,6 +95,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -110,6 +114,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -128,6 +133,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -146,6 +152,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -164,6 +171,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -182,6 +190,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -201,6 +210,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim Obj As New Frm_ExportResult
                     Obj.Pareto_DisplayType = DisplayType
                     Obj.ShowDialog()
+                    Obj.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

@@ -299,6 +299,7 @@ Partial Public Class FrmNavigate
             Me.Hide()
             Dim F As New Frm_ExportResult
             F.ShowDialog()
+            F.Dispose()
             DataGridView1.Refresh()
             DataGridFilterExtender1.ClearFilters()
             Me.Show()
@@ -314,6 +315,7 @@ Partial Public Class FrmNavigate
         Me.Hide()
         Dim F As New Frm_ExportResult
         F.ShowDialog()
+        F.Dispose()
         DataGridView1.Refresh()
         DataGridFilterExtender1.ClearFilters()
         Me.Show()

@@ -416,10 +416,12 @@ Partial Public Class FrmResultNew1
     Private Sub btnCharttwoCopy_Click(sender As System.Object, e As System.EventArgs) Handles btnCharttwoCopy.Click
         Dim ms As New MemoryStream()
         Chart2.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
-        ' GDI+ needs the stream open for as long as the Bitmap is used, so ms is not closed here.
+        ' GDI+ needs the stream open for as long as the Bitmap is used, so ms is disposed after bmp.
         Dim bmp As New Bitmap(ms)
         ' Passing True keeps the image on the clipboard after the application exits.
         Clipboard.SetDataObject(bmp, True)
+        bmp.Dispose()
+        ms.Dispose()
     End Sub
 
 End Class

@@ -285,10 +285,12 @@ Partial Public Class Frm_AgingAnalysisResult
             Chart1.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             ' The Bitmap is read from the stream. GDI+ needs that stream to stay open for the
-            ' Bitmap's lifetime, so ms is not closed here.
+            ' Bitmap's lifetime, so ms is disposed after bm.
             Dim bm As New Bitmap(ms)
             ' Passing True keeps the image on the clipboard after the application exits.
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-1" Then
             Dim ms As New MemoryStream()
             ' Same copy sequence as above, applied to Chart2.
@@ -296,54 +298,72 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-2" Then
             Dim ms As New MemoryStream()
             Chart3.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-3" Then
             Dim ms As New MemoryStream()
             Chart4.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-4" Then
             Dim ms As New MemoryStream()
             Chart5.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-5" Then
             Dim ms As New MemoryStream()
             Chart6.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-6" Then
             Dim ms As New MemoryStream()
             Chart7.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-7" Then
             Dim ms As New MemoryStream()
             Chart8.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-8" Then
             Dim ms As New MemoryStream()
             Chart9.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "AgingRule-9" Then
             Dim ms As New MemoryStream()
             Chart10.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             Dim ms As New MemoryStream()
             ' Same copy sequence as above, applied to Chart11.
@@ -351,6 +371,8 @@ Partial Public Class Frm_AgingAnalysisResult
 
             Dim bm As New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
         End If
     End Sub
 End Class

@@ -37,6 +37,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     ' moment it opens.
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     ' Close does not end this handler, so the menu update below still runs after
@@ -57,6 +58,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -73,6 +75,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -89,6 +92,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -105,6 +109,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -121,6 +126,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -137,6 +143,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -153,6 +160,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -169,6 +177,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -186,6 +195,7 @@ Partial Public Class Frm_AgingAnalysisResult
                     Dim FrmRedW As New Frm_ExportResult
                     FrmRedW.Pareto_DisplayType = DisplayType
                     FrmRedW.ShowDialog()
+                    FrmRedW.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

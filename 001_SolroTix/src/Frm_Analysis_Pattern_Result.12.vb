@@ -296,6 +296,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
         Dim bm As New Bitmap(imageStream)
         ' Put the bitmap onto the clipboard.
         Clipboard.SetDataObject(bm, True)
+        bm.Dispose()
+        imageStream.Dispose()
     End Sub
 
 

@@ -25,6 +25,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     ' This results form closes after every export, so the user cannot export a
@@ -44,6 +45,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -61,6 +63,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -79,6 +82,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -97,6 +101,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -115,6 +120,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -133,6 +139,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -151,6 +158,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -169,6 +177,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -187,6 +196,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim FM As New Frm_ExportResult
                     FM.Pareto_DisplayType = DisplayType
                     FM.ShowDialog()
+                    FM.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

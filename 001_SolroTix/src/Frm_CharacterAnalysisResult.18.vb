@@ -293,56 +293,78 @@ Partial Public Class Frm_CharacterAnalysisResult
             Dim bmp As New Bitmap(stream__2)
             ' True keeps the bitmap on the clipboard after this application exits.
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-1" Then
             Dim stream__2 As New MemoryStream()
             Chart2.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-2" Then
             Dim stream__2 As New MemoryStream()
             Chart3.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-3" Then
             Dim stream__2 As New MemoryStream()
             Chart4.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-4" Then
             Dim stream__2 As New MemoryStream()
             Chart5.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-5" Then
             Dim stream__2 As New MemoryStream()
             Chart6.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-6" Then
             Dim stream__2 As New MemoryStream()
             Chart7.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-7" Then
             Dim stream__2 As New MemoryStream()
             Chart8.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-8" Then
             Dim stream__2 As New MemoryStream()
             Chart9.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "CharStrata-9" Then
             Dim stream__2 As New MemoryStream()
             Chart10.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             Dim stream__2 As New MemoryStream()
             Chart11.SaveImage(stream__2, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream__2)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream__2.Dispose()
         End If
     End Sub
 End Class

@@ -32,6 +32,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     ' Blocks until the export window closes, so Ds_Export must hold the right
                     ' table before this call.
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     ' Shown again only so it can be closed normally. The menu update below runs
                     ' after Close, still inside this handler.
@@ -52,6 +53,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -70,6 +72,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -88,6 +91,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -107,6 +111,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -126,6 +131,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -145,6 +151,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -164,6 +171,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -183,6 +191,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -205,6 +214,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

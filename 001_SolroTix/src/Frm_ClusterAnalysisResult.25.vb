@@ -332,10 +332,12 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' object for the clipboard. Nothing is written to disk.
             Chart1.SaveImage(ms, ImageFormat.Bmp)
             ' A Bitmap built from a stream needs that stream to stay open for the Bitmap's whole
-            ' life, so ms is left open here.
+            ' life, so ms is disposed only after bm.
             Dim bm As Bitmap = New Bitmap(ms)
             ' Passing True keeps the bitmap on the clipboard after the application exits.
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-1" Then
             Dim ms As New System.IO.MemoryStream()
@@ -344,6 +346,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart2.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-2" Then
             Dim ms As New System.IO.MemoryStream()
@@ -352,6 +356,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart3.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-3" Then
             Dim ms As New System.IO.MemoryStream()
@@ -360,6 +366,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart4.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-4" Then
             Dim ms As New System.IO.MemoryStream()
@@ -368,6 +376,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart5.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-5" Then
             Dim ms As New System.IO.MemoryStream()
@@ -376,6 +386,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart6.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-6" Then
             Dim ms As New System.IO.MemoryStream()
@@ -384,6 +396,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart7.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-7" Then
             Dim ms As New System.IO.MemoryStream()
@@ -392,6 +406,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart8.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-8" Then
             Dim ms As New System.IO.MemoryStream()
@@ -400,6 +416,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart9.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Cluster-9" Then
             Dim ms As New System.IO.MemoryStream()
@@ -408,6 +426,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart10.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
             Dim ms As New System.IO.MemoryStream()
@@ -416,6 +436,8 @@ Partial Public Class Frm_ClusterAnalysisResult
             Chart11.SaveImage(ms, ImageFormat.Bmp)
             Dim bm As Bitmap = New Bitmap(ms)
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            ms.Dispose()
 
         End If
 

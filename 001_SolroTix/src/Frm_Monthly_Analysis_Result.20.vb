@@ -348,73 +348,101 @@ Partial Public Class Frm_Monthly_Analysis_Result
             ' Clipboard calls require the UI thread to be STA, which a Windows Forms event handler
             ' normally is.
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Jan") Then
             Dim ms As New System.IO.MemoryStream()
             Chart2.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Feb") Then
             Dim ms As New System.IO.MemoryStream()
             Chart3.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Mar") Then
             Dim ms As New System.IO.MemoryStream()
             Chart4.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Apr") Then
             Dim ms As New System.IO.MemoryStream()
             Chart5.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "May") Then
             Dim ms As New System.IO.MemoryStream()
             Chart6.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
 
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Jun") Then
             Dim ms As New System.IO.MemoryStream()
             Chart7.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Jul") Then
             Dim ms As New System.IO.MemoryStream()
             Chart8.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Aug") Then
             Dim ms As New System.IO.MemoryStream()
             Chart9.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Sep") Then
             Dim ms As New System.IO.MemoryStream()
             Chart10.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Oct") Then
             Dim ms As New System.IO.MemoryStream()
             Chart11.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Nov") Then
             Dim ms As New System.IO.MemoryStream()
             Chart12.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Dec") Then
             Dim ms As New System.IO.MemoryStream()
             Chart13.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Statistics") Then
             Dim ms As New System.IO.MemoryStream()
             Chart14.SaveImage(ms, Imaging.ImageFormat.Bmp)
             Dim bmpImage As New System.Drawing.Bitmap(ms)
             Clipboard.SetDataObject(bmpImage, True)
+            bmpImage.Dispose()
+            ms.Dispose()
         End If
     End Sub
 End Class

@@ -44,6 +44,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     ' closes. Its result is ignored, so this form closes whether or not anything
                     ' was exported.
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     ' DataGridView1 is refreshed here whichever rule tab was exported.
                     Me.DataGridView1.Refresh()
                     Me.Show()
@@ -64,6 +65,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -81,6 +83,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -98,6 +101,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -115,6 +119,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -132,6 +137,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -149,6 +155,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -166,6 +173,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Dim Frm As New Frm_ExportResult
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     Me.DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

@@ -290,57 +290,79 @@ Partial Public Class Frm_NumericAnalysisResult
             Dim bitmap As New Bitmap(stream)
             ' Passing True asks the clipboard to keep the image after this application exits.
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-1" Then
             Dim stream As New MemoryStream()
             Chart2.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-2" Then
             Dim stream As New MemoryStream()
             Chart3.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-3" Then
             Dim stream As New MemoryStream()
             Chart4.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-4" Then
             Dim stream As New MemoryStream()
             Chart5.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-5" Then
             Dim stream As New MemoryStream()
             Chart6.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-6" Then
             Dim stream As New MemoryStream()
             Chart7.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-7" Then
             Dim stream As New MemoryStream()
             Chart8.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-8" Then
             Dim stream As New MemoryStream()
             Chart9.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Strata-9" Then
             Dim stream As New MemoryStream()
             Chart10.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
             Dim stream As New MemoryStream()
             Chart11.SaveImage(stream, ImageFormat.Bmp)
             Dim bitmap As New Bitmap(stream)
             Clipboard.SetDataObject(bitmap, True)
+            bitmap.Dispose()
+            stream.Dispose()
         End If
     End Sub
 

@@ -30,6 +30,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     ' ShowDialog blocks until the export window closes. This form stays hidden
                     ' meanwhile, and the refresh, close and menu update run only afterwards.
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -51,6 +52,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -71,6 +73,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -91,6 +94,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -111,6 +115,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -131,6 +136,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -152,6 +158,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -172,6 +179,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -192,6 +200,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -214,6 +223,7 @@ Partial Public Class Frm_NumericAnalysisResult
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

@@ -1068,6 +1068,7 @@ reset:          lblStat.Text = Nothing
             Dim objExport As New Frm_ExportResult()
             objExport.Pareto_DisplayType = DisplayType
             objExport.ShowDialog()
+            objExport.Dispose()
 
             DataGridView1.Refresh()
             MyBase.Show()

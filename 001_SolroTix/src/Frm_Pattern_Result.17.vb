@@ -24,6 +24,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -35,6 +36,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -46,6 +48,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -57,6 +60,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -68,6 +72,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -79,6 +84,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -90,6 +96,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -101,6 +108,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -112,6 +120,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()
@@ -125,6 +134,7 @@ Partial Public Class Frm_Pattern_Result
                 Dim Frm_New As New Frm_ExportResult
                 Frm_New.Pareto_DisplayType = DisplayType
                 Frm_New.ShowDialog()
+                Frm_New.Dispose()
                 DataGridView1.Refresh()
                 Me.Show()
                 Me.Close()

@@ -295,6 +295,8 @@ Partial Public Class Frm_Pattern_Result
 
         ' Save the Bitmap object to the Clipboard
         System.Windows.Forms.Clipboard.SetDataObject(bmp, True)
+        bmp.Dispose()
+        ms.Dispose()
 
     End Sub
     Private Sub CmdMagnify_Click(sender As Object, e As EventArgs) Handles CmdMagnify.Click

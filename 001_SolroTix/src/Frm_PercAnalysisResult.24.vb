@@ -35,6 +35,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 1-10" Or _
          Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(0).Text Then
 
@@ -48,6 +50,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 11-20" Or _
                Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(1).Text Then
@@ -62,6 +66,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 21-30" Or _
                Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(2).Text Then
@@ -76,6 +82,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 31-40" Or _
                Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(3).Text Then
@@ -90,6 +98,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 41-50" Or _
                   Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(4).Text Then
@@ -104,6 +114,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 51-60" Or _
                    Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(5).Text Then
@@ -118,6 +130,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 61-70" Or _
                        Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(6).Text Then
@@ -132,6 +146,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 71-80" Or _
                            Cbo_LoadTab.SelectedItem.ToString = Me.TabControl1.TabPages(7).Text Then
@@ -146,6 +162,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 81-90" Or _
@@ -161,6 +179,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 91-100" Or _
@@ -176,6 +196,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
 
@@ -191,6 +213,8 @@ Partial Public Class Frm_PercAnalysisResult
             Dim bm As New Bitmap(stream)
             '' THIS IS WHERE WE COPY THE IMAGE ONTO THE CLIPBOARD...........................
             Clipboard.SetDataObject(bm, True)
+            bm.Dispose()
+            stream.Dispose()
 
 
         End If

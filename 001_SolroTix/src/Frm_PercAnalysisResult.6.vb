@@ -43,6 +43,7 @@ Partial Public Class Frm_PercAnalysisResult
                     ' ShowDialog blocks until the export screen closes, so the lines below run
                     ' only after that.
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -71,6 +72,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -106,6 +108,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -133,6 +136,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -160,6 +164,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -189,6 +194,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -221,6 +227,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -254,6 +261,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -287,6 +295,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -322,6 +331,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()
@@ -344,6 +354,7 @@ Partial Public Class Frm_PercAnalysisResult
                     Dim Frm_Exp As New Frm_ExportResult
                     Frm_Exp.Pareto_DisplayType = DisplayType
                     Frm_Exp.ShowDialog()
+                    Frm_Exp.Dispose()
                     DataGridView1.Refresh()
                     MyBase.Show()
                     Me.Close()

@@ -54,6 +54,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' Blocks until the export window is closed. The rows are placed in Ds_Export
                     ' before this call.
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     ' Runs once ShowDialog returns, after the export window has closed.
                     DataGridView1.Refresh()
 
@@ -98,6 +99,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' As for rule 1, an empty slice throws before this point and no export window
                     ' opens.
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -140,6 +142,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -182,6 +185,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -230,6 +234,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -277,6 +282,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -326,6 +332,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -378,6 +385,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -432,6 +440,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -489,6 +498,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -515,6 +525,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim objfrm As New Frm_ExportResult
                     objfrm.Pareto_DisplayType = DisplayType       ' Passing information about the current display type (if applicable).
                     objfrm.ShowDialog()
+                    objfrm.Dispose()
                     ' Runs after the export window has closed, as in the rule branches.
                     DataGridView1.Refresh()
 

@@ -387,36 +387,48 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Dim bmp As New Bitmap(stream)
             ' True keeps the image on the clipboard after the application exits.
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quarter-1" Then
             Dim stream As New MemoryStream()
             Chart2.SaveImage(stream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quarter-2" Then
             Dim stream As New MemoryStream()
             Chart3.SaveImage(stream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quarter-3" Then
             Dim stream As New MemoryStream()
             Chart4.SaveImage(stream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quarter-4" Then
             Dim stream As New MemoryStream()
             Chart5.SaveImage(stream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             Dim stream As New MemoryStream()
             Chart6.SaveImage(stream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim bmp As New Bitmap(stream)
             Clipboard.SetDataObject(bmp, True)
+            bmp.Dispose()
+            stream.Dispose()
 
         End If
 

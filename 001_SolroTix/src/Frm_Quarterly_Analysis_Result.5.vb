@@ -32,6 +32,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
 
                     ' The form is shown again only to be closed at once, so the window always ends
@@ -60,6 +61,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -84,6 +86,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -108,6 +111,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()
@@ -132,6 +136,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Dim f As New Frm_ExportResult
                     f.Pareto_DisplayType = DisplayType
                     f.ShowDialog()
+                    f.Dispose()
                     DataGridView1.Refresh()
 
                     Me.Show()

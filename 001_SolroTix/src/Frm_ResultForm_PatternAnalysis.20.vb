@@ -388,6 +388,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Dim returnImage As New Bitmap(mstream)
             ' True keeps the image on the clipboard after the application exits.
             Clipboard.SetDataObject(returnImage, True)
+            returnImage.Dispose()
+            mstream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-1" Then
 
@@ -395,12 +397,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Chart2.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim returnImage As New Bitmap(mstream)
             Clipboard.SetDataObject(returnImage, True)
+            returnImage.Dispose()
+            mstream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-2" Then
             Dim mstream As New System.IO.MemoryStream()
             Chart3.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim returnImage As New Bitmap(mstream)
             Clipboard.SetDataObject(returnImage, True)
+            returnImage.Dispose()
+            mstream.Dispose()
 
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-3" Then
@@ -408,18 +414,24 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Chart4.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim returnImage As New Bitmap(mstream)
             Clipboard.SetDataObject(returnImage, True)
+            returnImage.Dispose()
+            mstream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-4" Then
             Dim mstream As New System.IO.MemoryStream()
             Chart5.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim returnImage As New Bitmap(mstream)
             Clipboard.SetDataObject(returnImage, True)
+            returnImage.Dispose()
+            mstream.Dispose()
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
             Dim mstream As New System.IO.MemoryStream()
             Chart6.SaveImage(mstream, System.Drawing.Imaging.ImageFormat.Bmp)
             Dim returnImage As New Bitmap(mstream)
             Clipboard.SetDataObject(returnImage, True)
+            returnImage.Dispose()
+            mstream.Dispose()
 
         End If
     End Sub

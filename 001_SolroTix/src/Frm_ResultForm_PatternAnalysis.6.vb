@@ -22,6 +22,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     ' ShowDialog blocks until the export window closes, and this window stays
                     ' hidden until then.
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     ' The menu update below runs only after this window is closed.
@@ -41,6 +42,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Dim Frm As New Frm_ExportResult()
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -59,6 +61,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Dim Frm As New Frm_ExportResult()
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -77,6 +80,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Dim Frm As New Frm_ExportResult()
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -96,6 +100,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Dim Frm As New Frm_ExportResult()
                     Frm.Pareto_DisplayType = DisplayType
                     Frm.ShowDialog()
+                    Frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

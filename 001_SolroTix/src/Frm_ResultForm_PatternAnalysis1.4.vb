@@ -22,6 +22,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
             Dim Excel_Form As New Frm_ExportResult
             Excel_Form.Pareto_DisplayType = DisplayType
             Excel_Form.ShowDialog()
+            Excel_Form.Dispose()
 
             DataGridView1.Refresh()
             Me.Show()

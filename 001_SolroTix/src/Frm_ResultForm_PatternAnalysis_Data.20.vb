@@ -430,6 +430,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             'Output to clipboard.
             System.Windows.Forms.Clipboard.SetDataObject(image, True)
+            image.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-1" Then
             Dim ms As New MemoryStream()
 
@@ -438,6 +440,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             'Output to clipboard.
             System.Windows.Forms.Clipboard.SetDataObject(image, True)
+            image.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-2" Then
             Dim ms As New MemoryStream()
 
@@ -446,6 +450,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             'Output to clipboard.
             System.Windows.Forms.Clipboard.SetDataObject(image, True)
+            image.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-3" Then
             Dim ms As New MemoryStream()
 
@@ -454,6 +460,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             'Output to clipboard.
             System.Windows.Forms.Clipboard.SetDataObject(image, True)
+            image.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-4" Then
             Dim ms As New MemoryStream()
 
@@ -462,6 +470,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             'Output to clipboard.
             System.Windows.Forms.Clipboard.SetDataObject(image, True)
+            image.Dispose()
+            ms.Dispose()
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
             Dim ms As New MemoryStream()
 
@@ -470,6 +480,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             'Output to clipboard.
             System.Windows.Forms.Clipboard.SetDataObject(image, True)
+            image.Dispose()
+            ms.Dispose()
         End If
 
     End Sub

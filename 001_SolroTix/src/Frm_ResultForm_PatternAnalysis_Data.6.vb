@@ -42,6 +42,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     ' DisplayType is passed through unchanged.
                     fm.Pareto_DisplayType = DisplayType
                     fm.ShowDialog()
+                    fm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -61,6 +62,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim fm As Frm_ExportResult = New Frm_ExportResult()
                     fm.Pareto_DisplayType = DisplayType
                     fm.ShowDialog()
+                    fm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -79,6 +81,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim fm As Frm_ExportResult = New Frm_ExportResult()
                     fm.Pareto_DisplayType = DisplayType
                     fm.ShowDialog()
+                    fm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -98,6 +101,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim fm As Frm_ExportResult = New Frm_ExportResult()
                     fm.Pareto_DisplayType = DisplayType
                     fm.ShowDialog()
+                    fm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -117,6 +121,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim fm As Frm_ExportResult = New Frm_ExportResult()
                     fm.Pareto_DisplayType = DisplayType
                     fm.ShowDialog()
+                    fm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

@@ -1103,6 +1103,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
 
             FED.Pareto_DisplayType = DisplayType
             FED.ShowDialog()
+            FED.Dispose()
             DataGridView1.Refresh()
             Me.Show()
             Me.Close()

@@ -145,6 +145,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     ' Ds_Export.
                     frm.Pareto_DisplayType = DisplayType
                     frm.ShowDialog()
+                    frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -170,6 +171,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Dim frm As New Frm_ExportResult()
                     frm.Pareto_DisplayType = DisplayType
                     frm.ShowDialog()
+                    frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -197,6 +199,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Dim frm As New Frm_ExportResult()
                     frm.Pareto_DisplayType = DisplayType
                     frm.ShowDialog()
+                    frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -226,6 +229,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Dim frm As New Frm_ExportResult()
                     frm.Pareto_DisplayType = DisplayType
                     frm.ShowDialog()
+                    frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()
@@ -244,6 +248,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     Dim frm As New Frm_ExportResult()
                     frm.Pareto_DisplayType = DisplayType
                     frm.ShowDialog()
+                    frm.Dispose()
                     DataGridView1.Refresh()
                     Me.Show()
                     Me.Close()

@@ -893,6 +893,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
             Dim OBJ As Frm_ExportResult = New Frm_ExportResult
             OBJ.Pareto_DisplayType = DisplayType
             OBJ.ShowDialog()
+            OBJ.Dispose()
             DataGridView1.Refresh()
             Me.Show()
             Me.Close()

@@ -578,6 +578,8 @@ Partial Public Class FrmNavigate
         Chart1.SaveImage(ms, System.Drawing.Imaging.ImageFormat.Bmp)
         Dim bmp As New System.Drawing.Bitmap(ms)
         System.Windows.Forms.Clipboard.SetDataObject(bmp, True)
+        bmp.Dispose()
+        ms.Dispose()
     End Sub
 
     ''' <summary>
