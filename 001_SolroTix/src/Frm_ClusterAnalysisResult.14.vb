@@ -57,7 +57,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' become " , ", so the commas made from periods are not turned into "and" as well. For
             ' example, "where a=1,b=2" becomes " and  a=1 and b=2", which can then follow an
             ' existing WHERE condition. Every step lowercases the whole clause, values included.
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", , , Microsoft.VisualBasic.CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , Microsoft.VisualBasic.CompareMethod.Text)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , Microsoft.VisualBasic.CompareMethod.Text)
             Try
@@ -78,13 +78,13 @@ Partial Public Class Frm_ClusterAnalysisResult
                             ' The constant Type column tags every returned row with the same text.
                             ' In gReActualcond only the uppercase "WHERE" is replaced, because
                             ' Replace compares binary by default whatever Option Compare says.
-                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_14(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_14(CelValue1) & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_14(CelValue) & " and [" & gReFirstFld & "] = " & NumericLiteral_14(CelValue1) & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_14(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = " & NumericLiteral_14(CelValue) & " and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = False Then
-                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral_14(CelValue1) & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = " & NumericLiteral_14(CelValue1) & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         Else
-                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & qrystregexpdf & ", 'C 9.1 to C 9.9' As Type From [" & tabname & "] where   [" & gReMinVal1 & "] = '" & Replace(CelValue & "", "'", "''") & "' and [" & gReFirstFld & "] = '" & Replace(CelValue1 & "", "'", "''") & "'   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     ElseIf gCFClusterOptions = "Summary_FreeInterval" Then
                         ' CelValue is matched first against the fixed labels Upperbound,

@@ -35,7 +35,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Try
 
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
@@ -50,13 +50,13 @@ Partial Public Class Frm_ClusterAnalysisResult
                         CelValue1 = DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value
 
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & numericCelValue & " and " & "[" & gReFirstFld & "] = " & numericCelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & numericCelValue & " and " & "[" & gReFirstFld & "] = " & numericCelValue1 & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & numericCelValue & " and " & "[" & gReFirstFld & "] = " & "'" & quotedCelValue1 & "'" & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & numericCelValue & " and " & "[" & gReFirstFld & "] = " & "'" & quotedCelValue1 & "'" & "   " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = False Then
-                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & "'" & quotedCelValue & "'" & " and " & "[" & gReFirstFld & "] = " & numericCelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & "'" & quotedCelValue & "'" & " and " & "[" & gReFirstFld & "] = " & numericCelValue1 & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         Else
-                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & "'" & quotedCelValue & "'" & " and " & "[" & gReFirstFld & "] = " & "'" & quotedCelValue1 & "'" & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                            QryStr = "Select " & selnewfld & ", 'C 3.1 to C 3.9' As Type From [" & tabname & "] where " & "  " & "[" & gReMinVal1 & "] = " & "'" & quotedCelValue & "'" & " and " & "[" & gReFirstFld & "] = " & "'" & quotedCelValue1 & "'" & "   " & gDGVcurrentValueGroupBy & "    " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     ElseIf gCFClusterOptions = "Summary_FreeInterval" Then
                         If CelValue = "Upperbound" Then

@@ -4,6 +4,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView5.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
             Dim FldName As String = Nothing
@@ -23,7 +24,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
             AddGroupByClauseForDrillDown(DataGridView5, DataGridView5.CurrentCell.RowIndex)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
@@ -35,46 +36,46 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gDGVcurrentValue = "Q1" Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and  " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and  " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "') and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "') and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q1' " & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
 
                 ElseIf gDGVcurrentValue = "Q2" Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "')  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "')  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q2' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
 
                 ElseIf gDGVcurrentValue = "Q3" Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "')  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "')  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & " " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q3' " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
 
                 ElseIf gDGVcurrentValue = "Q4" Then
                     If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate(" & CelValue1 & " ) and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "') " & " and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = " & CelValue & " and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "') " & " and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " ) " & " and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate( " & CelValue1 & " ) " & " and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ") & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & FldName & "  From [" & tabname & "] where   " & gReGroupBy & " = '" & SqlLiteralText(CelValue) & "' and " & gReFirstFld & " = cdate('" & SqlLiteralText(CelValue1) & "' )  and " & "('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='Q4'  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                     End If
 
                 End If

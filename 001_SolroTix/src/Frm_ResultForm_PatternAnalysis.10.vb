@@ -37,7 +37,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
 
             'Query For Details Data
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, , CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
             ' The comma-to-AND step must run before the dot step, or the commas that step inserts
             ' would also turn into AND.
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, , CompareMethod.Text)
@@ -53,13 +53,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
                         ' The active filter's WHERE becomes AND in any letter case, so it appends
                         ' to the key match.
-                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlNumberLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlNumberLiteral(CelValue1) & "   " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlNumberLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlNumberLiteral(CelValue1) & "   " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlNumberLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlNumberLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
-                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlNumberLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & "  Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlNumberLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.1 to Q 3.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue) & " and [" & gReFirstFld & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Order By " & gReFirstFld & ""
 
                     End If
                 ElseIf gCFPatternOptions = "Summary" Then
@@ -68,18 +68,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     ' With Option Compare Text this label match ignores case. Every band keeps
                     ' gReFirstFld in [Pri_Q2, Pri_Q3) and splits gReSecFld at the Sec quartiles.
                     If CelValue = "Q 3.1" Then
-                        QryStr = "Select " & Str & ", 'Q 3.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
 
                     ElseIf CelValue = "Q 3.2" Then
-                        QryStr = "Select " & Str & ", 'Q 3.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
 
                     ElseIf CelValue = "Q 3.3" Then
-                        QryStr = "Select " & Str & ", 'Q 3.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
 
                     ElseIf CelValue = "Q 3.4" Then
                         ' The top band is closed at Sec_Q4_Value, so a value equal to it (say 100
                         ' when Sec_Q4 is 100) lands in Q 3.4.
-                        QryStr = "Select " & Str & ", 'Q 3.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, , CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & Str & ", 'Q 3.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q2_Value & " And " & gReFirstFld & " < " & Pri_Q3_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = " & SqlTextLiteral(CelValue1) & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " Group By [" & gReIncrVal & "]," & Str & " Order By " & gReFirstFld & ""
 
                     End If
 

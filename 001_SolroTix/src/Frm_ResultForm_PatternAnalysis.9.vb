@@ -31,7 +31,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
             AddGroupByClauseForDrillDown(DataGridView2, DataGridView2.CurrentCell.RowIndex)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
 
@@ -42,25 +42,25 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 If gCFPatternOptions = "Details" Then
 
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & CelValue & " and [" & gReFirstFld & "] = " & CelValue1 & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & CelValue & " and [" & gReFirstFld & "] = " & CelValue1 & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = False And gCFNum.Contains(gReIncrVal) = True Then
-                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & CelValue & " and [" & gReFirstFld & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = " & CelValue & " and [" & gReFirstFld & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = False Then
-                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & strCelVal & "' and [" & gReFirstFld & "] = " & CelValue1 & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & strCelVal & "' and [" & gReFirstFld & "] = " & CelValue1 & "  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     Else
-                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & strCelVal & "' and [" & gReFirstFld & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.1 to Q 2.4' As Type From [" & tabname & "] where   [" & gReIncrVal & "] = '" & strCelVal & "' and [" & gReFirstFld & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " Order By " & gReFirstFld & ""
                     End If
 
                 ElseIf gCFPatternOptions = "Summary" Then
 
                     If CelValue = "Q 2.1" Then
-                        QryStr = "Select " & strfld & ", 'Q 2.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.1' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & gReMinVal1 & " And " & gReSecFld & " < " & Sec_Q1_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "Q 2.2" Then
-                        QryStr = "Select " & strfld & ", 'Q 2.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.2' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q1_Value & " And " & gReSecFld & " < " & Sec_Q2_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "Q 2.3" Then
-                        QryStr = "Select " & strfld & ", 'Q 2.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.3' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q2_Value & " And " & gReSecFld & " < " & Sec_Q3_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "   " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
                     ElseIf CelValue = "Q 2.4" Then
-                        QryStr = "Select " & strfld & ", 'Q 2.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ") & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
+                        QryStr = "Select " & strfld & ", 'Q 2.4' As Type From [" & tabname & "] where " & gReFirstFld & " >= " & Pri_Q1_Value & " And " & gReFirstFld & " < " & Pri_Q2_Value & " And ( " & gReSecFld & " >= " & Sec_Q3_Value & " And " & gReSecFld & " <= " & Sec_Q4_Value & ") and [" & gReIncrVal & "] = '" & strCelVal1 & "'  " & gDGVcurrentValueGroupBy & "  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReIncrVal & "]," & strfld & " Order By " & gReFirstFld & ""
 
                     End If
 

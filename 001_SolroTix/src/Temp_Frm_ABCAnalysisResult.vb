@@ -737,29 +737,29 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                             cval = Today
                             cont = 0
                         End Try
-                        If cval.ToString("dd MMMM yyyy").Contains("January") Then
+                        If cval.Month = 1 Then
                             jancnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf cval.Month = 2 Then
                             febcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf cval.Month = 3 Then
                             marcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf cval.Month = 4 Then
                             aprcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf cval.Month = 5 Then
                             maycnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf cval.Month = 6 Then
                             juncnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf cval.Month = 7 Then
                             julcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf cval.Month = 8 Then
                             augcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf cval.Month = 9 Then
                             sepcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf cval.Month = 10 Then
                             octcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf cval.Month = 11 Then
                             novcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf cval.Month = 12 Then
                             deccnt += 1
                         End If
                         ValCnt += cont
@@ -786,29 +786,29 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                             cval = Today
                             cont = 0
                         End Try
-                        If cval.ToString("dd MMMM yyyy").Contains("January") Then
+                        If cval.Month = 1 Then
                             jancnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf cval.Month = 2 Then
                             febcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf cval.Month = 3 Then
                             marcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf cval.Month = 4 Then
                             aprcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf cval.Month = 5 Then
                             maycnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf cval.Month = 6 Then
                             juncnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf cval.Month = 7 Then
                             julcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf cval.Month = 8 Then
                             augcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf cval.Month = 9 Then
                             sepcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf cval.Month = 10 Then
                             octcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf cval.Month = 11 Then
                             novcnt += 1
-                        ElseIf cval.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf cval.Month = 12 Then
                             deccnt += 1
                         End If
                         ValCnt += cont
@@ -898,6 +898,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
             Dim SelStr As String = Nothing
@@ -908,38 +909,38 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             CelValue = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -950,6 +951,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
     End Sub
 
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim SelStr As String = Nothing
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -959,38 +961,38 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             CelValue = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -1001,6 +1003,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
     End Sub
 
     Private Sub DataGridView3_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView3.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim SelStr As String = Nothing
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -1010,38 +1013,38 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
             CelValue = DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & " and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & SqlNumber(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
                 If CelValue.ToString = Nothing Then
-                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " & SelStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -1100,6 +1103,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
 
             FED.Pareto_DisplayType = DisplayType
             FED.ShowDialog()
+            FED.Dispose()
             DataGridView1.Refresh()
             Me.Show()
             Me.Close()

@@ -254,16 +254,16 @@ Partial Public Class Temp_Frm_Classify
                 WVar_cond = DataGridView1.Rows(r).Cells(0).Value
                 'New built query
                 AddGroupByClauseForDrillDown(r, DataGridView1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ")
+                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
                 Dim sql As String = Nothing
                 If Svr_sCAAT_Active = False Then
                     If CelValue.ToString = Nothing Then
-                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & " is Null Or " & gReFirstFld & " = ''" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & " is Null Or " & gReFirstFld & " = ''" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue.ToString.Replace("'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ") & " "
+                        sql = "Select " + flds + " from [" & tabname & "] WHERE " & gReFirstFld & "='" & CelValue.ToString.Replace("'", "''") & "' " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
 

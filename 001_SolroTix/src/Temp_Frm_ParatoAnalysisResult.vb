@@ -601,29 +601,29 @@ Public Class Temp_Frm_ParatoAnalysisResult
                             value = Today
                             count1 = 0
                         End Try
-                        If value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If value.Month = 1 Then
                             JanCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf value.Month = 2 Then
                             FebCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf value.Month = 3 Then
                             MarCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf value.Month = 4 Then
                             AprCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf value.Month = 5 Then
                             MayCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf value.Month = 6 Then
                             JuneCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf value.Month = 7 Then
                             JulyCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf value.Month = 8 Then
                             AugCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf value.Month = 9 Then
                             SepCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf value.Month = 10 Then
                             OctCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf value.Month = 11 Then
                             NovCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf value.Month = 12 Then
                             DecCount += 1
                         End If
 
@@ -652,29 +652,29 @@ Public Class Temp_Frm_ParatoAnalysisResult
                             value = Today
                             count1 = 0
                         End Try
-                        If value.ToString("dd MMMM yyyy").Contains("January") Then
+                        If value.Month = 1 Then
                             JanCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("February") Then
+                        ElseIf value.Month = 2 Then
                             FebCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("March") Then
+                        ElseIf value.Month = 3 Then
                             MarCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("April") Then
+                        ElseIf value.Month = 4 Then
                             AprCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("May") Then
+                        ElseIf value.Month = 5 Then
                             MayCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("June") Then
+                        ElseIf value.Month = 6 Then
                             JuneCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("July") Then
+                        ElseIf value.Month = 7 Then
                             JulyCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("August") Then
+                        ElseIf value.Month = 8 Then
                             AugCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("September") Then
+                        ElseIf value.Month = 9 Then
                             SepCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("October") Then
+                        ElseIf value.Month = 10 Then
                             OctCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("November") Then
+                        ElseIf value.Month = 11 Then
                             NovCount += 1
-                        ElseIf value.ToString("dd MMMM yyyy").Contains("December") Then
+                        ElseIf value.Month = 12 Then
                             DecCount += 1
                         End If
 
@@ -751,6 +751,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
     End Sub
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim qry As String = Nothing
             For h As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -761,34 +762,34 @@ Public Class Temp_Frm_ParatoAnalysisResult
             CelValue = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(0).Value
             If DisplayType = "Summary" Then
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             ElseIf DisplayType = "Details" Then  ' first Column comparsion
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             Else
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -800,6 +801,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
     End Sub
 
     Private Sub DataGridView2_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView2.CellDoubleClick
+        If e.RowIndex < 0 Then Exit Sub
         Try
             Dim qry As String = Nothing
             For h As Integer = 0 To gRESelFld_ToDis.Count - 1
@@ -811,34 +813,34 @@ Public Class Temp_Frm_ParatoAnalysisResult
             If DisplayType = "Summary" Then
 
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             ElseIf DisplayType = "Details" Then  ' first Column comparsion
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFNum.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & " and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 ElseIf gCFDate.Contains(gReFirstFld) Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlValue(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 End If
             Else
                 If CelValue.ToString = vbNullString Then
-                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ") & " "
+                    QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & SqlValue(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
-                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ") & " "
+                        QryStr = "Select " + qry + " from [" + tabname + "] WHERE [" & gReFirstFld & "]=" & "'" & Replace(CStr(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             End If
@@ -891,6 +893,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
             Dim OBJ As Frm_ExportResult = New Frm_ExportResult
             OBJ.Pareto_DisplayType = DisplayType
             OBJ.ShowDialog()
+            OBJ.Dispose()
             DataGridView1.Refresh()
             Me.Show()
             Me.Close()

@@ -237,6 +237,31 @@ Public Class ProfileTests
         Assert.Equal(expected.Split("/"c), grid.Skip(1).ToArray())
     End Sub
 
+    ''' <summary>A condition whose text value holds the word "where" keeps that value when a key value is picked: only
+    ''' Acme's North row (of the rows 10 and 50 that meet it) is stratified, not its Somewhere row.</summary>
+    <Fact>
+    Public Sub Mnu_SatKeyfield_AKeyValue_KeepsAWhereInsideTheConditionsText()
+        Dim a As New AddIn({"Party Name", "Region", "Amount"}, {"Acme", "North", 10}, {"Acme", "Somewhere", 150}, {"Bolt", "North", 50})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisStratKeyFieldAvailIndex").SelectedItem = "Party Name/A"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "199"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "100"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Region]<>'Somewhere'"
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CBOKeyField").SelectedItem = "Acme"
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Strata 1 >=0 to <= 99|1|50|10|16.67"}, grid.Skip(1).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Aging_TwoFld_CountsAndSumsEachDayBand()
         Dim a As New AddIn({"Party", "Billed", "Paid", "Amount"}, {"Acme", #2024-01-01#, #2024-01-11#, 100},
@@ -611,6 +636,25 @@ Public Class ProfileTests
         Assert.Equal({"Cyan", "bob@cyan.org,eve@cyan.org"}, {CStr(ws.Cells(3, 1).Value), CStr(ws.Cells(3, 3).Value)})
         Assert.Null(ws.Cells(4, 1).Value)
         Assert.Equal("Acme", CStr(a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(2, 1).Value))
+    End Sub
+
+    ''' <summary>Multiple Columns: each address of a cell gets a column of its own; a top-level domain of more than five
+    ''' letters is kept whole.</summary>
+    <Fact>
+    Public Sub Mnu_Extract_EmailID_MultipleColumns_PutsEachAddressInAColumnOfItsOwn()
+        Dim a As New AddIn({"Party", "Contact", "Amount"}, {"Acme", "mail ann@acme.com now", 10}, {"Bolt", "none", 90},
+                           {"Cyan", "x bob@cyan.org, eve@cyan.agency", 50})
+        a.Press("Mnu_Extract_EmailID",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_SelectCols"), "Contact")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_ValidateDomain").Checked = False ' the domain check needs DNS
+                    AddIn.Ctl(Of RadioButton)(f, "rb_resultForm").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Email_Sheet1")
+        Assert.Equal({"Party|Contact|EmailId_Contact1|EmailId_Contact2|Amount", "Acme|mail ann@acme.com now|ann@acme.com||10",
+                      "Cyan|x bob@cyan.org, eve@cyan.agency|bob@cyan.org|eve@cyan.agency|50"},
+                     Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
     <Fact>
