@@ -31,11 +31,11 @@ Partial Public Class Frm_DateAnalysisResult
                 Exit Sub
             ElseIf Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 Else
                     QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
 
@@ -69,11 +69,11 @@ Partial Public Class Frm_DateAnalysisResult
                 Exit Sub
             ElseIf Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 Else
                     QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 End If
@@ -105,11 +105,11 @@ Partial Public Class Frm_DateAnalysisResult
                 Exit Sub
             ElseIf Svr_sCAAT_Active = False Then
                 If gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & SqlNumberLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate(" & NumericLiteral(CelValue1) & " ) " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = False And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = True Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & SqlNumberLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = " & NumericLiteral(CelValue) & " and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "')  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 ElseIf gCFNum.Contains(gReFirstFld.Replace("[", "").Replace("]", "")) = True And gCFNum.Contains(gReGroupBy.Replace("[", "").Replace("]", "")) = False Then
-                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & SqlNumberLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
+                    QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate( " & NumericLiteral(CelValue1) & " )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
                 Else
                     QryStr = "Select " + Str + "  From [" + tabname + "] where   " + gReGroupBy + " = '" & Replace(CelValue & "", "'", "''") & "' and " & gReFirstFld & " = cdate('" & Replace(CelValue1 & "", "'", "''") & "' )  " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + "  Order By " & gReFirstFld & ""
 
@@ -121,7 +121,7 @@ Partial Public Class Frm_DateAnalysisResult
         End Try
     End Sub
     Private Function SqlNumberLiteral(ByVal value As Object) As String
-        If IsNumeric(value) Then Return CDbl(value).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
+        If IsNumeric(value) Then Return value & ""
         Return "'" & Replace(value & "", "'", "''") & "'"
     End Function
 
