@@ -44,8 +44,8 @@ Partial Public Class Frm_FilterAndExtractVch
     ''' <summary>
     ''' Builds one OLE DB query over the active sheet that returns every field in gCFOrderFields for
     ''' rows matching any selected value combination. It then shows the rows in FrmNavigate or
-    ''' exports them to Excel. All errors are swallowed, and only the outermost catch stops the
-    ''' progress bar.
+    ''' exports them to Excel. Errors within a step are swallowed; a failed query or export ends
+    ''' the method with a message.
     ''' </summary>
     Private Sub FilterAndExtractFor40Conditions()
         Try
@@ -248,6 +248,12 @@ Partial Public Class Frm_FilterAndExtractVch
                     Catch ex As Exception
                         'Do Nothing
                     End Try
+                    ' No row held the filter value, so no criterion was built.
+                    If strCriteria = "" Then
+                        EndPrb()
+                        MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
+                    End If
 
                     ' The sheet is addressed as [name$], which the ACE provider reads as the whole
                     ' worksheet.
@@ -374,11 +380,12 @@ Partial Public Class Frm_FilterAndExtractVch
                     End With
                 End Using
             Catch ex As Exception
-                'Do Nothing
+                Throw
             End Try
         Catch ex As Exception
             ' Reached only by errors the inner handlers let through.
             EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
