@@ -9,8 +9,8 @@ Partial Public Class Frm_FilterAndExtractVch
 #Region "FilterAndExtract More Then 40 Conditions"
     ''' <summary>
     ''' Runs one query per selected combination of key values, merges the matches, then shows them
-    ''' in a grid or writes them to a worksheet, which can be copied to a new workbook. Errors end a
-    ''' branch or the whole method through empty Catch blocks, with no message.
+    ''' in a grid or writes them to a worksheet, which can be copied to a new workbook. A failed query
+    ''' ends the whole method with a message; other errors may end a step through empty Catch blocks.
     ''' </summary>
     Private Sub FilterAndExtractForMoreThen40Conditions()
         Try
@@ -88,12 +88,12 @@ Partial Public Class Frm_FilterAndExtractVch
                                     ' row returned by two queries appears twice.
                                     ACXDst.Merge(ACXDst1)
                                     ' This is reached only after a successful Fill. If any query
-                                    ' raises, the Catch below ends the whole loop, and rows merged
-                                    ' from earlier queries are kept.
+                                    ' raises, the Catch below ends the whole loop and passes the
+                                    ' error on, so rows merged from earlier queries are not shown.
                                     Pre_Condition = strCmd
                                 Next
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 2 Then
                             ' Same steps as the branch above with one more key column joined by
@@ -118,7 +118,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 3 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -142,7 +142,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 4 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -167,7 +167,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 5 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -193,7 +193,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 6 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -220,7 +220,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 7 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -248,7 +248,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 8 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -277,7 +277,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 9 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -307,7 +307,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         ElseIf Chlb_SelectCommonFlds.CheckedItems.Count = 10 Then
                             Common_Fld1_Val = Chlb_SelectCommonFlds.CheckedItems(0).ToString
@@ -338,11 +338,11 @@ Partial Public Class Frm_FilterAndExtractVch
                                 Next
 
                             Catch ex As Exception
-
+                                Throw
                             End Try
                         End If
                     Catch ex As Exception
-
+                        Throw
                     End Try
 
                     Dim Filter_Grp As New FrmNavigate
@@ -351,8 +351,8 @@ Partial Public Class Frm_FilterAndExtractVch
                         ' anything still bound to that old dataset loses its tables.
                         cDs.Tables.Clear()
                         cDs = ACXDst
-                        ' When no query filled a table, Tables(0) raises and the empty Catch at
-                        ' the end ends the method, so the "No Records" message is not shown.
+                        ' When no query filled a table, Tables(0) raises and the Catch at the end
+                        ' ends the method with its message, so the "No Records" message is not shown.
                         If cDs.Tables(0).Rows.Count <> 0 Then
                             .DataGridView1.DataSource = cDs.Tables(0)
                         End If
@@ -362,6 +362,7 @@ Partial Public Class Frm_FilterAndExtractVch
                         If .DataGridView1.RowCount = 0 Then
                             EndPrb()
                             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            .Dispose()
                             Exit Sub
                         End If
 
@@ -435,8 +436,8 @@ Partial Public Class Frm_FilterAndExtractVch
                                         Dim DelRangeFld As String = Nothing
                                         DelRangeFld = AryClassifyDel(i).ToString
                                         ' Turns off Excel's confirmation prompt so Delete runs
-                                        ' without asking. It is not turned back on here, so
-                                        ' prompts stay off after this method.
+                                        ' without asking. cmdOK_Click, which turned prompts off
+                                        ' for the whole run, turns them back on at its end.
                                         Globals.ThisAddIn.Application.DisplayAlerts = False
                                         Globals.ThisAddIn.Application.Sheets(DelRangeFld).Delete()
                                     Next
@@ -473,13 +474,15 @@ Partial Public Class Frm_FilterAndExtractVch
                             Catch ex As Exception
 
                             End Try
+                            .Dispose()
                         End If
 
 
                     End With
                 End Using
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Catch ex As Exception
             EndProgressBar()
