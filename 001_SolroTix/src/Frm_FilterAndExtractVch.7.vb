@@ -16,13 +16,15 @@ Partial Public Class Frm_FilterAndExtractVch
     Private Sub cmdOK_Click_1(sender As Object, e As EventArgs)
 
         ' Alerts and screen updating stay off while the sheets are read and written. They are
-        ' switched back on at the end of this method.
+        ' switched back on before this method returns.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
 
         ' Option Compare Text makes this "=" comparison case-insensitive.
         If Cbo_SelectFldToFilter.SelectedItem.ToString = "--Please select field--" Then
             MessageBox.Show("Please select valid field to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
 
@@ -39,6 +41,8 @@ Partial Public Class Frm_FilterAndExtractVch
         ' Text, this match is therefore case-sensitive.
         If selectedCommonFlds.Contains(Cbo_SelectFldToFilter.SelectedItem.ToString) Then
             MessageBox.Show("Select common fields already available in field to filter option.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
 
@@ -67,7 +71,7 @@ Partial Public Class Frm_FilterAndExtractVch
                                             s,
                                             ";Extended Properties=""Excel 12.0;HDR=YES;"""
                                             }
-            Dim Ole_oleDbConnection As New OleDbConnection(String.Concat(MqOleDb_Query))
+            Using Ole_oleDbConnection As New OleDbConnection(String.Concat(MqOleDb_Query))
             Ole_oleDbConnection.Open()
 
 
@@ -98,7 +102,7 @@ Partial Public Class Frm_FilterAndExtractVch
                 ' that character, so the four steps remove a space, "r", "O" and a space in turn.
                 ' Example: the values 100 and O'Neil on field Vch give "[Vch] = 100 Or [Vch] =
                 ' 'O''Neil'". With no values entered the string stays Nothing and the trim throws,
-                ' so this pass ends with the f lists empty.
+                ' so the method reports the error and returns.
                 wheredataSund4 = wheredataSund4.TrimEnd(" ") : wheredataSund4 = wheredataSund4.TrimEnd("r") : wheredataSund4 = wheredataSund4.TrimEnd("O") : wheredataSund4 = wheredataSund4.TrimEnd(" ")
             ElseIf Rb_Contains.Checked = True Then
                 For i As Integer = 0 To Lst_SelectEnterValue.Items.Count - 1
@@ -434,13 +438,28 @@ Partial Public Class Frm_FilterAndExtractVch
 
             Next
 
+            ' Single quotes inside a quoted value are doubled so the literal stays closed.
+            For Each fl As ArrayList In New ArrayList() {f1, f2, f3, f4, f5, f6, f7, f8, f9, f10}
+                For k As Integer = 0 To fl.Count - 1
+                    Dim v As String = TryCast(fl(k), String)
+                    If v IsNot Nothing AndAlso v.Length >= 2 AndAlso v.StartsWith("'", StringComparison.Ordinal) AndAlso v.EndsWith("'", StringComparison.Ordinal) Then
+                        fl(k) = "'" & v.Substring(1, v.Length - 2).Replace("'", "''") & "'"
+                    End If
+                Next
+            Next
+
             cmd_OleDb.Cancel()
             ' The connection is closed here because the second pass opens its own.
             Ole_oleDbConnection.Close()
+            End Using
 
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Exit Sub
         End Try
 
 
@@ -665,6 +684,9 @@ Partial Public Class Frm_FilterAndExtractVch
                         If jj.DataGridView1.RowCount = 0 Then
                             EndPrb()
                             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            jj.Dispose()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
 
@@ -789,6 +811,7 @@ Partial Public Class Frm_FilterAndExtractVch
 
                             End Try
 
+                            .Dispose()
                         End If
 
                     End With
@@ -796,7 +819,12 @@ Partial Public Class Frm_FilterAndExtractVch
                 End Using
 
             Catch ex As Exception
-
+                EndProgressBar()
+                If String.IsNullOrEmpty(WhereChapterQ) Then
+                    MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Else
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
             End Try
 
         Catch ex As Exception
