@@ -9,6 +9,7 @@ Partial Public Class Frm_FilterAndExtractVch
             Dim TranposeRowsCols As New Frm_TransposeRowsToColumns
             ' Modal, so this handler waits until the dialog closes.
             TranposeRowsCols.ShowDialog()
+            TranposeRowsCols.Dispose()
         End If
     End Sub
 End Class
