@@ -14,7 +14,7 @@ Partial Public Class Frm_FilterAndExtractVch
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA _
                    (Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 1 _
                   Then
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot Nothing Then
 
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete()
 
