@@ -72,10 +72,10 @@ Public Class Frm_FindAllFromFields
         findvalue = tb_FindValue.Text
         Try
 
-            ' The scan counts from A1 using the UsedRange sizes. Row 1 holds the headers matched
-            ' against the column list, so data starts at row 2.
-            col = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-            EndRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            ' The scan counts from A1 to the UsedRange's last row and column. Row 1 holds the
+            ' headers matched against the column list, so data starts at row 2.
+            col = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+            EndRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
             FirstCol = 1
             firstRow = 2
 
@@ -236,8 +236,9 @@ Public Class Frm_FindAllFromFields
             Dim cols As String = Nothing
             Dim val As String = Nothing
             ' The value is lowercased to match the lcase() in the query, and single quotes are
-            ' doubled for the SQL literal: O'Neil becomes o''neil.
-            val = LCase(tb_FindValue.Text.ToString).Replace("'", "''")
+            ' doubled for the SQL literal: O'Neil becomes o''neil. [, % and _ are bracketed so
+            ' they match themselves, not as wildcards.
+            val = LCase(tb_FindValue.Text.ToString).Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]").Replace("'", "''")
            
             For i = 0 To gCFOrderFields.Count - 1
                 flds &= ",[" & gCFOrderFields(i) & "]"
@@ -252,6 +253,12 @@ Public Class Frm_FindAllFromFields
                 End If
             Next
 
+            If cols Is Nothing Then
+                EndPrb()
+                Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                MessageBox.Show("Please select at least one column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
             ' These three trims strip the trailing " or ": "... like '%x%' or " becomes "... like
             ' '%x%' ". The trim order matters.
             cols = cols.TrimEnd(" ")
