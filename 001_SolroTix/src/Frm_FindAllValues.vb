@@ -33,8 +33,8 @@ Public Class Frm_FindAllValues
         Try
 
 
-            liMaxCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-            liMaxRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            liMaxCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+            liMaxRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
 
 
@@ -44,8 +44,8 @@ Public Class Frm_FindAllValues
                     liMaxRow = 5000
                 End If
             End If
-            ' The scan starts at row 2 because row 1 holds the column headers. UsedRange counts
-            ' are used as the last row and column index.
+            ' The scan starts at row 2 because row 1 holds the column headers. The UsedRange start
+            ' plus its count gives the last row and column index.
             For liThisRow = 2 To liMaxRow
                 For liThisCol = 1 To liMaxCol
                     Dim strCellText As String = Nothing
@@ -119,6 +119,8 @@ Public Class Frm_FindAllValues
 
             Next
         Catch ex As Exception
+            EndPrb()
+            MessageBox.Show("Could not complete Find", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return
         End Try
 
@@ -162,9 +164,10 @@ Public Class Frm_FindAllValues
             Dim stringtofind As String = Nothing
 
 
-            ' Single quotes are doubled so the text stays inside the SQL literal. The text is
-            ' lowercased to match the lcase() applied to each field.
-            stringtofind = LCase(tb_FindValue.Text.ToString).Replace("'", "''")
+            ' Single quotes are doubled so the text stays inside the SQL literal, and [, % and _
+            ' are bracketed so they match themselves, not as wildcards. The text is lowercased to
+            ' match the lcase() applied to each field.
+            stringtofind = LCase(tb_FindValue.Text.ToString).Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]").Replace("'", "''")
             If Rb_Contains.Checked Then
 
 
@@ -262,7 +265,8 @@ Public Class Frm_FindAllValues
 
 
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show("Could not complete View Details", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
 
