@@ -86,47 +86,49 @@ Public Class Frm_FindErrorCells
             ElseIf Rb_SelectedRange.Checked = True Then
 
                 'Find Selected Range Used Range
-                iRowsCount = Globals.ThisAddIn.Application.Selection.Rows.Count 'Count of Rows
-                iColCount = Globals.ThisAddIn.Application.Selection.Columns.Count 'Count of Columns
+                ' Each separate block of the selection is scanned in turn.
+                For Each objArea As Object In Globals.ThisAddIn.Application.Selection.Areas
+                iRowsCount = objArea.Rows.Count 'Count of Rows
+                iColCount = objArea.Columns.Count 'Count of Columns
 
-                ' Cells(r, c) is relative to the selection's top-left cell, so r and c run from 1
+                ' Cells(r, c) is relative to the block's top-left cell, so r and c run from 1
                 ' and not from sheet coordinates.
                 For r = 1 To iRowsCount
                     For c = 1 To iColCount
                         Try
-                            If Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826281" Then
+                            If objArea.Cells(r, c).value.ToString = "-2146826281" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#DIV/0!"
 
-                            ElseIf Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826246" Then
+                            ElseIf objArea.Cells(r, c).value.ToString = "-2146826246" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#N/A"
 
-                            ElseIf Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826259" Then
+                            ElseIf objArea.Cells(r, c).value.ToString = "-2146826259" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#NAME?"
 
-                            ElseIf Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826288" Then
+                            ElseIf objArea.Cells(r, c).value.ToString = "-2146826288" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#NULL!"
 
-                            ElseIf Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826252" Then
+                            ElseIf objArea.Cells(r, c).value.ToString = "-2146826252" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#NUM!"
 
-                            ElseIf Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826265" Then
+                            ElseIf objArea.Cells(r, c).value.ToString = "-2146826265" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#REF!"
 
-                            ElseIf Globals.ThisAddIn.Application.Selection.Cells(r, c).value.ToString = "-2146826273" Then
+                            ElseIf objArea.Cells(r, c).value.ToString = "-2146826273" Then
                                 DGV_ErrorCells.Rows.Add()
-                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = Globals.ThisAddIn.Application.Selection.Cells(r, c).Address
+                                DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(0).Value = objArea.Cells(r, c).Address
                                 DGV_ErrorCells.Rows.Item(DGV_ErrorCells.RowCount - 1).Cells(1).Value = "#VALUE!"
 
                             End If
@@ -134,6 +136,7 @@ Public Class Frm_FindErrorCells
 
                         End Try
                     Next
+                Next
                 Next
 
             End If
