@@ -4,8 +4,8 @@ Imports System.Windows.Forms
 Public Class Frm_FindNthCharacter
 
     Private Sub Txt_FindOccurrence_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_FindOccurrence.KeyPress
-        ' Only digit keys are let through.
-        If Char.IsDigit(e.KeyChar) Then
+        ' Only digit keys and backspace are let through.
+        If Char.IsDigit(e.KeyChar) Or e.KeyChar = ControlChars.Back Then
             e.Handled = False
         Else
             e.Handled = True
@@ -41,7 +41,8 @@ Public Class Frm_FindNthCharacter
         End If
         ' The text is compared as a number, so "0", "00" and "000" are all rejected as occurrence
         ' zero.
-        If (Txt_FindOccurrence.Text) = 0 Then
+        Dim occurrence As Integer
+        If Not Integer.TryParse(Txt_FindOccurrence.Text, occurrence) OrElse occurrence = 0 Then
             ErrorProvider1.SetError(Txt_FindOccurrence, "Could not find the specified Occurrence")
             Exit Sub
         End If
