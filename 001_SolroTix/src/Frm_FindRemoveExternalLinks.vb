@@ -71,7 +71,7 @@ Public Class Frm_FindRemoveExternalLinks
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click
         If eCAAT_BI_SelectState = True Then
             If SelOptions = 1 Then
-                Help.ShowHelp(Me, gReHelpFile_BI, HelpNavigator.Topic, "Delete.html#IDH_Removetrailing")
+                Help.ShowHelp(Me, gReHelpFile_BI, HelpNavigator.Topic, "Delete.html#IDH_RemoveExternal(Hyper)Links")
             Else
                 Help.ShowHelp(Me, gReHelpFile_BI, HelpNavigator.Topic, "ExtractHyperlinks.html")
             End If
@@ -110,8 +110,9 @@ Public Class Frm_FindRemoveExternalLinks
 
                 Try
                     Dim rangestring As String = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
-                    ' A single-cell used range has no ":" part, so newrngstr(1) throws and the
-                    ' outer catch skips all formatting cleanup.
+                    ' A single-cell used range has no ":" part, so it is given one with the same
+                    ' cell on both sides.
+                    If Not rangestring.Contains(":") Then rangestring = rangestring & ":" & rangestring
                     Dim newrngstr() As String = rangestring.Split(":")
 
 
@@ -126,11 +127,9 @@ Public Class Frm_FindRemoveExternalLinks
 
 
                         ' When the used range starts in row 1, clearing starts at row 2 of the
-                        ' same column and the underline step is skipped, so row 1 keeps its
-                        ' underline but still loses fill and font colour below.
+                        ' same column, so row 1 keeps its underline, fill and font colour.
                         If newrngstr(0).ToString = CntStng & "1" Then
                             OkAddress = CntStng & "2"
-                            GoTo Skip_Excute
                         Else
                             OkAddress = newrngstr(0)
                         End If
