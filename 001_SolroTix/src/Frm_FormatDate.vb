@@ -64,6 +64,11 @@ Public Class Frm_FormatDate
                 End If
             Next
 
+            If Str_Date1 = 0 Or str_Date2 = 0 Then
+                EndPrb()
+                ErrorProvider1.SetError(Cbo_FormatDate, "The selected field is not a column of the sheet.")
+                Exit Sub
+            End If
             ' The result header goes in row 1, one column past the last ordered field; data starts
             ' at row 2.
             Globals.ThisAddIn.Application.Cells(1, gCFOrderFields.Count + 1).value = Txt_ColName.Text
@@ -71,7 +76,16 @@ Public Class Frm_FormatDate
                 ' A blank date cell makes ToString fail; the row is skipped and the loop goes on.
                 Try
                     Dim strSignDate As String = Nothing
-                    strSignDate = Globals.ThisAddIn.Application.Cells(i, Str_Date1).value.ToString
+                    Dim objDate As Object = Globals.ThisAddIn.Application.Cells(i, Str_Date1).value
+                    If TypeOf objDate Is Date Then
+                        strSignDate = CDate(objDate).ToString(If(Globals.ThisAddIn.Application.Cells(i, str_Date2).value = "dd/mm/yyyy", "dd/MM/yyyy", "MM/dd/yyyy"), System.Globalization.CultureInfo.InvariantCulture)
+                    Else
+                        strSignDate = objDate.ToString
+                    End If
+                    Dim strParts() As String = strSignDate.Split("/"c)
+                    If strParts.Length = 3 Then
+                        strSignDate = strParts(0).PadLeft(2, "0"c) & "/" & strParts(1).PadLeft(2, "0"c) & "/" & strParts(2)
+                    End If
                     ' Option Compare Text makes this match case-insensitive; rows whose style is
                     ' neither value leave the result cell empty.
                     If Globals.ThisAddIn.Application.Cells(i, str_Date2).value = "mm/dd/yyyy" Then
@@ -92,6 +106,8 @@ Public Class Frm_FormatDate
             EndPrb()
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         EndPrb()
         Me.Close()
