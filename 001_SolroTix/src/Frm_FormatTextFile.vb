@@ -114,13 +114,15 @@ Public Class Frm_FormatTextFile
             cb_selectColumns.SelectedIndex = 0
             cb_selectEmptycolumns.SelectedIndex = 0
 
-            If cb_selectEmptycolumns.Items.Count = 0 Then
+            If GrpList.Count = 0 Then
                 MessageBox.Show("There is no base column in the current data.Merge cannot be performed", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
@@ -154,12 +156,16 @@ Public Class Frm_FormatTextFile
 
         If numeriCols.Count = 0 Then
             MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
 
         Try
             If cb_selectEmptycolumns.SelectedIndex = 0 Then
                 MessageBox.Show("Please select Base column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -173,6 +179,8 @@ Public Class Frm_FormatTextFile
                 ' to the source column name.
                 If txt_colHeader.Text = Nothing Then
                     MessageBox.Show("Please Enter Header Name", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
 
@@ -198,7 +206,7 @@ Public Class Frm_FormatTextFile
                 Globals.ThisAddIn.Application.ActiveSheet.Name = sheetName & "_copy"
             Catch ex As Exception
                 ASName = sheetName & "_copy" & Now.Second
-                Globals.ThisAddIn.Application.ActiveSheet.Name = sheetName & "_copy" & Now.Second
+                Globals.ThisAddIn.Application.ActiveSheet.Name = ASName
             End Try
             Globals.ThisAddIn.Application.Worksheets(ASName).Select()
             Dim str1 As String = Nothing
@@ -240,7 +248,7 @@ Public Class Frm_FormatTextFile
                     For sCol As Integer = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                         Dim sColName As String = Nothing
                         sColName = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, sCol).Value
-                        sColName = Regex.Replace(sColName, "[^A-Za-z0-9_]", "")
+                        sColName = Regex.Replace(If(sColName, ""), "[^A-Za-z0-9_]", "")
 
                         If sColName = CheckSameColName Then
                             ColNum = sCol
@@ -295,9 +303,11 @@ Public Class Frm_FormatTextFile
                         If tb_concatenateValue.Text = Nothing Or Len(tb_concatenateValue.Text.Trim) = 0 Then
                             Call EndPrb()
                             Me.ErrorProvider1.SetError(Me.tb_concatenateValue, "Please specify the input value.")
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
-                        concaValue = tb_concatenateValue.Text.ToString()
+                        concaValue = tb_concatenateValue.Text.ToString().Replace("""", """""")
                     End If
                     ' For each row: blank when the base cell is empty, since that marks a
                     ' continuation row. The row's own value when the next base cell is filled.
@@ -412,9 +422,9 @@ Public Class Frm_FormatTextFile
                         LastColumn = Globals.ThisAddIn.Application.ActiveSheet.Usedrange.columns(Globals.ThisAddIn.Application.ActiveSheet.Usedrange.columns.count).column
                         ' Walks right to left so deleting a column does not shift the ones still
                         ' to be checked. A column counts as empty when rows 2 to 1000 are blank,
-                        ' and this applies to the original columns too. Values below row 1000 are
+                        ' and only the column just added is checked. Values below row 1000 are
                         ' not looked at.
-                        For k2 As Long = LastColumn To 1 Step -1
+                        For k2 As Long = LastColumn To bstr + 1 Step -1
                             Dim colRange As Microsoft.Office.Interop.Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, k2), Globals.ThisAddIn.Application.ActiveSheet.Cells(1000, k2))
                             If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Range(colRange.Rows(2), colRange.Rows(colRange.Rows.Count))) = 0 Then
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(k2).delete()
@@ -507,7 +517,7 @@ Public Class Frm_FormatTextFile
                     .Apply()
                 End With
 
-            ElseIf rb_DescendingOrder.Checked = True Then
+            ElseIf rb_DescendingOrder.Checked = True And Chk_OrderBy.Checked = True Then
                 'descending order
                 Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Select()
                 Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(ASName).Sort.SortFields.Clear()
@@ -538,6 +548,9 @@ Public Class Frm_FormatTextFile
         Catch ex As Exception
 
             Call EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
             Me.Dispose()
 
