@@ -107,9 +107,6 @@ Public Class Frm_Formula2Text_Text2Formula
     End Sub
 
     Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-
         If Rb_SelectedFlds.Checked = True Then
             If Chk_SelectFlds.CheckedItems.Count = 0 Then
                 MessageBox.Show("Please select atleast one field to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -127,6 +124,8 @@ Public Class Frm_Formula2Text_Text2Formula
                 Exit Sub
             End If
         End If
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
         Call STartProgressBar()
         Try
 
@@ -138,14 +137,14 @@ Public Class Frm_Formula2Text_Text2Formula
                         Dim StrFldName As String = Nothing
                         Dim strCellAddress As String = Nothing
                         StrFldName = Chk_SelectFlds.CheckedItems(i).ToString
-                        ' Selecting row 1 makes A1 the active cell, and Find starts after it,
-                        ' searching by rows. That way headers in row 1 are found before matching
+                        ' Find starts after the last cell of the sheet and wraps to A1, searching
+                        ' by rows. That way headers in row 1 are found before matching
                         ' cells further down.
                         Globals.ThisAddIn.Application.Rows("1:1").Select()
                         ' If no cell matches, Find returns Nothing and Select throws. The outer
                         ' Catch then ends the whole loop, so the remaining checked fields are not
                         ' processed.
-                        Globals.ThisAddIn.Application.Cells.Find(What:=If(StrFldName, ""), After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlWhole, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                        Globals.ThisAddIn.Application.Cells.Find(What:=If(StrFldName, ""), After:=Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.Rows.Count, Globals.ThisAddIn.Application.Columns.Count), LookAt:=Excel.XlLookAt.xlWhole, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                         strCellAddress = Globals.ThisAddIn.Application.Selection.Address
                         strCellAddress = REMOVEALPHA(strCellAddress)
@@ -173,7 +172,7 @@ Public Class Frm_Formula2Text_Text2Formula
 
                         StrFldName = Chk_SelectFlds.CheckedItems(i).ToString
                         Globals.ThisAddIn.Application.Rows("1:1").Select()
-                        Globals.ThisAddIn.Application.Cells.Find(What:=If(StrFldName, ""), After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=Excel.XlLookAt.xlWhole, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                        Globals.ThisAddIn.Application.Cells.Find(What:=If(StrFldName, ""), After:=Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.Rows.Count, Globals.ThisAddIn.Application.Columns.Count), LookAt:=Excel.XlLookAt.xlWhole, LookIn:=Excel.XlFindLookIn.xlFormulas, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                         strCellAddress = Globals.ThisAddIn.Application.Selection.Address
                         strCellAddress = REMOVEALPHA(strCellAddress)
                         Globals.ThisAddIn.Application.Columns(strCellAddress & ":" & strCellAddress).Select()
@@ -197,7 +196,7 @@ Public Class Frm_Formula2Text_Text2Formula
                 If Rb_FormulaToText.Checked = True Then
 
                     ' The typed text is passed as it is; an invalid address throws and is
-                    ' swallowed by the Catch below.
+                    ' reported by the Catch below.
                     Globals.ThisAddIn.Application.Range(StartingRange & ":" & EndingRange).Select()
                     Globals.ThisAddIn.Application.Selection.Replace(What:=" =", Replacement:="=", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
                     Globals.ThisAddIn.Application.Range("A1").Select()
@@ -236,7 +235,7 @@ Public Class Frm_Formula2Text_Text2Formula
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Call EndProgressBar()
