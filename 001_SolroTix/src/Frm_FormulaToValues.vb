@@ -53,11 +53,12 @@ Public Class Frm_FormulaToValues
             Next
             Globals.ThisAddIn.Application.Sheets(SheetName).Select()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Me.Close()
         Call EndProgressBar()
         ' This runs after the Try, so alerts and screen updating come back on even when a sheet
-        ' fails, and that failure is not reported.
+        ' fails, and that failure is shown to the user first.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
