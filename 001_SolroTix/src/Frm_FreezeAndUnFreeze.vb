@@ -167,6 +167,17 @@ Public Class Frm_FreezeAndUnFreeze
         End If
     End Sub
 
+    Private Function GetRealSheetName(listName As String) As String
+        For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            If CStr(sh.Name) = listName Then Return listName
+        Next
+        For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            Dim realName As String = CStr(sh.Name)
+            If realName.Replace("$", "").Replace("'", "") = listName Then Return realName
+        Next
+        Return listName
+    End Function
+
     Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
 
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -176,11 +187,15 @@ Public Class Frm_FreezeAndUnFreeze
         ' With no sheet checked, the message is shown and the form stays open.
         If Me.Chk_SelectSheets.CheckedItems.Count = 0 Then
             MessageBox.Show("Please select atleast one sheet to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
 
         Else
             If Me.Rb_SheetPanes.Checked Then
                 If Me.Txt_SelectedCell.Text = "" Then
                     MessageBox.Show("Please select/enter cell address", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -193,13 +208,15 @@ Public Class Frm_FreezeAndUnFreeze
                     ActiveSheetName = Me.Chk_SelectSheets.CheckedItems.Item(j).ToString()
                     ' Selecting the sheet makes it active, so the ActiveWindow and Range calls
                     ' below act on this sheet.
-                    Globals.ThisAddIn.Application.Sheets(ActiveSheetName).Select()
+                    Globals.ThisAddIn.Application.Sheets(GetRealSheetName(ActiveSheetName)).Select()
                     If Me.Rb_Freeze.Checked Then
                         If Me.Rb_SheetPanes.Checked Then
                             ' FreezePanes freezes the rows above and the columns left of the
                             ' selected cell, e.g. C3 freezes rows 1-2 and columns A-B. An address
                             ' Range cannot parse throws, which ends the loop, and later sheets are
                             ' left unchanged.
+                            Globals.ThisAddIn.Application.ActiveWindow.FreezePanes = False
+                            Globals.ThisAddIn.Application.ActiveWindow.Split = False
                             Globals.ThisAddIn.Application.Range(Trim(Me.Txt_SelectedCell.Text)).Select()
                             Globals.ThisAddIn.Application.ActiveWindow.FreezePanes = True
                         ElseIf Me.Rb_TopRow.Checked Then
@@ -239,7 +256,7 @@ Public Class Frm_FreezeAndUnFreeze
                 Dim Sheetname As String = tabname
                 Sheetname = Sheetname.Replace("$", "")
                 Sheetname = Sheetname.Replace("'", "")
-                Globals.ThisAddIn.Application.Sheets(Sheetname).Select()
+                Globals.ThisAddIn.Application.Sheets(GetRealSheetName(Sheetname)).Select()
                 Globals.ThisAddIn.Application.Range("A1").Select()
 
             Catch ex As Exception

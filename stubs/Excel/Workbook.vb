@@ -472,6 +472,15 @@ Namespace Microsoft.Office.Interop.Excel
                 End If
             End Set
         End Property
+        ''' <summary>Split = False removes the active sheet's split, and so its frozen panes too; this stand-in splits no window.</summary>
+        Public Property Split As Boolean
+            Get
+                Return False
+            End Get
+            Set(value As Boolean)
+                If Not value Then FreezePanes = False
+            End Set
+        End Property
         Public Function ScrollWorkbookTabs(Optional Sheets As Object = Nothing, Optional Position As Object = Nothing) As Object
             Return True
         End Function
