@@ -244,6 +244,7 @@ Public Class Frm_FunctionError
 
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Globals.ThisAddIn.Application.Range("A1:A1").Select()
 
@@ -253,6 +254,10 @@ Public Class Frm_FunctionError
             Me.Dispose()
 
         Catch ex As Exception
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -382,13 +387,14 @@ Public Class Frm_FunctionError
                     ColumnList.Add(Chkl_NumericCols.Items.Item(i).ToString)
                 End If
             Next
-            ' Workbooks are addressed by window caption. If activation fails, the work and the
-            ' save fall on whichever workbook is active.
+            ' Workbooks are addressed by window caption. If activation fails, that workbook is
+            ' skipped.
             For k As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim StrName As String = eLambda_WorkbookNames(k).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(StrName & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -409,7 +415,7 @@ Public Class Frm_FunctionError
                     Dim strArray As String = Nothing
                     Dim SelectedColumn As String = Nothing
                     Dim rowIndex As Integer = 0
-                    SelectedColumn = Globals.ThisAddIn.Application.ActiveSheet.Name
+                    SelectedColumn = StrArray1
 
                     Globals.ThisAddIn.Application.Worksheets.Item(SelectedColumn).Select()
                     Dim Rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
