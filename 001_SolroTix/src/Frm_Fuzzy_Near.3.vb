@@ -217,6 +217,8 @@ Partial Public Class Frm_Fuzzy_Near
                 If eCTemp = "Yes" Then
                     If rbtn_Values.Checked = True Then
                         MessageBox.Show("Please select Column option to perform this function in eCAAT", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                 End If
@@ -316,8 +318,7 @@ Partial Public Class Frm_Fuzzy_Near
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(2, NewColLastIndex).Select()
 
                             'Copy down the formula
-                            Globals.ThisAddIn.Application.Cells.Find(What:="Difference", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart, _
-                                SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select() 'select the column of the first cell and copy down the formula
+                            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, NewColLastIndex).Select() 'select the column of the first cell and copy down the formula
                             Dim chNewFieldName As Object
 
                             chNewFieldName = Globals.ThisAddIn.Application.Selection.Address
@@ -403,11 +404,7 @@ Partial Public Class Frm_Fuzzy_Near
                         Globals.ThisAddIn.Application.ActiveSheet.Cells(2, NewColLastIndex).Select()
 
                         'Copy down the formula
-                        Globals.ThisAddIn.Application.Cells.Find(What:="%age_Diff", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart, _
-                            SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select() 'select the column of the first cell and copy down the formula
-                        ' As for Difference, the first cell containing "%age_Diff" after the
-                        ' active cell has to be this header, or the fill and paste below hit
-                        ' another column.
+                        Globals.ThisAddIn.Application.ActiveSheet.Cells(1, NewColLastIndex).Select() 'select the column of the first cell and copy down the formula
                         Dim chNewFieldName As Object
                         chNewFieldName = Globals.ThisAddIn.Application.Selection.Address
                         chNewFieldName = REMOVEALPHA(chNewFieldName)
@@ -614,7 +611,7 @@ Partial Public Class Frm_Fuzzy_Near
 
                                             res = CDbl(val1) - CDbl(val2)
                                         Catch ex As Exception
-
+                                            Throw
                                         End Try
                                         ' With both directions ticked the sign is ignored. The
                                         ' match is a text comparison of the difference with the
@@ -755,7 +752,9 @@ Partial Public Class Frm_Fuzzy_Near
 
                                     res = CDbl(val1) - CDbl(val2)
                                 Catch ex As Exception
-
+                                    lb_Result.Visible = False
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Throw
                                 End Try
 
                                 lb_Result.Visible = True
@@ -1074,7 +1073,9 @@ Partial Public Class Frm_Fuzzy_Near
                                 Date2 = CDate(cbo_Value2.Text.ToString)
                                 act_res = Date1.Subtract(Date2)
                             Catch ex As Exception
-
+                                lb_Result.Visible = False
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Throw
                             End Try
 
                             lb_Result.Visible = True
@@ -1354,6 +1355,9 @@ CheckDuplicates:
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                                     Exit Sub
                                 End If
 
