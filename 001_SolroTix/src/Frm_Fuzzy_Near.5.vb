@@ -115,13 +115,19 @@ Partial Public Class Frm_Fuzzy_Near
                         End Try
                         Try
                             ' Adding the new header to cbo_Value2 and selecting it makes the
-                            ' cf_value2 lookup below resolve to the copy. Appending it to
-                            ' gCFOrderFields keeps the field count equal to the sheet's column
-                            ' count, which the offset arithmetic relies on.
+                            ' cf_value2 lookup below resolve to the copy. Inserting it into
+                            ' gCFOrderFields at the original's position keeps the fields in the
+                            ' sheet's column order and count, which the offset arithmetic relies on.
+                            Dim dupAt As Integer = gCFOrderFields.Count
+                            For df = 0 To gCFOrderFields.Count - 1
+                                If LCase(cbo_Value2.SelectedItem.ToString()) = LCase(gCFOrderFields(df).ToString) Then
+                                    dupAt = df
+                                End If
+                            Next
                             cbo_Value2.Items.Add(NewColName)
                             Dim gtItem As Integer = cbo_Value2.Items.Count - 1
                             cbo_Value2.SelectedIndex = gtItem
-                            gCFOrderFields.Add(NewColName)
+                            gCFOrderFields.Insert(dupAt, NewColName)
                         Catch ex As Exception
                         End Try
                     End If
@@ -231,12 +237,17 @@ Partial Public Class Frm_Fuzzy_Near
                             Try
                                 If Rb_Difference.Checked = True Then
                                     ' When Difference is also chosen, the layout is fields,
-                                    ' Difference, %age_Diff, so offsets -3 and -2 from %age_Diff
-                                    ' point at the last two field columns. The percentage
-                                    ' therefore assumes the two compared fields are the two
-                                    ' columns just left of the Difference column.
-                                    iGt1streg = -3
-                                    iGt2ndreg = -2
+                                    ' Difference, %age_Diff, so %age_Diff sits one column further
+                                    ' right and each field offset is one more to the left.
+                                    Dim CountP_Reg = gCFOrderFields.Count + 1
+                                    For ri = 0 To gCFOrderFields.Count - 1
+                                        If gCFOrderFields(ri).ToString() = gReFirstFld Then
+                                            iGt1streg = ri - CountP_Reg
+                                        End If
+                                        If gCFOrderFields(ri).ToString() = gReSecFld Then
+                                            iGt2ndreg = ri - CountP_Reg
+                                        End If
+                                    Next
 
                                 Else
                                     Dim CountP_Reg = gCFOrderFields.Count
@@ -457,7 +468,7 @@ Partial Public Class Frm_Fuzzy_Near
                                                 val2 = CStr(CDbl(Globals.ThisAddIn.Application.Cells(j, cf_value2).value))
                                                 res = (val1 - val2)
                                             Catch ex As Exception
-
+                                                GoTo PercRow
                                             End Try
 
                                             If Rb_Positive.Checked = True And Rb_Negative.Checked = True Then
@@ -516,6 +527,7 @@ Partial Public Class Frm_Fuzzy_Near
 
                                         End If
 
+PercRow:
                                         If Rb_Percentage.Checked = True Then
                                             ' The frozen %age_Diff value is read per row, and a
                                             ' blank cell converts to 0. Its interval comes from
@@ -721,11 +733,10 @@ Partial Public Class Frm_Fuzzy_Near
                                                 gReMaxVal = "Hour"
                                                 If Rb_Positive.Checked = True And Rb_Negative.Checked = True Then
 
-                                                    ' TimeSpan.Hours is the hours component (0 to 23),
-                                                    ' not the total hours. Example: a gap of 1 day 2
-                                                    ' hours gives 2, not 26. Minutes and Seconds below
-                                                    ' are likewise 0 to 59.
-                                                    Dim IptVal1 As String = totaltimespent.Hours
+                                                    ' TotalHours is truncated toward zero, so a gap of
+                                                    ' 1 day 2 hours gives 26. Minutes and Seconds below
+                                                    ' are the components, 0 to 59.
+                                                    Dim IptVal1 As String = Math.Truncate(totaltimespent.TotalHours)
                                                     Dim IptVal2 As String = Convert.ToInt32(Nud_Interval.Value)
                                                     Try
                                                         IptVal1 = IptVal1.Replace("-", "")
@@ -744,7 +755,7 @@ Partial Public Class Frm_Fuzzy_Near
                                                     End If
                                                 ElseIf Rb_Positive.Checked = True Then
 
-                                                    Dim IptVal1 As String = totaltimespent.Hours
+                                                    Dim IptVal1 As String = Math.Truncate(totaltimespent.TotalHours)
                                                     Dim IptVal2 As String = Convert.ToInt32(Nud_Interval.Value)
                                                     If IptVal1 = IptVal2 Then
                                                         Globals.ThisAddIn.Application.Cells(j, CalDiffCol).value = "True"
@@ -754,7 +765,7 @@ Partial Public Class Frm_Fuzzy_Near
                                                 ElseIf Rb_Negative.Checked = True Then
 
 
-                                                    Dim IptVal1 As String = totaltimespent.Hours
+                                                    Dim IptVal1 As String = Math.Truncate(totaltimespent.TotalHours)
                                                     Dim IptVal2 As String = "-" & Convert.ToInt32(Nud_Interval.Value)
 
                                                     If IptVal1 = IptVal2 Then
@@ -1065,6 +1076,7 @@ ShowDuplicates:
                         Dim qrystring As String
                         Try
                             gRESelFld_ToDis = New ArrayList
+                            gReIncrVal = ""
                             For gc = 0 To gCFOrderFields.Count - 1
                                 gReIncrVal = gReIncrVal & gCFOrderFields(gc).ToString() & ","
                             Next
@@ -1147,6 +1159,7 @@ ShowDuplicates:
                         Dim qrystring As String
                         Try
                             gRESelFld_ToDis = New ArrayList
+                            gReIncrVal = ""
                             For gc = 0 To gCFOrderFields.Count - 1
                                 gReIncrVal = gReIncrVal & gCFOrderFields(gc).ToString() & ","
                             Next
