@@ -72,17 +72,18 @@ Public Class Frm_Global_Find_Replace
 
             STartProgressBar()
 
+            Dim WB As Workbook = Nothing
             Try
 
                 ' An exception ends the whole run. Rows added before it stay in the grid and are
                 ' counted in the status line.
                 For w = 0 To fileNames.Count - 1
-                    Dim WB As Workbook = Globals.ThisAddIn.Application.Workbooks.Open(FileFullPath(w).ToString)
+                    WB = Globals.ThisAddIn.Application.Workbooks.Open(FileFullPath(w).ToString)
                     For Each WS In WB.Worksheets
                         ' i and j are sheet row and column numbers counted from A1, so "R3 C2" in
                         ' the grid means cell B3.
-                        For i As Integer = 1 To WS.usedrange.Rows.Count
-                            For j As Integer = 1 To WS.usedrange.columns.count
+                        For i As Integer = WS.usedrange.Row To WS.usedrange.Row + WS.usedrange.Rows.Count - 1
+                            For j As Integer = WS.usedrange.Column To WS.usedrange.Column + WS.usedrange.columns.count - 1
                                 ' Option Compare Text makes this match case-insensitive. CStr
                                 ' turns a numeric 5 into "5", so find text "5" matches it. An
                                 ' empty cell gives "", which never matches because blank find text
@@ -102,13 +103,14 @@ Public Class Frm_Global_Find_Replace
                             Next
                         Next
                     Next
-                    WB.Save()
-                    WB.Close()
+                    WB.Close(False)
+                    WB = Nothing
                 Next
                 Globals.ThisAddIn.Application.ScreenUpdating = True
 
                 EndProgressBar()
             Catch ex As Exception
+                If WB IsNot Nothing Then WB.Close(False)
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
             End Try
@@ -160,13 +162,14 @@ Public Class Frm_Global_Find_Replace
 
             STartProgressBar()
 
+            Dim WB As Workbook = Nothing
             Try
 
                 For w = 0 To fileNames.Count - 1
-                    Dim WB As Workbook = Globals.ThisAddIn.Application.Workbooks.Open(FileFullPath(w).ToString)
+                    WB = Globals.ThisAddIn.Application.Workbooks.Open(FileFullPath(w).ToString)
                     For Each WS In WB.Worksheets
-                        For i As Integer = 1 To WS.usedrange.Rows.Count
-                            For j As Integer = 1 To WS.usedrange.columns.count
+                        For i As Integer = WS.usedrange.Row To WS.usedrange.Row + WS.usedrange.Rows.Count - 1
+                            For j As Integer = WS.usedrange.Column To WS.usedrange.Column + WS.usedrange.columns.count - 1
                                 If CStr(WS.Cells(i, j).value) = FoundCell Then
                                     ' The cell is overwritten before its row is listed. The change
                                     ' reaches the file only through the Save below.
@@ -185,12 +188,15 @@ Public Class Frm_Global_Find_Replace
                     Next
                     WB.Save()
                     WB.Close()
+                    WB = Nothing
                 Next
                 Globals.ThisAddIn.Application.ScreenUpdating = True
 
                 EndProgressBar()
             Catch ex As Exception
+                If WB IsNot Nothing Then WB.Close(False)
                 Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show("Some files were not processed: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 EndProgressBar()
             End Try
             EndProgressBar()
