@@ -75,17 +75,17 @@ Public Class Frm_Global_Find_Replace_1
         STartProgressBar()
         ' Any error ends the whole run. Rows added before it stay in the grid, and screen updating
         ' is switched back on in either path.
+        Dim _WorkBook As Excel.Workbook = Nothing
         Try
 
 
             Dim Increment As Integer
 
             For Increment = 0 To Name.Count - 1
-                Dim _WorkBook As Excel.Workbook
                 _WorkBook = Globals.ThisAddIn.Application.Workbooks.Open(FullName(Increment).ToString)
                 For Each ws As Object In _WorkBook.Worksheets
-                    For ri As Integer = 1 To ws.usedrange.Rows.Count
-                        For ci As Integer = 1 To ws.usedrange.columns.count
+                    For ri As Integer = ws.usedrange.Row To ws.usedrange.Row + ws.usedrange.Rows.Count - 1
+                        For ci As Integer = ws.usedrange.Column To ws.usedrange.Column + ws.usedrange.columns.count - 1
                             ' Option Compare Text makes this equality ignore case. It matches
                             ' whole cell text only, not substrings. Blank find text is rejected
                             ' above, so empty cells never match.
@@ -105,10 +105,10 @@ Public Class Frm_Global_Find_Replace_1
                         Next
                     Next
                 Next
-                ' Each workbook is saved and closed before the next one opens, even though Find
-                ' All changes no cells.
-                _WorkBook.Save()
-                _WorkBook.Close()
+                ' Find All changes no cells, so each workbook is closed unsaved before the next
+                ' one opens.
+                _WorkBook.Close(False)
+                _WorkBook = Nothing
             Next
 
             Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -116,6 +116,7 @@ Public Class Frm_Global_Find_Replace_1
         Catch ex As Exception
             Globals.ThisAddIn.Application.ScreenUpdating = True
             EndProgressBar()
+            If _WorkBook IsNot Nothing Then _WorkBook.Close(False)
         End Try
         EndProgressBar()
 
@@ -170,15 +171,15 @@ Public Class Frm_Global_Find_Replace_1
             FullName.Add(file.FullName)
         Next file
         STartProgressBar()
+        Dim _WorkBook As Excel.Workbook = Nothing
         Try
             Dim Increment As Integer
 
             For Increment = 0 To Name.Count - 1
-                Dim _WorkBook As Excel.Workbook
                 _WorkBook = Globals.ThisAddIn.Application.Workbooks.Open(FullName(Increment).ToString)
                 For Each ws As Object In _WorkBook.Worksheets
-                    For ri As Integer = 1 To ws.usedrange.Rows.Count
-                        For ci As Integer = 1 To ws.usedrange.columns.count
+                    For ri As Integer = ws.usedrange.Row To ws.usedrange.Row + ws.usedrange.Rows.Count - 1
+                        For ci As Integer = ws.usedrange.Column To ws.usedrange.Column + ws.usedrange.columns.count - 1
                             If CStr(ws.Cells(ri, ci).value) = FindText Then
                                 ' The cell is overwritten with the replacement as a string before
                                 ' its row is logged.
@@ -197,6 +198,7 @@ Public Class Frm_Global_Find_Replace_1
                 Next
                 _WorkBook.Save()
                 _WorkBook.Close()
+                _WorkBook = Nothing
             Next
 
             Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -204,6 +206,8 @@ Public Class Frm_Global_Find_Replace_1
         Catch ex As Exception
             Globals.ThisAddIn.Application.ScreenUpdating = True
             EndProgressBar()
+            MessageBox.Show("Replace All did not finish; some files were not replaced or saved." & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            If _WorkBook IsNot Nothing Then _WorkBook.Close(False)
         End Try
         EndProgressBar()
 
@@ -228,7 +232,8 @@ Public Class Frm_Global_Find_Replace_1
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipForm As New Frm_TipOftheDay
-        TipForm.ShowDialog()
+        Using TipForm As New Frm_TipOftheDay
+            TipForm.ShowDialog()
+        End Using
     End Sub
 End Class
