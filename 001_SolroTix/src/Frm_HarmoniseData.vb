@@ -93,6 +93,7 @@ Public Class Frm_HarmoniseData
         Catch ex As Exception
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -184,6 +185,12 @@ Public Class Frm_HarmoniseData
 
                 ' The restriction order is catalog, schema, table, column. Only the table is
                 ' filtered.
+                For sheetRow As Integer = 0 To dtsheets.Rows.Count - 1
+                    If dtsheets.Rows(sheetRow)("TABLE_NAME").ToString = setabname Then
+                        i = sheetRow
+                        Exit For
+                    End If
+                Next
                 dtcolumns = Odbccon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
                 For rowIndex As Integer = 0 To dtcolumns.Rows.Count - 1
 
@@ -226,10 +233,12 @@ Public Class Frm_HarmoniseData
 
                     Next
                 End If
-                ' CheckedChanged fires only on a change. If the box is already checked, the new
-                ' items stay unchecked.
+                ' CheckedChanged fires only on a change, so the new items are also checked here
+                ' directly.
                 Chk_SelectAll.Checked = True
+                SelectAll(Chk_SelectCommomCol)
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
 
             End Try
@@ -251,7 +260,8 @@ Public Class Frm_HarmoniseData
 
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm As New Frm_TipOftheDay()
-        Frm.ShowDialog()
+        Using Frm As New Frm_TipOftheDay()
+            Frm.ShowDialog()
+        End Using
     End Sub
 End Class
