@@ -54,6 +54,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                     chk_RemoveBlankRows.Checked = False And Chk_RemoveSubTotal.Checked = False And Chk_RemoveObject_Images.Checked = False And Chk_RetainOriginalCopyOfWorkbook.Checked = False And Chk_HeaderRow.Checked = False And Chk_RemoveLeadingTrailingSpaces.Checked = False _
                     And Chk_RemoveHyperLink.Checked = False Then
                     MessageBox.Show("Please select any one option to perform this functions.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
 
@@ -62,9 +64,12 @@ Partial Public Class Frm_HarmoniseWorksheet
                 ' stops the run with no change made.
                 If Chk_RemoveTopXRows.Checked = True And Trim(Txt_RemoveTopXRows.Text) = "" Then
                     ErrorProvider1.SetError(Txt_RemoveTopXRows, "Please enter the number of rows to remove from top")
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
                 StartPrB()
+                Dim workbookRenamed As Boolean = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 ' The workbook rename runs before any sheet change. That way everything done after
                 ' it belongs to the renamed copy that is saved at the end of the run.
@@ -89,11 +94,13 @@ Partial Public Class Frm_HarmoniseWorksheet
                         ' Appends day, abbreviated month, year, hour, minute and second, with no
                         ' zero padding, so a save at 9:05:03 ends in "_9_5_3".
                         PresentName = PresentName & "_" & Now.Day & "_" & Format(Now, "MMM") & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-                        ' The new path is built by replacing the base name inside FullName.
-                        ' String.Replace swaps every occurrence of that text in the full path.
+                        ' The new path keeps the folder part of FullName and swaps only the file
+                        ' name at its end, keeping the original extension.
                         ' Because alerts are off, an existing file at the new path is not asked
                         ' about.
-                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Globals.ThisAddIn.Application.ActiveWorkbook.FullName.ToString().Replace(workbookname_NOEXT, PresentName))
+                        Dim fullPath As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName.ToString()
+                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(fullPath.Substring(0, fullPath.Length - workbookname.Length) & PresentName & workbookname.Substring(workbookname_NOEXT.Length))
+                        workbookRenamed = True
 
                         ' Autofit Sheet
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
@@ -101,6 +108,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                     Catch ex As Exception
                         Globals.ThisAddIn.Application.DisplayAlerts = True
+                        MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                     EndProgressBar()
                 End If
@@ -247,10 +255,9 @@ Partial Public Class Frm_HarmoniseWorksheet
                         Dim totalcols As Long
                         Dim cols, kk As Long
                         Dim hubname As String
-                        ' Columns are visited from A for as many columns as the used range spans.
-                        ' This assumes the used range starts in column A, and the same holds for
-                        ' the other heading loops.
-                        totalcols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
+                        ' Columns are visited from A to the last column of the used range, and the
+                        ' same holds for the other heading loops.
+                        totalcols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
                         cols = totalcols - 1
                         For kk = 0 To cols
                             hubname = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, kk + 1).value
@@ -279,7 +286,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                     Globals.ThisAddIn.Application.ScreenUpdating = False
                     Try
                         Dim totalcols2 As Long
-                        totalcols2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
+                        totalcols2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
                         Dim cols2 As Long
                         Dim kk2 As Long
                         Dim columnHeading As String
@@ -313,7 +320,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                         ' "1" and a third becomes "12". When blank columns are also being named,
                         ' that step runs first and no empty heading reaches this loop.
                         Dim UniqueHeader As New ArrayList
-                        Dim countColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                        Dim countColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                         For column As Long = 1 To countColumn
                             Dim counter As Integer = 1
                             Dim headerValue As String = Globals.ThisAddIn.Application.ActiveSheet.cells(1, column).value
@@ -463,7 +470,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                                     ' contains the selected text. A filter that matches no data
                                     ' row therefore deletes nothing, unless the heading itself
                                     ' contains the text.
-                                    For Each iXRow In lstdel2.Rows
+                                    For Each xArea As Excel.Range In lstdel2.Areas
+                                    For Each iXRow In xArea.Rows
                                         Dim media1 As String = Nothing
                                         Dim media2 As String = Nothing
                                         media1 = iXRow.cells(hub2).Value
@@ -481,6 +489,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                             fltrValue = True
                                             Exit For
                                         End If
+                                    Next
                                     Next
 
                                     If (fltrValue) Then
@@ -505,6 +514,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                         End Try
                     ElseIf (addY = DialogResult.No) Then
                         EndPrb()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     EndProgressBar()
@@ -549,11 +560,10 @@ Partial Public Class Frm_HarmoniseWorksheet
 
                         Dim totalCols As Long
                         Dim getRange As String
-                        totalCols = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.count
+                        totalCols = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.count - 1
                         getRange = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.address
-                        ' Columns are checked right to left so that deleting one never shifts a
-                        ' column still to be checked. The count assumes the used range starts in
-                        ' column A.
+                        ' Columns are checked right to left, from the last column of the used
+                        ' range, so that deleting one never shifts a column still to be checked.
                         For i As Long = totalCols To 1 Step -1
                             If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 0 Then
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete()
@@ -577,12 +587,12 @@ Partial Public Class Frm_HarmoniseWorksheet
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ScreenUpdating = False
                     Try
-                        Dim totalColumns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                        Dim totalColumns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                         For i As Long = totalColumns To 1 Step -1
-                            ' A column counts as blank here when it holds exactly one non-empty
-                            ' cell.
+                            ' A column counts as blank here when its only non-empty cell is the
+                            ' heading in row 1.
                             If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 1 Then
-                                If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot DBNull.Value Then
+                                If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot Nothing Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete()
                                 End If
                             End If
@@ -630,7 +640,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                         row1 = row1 + 1
                                         Dim MyCell As Object = Globals.ThisAddIn.Application.Selection.Cells(row1, col1)
                                         TrimString = Globals.ThisAddIn.Application.Selection.Cells(row1, col1).Value
-                                        If TrimString = "" Then
+                                        If TrimString = "" OrElse MyCell.HasFormula Then
                                         ElseIf TrimString <> "" Then
 
                                             ' TrimStart and TrimEnd remove spaces only. Trim then
@@ -647,7 +657,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                     Else
                                         Dim MyCell As Object = Globals.ThisAddIn.Application.Selection.Cells(row1, col1)
                                         TrimString = Globals.ThisAddIn.Application.Selection.Cells(row1, col1).Value
-                                        If TrimString = "" Then
+                                        If TrimString = "" OrElse MyCell.HasFormula Then
                                         ElseIf TrimString <> "" Then
                                             TrimString = TrimString.TrimStart(" ")
                                             TrimString = TrimString.TrimEnd(" ")
@@ -689,11 +699,11 @@ Partial Public Class Frm_HarmoniseWorksheet
                 ' the file under the old name stays as it was opened. With the option off, nothing
                 ' is saved and the changes remain only in the open workbook.
                 Try
-                    If Chk_WorkbookName.Checked = True Then
+                    If Chk_WorkbookName.Checked = True And workbookRenamed Then
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 EndPrb()
                 Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -715,15 +725,20 @@ Partial Public Class Frm_HarmoniseWorksheet
                         chk_RemoveBlankRows.Checked = False And Chk_RemoveSubTotal.Checked = False And Chk_RemoveObject_Images.Checked = False And Chk_RetainOriginalCopyOfWorkbook.Checked = False And Chk_HeaderRow.Checked = False And Chk_RemoveLeadingTrailingSpaces.Checked = False _
                     And Chk_RemoveHyperLink.Checked = False Then
                     MessageBox.Show("Please select any one option to perform this functions.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
 
                 If Chk_RemoveTopXRows.Checked = True And Trim(Txt_RemoveTopXRows.Text) = "" Then
                     ErrorProvider1.SetError(Txt_RemoveTopXRows, "Please enter the number of rows to remove from top")
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
 
                 STartProgressBar()
+                Dim workbookRenamed As Boolean = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
 
                 If Chk_WorkbookName.Checked = True Then
@@ -739,7 +754,9 @@ Partial Public Class Frm_HarmoniseWorksheet
                         Dim PresentName As String = Regex.Replace(workbookname_NOEXT, "[^A-Za-z0-9_]", "")
 
                         PresentName = PresentName & "_" & Now.Day & "_" & Format(Now, "MMM") & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
-                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Globals.ThisAddIn.Application.ActiveWorkbook.FullName.ToString().Replace(workbookname_NOEXT, PresentName))
+                        Dim fullPath As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName.ToString()
+                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(fullPath.Substring(0, fullPath.Length - workbookname.Length) & PresentName & workbookname.Substring(workbookname_NOEXT.Length))
+                        workbookRenamed = True
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                         Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).select()
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
@@ -747,6 +764,7 @@ Partial Public Class Frm_HarmoniseWorksheet
 
                     Catch ex As Exception
                         Globals.ThisAddIn.Application.DisplayAlerts = True
+                        MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End Try
                     EndProgressBar()
                 End If
@@ -936,7 +954,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                 Dim cols2, kk As Long
                                 Dim hubname As String
 
-                                totalcols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
+                                totalcols = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
                                 cols2 = totalcols - 1
                                 For kk = 0 To cols2
                                     ' The sheet is activated again for each column so that every
@@ -972,7 +990,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                             If Clb_listofSheets.GetItemChecked(j) = True Then
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
                                 Dim totalcols2 As Long
-                                totalcols2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
+                                totalcols2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
                                 Dim cols2 As Long
                                 Dim kk2 As Long
                                 Dim columnHeading As String
@@ -1015,7 +1033,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                 ' both.
                                 Dim UniqueHeader As New ArrayList
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
-                                Dim countColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                                Dim countColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                                 For column As Long = 1 To countColumn
                                     Dim counter As Integer = 1
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
@@ -1165,7 +1183,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                                                 contains.Add(checkContains)
                                             Next
 
-                                            For Each iXRow In lstdel2.Rows
+                                            For Each xArea As Excel.Range In lstdel2.Areas
+                                            For Each iXRow In xArea.Rows
                                                 Dim media1 As String = Nothing
                                                 Dim media2 As String = Nothing
                                                 media1 = iXRow.cells(hub2).Value
@@ -1176,6 +1195,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                                     fltrValue = True
                                                     Exit For
                                                 End If
+                                            Next
                                             Next
 
                                             If (fltrValue) Then
@@ -1201,6 +1221,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                     ElseIf (addY = DialogResult.No) Then
                         ' Answering No ends the whole run here too, and later options are not
                         ' applied.
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     EndProgressBar()
@@ -1254,7 +1276,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                             SheetsName = Clb_listofSheets.Items.Item(j).ToString
                             If Clb_listofSheets.GetItemChecked(j) = True Then
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
-                                Dim totalCols As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                                Dim totalCols As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
                                 Dim getRange As String
                                 getRange = Globals.ThisAddIn.Application.ActiveSheet.usedrange.address
@@ -1296,12 +1318,12 @@ Partial Public Class Frm_HarmoniseWorksheet
                             SheetsName = Clb_listofSheets.Items.Item(j).ToString
                             If Clb_listofSheets.GetItemChecked(j) = True Then
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
-                                Dim totalColumns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                                Dim totalColumns As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
                                 For i As Long = totalColumns To 1 Step -1
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
                                     If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 1 Then
-                                        If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot DBNull.Value Then
+                                        If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot Nothing Then
                                             Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete()
 
                                         End If
@@ -1336,6 +1358,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                                 Dim PresentName As String = Regex.Replace(SheetsName, "[^A-Za-z0-9_]", "")
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Activate()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetsName).Name = PresentName
+                                Clb_listofSheets.Items.Item(j) = PresentName
+                                Clb_listofSheets.SetItemChecked(j, True)
                                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).select()
                             End If
@@ -1381,7 +1405,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                                     row1 = row1 + 1
                                                     Dim MyCell As Object = Globals.ThisAddIn.Application.Selection.Cells(row1, col1)
                                                     TrimString = Globals.ThisAddIn.Application.Selection.Cells(row1, col1).Value
-                                                    If TrimString = "" Then
+                                                    If TrimString = "" OrElse MyCell.HasFormula Then
                                                     ElseIf TrimString <> "" Then
 
                                                         TrimString = TrimString.TrimStart(" ")
@@ -1394,7 +1418,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                                                 Else
                                                     Dim MyCell As Object = Globals.ThisAddIn.Application.Selection.Cells(row1, col1)
                                                     TrimString = Globals.ThisAddIn.Application.Selection.Cells(row1, col1).Value
-                                                    If TrimString = "" Then
+                                                    If TrimString = "" OrElse MyCell.HasFormula Then
                                                     ElseIf TrimString <> "" Then
                                                         TrimString = TrimString.TrimStart(" ")
                                                         TrimString = TrimString.TrimEnd(" ")
@@ -1448,11 +1472,11 @@ Partial Public Class Frm_HarmoniseWorksheet
                 End If
 
                 Try
-                    If Chk_WorkbookName.Checked = True Then
+                    If Chk_WorkbookName.Checked = True And workbookRenamed Then
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 EndPrb()
                 EndProgressBar()
