@@ -5,7 +5,7 @@ Partial Public Class Frm_HarmoniseWorksheet
     Private Sub Chk_RemoveTopXRows_Click(sender As Object, e As EventArgs) Handles Chk_RemoveTopXRows.Click
     End Sub
 
-    Private Sub Chk_NameBlankColumn_Click(sender As Object, e As EventArgs) Handles Chk_NameBlankColumn.Click
+    Private Sub Chk_NameBlankColumn_Click(sender As Object, e As EventArgs) Handles Chk_NameBlankColumn.Click, Chk_NameBlankColumn.CheckedChanged
         If Chk_NameBlankColumn.Checked = True Then
             Txt_NameBlankColumn.Enabled = True
         Else
@@ -53,6 +53,7 @@ Partial Public Class Frm_HarmoniseWorksheet
         ' The index is kept in a field because FocusOver and EditOver write the edited text back
         ' to this position later. An item must be selected before this runs.
         itemSelected = ListBox1.SelectedIndex
+        If itemSelected < 0 Then Exit Sub
         Dim bounds As Rectangle = ListBox1.GetItemRectangle(itemSelected)
         Dim s As String = DirectCast(ListBox1.Items(itemSelected), String)
         ' The edit box is placed over the selected item's rectangle and inset by delta, so the
@@ -64,6 +65,8 @@ Partial Public Class Frm_HarmoniseWorksheet
         editBox.Text = s
         editBox.Focus()
         editBox.SelectAll()
+        RemoveHandler editBox.KeyPress, New KeyPressEventHandler(AddressOf EditOver)
+        RemoveHandler editBox.LostFocus, New EventHandler(AddressOf FocusOver)
         AddHandler editBox.KeyPress, New KeyPressEventHandler(AddressOf EditOver)
         AddHandler editBox.LostFocus, New EventHandler(AddressOf FocusOver)
     End Sub
@@ -83,6 +86,7 @@ Partial Public Class Frm_HarmoniseWorksheet
         End If
 
         If Asc(e.KeyChar) = CInt(Keys.Escape) Then
+            editBox.Text = CStr(ListBox1.Items.Item(itemSelected))
             editBox.Hide()
         End If
     End Sub
@@ -284,7 +288,7 @@ Partial Public Class Frm_HarmoniseWorksheet
 
     Private Sub EmpCol()
         Try
-            Dim ColNum As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            Dim ColNum As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
             ' Columns are walked from right to left for the same reason as rows. A deleted column
             ' shifts the later ones left.
             For Col As Long = ColNum To 1 Step -1
@@ -293,7 +297,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 End If
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
