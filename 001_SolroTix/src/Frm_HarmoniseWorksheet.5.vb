@@ -86,7 +86,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 '-------------------------------
                 ' Remove Backline Space
                 Try
-                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count()
+                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count() - 1
                     For loop_Coloumn As Long = 0 To total_Cols - 1
                         Dim str As String
 
@@ -112,7 +112,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 'Remove Blank Coloumn
                 Try
-                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count()
+                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count() - 1
                     For loop_Coloumn As Long = 0 To total_Cols - 1
                         Dim str As String = Globals.ThisAddIn.Application.ActiveSheet.cells(1, loop_Coloumn + 1).value
                         ' Blank headers get the user's prefix plus the 1-based column number, e.g.
@@ -140,7 +140,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Try
                     ' Holds the header names already seen, left to right.
                     Dim columnString As New ArrayList()
-                    For loop_Coloumn As Long = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                    For loop_Coloumn As Long = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                         Dim loopNumber As Integer = 1
 
                         Dim str As String = Globals.ThisAddIn.Application.ActiveSheet.cells(1, loop_Coloumn).value
@@ -214,7 +214,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 'Remove Blank Coloumn
                 Try
-                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count()
+                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count() - 1
                     Dim total_address As String = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.address()
 
                     ' Runs right to left so a deletion does not shift columns that are still to be
@@ -238,7 +238,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 'CLEAR EXTRA DATA 
                 Try
-                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count()
+                    Dim total_Cols As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count() - 1
 
                     For loop_Coloumn As Long = total_Cols To 1 Step -1
                         ' Deletes columns whose only non-empty cell lies below an empty header.
@@ -261,12 +261,12 @@ Partial Public Class Frm_HarmoniseWorksheet
 
                 Try
                     If Chk_WorkbookName.Checked Then
-                        ' Saves only when the user ticked the option. A failed save is ignored and
+                        ' Saves only when the user ticked the option. A failed save is reported and
                         ' the form still closes.
                         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
 
