@@ -52,8 +52,9 @@ Partial Public Class Frm_HarmoniseWorksheet
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click      '// When u click on the Quick Tips button, Frm_TipOftheDay form will display
-        Dim Frm_TipOftheDay1 As New Frm_TipOftheDay()
-        Frm_TipOftheDay1.ShowDialog()
+        Using Frm_TipOftheDay1 As New Frm_TipOftheDay()
+            Frm_TipOftheDay1.ShowDialog()
+        End Using
     End Sub
 
 End Class
