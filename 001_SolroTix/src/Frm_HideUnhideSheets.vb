@@ -13,6 +13,10 @@ Public Class Frm_HideUnhideSheets
             QuickTip = "By Sheet(s)"
         End If
         Try
+            ' Removing page 1 (Very Hide) leaves Hide at index 0, Unhide at 1 and Very Unhide at
+            ' 2. The index checks in Btn_OK_Click and TabControl1_SelectedIndexChanged depend on
+            ' this layout.
+            TabControl1.TabPages.RemoveAt(1)
             Clb_HideSheet.Items.Clear()
             Clb_UnHideSheet.Items.Clear()
             Clb_VeryHideSheet.Items.Clear()
@@ -36,11 +40,11 @@ Public Class Frm_HideUnhideSheets
                 Next
             End With
 
-            ' Removing page 1 (Very Hide) leaves Hide at index 0, Unhide at 1 and Very Unhide at
-            ' 2. The index checks in Btn_OK_Click and TabControl1_SelectedIndexChanged depend on
-            ' this layout.
-            TabControl1.TabPages.RemoveAt(1)
         Catch ex As Exception
+            Clb_HideSheet.Items.Clear()
+            Clb_UnHideSheet.Items.Clear()
+            Clb_VeryUnHideSheet.Items.Clear()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' SelectedIndexChanged does not fire for the tab selected at start, so the caption for tab
         ' 0 is set here.
@@ -128,8 +132,9 @@ Public Class Frm_HideUnhideSheets
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' This runs after a failure too, because the Catch above swallows it. A failure part-way
+        ' This runs after a failure too, because the Catch above handles it. A failure part-way
         ' through leaves the sheets before it already changed.
         With Globals.ThisAddIn.Application
             .DisplayAlerts = True
@@ -169,6 +174,7 @@ Public Class Frm_HideUnhideSheets
             Next
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         With Globals.ThisAddIn.Application
             .DisplayAlerts = True
@@ -178,8 +184,9 @@ Public Class Frm_HideUnhideSheets
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objTipOftheDay As New SolroTix.Frm_TipOftheDay
         ' This is modal, so this dialog stays blocked until the tip window closes.
-        objTipOftheDay.ShowDialog()
+        Using objTipOftheDay As New SolroTix.Frm_TipOftheDay
+            objTipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class
