@@ -155,6 +155,11 @@ Public Class Frm_HighlightInconsistentDateFormat
         End Try
     End Sub
 
+    Private Sub Chkl_NumericCols_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles Chkl_NumericCols.ItemCheck
+        ' The tick state changes after this event, so the filter choices are rebuilt once it has.
+        Me.BeginInvoke(New MethodInvoker(Sub() Chkl_NumericCols_SelectedIndexChanged(sender, EventArgs.Empty)))
+    End Sub
+
     ''' <summary>
     ''' The help file is chosen by product state, with BI checked first, and the topic page is the
     ''' same for all.
@@ -235,16 +240,6 @@ Public Class Frm_HighlightInconsistentDateFormat
             Exit Sub
         End If
         Try
-            ' This runs before validation, so the selected saved-template row is removed even when
-            ' validation then exits.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
-        Try
             If Chkl_NumericCols.CheckedItems.Count = 0 Then
                 MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -271,6 +266,15 @@ Public Class Frm_HighlightInconsistentDateFormat
                     Exit Sub
                 End If
             End If
+            Try
+                ' This runs after validation, so the selected saved-template row is removed only
+                ' when the task goes ahead.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
             STartProgressBar()
             ' Screen updating and alerts stay off for the run. The early exits below turn them
             ' back on before showing a message.
@@ -303,7 +307,7 @@ Public Class Frm_HighlightInconsistentDateFormat
                     If Chk_SelectFilter.Checked = True Then
                         ' The filter column number is recorded only when this column is the one
                         ' chosen in Cbo_FilterOn.
-                        If strDateCol = Cbo_FilterOn.SelectedItem.ToString Then
+                        If strDateCol = Convert.ToString(Cbo_FilterOn.SelectedItem) Then
                             intFilterColNo = Globals.ThisAddIn.Application.WorksheetFunction.Match(strDateCol, Globals.ThisAddIn.Application.Sheets(tabname).Rows(1), 0)
                         End If
                     End If
@@ -513,10 +517,10 @@ Public Class Frm_HighlightInconsistentDateFormat
             For w = 0 To eLambda_WorkbookNames.Count - 1
                 Dim wb As String = eLambda_WorkbookNames(w).ToString
                 Try
-                    ' If the window cannot be activated, the error is ignored and the workbook
-                    ' that is currently active is processed and saved instead.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(wb).Activate
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -539,9 +543,9 @@ Public Class Frm_HighlightInconsistentDateFormat
                     Dim strDateCol As String = Nothing
                     Dim tabname1 As String = Nothing
                     Dim intFilterColNo As Integer = 0
-                    ' Columns are looked up on whichever sheet is active in the activated
+                    ' Columns are looked up on the listed sheet in the activated
                     ' workbook.
-                    tabname1 = Globals.ThisAddIn.Application.ActiveSheet.Name
+                    tabname1 = ws
                     Globals.ThisAddIn.Application.Worksheets(tabname1).Select()
                     Dim RowCount
                     RowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
@@ -553,7 +557,7 @@ Public Class Frm_HighlightInconsistentDateFormat
                             lColumn = Globals.ThisAddIn.Application.WorksheetFunction.Match(strDateCol, Globals.ThisAddIn.Application.Sheets(tabname1).Rows(1), 0)
 
                             If Chk_SelectFilter.Checked = True Then
-                                If strDateCol = Cbo_FilterOn.SelectedItem.ToString Then
+                                If strDateCol = Convert.ToString(Cbo_FilterOn.SelectedItem) Then
                                     intFilterColNo = Globals.ThisAddIn.Application.WorksheetFunction.Match(strDateCol, Globals.ThisAddIn.Application.Sheets(tabname1).Rows(1), 0)
                                 End If
                             End If
@@ -684,9 +688,15 @@ Nextloop:
                     EndProgressBar()
                     ' Each sheet pass, and each workbook at the end, is saved while DisplayAlerts
                     ' is off.
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                    Try
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                    Catch ex As Exception
+                    End Try
                 Next
-                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                Try
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                Catch ex As Exception
+                End Try
             Next
             MyBase.Close()
             EndProgressBar()
