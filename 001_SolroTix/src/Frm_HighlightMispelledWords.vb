@@ -177,7 +177,7 @@ Public Class Frm_HighlightMispelledWords
                                     ' characters starting at 3, giving "abc".
                                     TempWord = Mid(Tempobj.Value, I + 1, Len(Tempobj.Value) - I)
                                 Else
-                                    TempWord = Mid(Tempobj.Value, I + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - I)
+                                    TempWord = Mid(Tempobj.Value, I + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - I - 1)
                                 End If
 
                                 If Globals.ThisAddIn.Application.CheckSpelling(TempWord) = False Then
@@ -186,6 +186,8 @@ Public Class Frm_HighlightMispelledWords
                                     ' so a black highlight could not be told apart; the run stops
                                     ' instead.
                                     If intResult = 0 Then
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
                                         EndProgressBar()
                                         MessageBox.Show("Please select a different color to highlight.", "obriVo", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Exit Sub
@@ -228,7 +230,7 @@ Public Class Frm_HighlightMispelledWords
                                     If InStr(J, Tempobj.Value, " ", CompareMethod.Text) = 0 Then
                                         Temp = Mid(Tempobj.Value, K + 1, Len(Tempobj.Value) - K)
                                     Else
-                                        Temp = Mid(Tempobj.Value, K + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - K)
+                                        Temp = Mid(Tempobj.Value, K + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - K - 1)
                                     End If
 
                                     ' A misspelled word is left with its existing colour; this
@@ -286,12 +288,14 @@ Public Class Frm_HighlightMispelledWords
                                     If InStr(J, Tempobj.Value, " ", CompareMethod.Text) = 0 Then
                                         TempWord = Mid(Tempobj.Value, I + 1, Len(Tempobj.Value) - I)
                                     Else
-                                        TempWord = Mid(Tempobj.Value, I + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - I)
+                                        TempWord = Mid(Tempobj.Value, I + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - I - 1)
                                     End If
 
                                     If Globals.ThisAddIn.Application.CheckSpelling(TempWord) = False Then
 
                                         If intResult = 0 Then
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
                                             EndProgressBar()
                                             MessageBox.Show("Please select a different color to highlight.", "obriVo", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             Exit Sub
@@ -326,7 +330,7 @@ Public Class Frm_HighlightMispelledWords
                                         If InStr(J, Tempobj.Value, " ", CompareMethod.Text) = 0 Then
                                             Temp = Mid(Tempobj.Value, K + 1, Len(Tempobj.Value) - K)
                                         Else
-                                            Temp = Mid(Tempobj.Value, K + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - K)
+                                            Temp = Mid(Tempobj.Value, K + 1, InStr(J, Tempobj.Value, " ", CompareMethod.Text) - K - 1)
                                         End If
 
                                         If Globals.ThisAddIn.Application.CheckSpelling(Temp) = False Then
@@ -349,7 +353,7 @@ Public Class Frm_HighlightMispelledWords
             End Try
 
 
-            If Chk_SelectFilter.Checked = True Then
+            If Chk_SelectFilter.Checked = True AndAlso Rb_SelectedColumn.Checked = True Then
                 Globals.ThisAddIn.Application.Cells(1, ItemIndex).Select()
                 Globals.ThisAddIn.Application.Selection.AutoFilter()
                 ' RGB(R, G, B) rebuilds the same Win32 integer as intResult, so xlFilterFontColor
@@ -367,7 +371,10 @@ Public Class Frm_HighlightMispelledWords
             ' The form is disposed once the run completes.
             MyBase.Dispose()
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "obriVo", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
@@ -455,6 +462,10 @@ Public Class Frm_HighlightMispelledWords
         Catch ex As Exception
 
         End Try
+    End Sub
+    Private Sub Chkl_NumericCols_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles Chkl_NumericCols.ItemCheck
+        ' The tick state changes after this event, so the filter choices are rebuilt once it has.
+        Me.BeginInvoke(New MethodInvoker(Sub() Chkl_NumericCols_SelectedIndexChanged(sender, EventArgs.Empty)))
     End Sub
     Private Sub Btn_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Help.Click
         ' The help file is chosen by the active edition flag; every edition uses the same topic.
