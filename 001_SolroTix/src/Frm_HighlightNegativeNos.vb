@@ -112,16 +112,6 @@ Public Class Frm_HighlightNegativeNos
             eLambda_HighlightsNegativeNos_Function()
             Exit Sub
         Else
-            Try
-                ' When an existing saved template is being updated, its selected row is removed
-                ' before the run.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
             ' Screen updating and alerts stay off for the run and are turned back on when it ends
             ' or fails.
             Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -130,8 +120,20 @@ Public Class Frm_HighlightNegativeNos
             Try
                 If Chkl_NumericCols.CheckedItems.Count = 0 Then
                     MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Exit Sub
                 End If
+                Try
+                    ' When an existing saved template is being updated, its selected row is removed
+                    ' once the columns are chosen, before the run.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 Dim selectedItems As New ArrayList
                 For i As Integer = 0 To Chkl_NumericCols.Items.Count - 1
                     If Chkl_NumericCols.GetItemChecked(i) Then
@@ -315,6 +317,11 @@ Public Class Frm_HighlightNegativeNos
         End Try
     End Sub
 
+    Private Sub Chkl_NumericCols_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles Chkl_NumericCols.ItemCheck
+        ' The tick state changes after this event, so the filter choices are rebuilt once it has.
+        Me.BeginInvoke(New MethodInvoker(Sub() Chkl_NumericCols_SelectedIndexChanged(sender, EventArgs.Empty)))
+    End Sub
+
     ''' <summary>
     ''' Each edition opens its own help file. Pro uses a different topic name.
     ''' </summary>
@@ -342,6 +349,8 @@ Public Class Frm_HighlightNegativeNos
         Try
             If Chkl_NumericCols.CheckedItems.Count = 0 Then
                 MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
                 Exit Sub
             End If
             Dim selectedItems As New ArrayList
@@ -357,11 +366,10 @@ Public Class Frm_HighlightNegativeNos
             For i1 As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim selected_workbook As String = eLambda_WorkbookNames.Item(i1).ToString
                 Try
-                    ' If the window cannot be activated, the error is ignored and the workbook
-                    ' that is already active is processed.
+                    ' If the window cannot be activated, that workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(selected_workbook).Activate() 'activate each workbook first 
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim allArr As New ArrayList
@@ -389,8 +397,8 @@ Public Class Frm_HighlightNegativeNos
                     Dim rCnt As Integer = 0
                     Dim result1 As Object
                     Dim result2 As Object
-                    ' The sheet that is actually processed is the active sheet.
-                    selectedSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
+                    ' The listed sheet is selected and processed.
+                    selectedSheet = selected_worksheets
                     Globals.ThisAddIn.Application.Worksheets(selectedSheet).Select()
                     result2 = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
                     If Rb_NegativeNo.Checked = True Then
