@@ -258,17 +258,6 @@ Public Class Frm_HighlightSpecificValue
         Else
 
             Try
-                Dim YNTmplte_Update As Boolean
-                ' When a saved template is being updated, it is marked modified and its selected
-                ' row deleted before the run.
-                YNTmplte_Update = SavedTemplate_UpdateStatus = "True"
-                If YNTmplte_Update Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
-            Try
                 ' Screen updates and alerts stay off for the whole search and are restored after
                 ' the filter step on the normal path.
                 Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -285,6 +274,8 @@ Public Class Frm_HighlightSpecificValue
                         YNText = (Txt_ValueToSearch.Text = "")
                         If YNText Then
                             EndProgressBar()
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
                             MessageBox.Show("Please enter value to find the specific value", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
@@ -310,9 +301,11 @@ Public Class Frm_HighlightSpecificValue
                     YN2 = Rb_SelectColumn.Checked
                     If YN2 Then
                         Dim YN3 As Boolean
-                        YN3 = (chkl_NumericCols.SelectedItems.Count = 0)
+                        YN3 = (chkl_NumericCols.CheckedItems.Count = 0)
                         If YN3 Then
                             EndProgressBar()
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
                             MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         End If
@@ -353,6 +346,17 @@ Public Class Frm_HighlightSpecificValue
 
                     End If
                 End If
+                Try
+                    Dim YNTmplte_Update As Boolean
+                    ' When a saved template is being updated, it is marked modified and its selected
+                    ' row deleted once the value and columns have passed the checks above.
+                    YNTmplte_Update = SavedTemplate_UpdateStatus = "True"
+                    If YNTmplte_Update Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
                 Dim YNFilter As Boolean
                 YNFilter = Chk_SelectFilter.Checked
                 If YNFilter Then
@@ -370,6 +374,9 @@ Public Class Frm_HighlightSpecificValue
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.DisplayAlerts = True
             Catch ex As Exception
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                MessageBox.Show("Could not complete Find", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             ' Leaves the selection at A1 rather than on the last filled cell.
             Globals.ThisAddIn.Application.Range("A1:A1").Select()
@@ -456,6 +463,11 @@ Public Class Frm_HighlightSpecificValue
         End Try
     End Sub
 
+    Private Sub chkl_NumericCols_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles chkl_NumericCols.ItemCheck
+        ' The tick state changes after this event, so the filter choices are rebuilt once it has.
+        Me.BeginInvoke(New MethodInvoker(Sub() chkl_NumericCols_SelectedIndexChanged(sender, EventArgs.Empty)))
+    End Sub
+
     Private Sub Btn_Help_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Help.Click
         If eCAAT_BI_SelectState Then
             Help.ShowHelp(Me, gReHelpFile_BI, HelpNavigator.Topic, "SpecificValue(s).html")
@@ -490,6 +502,8 @@ Public Class Frm_HighlightSpecificValue
                     YN2 = (Txt_ValueToSearch.Text = "")
                     If YN2 Then
                         EndProgressBar()
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
                         MessageBox.Show("Please enter value to find the specific value", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -499,6 +513,7 @@ Public Class Frm_HighlightSpecificValue
             End Try
             For AA As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim CAWBNAME As String = eLambda_WorkbookNames.Item(AA).ToString
+                Try
                 Dim YN As Boolean
                 ' The = compare is case-insensitive under Option Compare Text, so a listed name
                 ' differing from Cp only in case counts as the current book.
@@ -526,6 +541,7 @@ Public Class Frm_HighlightSpecificValue
                     Dim YNB As Boolean
                     YNB = wrkBkList.Contains(CAWSNAME)
                     If YNB Then
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(CAWSNAME).Activate()
                         WINCER_PF.processThread.Show("Loading """ & CAWSNAME & """ Results...Please Wait")
                         tabname = CAWSNAME & "$"
                         Dim YN1 As Boolean
@@ -544,9 +560,12 @@ Public Class Frm_HighlightSpecificValue
                             YN2 = Rb_SelectColumn.Checked
                             If YN2 Then
                                 Dim YN3 As Boolean
-                                YN3 = (chkl_NumericCols.SelectedItems.Count = 0)
+                                YN3 = (chkl_NumericCols.CheckedItems.Count = 0)
                                 If YN3 Then
                                     EndProgressBar()
+                                    If CAWBNAME <> Cp Then Globals.ThisAddIn.Application.Workbooks.Item(CAWBNAME).Close(SaveChanges:=False)
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
                                     MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
@@ -602,6 +621,13 @@ Public Class Frm_HighlightSpecificValue
                     ' Only books opened by this loop are closed; each was saved just above.
                     Globals.ThisAddIn.Application.Workbooks.Item(CAWBNAME).Close()
                 End If
+                Catch ex As Exception
+                    Try
+                        If CAWBNAME <> Cp Then Globals.ThisAddIn.Application.Workbooks.Item(CAWBNAME).Close(SaveChanges:=False)
+                    Catch ex2 As Exception
+                    End Try
+                    MessageBox.Show("Could not complete Find in """ & CAWBNAME & """", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End Try
             Next
         Catch ex As Exception
         End Try
