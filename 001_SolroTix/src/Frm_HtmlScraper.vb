@@ -28,6 +28,10 @@ Public Class Frm_HtmlScraper
         Txt_WorkbookName.Text = "HTMLTable"
 
     End Sub
+    Private Sub Frm_HtmlScraper_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+    End Sub
     Private Sub Btn_Load_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Load.Click
 
         Dim Str_WebContent As String
@@ -59,6 +63,7 @@ Public Class Frm_HtmlScraper
             Dim WebPageLink As String
 
             cntr = 1
+            Chk_TableList.Items.Clear()
 
             ObjIE = CreateObject("InternetExplorer.Application")
             ObjIE.Visible = False
@@ -164,14 +169,16 @@ Public Class Frm_HtmlScraper
                     Exit Sub
                 End If
 
-                Dim procs As Process() = Process.GetProcessesByName("iexplore")
-
-                For Each proc As Process In procs
-                    proc.Kill()
-                Next
+                ObjIE.quit()
+                ObjIE = Nothing
 
             Catch ex As Exception
                 EndProgressBar()
+                Try
+                    ObjIE.quit()
+                Catch
+                End Try
+                ObjIE = Nothing
             End Try
 
         End If
@@ -321,7 +328,9 @@ Public Class Frm_HtmlScraper
                 ChDir(xpathName)
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(xpathName & fName, Excel.XlFileFormat.xlOpenXMLWorkbook)
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
             Try
 
