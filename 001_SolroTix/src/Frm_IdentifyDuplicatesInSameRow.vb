@@ -237,6 +237,12 @@ Public Class Frm_IdentifyDuplicatesInSameRow
                 Me.Cursor = Cursors.Default
             End If
         Catch ex As Exception
+            Try
+                EndProgressBar()
+            Catch
+            End Try
+            Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
