@@ -56,11 +56,14 @@ Public Class Frm_IdentifyNameRange
         Else
             For i = 0 To namarr.Count - 1
                 ' Address gives the absolute A1 form, for example "$A$1:$B$3".
-                range1 = Globals.ThisAddIn.Application.ActiveSheet.Range(namarr(i)).Address
-                ' Sheet, name and address are joined with commas, then split back so each becomes
-                ' one subitem.
+                Try
+                    range1 = Globals.ThisAddIn.Application.ActiveSheet.Range(namarr(i)).Address
+                Catch ex As System.Runtime.InteropServices.COMException
+                    range1 = String.Empty
+                End Try
+                ' Sheet, name and address each become one subitem.
                 res = Globals.ThisAddIn.Application.ActiveSheet.Name & "," & namarr(i).ToString & "," & range1
-                tempstr = res.Split(CChar(","))
+                tempstr = New String() {CStr(Globals.ThisAddIn.Application.ActiveSheet.Name), namarr(i).ToString, range1}
                 tempnode = New ListViewItem(tempstr)
                 Lvw_NameRanges.Items.Add(tempnode)
 
@@ -76,7 +79,7 @@ Public Class Frm_IdentifyNameRange
 
     Private Sub Btn_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Delete.Click
         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-        If MessageBox.Show("Do you want to Delete the specified Name Range?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
+        If Lvw_NameRanges.SelectedItems.Count > 0 AndAlso MessageBox.Show("Do you want to Delete the specified Name Range?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Yes Then
             ' Subitem 1 is the "Defined Name" column added in Load.
             DefinedName = CType(Lvw_NameRanges.SelectedItems(0).SubItems(1).Text, String)
             Globals.ThisAddIn.Application.Names.Item(DefinedName).Delete()
@@ -88,6 +91,7 @@ Public Class Frm_IdentifyNameRange
 
     Private Sub Btn_View_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_View.Click
         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+        If Lvw_NameRanges.SelectedItems.Count = 0 Then Exit Sub
         DefinedName = CType(Lvw_NameRanges.SelectedItems(0).SubItems(1).Text, String)
         ' The range is looked up by its name on the active sheet.
         Globals.ThisAddIn.Application.ActiveSheet.Range(DefinedName).select()
