@@ -29,6 +29,8 @@ Public Class Frm_IdentifySpecificCharacter
         Globals.ThisAddIn.Application.ScreenUpdating = False
         If Me.Chlb_SelectFlds.CheckedItems.Count = 0 Then
             MessageBox.Show("Please select at least one column to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
 
@@ -38,7 +40,13 @@ Public Class Frm_IdentifySpecificCharacter
             ' Read once before the loop, so every range below ends at this row. Each pass adds
             ' columns, not rows.
             Dim RowLastCell As Object = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            Dim CompareFields As New System.Collections.Generic.List(Of Integer)
             For iC As Integer = 0 To Me.Chlb_SelectFlds.CheckedItems.Count - 1
+
+                ' Remove any filter so that every row is copied and compared.
+                If Globals.ThisAddIn.Application.ActiveSheet.AutoFilterMode Then
+                    Globals.ThisAddIn.Application.ActiveSheet.AutoFilterMode = False
+                End If
 
                 ' Read again on each pass because each pass adds a copy column and a Compare
                 ' column.
@@ -118,13 +126,17 @@ Public Class Frm_IdentifySpecificCharacter
                 ' Field is a 1-based position within a range that starts at column A, so the
                 ' used-range column count points at the Compare column. Keeping FALSE shows the
                 ' rows where a value changed when trimmed.
-                Globals.ThisAddIn.Application.ActiveSheet.Range("$A$1:$" & CellAdd & "$" & RowLastCell & "").AutoFilter(Field:=ColCount1, Criteria1:="FALSE")
+                CompareFields.Add(CInt(ColCount1))
+                For Each PrevField As Integer In CompareFields
+                    Globals.ThisAddIn.Application.ActiveSheet.Range("$A$1:$" & CellAdd & "$" & RowLastCell & "").AutoFilter(Field:=PrevField, Criteria1:="FALSE")
+                Next
                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
             Next
 
 
         Catch ex As Exception
             GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         GlobalVariable1.EndProgressBar()

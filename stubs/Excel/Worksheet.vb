@@ -230,6 +230,16 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub ShowAllData()
             If Filter IsNot Nothing Then Filter.ShowAllData()
         End Sub
+        ''' <summary>True while the sheet shows AutoFilter arrows; False removes them and shows every row. It cannot be set to True.</summary>
+        Public Property AutoFilterMode As Boolean
+            Get
+                Return Filter IsNot Nothing
+            End Get
+            Set(value As Boolean)
+                If value Then Throw New System.Runtime.InteropServices.COMException("Unable to set the AutoFilterMode property of the Worksheet class")
+                If Filter IsNot Nothing Then Filter.ShowAllData() : Filter = Nothing
+            End Set
+        End Property
 
         Public ReadOnly Property Tab As Tab
             Get
