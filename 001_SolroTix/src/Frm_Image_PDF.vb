@@ -45,6 +45,8 @@ Public Class Frm_Image_PDF
         ' Only both boxes empty stops here; a single empty box goes on to the Range lookup below.
         If Txt_RangeFrom.Text = "" And Txt_RangeTo.Text = "" Then
             MessageBox.Show("Please select the range to convert as PDF/Image.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         Else
             Try
                 RangeFrom = Txt_RangeFrom.Text
@@ -55,10 +57,15 @@ Public Class Frm_Image_PDF
                 ' column 3 is greater than column 1.
                 If FromCell.Row > ToCell.Row Or FromCell.Column > ToCell.Column Then
                     MessageBox.Show("To cell reference cannot be greater than From cell reference", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Exit Sub
                 End If
             Catch ex As Exception
-
+                MessageBox.Show("Please enter a valid cell reference in both boxes.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Exit Sub
             End Try
             Try
                 If Rb_RngToPDF.Checked = True Then
@@ -72,8 +79,14 @@ Public Class Frm_Image_PDF
                         PDFFile = Globals.ThisAddIn.Application.ActiveSheet.Name & ".pdf"
                         If File.Exists(PDFFile) Then
                             ' The suffix joins day, month, year and the current second without
-                            ' padding, so two exports in the same second get the same name.
-                            PDFFile = Globals.ThisAddIn.Application.ActiveSheet.Name & "_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Second & ".pdf"
+                            ' padding; a counter is added while that name is already taken.
+                            Dim PDFBase As String = Globals.ThisAddIn.Application.ActiveSheet.Name & "_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Second
+                            PDFFile = PDFBase & ".pdf"
+                            Dim n As Integer = 1
+                            Do While File.Exists(PDFFile)
+                                PDFFile = PDFBase & "_" & n & ".pdf"
+                                n += 1
+                            Loop
                         End If
                         RangeFrom = Txt_RangeFrom.Text
                         RangeTo = Txt_RangeTo.Text
@@ -91,7 +104,10 @@ Public Class Frm_Image_PDF
 
 
                     Catch ex As Exception
-
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Exit Sub
                     End Try
 
                 ElseIf Rb_RngToImg.Checked = True Then
@@ -140,9 +156,10 @@ Public Class Frm_Image_PDF
                               "Image (*.jpg), *.jpg")
                         Dim fn1 As String
                         Dim el As String
+                        If TypeOf fname Is String Then
                         Try
-                            fn1 = fname.Split(".")(0)
-                            el = fname.Split(".")(1)
+                            fn1 = Path.Combine(Path.GetDirectoryName(CStr(fname)), Path.GetFileNameWithoutExtension(CStr(fname)))
+                            el = Path.GetExtension(CStr(fname)).TrimStart("."c)
                             fname = fname
                             If File.Exists(fname) Then
                                 ' For an existing "pic.jpg", fn1 is "pic" and the new name is
@@ -160,6 +177,7 @@ Public Class Frm_Image_PDF
                         If MessageBox.Show("Selected range has been converted successfully. Do you want to open the Image now?", "eCAAT",
                        MessageBoxButtons.YesNo, MessageBoxIcon.Information) = System.Windows.Forms.DialogResult.Yes Then
                             Process.Start(fname)
+                        End If
                         End If
 
                         ' Activating a cell first moves focus off the chart. The last chart
