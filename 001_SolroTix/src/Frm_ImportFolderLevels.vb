@@ -36,6 +36,8 @@ Public Class Frm_ImportFolderLevels
         ' after Trim below, and then fails inside the Try.
         If TextBrowseFile.Text = "" Then
             MessageBox.Show("Please browse folder to import", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
 
@@ -44,7 +46,7 @@ Public Class Frm_ImportFolderLevels
         GlobalVariable1.STartProgressBar()
 
         ' Any exception in this block, such as GetDirectories being refused access to one folder,
-        ' ends the listing at that point with no message. The cleanup, save and close below still
+        ' ends the listing at that point and shows its message. The cleanup, save and close below still
         ' run on whatever was written so far.
         Try
             ' The new sheet is added after the active one and Excel makes it the active sheet.
@@ -60,7 +62,11 @@ Public Class Frm_ImportFolderLevels
                 Globals.ThisAddIn.Application.ActiveSheet.Name = "ImportFolderLevels"
             Catch ex As Exception
 
-                Globals.ThisAddIn.Application.ActiveSheet.Name = "ImportFolderLevels" & Now.Second
+                Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = "ImportFolderLevels" & Now.Second
+                Catch ex2 As Exception
+                    ' That name is taken as well, so the sheet keeps the name Excel gave it.
+                End Try
             End Try
             Dim listOfFolders As New ArrayList()
 
@@ -494,6 +500,7 @@ Public Class Frm_ImportFolderLevels
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' These run after the Try so they also tidy a partial listing, and both act on whatever
         ' sheet is active. Columns go first; their test depends on the heading row marking each
@@ -502,7 +509,11 @@ Public Class Frm_ImportFolderLevels
         Empty_Rows()
 
         ' With DisplayAlerts off, Excel shows no prompts during the deletes and the save.
-        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+        Try
+            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
         ' Close does not end this handler; the lines after it still stop the progress bar and
         ' restore the Excel settings.
         Close()
@@ -549,7 +560,7 @@ Public Class Frm_ImportFolderLevels
             ' the heading in A1 ensures.
             For i As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i)) = 1 Then
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).value IsNot Nothing Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Delete
 
                     End If
