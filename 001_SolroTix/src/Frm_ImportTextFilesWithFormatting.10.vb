@@ -38,7 +38,11 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 ' Renaming fails if the "_Copy" name already exists, so the current second is
                 ' appended, e.g. "Report_Copy_37".
                 Sheet_Name = Sheet_Name_Now & "_Copy" & "_" & Now.Second
-                Globals.ThisAddIn.Application.ActiveSheet.Name = Sheet_Name
+                Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = Sheet_Name
+                Catch
+                    ' The copy keeps the name Excel gave it.
+                End Try
             End Try
 
         End If
@@ -63,10 +67,10 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             Dim RowNumber As Integer = 0
             Try
                 ' Exact match (0) of the selected header in header row End_Row_No gives the key
-                ' column. If there is no match, the error is swallowed and the column stays 0.
+                ' column. If there is no match, the cleanup stops and the user is told.
                 Counting_Row_Value = Globals.ThisAddIn.Application.WorksheetFunction.Match(cb_SelectDate.SelectedItem.ToString, Globals.ThisAddIn.Application.ActiveSheet.Rows(End_Row_No), 0)
             Catch ex As Exception
-
+                Throw New Exception(cb_SelectDate.SelectedItem.ToString & " was not found in row " & End_Row_No & ".", ex)
             End Try
 
             ColumnIndex = Counting_Row_Value
@@ -103,7 +107,7 @@ Skip:
             End Try
 
             Dim TotalRows_Last As Integer = 0
-            TotalRows_Last = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            TotalRows_Last = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Try
 
@@ -152,7 +156,9 @@ Skip:
 
 
         Catch ex As Exception
-            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
 
 
@@ -176,11 +182,12 @@ Skip:
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.ScreenUpdating = True
 
     End Sub
 
