@@ -32,9 +32,9 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             StartRow = StartRow + 1
             For i = StartRow To EndRow
                 rowdata.Clear()
-                ' The column bound is datatab's column count, not EndCol. Cells are read by sheet
-                ' column number up to that count.
-                For j = StartCol To datatab.Columns.Count
+                ' The column bound comes from datatab's column count, not EndCol. As many cells are
+                ' read, starting at StartCol, as datatab has columns.
+                For j = StartCol To StartCol + datatab.Columns.Count - 1
                     Dim cellvalue As String = ""
                     Try
                         cellvalue = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, j).Value
@@ -150,8 +150,9 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim quicktip As New Frm_TipOftheDay
-        quicktip.ShowDialog()
+        Using quicktip As New Frm_TipOftheDay
+            quicktip.ShowDialog()
+        End Using
     End Sub
 
 End Class
