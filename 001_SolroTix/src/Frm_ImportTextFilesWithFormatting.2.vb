@@ -67,7 +67,8 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
         Catch ex As Exception
-
+            txt_BrowsePath.Text = ""
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -130,12 +131,14 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
 
             End Try
 
-            ' A failure in AddDataToExcel is swallowed. The form still restores Excel's alert and
-            ' screen settings and closes.
+            ' A failure in AddDataToExcel is reported and the form stays open.
             Try
                 AddDataToExcel()
             Catch ex As Exception
-
+                GlobalVariable1.EndPrb()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
             GlobalVariable1.EndPrb()
@@ -212,7 +215,9 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 ' Screen updating stays off after the review. btn_Ok turns it back on.
                 Globals.ThisAddIn.Application.ScreenUpdating = False
             Catch ex As Exception
-
+                GlobalVariable1.EndPrb()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
