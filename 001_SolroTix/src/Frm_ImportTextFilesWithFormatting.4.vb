@@ -28,7 +28,11 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 ' The rename fails when the name is already taken or too long, so the current
                 ' second (0 to 59) is appended instead.
                 myWorksheetname_Copy = myWorksheetname & "_Copy_" & Now.Second
-                Globals.ThisAddIn.Application.ActiveSheet.Name = myWorksheetname_Copy
+                Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = myWorksheetname_Copy
+                Catch ex2 As Exception
+                    ' Keep the name Excel gave the copy.
+                End Try
             End Try
 
         End If
@@ -92,12 +96,11 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
 
 
             Dim myLastRowActive As Integer = 0
-            myLastRowActive = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            myLastRowActive = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Try
                 ' Rows are deleted from the bottom up so that no deletion shifts a row still to be
-                ' visited. UsedRange.Rows.Count equals the last used row only when the used range
-                ' starts in row 1.
+                ' visited, starting at the last used row.
                 For rwIndex As Integer = myLastRowActive To myLastRowForLoop Step -1
                     Dim myCellValue As String = ""
                     myCellValue = Globals.ThisAddIn.Application.ActiveSheet.Cells(rwIndex, myBaseColumnForRows).Value
@@ -143,14 +146,15 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             ' Alerts are turned off so that Save runs without prompting the user.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
-            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
 
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.ScreenUpdating = True
 
     End Sub
 
