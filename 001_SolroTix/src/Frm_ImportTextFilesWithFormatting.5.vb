@@ -33,7 +33,11 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             ' Runs when the "_Copy" name cannot be set, e.g. "Sales_Copy_37" when the current
             ' second is 37.
             BaseName = NewName & "_Copy_" & Now.Second
-            Globals.ThisAddIn.Application.ActiveSheet.Name = BaseName
+            Try
+                Globals.ThisAddIn.Application.ActiveSheet.Name = BaseName
+            Catch ex2 As Exception
+                BaseName = Globals.ThisAddIn.Application.ActiveSheet.Name
+            End Try
         End Try
 
 GConvert1:
@@ -56,15 +60,15 @@ GConvert1:
                 ' when there is no match.
                 BaseColumnIndex = Globals.ThisAddIn.Application.WorksheetFunction.Match(cb_BaseColumn.SelectedItem.ToString, Globals.ThisAddIn.Application.ActiveSheet.Rows(LastUsedColumn), 0)
             Catch ex As Exception
-
+                WinForms.MessageBox.Show("The selected header was not found in the header row.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             cellItemIndex = BaseColumnIndex
             cellRowIndex = Globals.ThisAddIn.Application.ActiveSheet.Range(txt_CellAddress.Text).Row
             ' Data starts on the row directly below the header.
             cellRowIndex = cellRowIndex + 1
-            Dim Field_Type As String = cb_FormatType.SelectedItem.ToString
+            Dim Field_Type As String = If(cb_FormatType.SelectedItem Is Nothing, "", cb_FormatType.SelectedItem.ToString)
             Dim LastRow As Integer = 0
-            LastRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            LastRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
             Try
                 ' With end row 50 and a used range of 80 rows, this deletes rows 51 through 80.
                 Globals.ThisAddIn.Application.ActiveSheet.Range(CType(LastUsedRow + 1, String) & ":" & CType(LastRow, String)).EntireRow.Delete()
@@ -126,9 +130,11 @@ GConvert1:
             ' Suppresses Excel prompts during the save.
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
-            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            WinForms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 End Class
