@@ -35,7 +35,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             mRow = mRow + 1
             For i As Integer = mRow To mEndRow
                 Rowcellcollection.Clear()
-                For j As Integer = mColumn To datatab.Columns.Count
+                For j As Integer = mColumn To mColumn + datatab.Columns.Count - 1
                     Dim value As String = ""
                     Try
                         value = ThisAddIn.Application.ActiveSheet.Cells(i, j).Value
@@ -97,6 +97,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             dgv_FormatedData.DataSource = datatab
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -106,7 +107,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
     ''' </summary>
     Protected Sub LoadExcelColumnData()
         ' Each pass re-reads the header. A single-name header opens text-to-columns and loops
-        ' again, so cancelling the dialog shows it again.
+        ' again; cancelling the dialog ends the load.
         Try
             While (True)
                 ThisAddIn.Application.ScreenUpdating = False
@@ -115,7 +116,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 datatab.Rows.Clear()
                 Dim CompletePath As String = ""
                 Dim LastRow As Integer = 0
-                LastRow = ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                LastRow = ThisAddIn.Application.ActiveSheet.UsedRange.Column + ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                 CompletePath = txt_CellAddress.Text
 
                 Dim mColumn As Integer = 0
@@ -134,7 +135,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                     ' The value of cell (8, 1) marks rows that are not merged: a row is skipped
                     ' when the cell below it in column A holds this value.
                     distinctLetters = ThisAddIn.Application.ActiveSheet.Cells(8, 1).Value
-                    For k As Object = tmpcolumn To ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                    For k As Object = tmpcolumn To ThisAddIn.Application.ActiveSheet.UsedRange.Row + ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                         ' Bumping k here, on top of the loop's own step, advances two rows per
                         ' pass. Starting at row 5, rows 5, 7 and 9 are handled.
                         If k <> tmpcolumn Then
@@ -195,18 +196,19 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                     ThisAddIn.Application.ScreenUpdating = False
                     ThisAddIn.Application.DisplayAlerts = False
                     Dim Lastrow1 As Integer = 0
-                    Lastrow1 = ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                    Lastrow1 = ThisAddIn.Application.ActiveSheet.UsedRange.Row + ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                     ' With no names found, index 0 throws and the outer Catch ends the method.
                     Dim CellAddress As String = ListForAddress(0)
                     ' Text-to-columns acts on the selection: this column, from the header row to
                     ' the last used row.
                     ThisAddIn.Application.ActiveSheet.Range(CellAddress & mRow & ":" & CellAddress & Lastrow1).Select
-                    ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogTextToColumns).Show()
+                    If Not ThisAddIn.Application.Dialogs(Excel.XlBuiltInDialog.xlDialogTextToColumns).Show() Then Exit While
                     ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select
                 End If
 
             End While
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
