@@ -20,7 +20,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 Me.cb_transactionType.Items.Clear()
                 Dim _firstAddress As String = ""
                 Dim _lastColumn As Integer = 0
-                _lastColumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                _lastColumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                 _firstAddress = Me.txt_CellAddress.Text
                 Dim RowIndex As Integer = 0
                 Dim ColIndex As Integer = 0
@@ -120,8 +120,8 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                             _LikeData21 = ""
                             _LikeData21 = LCase(cb_CreAmt.Items(y).ToString)
                             ' As with the debit list, "Cr" matches anywhere in a header, and the
-                            ' first hit wins.
-                            If _LikeData21.Contains(LCase("Cr")) Or _LikeData21.Contains(LCase("Credit")) Or _LikeData21.Contains(LCase("Withdrawal")) Then
+                            ' first hit other than the description column wins.
+                            If y <> cb_Description.SelectedIndex AndAlso (_LikeData21.Contains(LCase("Cr")) Or _LikeData21.Contains(LCase("Credit")) Or _LikeData21.Contains(LCase("Withdrawal"))) Then
                                 cb_CreAmt.SelectedIndex = y
                                 Exit For
                             End If
@@ -129,13 +129,15 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                     Catch ex As Exception
 
                     End Try
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 Else
 
                     If MessageBox.Show("Do you want to convert text to columns?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes Then
                         Globals.ThisAddIn.Application.ScreenUpdating = False
                         Globals.ThisAddIn.Application.DisplayAlerts = False
-                        Dim _LastRow As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                        Dim _LastRow As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                         Dim _CellUsed As String = _columnAddress(0)
                         ' This selects the header row down to the last used row in the single
                         ' filled column. With column B, header row 3 and 40 used rows, the range
@@ -166,7 +168,9 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             Me.Close()
             Exit Sub
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Protected Sub AddDataToExcel()
@@ -247,6 +251,8 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.AutoFit()
                 GlobalVariable1.EndPrb()
             Catch ex As Exception
+                GlobalVariable1.EndPrb()
+                Throw
         End Try
     End Sub
 End Class
