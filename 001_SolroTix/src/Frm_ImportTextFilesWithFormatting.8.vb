@@ -21,7 +21,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 Next
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -39,7 +39,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
                 LoadExcelColumnData_BS()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
@@ -215,7 +215,9 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
             ' Screen updating is left off after the fill.
             Globals.ThisAddIn.Application.ScreenUpdating = False
         Catch ex As Exception
-
+            EndPrb()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
