@@ -255,21 +255,6 @@ Public Class Frm_InconsistentDataFormat
         If eLambda_Status = "True" Then
             eLambda_Highlights_DataFormat_Function()
         Else
-            Try
-                ' When a saved template is being updated, it is marked modified and its selected
-                ' row is deleted before the run.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
-
-            ' Alerts and screen updates are off while the sheet is written, and are turned back on
-            ' after the processing block.
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.ScreenUpdating = False
             EmptyGlobalVariables()
             res = Nothing
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
@@ -314,6 +299,21 @@ Public Class Frm_InconsistentDataFormat
                     End If
                 End If
 
+                Try
+                    ' When a saved template is being updated, it is marked modified and its selected
+                    ' row is deleted before the run.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
+
+                ' Alerts and screen updates are off while the sheet is written, and are turned back on
+                ' after the processing block.
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                Globals.ThisAddIn.Application.ScreenUpdating = False
                 StartPrB()
                 Try
                     For i = (0) To gCFOrderFields.Count - (1)
@@ -601,8 +601,9 @@ Public Class Frm_InconsistentDataFormat
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
 
-        Dim f As Frm_TipOftheDay = New Frm_TipOftheDay()
-        f.ShowDialog()
+        Using f As Frm_TipOftheDay = New Frm_TipOftheDay()
+            f.ShowDialog()
+        End Using
 
     End Sub
 
@@ -612,8 +613,6 @@ Public Class Frm_InconsistentDataFormat
     ''' eLambda_WorkbookNames and each listed sheet found there, saving as it goes.
     ''' </summary>
     Private Sub eLambda_Highlights_DataFormat_Function()
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         EmptyGlobalVariables()
         res = Nothing
         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
@@ -660,17 +659,18 @@ Public Class Frm_InconsistentDataFormat
                 End If
             End If
 
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.ScreenUpdating = False
             StartPrB()
             For eLambda_index As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim currentWorkbookName As String = eLambda_WorkbookNames(eLambda_index).ToString()
 
                 Try
-                    ' If activation fails, the error is ignored and the steps below run on
-                    ' whichever workbook is active.
+                    ' If activation fails, that workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(If(currentWorkbookName, "")).Activate()
 
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim currentWorkbookWorksheetNames As ArrayList = New ArrayList
@@ -691,6 +691,7 @@ Public Class Frm_InconsistentDataFormat
                         processThread.Show("Loading " & Chr(34) & currentSheetName & Chr(34) & " Results...Please Wait")
 
                         tabname = currentSheetName & "$"
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(currentSheetName).Activate()
 
 
                         ' All reads and writes below go to the active sheet.
