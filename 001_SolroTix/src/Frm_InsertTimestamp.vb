@@ -152,12 +152,13 @@ Public Class Frm_InsertTimestamp
             Globals.ThisAddIn.Application.Range("A1:A1").Select()
             Me.Dispose()
             ' Alerts and screen updating are turned back on here and in the Catch, so Excel is not
-            ' left with them off. Any exception is dropped once they are restored.
+            ' left with them off. Any exception is shown to the user once they are restored.
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -183,7 +184,7 @@ Public Class Frm_InsertTimestamp
     Private Sub Chk_Time_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_Time.CheckedChanged
         If Chk_Time.Checked = True Then
             Cb_TimeFormat.Visible = True
-        ElseIf Chk_Time.Checked = True Then
+        ElseIf Chk_Time.Checked = False Then
             Cb_TimeFormat.Visible = False
         End If
     End Sub
@@ -257,7 +258,8 @@ Public Class Frm_InsertTimestamp
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' The tip opens modally, so this dialog waits until it closes.
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 End Class
