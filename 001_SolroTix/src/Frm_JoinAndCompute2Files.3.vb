@@ -35,6 +35,7 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 		'' Turn off the alerts and pause the screen
 		Globals.ThisAddIn.Application.DisplayAlerts = False
 		Globals.ThisAddIn.Application.ScreenUpdating = False
+		Try
 
 		''To empty the global variables
 		EmptyGlobalVariables()
@@ -279,12 +280,17 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 			cmd7 = Nothing
 			adpt7 = Nothing
 			conn9.Open()
-			cmd7 = New OleDbCommand(SQL7, conn9)
-			cmd7.ExecuteNonQuery()
-			cmd7.Cancel()
-			cmd7 = New OleDbCommand(SQL8, conn9)
-			cmd7.ExecuteNonQuery()
-			cmd7.Cancel()
+			Try
+				cmd7 = New OleDbCommand(SQL7, conn9)
+				cmd7.ExecuteNonQuery()
+				cmd7.Cancel()
+				cmd7 = New OleDbCommand(SQL8, conn9)
+				cmd7.ExecuteNonQuery()
+				cmd7.Cancel()
+			Finally
+				conn9.Close()
+				conn9.Dispose()
+			End Try
 
 
 			Dim PrimaryFldStr1 As String = Nothing
@@ -413,7 +419,7 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 						' once it holds an operator.
 						If astr = "+" Or astr = "-" Or astr = "*" Or astr = "/" Then
 							ChkBox_arentity = ChkBox_arentity & astr & " "
-							ChkBox_arentity1 = ChkBox_arentity1 & astr & " 0"
+							ChkBox_arentity1 = ChkBox_arentity1 & astr & If(astr = "/", " Null", " 0")
 							ChkBox_arentity2 = ChkBox_arentity2 & "0 " & astr & " "
 						ElseIf astr = "" Then
 
@@ -487,6 +493,9 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 						End If
 
 					Next
+
+					ChkBox_arentity1 = BalanceParens(ChkBox_arentity1)
+					ChkBox_arentity2 = BalanceParens(ChkBox_arentity2)
 
 					Try
 						actindex = actindex.Replace("A.Total_", "")
@@ -684,6 +693,8 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 					End With
 				End If
 			Catch ex As Exception
+				EndProgressBar()
+				MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 			End Try
 
 			Me.Close()
@@ -692,8 +703,19 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 		End Try
 		Me.Close()
 
-		Globals.ThisAddIn.Application.DisplayAlerts = True
-		Globals.ThisAddIn.Application.ScreenUpdating = True
+		Finally
+			Globals.ThisAddIn.Application.DisplayAlerts = True
+			Globals.ThisAddIn.Application.ScreenUpdating = True
+		End Try
 	End Sub
+
+	Private Function BalanceParens(ByVal expr As String) As String
+		If expr Is Nothing Then Return expr
+		Dim opens As Integer = expr.Split("("c).Length - 1
+		Dim closes As Integer = expr.Split(")"c).Length - 1
+		If closes > opens Then expr = New String("("c, closes - opens) & expr
+		If opens > closes Then expr = expr & New String(")"c, opens - closes)
+		Return expr
+	End Function
 
 End Class
