@@ -73,10 +73,11 @@ Partial Public Class Frm_JoinAndCompute2Files
         Catch ex As Exception
 
         End Try
+        Dim Conn As New OleDbConnection
         Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             CheckedListBox2.Items.Clear()
-            Dim Conn As New OleDbConnection
+            ListBox2.Items.Clear()
             Dim PriDT As New DataTable
             Dim SecDT As New DataTable
             Dim i As Integer
@@ -116,6 +117,9 @@ Partial Public Class Frm_JoinAndCompute2Files
             If GlobalVariable1.setabname.Contains(" ") = True Then GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'" Else If IsNumeric(GlobalVariable1.setabname) = True Then GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'" Else GlobalVariable1.setabname = GlobalVariable1.setabname & "$"
             Chk_SecondaryShtFlds.Items.Clear()
             SecDT = Conn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.setabname, Nothing})
+            For i = 0 To PriDT.Rows.Count - 1
+                If PriDT.Rows(i)("TABLE_NAME").ToString.Trim("'"c) = GlobalVariable1.setabname.Trim("'"c) Then Exit For
+            Next
             For iRow = 0 To SecDT.Rows.Count - 1
                 If PriDT.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
                     ' DATA_TYPE holds OleDbType codes. Numeric and currency (6) columns become
@@ -158,6 +162,9 @@ Partial Public Class Frm_JoinAndCompute2Files
                 Next
             End If
         Catch x As Exception
+            MessageBox.Show(x.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            Conn.Close()
         End Try
     End Sub
 
