@@ -16,7 +16,7 @@ Partial Public Class Frm_JoinAndCompute2Files
             For i = 0 To lstDifferenceFlds.Items.Count - 1
                 ' Option Compare Text makes this comparison case-insensitive, so conditions
                 ' differing only in letter case count as duplicates.
-                If lstDifferenceFlds.Items(i).ToString = Txt_SelectedComputeCond.Text Then
+                If lstDifferenceFlds.Items(i).ToString = Txt_SelectedComputeCond.Text.Trim(" "c) Then
                     MessageBox.Show("The field selected for difference have already been selected!", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                     ' Setting DialogResult to None keeps the form open after this button click.
