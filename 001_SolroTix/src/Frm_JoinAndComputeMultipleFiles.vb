@@ -138,10 +138,10 @@ Public Class Frm_JoinAndComputeMultipleFiles
 
         End Try
 
+        Dim Cnn5 As New OleDb.OleDbConnection
         Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             CheckedListBox2.Items.Clear()
-            Dim Cnn5 As New OleDb.OleDbConnection
             Dim dtTables5 As New DataTable
             Dim dtColumns5 As New DataTable
             Dim tabcnt1 As Integer
@@ -191,6 +191,9 @@ Public Class Frm_JoinAndComputeMultipleFiles
 
 
             dtColumns5 = Cnn5.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+            For tabcnt1 = 0 To dtTables5.Rows.Count - 1
+                If dtTables5.Rows(tabcnt1)("TABLE_NAME").ToString().Trim("'"c) = setabname.Trim("'"c) Then Exit For
+            Next
             For j As Integer = 0 To dtColumns5.Rows.Count - 1
                 If dtTables5.Rows(tabcnt1)("TABLE_TYPE").ToString() = "TABLE" Then
                     ' These are OLE DB DATA_TYPE codes. Numeric and currency (6) columns become
@@ -232,6 +235,8 @@ Public Class Frm_JoinAndComputeMultipleFiles
 
         Catch ex As Exception
 
+        Finally
+            Cnn5.Close()
         End Try
 
     End Sub
@@ -297,16 +302,24 @@ Public Class Frm_JoinAndComputeMultipleFiles
         ' SELECT INTO cannot write into an existing table, so any earlier Com_n is dropped first.
         DropIfExists("Com_" & NV_TabCount & "")
 
-        ' Builds the FROM list for the final join. The trailing comma is trimmed in Btn_OK.
-        Tot_TableName = Tot_TableName + "[Com_" & NV_TabCount & "] As [" & NV_TabCount & "],"
         Dim Cnn1 As OleDb.OleDbConnection
         Cnn1 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         Dim command10 As OleDb.OleDbCommand = Nothing
         Dim adapter10 As OleDb.OleDbDataAdapter = Nothing
-        Cnn1.Open()
-        command10 = New OleDb.OleDbCommand(Qry, Cnn1)
-        command10.ExecuteNonQuery()
-        command10.Cancel()
+        Try
+            Cnn1.Open()
+            command10 = New OleDb.OleDbCommand(Qry, Cnn1)
+            command10.ExecuteNonQuery()
+            command10.Cancel()
+        Catch ex As Exception
+            Ary_SelectedFlds.RemoveAt(Ary_SelectedFlds.Count - 1)
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        Finally
+            Cnn1.Close()
+        End Try
+        ' Builds the FROM list for the final join. The trailing comma is trimmed in Btn_OK.
+        Tot_TableName = Tot_TableName + "[Com_" & NV_TabCount & "] As [" & NV_TabCount & "],"
 
 
         For i As Integer = 0 To Selected_FldOrder.Count - 1
@@ -340,9 +353,6 @@ Public Class Frm_JoinAndComputeMultipleFiles
 
         End Try
 
-        ' Only the computation path below and Cancel turn these back on.
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         EmptyGlobalVariables() 'Empty all the global variables in Global1 module.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If cboPrimarySheet.SelectedItem.ToString() Is vbNullString Then
@@ -381,6 +391,9 @@ Public Class Frm_JoinAndComputeMultipleFiles
                 Exit Sub
 
             Else
+                ' Only the computation path below and Cancel turn these back on.
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                Globals.ThisAddIn.Application.ScreenUpdating = False
                 STartProgressBar()
                 Try
                     Dim Qry As String = Nothing
@@ -403,10 +416,14 @@ Public Class Frm_JoinAndComputeMultipleFiles
                     Cnn1 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     Dim command10 As OleDb.OleDbCommand = Nothing
                     Dim adapter10 As OleDb.OleDbDataAdapter = Nothing
-                    Cnn1.Open()
-                    command10 = New OleDb.OleDbCommand(Qry, Cnn1)
-                    command10.ExecuteNonQuery()
-                    command10.Cancel()
+                    Try
+                        Cnn1.Open()
+                        command10 = New OleDb.OleDbCommand(Qry, Cnn1)
+                        command10.ExecuteNonQuery()
+                        command10.Cancel()
+                    Finally
+                        Cnn1.Close()
+                    End Try
 
                     Dim Total_Flds2 As String = Nothing
                     Dim TotZero As String = Nothing
@@ -545,6 +562,8 @@ Public Class Frm_JoinAndComputeMultipleFiles
                                     If cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
                                         Exit Sub
                                     Else
 
@@ -555,6 +574,8 @@ Public Class Frm_JoinAndComputeMultipleFiles
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
                                     Exit Sub
 
                                 End If
@@ -565,6 +586,7 @@ Public Class Frm_JoinAndComputeMultipleFiles
 
                         End If
                     Catch ex As Exception
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                     Me.Close()
                 Catch ex5 As Exception
