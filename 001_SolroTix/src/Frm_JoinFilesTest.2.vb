@@ -55,8 +55,8 @@ Partial Public Class Frm_JoinFilesTest
                 Next i
             Else
                 For i = 0 To gCFAllFields.Count - 1
-                    lst_PriFld.Items.Add(gCFOrderFields(i))
-                    SelectFld.Add(gCFOrderFields(i))
+                    lst_PriFld.Items.Add(gCFAllFields(i))
+                    SelectFld.Add(gCFAllFields(i))
                 Next i
             End If
 
@@ -71,7 +71,8 @@ Partial Public Class Frm_JoinFilesTest
             ' equals a stripped name exactly.
             Chlb_SecFile.Items.Remove(GlobalVariable1.AVSheet)
 
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         ' This is a separate Try, so a missing active workbook leaves the field lists already
@@ -104,17 +105,20 @@ Partial Public Class Frm_JoinFilesTest
                     ' An empty selected path is skipped.
                     If fd.SelectedPath.Count <> 0 Then
                         ' The trailing backslash makes Dir list files inside the folder; Dir
-                        ' returns only the first file name it finds.
+                        ' returns the first file name it finds and each Dir() call the next.
                         xDirect = fd.SelectedPath & "\"
 
                         xFname = Dir(xDirect)
 
                         ' The active workbook's own file is not offered as the second workbook.
-                        If Cp = xFname Then
-                            Cbo_MultipleWb.Items.Remove(xFname)
-                        Else
-                            Cbo_MultipleWb.Items.Add(xFname)
-                        End If
+                        Do While xFname <> ""
+                            If Cp = xFname Then
+                                Cbo_MultipleWb.Items.Remove(xFname)
+                            Else
+                                Cbo_MultipleWb.Items.Add(xFname)
+                            End If
+                            xFname = Dir()
+                        Loop
                     End If
                 Else
                     EndProgressBar()
@@ -150,12 +154,14 @@ Partial Public Class Frm_JoinFilesTest
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             ' Resetting DialogResult to None keeps a modal dialog open after the message.
             Me.DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
         End If
 
         If lst_SecFld.SelectedItem = "" Then
             MessageBox.Show("Please select a secondary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Me.DialogResult = Windows.Forms.DialogResult.None
+            Exit Sub
 
         End If
 
@@ -184,13 +190,17 @@ Partial Public Class Frm_JoinFilesTest
                 ' Example: tabname "Sales", field "ID", setabname "Returns", field "RID" appends
                 ' "[Sales].[ID] = [Returns].[RID] AND ". The trailing operator is left for the
                 ' next condition to follow.
-                AItem = AItem & "[" & tabname & "].[" & lst_PriFld.SelectedItem & "] = [" & setabname & "].[" & lst_SecFld.SelectedItem & "] AND "
+                Dim AndCond As String = "[" & tabname & "].[" & lst_PriFld.SelectedItem & "] = [" & setabname & "].[" & lst_SecFld.SelectedItem & "] AND "
+                If InStr(AItem, AndCond) > 0 Then Exit Sub
+                AItem = AItem & AndCond
 
             ElseIf Rb_Or.Checked = True Then
 
                 JoinFileOperation = "False"
 
-                AItem = AItem & "[" & tabname & "].[" & lst_PriFld.SelectedItem & "] = [" & setabname & "].[" & lst_SecFld.SelectedItem & "] OR "
+                Dim OrCond As String = "[" & tabname & "].[" & lst_PriFld.SelectedItem & "] = [" & setabname & "].[" & lst_SecFld.SelectedItem & "] OR "
+                If InStr(AItem, OrCond) > 0 Then Exit Sub
+                AItem = AItem & OrCond
 
             Else
 
@@ -245,6 +255,7 @@ Partial Public Class Frm_JoinFilesTest
             Else
                 Condition = lst_Cond.SelectedIndex
                 lst_Cond.Items.RemoveAt(Condition)
+                AItem = ""
             End If
 
         Catch
