@@ -28,6 +28,7 @@ Partial Public Class Frm_JoinFilesTest
         FirstFldLen = Me.lst_PriFld.Items.Count
         SecFldLen = Me.lst_SecFld.Items.Count
         ' Multiply by workbook count
+        AryLstWbName.Remove(Cp)
         Dim gCount As String = AryLstWbName.Count
         ' gCount is a String, so this multiplication relies on implicit conversion back to a
         ' number.
@@ -37,6 +38,7 @@ Partial Public Class Frm_JoinFilesTest
 
         '【(1) 查询条件】
         Try
+            AItem1 = ""
             For w As Integer = 1 To AryLstWbName.Count
                 ' Adds one condition per workbook, numbering the secondary tables from 2 because
                 ' table 1 is the primary. With 2 workbooks this gives "[1].[p_A] = [2].[p_B] AND
@@ -554,6 +556,7 @@ Partial Public Class Frm_JoinFilesTest
                 ' With alerts off, Sheets().Delete does not ask for confirmation.
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 For j = 0 To ShtNo.Count - 1
+                    Dim KeepSht As Boolean = (Chlb_DisplayResult.Items.Count = 0)
                     For q = 0 To Chlb_DisplayResult.Items.Count - 1
                         Dim dd As String = Nothing
                         Dim de As String = Nothing
@@ -566,18 +569,18 @@ Partial Public Class Frm_JoinFilesTest
                         de = de.Substring(0, de.Length - 5)
                         ' String.Contains is an ordinal, case-sensitive test; Option Compare Text
                         ' does not affect it. The test runs against every display item, so a sheet
-                        ' is kept only if its name contains the trimmed text of each one. Once a
-                        ' sheet is deleted, a later Sheets(dd) lookup throws and leaves the block.
+                        ' is kept if its name contains the trimmed text of any one of them.
                         If dd.Contains(de) Then
-
-                        Else
-                            Globals.ThisAddIn.Application.Sheets(dd).Delete
+                            KeepSht = True
                         End If
                     Next
+                    If KeepSht = False Then
+                        Globals.ThisAddIn.Application.Sheets(ShtNo.Item(j).ToString()).Delete
+                    End If
                 Next
                 Globals.ThisAddIn.Application.DisplayAlerts = True
-                ' Only counts from 1 to 26 are turned into a column letter. A larger count stays a
-                ' number, and the range string below is then not a letter-to-XFD column range.
+                ' Counts from 1 to 26 are turned into a column letter here. A larger count takes
+                ' its column letters from the address of that column's first cell.
                 If FinalFldLen = 1 Then
                     FinalFldLen = "A"
                 ElseIf FinalFldLen = 2 Then
@@ -630,6 +633,8 @@ Partial Public Class Frm_JoinFilesTest
                     FinalFldLen = "Y"
                 ElseIf FinalFldLen = 26 Then
                     FinalFldLen = "Z"
+                Else
+                    FinalFldLen = Split(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, CInt(FinalFldLen)).Address(True, False), "$")(0)
                 End If
                 ' XFD is Excel's last column. With FinalLen = 12 the value is "L", so L:XFD is
                 ' deleted and columns A to K stay. That is one column per field, because FinalLen
@@ -638,7 +643,8 @@ Partial Public Class Frm_JoinFilesTest
                 Globals.ThisAddIn.Application.Selection.Delete
                 Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).select
             Catch ex As Exception
-
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             ' Return all Field exclude selected all from display Result tab
             'Under Each Sheet
@@ -667,11 +673,11 @@ Partial Public Class Frm_JoinFilesTest
                         ' and the Select call throws. The catch below ends the loop for this
                         ' field.
                         For u = 1 To FinalLen - 1
-                            ' xlPart with MatchCase False makes this a case-insensitive substring
-                            ' search. "_Amt" also matches a header such as "p_AmtDue". The search
-                            ' starts after the active cell, so A1 is reselected after each
-                            ' deletion.
-                            Globals.ThisAddIn.Application.Cells.Find(s, Globals.ThisAddIn.Application.ActiveCell, xlFindLookIn.xlFormulas, xlLookAt.xlPart, xlSearchOrder.xlByRows, xlSearchDirection.xlNext, False, Missing.Value, False).Select()
+                            ' A leading "*" with xlWhole and MatchCase False makes this a
+                            ' case-insensitive search for cells ending in the field, so "_Amt"
+                            ' matches "p_Amt" but not "p_AmtDue". The search starts after the
+                            ' active cell, so A1 is reselected after each deletion.
+                            Globals.ThisAddIn.Application.Cells.Find("*" & s, Globals.ThisAddIn.Application.ActiveCell, xlFindLookIn.xlFormulas, xlLookAt.xlWhole, xlSearchOrder.xlByRows, xlSearchDirection.xlNext, False, Missing.Value, False).Select()
                             sa = Globals.ThisAddIn.Application.Selection.Address
                             sa = REMOVEALPHA(sa)
                             Globals.ThisAddIn.Application.ActiveSheet.Columns(sa & ":" & sa & "").Select()
