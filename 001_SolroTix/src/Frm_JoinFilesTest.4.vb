@@ -50,7 +50,10 @@ Partial Public Class Frm_JoinFilesTest
 
             For kl = 0 To AdC_DT.Rows.Count - 1
                 Dim i As Integer
-                If Ad_DT.Rows.Item(i).Item("TABLE_TYPE").ToString = "TABLE" Then
+                For i = 0 To Ad_DT.Rows.Count - 1
+                    If Ad_DT.Rows.Item(i).Item("TABLE_NAME").ToString = AdC_DT.Rows.Item(kl).Item("TABLE_NAME").ToString Then Exit For
+                Next
+                If i < Ad_DT.Rows.Count AndAlso Ad_DT.Rows.Item(i).Item("TABLE_TYPE").ToString = "TABLE" Then
 
                     ' DATA_TYPE holds OLE DB type codes; every listed group adds the column the
                     ' same way, so only columns with a code outside these lists are left out.
@@ -100,10 +103,11 @@ Partial Public Class Frm_JoinFilesTest
 
     Private Sub Cbo_MultipleWb_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_MultipleWb.SelectedIndexChanged
         Dim nn As Integer
+        Dim WbOpened As Boolean = False
         Try
-            ' Each selection appends, so choosing the same workbook again adds it a second time.
-            AryLstWbName.Add(Cbo_MultipleWb.SelectedItem.ToString)
-            Chlb_DisplayResult.Items.Add(Cbo_MultipleWb.SelectedItem.ToString)
+            ' Each selection appends the workbook only if it is not already listed.
+            If Not AryLstWbName.Contains(Cbo_MultipleWb.SelectedItem.ToString) Then AryLstWbName.Add(Cbo_MultipleWb.SelectedItem.ToString)
+            If Not Chlb_DisplayResult.Items.Contains(Cbo_MultipleWb.SelectedItem.ToString) Then Chlb_DisplayResult.Items.Add(Cbo_MultipleWb.SelectedItem.ToString)
         Catch ex As Exception
         End Try
         Try
@@ -112,6 +116,7 @@ Partial Public Class Frm_JoinFilesTest
             ActiveSheetName = Cbo_MultipleWb.SelectedItem.ToString
             ' xDirect is joined to the file name as it is, so it must end with a path separator.
             Globals.ThisAddIn.Application.Workbooks.Open(xDirect & ActiveSheetName)
+            WbOpened = True
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
             For nn = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
@@ -132,6 +137,12 @@ SeNext1:
             Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            Try
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                If WbOpened Then Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+            Catch
+            End Try
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
     End Sub
 
