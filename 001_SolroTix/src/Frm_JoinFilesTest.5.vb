@@ -17,12 +17,12 @@ Partial Public Class Frm_JoinFilesTest
         oBooK = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.ActiveSheet.name))
         Dim sheetName As String = GlobalVariable1.GFName
         Try
-            ' Drops the last five characters, e.g. "Audit.xlsx" becomes "Audit". A name under five
-            ' characters throws, and the catch leaves the sheet with its default name and adds
+            ' Drops the extension, e.g. "Audit.xlsx" becomes "Audit". If the rename fails, the
+            ' catch leaves the sheet with its default name and adds
             ' nothing to ShtNo.
-            ActiveWorkBook = ActiveWorkBook.Substring(0, ActiveWorkBook.Length - 5)
-            Globals.ThisAddIn.Application.ActiveSheet.Name = ActiveWorkBook & "_" & sheetName
-            GlobalVariable1.ShtNo.Add(ActiveWorkBook & "_" & sheetName)
+            Dim bookName As String = System.IO.Path.GetFileNameWithoutExtension(ActiveWorkBook)
+            Globals.ThisAddIn.Application.ActiveSheet.Name = bookName & "_" & sheetName
+            GlobalVariable1.ShtNo.Add(bookName & "_" & sheetName)
         Catch
         End Try
         For coldee = 0 To GlobalVariable1.cDs.Tables(0).Columns.Count - 1
@@ -46,7 +46,7 @@ Partial Public Class Frm_JoinFilesTest
                     ColValue = DataGridView2.Rows(xx).Cells(yy).Value.ToString
                     ColValue = ColValue.Replace(vbCr, "")
                     If ColValue.Contains(".") = True Then
-                        Dim DN As String
+                        Dim DN As Decimal
                         DN = CDec(ColValue)
                         DataGridView2.Rows(xx).Cells(yy).Value = String.Format("{0:n}", DN)
                         Globals.ThisAddIn.Application.ActiveSheet.cells(xx + 2, yy + 1) = DataGridView2.Rows(xx).Cells(yy).Value
