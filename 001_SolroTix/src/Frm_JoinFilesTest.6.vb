@@ -51,7 +51,7 @@ Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Applicatio
                         cc = DataGridView2.Rows(k).Cells(j).Value.ToString
                         cc = cc.Replace(vbCr, "")
                         If cc.Contains(".") Then
-                            Dim c As String = CDec(cc)
+                            Dim c As Decimal = CDec(cc)
                             DataGridView2.Rows(k).Cells(j).Value = String.Format("{0:n}", c)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) =
                            DataGridView2.Rows(k).Cells(j).Value
@@ -123,6 +123,7 @@ Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Applicatio
         Dim dtype As String = Nothing
         Dim name As String = Nothing
         Dim tableRow As Integer
+        Dim conct As System.Data.OleDb.OleDbConnection = Nothing
 
         Try
             GlobalVariable1.setabname = Nothing
@@ -134,14 +135,17 @@ Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Applicatio
             Else
                 GlobalVariable1.setabname = GlobalVariable1.setabname & "$"
             End If
-            Dim conct As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            conct = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             conct.Open()
             Dim ds As DataTable = conct.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim dt As DataTable = conct.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.setabname, Nothing})
             Dim chk As New FrmJoinFiles
+            For tableRow = 0 To ds.Rows.Count - 1
+                If ds.Rows(tableRow)("TABLE_NAME").ToString.Trim("'"c) = GlobalVariable1.setabname.Trim("'"c) Then Exit For
+            Next
             For i = 0 To dt.Rows.Count - 1
-                ' tableRow is never changed, so every column depends on the first schema row's
-                ' TABLE_TYPE.
+                ' tableRow is the schema row of the chosen sheet, so its columns depend on that
+                ' sheet's TABLE_TYPE.
                 If ds.Rows(tableRow)("TABLE_TYPE").ToString = "TABLE" Then
                     Dim nv = dt.Rows(i)("DATA_TYPE")
                     Dim Chck As Boolean
@@ -184,10 +188,12 @@ Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Applicatio
                     Exit For
                 End If
             Next
-            ' On an exception the connection is not closed.
+            ' On an exception the connection is closed in the Finally block.
             conct.Close()
         Catch ex As Exception
 
+        Finally
+            If conct IsNot Nothing Then conct.Close()
         End Try
         Return dtype
     End Function
