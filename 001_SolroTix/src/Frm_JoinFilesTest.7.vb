@@ -15,8 +15,8 @@ Partial Public Class Frm_JoinFilesTest
     Private Function RelPriFlds(ByVal SelCol As String) As String
         Dim NewPriField As String = Nothing
         Dim NewPriFieldType As String = Nothing
+        Dim conn As OleDbConnection = Nothing, i As Integer
         Try
-            Dim conn As OleDbConnection, i As Integer
             ' HDR=YES makes the first worksheet row supply the column names.
             conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & _
                             "Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -26,6 +26,9 @@ Partial Public Class Frm_JoinFilesTest
             ' Restrictions are catalog, schema, table, column; only the table is fixed.
             Dim schema01 As DataTable = conn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
             Dim fMain As New FrmJoinFiles
+            For i = 0 To schema.Rows.Count - 1
+                If schema.Rows(i).Item("TABLE_NAME").ToString.Trim("'"c) = tabname.Trim("'"c) Then Exit For
+            Next
             For iii As Integer = 0 To schema01.Rows.Count - 1
                 If schema.Rows(i).Item("TABLE_TYPE").ToString = "TABLE" Then
                     Select Case schema01.Rows(iii).Item("DATA_TYPE")
@@ -72,6 +75,8 @@ Partial Public Class Frm_JoinFilesTest
             conn.Close()
         Catch ex As Exception
 
+        Finally
+            If conn IsNot Nothing Then conn.Dispose()
         End Try
 
 
@@ -168,10 +173,9 @@ Partial Public Class Frm_JoinFilesTest
             'CONVERT COLUMN TYPE TO .NET DATAGRIDVIEW
             '-----------------------------------------
             For Each rCol In DataGridView2.Columns
-                ' A column that is not a DataGridViewTextBoxColumn, or one with no ValueType,
-                ' throws here, and the empty Catch then ends the whole method, so the alignment
-                ' and format steps below never run.
-                Select Case CType(rCol, DataGridViewTextBoxColumn).ValueType.FullName
+                ' A column with no ValueType throws here, and the empty Catch then ends the whole
+                ' method, so the alignment and format steps below never run.
+                Select Case CType(rCol, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         rCol.tag = "S"
                     Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
@@ -193,20 +197,23 @@ Partial Public Class Frm_JoinFilesTest
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     ElseIf gOptionsMainGrid_Alignment = "64" Or gOptionsMainGrid_Alignment = "Right" Then
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ElseIf gOptionsMainGrid_Alignment = "32" Or gOptionsMainGrid_Alignment = "Center" Then
+                        gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Else
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
 
                     DataGridView2.Columns(gridcolumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    ' This overwrites the alignment picked above, so numeric columns always end up
-                    ' MiddleRight whatever the option says.
-                    gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' When no alignment is picked above, numeric columns default to MiddleRight.
+                    If gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
                 ElseIf gridcolumn.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     ElseIf gOptionsMainGrid_StringAlignment = "64" Or gOptionsMainGrid_StringAlignment = "Right" Then
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ElseIf gOptionsMainGrid_StringAlignment = "32" Or gOptionsMainGrid_StringAlignment = "Center" Then
+                        gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
                     Else
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
@@ -218,8 +225,8 @@ Partial Public Class Frm_JoinFilesTest
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
 
-                    ' Likewise string columns always end up MiddleLeft.
-                    gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    ' Likewise string columns default to MiddleLeft.
+                    If gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf gridcolumn.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                         gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -240,8 +247,8 @@ Partial Public Class Frm_JoinFilesTest
                         DataGridView2.Columns(gridcolumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
 
-                    ' Likewise date columns always end up MiddleRight.
-                    gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    ' Likewise date columns default to MiddleRight.
+                    If gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then gridcolumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
 
@@ -257,8 +264,9 @@ Partial Public Class Frm_JoinFilesTest
                     If Chlb_SelectFld.Items.Contains(SelectFld(i)) = True Then Continue For
                     Chlb_SelectFld.Items.Add(SelectFld(i))
                 Next
-                ' CheckedChanged fires only when the value changes; if the box is already checked,
-                ' items just added are not checked by SelectAll.
+                ' CheckedChanged fires only when the value changes, so an already checked box
+                ' selects the items just added directly.
+                If Chk_SF_SelectAll.Checked = True Then SelectAll(Chlb_SelectFld)
                 Chk_SF_SelectAll.Checked = True
             End If
             If CType(tabAnalysisTotal, TabControl).SelectedTab.Name = "TabPage2" Then Chk_DR_SelectAll.Checked = True
@@ -278,9 +286,9 @@ Partial Public Class Frm_JoinFilesTest
 
     Private Sub Cbo_ActiveWb_Name_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_ActiveWb_Name.SelectedIndexChanged
         Try
-            ' Every selection change appends, so the same workbook can be listed more than once.
+            ' Each selection change appends the workbook only if it is not already listed.
             ' With no selection, ToString throws and the empty Catch skips the add.
-            Chlb_DisplayResult.Items.Add(Cbo_ActiveWb_Name.SelectedItem.ToString)
+            If Not Chlb_DisplayResult.Items.Contains(Cbo_ActiveWb_Name.SelectedItem.ToString) Then Chlb_DisplayResult.Items.Add(Cbo_ActiveWb_Name.SelectedItem.ToString)
         Catch ex As Exception
         End Try
     End Sub
