@@ -88,7 +88,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
 
         Try
 
-            For cnt_t = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            For cnt_t = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
                 ' Option Compare Text makes this match ignore case; the last matching header wins.
                 If CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(mg_r, cnt_t).Value) = str_mg_c Then
@@ -125,7 +125,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         addr = addr.Substring(1, 1)
 
 
-        lastcol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+        lastcol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
         Dim str_cellBorder1 As String = Nothing
         Dim str_bs_c As String = Me.cb_BaseColumn.SelectedItem.ToString()

@@ -63,7 +63,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         Try
             ' The last header cell equal to the chosen description wins. Option Compare Text makes
             ' this case-insensitive. l stays 0 if nothing matches.
-            For WS_Column As Object = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            For WS_Column As Object = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                 With Globals.ThisAddIn.Application.ActiveSheet.Cells(Descr_Position_Col_Num, WS_Column)
                     If CStr(.Value) = drw Then
                         l = CInt(WS_Column)
@@ -93,7 +93,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         ' columns A to Z.
         Description_ColLetter = Description_ColLetter.Substring(1, 1)
 
-        Dim First_Col_Posoition_num As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+        Dim First_Col_Posoition_num As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
         Dim Drw_Split_ColLetter As String = Nothing
         Dim Date_drw As String = Me.cb_SelectDate.SelectedItem.ToString
@@ -118,7 +118,7 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
         ' the following dateless rows, separated by DrwDateSign. Rows stay relative so FillDown
         ' shifts them. With the header in row 5 it reads $D6, $D7 and so on.
         Dim DrwFormulaString As String = "=IF($" & Drw_Split_ColLetter & Descr_Position_Col_Num + 1 & "="""","""",IF($" & Drw_Split_ColLetter & Descr_Position_Col_Num + 2 & "<>"""",$" & Description_ColLetter & Descr_Position_Col_Num + 1 & ",IF(AND($" & Drw_Split_ColLetter & Descr_Position_Col_Num + 2 & "=""""" & ",$" & Drw_Split_ColLetter & Descr_Position_Col_Num + 3 & "<>""""),CONCATENATE($" & Description_ColLetter & Descr_Position_Col_Num + 1 & ",""" & DrwDateSign & """,$" & Description_ColLetter & Descr_Position_Col_Num + 2 & ")" & ",IF(AND($" & Drw_Split_ColLetter & Descr_Position_Col_Num + 2 & "=""""" & ",$" & Drw_Split_ColLetter & Descr_Position_Col_Num + 3 & "=""""),CONCATENATE($" & Description_ColLetter & Descr_Position_Col_Num + 1 & ",""" & DrwDateSign & """,$" & Description_ColLetter & Descr_Position_Col_Num + 2 & ",""" & DrwDateSign & """,$" & Description_ColLetter & Descr_Position_Col_Num + 3 & ")" & ",IF(AND($" & Drw_Split_ColLetter & Descr_Position_Col_Num + 2 & "=""""" & ",$" & Drw_Split_ColLetter & Descr_Position_Col_Num + 3 & "=""""" & ",$" & Drw_Split_ColLetter & Descr_Position_Col_Num + 4 & "=""""),CONCATENATE($" & Description_ColLetter & Descr_Position_Col_Num + 1 & ",""" & DrwDateSign & """,$" & Description_ColLetter & Descr_Position_Col_Num + 2 & ",""" & DrwDateSign & """,$" & Description_ColLetter & Descr_Position_Col_Num + 3 & ",""" & DrwDateSign & """,$" & Description_ColLetter & Descr_Position_Col_Num + 4 & "))))))"
-        ' The helper column sits one past the used range's column count.
+        ' The helper column sits one past the last used column.
         Globals.ThisAddIn.Application.ActiveSheet.Cells(Descr_Position_Col_Num, First_Col_Posoition_num + 1).Value = Descr_Header_String
         Globals.ThisAddIn.Application.ActiveSheet.Cells(Descr_Position_Col_Num + 1, First_Col_Posoition_num + 1).Formula = DrwFormulaString
         Globals.ThisAddIn.Application.ActiveSheet.Cells(Descr_Position_Col_Num + 1, First_Col_Posoition_num + 1).select
