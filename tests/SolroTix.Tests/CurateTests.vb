@@ -397,6 +397,38 @@ Public Class CurateTests
         Assert.NotEqual(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
     End Sub
 
+    ''' <summary>As eLambda runs it: a listed workbook that is not open is skipped, and each listed sheet gets its own
+    ''' pattern columns once.</summary>
+    <Fact>
+    Public Sub Mnu_Inconsistent_Data_Format_ViaELambda_WritesPatternsOnEachListedSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Rates"
+        rs.Cells(1, 1).Value = "Code"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "X9"
+        rs.Cells(2, 2).Value = 3
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Press(a, "Mnu_Inconsistent_Data_Format", Sub(f)
+                                                     SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                     SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add("Closed.xlsx")
+                                                     SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                                     SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                     SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Rates")
+                                                     AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                                                     AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If Not f.IsDisposed Then f.Close()
+                                                 End Sub)
+        Dim ws = wb.Worksheets("Sheet1")
+        Assert.True({"CCNN", "CCNN"}.SequenceEqual({CStr(ws.Cells(2, 3).Value), CStr(ws.Cells(3, 3).Value)}), Dump(a))
+        Assert.Null(ws.Cells(1, 5).Value)
+        Assert.Equal("CN", CStr(wb.Worksheets("Rates").Cells(2, 3).Value))
+        Assert.Null(wb.Worksheets("Rates").Cells(1, 5).Value)
+    End Sub
+
     <Fact>
     Public Sub Mnu_RemovePhantomLinks_LeavesSheetWithoutLinksUnchanged()
         Dim a = Book()
