@@ -402,6 +402,16 @@ Partial Public Class Frm_FilterAndExtractVch
                     End If
                 End If
             Next
+            ' Single quotes inside a quoted text value are doubled so the literal stays closed in
+            ' the second query: 'O'Neil' becomes 'O''Neil'.
+            For Each fl As ArrayList In New ArrayList() {Ary_SelectedFld1, Ary_SelectedFld2, Ary_SelectedFld3, Ary_SelectedFld4, Ary_SelectedFld5, Ary_SelectedFld6, Ary_SelectedFld7, Ary_SelectedFld8, Ary_SelectedFld9, Ary_SelectedFld10}
+                For k As Integer = 0 To fl.Count - 1
+                    Dim v As String = TryCast(fl(k), String)
+                    If v IsNot Nothing AndAlso v.Length >= 2 AndAlso v.StartsWith("'", StringComparison.Ordinal) AndAlso v.EndsWith("'", StringComparison.Ordinal) Then
+                        fl(k) = "'" & v.Substring(1, v.Length - 2).Replace("'", "''") & "'"
+                    End If
+                Next
+            Next
             Cmd.Cancel()
             con.Close()
             End Using
