@@ -296,6 +296,40 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_ECE_FilterAndExtract_VoucherWithAnApostropheShowsItsRows()
+        Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"O'Neil 1", "Cash", 100}, {"O'Neil 1", "Acme", -100}, {"V2", "Bank", 50},
+                           {"V2", "Beta", -50})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_ECE_FilterAndExtract",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Ledger")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Acme")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectCommonFlds"), "Voucher")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, res, res, res)
+        Assert.Equal({"O'Neil 1|Cash|100", "O'Neil 1|Acme|-100"}, found.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ECE_FilterAndExtract_ValueInNoRowGivesTheNoRecordsMessage()
+        Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"V1", "Cash", 100}, {"V1", "Acme", -100})
+        Dim res = ResultGrid(New List(Of String))
+        a.Press("Mnu_ECE_FilterAndExtract",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SelectFldToFilter"), "Ledger")
+                    AddIn.Ctl(Of ListBox)(f, "Lst_SelectEnterValue").Items.Add("Zeta")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExactMatch").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectCommonFlds"), "Voucher")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, res, res, res)
+        Assert.Equal({"No Records meet the set Criteria"}, a.Messages.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_ECE_FilterAndExtract_AddsADateAfterAPastedBlank()
         Dim a As New AddIn({"Voucher", "Ledger", "Dated"}, {"V1", "Cash", #1/5/2024#}, {"V2", "Acme", #2/5/2024#})
         Dim items As New List(Of String)
