@@ -47,7 +47,7 @@ Public Class Frm_FixDates
                     End If
                 Next
             Else
-                For i = 0 To gCFAllFields.Count - 1
+                For i = 0 To gCFOrderFields.Count - 1
 
                     If gCFDate.Contains(gCFOrderFields(i)) Or gCFNum.Contains(gCFOrderFields(i)) Or gCFMoney.Contains(gCFOrderFields(i)) Or gCFStr.Contains(gCFOrderFields(i)) Then
                         Cbo_Date.Items.Add(gCFOrderFields(i))
@@ -112,9 +112,8 @@ Public Class Frm_FixDates
             ' describes digits. Example: 1-Jan-2020 becomes 43831, which gives the mask NNNNN.
             If gCFDate.Contains(Cbo_Date.SelectedItem.ToString()) = True Then
 
-                ' The column is SelectedIndex + 1. That is the sheet column only when every field
-                ' was added to the list in sheet order.
-                Dim dateTime1 As Date = Globals.ThisAddIn.Application.ActiveSheet.Cells(2, Cbo_Date.SelectedIndex + 1).Value()
+                ' The column is the one Match found for the header above.
+                Dim dateTime1 As Date = Globals.ThisAddIn.Application.ActiveSheet.Cells(2, ColvalueFldName).Value()
 
                 Dim ToOADate As Integer = dateTime1.ToOADate
                 CheckFieldValue = CStr(ToOADate)
@@ -162,7 +161,7 @@ Public Class Frm_FixDates
                 ' The mask and example are shown only when this value is as long as the longest
                 ' value in the column. Otherwise the mask stays empty, LengthOfMask becomes 0, and
                 ' every position entered is flagged as beyond the mask length.
-                If getLengthOFString(Cbo_Date.SelectedIndex + 1) = hi.Length Then
+                If getLengthOFString(CInt(ColvalueFldName)) = hi.Length Then
                     txt_DateMask.Text = hi
                     lbl_ExampleInput.Text = FieldValue
 
@@ -350,7 +349,11 @@ Public Class Frm_FixDates
             datePattern = System.Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern
             ' This is used as the last row index, which holds when the used range starts in row 1.
             Dim TotalRow As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
-            Dim FieldName As String = Cbo_Date.SelectedItem.ToString()
+            Dim FieldName As String = Convert.ToString(Cbo_Date.SelectedItem)
+            If FieldName = "" Then
+                MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
 
             Dim FieldPostion As Integer = 0
             ' The last matching field wins, and FieldPostion stays 0 when the name is not in
@@ -374,15 +377,10 @@ Public Class Frm_FixDates
             End If
 
             If rb_UnrecognisedFormat.Checked = True Or Rb_MSPFormat.Checked = True Then
-                If Cbo_Date.SelectedItem.ToString() = "" Then
-                    MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                ' Index 0 is the "Select Date Format" placeholder.
+                If Me.cb_DateFormat.SelectedIndex = 0 Then
+                    MessageBox.Show("Select the Date format to display.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
-                Else
-                    ' Index 0 is the "Select Date Format" placeholder.
-                    If Me.cb_DateFormat.SelectedIndex = 0 Then
-                        MessageBox.Show("Select the Date format to display.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                        Exit Sub
-                    End If
                 End If
             End If
             If (rb_UnrecognisedFormat.Checked = True) Then
@@ -396,20 +394,8 @@ Public Class Frm_FixDates
             If Rb_FixDate.Checked = True Then
                 'Fetching the FIRST date of the column selected by the user
                 Try
-                    Try
-                        Globals.ThisAddIn.Application.ActiveSheet.Columns(FieldPostion).Select()
-                        ' Dots become slashes in the whole source column so DATEVALUE can read
-                        ' values such as 12.01.2021. The header cell in row 1 is part of the
-                        ' replaced range.
-                        Globals.ThisAddIn.Application.Selection.Replace(What:=".", Replacement:="/", LookAt:=Excel.XlLookAt.xlPart, _
-                          SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, _
-                          ReplaceFormat:=False)
-                        Globals.ThisAddIn.Application.Cells(1, 1).select()
-                    Catch ex As Exception
-
-                    End Try
-
-
+                    ' The formulas below read dots as slashes, so DATEVALUE can read values such as
+                    ' 12.01.2021 while the source column itself is left as it is.
                     If Rb_AddNewColumn.Checked = True Then
 
                         Dim GetFieldName As String = Nothing
@@ -441,7 +427,7 @@ Public Class Frm_FixDates
                             ' Blank source cells stay blank. DATEVALUE yields #VALUE! for text
                             ' Excel cannot read as a date, and the #VALUE! search below relies on
                             ' that.
-                            Globals.ThisAddIn.Application.ActiveSheet.Range(GetFieldName & "2").FormulaR1C1 = "=IF(RC[-" & SPE & "]<>"""",DATEVALUE(RC[-" & SPE & "]),"""")"
+                            Globals.ThisAddIn.Application.ActiveSheet.Range(GetFieldName & "2").FormulaR1C1 = "=IF(RC[-" & SPE & "]<>"""",DATEVALUE(SUBSTITUTE(RC[-" & SPE & "],""."",""/"")),"""")"
                             Globals.ThisAddIn.Application.ActiveSheet.Range(GetFieldName & "2").Select()
                             Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(GetFieldName & "2:" & GetFieldName & TotalRow & ""), Type:=Excel.XlAutoFillType.xlFillDefault)
                             Globals.ThisAddIn.Application.ActiveSheet.Range(GetFieldName & "2:" & GetFieldName & TotalRow & "").Select()
@@ -451,18 +437,6 @@ Public Class Frm_FixDates
                             Globals.ThisAddIn.Application.ActiveSheet.Range(GetFieldName & "2").Select()
                             Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
                             Globals.ThisAddIn.Application.CutCopyMode = False
-                        Catch ex As Exception
-
-                        End Try
-
-                        Try
-                            Globals.ThisAddIn.Application.ActiveSheet.Columns(FieldPostion).Select()
-                            ' The dots go back into the source column once the converted values
-                            ' have been pasted into the new column.
-                            Globals.ThisAddIn.Application.Selection.Replace(What:="/", Replacement:=".", LookAt:=Excel.XlLookAt.xlPart, _
-                              SearchOrder:=Excel.XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, _
-                              ReplaceFormat:=False)
-                            Globals.ThisAddIn.Application.Cells(1, 1).select()
                         Catch ex As Exception
 
                         End Try
@@ -486,10 +460,8 @@ Public Class Frm_FixDates
                LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:= _
                False, SearchFormat:=False).Activate()
                             Globals.ThisAddIn.Application.DisplayAlerts = False
-                            ' This deletes column gCFOrderFields.Count + 1, which is the column
-                            ' written at totalColumns + 1 only when the field list covers every
-                            ' used column.
-                            Globals.ThisAddIn.Application.Cells(1, gCFOrderFields.Count + 1).EntireColumn.Delete()
+                            ' This deletes the new column written at totalColumns + 1.
+                            Globals.ThisAddIn.Application.Cells(1, totalColumns + 1).EntireColumn.Delete()
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                             EndPrb()
                             MessageBox.Show("Please use Custom Format option to fix the date", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -528,14 +500,23 @@ Public Class Frm_FixDates
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ValueCagedFieldName & "2").Select()
                             ' The helper column sits directly right of the source, so RC[-1] is
                             ' the source cell on the same row.
-                            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC[-1]<>"""",DATEVALUE(RC[-1]),"""")"
+                            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=IF(RC[-1]<>"""",DATEVALUE(SUBSTITUTE(RC[-1],""."",""/"")),"""")"
 
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ValueCagedFieldName & "2").Select()
                             Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(ValueCagedFieldName & "2:" & ValueCagedFieldName & TotalRow & ""), Type:=Excel.XlAutoFillType.xlFillDefault)
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ValueCagedFieldName & "2:" & ValueCagedFieldName & TotalRow & "").Select()
                             ' Values are pasted back over the source from row 2 down, replacing
                             ' the original text. The helper column is deleted afterwards, so the
-                            ' columns shift back.
+                            ' columns shift back. A failed DATEVALUE ends the job first, with the source
+                            ' column untouched.
+                            If Globals.ThisAddIn.Application.WorksheetFunction.CountIf(Globals.ThisAddIn.Application.Selection, "#VALUE!") > 0 Then
+                                Globals.ThisAddIn.Application.ActiveSheet.Columns(ValueCagedFieldName & ":" & ValueCagedFieldName & "").Delete()
+                                Globals.ThisAddIn.Application.Cells(1, 1).Select()
+                                EndPrb()
+                                MessageBox.Show("Please use Custom Format option to fix the date", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Me.Cbo_Date.SelectedIndex = 0
+                                Exit Sub
+                            End If
                             Globals.ThisAddIn.Application.Selection.Copy()
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(2, FieldPostion).Select()
                             Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
@@ -563,9 +544,8 @@ Public Class Frm_FixDates
 
                         Globals.ThisAddIn.Application.Columns(FieldPostion).EntireColumn.Select()
                         ' This uses the same Find-then-Activate test as the add-new-column branch,
-                        ' so a throw here means no #VALUE! was found. When one is found, the
-                        ' converted values have already been pasted over the source column and
-                        ' stay there; only the message is shown.
+                        ' so a throw here means no #VALUE! was found. When one is found, only the
+                        ' message is shown.
                         Try
                             Globals.ThisAddIn.Application.Selection.Find(What:="#VALUE!", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, _
                   LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:= _
