@@ -25,7 +25,7 @@ Public Class Frm_FormattingCharacters
         "AS " & vbCrLf & _
         "BEGIN" & vbCrLf & _
         "--declare @testString varchar(100)," & vbCrLf & _
-        "DECLARE @NEWSTRING VARCHAR(100) " & vbCrLf & _
+        "DECLARE @NEWSTRING VARCHAR(300) " & vbCrLf & _
         "-- set @teststring = '@abc?example(test)'" & vbCrLf & _
         "SET @NEWSTRING = @INPUT_STRING ; " & vbCrLf & _
         "With SPECIAL_CHARACTER as" & vbCrLf & _
@@ -64,7 +64,7 @@ Public Class Frm_FormattingCharacters
             "AS " & vbCrLf & _
             "BEGIN" & vbCrLf & _
             "--declare @testString varchar(100)," & vbCrLf & _
-            "DECLARE @NEWSTRING VARCHAR(100) " & vbCrLf & _
+            "DECLARE @NEWSTRING VARCHAR(300) " & vbCrLf & _
             "-- set @teststring = '@abc?example(test)'" & vbCrLf & _
             "SET @NEWSTRING = @INPUT_STRING ; " & vbCrLf & _
             "With SPECIAL_CHARACTER as " & vbCrLf & _
@@ -395,7 +395,8 @@ Public Class Frm_FormattingCharacters
 
                         Dim FldColName As String = Globals.ThisAddIn.Application.Selection.Address
                         FldColName = REMOVEALPHA(FldColName)
-                        ' FldNO stays 0 unless FldColName is one of the single letters A to Z.
+                        ' The single letters A to Z are mapped here. Any wider column is read from
+                        ' the sheet after the chain.
                         Dim FldNO As Integer = 0
                         If FldColName = "A" Then
                             FldNO = 1
@@ -450,6 +451,7 @@ Public Class Frm_FormattingCharacters
                         ElseIf FldColName = "Z" Then
                             FldNO = 26
                         End If
+                        If FldNO = 0 Then FldNO = Globals.ThisAddIn.Application.ActiveSheet.Range(FldColName & "1").Column
                         Globals.ThisAddIn.Application.ActiveSheet.Range(FldColName & "1").Select()
                         ' Calling AutoFilter with no arguments toggles filter arrows on the region
                         ' around the selected cell.
@@ -509,12 +511,12 @@ Public Class Frm_FormattingCharacters
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Exit Sub
+                                GoTo CleanUp
                             End If
                         Else
                             EndProgressBar()
                             MessageBox.Show("Error in Result Binding" & vbCrLf & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
+                            GoTo CleanUp
                         End If
                         EndProgressBar()
 
@@ -524,9 +526,10 @@ Public Class Frm_FormattingCharacters
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
+CleanUp:
             EndPrb()
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
             Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -922,8 +925,10 @@ RestoreAlerts:
                             Else
                                 EndProgressBar()
                                 MessageBox.Show("Error in Result Binding" & vbCrLf & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Exit Sub
+                                .Dispose()
+                                GoTo HH
                             End If
+                            .Dispose()
                         End With
                     End If
 
