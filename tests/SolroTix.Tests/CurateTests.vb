@@ -785,4 +785,20 @@ Public Class CurateTests
         Assert.Equal({"Please use Custom Format option to fix the date"}, a.Messages)
         Assert.Null(a.Sheet.Cells(1, 4).Value)
     End Sub
+
+    ''' <summary>Dots are read as slashes for the new column; the source column keeps its dots and its slashes.</summary>
+    <Fact>
+    Public Sub Mnu_FixDate_DottedDates_LeavesTheSourceColumnAsItWas()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", "'12.01.2021", 100}, {"Bolt", "'03/07/2024", 50})
+        a.Press("Mnu_FixDate", OnForm("Frm_FixDates",
+                                      Sub(f)
+                                          AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").SelectedItem = "Booked"
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub))
+        Assert.Equal({"12.01.2021", "03/07/2024"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
+        Assert.Empty(a.Messages)
+        Assert.Equal(#2021-12-01#, Date.FromOADate(CDbl(a.Sheet.Cells(2, 4).Value2)))
+        Assert.Equal(#2024-03-07#, Date.FromOADate(CDbl(a.Sheet.Cells(3, 4).Value2)))
+    End Sub
 End Class
