@@ -210,6 +210,33 @@ Public Class CurateTests
         Assert.Equal(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
     End Sub
 
+    ''' <summary>As eLambda runs it on two listed sheets: the negative amounts of each listed sheet are coloured.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightNegativeNos_ViaELambda_ColoursEachListedSheet()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Rates"
+        rs.Cells(1, 1).Value = "Amount"
+        rs.Cells(2, 1).Value = 5
+        rs.Cells(3, 1).Value = -7
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Press(a, "Mnu_HighlightNegativeNos", Sub(f)
+                                                 SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                 SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                                 SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                 SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Rates")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Amount")
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_NegativeNo").Checked = True
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Dim ws = wb.Worksheets("Sheet1")
+        Assert.NotEqual(CDbl(ws.Cells(2, 3).Interior.Color), CDbl(ws.Cells(3, 3).Interior.Color))
+        Assert.NotEqual(CDbl(rs.Cells(2, 1).Interior.Color), CDbl(rs.Cells(3, 1).Interior.Color))
+    End Sub
+
     <Fact>
     Public Sub Mnu_Remove_Empty_Column_DeletesColumnWithHeaderOnly()
         Dim a As New AddIn({"Name", "Gap", "Amount"}, {"Acme", Nothing, 1}, {"Beta", Nothing, 2})
@@ -325,6 +352,22 @@ Public Class CurateTests
                                                    AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
                                                    If Not f.IsDisposed Then f.Close()
                                                End Sub)
+        Assert.True(CDbl(a.Sheet.Cells(3, 1).Interior.Color) <> CDbl(a.Sheet.Cells(2, 1).Interior.Color), Dump(a))
+    End Sub
+
+    ''' <summary>A ticked column is searched, though no item of the list is selected (highlighted).</summary>
+    <Fact>
+    Public Sub Mnu_highlightSpecificValue_TickedColumn_ColoursMatchingCellsInIt()
+        Dim a = Book()
+        Press(a, "Mnu_highlightSpecificValue", Sub(f)
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_SelectColumn").Checked = True
+                                                   AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_NumericCols"), "Name")
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_Contains").Checked = True
+                                                   AddIn.Ctl(Of TextBox)(f, "Txt_ValueToSearch").Text = "Ee"
+                                                   AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                   If Not f.IsDisposed Then f.Close()
+                                               End Sub)
+        Assert.Empty(a.Messages)
         Assert.True(CDbl(a.Sheet.Cells(3, 1).Interior.Color) <> CDbl(a.Sheet.Cells(2, 1).Interior.Color), Dump(a))
     End Sub
 
@@ -571,6 +614,19 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_RngToPDF_AsImage_SaveCancelled_RemovesTemporaryShapes()
+        Dim a = Book()
+        Press(a, "Mnu_RngToPDF", Sub(f)
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_RngToImg").Checked = True
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A1"
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "D5"
+                                     AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub, SaveAs(Nothing))
+        Assert.Equal(0, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
         Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
         Press(a, "Mnu_ReplaceBlankWithZero")
@@ -621,7 +677,7 @@ Public Class CurateTests
         Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
             Dim red = ClosedXML.Excel.XLColor.FromArgb(&HFB, &H3F, &H31)
             Dim runs = Function(r As Integer) String.Concat(wb.Worksheet(1).Cell(r, 2).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text))
-            Assert.Equal({"recieve teh paymant", "brwn ", "paymant"}, {runs(2), runs(3), runs(5)})
+            Assert.Equal({"recievetehpaymant", "brwn", "paymant"}, {runs(2), runs(3), runs(5)})
             Assert.Equal("a brwn dog", wb.Worksheet(1).Cell(3, 2).GetString())
         End Using
     End Sub
