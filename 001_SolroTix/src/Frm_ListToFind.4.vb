@@ -11,16 +11,6 @@ Partial Public Class Frm_ListToFind
         If eLambda_Status = "True" Then
             eLambda_ListToFind_Function()
         Else
-            Try
-                ' When an edited saved template is being run, its stored row is removed first.
-                ' Failures in that step are ignored and do not stop the query.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Call Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
-
 
             ErrorProvider1.Clear()
             ' The summary loops append to gReSecFld and gRePeriodType with "&". This reset must
@@ -699,6 +689,17 @@ Partial Public Class Frm_ListToFind
                         End If
                     End If
                 End If
+
+                Try
+                    ' When an edited saved template is being run, its stored row is removed once
+                    ' the input checks above pass. Failures in that step are ignored and do not stop
+                    ' the query.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Call Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
 
                 ' gREQryStr keeps the runnable query. gReintFld is a copy of the query with every
                 ' single quote doubled, so it can be embedded inside a single-quoted literal.

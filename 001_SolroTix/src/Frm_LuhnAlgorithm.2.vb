@@ -28,17 +28,6 @@ Partial Public Class Frm_LuhnAlgorithm
             eLambda_LuhnAlgorithm_Function()
         Else
 
-            Try
-                ' When a saved template is being updated, it is marked modified and its
-                ' selected row is deleted before the check runs. A failure here is ignored, so
-                ' the check still goes on.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
-
             Dim l_gReFirstFldCol As Integer
             Dim lRow As Integer
             Dim lCol As Integer
@@ -115,6 +104,17 @@ Partial Public Class Frm_LuhnAlgorithm
                     Exit Sub
                 End If
             End If
+
+            Try
+                ' When a saved template is being updated, it is marked modified and its
+                ' selected row is deleted before the check runs. A failure here is ignored, so
+                ' the check still goes on.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
 
             Try
                 If Rb_SingleCol.Checked = True Then

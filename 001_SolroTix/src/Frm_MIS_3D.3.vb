@@ -23,19 +23,6 @@ Partial Public Class Frm_MIS_3D
             Exit Sub
         End If
 
-        Try
-            ' When a saved template is being updated, its selected row is deleted here. This
-            ' happens before the field checks below, so it still happens if one of them then
-            ' exits.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
-
         ' Option Compare Text makes these placeholder comparisons case-insensitive.
         If Cbo_PrimaryFld.SelectedItem = "--Select Primary Field--" Then
             MessageBox.Show("Please Select Primary Field to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -92,6 +79,17 @@ Partial Public Class Frm_MIS_3D
                     MessageBox.Show("Please Enter No. of Days", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
+            End If
+        Catch ex As Exception
+
+        End Try
+
+        Try
+            ' When a saved template is being updated, its selected row is deleted here. This
+            ' happens after the field checks above, so it is kept if one of them exits.
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
             End If
         Catch ex As Exception
 

@@ -20,15 +20,6 @@ Partial Public Class Frm_MVF
 
             End Try
 
-            Try
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
-
             EmptyGlobalVariables()
             ErrorProvider1.Clear()
             ShtName.Clear()
@@ -145,6 +136,14 @@ Partial Public Class Frm_MVF
                         Exit Sub
                     End If
 
+                Catch ex As Exception
+
+                End Try
+                Try
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
                 Catch ex As Exception
 
                 End Try

@@ -30,17 +30,6 @@ Partial Public Class Frm_MonthlyAnalysis
             Exit Sub
         End If
 
-        Try
-            ' When a saved template is being updated, its selected row is removed and it is marked
-            ' as modified. Any failure is ignored so the analysis still runs.
-            If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                GlobalVariable1.SavedTemplate_ModifiedStatus = "True" ' Added on 090819 to know if the Saved Template is Modified and Saved AS
-                GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Alerts and screen updating stay off while sheets are built and copied, and they are
         ' turned back on at 385 or 410.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -234,6 +223,17 @@ Partial Public Class Frm_MonthlyAnalysis
                             End If
                         End If
                     Next
+
+                    Try
+                        ' When a saved template is being updated, its selected row is removed and it is marked
+                        ' as modified. Any failure is ignored so the analysis still runs.
+                        If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                            GlobalVariable1.SavedTemplate_ModifiedStatus = "True" ' Added on 090819 to know if the Saved Template is Modified and Saved AS
+                            GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+
+                    End Try
 
                     ' The four branches cover All or Range, each with or without a condition.
                     ' Every WHERE clause starts with a space because it is appended straight after

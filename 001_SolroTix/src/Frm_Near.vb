@@ -41,17 +41,6 @@ Public Class Frm_Near
         End Try
     End Sub
     Private Sub btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles btn_OK.Click
-        Try
-            ' When a saved template step is being updated, its row is deleted first and the
-            ' template is flagged modified. Any failure here is ignored and the run continues.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-
-        Catch ex As Exception
-
-        End Try
         ' The checks and writes below happen only when Svr_sCAAT_Active is False.
         If Svr_sCAAT_Active = False Then
             EmptyGlobalVariables()
@@ -68,6 +57,18 @@ Public Class Frm_Near
                         Exit Sub
                     End If
                 End If
+            Catch ex As Exception
+
+            End Try
+            Try
+                ' When a saved template step is being updated, its row is deleted once the check
+                ' above passes, and the template is flagged modified. Any failure here is ignored
+                ' and the run continues.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+
             Catch ex As Exception
 
             End Try

@@ -11,14 +11,6 @@ Partial Public Class Frm_NumberAnalysis
         If eLambda_Status = "True" Then
             eLambda_QueryNumeric_Function()
         Else
-            Try
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
             With Globals.ThisAddIn
                 .Application.DisplayAlerts = False
                 .Application.ScreenUpdating = False
@@ -196,6 +188,14 @@ Partial Public Class Frm_NumberAnalysis
                 End If
             End If
 
+            Try
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
 
             If OptAll.Checked = True And Trim(txtCondition.Text) = Nothing Then
 

@@ -61,17 +61,6 @@ Public Class Frm_NumberChecker
             eLambda_VerifyNumber_Function()
             Exit Sub
         End If
-        Try
-            ' When a saved template is being updated, it is marked modified and its selected row
-            ' removed before the rerun; failures here are ignored.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-
-            End If
-        Catch ex As Exception
-
-        End Try
         EmptyGlobalVariables()
         StartPrB()
         Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -92,6 +81,17 @@ Public Class Frm_NumberChecker
             MessageBox.Show("Select any one option ", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
 
+            Try
+                ' When a saved template is being updated, it is marked modified and its selected row
+                ' removed before the rerun; failures here are ignored.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+
+                End If
+            Catch ex As Exception
+
+            End Try
 
             ' Both checks run only when Svr_sCAAT_Active is False.
             If Svr_sCAAT_Active = False Then

@@ -18,17 +18,6 @@ Partial Public Class Frm_NumericAnalysis
         Else
             Dim dgRowCount As Integer
             Dim dgcount As Integer
-            ''TO delete Template.
-            Try
-                ' When an existing saved template is being updated, its selected row is deleted
-                ' first and the template is marked as modified. Failures here are ignored.
-                If (SavedTemplate_UpdateStatus = "True") Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
 
             ' Shared result variables are reset before any validation, so an early exit leaves
             ' them empty.
@@ -189,6 +178,18 @@ Partial Public Class Frm_NumericAnalysis
                             End If
                         End If
                     Next
+                    ''TO delete Template.
+                    Try
+                        ' When an existing saved template is being updated, its selected row is deleted
+                        ' once the checks above pass, and the template is marked as modified. Failures
+                        ' here are ignored.
+                        If (SavedTemplate_UpdateStatus = "True") Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+
+                    End Try
                     AddGroupByFieldsPost(lstGrpSelFlds)
 
                     Try

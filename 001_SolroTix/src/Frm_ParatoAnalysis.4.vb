@@ -20,15 +20,6 @@ Partial Public Class Frm_ParatoAnalysis
 
             End Try
 
-            Try
-                If (SavedTemplate_UpdateStatus = "True") Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
-
             EmptyGlobalVariables()
             StartPrB()
             gReCondtoDisp = Nothing
@@ -115,6 +106,15 @@ Partial Public Class Frm_ParatoAnalysis
                         MessageBox.Show("Please select summary column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
+                End If
+            Catch ex As Exception
+
+            End Try
+
+            Try
+                If (SavedTemplate_UpdateStatus = "True") Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
                 End If
             Catch ex As Exception
 

@@ -23,17 +23,6 @@ Partial Public Class Frm_Pattern
             Exit Sub
         End If
 
-        Try
-            ' Editing a saved template marks it modified and removes its selected row before the
-            ' new run. Any failure there is ignored and the run continues.
-            If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Alerts and screen updating stay off for the whole run. The exits in the trendline and
         ' worksheet paths turn both back on themselves, because Exit Sub skips the restore at the
         ' end of the method.
@@ -182,6 +171,16 @@ Partial Public Class Frm_Pattern
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
+                End If
+            Catch ex As Exception
+
+            End Try
+            Try
+                ' Editing a saved template marks it modified and removes its selected row before the
+                ' new run. Any failure there is ignored and the run continues.
+                If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                    GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                    GlobalVariable1.Delete_SavedTemplate_SelectedRow()
                 End If
             Catch ex As Exception
 

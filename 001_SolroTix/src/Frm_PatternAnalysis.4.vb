@@ -63,18 +63,6 @@ Partial Public Class Frm_PatternAnalysis
 
         End Try
 
-        'Change 60 - Task ID 1696
-        Try
-            ' When a saved template is being updated, it is flagged as modified and its selected
-            ' row is deleted before the new run.
-            If SavedTemplate_UpdateStatus = "True" Then
-                GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Globals and the four band DataSets are reset on every run so results and conditions from
         ' a previous run cannot carry into this one.
         EmptyGlobalVariables()
@@ -289,6 +277,17 @@ Partial Public Class Frm_PatternAnalysis
 
         End Try
 
+        'Change 60 - Task ID 1696
+        Try
+            ' When a saved template is being updated, it is flagged as modified and its selected
+            ' row is deleted before the new run.
+            If SavedTemplate_UpdateStatus = "True" Then
+                GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
+            End If
+        Catch ex As Exception
+
+        End Try
 
         ' The condition text is placed after " WHERE " exactly as typed. It must therefore already
         ' be a valid filter for the query it is appended to.

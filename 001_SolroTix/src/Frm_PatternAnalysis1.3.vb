@@ -27,17 +27,6 @@ Partial Public Class Frm_PatternAnalysis1
         If GlobalVariable1.eLambda_Status = "True" Then
             eLambda_Classifier_Quadrant_Function()
         Else
-            Try
-                ' When a saved template is being updated, it is marked as modified and its
-                ' selected row is removed before the new run is set up.
-                If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                    GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                    GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-
-                End If
-            Catch ex As Exception
-            End Try
-
             ' Screen updating and alerts stay off for the rest of the run. They are switched back
             ' on only on the exit paths that restore them explicitly.
             Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -155,6 +144,16 @@ Partial Public Class Frm_PatternAnalysis1
                 End If
             Catch ex As Exception
 
+            End Try
+            Try
+                ' When a saved template is being updated, it is marked as modified and its
+                ' selected row is removed before the new run is set up.
+                If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                    GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                    GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+
+                End If
+            Catch ex As Exception
             End Try
             Dim Fielddescn As Integer = 0
             Dim SummaryFieldDescn As Integer = 0

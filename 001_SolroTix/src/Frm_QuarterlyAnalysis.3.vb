@@ -20,17 +20,6 @@ Partial Public Class Frm_QuarterlyAnalysis
             Exit Sub
         End If
 
-        Try
-            ' Marks the saved template as modified and deletes its selected row. Any failure is
-            ' ignored, so the analysis still runs.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Call GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Alerts and repainting stay off for the run. They are turned back on after an Excel
         ' export and at the end of the handler.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -205,6 +194,17 @@ Partial Public Class Frm_QuarterlyAnalysis
                         End If
                     End If
                 Next
+
+                Try
+                    ' Marks the saved template as modified and deletes its selected row. Any failure is
+                    ' ignored, so the analysis still runs.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Call GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
 
                 ' There are four cases: All or Range, each with or without a typed condition.
                 ' gReCondtoDisp keeps only the user's condition, while gReActualcond holds the
