@@ -32,15 +32,6 @@ Partial Public Class Frm_ABCAnalysis
             Catch ex As Exception
             End Try
 
-            Try
-                ' When a saved template is being updated, it is marked modified and its selected
-                ' row is deleted before the new run. Failures here are ignored.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
             ' Earlier results and the condition are cleared so that nothing from a previous run
             ' reaches this one. The three per-class result sets are recreated empty.
             EmptyGlobalVariables()
@@ -195,6 +186,15 @@ Partial Public Class Frm_ABCAnalysis
                 End If
 
             Catch
+            End Try
+            Try
+                ' When a saved template is being updated, it is marked modified and its selected
+                ' row is deleted before the new run. Failures here are ignored.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
             End Try
 
             ' An empty condition box counts as Nothing. Text that is entered is put verbatim after

@@ -26,16 +26,6 @@ Partial Public Class Frm_AgingAnalysis
         End If
 
         Dim dglin As Integer
-        Try
-            ' When an update of a saved template is running, the selected template row is removed
-            ' first. Any failure there is swallowed so that it never blocks the analysis.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
         ' The shared globals are reset before being refilled, so values from an earlier run cannot
         ' leak into this one.
         EmptyGlobalVariables()
@@ -167,6 +157,17 @@ Partial Public Class Frm_AgingAnalysis
                     End If
                 End If
             Next
+            Try
+                ' When an update of a saved template is running, the selected template row is removed
+                ' once the checks above have passed. Any failure there is swallowed so that it never
+                ' blocks the analysis.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
             ' The display condition keeps the user's text, while the actual condition adds the
             ' WHERE clause and, for a range, the sc_no bounds. For example, "Amount > 0" with
             ' range 1 to 100 gives " WHERE Amount > 0 AND  sc_no BETWEEN 1 AND 100". The text

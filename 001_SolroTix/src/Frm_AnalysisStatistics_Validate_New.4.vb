@@ -16,18 +16,6 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
         If eLambda_Status = "True" Then
             eLambda_ColumnStatistics_Function()
         Else
-            Try
-                ' When a saved template is being updated, it is flagged as modified and its
-                ' selected row is deleted before the globals are emptied. Any failure here is
-                ' ignored and the handler carries on.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
-
             ''Call the global variable empty the values
             EmptyGlobalVariables()
 
@@ -126,6 +114,17 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
                     MessageBox.Show("Select the fields to find statistics", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
+                Try
+                    ' When a saved template is being updated, it is flagged as modified and its
+                    ' selected row is deleted once at least one field is selected. Any failure here
+                    ' is ignored and the handler carries on.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 ' The progress bar starts only after at least one field is known to be selected.
                 ' Nothing in this handler stops it.
                 STartProgressBar()

@@ -20,15 +20,6 @@ Partial Public Class Frm_Analysis_Pattern
             eLambda_Classifier_Pattern_Function()
             Exit Sub
         End If
-        Try
-            ' When a saved template is being updated, its selected row is deleted first. Any
-            ' failure there is ignored.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
         ' Alerts and screen updating stay off from here until the restore at the end or on an exit
         ' that restores them.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -201,6 +192,15 @@ Partial Public Class Frm_Analysis_Pattern
                 End If
 
 
+            Catch ex As Exception
+            End Try
+            Try
+                ' When a saved template is being updated, its selected row is deleted once the
+                ' checks above have passed. Any failure there is ignored.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
             Catch ex As Exception
             End Try
 

@@ -136,14 +136,6 @@ Public Class Frm_AnalyticalReview
         If eLambda_Status = "True" Then
             eLambda_AnalyticalReview_Function()
         Else
-            Try
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
             ' Clears earlier run state before the gRe* globals are filled from this form.
             EmptyGlobalVariables()
             Try
@@ -183,6 +175,14 @@ Public Class Frm_AnalyticalReview
                         End If
                     End If
                 End If
+                Try
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 rechkFunc = Nothing
                 FirstFld = cmb_LatestValues.SelectedItem.ToString
                 SecFld = cmb_ComparitiveValues.SelectedItem.ToString

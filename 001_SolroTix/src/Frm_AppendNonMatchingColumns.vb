@@ -198,15 +198,6 @@ Public Class Frm_AppendNonMatchingColumns
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
     Private Sub btn_Ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Ok.Click
-        Try
-            ' When a saved template is being updated, its selected row is removed before any
-            ' option is logged below.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
         ' The source workbook name is kept here because the Copy in the new-workbook step makes
         ' the copy the active workbook. Cp is the only way back to the original afterwards.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
@@ -219,6 +210,15 @@ Public Class Frm_AppendNonMatchingColumns
                 MessageBox.Show("Please select the secondary file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' When a saved template is being updated, its selected row is removed before any
+                ' option is logged below.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
             Dim NonMatchingColsPrimary As New List(Of String)
             Dim NonMatchingColsSecondary As New List(Of String)
             Ary_UnMatchedColumn.Add(cb_PrimaryFile.SelectedItem.ToString())

@@ -13,17 +13,6 @@ Partial Public Class Frm_BackDatedTrans
             eLambda_BackdatedEntires_Function()
             Exit Sub
         End If
-        Try
-            ' When an existing saved template is being edited, its row is removed first so it can
-            ' be recorded again. Any failure here is ignored so validation still runs.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-
-        Catch ex As Exception
-
-        End Try
         If rb_SelectWorkbook.Checked = True And txt_WorkbookPath.Text = "" Then
             MessageBox.Show("Please select the workbook.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -57,6 +46,18 @@ Partial Public Class Frm_BackDatedTrans
             MessageBox.Show("Please select the field for which the gap has to be found.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        Try
+            ' When an existing saved template is being edited, its row is removed once the checks
+            ' above have passed, so it can be recorded again. Any failure here is ignored so the
+            ' run still goes ahead.
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
+            End If
+
+        Catch ex As Exception
+
+        End Try
         Try
             ' Alerts and screen updating stay off until the end of the routine, and the Catch
             ' block turns them back on if any step fails.

@@ -94,22 +94,22 @@ Public Class Frm_BlankwithInvisibleSpace
             Exit Sub
         End If
         Try
-            ' When a saved template is being updated, its selected row is deleted before the run.
-            ' Errors here are swallowed, so the check still proceeds.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Call Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-        Try
             ' With neither option ticked there is nothing to colour, so the run stops before any
             ' Excel state is changed.
             If (Me.Chk_Blank.Checked = False) And (Me.Chk_Spaces.Checked = False) Then
                 System.Windows.Forms.MessageBox.Show("Please select at least one Display Option", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' When a saved template is being updated, its selected row is deleted before the run.
+                ' Errors here are swallowed, so the run still proceeds.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Call Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
             Call STartProgressBar()
             ' Each cell is selected one at a time. Turning off screen updating avoids a redraw per
             ' cell, and turning off alerts suppresses prompts while the sheet is changed.

@@ -17,6 +17,12 @@ Partial Public Class Frm_ByPeriodAnalysis
         End If
 
 
+        HeaderName = CboAgNumFlds.SelectedItem.ToString
+        ' With no periods added, nothing on the workbook is touched.
+        If Ary_AddPeriod.Count = 0 Then
+            MessageBox.Show("Please add same period value.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         Try
             If SavedTemplate_UpdateStatus = "True" Then
                 SavedTemplate_ModifiedStatus = "True"
@@ -27,12 +33,6 @@ Partial Public Class Frm_ByPeriodAnalysis
 
         End Try
 
-        HeaderName = CboAgNumFlds.SelectedItem.ToString
-        ' With no periods added, nothing on the workbook is touched.
-        If Ary_AddPeriod.Count = 0 Then
-            MessageBox.Show("Please add same period value.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Exit Sub
-        End If
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         STartProgressBar()

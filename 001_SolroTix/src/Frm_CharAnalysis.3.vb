@@ -11,14 +11,6 @@ Partial Public Class Frm_CharAnalysis
 		If eLambda_Status = "True" Then
 			eLambda_StratumCharacter_Function()
 		Else
-			Try
-				If SavedTemplate_UpdateStatus = "True" Then
-					SavedTemplate_ModifiedStatus = "True"
-					Delete_SavedTemplate_SelectedRow()
-				End If
-			Catch abc As Exception
-
-			End Try
 			EmptyGlobalVariables()
 			gReActualcond = Nothing
 			Try
@@ -111,6 +103,14 @@ Partial Public Class Frm_CharAnalysis
 								End If
 							End If
 						Next
+						Try
+							If SavedTemplate_UpdateStatus = "True" Then
+								SavedTemplate_ModifiedStatus = "True"
+								Delete_SavedTemplate_SelectedRow()
+							End If
+						Catch abc As Exception
+
+						End Try
 						If OptAll.Checked = True And Trim(txtCondition.Text) = Nothing Then
 							gReCondtoDisp = Nothing
 							gReActualcond = Nothing

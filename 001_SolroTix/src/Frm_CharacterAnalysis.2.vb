@@ -12,17 +12,6 @@ Partial Public Class Frm_CharacterAnalysis
             Exit Sub
         End If
 
-        Try
-            ' When a saved template is being updated, its selected row is removed before the
-            ' rebuild. Any error here is ignored.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ErrorProvider1.Clear()
         If Not Me.chk_BeginsWith.Checked And Not Me.chk_EndsWith.Checked And Not Me.chk_ContainsWith.Checked Then
             System.Windows.Forms.MessageBox.Show("Select at least one option", _
@@ -99,6 +88,17 @@ Partial Public Class Frm_CharacterAnalysis
 
                 End If
 
+            Catch ex As Exception
+
+            End Try
+
+            Try
+                ' When a saved template is being updated, its selected row is removed before the
+                ' rebuild. Any error here is ignored.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
             Catch ex As Exception
 
             End Try

@@ -16,17 +16,6 @@ Partial Public Class Frm_Cluster
             Exit Sub
         Else
 
-            Try
-                ' A saved template being edited is marked modified and its selected row removed.
-                ' Any failure there is swallowed and does not stop the run.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
-
             ' Alerts and screen updating are switched off before validation. They are restored at
             ' the end of the run, on the Excel-sheet return, and before each trendline early
             ' return.
@@ -172,6 +161,17 @@ Partial Public Class Frm_Cluster
 
                     Catch ex As Exception
                     End Try
+                    Try
+                        ' A saved template being edited is marked modified and its selected row removed.
+                        ' Any failure there is swallowed and does not stop the run.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+
+                    End Try
+
                     ' In Visual Basic an empty string compares equal to Nothing, so blank text
                     ' means no filter. Otherwise the text is used as typed after " WHERE "; the
                     ' leading space lets it be appended to a statement.

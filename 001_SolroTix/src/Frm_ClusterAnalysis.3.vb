@@ -19,18 +19,6 @@ Partial Public Class Frm_ClusterAnalysis
             eLambda_Classifier_Cluster_Function()
         Else
 
-            Try
-                ' When a template is being updated, its selected saved row is removed first and
-                ' the template is flagged as modified. Any failure here is ignored, so the run
-                ' still goes ahead.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-
-            Catch ex As Exception
-
-            End Try
             ' Alerts and screen redraw stay off for the whole run. The trendline exits and the
             ' workbook export turn both back on before returning, and the normal path turns them
             ' back on at the end.
@@ -181,6 +169,18 @@ Partial Public Class Frm_ClusterAnalysis
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                             Return
                         End If
+                    Catch ex As Exception
+
+                    End Try
+                    Try
+                        ' When a template is being updated, its selected saved row is removed once the
+                        ' checks above have passed, and the template is flagged as modified. Any
+                        ' failure here is ignored, so the run still goes ahead.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+
                     Catch ex As Exception
 
                     End Try

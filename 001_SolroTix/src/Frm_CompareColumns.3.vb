@@ -21,17 +21,6 @@ Partial Public Class Frm_CompareColumns
             Exit Sub
         End If
 
-        Try
-            ' Editing a saved template first removes its selected row and marks it modified. Any
-            ' failure here is swallowed so the run still goes ahead.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Alerts and screen updating are turned off here. They are turned back on at the end of
         ' the method and in the sheet-export exits.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -72,6 +61,17 @@ Partial Public Class Frm_CompareColumns
                 End If
             End If
         End If
+
+        Try
+            ' Once the checks above pass, editing a saved template removes its selected row and
+            ' marks it modified. Any failure here is swallowed so the run still goes ahead.
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
+            End If
+        Catch ex As Exception
+
+        End Try
 
         ' The source workbook is recorded by name because copying sheets into a new workbook
         ' changes which one is active.
