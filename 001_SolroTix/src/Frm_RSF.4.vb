@@ -23,15 +23,6 @@ Partial Public Class Frm_RSF
             eLambda_RSF_Function()
         Else
             Try
-                ' This marks the saved template as modified and removes its selected row before
-                ' the run. Any error is ignored, so the test still runs.
-                If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                    GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                    GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
-            Try
                 ' If no numeric field is selected, SelectedItem is Nothing and ToString throws.
                 ' The empty Catch then skips the add, and the check below reports the missing
                 ' field.
@@ -41,8 +32,8 @@ Partial Public Class Frm_RSF
             Try
                 GlobalVariable1.EmptyGlobalVariables()
                 ErrorProvider1.Clear()
-                ' This is checked after the template and sampling steps above, so those run even
-                ' when the field is missing. The form stays open for correction.
+                ' This is checked after the sampling step above, so that step runs even when the
+                ' field is missing. The form stays open for correction.
                 If Cbo_NumericField.SelectedItem = Nothing Then
                     ErrorProvider1.SetError(Cbo_NumericField, "Please Select Numeric Field")
                     Exit Sub
@@ -164,6 +155,15 @@ Partial Public Class Frm_RSF
                     End If
                 Catch ex As Exception
 
+                End Try
+                Try
+                    ' This marks the saved template as modified and removes its selected row before
+                    ' the run. Any error is ignored, so the test still runs.
+                    If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                        GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                        GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
                 End Try
 
                 Try

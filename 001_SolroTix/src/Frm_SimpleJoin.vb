@@ -105,16 +105,6 @@ Public Class Frm_SimpleJoin
 
     Private Sub buttonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonOK.Click
 
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
-
         ' Both settings stay off until the end of this handler or until buttonCancel_Click
         ' restores them.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -144,6 +134,15 @@ Public Class Frm_SimpleJoin
             MessageBox.Show("Please select at least one option from the Output Option", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+
+        Try
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
+            End If
+        Catch ex As Exception
+
+        End Try
 
         STartProgressBar()
         Try

@@ -7,17 +7,6 @@ Partial Public Class Frm_Sparklines
     Inherits System.Windows.Forms.Form
 
     Private Sub btn_ok_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_ok.Click
-        Try
-            ' A failure to remove the saved-template row is ignored so that adding sparklines can
-            ' still go ahead.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Both settings are turned back on at the end of the Try and in its Catch.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -26,6 +15,17 @@ Partial Public Class Frm_Sparklines
                 MessageBox.Show("Please select range to add sparklines", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' A failure to remove the saved-template row is ignored so that adding sparklines can
+                ' still go ahead.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
+
             ' Combine errors are swallowed so that sparklines are still added to the selected
             ' range.
             Try

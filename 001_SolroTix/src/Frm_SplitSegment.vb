@@ -42,16 +42,6 @@ Public Class Frm_SplitSegment
             Exit Sub
         End If
 
-        Try
-            ' When a saved template is being updated, its selected row is deleted here. This
-            ' happens before the input checks below run.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
         If Svr_sCAAT_Active = False Then
 
             ErrorProvider1.Clear()
@@ -71,6 +61,16 @@ Public Class Frm_SplitSegment
                 Exit Sub
             Else
             End If 'tb_SegmentValue.Text = Nothing
+            Try
+                ' When a saved template is being updated, its selected row is deleted here. This
+                ' happens after the input checks above have passed.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
 
             Try
                 ' In template mode, the settings are only recorded and the dialog closes; the

@@ -19,17 +19,6 @@ Partial Public Class Frm_StrataAnalysis
         End If
 
         
-        Try
-            ' Errors from deleting the selected saved-template row are swallowed, so the run goes
-            ' on even if that delete fails.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
 
         ' These stay off until the end of this handler. Every Exit Sub below returns before they
         ' are switched back on.
@@ -99,6 +88,17 @@ Partial Public Class Frm_StrataAnalysis
                 Next
                 dtFrom = Nothing
             End If
+
+            Try
+                ' Errors from deleting the selected saved-template row are swallowed, so the run goes
+                ' on even if that delete fails.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
 
             EmptyGlobalVariables()
 

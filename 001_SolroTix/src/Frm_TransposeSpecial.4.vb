@@ -7,13 +7,6 @@ Partial Public Class Frm_TransposeSpecial
 
     Private Sub btn_ok_Click(sender As Object, e As EventArgs) Handles btn_ok.Click
 
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
         ' Alerts and screen updating stay off until the end of this handler, so the sheet edits
         ' below run without prompts or redraws.
         processThread.Show("Arranging Data...Please wait.")
@@ -39,6 +32,13 @@ Partial Public Class Frm_TransposeSpecial
                 Call EndProgressBar()
                 MessageBox.Show("Please select summary column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
+            End If
+        Catch ex As Exception
+        End Try
+        Try
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
             End If
         Catch ex As Exception
         End Try

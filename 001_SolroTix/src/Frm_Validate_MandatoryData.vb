@@ -78,14 +78,6 @@ Public Class Frm_Validate_MandatoryData
             Exit Sub
         End If
 
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
         ' Alerts and screen updating are turned back on at the end of this method and on the
         ' harmonise and binding-error paths.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -131,6 +123,14 @@ Public Class Frm_Validate_MandatoryData
                 SField = SField & QuoteIdentifier(lstSelFldsToDisplay.CheckedItems.Item(RR).ToString) & ","
             Next
             SField = SField.TrimEnd(",")
+
+            Try
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
 
             Dim strAcutalCond As String = Nothing
             If Svr_sCAAT_Active Then

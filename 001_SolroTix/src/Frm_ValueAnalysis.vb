@@ -314,16 +314,6 @@ Public Class Frm_ValueAnalysis
 
     Private Sub Btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
 
-        Try
-            ' Runs before the input checks below, whatever their outcome.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Alerts and screen updating are restored on every exit path below and again at the end.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -374,6 +364,16 @@ Public Class Frm_ValueAnalysis
                     Me.DialogResult = DialogResult.None
                     Exit Sub
                 End If
+                Try
+                    ' Runs after the input checks above have passed.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
+
                 Try
 
                     Dim incrementvalue As String = Nothing

@@ -7,14 +7,6 @@ Partial Public Class Frm_forPivotColumns
     Inherits System.Windows.Forms.Form
 
     Private Sub btn_ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_ok.Click
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Call Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
         ' With Option Compare Text, this check against the placeholder text ignores case.
         If cb_BaseColumn.SelectedItem = "--Select Base Column--" Then
             MessageBox.Show("Please Select Base Column to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -30,6 +22,14 @@ Partial Public Class Frm_forPivotColumns
             MessageBox.Show("Please Select Column to Sparkline", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+
+        Try
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Call Delete_SavedTemplate_SelectedRow()
+            End If
+        Catch ex As Exception
+        End Try
 
         ' Both the success path and the error path fall through to the restore at the end of this
         ' handler.
