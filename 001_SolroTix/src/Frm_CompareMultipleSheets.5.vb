@@ -9,19 +9,6 @@ Partial Public Class Frm_CompareMultipleSheets
     Inherits System.Windows.Forms.Form
 
     Private Sub Btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
-        Try
-
-            ' Marks the saved template as modified and removes its selected row. Any failure here
-            ' is ignored and the comparison still runs.
-            If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-            End If
-
-        Catch ex As Exception
-
-        End Try
-
         ' Alerts and screen updating stay off until the end of this handler. The Exit Sub paths
         ' below return before they are switched back on.
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -101,6 +88,19 @@ Partial Public Class Frm_CompareMultipleSheets
                             End If
                         End If
                     End If
+
+                    Try
+
+                        ' Marks the saved template as modified and removes its selected row. Any failure here
+                        ' is ignored and the comparison still runs.
+                        If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                            GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                            GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+                        End If
+
+                    Catch ex As Exception
+
+                    End Try
 
                     ArryDynamicList.Clear()
                     ' The primary sheet always goes first, with any trailing "$" characters

@@ -10,16 +10,6 @@ Partial Public Class Frm_CompareSheets_Changes
     Inherits System.Windows.Forms.Form
 
     Private Sub OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
-        Try
-            ' When a saved template is being updated, its selected row is deleted and the template
-            ' is flagged as modified. Errors here are ignored so the comparison still runs.
-            If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
         GlobalVariable1.EmptyGlobalVariables()
         Dim ColumnsName As String = Nothing
         Dim ConditionColumnName As String = Nothing
@@ -225,6 +215,16 @@ Partial Public Class Frm_CompareSheets_Changes
                     Me.DialogResult = Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
+                Try
+                    ' When a saved template is being updated, its selected row is deleted and the template
+                    ' is flagged as modified. Errors here are ignored so the comparison still runs.
+                    If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                        GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                        GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 ' Jet names a worksheet table "Name$". Names with a space, a leading digit or
                 ' symbol, or punctuation are wrapped as 'Name$'. For example, "My Sheet" becomes
                 ' 'My Sheet$' and "Sales" becomes Sales$.

@@ -8,16 +8,6 @@ Partial Public Class Frm_Compute4Conditions
     Inherits System.Windows.Forms.Form
 
     Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
-        Try
-            ' When a saved template is being updated, its selected row is removed first. Any error
-            ' here is ignored so the run continues.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
         ' With alerts off, the sheet deletions below run without Excel's confirmation prompt.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -38,6 +28,16 @@ Partial Public Class Frm_Compute4Conditions
                 MessageBox.Show("Please fill the select options.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+
+            Try
+                ' When a saved template is being updated, its selected row is removed once the input
+                ' is checked. Any error here is ignored so the run continues.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
 
             For J As Integer = 0 To lstFldNm1.Count - 1
                 Dim strFieldNm1 As String = Nothing

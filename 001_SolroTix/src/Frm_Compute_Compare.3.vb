@@ -15,17 +15,6 @@ Partial Public Class Frm_Compute_Compare
             Return
         End If
         'eLambda - End
-        Try
-            ' When updating a saved template, the selected template row is deleted first so the
-            ' step can be logged again further down through AddTo_TemplateLog.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
 
         ' Alerts and screen updating are switched back on after the sheet export and at the end of
         ' the method.
@@ -379,6 +368,17 @@ Partial Public Class Frm_Compute_Compare
 
                 End If
 SkipToGroupBy:
+                Try
+                    ' When updating a saved template, the selected template row is deleted first so the
+                    ' step can be logged again further down through AddTo_TemplateLog.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
+
                 AddGroupByFieldsPost(lstGrpSelFlds)
 
                 ' The second call below clears the AL values set here. They are then reloaded from

@@ -28,16 +28,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
         If eLambda_Status = "True" Then
             eLambda_ClassificationQuadrant_Function()
         Else
-            Try
-                ' This runs before any of the checks below. The saved-template row is removed even
-                ' if a later check exits the handler.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
             ' Screen updating and alerts stay off for the whole run. The normal end restores them,
             ' and each trendline error exit restores them itself.
             Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -159,6 +149,16 @@ Partial Public Class Frm_Data_PatternAnalysis1
                     Me.Show()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
+                End If
+            Catch ex As Exception
+
+            End Try
+            Try
+                ' This runs after the checks above, so a check that exits the handler leaves the
+                ' saved-template row in place.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
                 End If
             Catch ex As Exception
 

@@ -14,17 +14,6 @@ Partial Public Class Frm_DateAnalysis
         If eLambda_Status = "True" Then
             eLambda_StratumDate_Function()
         Else
-            Try
-                ' When a saved template is being updated, its selected row is removed and marked
-                ' as modified; any failure there is ignored.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
-
             ' Globals from a previous run are cleared first, so that nothing stale leaks into this
             ' analysis.
             EmptyGlobalVariables()
@@ -179,6 +168,17 @@ Partial Public Class Frm_DateAnalysis
                         End If
                     End If
                 Next
+
+                Try
+                    ' When a saved template is being updated, its selected row is removed and marked
+                    ' as modified; any failure there is ignored.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
 
                 AddGroupByFieldsPost(lstGrpSelFlds)
 

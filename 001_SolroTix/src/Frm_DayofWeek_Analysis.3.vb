@@ -15,16 +15,6 @@ Partial Public Class Frm_DayofWeek_Analysis
         Else
 
 
-            Try
-                ' When a saved template is being updated, it is marked as modified and its
-                ' selected row is removed. A failure here does not stop the run.
-                If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                    GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                    GlobalVariable1.Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
-
             ' Alerts and screen updating stay off while sheets are built. The export path and the
             ' final block switch them back on.
             Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -231,6 +221,16 @@ Partial Public Class Frm_DayofWeek_Analysis
                                 End If
                             End If
                         Next
+
+                        Try
+                            ' When a saved template is being updated, it is marked as modified and its
+                            ' selected row is removed. A failure here does not stop the run.
+                            If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                                GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                                GlobalVariable1.Delete_SavedTemplate_SelectedRow()
+                            End If
+                        Catch ex As Exception
+                        End Try
 
 
                         ' There are four cases: All with or without a condition, and Range with or

@@ -11,13 +11,6 @@ Partial Public Class Frm_ExceptionReport
             eLambda_Exceptions_Function()
             Exit Sub
         End If
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
         EmptyGlobalVariables()
         ErrorProvider1.Clear()
         If rbtn_Value1.Checked Then
@@ -598,6 +591,13 @@ Partial Public Class Frm_ExceptionReport
                 End If
             End If
         End If
+        Try
+            If SavedTemplate_UpdateStatus = "True" Then
+                SavedTemplate_ModifiedStatus = "True"
+                Delete_SavedTemplate_SelectedRow()
+            End If
+        Catch ex As Exception
+        End Try
 
         If rbtn_and1.Checked And rbtn_or2.Checked Then
             If res1 IsNot Nothing AndAlso res1.Contains("and") Then

@@ -195,6 +195,15 @@ Public Class Frm_FormattingCharacters
             Exit Sub
         End If
 
+        If Chk_Identify_Exceptions.Checked Then
+            ' Ticking the box fills the list with this placeholder at index 0 and selects it, so
+            ' SelectedItem is set whenever the box is checked.
+            If Cbo_IdentifyExceptions.SelectedItem.ToString = "--Select Column Name--" Then
+                MessageBox.Show("Please select valid column to Identify Exceptions", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+        End If
+
         Try
             ' When an existing template step is being updated, its row is deleted first and marked
             ' modified, so saving adds the replacement.
@@ -205,15 +214,6 @@ Public Class Frm_FormattingCharacters
         Catch ex As Exception
 
         End Try
-
-        If Chk_Identify_Exceptions.Checked Then
-            ' Ticking the box fills the list with this placeholder at index 0 and selects it, so
-            ' SelectedItem is set whenever the box is checked.
-            If Cbo_IdentifyExceptions.SelectedItem.ToString = "--Select Column Name--" Then
-                MessageBox.Show("Please select valid column to Identify Exceptions", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Exit Sub
-            End If
-        End If
 
         ' All sheet work runs only when Svr_sCAAT_Active is False. Otherwise only the settings at
         ' RestoreAlerts are applied.

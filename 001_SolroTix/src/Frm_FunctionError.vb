@@ -107,15 +107,6 @@ Public Class Frm_FunctionError
             eLambda_Highlights_FunctionError_Function()
             Exit Sub
         End If
-        Try
-            ' When a saved template is being updated, its selected row is removed and the template
-            ' is flagged as modified before the task runs.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
 
         Try
             If Rb_SelectedRange.Checked = True Then
@@ -129,6 +120,15 @@ Public Class Frm_FunctionError
                     Exit Sub
                 End If
             End If
+            Try
+                ' When a saved template is being updated, its selected row is removed and the template
+                ' is flagged as modified before the task runs.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
             STartProgressBar()
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
