@@ -78,8 +78,8 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Try
-                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
-                    ' Walks from column A for as many columns as the used range is wide.
+                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
+                    ' Walks from column A to the last column of the used range.
                     For n = 0 To LastColumn - 1
                         Dim CheckString As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, n + 1).value
                         ' With VB string comparison, Nothing equals "", so both empty cells and
@@ -100,7 +100,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Try
-                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count
+                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.usedrange.Column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.Columns.count - 1
                     For n = 0 To LastColumn - 1
                         Dim CheckString As String = Globals.ThisAddIn.Application.ActiveSheet.cells(1, n + 1).value
                         ' This step runs after header cleaning. A header the regex reduced to ""
@@ -130,7 +130,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                     ' ArrayList.Contains uses Equals, not Option Compare Text. "Amount" and
                     ' "amount" are therefore not treated as duplicates.
                     Dim Arr_Name As New ArrayList
-                    Dim maxCol As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                    Dim maxCol As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                     For index As Long = 1 To maxCol
                         Dim counter As Integer = 1 ' Max show 999 columns here
                         Dim Name As String = Globals.ThisAddIn.Application.ActiveSheet.cells(1, index).Value
@@ -198,7 +198,7 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Try
-                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count ' Get Last Column from Range
+                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 ' Get Last Column from Range
                     Dim Address_UsedRange As String = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.address
                     ' Bottom-up for the same reason as the row loop: deleting a column shifts only
                     ' columns already checked.
@@ -223,7 +223,7 @@ Partial Public Class Frm_HarmoniseWorksheet
 
                 ' Delete column only include first row data
                 Try
-                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count ' Get Last Column from Range
+                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 ' Get Last Column from Range
                     ' A count of 1 means the column has exactly one non-empty cell, in any row.
                     For n = LastColumn To 1 Step -1
                         ' check count if include 1 not blank in first row
@@ -243,14 +243,14 @@ Partial Public Class Frm_HarmoniseWorksheet
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Try
                     ' The workbook is saved only when Chk_WorkbookName is ticked. A failed save is
-                    ' ignored.
+                    ' reported.
                     If Chk_WorkbookName.Checked Then Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Catch ex As Exception
-
+                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 GlobalVariable1.EndPrb()
-                Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ScreenUpdating = False
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             Catch ex As Exception
                 GlobalVariable1.EndPrb()
                 Globals.ThisAddIn.Application.ScreenUpdating = True
