@@ -646,6 +646,33 @@ Public Class CurateTests
         Assert.True("Beta" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
     End Sub
 
+    <Fact>
+    Public Sub Mnu_PurifyExcel_RemoveBlankColumns_KeepsAColumnWithDataUnderAnEmptyHeading()
+        Dim a As New AddIn({"Name", "Amount", "Unused", Nothing}, {"Acme", 1, Nothing, Nothing}, {"Beta", 2, Nothing, "note"})
+        Press(a, "Mnu_PurifyExcel", Sub(f)
+                                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveBlankColumns").Checked = True
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        If Not f.IsDisposed Then f.Close()
+                                    End Sub)
+        Assert.True("note" = CStr(a.Sheet.Cells(3, 3).Value), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_PurifyExcel_RemoveSpaces_KeepsFormulas()
+        Dim a As New AddIn({"Name", "Amount", "Double"}, {" Acme ", 1, Nothing}, {"Beta ", 2, Nothing})
+        a.Sheet.Range("C2").Formula = "=B2*2"
+        a.Sheet.Range("C3").Formula = "=B3*2"
+        Press(a, "Mnu_PurifyExcel", Sub(f)
+                                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveLeadingTrailingSpaces").Checked = True
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        If Not f.IsDisposed Then f.Close()
+                                    End Sub)
+        Assert.True("Acme|Beta" = CStr(a.Sheet.Cells(2, 1).Value) & "|" & CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
+        Assert.Equal({"=B2*2", "=B3*2"}, {CStr(a.Sheet.Range("C2").Formula), CStr(a.Sheet.Range("C3").Formula)})
+    End Sub
+
 
     <Fact>
     Public Sub Mnu_HighlightMispelledWords_NoColumnTicked_SaysSelectColumns()
@@ -796,6 +823,28 @@ Public Class CurateTests
         Assert.Equal({"Ab1cd", "Eef"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(3, 1).Value)})
         Assert.Equal({"X12", "Y34"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
         Assert.Equal(-50.0, CDbl(a.Sheet.Cells(3, 3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_HarmoniseData_SecondSheetChosen_TicksAllItsColumns()
+        Dim a As New AddIn({"Name", "Code"}, {"Ab#1", "X@12"})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim other = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        other.Name = "Other"
+        other.Cells(1, 1).Value = "Party"
+        other.Cells(2, 1).Value = "Q#r"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim ticked As String() = Nothing
+        a.Press("Mnu_HarmoniseData", OnForm("Frm_HarmoniseData",
+                                            Sub(f)
+                                                Dim sheets = AddIn.Ctl(Of ComboBox)(f, "CboSplitBy")
+                                                sheets.SelectedItem = "Sheet1"
+                                                sheets.SelectedItem = "Other"
+                                                ticked = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol").CheckedItems.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                                f.Close()
+                                            End Sub))
+        Assert.Equal({"Party"}, ticked)
     End Sub
 
     <Fact>
