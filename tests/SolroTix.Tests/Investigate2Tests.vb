@@ -153,6 +153,46 @@ Public Class Investigate2Tests
         Assert.Equal({"Party|Pri_Amount|Sec_Paid", "Acme|150|120", "Beta|200|200", "Gamma|75|", "Delta||9", "||"}, rows)
     End Sub
 
+    ''' <summary>A secondary sheet whose name the provider quotes (here for its hyphen) still lists its fields.</summary>
+    <Fact>
+    Public Sub Mnu_JoinAndCompute2Files_QuotedSecondarySheetNameListsItsFields()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Excel.ActiveWorkbook.Worksheets("Rates").Name = "Rates-Q1"
+        a.Excel.ActiveWorkbook.Save()
+        a.Press("Mnu_JoinAndCompute2Files",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates-Q1")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "JoinAndCompute2Files")
+        Assert.Equal({"Party|Pri_Amount|Sec_Paid", "Acme|150|120", "Beta|200|200"},
+                     Enumerable.Range(1, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    ''' <summary>A computed field typed in brackets is also computed for the keys found in one sheet only.</summary>
+    <Fact>
+    Public Sub Mnu_JoinAndCompute2Files_BracketedComputedFieldIsComputedForEveryKey()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        a.Press("Mnu_JoinAndCompute2Files",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    AddIn.Ctl(Of TabControl)(f, "Tab_Main").SelectedTab = AddIn.Ctl(Of TabPage)(f, "Compute")
+                    AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "(A.Total_Amount - B.Total_Paid)"
+                    AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = SheetNamed(a, "JoinAndCompute2Files")
+        Dim rows = Enumerable.Range(1, 5).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 4).Value).ToArray()
+        ' zero totals are written as blank cells
+        Assert.Equal({"Party|Pri_Amount|Sec_Paid|(Amount-Paid)", "Acme|150|120|30", "Beta|200|200|", "Gamma|75||75", "Delta||9|-9"}, rows)
+    End Sub
+
     <Fact>
     Public Sub Mnu_JoinAndComputeMultiple_TotalsEachAddedSheetBesideThePrimaryTotals()
         Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
@@ -174,6 +214,43 @@ Public Class Investigate2Tests
         Assert.Contains("Fields added successfully.", a.Messages)
         Dim ws = SheetNamed(a, "JoinAndComputeMultipleFiles")
         ' only the parties found in every sheet
+        Assert.Equal({"Party|1_Amount|2_Paid", "Acme|150|120", "Beta|200|200", "||"},
+                     Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
+    End Sub
+
+    ''' <summary>An Add that fails (the compare field is not in that sheet) gives its message and leaves the next sheet added
+    ''' the alias the failed one would have had.</summary>
+    <Fact>
+    Public Sub Mnu_JoinAndComputeMultiple_FailedAddLeavesTheNextSheetItsAlias()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim notes = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        notes.Name = "Notes"
+        notes.Cells(1, 1).Value = "Name" : notes.Cells(1, 2).Value = "Paid"
+        notes.Cells(2, 1).Value = "Acme" : notes.Cells(2, 2).Value = 5
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim none = ResultGrid(New List(Of String))
+        a.Press("Mnu_JoinAndComputeMultiple", Dialog("Frm_JoinAndComputeMultipleFiles",
+                Sub(f)
+                    Dim sec = AddIn.Ctl(Of CheckedListBox)(f, "cboSecondarySheet")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "CboGroupBy"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox1"), "Amount")
+                    sec.SelectedItem = "Notes"
+                    AddIn.Tick(sec, "Notes")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                    f.BeginInvoke(New Action(Sub()
+                                                 AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                                 sec.SelectedItem = "Rates"
+                                                 AddIn.Tick(sec, "Rates")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CheckedListBox2"), "Paid")
+                                                 AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If f.Visible Then f.Close()
+                                             End Sub))
+                End Sub), none, none, none)
+        Assert.Equal(1, a.Messages.Where(Function(m) m = "Fields added successfully.").Count())
+        Dim ws = SheetNamed(a, "JoinAndComputeMultipleFiles")
         Assert.Equal({"Party|1_Amount|2_Paid", "Acme|150|120", "Beta|200|200", "||"},
                      Enumerable.Range(1, 4).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value & "|" & ws.Cells(r, 3).Value).ToArray())
     End Sub
