@@ -20,18 +20,6 @@ Partial Public Class Frm_JoinAndCompute2Files
 ''' </summary>
 Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
 
-		Try
-			' With Option Compare Text this test ignores case. When a saved template is being
-			' edited, its row is deleted first so that saving replaces it. Any error here is
-			' ignored.
-			If SavedTemplate_UpdateStatus = "True" Then
-				SavedTemplate_ModifiedStatus = "True"
-				Delete_SavedTemplate_SelectedRow()
-			End If
-		Catch ex As Exception
-		End Try
-
-
 		'' Turn off the alerts and pause the screen
 		Globals.ThisAddIn.Application.DisplayAlerts = False
 		Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -85,6 +73,17 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 					MessageBox.Show("Please Add the Computed field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Exit Sub
 				End If
+			End If
+		Catch ex As Exception
+		End Try
+
+		Try
+			' With Option Compare Text this test ignores case. When a saved template is being
+			' edited, its row is deleted once the input is checked, so that saving replaces it. Any error here is
+			' ignored.
+			If SavedTemplate_UpdateStatus = "True" Then
+				SavedTemplate_ModifiedStatus = "True"
+				Delete_SavedTemplate_SelectedRow()
 			End If
 		Catch ex As Exception
 		End Try

@@ -342,17 +342,6 @@ Public Class Frm_JoinAndComputeMultipleFiles
     End Sub
 
     Private Sub Btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
-        Try
-            ' When updating a saved template, its old row is deleted first so that the new step
-            ' replaces it.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         EmptyGlobalVariables() 'Empty all the global variables in Global1 module.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         If cboPrimarySheet.SelectedItem.ToString() Is vbNullString Then
@@ -391,6 +380,16 @@ Public Class Frm_JoinAndComputeMultipleFiles
                 Exit Sub
 
             Else
+                Try
+                    ' When updating a saved template, its old row is deleted once the input is checked, so that the new step
+                    ' replaces it.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 ' Only the computation path below and Cancel turn these back on.
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
