@@ -11,17 +11,6 @@ Partial Public Class Frm_Consolidate
     ''' case-sensitive.
     ''' </summary>
     Private Sub Btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles Btn_OK.Click
-        'Delete SavedTemplate Log
-        Try
-            ' In saved-template edit mode, the selected template row is removed first. A failure
-            ' here is ignored so the report still runs.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-        '---
         Globals.ThisAddIn.Application.DisplayAlerts = False
         ' Alerts and screen updates stay off while sheets and workbooks are changed below. They
         ' are turned back on at the end of the handler.
@@ -62,6 +51,15 @@ Partial Public Class Frm_Consolidate
                         MessageBox.Show("Please select the Summary field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
+                    Try
+                        ' In saved-template edit mode, the selected template row is removed once the checks
+                        ' above pass. A failure here is ignored so the report still runs.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+                    End Try
                     '-----
                     Try
                         ' Each checked item overwrites gReMinVal, so only the last checked one is
@@ -285,6 +283,15 @@ Partial Public Class Frm_Consolidate
                                 MessageBox.Show("Please select the Summary field.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End If
+                            Try
+                                ' In saved-template edit mode, the selected template row is removed once the checks
+                                ' above pass. A failure here is ignored so the report still runs.
+                                If SavedTemplate_UpdateStatus = "True" Then
+                                    SavedTemplate_ModifiedStatus = "True"
+                                    Delete_SavedTemplate_SelectedRow()
+                                End If
+                            Catch ex As Exception
+                            End Try
 
                             '-----
                             Try
@@ -403,6 +410,15 @@ Partial Public Class Frm_Consolidate
                         AryConLstWorkSheets.Clear()
                     ElseIf Rb_NewWorkbook.Checked = True Then
                         'if selected the Radio button as New workbook then selected.
+                        Try
+                            ' In saved-template edit mode, the selected template row is removed first. A failure
+                            ' here is ignored so the report still runs.
+                            If SavedTemplate_UpdateStatus = "True" Then
+                                SavedTemplate_ModifiedStatus = "True"
+                                Delete_SavedTemplate_SelectedRow()
+                            End If
+                        Catch ex As Exception
+                        End Try
                         Try
                             Consolidate_SelSecSht = New ArrayList
                             Consolidate_SelSumFld = New ArrayList

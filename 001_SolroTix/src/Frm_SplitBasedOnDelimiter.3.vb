@@ -15,16 +15,16 @@ Partial Public Class Frm_SplitBasedOnDelimiter
             Exit Sub
         End If
         Try
-            ' Errors in the saved-template step are swallowed so that the split still runs.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-        Try
             If eCTemp = "Yes" Then
+                Try
+                    ' Errors in the saved-template step are swallowed so that the split still runs.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 LoadTo_eC_Template()
                 Me.Close()
                 Exit Sub
@@ -57,6 +57,15 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                     Exit Sub
 
                 End If
+                Try
+                    ' Errors in the saved-template step are swallowed so that the split still runs.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
 
                 Dim ColList As New List(Of String)
                 ' Fill-from-above columns are collected only in rows mode; columns mode inserts no
@@ -483,6 +492,15 @@ Partial Public Class Frm_SplitBasedOnDelimiter
             If multiColList.Count = 0 Then
                 MessageBox.Show("Please select the columns and delimiters to perform the action.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
+                Try
+                    ' Errors in the saved-template step are swallowed so that the split still runs.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 Dim ColList As New List(Of String)
                 If rb_Rows.Checked Then
                     For i = 0 To chkl_SelectFillFromAboveCols.CheckedItems.Count - 1

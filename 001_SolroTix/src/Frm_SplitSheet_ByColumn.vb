@@ -207,17 +207,17 @@ Public Class Frm_SplitSheet_ByColumn
             Exit Sub
         End If
         Try
-            ' When a saved template step is being updated, its old row is deleted first so the
-            ' step recorded by LoadTo_eC_Template replaces it.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-        Try
             ' In template or background modes the step is only recorded; no sheets are created.
             If eCTemp = "Yes" Or BG_TrendLine_Status = "Yes" Or Svr_sCAAT_Work_In_Background = True Then
+                Try
+                    ' When a saved template step is being updated, its old row is deleted first so the
+                    ' step recorded by LoadTo_eC_Template replaces it.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
                 LoadTo_eC_Template()
                 Me.Close()
                 Exit Sub
@@ -278,6 +278,15 @@ Public Class Frm_SplitSheet_ByColumn
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Exit Sub
             Else
+                Try
+                    ' When a saved template step is being updated, its old row is deleted once the checks
+                    ' above pass, before the split.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
                 gReFirstFld = ""
                 ' Single-column mode runs one query per checked column, and each sheet is named
                 ' after its column. For example, checking Amount and Region gives sheets "Amount"
@@ -304,6 +313,15 @@ Public Class Frm_SplitSheet_ByColumn
                     Exit Sub
                 End If
             End If
+            Try
+                ' When a saved template step is being updated, its old row is deleted once the checks
+                ' above pass, before the split.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
             Try
                 gReFirstFld = ""
                 Split_ByColumn_No_WS = Trim(Txt_NoOfWorksheet.Text)

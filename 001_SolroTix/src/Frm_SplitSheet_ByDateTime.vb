@@ -60,24 +60,35 @@ Public Class Frm_SplitSheet_ByDateTime
             Exit Sub
         End If
 #End Region
-        Try
-            ' This runs before the field check, so the saved-template row is already deleted if
-            ' validation later rejects the selection.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-
-        Catch ex As Exception
-
-        End Try
         If Svr_sCAAT_Active = True Then
+            Try
+                ' This runs before the field check, so the saved-template row is already deleted if
+                ' validation later rejects the selection.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+
+            Catch ex As Exception
+
+            End Try
             Ok_Button_Click_Event_For_sCAAT()
         Else
             Try
                 ' In template-recording mode the step's settings are stored and the form closes
                 ' without changing the sheet.
                 If eCTemp = "Yes" Then
+                    Try
+                        ' This runs before the field check, so the saved-template row is already deleted if
+                        ' validation later rejects the selection.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+
+                    Catch ex As Exception
+
+                    End Try
                     LoadTo_eC_Template()
                     Me.Close()
                     Exit Sub
@@ -108,6 +119,17 @@ Public Class Frm_SplitSheet_ByDateTime
                     Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                     Exit Sub
                 End If
+                Try
+                    ' This runs after the field check, so the saved-template row is deleted only when the
+                    ' split goes ahead.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+
+                Catch ex As Exception
+
+                End Try
 
                 'If transactional templates are divided in date and time if SS_ time and SS_date is not Existing
                 STartProgressBar()

@@ -14,16 +14,6 @@ Partial Public Class Frm_Validate_Duplicates
             eLambda_ValidateDuplicates_Function()
             Exit Sub
         End If
-        ' Any exception from the saved-template update is swallowed so the duplicate check still
-        ' runs.
-        Try
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
         ' Drops error icons left by an earlier click, so only the current missing choice is
         ' marked.
         ErrorProvider1.Clear()
@@ -44,6 +34,15 @@ Partial Public Class Frm_Validate_Duplicates
                 Exit Sub
 
             Else
+                ' Any exception from the saved-template update is swallowed so the duplicate check still
+                ' runs.
+                Try
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
                 If Svr_sCAAT_Active = True Then
                     ValidateSingleSheets_sCAAT()
                 ElseIf Svr_sCAAT_Active = False Then
@@ -72,6 +71,15 @@ Partial Public Class Frm_Validate_Duplicates
                 Exit Sub
 
             Else
+                ' Any exception from the saved-template update is swallowed so the duplicate check still
+                ' runs.
+                Try
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
                 If Svr_sCAAT_Active = True Then
                     ValidateMultipleSheets_sCAAT()
                 ElseIf Svr_sCAAT_Active = False Then

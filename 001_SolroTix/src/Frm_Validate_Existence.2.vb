@@ -215,16 +215,6 @@ Partial Public Class Frm_Validate_Existence
             Exit Sub
         End If
 
-        Try
-            ' When editing a saved template, its row is removed before the new selections are
-            ' validated.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
         ErrorProvider1.Clear()
         If rb_Singleworksheet.Checked = True Then
 
@@ -241,6 +231,15 @@ Partial Public Class Frm_Validate_Existence
                 MessageBox.Show("Please select the fields to be displayed.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' When editing a saved template, its row is removed once the new selections are
+                ' validated.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
             ValidateSingleSheets()
 
         ElseIf rb_multipleSheet.Checked = True Then
@@ -258,6 +257,15 @@ Partial Public Class Frm_Validate_Existence
                 MessageBox.Show("Please select the fields to be displayed.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' When editing a saved template, its row is removed once the new selections are
+                ' validated.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+            End Try
             ValidateMultipleSheets()
         End If
 

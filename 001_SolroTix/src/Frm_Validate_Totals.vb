@@ -340,15 +340,6 @@ Public Class Frm_Validate_Totals
             eLambda_ValidateTotals_Function()
             Exit Sub
         End If
-        Try
-            ' When a saved template is being updated, it is marked modified and its selected row
-            ' is deleted before the run.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch as1 As Exception
-        End Try
         ErrorProvider1.Clear()
         If rb_SingleSheet.Checked = True Then
             If cb_PriCol.SelectedItem = Nothing Then
@@ -367,6 +358,15 @@ Public Class Frm_Validate_Totals
                 MessageBox.Show("Please select the group by fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' When a saved template is being updated, it is marked modified and its selected row
+                ' is deleted before the run.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch as1 As Exception
+            End Try
             If Server_Connection.Svr_sCAAT_Active = True Then
                 ValidateSingleSheets_sCAAT()
             ElseIf Server_Connection.Svr_sCAAT_Active = False Then
@@ -393,6 +393,15 @@ Public Class Frm_Validate_Totals
                 MessageBox.Show("Please select the group by fields.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' When a saved template is being updated, it is marked modified and its selected row
+                ' is deleted before the run.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch as1 As Exception
+            End Try
             If Server_Connection.Svr_sCAAT_Active = True Then
                 ValidateMultipleSheets_sCAAT()
             ElseIf Server_Connection.Svr_sCAAT_Active = False Then
