@@ -10,17 +10,6 @@ Partial Public Class Frm_Add_Remarks
             eLambda_AddRemarks_Function()
             Exit Sub
         End If
-        'Update template status if templete is upgraded
-        Try
-
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         Try
             If Svr_sCAAT_Active = True Then
                 If Svr_sCAAT_Work_In_Background = True Then
@@ -101,6 +90,16 @@ Partial Public Class Frm_Add_Remarks
 
                     ColumnNames_Multiple = ColumnNames_Multiple.TrimEnd(",")
                 End If
+                'Update template status if templete is upgraded
+                Try
+
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 Using Connection As New System.Data.OleDb.OleDbConnection(("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;"""))
                     Dim dt_print As New DataTable
                     Dim sql As String = Nothing
@@ -240,6 +239,16 @@ Partial Public Class Frm_Add_Remarks
 
                     ColumnNames_Multiple = ColumnNames_Multiple.TrimEnd(",")
                 End If
+                'Update template status if templete is upgraded
+                Try
+
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
 
                 Using Connection As New System.Data.OleDb.OleDbConnection(("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;"""))
                     Dim dt_print As New DataTable

@@ -100,16 +100,6 @@ Public Class Frm_BlankwithInvisibleSpace
                 System.Windows.Forms.MessageBox.Show("Please select at least one Display Option", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
-            Try
-                ' When a saved template is being updated, its selected row is deleted before the run.
-                ' Errors here are swallowed, so the run still proceeds.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Call Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-
-            End Try
             Call STartProgressBar()
             ' Each cell is selected one at a time. Turning off screen updating avoids a redraw per
             ' cell, and turning off alerts suppresses prompts while the sheet is changed.
@@ -119,6 +109,16 @@ Public Class Frm_BlankwithInvisibleSpace
             Dim rng As Excel.Range
             Dim Cnt As Integer
             If Me.Rb_EntireWorksheet.Checked = True Then
+                Try
+                    ' When a saved template is being updated, its selected row is deleted before the run.
+                    ' Errors here are swallowed, so the run still proceeds.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Call Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 Dim temp As String = Nothing
                 If Me.Chk_Spaces.Checked = True Then
                     For Each Rng In Globals.ThisAddIn.Application.ActiveSheet.UsedRange
@@ -184,6 +184,16 @@ Public Class Frm_BlankwithInvisibleSpace
                     System.Windows.Forms.MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
+                Try
+                    ' When a saved template is being updated, its selected row is deleted before the run.
+                    ' Errors here are swallowed, so the run still proceeds.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Call Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+
+                End Try
                 ' Checked columns are gathered in list order, and each pass processes them in that
                 ' order.
                 Dim groupbyarray As New ArrayList

@@ -280,17 +280,6 @@ Partial Public Class Frm_NewDate
             eLambda_ValidateDate_Function()
             Exit Sub
         End If
-        Try
-            ' In update mode the selected saved template row is removed before validating. Any
-            ' failure there is ignored and validation still goes ahead.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-
-        End Try
-
         ' Error marks from the previous attempt are cleared before the checks run again.
         ErrorProvider1.Clear()
         If Me.rb_SingleSheet.Checked = True Then
@@ -316,6 +305,16 @@ Partial Public Class Frm_NewDate
                 MessageBox.Show("Please select the fields to be displayed.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' In update mode the selected saved template row is removed once the inputs pass,
+                ' before validating. Any failure there is ignored and validation still goes ahead.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
             If Server_Connection.Svr_sCAAT_Active = True Then
                 ValidateSingleSheets_sCAAT()
             ElseIf Server_Connection.Svr_sCAAT_Active = False Then
@@ -348,6 +347,16 @@ Partial Public Class Frm_NewDate
                 MessageBox.Show("Please select the fields to be displayed.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            Try
+                ' In update mode the selected saved template row is removed once the inputs pass,
+                ' before validating. Any failure there is ignored and validation still goes ahead.
+                If SavedTemplate_UpdateStatus = "True" Then
+                    SavedTemplate_ModifiedStatus = "True"
+                    Delete_SavedTemplate_SelectedRow()
+                End If
+            Catch ex As Exception
+
+            End Try
             If Server_Connection.Svr_sCAAT_Active = True Then
                 ValidateMultipleSheets_sCAAT()
             ElseIf Server_Connection.Svr_sCAAT_Active = False Then

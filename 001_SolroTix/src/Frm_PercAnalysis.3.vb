@@ -30,17 +30,6 @@ Partial Public Class Frm_PercAnalysis
         Catch ex As Exception
         End Try
 
-        Try
-            ' Status flags here are the strings "True" and "False", not Booleans. When a saved
-            ' template is being updated, its selected row is removed before the new run. Any
-            ' failure here is swallowed and the run continues.
-            If SavedTemplate_UpdateStatus = "True" Then
-                SavedTemplate_ModifiedStatus = "True"
-                Delete_SavedTemplate_SelectedRow()
-            End If
-        Catch ex As Exception
-        End Try
-
         ' Both settings are turned off before the checks below, and they are restored only when
         ' the method reaches its last lines. An Exit Sub after this point leaves both off unless
         ' it resets them itself, as the trendline branches do.
@@ -214,6 +203,16 @@ Partial Public Class Frm_PercAnalysis
                         Me.Show()
                         Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                         Exit Sub
+                    End If
+                Catch ex As Exception
+                End Try
+                Try
+                    ' Status flags here are the strings "True" and "False", not Booleans. When a saved
+                    ' template is being updated, its selected row is removed before the new run. Any
+                    ' failure here is swallowed and the run continues.
+                    If SavedTemplate_UpdateStatus = "True" Then
+                        SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
                     End If
                 Catch ex As Exception
                 End Try
@@ -923,6 +922,16 @@ Partial Public Class Frm_PercAnalysis
                         End If
                     Catch ex As Exception
                     End Try
+                    Try
+                        ' Status flags here are the strings "True" and "False", not Booleans. When a saved
+                        ' template is being updated, its selected row is removed before the new run. Any
+                        ' failure here is swallowed and the run continues.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+                    End Try
                     If txtCondition.Text = Nothing Then
                         gReCondtoDisp = Nothing
                         gReActualcond = Nothing
@@ -1049,6 +1058,16 @@ Partial Public Class Frm_PercAnalysis
                             Me.Show()
                             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                             Exit Sub
+                        End If
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        ' Status flags here are the strings "True" and "False", not Booleans. When a saved
+                        ' template is being updated, its selected row is removed before the new run. Any
+                        ' failure here is swallowed and the run continues.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
                         End If
                     Catch ex As Exception
                     End Try
@@ -1255,6 +1274,16 @@ Partial Public Class Frm_PercAnalysis
                             Next
                         End With
                     End If
+                    Try
+                        ' Status flags here are the strings "True" and "False", not Booleans. When a saved
+                        ' template is being updated, its selected row is removed before the new run. Any
+                        ' failure here is swallowed and the run continues.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+                    End Try
                     ''Added group by fields on 2nd Jan 2013
                     Try
                         AddGroupByFieldsPost(lstGrpSelFlds)

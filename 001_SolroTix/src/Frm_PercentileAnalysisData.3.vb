@@ -28,15 +28,6 @@ Partial Public Class Frm_PercentileAnalysisData
 
             End Try
 
-            Try
-                ' This also runs before validation, so the saved template row is removed even when
-                ' a later check stops the run.
-                If SavedTemplate_UpdateStatus = "True" Then
-                    SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
             ' Both settings are turned back on at the end of the method and in the trendline error
             ' exits. The other early exits return with them still off.
             Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -213,6 +204,15 @@ Partial Public Class Frm_PercentileAnalysisData
                             Me.Show()
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                             Exit Sub
+                        End If
+                    Catch ex As Exception
+                    End Try
+                    Try
+                        ' This runs after this mode's checks, so the saved template row is removed only when
+                        ' the run goes ahead.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
                         End If
                     Catch ex As Exception
                     End Try
@@ -1083,6 +1083,15 @@ Partial Public Class Frm_PercentileAnalysisData
                             End If
                         Catch ex As Exception
                         End Try
+                        Try
+                            ' This runs after this mode's checks, so the saved template row is removed only when
+                            ' the run goes ahead.
+                            If SavedTemplate_UpdateStatus = "True" Then
+                                SavedTemplate_ModifiedStatus = "True"
+                                Delete_SavedTemplate_SelectedRow()
+                            End If
+                        Catch ex As Exception
+                        End Try
 
                         If txtCondition.Text = Nothing Then
                             gReCondtoDisp = Nothing
@@ -1607,6 +1616,15 @@ Partial Public Class Frm_PercentileAnalysisData
                                 Me.Show()
                                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                                 Exit Sub
+                            End If
+                        Catch ex As Exception
+                        End Try
+                        Try
+                            ' This runs after this mode's checks, so the saved template row is removed only when
+                            ' the run goes ahead.
+                            If SavedTemplate_UpdateStatus = "True" Then
+                                SavedTemplate_ModifiedStatus = "True"
+                                Delete_SavedTemplate_SelectedRow()
                             End If
                         Catch ex As Exception
                         End Try
@@ -2236,6 +2254,15 @@ Partial Public Class Frm_PercentileAnalysisData
 
                             End With
                         End If
+                        Try
+                            ' This runs after this mode's checks, so the saved template row is removed only when
+                            ' the run goes ahead.
+                            If SavedTemplate_UpdateStatus = "True" Then
+                                SavedTemplate_ModifiedStatus = "True"
+                                Delete_SavedTemplate_SelectedRow()
+                            End If
+                        Catch ex As Exception
+                        End Try
 
                         Try
                             ' One tab per interval row. A count outside 1 to 10, including no
