@@ -20,21 +20,10 @@ Partial Public Class Frm_JoinAndCompute2Files
 ''' </summary>
 Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
 
-		Try
-			' With Option Compare Text this test ignores case. When a saved template is being
-			' edited, its row is deleted first so that saving replaces it. Any error here is
-			' ignored.
-			If SavedTemplate_UpdateStatus = "True" Then
-				SavedTemplate_ModifiedStatus = "True"
-				Delete_SavedTemplate_SelectedRow()
-			End If
-		Catch ex As Exception
-		End Try
-
-
 		'' Turn off the alerts and pause the screen
 		Globals.ThisAddIn.Application.DisplayAlerts = False
 		Globals.ThisAddIn.Application.ScreenUpdating = False
+		Try
 
 		''To empty the global variables
 		EmptyGlobalVariables()
@@ -84,6 +73,17 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 					MessageBox.Show("Please Add the Computed field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Exit Sub
 				End If
+			End If
+		Catch ex As Exception
+		End Try
+
+		Try
+			' With Option Compare Text this test ignores case. When a saved template is being
+			' edited, its row is deleted once the input is checked, so that saving replaces it. Any error here is
+			' ignored.
+			If SavedTemplate_UpdateStatus = "True" Then
+				SavedTemplate_ModifiedStatus = "True"
+				Delete_SavedTemplate_SelectedRow()
 			End If
 		Catch ex As Exception
 		End Try
@@ -279,12 +279,17 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 			cmd7 = Nothing
 			adpt7 = Nothing
 			conn9.Open()
-			cmd7 = New OleDbCommand(SQL7, conn9)
-			cmd7.ExecuteNonQuery()
-			cmd7.Cancel()
-			cmd7 = New OleDbCommand(SQL8, conn9)
-			cmd7.ExecuteNonQuery()
-			cmd7.Cancel()
+			Try
+				cmd7 = New OleDbCommand(SQL7, conn9)
+				cmd7.ExecuteNonQuery()
+				cmd7.Cancel()
+				cmd7 = New OleDbCommand(SQL8, conn9)
+				cmd7.ExecuteNonQuery()
+				cmd7.Cancel()
+			Finally
+				conn9.Close()
+				conn9.Dispose()
+			End Try
 
 
 			Dim PrimaryFldStr1 As String = Nothing
@@ -413,7 +418,7 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 						' once it holds an operator.
 						If astr = "+" Or astr = "-" Or astr = "*" Or astr = "/" Then
 							ChkBox_arentity = ChkBox_arentity & astr & " "
-							ChkBox_arentity1 = ChkBox_arentity1 & astr & " 0"
+							ChkBox_arentity1 = ChkBox_arentity1 & astr & If(astr = "/", " Null", " 0")
 							ChkBox_arentity2 = ChkBox_arentity2 & "0 " & astr & " "
 						ElseIf astr = "" Then
 
@@ -487,6 +492,9 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 						End If
 
 					Next
+
+					ChkBox_arentity1 = BalanceParens(ChkBox_arentity1)
+					ChkBox_arentity2 = BalanceParens(ChkBox_arentity2)
 
 					Try
 						actindex = actindex.Replace("A.Total_", "")
@@ -684,6 +692,8 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 					End With
 				End If
 			Catch ex As Exception
+				EndProgressBar()
+				MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 			End Try
 
 			Me.Close()
@@ -692,8 +702,19 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 		End Try
 		Me.Close()
 
-		Globals.ThisAddIn.Application.DisplayAlerts = True
-		Globals.ThisAddIn.Application.ScreenUpdating = True
+		Finally
+			Globals.ThisAddIn.Application.DisplayAlerts = True
+			Globals.ThisAddIn.Application.ScreenUpdating = True
+		End Try
 	End Sub
+
+	Private Function BalanceParens(ByVal expr As String) As String
+		If expr Is Nothing Then Return expr
+		Dim opens As Integer = expr.Split("("c).Length - 1
+		Dim closes As Integer = expr.Split(")"c).Length - 1
+		If closes > opens Then expr = New String("("c, closes - opens) & expr
+		If opens > closes Then expr = expr & New String(")"c, opens - closes)
+		Return expr
+	End Function
 
 End Class

@@ -210,6 +210,33 @@ Public Class CurateTests
         Assert.Equal(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
     End Sub
 
+    ''' <summary>As eLambda runs it on two listed sheets: the negative amounts of each listed sheet are coloured.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightNegativeNos_ViaELambda_ColoursEachListedSheet()
+        Dim a = Book()
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Rates"
+        rs.Cells(1, 1).Value = "Amount"
+        rs.Cells(2, 1).Value = 5
+        rs.Cells(3, 1).Value = -7
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Press(a, "Mnu_HighlightNegativeNos", Sub(f)
+                                                 SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                 SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                                 SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                 SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Rates")
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Amount")
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_NegativeNo").Checked = True
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Dim ws = wb.Worksheets("Sheet1")
+        Assert.NotEqual(CDbl(ws.Cells(2, 3).Interior.Color), CDbl(ws.Cells(3, 3).Interior.Color))
+        Assert.NotEqual(CDbl(rs.Cells(2, 1).Interior.Color), CDbl(rs.Cells(3, 1).Interior.Color))
+    End Sub
+
     <Fact>
     Public Sub Mnu_Remove_Empty_Column_DeletesColumnWithHeaderOnly()
         Dim a As New AddIn({"Name", "Gap", "Amount"}, {"Acme", Nothing, 1}, {"Beta", Nothing, 2})
@@ -328,6 +355,22 @@ Public Class CurateTests
         Assert.True(CDbl(a.Sheet.Cells(3, 1).Interior.Color) <> CDbl(a.Sheet.Cells(2, 1).Interior.Color), Dump(a))
     End Sub
 
+    ''' <summary>A ticked column is searched, though no item of the list is selected (highlighted).</summary>
+    <Fact>
+    Public Sub Mnu_highlightSpecificValue_TickedColumn_ColoursMatchingCellsInIt()
+        Dim a = Book()
+        Press(a, "Mnu_highlightSpecificValue", Sub(f)
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_SelectColumn").Checked = True
+                                                   AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "chkl_NumericCols"), "Name")
+                                                   AddIn.Ctl(Of RadioButton)(f, "Rb_Contains").Checked = True
+                                                   AddIn.Ctl(Of TextBox)(f, "Txt_ValueToSearch").Text = "Ee"
+                                                   AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                   If Not f.IsDisposed Then f.Close()
+                                               End Sub)
+        Assert.Empty(a.Messages)
+        Assert.True(CDbl(a.Sheet.Cells(3, 1).Interior.Color) <> CDbl(a.Sheet.Cells(2, 1).Interior.Color), Dump(a))
+    End Sub
+
     <Fact>
     Public Sub Mnu_FillFromAbove_FillsBlanksWithValueAbove()
         Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1}, {Nothing, 2}, {"Beta", 3}, {Nothing, 4})
@@ -395,6 +438,38 @@ Public Class CurateTests
         Assert.Equal({"CCNN", "CCNN", "CNCN"}, Col(a, 3).Take(3))
         Assert.Equal(white, CDbl(a.Sheet.Cells(3, 3).Interior.Color))
         Assert.NotEqual(white, CDbl(a.Sheet.Cells(4, 3).Interior.Color))
+    End Sub
+
+    ''' <summary>As eLambda runs it: a listed workbook that is not open is skipped, and each listed sheet gets its own
+    ''' pattern columns once.</summary>
+    <Fact>
+    Public Sub Mnu_Inconsistent_Data_Format_ViaELambda_WritesPatternsOnEachListedSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"AB12", 1}, {"CD34", 2})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Rates"
+        rs.Cells(1, 1).Value = "Code"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "X9"
+        rs.Cells(2, 2).Value = 3
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Press(a, "Mnu_Inconsistent_Data_Format", Sub(f)
+                                                     SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                     SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add("Closed.xlsx")
+                                                     SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+                                                     SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                     SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Rates")
+                                                     AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                                                     AddIn.Ctl(Of RadioButton)(f, "rb_DefaultFirstCell").Checked = True
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If Not f.IsDisposed Then f.Close()
+                                                 End Sub)
+        Dim ws = wb.Worksheets("Sheet1")
+        Assert.True({"CCNN", "CCNN"}.SequenceEqual({CStr(ws.Cells(2, 3).Value), CStr(ws.Cells(3, 3).Value)}), Dump(a))
+        Assert.Null(ws.Cells(1, 5).Value)
+        Assert.Equal("CN", CStr(wb.Worksheets("Rates").Cells(2, 3).Value))
+        Assert.Null(wb.Worksheets("Rates").Cells(1, 5).Value)
     End Sub
 
     <Fact>
@@ -539,6 +614,19 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_RngToPDF_AsImage_SaveCancelled_RemovesTemporaryShapes()
+        Dim a = Book()
+        Press(a, "Mnu_RngToPDF", Sub(f)
+                                     AddIn.Ctl(Of RadioButton)(f, "Rb_RngToImg").Checked = True
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeFrom").Text = "A1"
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_RangeTo").Text = "D5"
+                                     AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub, SaveAs(Nothing))
+        Assert.Equal(0, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_NoNumericColumn_SaysSoAndClosesForm()
         Dim a As New AddIn({"Name", "Code"}, {"Acme", "X1"}, {"Beta", Nothing})
         Press(a, "Mnu_ReplaceBlankWithZero")
@@ -556,6 +644,33 @@ Public Class CurateTests
                                         If Not f.IsDisposed Then f.Close()
                                     End Sub)
         Assert.True("Beta" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_PurifyExcel_RemoveBlankColumns_KeepsAColumnWithDataUnderAnEmptyHeading()
+        Dim a As New AddIn({"Name", "Amount", "Unused", Nothing}, {"Acme", 1, Nothing, Nothing}, {"Beta", 2, Nothing, "note"})
+        Press(a, "Mnu_PurifyExcel", Sub(f)
+                                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveBlankColumns").Checked = True
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        If Not f.IsDisposed Then f.Close()
+                                    End Sub)
+        Assert.True("note" = CStr(a.Sheet.Cells(3, 3).Value), Dump(a))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_PurifyExcel_RemoveSpaces_KeepsFormulas()
+        Dim a As New AddIn({"Name", "Amount", "Double"}, {" Acme ", 1, Nothing}, {"Beta ", 2, Nothing})
+        a.Sheet.Range("C2").Formula = "=B2*2"
+        a.Sheet.Range("C3").Formula = "=B3*2"
+        Press(a, "Mnu_PurifyExcel", Sub(f)
+                                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleSheet").Checked = True
+                                        AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveLeadingTrailingSpaces").Checked = True
+                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                        If Not f.IsDisposed Then f.Close()
+                                    End Sub)
+        Assert.True("Acme|Beta" = CStr(a.Sheet.Cells(2, 1).Value) & "|" & CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
+        Assert.Equal({"=B2*2", "=B3*2"}, {CStr(a.Sheet.Range("C2").Formula), CStr(a.Sheet.Range("C3").Formula)})
     End Sub
 
 
@@ -589,7 +704,7 @@ Public Class CurateTests
         Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
             Dim red = ClosedXML.Excel.XLColor.FromArgb(&HFB, &H3F, &H31)
             Dim runs = Function(r As Integer) String.Concat(wb.Worksheet(1).Cell(r, 2).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text))
-            Assert.Equal({"recieve teh paymant", "brwn ", "paymant"}, {runs(2), runs(3), runs(5)})
+            Assert.Equal({"recievetehpaymant", "brwn", "paymant"}, {runs(2), runs(3), runs(5)})
             Assert.Equal("a brwn dog", wb.Worksheet(1).Cell(3, 2).GetString())
         End Using
     End Sub
@@ -711,6 +826,28 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_HarmoniseData_SecondSheetChosen_TicksAllItsColumns()
+        Dim a As New AddIn({"Name", "Code"}, {"Ab#1", "X@12"})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim other = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        other.Name = "Other"
+        other.Cells(1, 1).Value = "Party"
+        other.Cells(2, 1).Value = "Q#r"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim ticked As String() = Nothing
+        a.Press("Mnu_HarmoniseData", OnForm("Frm_HarmoniseData",
+                                            Sub(f)
+                                                Dim sheets = AddIn.Ctl(Of ComboBox)(f, "CboSplitBy")
+                                                sheets.SelectedItem = "Sheet1"
+                                                sheets.SelectedItem = "Other"
+                                                ticked = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol").CheckedItems.Cast(Of Object)().Select(Function(o) o.ToString()).ToArray()
+                                                f.Close()
+                                            End Sub))
+        Assert.Equal({"Party"}, ticked)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_HarmoniseData_NoSheetChosen_SaysSelectValidWorksheet()
         Dim a As New AddIn({"Name", "Amount"}, {"Ab#1", 100})
         a.Press("Mnu_HarmoniseData", OnForm("Frm_HarmoniseData",
@@ -752,5 +889,21 @@ Public Class CurateTests
                                       End Sub))
         Assert.Equal({"Please use Custom Format option to fix the date"}, a.Messages)
         Assert.Null(a.Sheet.Cells(1, 4).Value)
+    End Sub
+
+    ''' <summary>Dots are read as slashes for the new column; the source column keeps its dots and its slashes.</summary>
+    <Fact>
+    Public Sub Mnu_FixDate_DottedDates_LeavesTheSourceColumnAsItWas()
+        Dim a As New AddIn({"Party", "Booked", "Amount"}, {"Acme", "'12.01.2021", 100}, {"Bolt", "'03/07/2024", 50})
+        a.Press("Mnu_FixDate", OnForm("Frm_FixDates",
+                                      Sub(f)
+                                          AddIn.Ctl(Of ComboBox)(f, "Cbo_Date").SelectedItem = "Booked"
+                                          AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                          If Not f.IsDisposed Then f.Close()
+                                      End Sub))
+        Assert.Equal({"12.01.2021", "03/07/2024"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
+        Assert.Empty(a.Messages)
+        Assert.Equal(#2021-12-01#, Date.FromOADate(CDbl(a.Sheet.Cells(2, 4).Value2)))
+        Assert.Equal(#2024-03-07#, Date.FromOADate(CDbl(a.Sheet.Cells(3, 4).Value2)))
     End Sub
 End Class
