@@ -472,10 +472,10 @@ Namespace Microsoft.Office.Interop.Excel
                 End If
             End Set
         End Property
-        ''' <summary>Split = False removes the active sheet's split, and so its frozen panes too; this stand-in splits no window.</summary>
+        ''' <summary>Split = False removes the active sheet's split, and so its frozen panes too. Frozen panes are a split, so it reads True while they stand; this stand-in makes no other split.</summary>
         Public Property Split As Boolean
             Get
-                Return False
+                Return FreezePanes
             End Get
             Set(value As Boolean)
                 If Not value Then FreezePanes = False
