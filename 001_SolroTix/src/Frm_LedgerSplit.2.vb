@@ -94,7 +94,7 @@ Partial Public Class Frm_LedgerSplit
                     If myReader(0) Is DBNull.Value Then
                     Else
                         If gCFDate.Contains(cmb_ColumnName.SelectedItem.ToString()) Then
-                            lst_UnusedItems.Items.Add(CDate(myReader(0)))
+                            lst_UnusedItems.Items.Add(DateTime.ParseExact(myReader(0).ToString(), "dd/MM/yyyy", System.Globalization.CultureInfo.InvariantCulture))
                         Else
                             lst_UnusedItems.Items.Add(myReader(0).ToString())
                         End If
@@ -104,6 +104,7 @@ Partial Public Class Frm_LedgerSplit
                 sCmd.Cancel() ' End command
                 sConn.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 sCmd.Cancel()
                 sConn.Close()
             End Try
@@ -150,6 +151,7 @@ Partial Public Class Frm_LedgerSplit
                 ocmd.Cancel() ' End command
                 oconn.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 ocmd.Cancel()
                 oconn.Close()
             End Try
