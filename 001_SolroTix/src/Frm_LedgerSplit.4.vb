@@ -89,9 +89,9 @@ Partial Public Class Frm_LedgerSplit
                 Else
                     nombreSheet = nombreSheet & "$"
                 End If
-                ' This removes every "$", including any that were in the sheet name itself. Quotes
-                ' added by the branches above are kept.
-                nombreSheet = nombreSheet.Replace("$", "")
+                ' The checks below add the quotes a link needs, so the untouched sheet name is
+                ' restored here.
+                nombreSheet = nombreSheetSinEspacios
                 If nombreSheet.Contains(" ") = True Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 1, 1).Hyperlinks.Add _
                     (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(j + 1, 1), _
@@ -136,8 +136,7 @@ Partial Public Class Frm_LedgerSplit
                 End If
 
                 Globals.ThisAddIn.Application.Cells(j + 1, 2).value = "Sheet"
-                ' This uses the untouched sheet name because nombreSheet may now carry added
-                ' quotes and no longer matches the Worksheets key.
+                ' This uses the untouched sheet name, which matches the Worksheets key.
                 Globals.ThisAddIn.Application.Cells(j + 1, 3).value = Globals.ThisAddIn.Application.Worksheets(nombreSheetSinEspacios).UsedRange.Rows.count
                 Globals.ThisAddIn.Application.Cells(j + 1, 4).value = Globals.ThisAddIn.Application.Worksheets(nombreSheetSinEspacios).UsedRange.Columns.count
                 ' UsedRange covers the block from the first used cell to the last one, blanks
