@@ -20,14 +20,19 @@ Partial Public Class Frm_LedgerSplit
 
                 ''SplitBy Value
                 Try
-                    ' A value that cannot be converted to a date throws here, and the catch ends
-                    ' the loop with only the values gathered so far.
+                    ' A value that cannot be converted to a date is logged as its text, and the
+                    ' loop goes on with the remaining values.
                     For i = 0 To lst_UsedItems.Items.Count - 1
                         If gCFDate.Contains(gReFirstFld) Then
                             ' Date columns are logged with the month written out, e.g. 05 March
                             ' 2021.
-                            Dim d As Date = CType(lst_UsedItems.Items(i).ToString(), Date)
-                            ALgLowerBound = ALgLowerBound & "," & d.ToString("dd MMMM yyyy")
+                            Try
+                                Dim d As Date = CType(lst_UsedItems.Items(i).ToString(), Date)
+                                ALgLowerBound = ALgLowerBound & d.ToString("dd MMMM yyyy") & ","
+                            Catch exDate As Exception
+                                ALgLowerBound = ALgLowerBound _
+                                   & lst_UsedItems.Items(i).ToString() & ","
+                            End Try
                         Else
                             ALgLowerBound = ALgLowerBound _
                                & lst_UsedItems.Items(i).ToString() & ","
@@ -78,6 +83,7 @@ Partial Public Class Frm_LedgerSplit
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         Dim frm_QuickTip_aspx As New Frm_TipOftheDay
         frm_QuickTip_aspx.ShowDialog()
+        frm_QuickTip_aspx.Dispose()
     End Sub
 #End Region
 
