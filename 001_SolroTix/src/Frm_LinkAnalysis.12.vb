@@ -4,8 +4,9 @@ Partial Public Class Frm_LinkAnalysis
     Inherits System.Windows.Forms.Form
 
     Private Sub Load_to_Excel_Sheet()
+        Dim frmR4 As FrmNavigate = Nothing
         Try
-            Dim frmR4 As New FrmNavigate
+            frmR4 = New FrmNavigate
             With frmR4
                 ' With no rows the grid stays unbound, its RowCount is 0 and the export stops with
                 ' a message.
@@ -127,8 +128,8 @@ Partial Public Class Frm_LinkAnalysis
                         ' Finds the first header containing "s_" and treats it as the start of the
                         ' secondary columns. The search begins after the last cell and wraps, so
                         ' it hits row 1 first. If no header matches, Find returns Nothing and
-                        ' Activate throws. Control then jumps to the outer handler, which skips
-                        ' the closing steps at the end.
+                        ' Activate throws. Control then jumps to the outer handler, which reports
+                        ' the error and releases the helper form.
                         Globals.ThisAddin.Application.Cells.Find(What:="s_", After:=Globals.ThisAddin.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Activate()
                         Globals.ThisAddin.Application.Range(Globals.ThisAddin.Application.Selection, Globals.ThisAddin.Application.Selection.End(Microsoft.Office.Interop.Excel.XlDirection.xlToRight)).select()
                         ' End(xlDown) stops at the first blank cell, so a blank in the first
@@ -203,7 +204,7 @@ Partial Public Class Frm_LinkAnalysis
                                     ' A comma-separated gReSecFld yields one sum and percentage
                                     ' pair per field.
                                     Dim tmparray() As String = gReSecFld.Split(",")
-                                    Dim cc As Long
+                                    Dim cc As Double
 
                                     For ss As Integer = 0 To tmparray.Count - 1
                                         slprolline = slprolline & "sum([" & tmparray(ss) & "]),"
@@ -218,12 +219,12 @@ Partial Public Class Frm_LinkAnalysis
                                     Dim dr As OleDb.OleDbDataReader = cmd.ExecuteReader
                                     dr.Read.ToString()
                                     For i As Integer = 1 To dr.FieldCount
-                                        cc = CLng(dr(i - 1).ToString)
+                                        cc = CDbl(dr(i - 1).ToString)
                                         ' A zero total is replaced by 1 so the percentage below
                                         ' never divides by zero. A total of 0 means every group
-                                        ' sum is 0, so the result is 0%. CLng rounds fractional
-                                        ' sums, and an empty (null) sum makes CLng throw.
-                                        tmp1.Add(IIf(cc = 0, 1, cc))
+                                        ' sum is 0, so the result is 0%. The total keeps its
+                                        ' fraction, and an empty (null) sum makes CDbl throw.
+                                        tmp1.Add(IIf(cc = 0, 1, cc.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                                     Next i
                                     dr.Close()
 
@@ -266,24 +267,27 @@ Partial Public Class Frm_LinkAnalysis
                                         tmp2 = "select  " & gReFirstFld & " as ClassifyOn_" & tmp4 & ",COUNT(isnull(" & gReFirstFld + ")) as CountOf" & tmp4 & ",COUNT(isnull(" + gReFirstFld & "))*100.00000/" & tt & ".00000    as PercentageOf" & tmp4 & "," & tmpstr & " FROM [" & tabname & "] " + gReActualcond & " group by " & gReFirstFld & " order by " + gReFirstFld & " Desc"
                                     End If
 
+                                Catch ex As Exception
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Finally
                                     con.Close()
-                                Catch ex As Exception
-
                                 End Try
-                                Try
-                                    ' If this fails, cDs keeps the exported table and the dialog
-                                    ' shows that instead.
-                                    cDs = FillDataset(tmp2, CommandType.Text, Nothing)
-                                Catch ex As Exception
+                                If tmp2 IsNot Nothing Then
+                                    Try
+                                        ' If this fails, an error is shown and the dialog is not
+                                        ' opened.
+                                        cDs = FillDataset(tmp2, CommandType.Text, Nothing)
+                                        If cDs.Tables(0).Rows.Count <> 0 Then
+                                            frmR4.DataGridView1.DataSource = cDs.Tables(0)
+                                        End If
 
-                                End Try
-                                If cDs.Tables(0).Rows.Count <> 0 Then
-                                    frmR4.DataGridView1.DataSource = cDs.Tables(0)
+                                        ' The dialog is modal, so tabname is restored only after it
+                                        ' closes.
+                                        frmR4.ShowDialog()
+                                    Catch ex As Exception
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    End Try
                                 End If
-
-                                ' The dialog is modal, so tabname is restored only after it
-                                ' closes.
-                                frmR4.ShowDialog()
                                 tabname = OldSheetName
                             End If
 
@@ -301,7 +305,10 @@ Partial Public Class Frm_LinkAnalysis
                 Me.Cursor = Cursors.Default
             End With
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Me.Cursor = Cursors.Default
+        Finally
+            If frmR4 IsNot Nothing Then frmR4.Dispose()
         End Try
     End Sub
 
