@@ -16,9 +16,9 @@ Partial Public Class Frm_LinkAnalysis
     Inherits System.Windows.Forms.Form
 
     Private Sub Load_to_Excel_Sheet1()
+        Dim mFrmNavigate As New FrmNavigate
         Try
             Dim k1 As Integer
-            Dim mFrmNavigate As New FrmNavigate
             Dim cform = mFrmNavigate
             If cDs.Tables(0).Rows.Count <> 0 Then
                 mFrmNavigate.DataGridView1.DataSource = cDs.Tables(0)
@@ -132,7 +132,7 @@ Partial Public Class Frm_LinkAnalysis
                 ' LookAt 2 is a partial match, so this finds the first header containing "s_".
                 ' SearchOrder 1 and SearchDirection 1 scan by rows, forward, and wrap from the
                 ' last cell to row 1. If no header matches, Find returns Nothing, Activate throws,
-                ' and the outer handler ends the method with this form still open.
+                ' and the outer handler reports it and ends the method with this form still open.
                 Globals.ThisAddIn.Application.Cells.Find(What:="s_", After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=2, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, SearchOrder:=1, SearchDirection:=1, MatchCase:=False, SearchFormat:=False).Activate()
                 ' End(-4161) extends right and End(-4121) extends down. The source columns must be
                 ' adjacent, with no blank header between them, or the block stops early.
@@ -158,7 +158,7 @@ Partial Public Class Frm_LinkAnalysis
                 Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(-4161)).Select()
                 ' The first moved row is the copied header, so its whole row is removed.
                 Globals.ThisAddIn.Application.Selection.EntireRow.Delete()
-                Globals.ThisAddIn.Application.Range("A" & e1, Type.Missing).Select()
+                Globals.ThisAddIn.Application.Range("A" & (e1 - 1), Type.Missing).Select()
                 Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(-4161)).Select()
                 Globals.ThisAddIn.Application.Selection.EntireRow.Delete()
                 Globals.ThisAddIn.Application.Range("B2", Type.Missing).Select()
@@ -233,12 +233,12 @@ Partial Public Class Frm_LinkAnalysis
                             Dim reclosereader1 As OleDbDataReader = reclosecom.ExecuteReader
                             reclosereader1.Read().ToString()
                             For reclosecon1 As Integer = 1 To reclosereader1.FieldCount
-                                Dim TmpSumclose1 As Long = reclosereader1.Item(reclosecon1 - 1).ToString
+                                Dim TmpSumclose1 As Double = CDbl(reclosereader1.Item(reclosecon1 - 1).ToString)
                                 ' A zero total becomes 1 so the percentage never divides by zero.
-                                ' The Long conversion rounds fractional totals. An empty table
-                                ' gives an empty string here, the conversion throws, and fileName
-                                ' stays Nothing.
-                                valarry1.Add(IIf(TmpSumclose1 = 0, 1, TmpSumclose1))
+                                ' The total keeps its fraction. An empty table gives an empty
+                                ' string here, the conversion throws, and fileName stays
+                                ' Nothing.
+                                valarry1.Add(IIf(TmpSumclose1 = 0, 1, TmpSumclose1.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                             Next
                             reclosereader1.Close()
                             For InCount1 As Integer = 0 To strarr.Count - 1
@@ -278,18 +278,22 @@ Partial Public Class Frm_LinkAnalysis
 
                             reclosecon.Close()
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Finally
+                            reclosecon.Close()
                         End Try
-                        Try
-                            ' A failure here is ignored, and the grid keeps the rows loaded at the
-                            ' start.
-                            cDs = FillDataset(fileName, Data.CommandType.Text, Nothing)
-                        Catch ex As Exception
-
-                        End Try
-                        If cDs.Tables(0).Rows.Count <> 0 Then
-                            mFrmNavigate.DataGridView1.DataSource = cDs.Tables(0)
+                        If fileName IsNot Nothing Then
+                            Try
+                                ' If this fails, an error is shown and the dialog is not opened.
+                                cDs = FillDataset(fileName, Data.CommandType.Text, Nothing)
+                                If cDs.Tables(0).Rows.Count <> 0 Then
+                                    mFrmNavigate.DataGridView1.DataSource = cDs.Tables(0)
+                                End If
+                                mFrmNavigate.ShowDialog()
+                            Catch ex As Exception
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            End Try
                         End If
-                        mFrmNavigate.ShowDialog()
                         tabname = OldSheetName
                     End If
                 Catch ex As Exception
@@ -304,6 +308,10 @@ Partial Public Class Frm_LinkAnalysis
             cform = Nothing
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Me.Cursor = Cursors.Default
+        Finally
+            mFrmNavigate.Dispose()
         End Try
     End Sub
 
