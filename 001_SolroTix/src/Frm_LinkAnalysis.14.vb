@@ -34,13 +34,13 @@ Partial Public Class Frm_LinkAnalysis
 
     ''' <summary>
     ''' Exports cDs.Tables(0) to a new sheet after the active one, formats it, and in columnar mode
-    ''' appends, sorts and can build a per-field summary. Any exception ends the method silently, so
-    ''' the form stays open and the cursor is not reset.
+    ''' appends, sorts and can build a per-field summary. Any exception ends the method with a message;
+    ''' the form stays open and the cursor is reset.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet2()
+        Dim fc As New FrmNavigate
         Try
 
-            Dim fc As New FrmNavigate
             Dim dt As FrmNavigate = fc
             Dim objNewSheet
 
@@ -343,12 +343,12 @@ Partial Public Class Frm_LinkAnalysis
                             Dim s As String = dr.Read().ToString()
                             Dim fieldcount_1 As Integer = dr.FieldCount()
                             For fld = 1 To fieldcount_1
-                                ' CLng rounds the total to a whole number, so 1234.6 becomes 1235
-                                ' in the denominator.
-                                Dim storenumber As Long = CLng(dr(fld - 1).ToString())
+                                ' The total keeps its fraction, so 1234.6 stays 1234.6 in the
+                                ' denominator.
+                                Dim storenumber As Double = CDbl(dr(fld - 1).ToString())
                                 ' A zero total becomes 1 to avoid dividing by zero, so the
                                 ' percentage column then shows sum * 100.
-                                stralter.Add(IIf(storenumber = 0, 1, storenumber))
+                                stralter.Add(IIf(storenumber = 0, 1, storenumber.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                             Next
 
                             dr.Close()
@@ -409,7 +409,11 @@ Partial Public Class Frm_LinkAnalysis
                             con1.Close()
 
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            tabname = OldSheetName
+                            Throw
+                        Finally
+                            con1.Close()
                         End Try
 
                         Try
@@ -418,15 +422,18 @@ Partial Public Class Frm_LinkAnalysis
                             ' detail.
                             GlobalVariable1.cDs = GlobalVariable1.FillDataset(strCmd, CommandType.Text, Nothing)
 
+                            ' A failed fill leaves no table, so this throws into the Catch below.
+                            If cDs.Tables(0).Rows.Count <> 0 Then
+
+                                fc.DataGridView1.DataSource = cDs.Tables(0)
+
+                            End If
+
                         Catch ex As Exception
-
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            tabname = OldSheetName
+                            Throw
                         End Try
-
-                        If cDs.Tables(0).Rows.Count <> 0 Then
-
-                            fc.DataGridView1.DataSource = cDs.Tables(0)
-
-                        End If
 
                         ' The dialog is modal, so tabname is restored only after the user closes
                         ' it.
@@ -453,7 +460,10 @@ Partial Public Class Frm_LinkAnalysis
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            Me.Cursor = Cursors.Default
+            fc.Dispose()
         End Try
     End Sub
 End Class
