@@ -81,6 +81,7 @@ Partial Public Class Frm_LinkAnalysis
             ' The workbook active at load is kept so Ok can return to it after matching.
             Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
@@ -121,16 +122,23 @@ Partial Public Class Frm_LinkAnalysis
                     End If
                 Catch ex As Exception
                 End Try
-                ' Alerts and screen updating are restored only on this path. An exception from the
-                ' activation above skips it and leaves both off until Cancel.
+                ' Alerts and screen updating are restored here, or by the outer handler if the
+                ' activation above throws.
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
             ElseIf Rb_ThreeFiles.Checked = True Then
                 ThreeFile_Matching()
+                ' Its early exits leave alerts and screen updating off, so both are restored here
+                ' as for two files.
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             ElseIf Rb_GreaterThenThree.Checked = True Then
                 GreaterThreeFile_Matching()
             End If
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -180,9 +188,9 @@ Partial Public Class Frm_LinkAnalysis
     Private Sub cboJoinSecFiles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboJoinSecFiles.SelectedIndexChanged
         Dim ary_IncorrectRows As ArrayList = New ArrayList()
         Try
-            ' Header cells are read across the used range's column count. If this block fails, the
+            ' Header cells are read up to the used range's last column. If this block fails, the
             ' list stays partial and the OLE DB pass below still runs.
-            Dim rc1 = Globals.ThisAddIn.Application.Worksheets.Item(cboJoinSecFiles.SelectedItem.ToString()).UsedRange.Columns.Count
+            Dim rc1 = Globals.ThisAddIn.Application.Worksheets.Item(cboJoinSecFiles.SelectedItem.ToString()).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets.Item(cboJoinSecFiles.SelectedItem.ToString()).UsedRange.Columns.Count - 1
             For rc2 = 1 To rc1
 
                 If Globals.ThisAddIn.Application.Worksheets.Item(cboJoinSecFiles.SelectedItem.ToString()).Cells(1, rc2).value Is Nothing Then
@@ -192,11 +200,11 @@ Partial Public Class Frm_LinkAnalysis
             Next
         Catch ex As Exception
         End Try
+        Dim cn As New OleDb.OleDbConnection()
         Try
             Dim ary_CorrectRows As ArrayList = New ArrayList()
             lstJoinSecFlds.Items.Clear()
             Lst_SF_2_SecFld.Items.Clear()
-            Dim cn As New OleDb.OleDbConnection()
             Dim combofirst As DataTable = New DataTable()
             Dim datafirst As DataTable = New DataTable()
             ' HDR=YES makes the provider treat row 1 as column names, so the names listed below
@@ -205,9 +213,9 @@ Partial Public Class Frm_LinkAnalysis
             cn.Open()
             combofirst = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             setabname = CStr(cboJoinSecFiles.SelectedItem)
-            ' Sheet names with a space must be quoted with the $ inside the quotes, for example
-            ' 'Sales Data$', or the column lookup matches no table.
-            If setabname.Contains(" ") Then
+            ' Sheet names with a space or a leading digit must be quoted with the $ inside the
+            ' quotes, for example 'Sales Data$', or the column lookup matches no table.
+            If setabname.Contains(" ") OrElse Char.IsDigit(setabname(0)) Then
                 setabname = "'" & setabname & "$'"
             Else
                 setabname = setabname & "$"
@@ -215,7 +223,7 @@ Partial Public Class Frm_LinkAnalysis
             datafirst = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
 
             For I = 0 To datafirst.Rows.Count - 1
-                If combofirst.Rows(0)("TABLE_TYPE").ToString() = "TABLE" Then
+                If combofirst.Select("TABLE_NAME = '" & datafirst.Rows(I)("TABLE_NAME").ToString().Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                     ' Columns whose type code is in none of these cases are left out of both
                     ' lists. Code 131 also appears in the date case, but Select Case takes the
                     ' first match, so it lands in the number branch. All branches add the column
@@ -252,6 +260,9 @@ Partial Public Class Frm_LinkAnalysis
                 Next
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            cn.Close()
         End Try
     End Sub
 
