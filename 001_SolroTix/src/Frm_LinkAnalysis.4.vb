@@ -20,7 +20,7 @@ Partial Public Class Frm_LinkAnalysis
                     Dim i As Object
 
                     UsedCols = Globals.ThisAddIn.Application.Worksheets(Auto_cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns
-                    UsedColsCount = UsedCols.Count
+                    UsedColsCount = UsedCols.Column + UsedCols.Count - 1
 
                     For i = 1 To UsedColsCount
                         ' Blank header cells are skipped, so SecFldArray holds only non-empty
@@ -33,12 +33,12 @@ Partial Public Class Frm_LinkAnalysis
                 Catch ex As Exception
 
                 End Try
+                Dim cnSF As New OleDb.OleDbConnection
                 Try
                     Dim SecFldArray2 As New ArrayList
                     Auto_lstJoinSecFlds.Items.Clear()
                     Lst_SF_2_SecFld.Items.Clear()
 
-                    Dim cnSF As New OleDb.OleDbConnection
                     Dim Tbl_SF As New DataTable
                     Dim Tbl_SF_Cln As New DataTable
 
@@ -53,7 +53,7 @@ Partial Public Class Frm_LinkAnalysis
                     ' becomes 'Sales Data$'. The same value is reused as the sf table in the NOT
                     ' IN subqueries.
                     setabname = Auto_cboJoinSecFiles.SelectedItem
-                    If setabname.Contains(" ") = True Then
+                    If setabname.Contains(" ") = True OrElse Char.IsDigit(setabname(0)) Then
                         setabname = "'" & setabname & "$'"
                     Else
                         setabname = setabname & "$"
@@ -64,7 +64,10 @@ Partial Public Class Frm_LinkAnalysis
                     Dim tbcl_Sf As Integer
                     For tbcl_Sf = 0 To Tbl_SF_Cln.Rows.Count - 1
                         Dim i As Integer
-                        If Tbl_SF.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                        For i = 0 To Tbl_SF.Rows.Count - 1
+                            If Tbl_SF.Rows(i)("TABLE_NAME").ToString() = Tbl_SF_Cln.Rows(tbcl_Sf)("TABLE_NAME").ToString() Then Exit For
+                        Next
+                        If i < Tbl_SF.Rows.Count AndAlso Tbl_SF.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
 
                             ' Columns whose DATA_TYPE is not listed in any Case are left out of
                             ' both lists.
@@ -112,7 +115,9 @@ Partial Public Class Frm_LinkAnalysis
                         Next
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Finally
+                    cnSF.Close()
                 End Try
             End If
 
@@ -140,19 +145,19 @@ Partial Public Class Frm_LinkAnalysis
             Exit Sub
         End If
 
-        lstJoinMatchingFlds.Items.Clear()
-        ' AItem keeps growing across clicks, and each condition ends with a trailing " AND " that
-        ' whoever uses it must continue or strip.
-        AItem = AItem & "pf.[" & lstJoinPriFlds.SelectedItem & "] = sf.[" & lstJoinSecFlds.SelectedItem & "] AND "
-
         For CtrlWhile As Integer = 0 To lstJoinMatchingFlds.Items.Count - 1
             Try
-                If AItem = lstJoinMatchingFlds.Items.Item(CtrlWhile) Then
+                If (" AND " & lstJoinMatchingFlds.Items.Item(CtrlWhile).ToString).Contains(" AND pf.[" & lstJoinPriFlds.SelectedItem & "] = sf.[" & lstJoinSecFlds.SelectedItem & "] AND ") Then
                     Exit Sub
                 End If
             Catch ex As Exception
             End Try
         Next
+
+        lstJoinMatchingFlds.Items.Clear()
+        ' AItem keeps growing across clicks, and each condition ends with a trailing " AND " that
+        ' whoever uses it must continue or strip.
+        AItem = AItem & "pf.[" & lstJoinPriFlds.SelectedItem & "] = sf.[" & lstJoinSecFlds.SelectedItem & "] AND "
 
         ' The first pairing adds "=" to LA_TwoFiles and "<>" to LA_TwoFiles1. Later pairings add
         ' the opposite operators. Check_Click only ever goes from 0 to 1.
@@ -244,20 +249,16 @@ Partial Public Class Frm_LinkAnalysis
             Return
         End If
 
-        lstJoinMatchingFlds.Items.Clear()
-
-
-
         Try
 
             If Auto_lstJoinPriFlds.SelectedItem = Auto_lstJoinSecFlds.SelectedItem Then
 
-                AItem = AItem & "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
-
                 For i As Integer = 0 To lstJoinMatchingFlds.Items.Count - 1
                     Try
 
-                        If AItem = lstJoinMatchingFlds.Items.Item(i) Then
+                        If (" AND " & lstJoinMatchingFlds.Items.Item(i).ToString).Contains(" AND pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND ") Then
+                            ' The pair is already matched: its entry in GetCount goes again.
+                            GetCount.RemoveAt(GetCount.Count - 1)
                             Return
                         End If
                     Catch ex As Exception
@@ -266,6 +267,8 @@ Partial Public Class Frm_LinkAnalysis
                     End Try
 
                 Next
+
+                AItem = AItem & "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
 
                 If Check_Click = 0 Then
 
@@ -310,6 +313,7 @@ Partial Public Class Frm_LinkAnalysis
 
         End Try
 
+        lstJoinMatchingFlds.Items.Clear()
         lstJoinMatchingFlds.Items.Add(AItem)
 
     End Sub
