@@ -176,10 +176,10 @@ Partial Public Class Frm_LinkAnalysis
                             If Lst_SF_2_PriFld.GetItemChecked(kk) = True Then
                                 ' The loops append to gReMinVal1 and gReMaxVal1 instead of
                                 ' assigning, so any text already in them stays in front. For
-                                ' example, with "Amt" and "Qty" checked this gives "pf.Amt As
-                                ' [p_Amt],pf.Qty As [p_Qty]," and the TrimEnd below drops the
+                                ' example, with "Amt" and "Qty" checked this gives "pf.[Amt] As
+                                ' [p_Amt],pf.[Qty] As [p_Qty]," and the TrimEnd below drops the
                                 ' final comma.
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_2_PriFld.Items(kk).ToString & " As [p_" & Lst_SF_2_PriFld.Items(kk).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_2_PriFld.Items(kk).ToString & "] As [p_" & Lst_SF_2_PriFld.Items(kk).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
@@ -189,7 +189,7 @@ Partial Public Class Frm_LinkAnalysis
                                 ' Secondary fields get the "sf." prefix and an "s_" alias, so a
                                 ' field name present in both files yields two distinct columns,
                                 ' such as "p_Amt" and "s_Amt".
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_2_SecFld.Items(k).ToString & " As [s_" & Lst_SF_2_SecFld.Items(k).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_2_SecFld.Items(k).ToString & "] As [s_" & Lst_SF_2_SecFld.Items(k).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -198,14 +198,14 @@ Partial Public Class Frm_LinkAnalysis
 
                         For kki = 0 To Lst_SF_2_PriFld.Items.Count - 1
                             If Lst_SF_2_PriFld.GetItemChecked(kki) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_2_PriFld.Items(kki).ToString & " As [p_" & Lst_SF_2_PriFld.Items(kki).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_2_PriFld.Items(kki).ToString & "] As [p_" & Lst_SF_2_PriFld.Items(kki).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
 
                         For ki = 0 To Lst_SF_2_SecFld.Items.Count - 1
                             If Lst_SF_2_SecFld.GetItemChecked(ki) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_2_SecFld.Items(ki).ToString & " As [s_" & Lst_SF_2_SecFld.Items(ki).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_2_SecFld.Items(ki).ToString & "] As [s_" & Lst_SF_2_SecFld.Items(ki).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -1005,6 +1005,7 @@ Partial Public Class Frm_LinkAnalysis
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                MessageBox.Show(Err.Description, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             End Try
 
@@ -1071,18 +1072,18 @@ Partial Public Class Frm_LinkAnalysis
 
                 Try
                     ' The select lists are built as in the user branch, so a checked "Amt" gives
-                    ' "pf.Amt As [p_Amt]" and "sf.Amt As [s_Amt]".
+                    ' "pf.[Amt] As [p_Amt]" and "sf.[Amt] As [s_Amt]".
                     If Rb_Details.Checked = True Then
                         For kk = 0 To Lst_SF_2_PriFld.Items.Count - 1
                             If Lst_SF_2_PriFld.GetItemChecked(kk) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_2_PriFld.Items(kk).ToString & " As [p_" & Lst_SF_2_PriFld.Items(kk).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_2_PriFld.Items(kk).ToString & "] As [p_" & Lst_SF_2_PriFld.Items(kk).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
 
                         For k = 0 To Lst_SF_2_SecFld.Items.Count - 1
                             If Lst_SF_2_SecFld.GetItemChecked(k) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_2_SecFld.Items(k).ToString & " As [s_" & Lst_SF_2_SecFld.Items(k).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_2_SecFld.Items(k).ToString & "] As [s_" & Lst_SF_2_SecFld.Items(k).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -1091,14 +1092,14 @@ Partial Public Class Frm_LinkAnalysis
 
                         For kki = 0 To Lst_SF_2_PriFld.Items.Count - 1
                             If Lst_SF_2_PriFld.GetItemChecked(kki) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_2_PriFld.Items(kki).ToString & " As [p_" & Lst_SF_2_PriFld.Items(kki).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_2_PriFld.Items(kki).ToString & "] As [p_" & Lst_SF_2_PriFld.Items(kki).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
 
                         For ki = 0 To Lst_SF_2_SecFld.Items.Count - 1
                             If Lst_SF_2_SecFld.GetItemChecked(ki) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_2_SecFld.Items(ki).ToString & " As [s_" & Lst_SF_2_SecFld.Items(ki).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_2_SecFld.Items(ki).ToString & "] As [s_" & Lst_SF_2_SecFld.Items(ki).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -1866,7 +1867,7 @@ Partial Public Class Frm_LinkAnalysis
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-
+                MessageBox.Show(Err.Description, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             End Try
 
