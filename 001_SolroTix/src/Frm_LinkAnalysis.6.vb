@@ -48,7 +48,7 @@ Partial Public Class Frm_LinkAnalysis
             SelIndex = Cbo_SecSht_Auto.SelectedItem.ToString
             Try
                 Dim j
-                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Columns.Count()     'TotalColumns
+                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Columns.Count() - 1     'LastColumn
                     ' Blank header cells are skipped, so list positions need not match column
                     ' numbers. With headers only in A and C, the second list entry is column 3.
                     If Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).Cells(1, j).value Is Nothing Then
@@ -82,7 +82,7 @@ Partial Public Class Frm_LinkAnalysis
 
             Try
                 Dim j
-                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Columns.Count()     'TotalColumns
+                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Columns.Count() - 1     'LastColumn
                     If Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).Cells(1, j).value Is Nothing Then
                     Else
                         Lst_3WayFld_Auto.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).Cells(1, j).value)
@@ -138,7 +138,7 @@ Partial Public Class Frm_LinkAnalysis
             SelIndex = Cbo_SecSht.SelectedItem.ToString
             Try
                 Dim j
-                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count()     'TotalColumns
+                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count() - 1     'LastColumn
                     If Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).Cells(1, j).value Is Nothing Then
                     Else
                         Lst_SecFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).Cells(1, j).value)
@@ -169,7 +169,7 @@ Partial Public Class Frm_LinkAnalysis
 
             Try
                 Dim j
-                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count()     'TotalColumns
+                For j = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count() - 1     'LastColumn
                     If Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, j).value Is Nothing Then
                     Else
                         Lst_3WayFld.Items.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, j).value)
