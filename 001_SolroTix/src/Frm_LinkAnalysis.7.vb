@@ -179,15 +179,15 @@ Partial Public Class Frm_LinkAnalysis
                     ' Builds the first sheet's column list from the checked items only. Each entry
                     ' reads from alias pf and is renamed with a p_ prefix, so columns with the
                     ' same name in the three sheets stay apart in one result. Checking Amount and
-                    ' Date gives 'pf.Amount As [p_Amount],pf.Date As [p_Date]'.
+                    ' Date gives 'pf.[Amount] As [p_Amount],pf.[Date] As [p_Date]'.
                     For i = 0 To Lst_SF_3_PriFld.Items.Count - 1
                         If Lst_SF_3_PriFld.GetItemChecked(i) = True Then
-                            gReMinVal = gReMinVal & "pf." & Lst_SF_3_PriFld.Items(i).ToString & " As [p_" & Lst_SF_3_PriFld.Items(i).ToString & "]" & ","
+                            gReMinVal = gReMinVal & "pf.[" & Lst_SF_3_PriFld.Items(i).ToString & "] As [p_" & Lst_SF_3_PriFld.Items(i).ToString & "]" & ","
                         End If
                     Next
                     ' Every entry ends in ']', so TrimEnd removes only the final separator. If
                     ' nothing is checked and gReMinVal is still Nothing, TrimEnd throws, and the
-                    ' outer Catch ends the run without a message.
+                    ' outer Catch ends the run and shows the exception text.
                     gReMinVal = gReMinVal.TrimEnd(",")
 
                     ' Second sheet: alias sf and prefix s_, built under the same rules as the
@@ -195,7 +195,7 @@ Partial Public Class Frm_LinkAnalysis
                     For i = 0 To Lst_SF_3_SecFld.Items.Count - 1
 
                         If Lst_SF_3_SecFld.GetItemChecked(i) = True Then
-                            gReMaxVal = gReMaxVal & "sf." & Lst_SF_3_SecFld.Items(i).ToString & " As [s_" & Lst_SF_3_SecFld.Items(i).ToString & "]" & ","
+                            gReMaxVal = gReMaxVal & "sf.[" & Lst_SF_3_SecFld.Items(i).ToString & "] As [s_" & Lst_SF_3_SecFld.Items(i).ToString & "]" & ","
                         End If
                     Next
 
@@ -205,7 +205,7 @@ Partial Public Class Frm_LinkAnalysis
                     ' first.
                     For i = 0 To Lst_SF_3_ThdFld.Items.Count - 1
                         If Lst_SF_3_ThdFld.GetItemChecked(i) = True Then
-                            SecFldToDisplay = SecFldToDisplay & "tf." & Lst_SF_3_ThdFld.Items(i).ToString & " As [t_" & Lst_SF_3_ThdFld.Items(i).ToString & "]" & ","
+                            SecFldToDisplay = SecFldToDisplay & "tf.[" & Lst_SF_3_ThdFld.Items(i).ToString & "] As [t_" & Lst_SF_3_ThdFld.Items(i).ToString & "]" & ","
                         End If
                     Next
                     SecFldToDisplay = SecFldToDisplay.TrimEnd(",")
@@ -257,9 +257,9 @@ Partial Public Class Frm_LinkAnalysis
                             gReintFld = "Fully Matched"
 
                             PrimaryVal = gReMinVal
-                            ' All three column lists joined into one, for example 'pf.A As
-                            ' [p_A],sf.B As [s_B],tf.C As [t_C]'. An empty list leaves an empty
-                            ' entry between commas, as in 'pf.A As [p_A],,tf.C As [t_C]'.
+                            ' All three column lists joined into one, for example 'pf.[A] As
+                            ' [p_A],sf.[B] As [s_B],tf.[C] As [t_C]'. An empty list leaves an empty
+                            ' entry between commas, as in 'pf.[A] As [p_A],,tf.[C] As [t_C]'.
                             gReIncrVal = PrimaryVal & "," & gReMaxVal & "," & SecFldToDisplay
                             ' The ALg copies are made after EmptyAuditLogVariables, so the entry
                             ' carries this outcome's values. Every outcome block repeats the reset
@@ -868,7 +868,7 @@ Partial Public Class Frm_LinkAnalysis
                             ' xlOpenXMLWorkbook is the .xlsx format, matching the extension added
                             ' to the name. If Txt_Selectedpath is empty, the path starts with '\',
                             ' which means the root of the current drive. If SaveAs throws, the
-                            ' outer Catch ends the run without a message.
+                            ' outer Catch ends the run and shows the exception text.
                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(FilePath1 & FullFilePath, Excel.XlFileFormat.xlOpenXMLWorkbook)
                             If Chk_FullyMatched.Checked = True Then
                                 'fully Matched
@@ -1144,12 +1144,13 @@ Partial Public Class Frm_LinkAnalysis
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 Catch ex As Exception
                     ' An exception not handled inside an outcome block ends here: the dialog
-                    ' closes and Excel settings are restored, but no message is shown.
+                    ' closes, Excel settings are restored and the exception text is shown.
                     Me.Close()
                     EndProgressBar()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 ' Restored again after the inner Try, so the settings come back whichever way that
                 ' block ended.
@@ -2076,6 +2077,7 @@ Partial Public Class Frm_LinkAnalysis
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
