@@ -22,6 +22,12 @@ Partial Public Class Frm_LinkAnalysis
     Private Sub Btn_Equal_LAT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Equal_LAT.Click
         Dim l1 As Integer
 
+        ' A field already matched (its condition on s_1 is listed) is not added again.
+        For l1 = 0 To lstJoinMatchingFlds.Items.Count - 1
+            If (" AND " & lstJoinMatchingFlds.Items(l1).ToString).Contains(" AND pf.[" & lstRelationAppendFiles.SelectedItem & "] = s_1.[" & lstRelationAppendFiles.SelectedItem & "] AND ") Then
+                Exit Sub
+            End If
+        Next
         lstJoinMatchingFlds.Items.Clear()
         ' Aliases s_1, s_2, … follow the order of the checked items. The join loop below numbers
         ' them the same way, so both conditions refer to the same sheet through the same alias.
@@ -53,16 +59,6 @@ Partial Public Class Frm_LinkAnalysis
             End If
         Next
 
-
-        For i3 = 0 To lstJoinMatchingFlds.Items.Count - 1
-            Try
-                If (AItem = lstJoinMatchingFlds.Items(i3)) Then
-                    Exit Sub
-                End If
-
-            Catch
-            End Try
-        Next
         lstJoinMatchingFlds.Items.Add(AItem)
     End Sub
 
@@ -77,6 +73,7 @@ Partial Public Class Frm_LinkAnalysis
     End Sub
 
     Private Sub cboAppendPrimaryFile_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboAppendPrimaryFile.SelectedIndexChanged
+        Dim Acon As New System.Data.OleDb.OleDbConnection
         Try
 
             ' Every field list is reset first, so switching the primary sheet never mixes in
@@ -92,7 +89,7 @@ Partial Public Class Frm_LinkAnalysis
             Try
                 ' This records header-row values in column order and skips blank header cells. Any
                 ' error leaves the order list partly filled and carries on.
-                For ColCount = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+                For ColCount = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count - 1
                     If Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, ColCount).value IsNot Nothing Then
                         PriFileFldOrder.Add(Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, ColCount).value)
                     End If
@@ -105,7 +102,6 @@ Partial Public Class Frm_LinkAnalysis
             PriLst.Clear()
             Seclst.Clear()
 
-            Dim Acon As New System.Data.OleDb.OleDbConnection
             Dim dt1 As New System.Data.DataTable
             Dim dt As New System.Data.DataTable
             Dim dt2 As New System.Data.DataTable
@@ -119,7 +115,7 @@ Partial Public Class Frm_LinkAnalysis
             ' becomes Data$.
             If tabname.Contains(" ") Then
                 tabname = "'" & tabname & "$'"
-            ElseIf (tabname.StartsWith("1") Or tabname.StartsWith("2") Or tabname.StartsWith("3") Or tabname.StartsWith("4") Or tabname.StartsWith("5") Or tabname.StartsWith("6") Or tabname.StartsWith("7") Or tabname.StartsWith("8") Or tabname.StartsWith("9")) Then
+            ElseIf (tabname.StartsWith("0") Or tabname.StartsWith("1") Or tabname.StartsWith("2") Or tabname.StartsWith("3") Or tabname.StartsWith("4") Or tabname.StartsWith("5") Or tabname.StartsWith("6") Or tabname.StartsWith("7") Or tabname.StartsWith("8") Or tabname.StartsWith("9")) Then
                 tabname = "'" & tabname & "$'" 'not working for only numbers
             ElseIf (tabname.StartsWith("@") Or tabname.StartsWith("!") Or tabname.StartsWith("#") Or tabname.StartsWith("$") Or tabname.StartsWith("%") Or tabname.StartsWith("^") Or tabname.StartsWith("&") Or tabname.StartsWith("*") Or tabname.StartsWith("`")) Then
                 tabname = "'" & tabname & "$'"
@@ -138,7 +134,7 @@ Partial Public Class Frm_LinkAnalysis
             Dim tCnt14 As Integer
             tCnt14 = dt.Rows.Count
             For C_Fields1 = 0 To dt.Rows.Count - 1
-                If dt1.Rows(tCnt1)("TABLE_TYPE").ToString = "TABLE" Then
+                If dt1.Select("TABLE_NAME = '" & dt.Rows(C_Fields1)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                     Dim dType As Object
                     dType = dt.Rows(C_Fields1)("DATA_TYPE")
                     ' These branches sort the OLE DB DATA_TYPE codes into text, number, date and
@@ -192,7 +188,9 @@ Partial Public Class Frm_LinkAnalysis
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            Acon.Close()
         End Try
 
     End Sub
