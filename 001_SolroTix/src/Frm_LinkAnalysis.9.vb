@@ -18,8 +18,9 @@ Partial Public Class Frm_LinkAnalysis
                 ' Holds the row-1 headers of the current sheet in sheet order, skipping empty
                 ' cells. It is cleared for each sheet.
                 SecFileFldOrder.Clear()
+                Dim cn As New OleDb.OleDbConnection()
                 Try
-                    Dim RowCont As Object = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString()).UsedRange.Columns.Count
+                    Dim RowCont As Object = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString()).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString()).UsedRange.Columns.Count - 1
                     Dim oRange As Object
                     For k = 1 To RowCont
                         oRange = Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString()).Cells(1, k)
@@ -30,7 +31,6 @@ Partial Public Class Frm_LinkAnalysis
                     lstSelFlds.Items.Clear()
                     PriLst.Clear()
                     Seclst.Clear()
-                    Dim cn As New OleDb.OleDbConnection()
                     Dim sc As New DataTable
                     Dim PriFldInfo As New DataTable
                     Dim SecFldInfo As New DataTable
@@ -47,7 +47,7 @@ Partial Public Class Frm_LinkAnalysis
                     setabname = cboAppendSecondaryFile.Items(i).ToString()
                     If setabname.Contains(" ") Then
                         setabname = "'" & setabname & "$'"
-                    ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
+                    ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
                         setabname = "'" & setabname & "$'"
                     ElseIf setabname.StartsWith("@") Or setabname.StartsWith("!") Or setabname.StartsWith("#") Or setabname.StartsWith("$") Or setabname.StartsWith("%") Or setabname.StartsWith("^") Or setabname.StartsWith("&") Or setabname.StartsWith("*") Or setabname.StartsWith("`") Then
                         setabname = "'" & setabname & "$'"
@@ -73,7 +73,7 @@ Partial Public Class Frm_LinkAnalysis
                         Next
 
                         For b As Integer = 0 To SecFldInfo.Rows.Count - 1
-                            If sc.Rows(j)("TABLE_TYPE").ToString() = "TABLE" Then
+                            If sc.Select("TABLE_NAME = '" & SecFldInfo.Rows(b)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                                 Dim fieldtype = SecFldInfo.Rows(b)("DATA_TYPE")
 
                                 ' Columns whose DATA_TYPE is outside these codes are left out, so
@@ -135,6 +135,8 @@ jum:
                     cn.Close()
                 Catch ex As Exception
 
+                Finally
+                    cn.Close()
                 End Try
             Next
         Catch ex As Exception
