@@ -185,6 +185,9 @@ Partial Public Class Frm_LinkAnalysis
                 AItem = ""
                 ' The placeholder goes in first, so it sits at index 0 for the SelectedIndex calls
                 ' below.
+                Cbo_SecSht.Items.Clear()
+                Cbo_3WaySht.Items.Clear()
+                Cbo_PriSht.Items.Clear()
                 Cbo_SecSht.Items.Add("--Please select worksheet--")
                 Cbo_3WaySht.Items.Add("--Please select worksheet--")
                 Stylize(Me)
@@ -207,7 +210,7 @@ Partial Public Class Frm_LinkAnalysis
                 Else
                     For j As Integer = 0 To gCFAllFields.Count - 1
                         FirstCol = Nothing
-                        FirstCol = CStr(gCFOrderFields(j))
+                        FirstCol = CStr(gCFAllFields(j))
                         Try
                             ' The Excel OLE DB provider reports a "." in a header as "#". This
                             ' puts the dot back for display.
@@ -256,6 +259,7 @@ Partial Public Class Frm_LinkAnalysis
             Mul_AppendTBlList.Clear()
             Ary_Mul_AppendFile.Clear()
             Ary_Mul_AppendFile_Del.Clear()
+            AryLstWorksheets.Clear()
             ' Recalculating and refreshing first means the sheet list below reflects the
             ' workbook's current state.
             Globals.ThisAddIn.Application.Calculate()
@@ -266,6 +270,8 @@ Partial Public Class Frm_LinkAnalysis
                 Stylize(Me)
                 lstRelationAppendFiles.Items.Clear()
                 lstSelFlds.Items.Clear()
+                cboAppendSecondaryFile.Items.Clear()
+                cboAppendPrimaryFile.Items.Clear()
                 If gCFAllFields.Count = gCFOrderFields.Count Then
                     For i As Integer = 0 To gCFOrderFields.Count - 1
                         lstRelationAppendFiles.Items.Add(gCFOrderFields(i))
@@ -336,6 +342,9 @@ Partial Public Class Frm_LinkAnalysis
                 AItem = ""
 
                 ' These placeholders go in first, so index 0 selects them below.
+                Cbo_SecSht_Auto.Items.Clear()
+                Cbo_3WaySht_Auto.Items.Clear()
+                Cbo_PriSht_Auto.Items.Clear()
                 Cbo_SecSht_Auto.Items.Add("--Please select worksheet--")
                 Cbo_3WaySht_Auto.Items.Add("--Please select worksheet--")
                 Stylize(Me)
@@ -358,7 +367,7 @@ Partial Public Class Frm_LinkAnalysis
                 Else
                     For j As Integer = 0 To gCFAllFields.Count - 1
                         FirstCol = Nothing
-                        FirstCol = CStr(gCFOrderFields(j))
+                        FirstCol = CStr(gCFAllFields(j))
                         Try
                             FirstCol = FirstCol.Replace("#", ".")
                         Catch ex As Exception
@@ -416,7 +425,7 @@ Partial Public Class Frm_LinkAnalysis
 
             ' HDR=YES makes the provider treat the first row as headers. The COLUMN_NAME values
             ' read below are therefore the header texts.
-            Dim con1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using con1 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             con1.Open()
             Dim schema1 As System.Data.DataTable = con1.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
@@ -427,7 +436,7 @@ Partial Public Class Frm_LinkAnalysis
             Dim ofssd = New FrmJoinFiles
             For k As Integer = 0 To dataTypeTable1.Rows.Count() - 1
 
-                If schema1.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                If schema1.Select("TABLE_NAME = '" & dataTypeTable1.Rows(k)("TABLE_NAME").ToString().Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                     Dim data1 = dataTypeTable1.Rows(k)("DATA_TYPE")
                     ' DATA_TYPE holds the provider's numeric type code. These codes are grouped
                     ' into four labels, and any other code adds no entry.
@@ -458,6 +467,7 @@ Partial Public Class Frm_LinkAnalysis
                 End If
             Next
             con1.Close()
+            End Using
 
 
         Catch ex As Exception
