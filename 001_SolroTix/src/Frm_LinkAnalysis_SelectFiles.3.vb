@@ -141,9 +141,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
             Me.cboJoinPriFiles.Focus()
 
-            ' Needs at least one item. With an empty list this throws, and every field list below
-            ' is left empty.
-            Me.cboJoinPriFiles.SelectedIndex = 0
+            ' Selects the first item only when the list has one; in server mode it is empty.
+            If Me.cboJoinPriFiles.Items.Count > 0 Then
+                Me.cboJoinPriFiles.SelectedIndex = 0
+            End If
 
             Me.lstJoinPriFlds.Items.Clear()
             Me.Lst_SF_2_PriFld.Items.Clear()
@@ -189,8 +190,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Me.cboJoinSecFiles.Items.Remove(GlobalVariable1.AVSheet)
             End If
             If GlobalVariable1.LA_TwoFiles_Flds = "Three" Then
-                ' Items.Add throws on Nothing, so in server mode this stops the block here.
-                Me.Cbo_PriSht_Auto.Items.Add(ActiveSheetName)
+                ' Items.Add throws on Nothing, so in server mode the primary list stays empty.
+                If ActiveSheetName IsNot Nothing Then Me.Cbo_PriSht_Auto.Items.Add(ActiveSheetName)
                 For i As Integer = 0 To GlobalVariable1.AvailableSheets.Count - 1
                     Dim AVsheets As String
                     AVsheets = GlobalVariable1.AvailableSheets(i)
@@ -202,9 +203,11 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Me.Cbo_3WaySht_Auto.Items.Add(AVsheets)
                 Next
             End If
-            ' Cbo_PriSht_Auto only gets an item in "Three" mode. In other modes this throws and Cp
-            ' is not assigned.
-            Me.Cbo_PriSht_Auto.SelectedIndex = 0
+            ' Cbo_PriSht_Auto only gets an item in "Three" mode, so the first item is selected
+            ' only when one exists.
+            If Me.Cbo_PriSht_Auto.Items.Count > 0 Then
+                Me.Cbo_PriSht_Auto.SelectedIndex = 0
+            End If
             Me.Cbo_SecSht_Auto.Items.Remove(GlobalVariable1.AVSheet)
             ' Cp holds the name of the workbook that was active when the form loaded.
             Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
