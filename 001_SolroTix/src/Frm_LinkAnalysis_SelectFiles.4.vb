@@ -27,6 +27,12 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 AItem4 = Nothing
                 AItem5 = Nothing
                 AItem6 = Nothing
+                AItem7 = Nothing
+                LA_TwoFiles = Nothing
+                LA_TwoFiles1 = Nothing
+                Check_Click = 0
+                GetCount.Clear()
+                lstJoinMatchingFlds.Items.Clear()
 
                 AryJoinWorkSheets.Clear()
                 Stylize(Me)
@@ -45,10 +51,12 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     SelectedFile = SelectedFile.Replace("'", "")
                 End If
                 ' Fill Primary File Combo Box with Selected Role File only
-                Auto_cboJoinPriFiles.Items.Add(SelectedFile)
-                Auto_cboJoinPriFiles.Focus()
-                ' Index 0 is always valid here because exactly one item was just added.
-                Auto_cboJoinPriFiles.SelectedIndex = 0
+                If SelectedFile IsNot Nothing Then
+                    Auto_cboJoinPriFiles.Items.Add(SelectedFile)
+                    Auto_cboJoinPriFiles.Focus()
+                    ' Index 0 is always valid here because exactly one item was just added.
+                    Auto_cboJoinPriFiles.SelectedIndex = 0
+                End If
 
 
                 Auto_lstJoinPriFlds.Items.Clear()
@@ -101,12 +109,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
     Private Sub Auto_btnEquals_Click(sender As Object, e As EventArgs) Handles Auto_btnEquals.Click
 
-        If Auto_lstJoinPriFlds.SelectedItem IsNot Nothing Then
-            GetCount.Add(Auto_lstJoinPriFlds.SelectedItem.ToString)
-        End If
-
-
-
         ' SelectedItem is an Object, so this is a late-bound string comparison in which Nothing
         ' equals "", and no selection counts as empty.
         If Auto_lstJoinPriFlds.SelectedItem = "" Then
@@ -123,11 +125,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Return
         End If
 
-        '--Below statement removes the items that are added in listbox
-        lstJoinMatchingFlds.Items.Clear()
-
-
-
         Try
 
             ' Option Compare Text makes this comparison case-insensitive; only columns with the
@@ -135,21 +132,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             If Auto_lstJoinPriFlds.SelectedItem = Auto_lstJoinSecFlds.SelectedItem Then
 
                 ' AItem accumulates every accepted pair, so the single list entry added at the end
-                ' shows all conditions so far.
+                ' shows all conditions so far; a pair it already holds is not added again.
+                If CStr(AItem & "").Contains("pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND ") Then
+                    Return
+                End If
+                GetCount.Add(Auto_lstJoinPriFlds.SelectedItem.ToString)
+
                 AItem = AItem & "pf.[" & Auto_lstJoinPriFlds.SelectedItem & "] = sf.[" & Auto_lstJoinSecFlds.SelectedItem & "] AND "
-
-                For i As Integer = 0 To lstJoinMatchingFlds.Items.Count - 1
-                    Try
-
-                        If AItem = lstJoinMatchingFlds.Items.Item(i) Then
-                            Return
-                        End If
-                    Catch ex As Exception
-
-
-                    End Try
-
-                Next
 
                 ' Only the first pair goes into LA_TwoFiles as "=" and into LA_TwoFiles1 as "<>";
                 ' later pairs are reversed. For pairs A then B, LA_TwoFiles becomes "pf.[A] =
@@ -206,6 +195,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
         End Try
 
+        '--Below statement removes the items that are added in listbox
+        lstJoinMatchingFlds.Items.Clear()
         lstJoinMatchingFlds.Items.Add(AItem)
 
     End Sub
@@ -228,14 +219,15 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 End If
             Catch ex As Exception
             End Try
+            Dim cn As OleDbConnection = Nothing
             Try
                 Dim flag1 As Boolean
                 Dim SecField As New ArrayList
                 Auto_lstJoinSecFlds.Items.Clear()
 
                 Lst_SF_2_SecFld.Items.Clear()
+                SecondaryFields.Clear()
                 If Svr_sCAAT_Active = False Then
-                    Dim cn As New OleDbConnection()
                     Dim schemaTable As New DataTable()
                     Dim schemaTable1 As New DataTable()
                     Dim TableRow As Integer
@@ -319,8 +311,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Auto_lstJoinSecFlds.Items.Add(TempList.Item(q).ToString())
                         Lst_SF_2_SecFld.Items.Add(TempList.Item(q).ToString())
 
-                        ' SecondaryFields is appended to and not cleared here, so choosing another
-                        ' sheet adds to what is already there.
+                        ' SecondaryFields is cleared with the lists above, so it holds only the
+                        ' chosen sheet's fields.
                         SecondaryFields.Add(TempList.Item(q).ToString())
                     Next
 
@@ -328,14 +320,19 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
 
             Catch ex As Exception
-
+                Btn_Ok.Enabled = False
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                If cn IsNot Nothing Then cn.Close()
             End Try
 
 
         Catch ex As Exception
             EndProgressBar()
         End Try
-        ' Starts with every secondary column checked once the lists are refilled.
+        ' Starts with every secondary column checked once the lists are refilled; False first, so
+        ' that CheckedChanged is raised when the box was already checked.
+        Chk_SF_2_SecFld_SelectAll.Checked = False
         Chk_SF_2_SecFld_SelectAll.Checked = True
         EndProgressBar()
     End Sub
