@@ -32,6 +32,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             SecFieldList = New ArrayList
             lstJoinSecFlds.Items.Clear()
             Lst_SF_2_SecFld.Items.Clear()
+            SecondaryFields.Clear()
             If Svr_sCAAT_Active = False Then
                 exccn = New OleDbConnection
                 sn = New DataTable
@@ -79,7 +80,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             End If
             Btn_Ok.Enabled = True
             ' When the OLE DB column count equals the number of non-empty header cells, the lists
-            ' are rebuilt from the raw cell text. SecondaryFields is filled only in this branch.
+            ' are rebuilt from the raw cell text. SecondaryFields is filled only in this branch,
+            ' after it was cleared with the lists above.
             If SecFieldList.Count = SFList.Count Then
                 lstJoinSecFlds.Items.Clear()
                 Lst_SF_2_SecFld.Items.Clear()
@@ -90,15 +92,18 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Next J
             End If
         Catch ex As Exception
+            Btn_Ok.Enabled = False
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            If exccn IsNot Nothing Then exccn.Close()
         End Try
-        ' This runs even after a swallowed error, and the progress bar is always ended.
+        ' This runs even after an error, and the progress bar is always ended. False first, so
+        ' that CheckedChanged is raised when the box was already checked.
+        Chk_SF_2_SecFld_SelectAll.Checked = False
         Chk_SF_2_SecFld_SelectAll.Checked = True
         EndProgressBar()
     End Sub
     Private Sub btnEquals_Click(sender As Object, e As EventArgs) Handles btnEquals.Click
-        If lstJoinPriFlds.SelectedItem IsNot Nothing Then
-            GetCount.Add(lstJoinPriFlds.SelectedItem.ToString)
-        End If
         ' Comparing Nothing to "" is True in Visual Basic, so this also catches no selection.
         If lstJoinPriFlds.SelectedItem = "" Then
             MessageBox.Show("Please select a primary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -113,20 +118,16 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Me.DialogResult = DialogResult.None
             Exit Sub
         End If
-        ' AItem keeps growing across clicks and the list is cleared first. The list therefore
-        ' holds one entry with every pair so far, e.g. "pf.[A] = sf.[B] AND pf.[C] = sf.[D] AND ".
-        lstJoinMatchingFlds.Items.Clear()
+        ' AItem keeps growing across clicks and the list is cleared before a new pair is added.
+        ' The list therefore holds one entry with every pair so far, e.g. "pf.[A] = sf.[B] AND pf.[C] = sf.[D] AND ".
         'Check the condition is already exist or not
         Try
+            If CStr(AItem & "").Contains("pf.[" & lstJoinPriFlds.SelectedItem & "] = sf.[" & lstJoinSecFlds.SelectedItem & "] AND ") Then
+                Exit Sub
+            End If
+            GetCount.Add(lstJoinPriFlds.SelectedItem.ToString)
+            lstJoinMatchingFlds.Items.Clear()
             AItem = AItem & "pf.[" & lstJoinPriFlds.SelectedItem & "] = sf.[" & lstJoinSecFlds.SelectedItem & "] AND "
-            For J = 0 To lstJoinMatchingFlds.Items.Count - 1 Step 1
-                Try
-                    If AItem = lstJoinMatchingFlds.Items(J) Then
-                        Exit Sub
-                    End If
-                Catch
-                End Try
-            Next J
             ' Only the first pair gets "=" in LA_TwoFiles and "<>" in LA_TwoFiles1. Later pairs
             ' are swapped. For pairs (A,B),(C,D), LA_TwoFiles is "pf.[A] = sf.[B] AND pf.[C] <>
             ' sf.[D] AND ". Check_Click is never reset here.
@@ -164,8 +165,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
         lstJoinMatchingFlds.Items.Add(AItem)
     End Sub
     Private Sub btnRemove_Click(sender As Object, e As EventArgs) Handles btnRemove.Click
-        ' Clearing AItem makes the next pair start a new combined entry. LA_TwoFiles, LA_TwoFiles1
-        ' and AItem2 to AItem7 still contain removed pairs.
+        ' Clearing AItem makes the next pair start a new combined entry. The other join strings
+        ' and counters of every mode are cleared with the entry, which holds every pair.
         AItem = Nothing
         Try
             If lstJoinMatchingFlds.SelectedItem = Nothing Then
@@ -175,6 +176,23 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Dim RemoveItem As Integer
                 RemoveItem = lstJoinMatchingFlds.SelectedIndex
                 lstJoinMatchingFlds.Items.RemoveAt(RemoveItem)
+                LA_TwoFiles = Nothing
+                LA_TwoFiles1 = Nothing
+                AItem1 = Nothing
+                AItem2 = Nothing
+                AItem3 = Nothing
+                AItem4 = Nothing
+                AItem5 = Nothing
+                AItem6 = Nothing
+                AItem7 = Nothing
+                LA_ThreeFiles = Nothing
+                LA_ThreeFiles1 = Nothing
+                LA_GrThreeFiles = Nothing
+                LA_GrThreeFiles1 = Nothing
+                Check_Click = 0
+                Check_Click1 = 0
+                Check_Click2 = 0
+                GetCount.Clear()
             End If
         Catch
         End Try
