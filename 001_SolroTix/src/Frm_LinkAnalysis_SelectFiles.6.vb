@@ -13,8 +13,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
     ''' <summary>
     ''' Validates the selections for the current mode ("Two", "Three" or "GrThree" in
     ''' LA_TwoFiles_Flds) and stores the join fields, display columns and conditions in globals. Any
-    ''' exception lands in the outer Catch, which skips Me.Close and leaves the dialog open without
-    ''' a message.
+    ''' exception lands in the outer Catch, which skips Me.Close and leaves the dialog open after
+    ''' showing the error message.
     ''' </summary>
     Private Sub Btn_Ok_Click(sender As System.Object, e As System.EventArgs) Handles Btn_Ok.Click
         Try
@@ -109,10 +109,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Try
                         ' This builds the primary display columns, each prefixed "p_" so they stay
                         ' distinct from the secondary "s_" columns. For example, checked Amount
-                        ' and Date give "pf.Amount As [p_Amount],pf.Date As [p_Date]".
+                        ' and Date give "pf.[Amount] As [p_Amount],pf.[Date] As [p_Date]".
                         For l = 0 To Lst_SF_2_PriFld.Items.Count - 1
                             If Lst_SF_2_PriFld.GetItemChecked(l) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_2_PriFld.Items(l).ToString & " As [p_" & Lst_SF_2_PriFld.Items(l).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_2_PriFld.Items(l).ToString & "] As [p_" & Lst_SF_2_PriFld.Items(l).ToString & "],"
                             End If
                         Next
                         ' This removes the final comma. If nothing is checked, the string keeps
@@ -123,7 +123,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Try
                         For l = 0 To Lst_SF_2_SecFld.Items.Count - 1
                             If Lst_SF_2_SecFld.GetItemChecked(l) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_2_SecFld.Items(l).ToString & " As [s_" & Lst_SF_2_SecFld.Items(l).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_2_SecFld.Items(l).ToString & "] As [s_" & Lst_SF_2_SecFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -178,13 +178,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Try
                         For l = 0 To Lst_SF_2_PriFld.Items.Count - 1
                             If Lst_SF_2_PriFld.GetItemChecked(l) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_2_PriFld.Items(l).ToString & " As [p_" & Lst_SF_2_PriFld.Items(l).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_2_PriFld.Items(l).ToString & "] As [p_" & Lst_SF_2_PriFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
                         For l = 0 To Lst_SF_2_SecFld.Items.Count - 1
                             If Lst_SF_2_SecFld.GetItemChecked(l) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_2_SecFld.Items(l).ToString & " As [s_" & Lst_SF_2_SecFld.Items(l).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_2_SecFld.Items(l).ToString & "] As [s_" & Lst_SF_2_SecFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -204,7 +204,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
                     ' Checks run in order and Exit Sub stops at the first one that fails, so the
                     ' user sees only one message at a time.
-                    If (Cbo_PriSht_Auto.SelectedItem.ToString = Nothing) Then
+                    If (Cbo_PriSht_Auto.SelectedItem Is Nothing OrElse Cbo_PriSht_Auto.SelectedItem.ToString = Nothing) Then
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select the primary file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -220,7 +220,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Me.DialogResult = Windows.Forms.DialogResult.None
                         Exit Sub
                     End If
-                    If (Cbo_SecSht_Auto.SelectedItem.ToString = Nothing) Then
+                    If (Cbo_SecSht_Auto.SelectedItem Is Nothing OrElse Cbo_SecSht_Auto.SelectedItem.ToString = Nothing) Then
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select the secondary file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -236,7 +236,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Me.DialogResult = Windows.Forms.DialogResult.None
                         Exit Sub
                     End If
-                    If (Cbo_3WaySht_Auto.SelectedItem.ToString = Nothing) Then
+                    If (Cbo_3WaySht_Auto.SelectedItem Is Nothing OrElse Cbo_3WaySht_Auto.SelectedItem.ToString = Nothing) Then
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select the third file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -262,13 +262,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Try
                         For l = 0 To Lst_SF_3_PriFld.Items.Count - 1
                             If Lst_SF_3_PriFld.GetItemChecked(l) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_3_PriFld.Items(l).ToString & " As [p_" & Lst_SF_3_PriFld.Items(l).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_3_PriFld.Items(l).ToString & "] As [p_" & Lst_SF_3_PriFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
                         For l = 0 To Lst_SF_3_SecFld.Items.Count - 1
                             If Lst_SF_3_SecFld.GetItemChecked(l) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_3_SecFld.Items(l).ToString & " As [s_" & Lst_SF_3_SecFld.Items(l).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_3_SecFld.Items(l).ToString & "] As [s_" & Lst_SF_3_SecFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
@@ -276,7 +276,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         ' "t_" prefixes, so "Ref" becomes "tf.Ref As [t_Ref]".
                         For l = 0 To Lst_SF_3_ThdFld.Items.Count - 1
                             If Lst_SF_3_ThdFld.GetItemChecked(l) = True Then
-                                SecFldToDisplay = SecFldToDisplay & "tf." & Lst_SF_3_ThdFld.Items(l).ToString & " As [t_" & Lst_SF_3_ThdFld.Items(l).ToString & "],"
+                                SecFldToDisplay = SecFldToDisplay & "tf.[" & Lst_SF_3_ThdFld.Items(l).ToString & "] As [t_" & Lst_SF_3_ThdFld.Items(l).ToString & "],"
                             End If
                         Next
                         SecFldToDisplay = SecFldToDisplay.TrimEnd(",")
@@ -294,7 +294,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     ' Unlike the two-file user mode, this records "Matched".
                     LA_Matched = "Matched"
 
-                    If (Cbo_PriSht.SelectedItem.ToString = Nothing) Then
+                    If (Cbo_PriSht.SelectedItem Is Nothing OrElse Cbo_PriSht.SelectedItem.ToString = Nothing) Then
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select the primary file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -310,7 +310,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Me.DialogResult = Windows.Forms.DialogResult.None
                         Exit Sub
                     End If
-                    If (Cbo_SecSht.SelectedItem.ToString = Nothing) Then
+                    If (Cbo_SecSht.SelectedItem Is Nothing OrElse Cbo_SecSht.SelectedItem.ToString = Nothing) Then
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select the secondary file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -326,7 +326,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Me.DialogResult = Windows.Forms.DialogResult.None
                         Exit Sub
                     End If
-                    If (Cbo_3WaySht.SelectedItem.ToString = Nothing) Then
+                    If (Cbo_3WaySht.SelectedItem Is Nothing OrElse Cbo_3WaySht.SelectedItem.ToString = Nothing) Then
 
                         GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select the third file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -352,19 +352,19 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Try
                         For l = 0 To Lst_SF_3_PriFld.Items.Count - 1
                             If Lst_SF_3_PriFld.GetItemChecked(l) = True Then
-                                gReMinVal1 = gReMinVal1 & "pf." & Lst_SF_3_PriFld.Items(l).ToString & " As [p_" & Lst_SF_3_PriFld.Items(l).ToString & "],"
+                                gReMinVal1 = gReMinVal1 & "pf.[" & Lst_SF_3_PriFld.Items(l).ToString & "] As [p_" & Lst_SF_3_PriFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMinVal1 = gReMinVal1.TrimEnd(",")
                         For l = 0 To Lst_SF_3_SecFld.Items.Count - 1
                             If Lst_SF_3_SecFld.GetItemChecked(l) = True Then
-                                gReMaxVal1 = gReMaxVal1 & "sf." & Lst_SF_3_SecFld.Items(l).ToString & " As [s_" & Lst_SF_3_SecFld.Items(l).ToString & "],"
+                                gReMaxVal1 = gReMaxVal1 & "sf.[" & Lst_SF_3_SecFld.Items(l).ToString & "] As [s_" & Lst_SF_3_SecFld.Items(l).ToString & "],"
                             End If
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
                         For l = 0 To Lst_SF_3_ThdFld.Items.Count - 1
                             If Lst_SF_3_ThdFld.GetItemChecked(l) = True Then
-                                SecFldToDisplay = SecFldToDisplay & "tf." & Lst_SF_3_ThdFld.Items(l).ToString & " As [t_" & Lst_SF_3_ThdFld.Items(l).ToString & "],"
+                                SecFldToDisplay = SecFldToDisplay & "tf.[" & Lst_SF_3_ThdFld.Items(l).ToString & "] As [t_" & Lst_SF_3_ThdFld.Items(l).ToString & "],"
                             End If
                         Next
                         SecFldToDisplay = SecFldToDisplay.TrimEnd(",")
@@ -382,7 +382,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
                 ' This branch compares the sheet name with "" rather than Nothing. Like the other
                 ' checks, it is an ElseIf chain that stops at the first check that fails.
-                If cboAppendPrimaryFile.SelectedItem.ToString = "" Then
+                If cboAppendPrimaryFile.SelectedItem Is Nothing OrElse cboAppendPrimaryFile.SelectedItem.ToString = "" Then
                     GlobalVariable1.EndProgressBar()
                     MessageBox.Show("Please select the primary file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
@@ -433,7 +433,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Me.Close()
 
         Catch ex As Exception
-
+            GlobalVariable1.EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Me.DialogResult = Windows.Forms.DialogResult.None
         End Try
 
     End Sub
