@@ -43,6 +43,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 AItem4 = Nothing
                 AItem5 = Nothing
                 AItem6 = Nothing
+                LA_ThreeFiles = Nothing
+                LA_ThreeFiles1 = Nothing
+                Check_Click1 = 0
+                lstJoinMatchingFlds.Items.Clear()
                 AryJoinWorkSheets.Clear()
                 Stylize(Me)
 
@@ -174,11 +178,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Next
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             'Secondary Fields....End
         Catch ex As Exception
 
         End Try
+        Lst_SF_3_SecFld_SelectAll.Checked = False
         Lst_SF_3_SecFld_SelectAll.Checked = True
 
     End Sub
@@ -211,8 +217,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Next
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 'Three Way Fields....End
+                Lst_SF_3_ThdFld_SelectAll.Checked = False
                 Lst_SF_3_ThdFld_SelectAll.Checked = True
             End If
         Catch ex As Exception
@@ -239,6 +247,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 AItem4 = Nothing
                 AItem5 = Nothing
                 AItem6 = Nothing
+                LA_ThreeFiles = Nothing
+                LA_ThreeFiles1 = Nothing
+                Check_Click1 = 0
+                lstJoinMatchingFlds.Items.Clear()
                 AryJoinWorkSheets.Clear()
                 Stylize(Me)
 
@@ -355,11 +367,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Next
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             'Secondary Fields....End
         Catch ex As Exception
 
         End Try
+        Lst_SF_3_SecFld_SelectAll.Checked = False
         Lst_SF_3_SecFld_SelectAll.Checked = True
     End Sub
 
@@ -391,8 +405,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Next
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 'Three Way Fields....End
+                Lst_SF_3_ThdFld_SelectAll.Checked = False
                 Lst_SF_3_ThdFld_SelectAll.Checked = True
             End If
         Catch ex As Exception
