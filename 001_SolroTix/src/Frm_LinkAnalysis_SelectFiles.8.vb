@@ -7,6 +7,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
     Inherits System.Windows.Forms.Form
 
     Private Sub cboAppendPrimaryFile_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAppendPrimaryFile.SelectedIndexChanged
+        Dim sConnection As OleDbConnection = Nothing
         Try
             ' Every selection rebuilds the field and type lists from scratch, so entries from the
             ' previously chosen sheet never carry over.
@@ -42,7 +43,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Seclst.Clear()
 
             If Svr_sCAAT_Active = False Then
-                Dim sConnection As New OleDbConnection
+                sConnection = New OleDbConnection
                 Dim dt As New DataTable
                 Dim dt1 As New DataTable              ' Here, I will keep Particular sheet's Column names.
                 Dim dt3 As New DataTable
@@ -57,7 +58,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' "'Sales Q1$'" and "Ledger" becomes "Ledger$".
                 If tabname.Contains(" ") Then ' sheet name contains white spaces
                     tabname = "'" & tabname & "$'"
-                ElseIf tabname.StartsWith("1") Or tabname.StartsWith("2") Or tabname.StartsWith("3") Or tabname.StartsWith("4") Or tabname.StartsWith("5") Or tabname.StartsWith("6") Or tabname.StartsWith("7") Or tabname.StartsWith("8") Or tabname.StartsWith("9") Then ' starts with numeric value
+                ElseIf tabname.StartsWith("0") Or tabname.StartsWith("1") Or tabname.StartsWith("2") Or tabname.StartsWith("3") Or tabname.StartsWith("4") Or tabname.StartsWith("5") Or tabname.StartsWith("6") Or tabname.StartsWith("7") Or tabname.StartsWith("8") Or tabname.StartsWith("9") Then ' starts with numeric value
                     tabname = "'" & tabname & "$'"
                 ElseIf tabname.StartsWith("@") Or tabname.StartsWith("!") Or tabname.StartsWith("#") Or tabname.StartsWith("$") Or tabname.StartsWith("%") Or tabname.StartsWith("^") Or tabname.StartsWith("&") Or tabname.StartsWith("*") Or tabname.StartsWith("`") Then ' starts with Special character
                     tabname = "'" & tabname & "$'"
@@ -132,7 +133,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             End If
 
         Catch ex1 As Exception
+            MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
+        Finally
+            If sConnection IsNot Nothing Then sConnection.Close()
         End Try
     End Sub
 
@@ -160,6 +164,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
     End Sub
 
     Private Sub Btn_Equal_LAT_Click(sender As Object, e As EventArgs) Handles Btn_Equal_LAT.Click
+        ' A field already matched is not added again.
+        If CStr(AItem & "").Contains("pf.[" & lstRelationAppendFiles.SelectedItem & "] = s_1.[" & lstRelationAppendFiles.SelectedItem & "] AND ") Then Exit Sub
         lstJoinMatchingFlds.Items.Clear()
 
         For Item As Integer = 0 To ChkLB_AppendFiles.CheckedItems.Count - 1
@@ -191,16 +197,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 LA_GrThreeFiles = LA_GrThreeFiles & "pf." & "[" & lstRelationAppendFiles.SelectedItem & "] <> s_" & Item + 1 & "." & "[" & lstRelationAppendFiles.SelectedItem & "]" & " AND "
                 LA_GrThreeFiles1 = LA_GrThreeFiles1 & "pf." & "[" & lstRelationAppendFiles.SelectedItem & "] = s_" & Item + 1 & "." & "[" & lstRelationAppendFiles.SelectedItem & "]" & " AND "
             End If
-        Next
-
-        For itm As Integer = 0 To lstJoinMatchingFlds.Items.Count - 1
-            Try
-                If AItem = lstJoinMatchingFlds.Items.Item(itm) Then
-                    Exit Sub
-                End If
-            Catch ex As Exception
-
-            End Try
         Next
 
         lstJoinMatchingFlds.Items.Add(AItem)
