@@ -17,6 +17,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' This is cleared per sheet so that only the current sheet's header order gets
                 ' shown.
                 SecFileFldOrder.Clear()
+                Dim myconn3 As OleDbConnection = Nothing
 
                 ' Any error while handling one sheet is swallowed here, and the loop moves on to
                 ' the next sheet.
@@ -35,7 +36,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Seclst.Clear()
 
                     If Server_Connection.Svr_sCAAT_Active = False Then
-                        Dim myconn3 As OleDbConnection = New OleDbConnection
+                        myconn3 = New OleDbConnection
                         Dim prischema As DataTable = New DataTable
                         Dim Sec_pritablecul As DataTable = New DataTable
                         Dim Sec_appendtablecul As DataTable = New DataTable
@@ -52,7 +53,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         ' becomes "Data$" and "Q1 Sales" becomes "'Q1 Sales$'".
                         If GlobalVariable1.setabname.Contains(" ") Then
                             GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$" + "'"
-                        ElseIf GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
+                        ElseIf GlobalVariable1.setabname.StartsWith("0") Or GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
                             GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$" + "'"
                         ElseIf GlobalVariable1.setabname.StartsWith("@") Or GlobalVariable1.setabname.StartsWith("!") Or GlobalVariable1.setabname.StartsWith("#") Or GlobalVariable1.setabname.StartsWith("$") Or GlobalVariable1.setabname.StartsWith("%") Or GlobalVariable1.setabname.StartsWith("^") Or GlobalVariable1.setabname.StartsWith("&") Or GlobalVariable1.setabname.StartsWith("*") Or GlobalVariable1.setabname.StartsWith("`") Then
                             GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$" + "'"
@@ -139,6 +140,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
                 Catch ex As Exception
 
+                Finally
+                    If myconn3 IsNot Nothing Then
+                        myconn3.Close()
+                    End If
                 End Try
             Next
         Catch ex As Exception
