@@ -235,7 +235,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 dtatbleAvlPriNotInSec.Columns.Clear()
                                 strAvlPriNotInSec = Nothing
                                 GSTR2_Condition1 = GSTR2_Condition1.Replace("$", "")
-                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & GSTR2_Condition1 & ""
+                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition1)
                                 cmdAvlPriNotInSec = New OleDbCommand(strAvlPriNotInSec, con)
                                 Dim adpAvlPriNotInSec As New OleDbDataAdapter(cmdAvlPriNotInSec)
                                 adpAvlPriNotInSec.Fill(dtatbleAvlPriNotInSec)
@@ -290,7 +290,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 If gReMaxVal1_Conversion.Contains("Sec_") Then
                                     gReMaxVal1_Conversion = gReMaxVal1_Conversion.Replace("Sec_", "Pri_")
                                 End If
-                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & GSTR2_Condition2 & ")"
+                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition2)
                                 cmdAvlSecNotInPri = New OleDbCommand(strAvlSecNotInPri, con)
                                 adpAvlSecNotInPri = New OleDbDataAdapter(cmdAvlSecNotInPri)
                                 adpAvlSecNotInPri.Fill(dtatbleAvlSecNotInPri)
@@ -544,7 +544,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 Dim view_frm As New FrmNavigate
                                 With view_frm
                                     cDs.Tables.Clear()
-                                    cDs.Tables.Add(dtConsolidate)
+                                    cDs.Tables.Add(Dtabletotalconsolidated)
                                     Try
                                         AddToAuditLog(cDs.Tables(0).Rows.Count)
                                     Catch ex As Exception
@@ -731,7 +731,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 dtatbleAvlPriNotInSec.Columns.Clear()
                                 strAvlPriNotInSec = Nothing
                                 GSTR2_Condition1 = GSTR2_Condition1.Replace("$", "")
-                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & GSTR2_Condition1 & ")"
+                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition1)
                                 cmdAvlPriNotInSec = New OleDbCommand(strAvlPriNotInSec, con)
                                 Dim da_apnis As New OleDbDataAdapter(cmdAvlPriNotInSec)
                                 da_apnis.Fill(dtatbleAvlPriNotInSec)
@@ -786,7 +786,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 If gReMaxVal1_Conversion.Contains("Sec_") Then
                                     gReMaxVal1_Conversion = gReMaxVal1_Conversion.Replace("Sec_", "Pri_")
                                 End If
-                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & GSTR2_Condition2 & ")"
+                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition2)
                                 cmdAvlSecNotInPri = New OleDbCommand(strAvlSecNotInPri, con)
                                 adpAvlSecNotInPri = New OleDbDataAdapter(cmdAvlSecNotInPri)
                                 adpAvlSecNotInPri.Fill(dtatbleAvlSecNotInPri)
@@ -1020,6 +1020,8 @@ Partial Public Class Frm_Link_Analysis_New
                                 End Try
                                 Qry = "SELECT " & gReMinVal1_Conversion & ",'Fully Matched' AS Comments FROM [" & tabname & "] pf, [" & setabname & "] sf where " & AItem & " Union All " & "SELECT " & gReMinVal1_Conversion & ",'Only In Json' AS Comments FROM [" & tabname & "] pf WHERE NOT EXISTS(SELECT * FROM [" & setabname & "] sf WHERE " & AItem & ") Union All " & "SELECT " & gReMinVal2_Conversion & ",'Only In Books' AS Comments FROM [" & setabname & "] sf WHERE NOT EXISTS( SELECT * FROM [" & tabname & "] pf WHERE " & AItem & ") Union All " & "SELECT " & gReMinVal1_Conversion & ",'Available In Json Not In Books' FROM [" & tabname & "] AS pf WHERE " & GSTR2_Condition1 & ") Union All " & "SELECT " & gReMaxVal2_Conversion & ",'Available In Books Not In Json' AS Comments FROM [" & setabname & "] AS pf WHERE " & GSTR2_Condition2 & ")"
 
+                                Dim adpConsolidate As New OleDbDataAdapter(New OleDbCommand(Qry, con))
+                                adpConsolidate.Fill(dtConsolidate)
                                 Dim view_frm As New FrmNavigate
                                 With view_frm
                                     cDs.Tables.Clear()
@@ -1052,13 +1054,24 @@ Partial Public Class Frm_Link_Analysis_New
 
                 End Using
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The condition with the brackets it leaves open closed. The select-files form closes the
+    ''' "Not In (" of a plain field's pair but leaves one open when a GSTIN field is paired, so a
+    ''' fixed ")" after it breaks one of the two.
+    ''' </summary>
+    Private Shared Function CloseOpenBrackets(cond As String) As String
+        Return cond & New String(")"c, Math.Max(0, cond.Split("("c).Length - cond.Split(")"c).Length))
+    End Function
 
 
 End Class
