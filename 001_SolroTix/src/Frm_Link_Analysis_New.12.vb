@@ -15,6 +15,7 @@ Partial Public Class Frm_Link_Analysis_New
     ''' </summary>
     Private Sub Load_Excel()
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         If DataGridView2.RowCount = 0 Then
             Return
         End If
@@ -61,7 +62,7 @@ Partial Public Class Frm_Link_Analysis_New
                     colindex = DataGridView2.Rows(_rw).Cells(_cl).Value.ToString()
                     colindex = colindex.Replace(vbCr, "")
                     If colindex.Contains(".") Then
-                        Dim ss As String
+                        Dim ss As Decimal
                         ' Text that contains a dot but is not a number makes CDec throw, so the
                         ' raw value is written instead.
                         ss = CDec(colindex)
@@ -204,7 +205,10 @@ Partial Public Class Frm_Link_Analysis_New
 
         End Try
 
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
 
         ' The form closes before the menus are re-enabled.
         Me.Close()
