@@ -38,7 +38,7 @@ Partial Public Class Frm_Link_Analysis_New
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
                 Case "2"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "3"
@@ -61,11 +61,10 @@ Partial Public Class Frm_Link_Analysis_New
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
             End Select
 
-            ' Every column must be a text box column with a ValueType set. Any other column makes
-            ' the cast throw, and the empty Catch then ends the method with the remaining columns
-            ' untagged and unstyled.
+            ' Any kind of column is accepted. A column with no ValueType falls to Case Else and
+            ' keeps its existing Tag.
             For Each LClm As Object In DataGridView2.Columns
-                Select Case CType(LClm, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(LClm, DataGridViewColumn).ValueType?.FullName
                     ' Booleans, bytes and chars are styled as text ("S"), not as numbers.
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         LClm.tag = "S"
@@ -97,7 +96,7 @@ Partial Public Class Frm_Link_Analysis_New
                         LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
                     End If
                     DataGridView2.Columns(LClm.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                    If LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf LClm.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                         LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -115,7 +114,7 @@ Partial Public Class Frm_Link_Analysis_New
                         Case "Upper Case"
                         Case "Lower Case"
                     End Select
-                    LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                    If LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf LClm.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                         LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -136,7 +135,6 @@ Partial Public Class Frm_Link_Analysis_New
                         DataGridView2.Columns(LClm.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
 
-                    LClm.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
 
@@ -176,6 +174,7 @@ Partial Public Class Frm_Link_Analysis_New
         Dim obj As New Frm_TipOftheDay
         ' The tip window is modal, so this form waits until it closes.
         obj.ShowDialog()
+        obj.Dispose()
     End Sub
     Private Sub Btn_Selectpath_Click(sender As Object, e As EventArgs) Handles Btn_Selectpath.Click
         Try
