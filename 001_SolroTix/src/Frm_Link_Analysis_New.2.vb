@@ -140,9 +140,11 @@ Partial Public Class Frm_Link_Analysis_New
             Cbo_Summary.Items.Add(gCFMoney(k))
         Next
         Try
-            ' Setting SelectedIndex to 0 on an empty list throws. If Cbo_Summary is empty,
-            ' Cbo_AnalysisField is also left unselected.
+            ' Setting SelectedIndex to 0 on an empty list throws, so each list is set on its own.
             Cbo_Summary.SelectedIndex = 0
+        Catch ex As Exception
+        End Try
+        Try
             Cbo_AnalysisField.SelectedIndex = 0
 
         Catch ex As Exception
@@ -300,6 +302,7 @@ Partial Public Class Frm_Link_Analysis_New
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -350,6 +353,7 @@ Partial Public Class Frm_Link_Analysis_New
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 Globals.ThisAddIn.Application.DisplayAlerts = True
 
