@@ -967,8 +967,12 @@ Partial Public Class Frm_Link_Analysis_New
                         End Using
 
                     Catch ex As Exception
+                        EndProgressBar()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 ' Restoring alerts, screen updating and the cursor more than once is harmless. The
                 ' later copies cover paths where a Catch skipped an earlier restore.
