@@ -220,6 +220,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     'Not Matched
@@ -262,6 +263,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     'Partially Matched
@@ -310,6 +312,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     If Chk_Consolidated1.Checked = True Then
@@ -356,6 +359,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                 End If
@@ -410,7 +414,8 @@ Partial Public Class Frm_Link_Analysis_New
                                 End With
                             End If
                         Catch ex As Exception
-
+                            EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     'Not Matched
@@ -453,6 +458,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     'Partially Matched
@@ -498,6 +504,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     If Chk_Consolidated1.Checked = True Then
@@ -542,6 +549,7 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                         Catch ex As Exception
                             EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                     Try
@@ -570,6 +578,7 @@ Partial Public Class Frm_Link_Analysis_New
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             ' These run after both the success path and the Catch path, so alerts and screen
             ' updating are always back on when the method ends.
