@@ -17,8 +17,9 @@ Partial Public Class Frm_Link_Analysis_New
                     SerName = GlobalVariable1.ListOfSheetNames(TableName)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = SerName
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
-                Globals.ThisAddIn.Application.Sheets(SerName).select()
+                NewSheet.Select()
                 ' Selecting A1 makes both Selection and ActiveCell point at A1 for the next two
                 ' lines.
                 Globals.ThisAddIn.Application.Range("A1").Select()
