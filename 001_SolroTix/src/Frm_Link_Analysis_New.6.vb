@@ -227,11 +227,11 @@ Partial Public Class Frm_Link_Analysis_New
                             ' fields can be read after it.
                             Dim fld1 As String = dr1.Read().ToString
                             For i As Integer = 1 To dr1.FieldCount
-                                Dim strAmt As Long = dr1.Item(CInt(i) - 1).ToString
+                                Dim strAmt As Decimal = If(IsDBNull(dr1.Item(CInt(i) - 1)), 0D, CDec(dr1.Item(CInt(i) - 1)))
                                 ' A zero total is stored as 1 so that the percentage expressions
                                 ' built below never divide by zero. For example, a total of 0
                                 ' becomes a divisor of 1.
-                                arrField.Add(IIf(strAmt = 0, 1, strAmt))
+                                arrField.Add(IIf(strAmt = 0, "1", strAmt.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                             Next
                             dr1.Close()
                             For i As Integer = 0 To arrySumFld.Count - 1
@@ -274,17 +274,23 @@ Partial Public Class Frm_Link_Analysis_New
                             End If
                             cn.Close()
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Finally
+                            cn.Close()
                         End Try
                         Try
                             ' The summary query replaces cDs, and the result is shown in the same
                             ' grid dialog.
-                            cDs = FillDataset(SQL, System.Data.CommandType.Text, Nothing)
+                            If SQL IsNot Nothing Then
+                                cDs = FillDataset(SQL, System.Data.CommandType.Text, Nothing)
+                                If cDs.Tables(0).Rows.Count <> 0 Then
+                                    temp.DataGridView1.DataSource = cDs.Tables(0)
+                                End If
+                                temp.ShowDialog()
+                            End If
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
-                        If cDs.Tables(0).Rows.Count <> 0 Then
-                            temp.DataGridView1.DataSource = cDs.Tables(0)
-                        End If
-                        temp.ShowDialog()
                         tabname = OldSheetName
                     End If
                 Catch ex As Exception
@@ -302,6 +308,9 @@ Partial Public Class Frm_Link_Analysis_New
             Frm_Naivigate = Nothing
             Me.Cursor = Cursors.Default
         Catch ex As Exception
+            Me.Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Me.Close()
         End Try
     End Sub
 
