@@ -16,13 +16,14 @@ Partial Public Class Frm_Link_Analysis_New
                 Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.Sheets.Count))
                 Dim rootKey As String = ShtName
                 Try
-                    ' If the lookup or rename fails, SheetFileName keeps its earlier value, and
-                    ' that sheet is selected next.
+                    ' If the lookup or rename fails, the error is shown and the newly added
+                    ' sheet, under its current name, is selected next.
                     SheetFileName = ListOfSheetNames(rootKey)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = SheetFileName
 
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    SheetFileName = Globals.ThisAddIn.Application.ActiveSheet.Name
                 End Try
 
                 Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
