@@ -9,8 +9,9 @@ Partial Public Class Frm_Link_Analysis_New
 
     Private Sub Load_to_Excel_Sheet2()
 
+        Dim frmnav As FrmNavigate = Nothing
         Try
-            Dim frmnav As New FrmNavigate
+            frmnav = New FrmNavigate
 
             With frmnav
                 If cDs.Tables(0).Rows.Count <> 0 Then
@@ -244,15 +245,13 @@ Partial Public Class Frm_Link_Analysis_New
                                     ' one row, so one Read is enough.
                                     Dim outdata As String = reader.Read().ToString()
                                     Dim totalfds As Integer = reader.FieldCount
-                                    Dim totalamt As Long
+                                    Dim totalamt As Decimal
                                     For k = 1 To totalfds
-                                        totalamt = reader((k - 1)).ToString()
+                                        totalamt = If(IsDBNull(reader(k - 1)), 0D, CDec(reader(k - 1)))
                                         ' A zero total is replaced by 1 so the percentage query
                                         ' never divides by zero. A group then shows 0 percent.
                                         ' With a total of 2500, a group summing 500 shows 20.
-                                        ' totalamt is a Long, so a fractional total is rounded
-                                        ' before use.
-                                        Arytemp.Add(IIf(totalamt = 0, 1, totalamt))
+                                        Arytemp.Add(IIf(totalamt = 0, "1", totalamt.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                                     Next
                                     reader.Close()
 
@@ -301,20 +300,25 @@ Partial Public Class Frm_Link_Analysis_New
                                     End If
                                     cnnexcel1.Close()
                                 Catch ex As Exception
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Finally
+                                    cnnexcel1.Dispose()
                                 End Try
 
                                 Try
-                                    cDs = FillDataset(sqlquery, CommandType.Text, Nothing)
+                                    If sqlquery IsNot Nothing Then
+                                        cDs = FillDataset(sqlquery, CommandType.Text, Nothing)
+                                        ' On an empty summary result, the grid keeps the exported data as
+                                        ' its source.
+                                        If cDs.Tables(0).Rows.Count <> 0 Then
+                                            frmnav.DataGridView1.DataSource = cDs.Tables(0)
+                                        End If
+
+                                        Call frmnav.ShowDialog()
+                                    End If
                                 Catch ex As Exception
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
-
-                                ' On an empty summary result, the grid keeps the exported data as
-                                ' its source.
-                                If cDs.Tables(0).Rows.Count <> 0 Then
-                                    frmnav.DataGridView1.DataSource = cDs.Tables(0)
-                                End If
-
-                                Call frmnav.ShowDialog()
                                 ' tabname is restored only on this path. An exception before it
                                 ' leaves tabname set to the new sheet.
                                 tabname = OldSheetName
@@ -336,7 +340,9 @@ Partial Public Class Frm_Link_Analysis_New
             End With
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Clipboard.Clear()
+            If frmnav IsNot Nothing Then frmnav.Dispose()
         End Try
 
     End Sub
