@@ -5,7 +5,7 @@ Partial Public Class Frm_Link_Analysis_New
     Inherits System.Windows.Forms.Form
 
     Private Sub Include_Index_Sheets()
-        ' Any exception ends the build with no message, and steps already done, like the added
+        ' Any exception ends the build with a message, and steps already done, like the added
         ' sheet, stay in the workbook.
         Try
             Dim i As Long = 1
@@ -86,7 +86,7 @@ Partial Public Class Frm_Link_Analysis_New
                         Else
                             Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), _
                                        Address:="", _
-                                       SubAddress:=SheetName & "!A1", _
+                                       SubAddress:="'" & SheetName & "'!A1", _
                                        TextToDisplay:=SheetName)
                         End If
                         Globals.ThisAddIn.Application.Cells(i + 1, 2).value = "Sheet"
@@ -110,7 +110,7 @@ Partial Public Class Frm_Link_Analysis_New
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             EnableDisableMenuAfterExcelView()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
     Private Sub releaseObject1(ByVal obj As Object)
