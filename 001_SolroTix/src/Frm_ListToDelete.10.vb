@@ -19,8 +19,8 @@ Partial Public Class Frm_ListToDelete
     ''' <summary>
     ''' Builds a Jet/ACE query from the form's field type, match mode and Details/Summary choice,
     ''' and stores it and its parts in globals for the audit log. It then closes the form and
-    ''' exports results for each chosen workbook and sheet. Every failure here is caught and
-    ''' dropped, so the run just stops where it failed.
+    ''' exports results for each chosen workbook and sheet. A failure that reaches the outer
+    ''' handler is shown to the user, and the run stops where it failed.
     ''' </summary>
     Private Sub eLambda_ListToDelete_Function()
         Try
@@ -102,7 +102,7 @@ Partial Public Class Frm_ListToDelete
                     End If
                     For i As Integer = 0 To ListBox1.Items.Count - 1
                         ' "Blanks" is a marker, not a date. It is only counted, and in the date
-                        ' branch only the Summary query reads the count to add an IS NULL test.
+                        ' branch the list-of-dates queries read the count to add an IS NULL test.
                         If ListBox1.Items.Item(i).ToString() = "Blanks" Then
                             blankerr += 1
                         Else
@@ -114,9 +114,13 @@ Partial Public Class Frm_ListToDelete
                             End If
                         End If
                     Next
-                    ' If every entry is "Blanks", sql2 is still Nothing, so TrimEnd throws. The
-                    ' outer Catch then ends the run silently.
-                    sql2 = sql2.TrimEnd(",")
+                    ' If every entry is "Blanks", sql2 is still Nothing, so Null stands in for
+                    ' the list and only the IS NULL test can match.
+                    If sql2 Is Nothing Then
+                        sql2 = "Null"
+                    Else
+                        sql2 = sql2.TrimEnd(",")
+                    End If
 
                 ElseIf Rb_DateHolidayList.Checked = True Then
                     If Chk_Date_Monday.Checked = False And Chk_Date_Tuesday.Checked = False And Chk_Date_Wednesday.Checked = False And Chk_Date_Thursday.Checked = False And Chk_Date_Friday.Checked = False And Chk_Date_Saturday.Checked = False And Chk_Date_Sunday.Checked = False Then
@@ -181,13 +185,13 @@ Partial Public Class Frm_ListToDelete
                         Dim total_rec_val As String = Nothing
                         Dim total_val As String = Nothing
                         If Svr_sCAAT_Active = False Then
+                            Dim objConn As OleDbConnection = Nothing
                             Try
                                 ' Takes the whole-table sum and row count for this field, which
                                 ' become the percentage denominators. It runs against the current
                                 ' tabname and s, which the sheet loop further down only sets
                                 ' later.
                                 Dim qrry = "select sum([" + Val.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                Dim objConn As OleDbConnection
                                 If gREeCAATDemo Then
                                     objConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                 Else
@@ -211,6 +215,8 @@ Partial Public Class Frm_ListToDelete
                                 dr.Close()
                             Catch ex As Exception
 
+                            Finally
+                                If objConn IsNot Nothing Then objConn.Dispose()
                             End Try
                         End If
 
@@ -241,7 +247,12 @@ Partial Public Class Frm_ListToDelete
                                 ' IsNull yields True or False and never Null. The percentage
                                 ' divides by the table's row count, so 30 rows out of 120 gives
                                 ' 25.
-                                gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "], ((Count(isnull([" & Val.Cells(0).Value & "])))/" & total_rec_val & ")*100 As [PercentageOfCount_" & ColumnName1 & "],"
+                                ' Without a row count the percentage column is left empty.
+                                If String.IsNullOrEmpty(total_rec_val) Then
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "],'' As [PercentageOfCount_" & ColumnName1 & "],"
+                                Else
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "], ((Count(isnull([" & Val.Cells(0).Value & "])))/" & total_rec_val & ")*100 As [PercentageOfCount_" & ColumnName1 & "],"
+                                End If
                             End If
                         End If
                     End If
@@ -281,6 +292,7 @@ Partial Public Class Frm_ListToDelete
                             Next
                             gRePeriodType = gRePeriodType.TrimEnd(",")
                             sql = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " in (" & sql2 & ")"
+                            If blankerr >= 1 Then sql = sql & " or " & gReFirstFld & " IS NULL"
                         End If
                     ElseIf Rb_DateHolidayList.Checked = True Then
                         gReIncrVal = "WeekDay"
@@ -350,6 +362,7 @@ Partial Public Class Frm_ListToDelete
                         End If
                     End If
                 Next
+                If sql2 Is Nothing Then sql2 = "Null"
                 If Rb_EntireMatch.Checked = True Then
                     sql2 = sql2.TrimEnd(",")
                 ElseIf Rb_CellContains.Checked = True Then
@@ -377,10 +390,10 @@ Partial Public Class Frm_ListToDelete
                             ColumnName1 = ColumnName1.TrimStart("'")
                             Dim total_val As String = Nothing
                             Dim total_rec_val As String = Nothing
+                            Dim objConn As OleDbConnection = Nothing
                             Try
                                 If Svr_sCAAT_Active = False Then
                                     Dim qrry = "select sum([" + Val.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                    Dim objConn As OleDbConnection
                                     If gREeCAATDemo Then
                                         objConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
@@ -402,6 +415,8 @@ Partial Public Class Frm_ListToDelete
 
                             Catch ex As Exception
 
+                            Finally
+                                If objConn IsNot Nothing Then objConn.Dispose()
                             End Try
                             If Svr_sCAAT_Active = False Then
                                 If Val.Cells(1).Value = True Then
@@ -421,7 +436,11 @@ Partial Public Class Frm_ListToDelete
                                     gRePeriodType = gRePeriodType & "(Min([" & Val.Cells(0).Value & "])) As [Min_" & ColumnName1 & "],"
                                 End If
                                 If Val.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "], ((Count(isnull([" & Val.Cells(0).Value & "])))/" & total_rec_val & ")*100 As [PercentageOfCount_" & ColumnName1 & "],"
+                                    If String.IsNullOrEmpty(total_rec_val) Then
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "],'' As [PercentageOfCount_" & ColumnName1 & "],"
+                                    Else
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "], ((Count(isnull([" & Val.Cells(0).Value & "])))/" & total_rec_val & ")*100 As [PercentageOfCount_" & ColumnName1 & "],"
+                                    End If
                                 End If
                             End If
                         End If
@@ -495,6 +514,7 @@ Partial Public Class Frm_ListToDelete
                         End If
                     End If
                 Next
+                If sql2 Is Nothing Then sql2 = "Null"
                 If Rb_EntireMatch1.Checked = True Then
                     sql2 = sql2.TrimEnd(",")
                 ElseIf Rb_CellContains1.Checked = True Then
@@ -520,10 +540,10 @@ Partial Public Class Frm_ListToDelete
 
                             Dim total_val As String = Nothing
                             Dim total_rec_val As String = Nothing
+                            Dim objConn As OleDbConnection = Nothing
                             Try
                                 If Svr_sCAAT_Active = False Then
                                     Dim qrry = "select sum([" + Val.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                    Dim objConn As OleDbConnection
                                     If gREeCAATDemo Then
                                         objConn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
@@ -544,6 +564,8 @@ Partial Public Class Frm_ListToDelete
                                 End If
                             Catch ex As Exception
 
+                            Finally
+                                If objConn IsNot Nothing Then objConn.Dispose()
                             End Try
                             If Svr_sCAAT_Active = False Then
                                 If Val.Cells(1).Value = True Then
@@ -563,7 +585,11 @@ Partial Public Class Frm_ListToDelete
                                     gRePeriodType = gRePeriodType & "(Min([" & Val.Cells(0).Value & "])) As [Min_" & ColumnName1 & "],"
                                 End If
                                 If Val.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "], ((Count(isnull([" & Val.Cells(0).Value & "])))/" & total_rec_val & ")*100 As [PercentageOfCount_" & ColumnName1 & "],"
+                                    If String.IsNullOrEmpty(total_rec_val) Then
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "],'' As [PercentageOfCount_" & ColumnName1 & "],"
+                                    Else
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & Val.Cells(0).Value & "]))) As [Count_" & ColumnName1 & "], ((Count(isnull([" & Val.Cells(0).Value & "])))/" & total_rec_val & ")*100 As [PercentageOfCount_" & ColumnName1 & "],"
+                                    End If
                                 End If
                             End If
                         End If
@@ -686,10 +712,12 @@ Partial Public Class Frm_ListToDelete
                                     Results.ExportToExcel()
                                 End If
                             Else
-                                ' Exit Sub leaves the method here, past the closing lines that
-                                ' turn alerts and screen updating back on.
+                                ' Exit Sub leaves the method here, past the closing lines, so
+                                ' alerts and screen updating are turned back on first.
                                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Exit Sub
                             End If
                         End If
@@ -705,7 +733,8 @@ NextSheet:
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Next
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         ' This runs after a normal end and after any caught exception, but not after Exit Sub.
