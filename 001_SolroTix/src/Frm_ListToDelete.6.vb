@@ -15,7 +15,7 @@ Partial Public Class Frm_ListToDelete
             ' Location where file needs to be stored - SELECTED WB
             If RadioExcel_Date.Checked = True Then
                 ' Workbooks(name) throws if no open workbook has that name. The outer Try then
-                ' ends the handler, and the list stays empty because it was cleared first. The
+                ' shows the error, and the list stays empty because it was cleared first. The
                 ' provider opens the file at FullName, so it reads the saved file, not unsaved
                 ' changes.
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(CBoWB_Name_Date.Text).FullName
@@ -48,14 +48,15 @@ Partial Public Class Frm_ListToDelete
                         objConnection.Close()
                     Catch ex As Exception
                         objConnection.Close()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -172,10 +173,10 @@ Partial Public Class Frm_ListToDelete
     End Sub
 
     Private Sub CboWS_Name_Date_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboWS_Name_Date.SelectedIndexChanged
+        Dim objSheetConnection As New OleDbConnection
         Try
             Dim dtSheet As DataTable
             Dim dtColumns As DataTable
-            Dim objSheetConnection As New OleDbConnection
             Dim i As Integer
             dtSheet = New DataTable
             dtColumns = New DataTable
@@ -199,7 +200,7 @@ Partial Public Class Frm_ListToDelete
             'DATE PROPERTY EDITED
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
-            ElseIf ((setabname.StartsWith("1")) Or (setabname.StartsWith("2")) Or (setabname.StartsWith("3")) Or (setabname.StartsWith("4")) Or (setabname.StartsWith("5")) Or (setabname.StartsWith("6")) Or (setabname.StartsWith("7")) Or (setabname.StartsWith("8")) Or (setabname.StartsWith("9"))) Then
+            ElseIf ((setabname.StartsWith("0")) Or (setabname.StartsWith("1")) Or (setabname.StartsWith("2")) Or (setabname.StartsWith("3")) Or (setabname.StartsWith("4")) Or (setabname.StartsWith("5")) Or (setabname.StartsWith("6")) Or (setabname.StartsWith("7")) Or (setabname.StartsWith("8")) Or (setabname.StartsWith("9"))) Then
                 setabname = "'" & setabname & "$'"
             ElseIf ((setabname.StartsWith("@")) Or (setabname.StartsWith("!")) Or (setabname.StartsWith("#")) Or (setabname.StartsWith("$")) Or (setabname.StartsWith("%")) Or (setabname.StartsWith("^")) Or (setabname.StartsWith("&")) Or (setabname.StartsWith("*")) Or (setabname.StartsWith("`"))) Then
                 setabname = "'" & setabname & "$'"
@@ -210,6 +211,10 @@ Partial Public Class Frm_ListToDelete
             End If
             ' GET SELECT SHEET'S COLUMNS DETAILS
             dtColumns = objSheetConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+            ' The type test below reads the schema row of the sheet these columns belong to.
+            For i = 0 To dtSheet.Rows.Count - 1
+                If dtColumns.Rows.Count > 0 AndAlso dtSheet.Rows(i)("TABLE_NAME").ToString = dtColumns.Rows(0)("TABLE_NAME").ToString Then Exit For
+            Next
             ' CHECK EACH COLUMN & ADD IT TO THE LIST IF ONLY TEXT/CHARACTER/NUMERIC/DATE
             For j As Integer = 0 To dtColumns.Rows.Count - 1
 
@@ -230,6 +235,7 @@ Partial Public Class Frm_ListToDelete
             ' CLOSE THE CONNECTION
             objSheetConnection.Close()
         Catch ex As Exception
+            objSheetConnection.Close()
         End Try
 
     End Sub
@@ -413,14 +419,15 @@ Partial Public Class Frm_ListToDelete
                         objConnection.Close()
                     Catch ex As Exception
                         objConnection.Close()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
