@@ -41,7 +41,7 @@ Partial Public Class Frm_ListToDelete
             ' becomes "'Sales Data$'" while "Data" becomes "Data$".
             If setabname.Contains(" ") = True Then
                 setabname = "'" & setabname & "$'"
-            ElseIf setabname.StartsWith("1") = True Or setabname.StartsWith("2") = True Or setabname.StartsWith("3") = True Or setabname.StartsWith("4") = True Or setabname.StartsWith("5") = True Or setabname.StartsWith("6") = True Or setabname.StartsWith("7") = True Or setabname.StartsWith("8") = True Or setabname.StartsWith("9") = True Then
+            ElseIf setabname.StartsWith("0") = True Or setabname.StartsWith("1") = True Or setabname.StartsWith("2") = True Or setabname.StartsWith("3") = True Or setabname.StartsWith("4") = True Or setabname.StartsWith("5") = True Or setabname.StartsWith("6") = True Or setabname.StartsWith("7") = True Or setabname.StartsWith("8") = True Or setabname.StartsWith("9") = True Then
                 setabname = "'" & setabname & "$'"
             ElseIf setabname.StartsWith("@") = True Or setabname.StartsWith("!") = True Or setabname.StartsWith("#") = True Or setabname.StartsWith("$") = True Or setabname.StartsWith("%") = True Or setabname.StartsWith("^") = True Or setabname.StartsWith("&") = True Or setabname.StartsWith("*") = True Or setabname.StartsWith("`") = True Then
                 setabname = "'" & setabname & "$'"
@@ -53,6 +53,10 @@ Partial Public Class Frm_ListToDelete
             ' The restriction order is catalog, schema, table, column, so only the chosen sheet's
             ' columns come back.
             objDataTableColumn = objOleDbConnectionSelect.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+            ' The type test below reads the schema row of the sheet these columns belong to.
+            For rowsCount = 0 To XldtSchemaTab.Rows.Count - 1
+                If objDataTableColumn.Rows.Count > 0 AndAlso XldtSchemaTab.Rows(rowsCount)("TABLE_NAME").ToString = objDataTableColumn.Rows(0)("TABLE_NAME").ToString Then Exit For
+            Next
             For Count As Integer = 0 To objDataTableColumn.Rows.Count - 1
                 If XldtSchemaTab.Rows(rowsCount)("TABLE_TYPE").ToString = "TABLE" Then
                     ' Only the second list of type codes adds a field. 131 appears twice, and the
@@ -72,6 +76,8 @@ Partial Public Class Frm_ListToDelete
             Next
             objOleDbConnectionSelect.Close()
         Catch exp As Exception
+        Finally
+            If objOleDbConnectionSelect IsNot Nothing Then objOleDbConnectionSelect.Close()
         End Try
 
     End Sub
@@ -150,18 +156,23 @@ Partial Public Class Frm_ListToDelete
             dbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         dbConnection.Open()
-        Dim dbCommand As OleDbCommand = New OleDbCommand(qry, dbConnection)
-        dbCommand.CommandType = CommandType.Text
+        Dim dbReader As OleDbDataReader = Nothing
+        Try
+            Dim dbCommand As OleDbCommand = New OleDbCommand(qry, dbConnection)
+            dbCommand.CommandType = CommandType.Text
 
 
-        Dim dbReader As OleDbDataReader = dbCommand.ExecuteReader()
-        ' MIN returns a single row. A null result becomes an empty string through ToString.
-        While dbReader.Read
-            resultqry = dbReader.Item(0).ToString
-        End While
-        dbReader.Close()
-        result = resultqry
-        dbConnection.Close()
+            dbReader = dbCommand.ExecuteReader()
+            ' MIN returns a single row. A null result becomes an empty string through ToString.
+            While dbReader.Read
+                resultqry = dbReader.Item(0).ToString
+            End While
+            dbReader.Close()
+            result = resultqry
+        Finally
+            If dbReader IsNot Nothing Then dbReader.Close()
+            dbConnection.Close()
+        End Try
         DateTimePicker1.Text = result
     End Sub
 
