@@ -38,8 +38,8 @@ Partial Public Class Frm_ListToDelete
         End If
         List_To_Delete = "List_Delete"
 
-        ' Any exception after this point lands in the empty outer Catch. The method then ends
-        ' without a message and leaves the cursor and progress bar as they were.
+        ' Any exception after this point lands in the outer Catch. It resets the cursor, the
+        ' progress bar and the Excel settings, then shows the message.
         Try
             Try
                 gRESelFld_ToDis = New ArrayList
@@ -119,7 +119,9 @@ Partial Public Class Frm_ListToDelete
 
                         Next i
 
-                        DtType = DtType.TrimEnd(",")
+                        ' With only "Blanks" listed DtType stays Nothing, and the queries below then
+                        ' leave out no date (Is Not Null in place of Not In).
+                        If DtType IsNot Nothing Then DtType = DtType.TrimEnd(",")
 
                     End If
                 ElseIf Rb_DateHolidayList.Checked = True Then
@@ -134,38 +136,38 @@ Partial Public Class Frm_ListToDelete
                             If Chk_Date_Monday.Checked = True Then
                                 ' Weekday counts from Sunday as 1, so Monday is 2 and Saturday is
                                 ' 7; Sunday is handled last with 1.
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>2 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>2 and "
                                 Mon.Add("Monday")
 
                             End If
                             If Chk_Date_Tuesday.Checked = True Then
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>3 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>3 and "
                                 Mon.Add("Tuesday")
 
                             End If
                             If Chk_Date_Wednesday.Checked = True Then
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>4 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>4 and "
                                 Mon.Add("Wednesday")
 
                             End If
                             If Chk_Date_Thursday.Checked = True Then
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>5 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>5 and "
                                 Mon.Add("Thursday")
 
 
                             End If
                             If Chk_Date_Friday.Checked = True Then
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>6 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>6 and "
                                 Mon.Add("Friday")
                             End If
                             If Chk_Date_Saturday.Checked = True Then
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>7 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>7 and "
                                 Mon.Add("Saturday")
 
 
                             End If
                             If Chk_Date_Sunday.Checked = True Then
-                                DtType = DtType & "weekday(" & gReFirstFld & ")<>1 or "
+                                DtType = DtType & "weekday(" & gReFirstFld & ")<>1 and "
                                 Mon.Add("Sunday")
 
                             End If
@@ -173,10 +175,11 @@ Partial Public Class Frm_ListToDelete
                     End If
                     DtType = DtType.TrimEnd(" ")
                     ' String.TrimEnd compares characters exactly and ignores Option Compare Text,
-                    ' so the case here must match the appended " or ". Example: "weekday([D])<>2
-                    ' or " loses " ", then "r", then "o", leaving "weekday([D])<>2 ".
-                    DtType = DtType.TrimEnd("r")
-                    DtType = DtType.TrimEnd("o")
+                    ' so the case here must match the appended " and ". Example: "weekday([D])<>2
+                    ' and " loses " ", then "d", "n" and "a", leaving "weekday([D])<>2 ".
+                    DtType = DtType.TrimEnd("d")
+                    DtType = DtType.TrimEnd("n")
+                    DtType = DtType.TrimEnd("a")
 
                 End If
                 For Each row As DataGridViewRow In DataGridView1.Rows
@@ -193,12 +196,12 @@ Partial Public Class Frm_ListToDelete
                         Dim gFilenodeRecordCount As String = Nothing
                         If Svr_sCAAT_Active = False Then
 
+                            Dim conn As OleDb.OleDbConnection = Nothing
                             Try
                                 ' Lookup for the percentage denominators: the field's total sum
                                 ' and row count over the table under gReActualcond. It runs once
                                 ' per grid row, and any failure leaves both values Nothing.
                                 Dim tkstr As Object = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                Dim conn As OleDb.OleDbConnection
                                 ' With gREeCAATDemo the demo Access database at a fixed path is
                                 ' read. Otherwise the workbook at s is opened through ACE with
                                 ' HDR=YES, so its first row supplies the column names.
@@ -220,6 +223,8 @@ Partial Public Class Frm_ListToDelete
                                 theDataReader.Close()
                             Catch ex As Exception
 
+                            Finally
+                                If conn IsNot Nothing Then conn.Dispose()
                             End Try
                         End If
 
@@ -255,7 +260,11 @@ Partial Public Class Frm_ListToDelete
                                 ' counts every row of the group, blanks included. The percentage
                                 ' divides that by the table's row count from the lookup: a group
                                 ' of 30 rows out of 120 gives 25.
-                                gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & gFilenodeRecordCount & ")*100 As [PercentageOfCount_" & rowtext & "],"
+                                If gFilenodeRecordCount Is Nothing Then
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "],'' As [PercentageOfCount_" & rowtext & "],"
+                                Else
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & gFilenodeRecordCount & ")*100 As [PercentageOfCount_" & rowtext & "],"
+                                End If
 
                             End If
 
@@ -289,10 +298,10 @@ Partial Public Class Frm_ListToDelete
                                 ' them, and iif shows their Day as an empty string. datediff with
                                 ' 'y' from serial 0 gives a day number, so rows group per calendar
                                 ' day, and dateadd turns that number back into a date.
-                                reGQryStr = "SELECT iif(x.MonthOffset is Null," & Chr(34) & Chr(34) & ",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM ( " & " SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & gReFirstFld & " Not In (" & DtType & ") or " & gReFirstFld & " IS NULL) x " & " GROUP BY MonthOffset ORDER BY MonthOffset "
+                                reGQryStr = "SELECT iif(x.MonthOffset is Null," & Chr(34) & Chr(34) & ",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM ( " & " SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & If(DtType Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & DtType & ")") & " or " & gReFirstFld & " IS NULL) x " & " GROUP BY MonthOffset ORDER BY MonthOffset "
 
                             Else
-                                reGQryStr = "SELECT iif(x.MonthOffset is Null," & Chr(34) & Chr(34) & ",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM ( " & " SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & gReFirstFld & " Not In (" & DtType & ")) x " & " GROUP BY MonthOffset ORDER BY MonthOffset "
+                                reGQryStr = "SELECT iif(x.MonthOffset is Null," & Chr(34) & Chr(34) & ",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM ( " & " SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & If(DtType Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & DtType & ")") & ") x " & " GROUP BY MonthOffset ORDER BY MonthOffset "
                             End If
                         ElseIf Rb_Details.Checked = True Then
                             ' In the date branch gRePeriodType already holds aggregate columns
@@ -306,7 +315,7 @@ Partial Public Class Frm_ListToDelete
 
                             Next i
                             gRePeriodType = gRePeriodType.TrimEnd(",")
-                            reGQryStr = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & DtType & ")"
+                            reGQryStr = "Select " & gRePeriodType & " from [" & tabname & "] where " & If(DtType Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & DtType & ")")
 
 
                         End If
@@ -331,16 +340,17 @@ Partial Public Class Frm_ListToDelete
 
                             For j As Integer = 0 To Mon.Count - 1
 
-                                DtType = DtType & "Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday') <> '" & Mon.Item(j).ToString() & "' Or "
+                                DtType = DtType & "Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday') <> '" & Mon.Item(j).ToString() & "' And "
 
                             Next j
 
                             DtType = DtType.TrimEnd(" ")
-                            DtType = DtType.TrimEnd("r")
-                            ' The joiner here is " Or ", so the trims take " ", "r", upper-case
-                            ' "O", then the space. With one day picked, "Switch(...) <> 'Monday'
-                            ' Or " ends as "Switch(...) <> 'Monday'".
-                            DtType = DtType.TrimEnd("O")
+                            DtType = DtType.TrimEnd("d")
+                            DtType = DtType.TrimEnd("n")
+                            ' The joiner here is " And ", so the trims take " ", "d", "n", upper-case
+                            ' "A", then the space. With one day picked, "Switch(...) <> 'Monday'
+                            ' And " ends as "Switch(...) <> 'Monday'".
+                            DtType = DtType.TrimEnd("A")
                             DtType = DtType.TrimEnd(" ")
                             reGQryStr = "Select " & gRePeriodType & " from [" & tabname & "] where " & DtType & ""
 
@@ -390,27 +400,30 @@ Partial Public Class Frm_ListToDelete
 
                                     ' Entire match collects quoted literals for Not In. Cell
                                     ' contains builds one "Not Like ('%v%')" test per value,
-                                    ' joined by OR. % is the ANSI wildcard used through the OLE DB
+                                    ' joined by AND. % is the ANSI wildcard used through the OLE DB
                                     ' provider.
                                     chartype = chartype & " ('" & ListBox2.Items(i).ToString().Replace("'", "''") & "'),"
 
                                 ElseIf Rb_CellContains.Checked = True Then
 
-                                    chartype = chartype & gReFirstFld & " Not Like ('%" & ListBox2.Items(i).ToString().Replace("'", "''") & "%')" & " OR "
+                                    chartype = chartype & gReFirstFld & " Not Like ('%" & ListBox2.Items(i).ToString().Replace("'", "''") & "%')" & " AND "
 
                                 End If
                             End If
                         Next i
 
                         If Rb_EntireMatch.Checked = True Then
-                            chartype = chartype.TrimEnd(",")
+                            If chartype IsNot Nothing Then chartype = chartype.TrimEnd(",")
 
                         ElseIf Rb_CellContains.Checked = True Then
+                            ' With only "Blanks" listed no text is left out: every filled cell stays.
+                            If chartype Is Nothing Then chartype = gReFirstFld & " Is Not Null"
                             chartype = chartype.TrimEnd(" ")
-                            ' Same trim for the " OR " joiner, with both letters upper-case. "[F]
-                            ' Not Like ('%x%') OR " becomes "[F] Not Like ('%x%')".
-                            chartype = chartype.TrimEnd("R")
-                            chartype = chartype.TrimEnd("O")
+                            ' Same trim for the " AND " joiner, with all letters upper-case. "[F]
+                            ' Not Like ('%x%') AND " becomes "[F] Not Like ('%x%')".
+                            chartype = chartype.TrimEnd("D")
+                            chartype = chartype.TrimEnd("N")
+                            chartype = chartype.TrimEnd("A")
                             chartype = chartype.TrimEnd(" ")
 
 
@@ -437,6 +450,7 @@ Partial Public Class Frm_ListToDelete
                                 rowtext = rowtext.TrimStart("'")
                                 Dim gFileTotalRecordCount As String = Nothing
                                 Dim gFilenodeRecordCount As String = Nothing
+                                Dim conn As OleDb.OleDbConnection = Nothing
 
                                 Try
 
@@ -444,7 +458,6 @@ Partial Public Class Frm_ListToDelete
                                     If Svr_sCAAT_Active = False Then
 
                                         Dim tkstr As Object = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                        Dim conn As OleDb.OleDbConnection
                                         If gREeCAATDemo = True Then
                                             conn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                         Else
@@ -464,6 +477,8 @@ Partial Public Class Frm_ListToDelete
                                     End If
 
                                 Catch ex As Exception
+                                Finally
+                                    If conn IsNot Nothing Then conn.Dispose()
                                 End Try
                                 If Svr_sCAAT_Active = False Then
 
@@ -494,7 +509,11 @@ Partial Public Class Frm_ListToDelete
 
                                     End If
                                     If row.Cells(5).Value = True Then
-                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & gFilenodeRecordCount & ")*100 As [PercentageOfCount_" & rowtext & "],"
+                                        If gFilenodeRecordCount Is Nothing Then
+                                            gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "],'' As [PercentageOfCount_" & rowtext & "],"
+                                        Else
+                                            gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & gFilenodeRecordCount & ")*100 As [PercentageOfCount_" & rowtext & "],"
+                                        End If
 
                                     End If
 
@@ -514,7 +533,7 @@ Partial Public Class Frm_ListToDelete
                             If Rb_EntireMatch.Checked = True Then
                                 ' Grouping by the chosen field gives one row per value left after
                                 ' the exclusion.
-                                reGQryStr = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & chartype & ") group by " & gReFirstFld & " "
+                                reGQryStr = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & If(chartype Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & chartype & ")") & " group by " & gReFirstFld & " "
                             ElseIf Rb_CellContains.Checked = True Then
                                 reGQryStr = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & chartype & " group by " & gReFirstFld & " "
 
@@ -527,7 +546,7 @@ Partial Public Class Frm_ListToDelete
                                     ' As with dates, Null values fail both Not In and Not Like, so
                                     ' the added IS NULL test is what keeps them when "Blanks" is
                                     ' listed.
-                                    reGQryStr = " SELECT " & Chrdetails & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & chartype & ") or " & gReFirstFld & " IS NULL"
+                                    reGQryStr = " SELECT " & Chrdetails & " from [" & tabname & "] where " & If(chartype Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & chartype & ")") & " or " & gReFirstFld & " IS NULL"
                                 ElseIf Rb_CellContains.Checked = True Then
                                     reGQryStr = " SELECT " & Chrdetails & " from [" & tabname & "] where " & chartype & " Or " & gReFirstFld & " IS NULL"
                                 End If
@@ -536,7 +555,7 @@ Partial Public Class Frm_ListToDelete
 
 
                                 If Rb_EntireMatch.Checked = True Then
-                                    reGQryStr = " SELECT " & Chrdetails & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & chartype & ")"
+                                    reGQryStr = " SELECT " & Chrdetails & " from [" & tabname & "] where " & If(chartype Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & chartype & ")")
                                 ElseIf Rb_CellContains.Checked = True Then
                                     reGQryStr = " SELECT " & Chrdetails & " from [" & tabname & "] where " & chartype & ""
 
@@ -587,7 +606,7 @@ Partial Public Class Frm_ListToDelete
 
                                 ElseIf Rb_CellContains1.Checked = True Then
 
-                                    Numtype = Numtype & gReFirstFld & " Not Like ('%" & ListBox3.Items(i).ToString().Replace("'", "''") & "%')" & " OR "
+                                    Numtype = Numtype & gReFirstFld & " Not Like ('%" & ListBox3.Items(i).ToString().Replace("'", "''") & "%')" & " AND "
 
 
                                 End If
@@ -596,11 +615,13 @@ Partial Public Class Frm_ListToDelete
                         Next i
 
                         If Rb_EntireMatch1.Checked = True Then
-                            Numtype = Numtype.TrimEnd(",")
+                            If Numtype IsNot Nothing Then Numtype = Numtype.TrimEnd(",")
                         ElseIf Rb_CellContains1.Checked = True Then
+                            If Numtype Is Nothing Then Numtype = gReFirstFld & " Is Not Null"
                             Numtype = Numtype.TrimEnd(" ")
-                            Numtype = Numtype.TrimEnd("R")
-                            Numtype = Numtype.TrimEnd("O")
+                            Numtype = Numtype.TrimEnd("D")
+                            Numtype = Numtype.TrimEnd("N")
+                            Numtype = Numtype.TrimEnd("A")
                             Numtype = Numtype.TrimEnd(" ")
 
                         End If
@@ -626,6 +647,7 @@ Partial Public Class Frm_ListToDelete
                                 rowtext = rowtext.TrimStart("'")
                                 Dim gFileTotalRecordCount As String = Nothing
                                 Dim gFilenodeRecordCount As String = Nothing
+                                Dim conn As OleDb.OleDbConnection = Nothing
 
 
                                 Try
@@ -635,7 +657,6 @@ Partial Public Class Frm_ListToDelete
 
 
                                         Dim tkstr As Object = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                        Dim conn As OleDb.OleDbConnection
                                         If gREeCAATDemo = True Then
                                             conn = New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                         Else
@@ -655,6 +676,8 @@ Partial Public Class Frm_ListToDelete
 
                                     End If
                                 Catch ex As Exception
+                                Finally
+                                    If conn IsNot Nothing Then conn.Dispose()
                                 End Try
                                 If Svr_sCAAT_Active = False Then
 
@@ -683,7 +706,11 @@ Partial Public Class Frm_ListToDelete
 
                                     End If
                                     If row.Cells(5).Value = True Then
-                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & gFilenodeRecordCount & ")*100 As [PercentageOfCount_" & rowtext & "],"
+                                        If gFilenodeRecordCount Is Nothing Then
+                                            gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "],'' As [PercentageOfCount_" & rowtext & "],"
+                                        Else
+                                            gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & rowtext & "], ((Count(isnull([" & row.Cells(0).Value & "])))/" & gFilenodeRecordCount & ")*100 As [PercentageOfCount_" & rowtext & "],"
+                                        End If
 
                                     End If
                                 End If
@@ -698,7 +725,7 @@ Partial Public Class Frm_ListToDelete
 
                             If Rb_EntireMatch1.Checked = True Then
 
-                                reGQryStr = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & Numtype & ") group by " & gReFirstFld & " "
+                                reGQryStr = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & If(Numtype Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & Numtype & ")") & " group by " & gReFirstFld & " "
 
                             ElseIf Rb_CellContains1.Checked = True Then
 
@@ -711,7 +738,7 @@ Partial Public Class Frm_ListToDelete
                             If BlankCount >= 1 Then        ' Include List to Exclude list option change in certain case
                                 If Rb_EntireMatch1.Checked = True Then
 
-                                    reGQryStr = " SELECT " & Numdetails & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & Numtype & ") or " & gReFirstFld & " is NULL"
+                                    reGQryStr = " SELECT " & Numdetails & " from [" & tabname & "] where " & If(Numtype Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & Numtype & ")") & " or " & gReFirstFld & " is NULL"
 
                                 ElseIf Rb_CellContains1.Checked = True Then
 
@@ -723,7 +750,7 @@ Partial Public Class Frm_ListToDelete
 
                                 If Rb_EntireMatch1.Checked = True Then
 
-                                    reGQryStr = " SELECT " & Numdetails & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & Numtype & ")"
+                                    reGQryStr = " SELECT " & Numdetails & " from [" & tabname & "] where " & If(Numtype Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & Numtype & ")")
 
                                 ElseIf Rb_CellContains1.Checked = True Then
 
@@ -816,7 +843,11 @@ Partial Public Class Frm_ListToDelete
                 .DataGridView1.DoubleBuffered(True)
             End With
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
