@@ -213,14 +213,15 @@ Partial Public Class Frm_ListToFind
                 Catch ex As Exception
                 End Try
             End If
-            ' This restores date display on column A after the "0" format applied to the header
-            ' block.
+            ' This restores date display on the field column (A, or B when grouped) after the "0"
+            ' format applied to the header block.
             If Rb_DateType.Checked = True Then
-                Globals.ThisAddIn.Application.Columns("A:A").Select()
+                Globals.ThisAddIn.Application.Columns(If(gReGroupBy = "", "A:A", "B:B")).Select()
                 Globals.ThisAddIn.Application.Selection.NumberFormat = "m/d/yyyy"
                 Globals.ThisAddIn.Application.Range("A1").Select()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         Try
             If gReGroupBy = "" Then
