@@ -35,7 +35,7 @@ Partial Public Class Frm_ListToFind
             ' When a trend line is on, a real summary column must be chosen instead of the
             ' placeholder item. The text compare is case-insensitive under Option Compare Text.
             If TrendLineStatus = True Then
-                If cb_SummaryCol.SelectedItem.ToString = "--Please select ColName--" Then
+                If cb_SummaryCol.SelectedItem Is Nothing OrElse cb_SummaryCol.SelectedItem.ToString = "--Please select ColName--" Then
                     MessageBox.Show("Please select valid column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -140,6 +140,7 @@ Partial Public Class Frm_ListToFind
                             End If
                         End If
                     Next
+                    If datefilter Is Nothing Then datefilter = "NULL"
                     datefilter = datefilter.TrimEnd(",")
 
                 ElseIf Rb_DateHolidayList.Checked = True Then  ' When Date Type "DateHolidayList" was checked
@@ -225,16 +226,20 @@ Partial Public Class Frm_ListToFind
                                     myConnection2 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34) & "")
                                 End If
                                 myConnection2.Open()
-                                Dim myCommand2 As New OleDbCommand(str2, myConnection2)
-                                myCommand2.CommandType = CommandType.Text
-                                Dim myReader2 As OleDbDataReader = myCommand2.ExecuteReader()
-                                ' The aggregate query returns a single row, so the loop reads the
-                                ' sums once.
-                                While myReader2.Read
-                                    Count1 = myReader2.Item(0)
-                                    CountSum = myReader2.Item(1)
-                                End While
-                                myReader2.Close()
+                                Try
+                                    Dim myCommand2 As New OleDbCommand(str2, myConnection2)
+                                    myCommand2.CommandType = CommandType.Text
+                                    Dim myReader2 As OleDbDataReader = myCommand2.ExecuteReader()
+                                    ' The aggregate query returns a single row, so the loop reads the
+                                    ' sums once.
+                                    While myReader2.Read
+                                        Count1 = CDbl(myReader2.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
+                                        CountSum = myReader2.Item(1)
+                                    End While
+                                    myReader2.Close()
+                                Finally
+                                    myConnection2.Close()
+                                End Try
 
                             Catch ex As Exception
                             End Try
@@ -268,7 +273,11 @@ Partial Public Class Frm_ListToFind
                                 ' counts every row of the group, null or not. The percentage
                                 ' divides by CountSum, the row count of the whole table. For
                                 ' example, 40 rows in a group out of 200 gives 20.
-                                gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", ((Count(isnull([" & row.Cells(0).Value & "])))/" & CountSum & ")*100" & " As [PercentageOfCount_" & RowName & "]" & ","
+                                If CountSum = Nothing Then
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", '' As [PercentageOfCount_" & RowName & "]" & ","
+                                Else
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", ((Count(isnull([" & row.Cells(0).Value & "])))/" & CountSum & ")*100" & " As [PercentageOfCount_" & RowName & "]" & ","
+                                End If
                             End If
                         End If
                     End If
@@ -319,7 +328,7 @@ Partial Public Class Frm_ListToFind
                                 gRePeriodType = gRePeriodType & "[" & gRESelFld_ToDis(i).ToString & "]" & ","
                             Next
                             gRePeriodType = gRePeriodType.TrimEnd(",")
-                            Runquery = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " in (" & datefilter & ")"
+                            Runquery = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " in (" & datefilter & ")" & If(counter >= 1, " or " & gReFirstFld & " IS NULL", "")
                         End If
                     ElseIf Rb_DateHolidayList.Checked = True Then
                         gReIncrVal = "WeekDay"
@@ -392,9 +401,9 @@ Partial Public Class Frm_ListToFind
                     End If
                 Next
                 If Rb_EntireMatch.Checked = True Then
-                    Charfilter = Charfilter.TrimEnd(",")
+                    Charfilter = If(Charfilter, "NULL").TrimEnd(",")
                 ElseIf Rb_CellContains.Checked = True Then
-                    Charfilter = Charfilter.TrimEnd(" ")
+                    Charfilter = If(Charfilter, "NULL").TrimEnd(" ")
                     ' These calls strip the trailing " OR " appended for each Like term. They use
                     ' upper-case R and O to match it.
                     Charfilter = Charfilter.TrimEnd("R")
@@ -427,14 +436,18 @@ Partial Public Class Frm_ListToFind
                                         myConnection2 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34) & "")
                                     End If
                                     myConnection2.Open()
-                                    Dim myCommand2 As New OleDbCommand(str2, myConnection2)
-                                    myCommand2.CommandType = CommandType.Text
-                                    Dim myReader2 As OleDbDataReader = myCommand2.ExecuteReader()
-                                    While myReader2.Read
-                                        Count1 = myReader2.Item(0)
-                                        CountSum = myReader2.Item(1)
-                                    End While
-                                    myReader2.Close()
+                                    Try
+                                        Dim myCommand2 As New OleDbCommand(str2, myConnection2)
+                                        myCommand2.CommandType = CommandType.Text
+                                        Dim myReader2 As OleDbDataReader = myCommand2.ExecuteReader()
+                                        While myReader2.Read
+                                            Count1 = CDbl(myReader2.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
+                                            CountSum = myReader2.Item(1)
+                                        End While
+                                        myReader2.Close()
+                                    Finally
+                                        myConnection2.Close()
+                                    End Try
                                 End If
                             Catch ex As Exception
                             End Try
@@ -456,7 +469,11 @@ Partial Public Class Frm_ListToFind
                                     gRePeriodType = gRePeriodType & "" & "(Min([" & row.Cells(0).Value & "])) As [Min_" & RowName & "]" & ","
                                 End If
                                 If row.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", ((Count(isnull([" & row.Cells(0).Value & "])))/" & CountSum & ")*100" & " As [PercentageOfCount_" & RowName & "]" & ","
+                                    If CountSum = Nothing Then
+                                        gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", '' As [PercentageOfCount_" & RowName & "]" & ","
+                                    Else
+                                        gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", ((Count(isnull([" & row.Cells(0).Value & "])))/" & CountSum & ")*100" & " As [PercentageOfCount_" & RowName & "]" & ","
+                                    End If
                                 End If
                             End If
                         End If
@@ -527,9 +544,9 @@ Partial Public Class Frm_ListToFind
                     End If
                 Next
                 If Rb_EntireMatch1.Checked = True Then
-                    Numfilter = Numfilter.TrimEnd(",")
+                    Numfilter = If(Numfilter, "NULL").TrimEnd(",")
                 ElseIf Rb_CellContains1.Checked = True Then
-                    Numfilter = Numfilter.TrimEnd(" ")
+                    Numfilter = If(Numfilter, "NULL").TrimEnd(" ")
                     Numfilter = Numfilter.TrimEnd("R")
                     Numfilter = Numfilter.TrimEnd("O")
                     Numfilter = Numfilter.TrimEnd(" ")
@@ -560,14 +577,18 @@ Partial Public Class Frm_ListToFind
                                         myConnection2 = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34) & "")
                                     End If
                                     myConnection2.Open()
-                                    Dim myCommand2 As New OleDbCommand(str2, myConnection2)
-                                    myCommand2.CommandType = CommandType.Text
-                                    Dim myReader2 As OleDbDataReader = myCommand2.ExecuteReader()
-                                    While myReader2.Read
-                                        Count1 = myReader2.Item(0)
-                                        CountSum = myReader2.Item(1)
-                                    End While
-                                    myReader2.Close()
+                                    Try
+                                        Dim myCommand2 As New OleDbCommand(str2, myConnection2)
+                                        myCommand2.CommandType = CommandType.Text
+                                        Dim myReader2 As OleDbDataReader = myCommand2.ExecuteReader()
+                                        While myReader2.Read
+                                            Count1 = CDbl(myReader2.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
+                                            CountSum = myReader2.Item(1)
+                                        End While
+                                        myReader2.Close()
+                                    Finally
+                                        myConnection2.Close()
+                                    End Try
                                 End If
                             Catch ex As Exception
                             End Try
@@ -589,7 +610,11 @@ Partial Public Class Frm_ListToFind
                                     gRePeriodType = gRePeriodType & "" & "(Min([" & row.Cells(0).Value & "])) As [Min_" & RowName & "]" & ","
                                 End If
                                 If row.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", ((Count(isnull([" & row.Cells(0).Value & "])))/" & CountSum & ")*100" & " As [PercentageOfCount_" & RowName & "]" & ","
+                                    If CountSum = Nothing Then
+                                        gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", '' As [PercentageOfCount_" & RowName & "]" & ","
+                                    Else
+                                        gRePeriodType = gRePeriodType & "" & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" & RowName & "]" & ", ((Count(isnull([" & row.Cells(0).Value & "])))/" & CountSum & ")*100" & " As [PercentageOfCount_" & RowName & "]" & ","
+                                    End If
                                 End If
                             End If
                         End If
