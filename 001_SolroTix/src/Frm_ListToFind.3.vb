@@ -80,13 +80,12 @@ Partial Public Class Frm_ListToFind
 
             Next
 
-            ' Setting SelectedIndex to 0 on an empty list throws. The outer Catch then skips the
-            ' remaining selections, so with no date fields the character, numeric and summary
-            ' boxes stay unselected.
-            Cbo_DateField.SelectedIndex = 0
-            Cbo_CharacterField.SelectedIndex = 0
-            Cbo_NumericField.SelectedIndex = 0
-            Me.cb_SummaryCol.SelectedIndex = 0
+            ' Setting SelectedIndex to 0 on an empty list throws, so each box is only selected
+            ' when it has items.
+            If Cbo_DateField.Items.Count > 0 Then Cbo_DateField.SelectedIndex = 0
+            If Cbo_CharacterField.Items.Count > 0 Then Cbo_CharacterField.SelectedIndex = 0
+            If Cbo_NumericField.Items.Count > 0 Then Cbo_NumericField.SelectedIndex = 0
+            If Me.cb_SummaryCol.Items.Count > 0 Then Me.cb_SummaryCol.SelectedIndex = 0
 
         Catch ex As Exception
 
