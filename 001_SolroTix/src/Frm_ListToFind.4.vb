@@ -34,7 +34,7 @@ Partial Public Class Frm_ListToFind
 
             Try
                 If TrendLineStatus = True Then
-                    If cb_SummaryCol.SelectedItem.ToString() = "--Please select ColName--" Then
+                    If cb_SummaryCol.SelectedItem Is Nothing OrElse cb_SummaryCol.SelectedItem.ToString() = "--Please select ColName--" Then
                         MessageBox.Show("Please select valid column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     End If
@@ -138,7 +138,7 @@ Partial Public Class Frm_ListToFind
                             Next
                             ' Removes the comma left after the last CDATE term. This is needed for
                             ' the IN (...) list to parse.
-                            temp = temp.TrimEnd(",")
+                            temp = If(temp, "NULL").TrimEnd(",")
                         End If
                     ElseIf Me.Rb_DateHolidayList.Checked = True Then
                         ListToFind_Holidays = "True"
@@ -228,18 +228,20 @@ Partial Public Class Frm_ListToFind
                                             Cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & _
                                                     "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         End If
-                                        Cn.Open()
-                                        Dim Cmd As New OleDbCommand(Sumcount, Cn)
-                                        Cmd.CommandType = CommandType.Text
-                                        Dim Dr_Sumcount As OleDbDataReader = Cmd.ExecuteReader
+                                        Using Cn
+                                            Cn.Open()
+                                            Dim Cmd As New OleDbCommand(Sumcount, Cn)
+                                            Cmd.CommandType = CommandType.Text
+                                            Dim Dr_Sumcount As OleDbDataReader = Cmd.ExecuteReader
 
-                                        ' An aggregate without GROUP BY returns one row, so the
-                                        ' loop assigns at most once.
-                                        While Dr_Sumcount.Read()
-                                            sumcolcount = Dr_Sumcount(0)
-                                            sumcolexstcount = Dr_Sumcount(1)
-                                        End While
-                                        Dr_Sumcount.Close()
+                                            ' An aggregate without GROUP BY returns one row, so the
+                                            ' loop assigns at most once.
+                                            While Dr_Sumcount.Read()
+                                                sumcolcount = CDbl(Dr_Sumcount(0)).ToString(Globalization.CultureInfo.InvariantCulture)
+                                                sumcolexstcount = Dr_Sumcount(1)
+                                            End While
+                                            Dr_Sumcount.Close()
+                                        End Using
                                     Catch Ex As Exception
 
                                     End Try
@@ -280,7 +282,11 @@ Partial Public Class Frm_ListToFind
                                         ' included. The percentage divides that count by count(*)
                                         ' of the whole table under gReActualcond. For example, 30
                                         ' rows out of 120 gives 25.
-                                        gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], ((Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))/" & sumcolexstcount & ")*100 As [PercentageOfCount_" & s5 & "],"
+                                        If sumcolexstcount = Nothing Then
+                                            gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], '' As [PercentageOfCount_" & s5 & "],"
+                                        Else
+                                            gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], ((Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))/" & sumcolexstcount & ")*100 As [PercentageOfCount_" & s5 & "],"
+                                        End If
                                     End If
                                 End If
                             End If
@@ -329,6 +335,7 @@ Partial Public Class Frm_ListToFind
                                     Next
                                     gRePeriodType = gRePeriodType.TrimEnd(",")
                                     query = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " in (" & temp & ")"
+                                    If BlankStatus >= 1 Then query = query & " or " & gReFirstFld & " IS NULL"
                                 End If
                             End If
                         ElseIf Me.Rb_DateHolidayList.Checked = True Then
@@ -403,12 +410,12 @@ Partial Public Class Frm_ListToFind
                             End If
                         Next
                         If Rb_EntireMatch.Checked = True Then
-                            Temp1 = Temp1.TrimEnd(",")
+                            Temp1 = If(Temp1, "NULL").TrimEnd(",")
                         ElseIf Rb_CellContains.Checked = True Then
                             ' The contains-terms end in " OR " (both capitals), so "R" and then
                             ' "O" are trimmed. The last TrimEnd removes the space left before the
                             ' dropped operator.
-                            Temp1 = Temp1.TrimEnd(" ")
+                            Temp1 = If(Temp1, "NULL").TrimEnd(" ")
                             Temp1 = Temp1.TrimEnd("R")
                             Temp1 = Temp1.TrimEnd("O")
                             Temp1 = Temp1.TrimEnd(" ")
@@ -447,16 +454,18 @@ Partial Public Class Frm_ListToFind
                                                             "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                 End If
 
-                                                Cn.Open()
-                                                Dim Cmd As New OleDbCommand(Sumcount, Cn)
-                                                Cmd.CommandType = CommandType.Text
-                                                Dim Dr_Sumcount As OleDbDataReader = Cmd.ExecuteReader
+                                                Using Cn
+                                                    Cn.Open()
+                                                    Dim Cmd As New OleDbCommand(Sumcount, Cn)
+                                                    Cmd.CommandType = CommandType.Text
+                                                    Dim Dr_Sumcount As OleDbDataReader = Cmd.ExecuteReader
 
-                                                While Dr_Sumcount.Read()
-                                                    sumcolcount = Dr_Sumcount(0)
-                                                    sumcolexstcount = Dr_Sumcount(1)
-                                                End While
-                                                Dr_Sumcount.Close()
+                                                    While Dr_Sumcount.Read()
+                                                        sumcolcount = CDbl(Dr_Sumcount(0)).ToString(Globalization.CultureInfo.InvariantCulture)
+                                                        sumcolexstcount = Dr_Sumcount(1)
+                                                    End While
+                                                    Dr_Sumcount.Close()
+                                                End Using
                                             End If
                                         Catch Ex As Exception
 
@@ -484,7 +493,11 @@ Partial Public Class Frm_ListToFind
                                                 gRePeriodType = gRePeriodType & "(Min(" & "[" & r.Cells(0).Value & "]" & "))" & " As [Min_" & s5 & "],"
                                             End If
                                             If r.Cells(5).Value = True Then
-                                                gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], ((Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))/" & sumcolexstcount & ")*100 As [PercentageOfCount_" & s5 & "],"
+                                                If sumcolexstcount = Nothing Then
+                                                    gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], '' As [PercentageOfCount_" & s5 & "],"
+                                                Else
+                                                    gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], ((Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))/" & sumcolexstcount & ")*100 As [PercentageOfCount_" & s5 & "],"
+                                                End If
 
                                             End If
                                         End If
@@ -569,11 +582,11 @@ Partial Public Class Frm_ListToFind
                             End If
                         Next
                         If Rb_EntireMatch1.Checked = True Then
-                            Temp2 = Temp2.TrimEnd(",")
+                            Temp2 = If(Temp2, "NULL").TrimEnd(",")
                         ElseIf Rb_CellContains1.Checked = True Then
                             ' Same trim as the character branch. It only works because the
                             ' separator appended at the LIKE line is exactly " OR " in upper case.
-                            Temp2 = Temp2.TrimEnd(" ")
+                            Temp2 = If(Temp2, "NULL").TrimEnd(" ")
                             Temp2 = Temp2.TrimEnd("R")
                             Temp2 = Temp2.TrimEnd("O")
                             Temp2 = Temp2.TrimEnd(" ")
@@ -613,16 +626,18 @@ Partial Public Class Frm_ListToFind
                                                             "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                 End If
 
-                                                Cn.Open()
-                                                Dim Cmd As New OleDbCommand(Sumcount, Cn)
-                                                Cmd.CommandType = CommandType.Text
-                                                Dim Dr_Sumcount As OleDbDataReader = Cmd.ExecuteReader
+                                                Using Cn
+                                                    Cn.Open()
+                                                    Dim Cmd As New OleDbCommand(Sumcount, Cn)
+                                                    Cmd.CommandType = CommandType.Text
+                                                    Dim Dr_Sumcount As OleDbDataReader = Cmd.ExecuteReader
 
-                                                While Dr_Sumcount.Read()
-                                                    sumcolcount = Dr_Sumcount(0)
-                                                    sumcolexstcount = Dr_Sumcount(1)
-                                                End While
-                                                Dr_Sumcount.Close()
+                                                    While Dr_Sumcount.Read()
+                                                        sumcolcount = CDbl(Dr_Sumcount(0)).ToString(Globalization.CultureInfo.InvariantCulture)
+                                                        sumcolexstcount = Dr_Sumcount(1)
+                                                    End While
+                                                    Dr_Sumcount.Close()
+                                                End Using
                                             End If
                                         Catch Ex As Exception
 
@@ -650,7 +665,11 @@ Partial Public Class Frm_ListToFind
                                                 gRePeriodType = gRePeriodType & "(Min(" & "[" & r.Cells(0).Value & "]" & "))" & " As [Min_" & s5 & "],"
                                             End If
                                             If r.Cells(5).Value = True Then
-                                                gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], ((Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))/" & sumcolexstcount & ")*100 As [PercentageOfCount_" & s5 & "],"
+                                                If sumcolexstcount = Nothing Then
+                                                    gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], '' As [PercentageOfCount_" & s5 & "],"
+                                                Else
+                                                    gRePeriodType = gRePeriodType & "(Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))" & " As [Count_" & s5 & "], ((Count(isnull(" & "[" & r.Cells(0).Value & "]" & ")))/" & sumcolexstcount & ")*100 As [PercentageOfCount_" & s5 & "],"
+                                                End If
 
                                             End If
                                         End If
@@ -772,6 +791,10 @@ Partial Public Class Frm_ListToFind
 
                                     Exit Sub
                                 End If
+                            Else
+                                MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                EndProgressBar()
+                                Exit Sub
                             End If
                         End If
                     End With
@@ -786,7 +809,7 @@ Partial Public Class Frm_ListToFind
                     Dim Varcondition As Integer
                     ' The threshold text has to convert to an Integer. A failure here is raised
                     ' outside the filter's own Try.
-                    Varcondition = txt_TrendCondtion.Text
+                    If Chk_Count_Occurrence.Checked = True Then Varcondition = txt_TrendCondtion.Text
                     tl.DataGridView1.DataSource = Nothing
                     Dim DT_copy As System.Data.DataTable
                     Dim DT_Filterd As DataTable
@@ -975,7 +998,8 @@ Partial Public Class Frm_ListToFind
                     End If
                 End If
             Catch Ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(Ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 ' Every path that does not exit early reaches this point, including the harmonised-sheet jumps, so
 ' Excel alerts and screen updating are always turned back on.
