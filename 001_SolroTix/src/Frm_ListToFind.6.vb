@@ -10,7 +10,7 @@ Partial Public Class Frm_ListToFind
 
     ''' <summary>
     ''' Rebuilds ListBox1 with the distinct non-empty values of the chosen date field. Any failure,
-    ''' including no field being selected, leaves the list cleared with no message.
+    ''' including no field being selected, leaves the list cleared and is shown in a message.
     ''' </summary>
     Private Sub Btn_Date_LoadFldValue_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Date_LoadFldValue.Click
         Try
@@ -21,9 +21,9 @@ Partial Public Class Frm_ListToFind
                 ' file as last saved on disk, not any unsaved edits in Excel.
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(CBoWB_Name_Date.Text).FullName
             Else
-                ' FileLocation is also written by the numeric browse button, so this uses
-                ' whichever file was browsed last in either section.
-                SelWBFilePath = FileLocation
+                ' Uses the path shown by the date section, which only the date browse button
+                ' writes.
+                SelWBFilePath = TextFilePath.Text
             End If
             Try
                 Dim fieldusedNA As String = Nothing
@@ -59,12 +59,15 @@ Partial Public Class Frm_ListToFind
                         oleconTBFS.Close()
                     Catch ex As Exception
                         oleconTBFS.Close()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 End If
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -206,10 +209,10 @@ Partial Public Class Frm_ListToFind
     ''' </summary>
     Private Sub CboWS_Name_Date_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CboWS_Name_Date.SelectedIndexChanged
         Dim i As Integer
+        Dim oleconTB As New OleDbConnection()
         Try
 
 
-            Dim oleconTB As New OleDbConnection()
             Dim dtTb As New DataTable()
             Dim dtColumns As New DataTable()
 
@@ -218,7 +221,7 @@ Partial Public Class Frm_ListToFind
             If RadioExcel_Date.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(CBoWB_Name_Date.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath.Text
             End If
             oleconTB = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" _
                                            & "Data Source=" _
@@ -238,7 +241,7 @@ Partial Public Class Frm_ListToFind
             ' provider reports, the column lookup finds nothing.
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
-            ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or
+            ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or
                     setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
                 setabname = "'" & setabname & "$'"
             ElseIf setabname.StartsWith("@") Or setabname.StartsWith("!") Or setabname.StartsWith("#") Or setabname.StartsWith("$") Or setabname.StartsWith("%") Or
@@ -254,6 +257,10 @@ Partial Public Class Frm_ListToFind
             ' The restriction array is catalog, schema, table, column, and only the table is
             ' restricted.
             dtColumns = oleconTB.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+
+            For i = 0 To dtTb.Rows.Count - 1
+                If dtTb.Rows(i).Item("TABLE_NAME").ToString().Trim("'"c) = setabname.Trim("'"c) Then Exit For
+            Next i
 
             For j As Integer = 0 To dtColumns.Rows.Count - 1
                 If dtTb.Rows(i).Item("TABLE_TYPE").ToString() = "TABLE" Then
@@ -275,6 +282,7 @@ Partial Public Class Frm_ListToFind
             Next j
             oleconTB.Close()
         Catch ex As Exception
+            oleconTB.Close()
         End Try
     End Sub
 
@@ -427,7 +435,7 @@ Partial Public Class Frm_ListToFind
             If Radio_NumericFromWorkbooks.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(cbo_WB_NameNumeric.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Numeric.Text
             End If
             Try
                 Dim fieldusedNA As String = Nothing
@@ -459,18 +467,22 @@ Partial Public Class Frm_ListToFind
                         oleconTBFS.Close()
                     Catch ex As Exception
                         oleconTBFS.Close()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 End If
 
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Same as the date browse, but fills cbo_WB_NameNumeric. It also overwrites the FileLocation
-    ''' used by the date section.
+    ''' Same as the date browse, but fills cbo_WB_NameNumeric. FileLocation, which every section's
+    ''' browse writes, is read only by the workbook handler this raises; the other numeric handlers
+    ''' read TextFilePath_Numeric.
     ''' </summary>
     Private Sub Btn_BrowseNumeric_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_BrowseNumeric.Click
         OpenFileDialog1.Title = "Please Select a File"
