@@ -4,8 +4,8 @@ Partial Public Class Frm_ListToFind
     Inherits System.Windows.Forms.Form
 
     Private Sub cbo_WS_NameNumeric_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbo_WS_NameNumeric.SelectedIndexChanged
+        Dim MyConnection As OleDbConnection = New OleDbConnection
         Try
-            Dim MyConnection As OleDbConnection = New OleDbConnection
             Dim dt As New DataTable
             Dim dc As New DataTable
             Dim count1 As Integer
@@ -16,7 +16,7 @@ Partial Public Class Frm_ListToFind
                 ' seen.
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks.Item(cbo_WB_NameNumeric.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Numeric.Text
             End If
             ' HDR=YES makes the provider take each sheet's first row as column names, so those
             ' names fill the field list below.
@@ -32,7 +32,7 @@ Partial Public Class Frm_ListToFind
             ' "Data$".
             If setabname.Contains(" ") Then
                 setabname = "'" + setabname + "$" + "'"
-            ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
+            ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
                 setabname = "'" + setabname + "$" + "'"
             ElseIf setabname.StartsWith("@") Or setabname.StartsWith("!") Or setabname.StartsWith("#") Or setabname.StartsWith("$") Or setabname.StartsWith("%") Or setabname.StartsWith("^") Or setabname.StartsWith("&") Or setabname.StartsWith("*") Or setabname.StartsWith("`") Then
                 setabname = "'" + setabname + "$" + "'"
@@ -45,8 +45,11 @@ Partial Public Class Frm_ListToFind
             ' The restriction array is catalog, schema, table, column, so only the selected
             ' sheet's columns are returned.
             dc = MyConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+            For count1 = 0 To dt.Rows.Count - 1
+                If dt.Rows(count1)("TABLE_NAME").ToString().Trim("'"c) = setabname.Trim("'"c) Then Exit For
+            Next
             For index = 0 To dc.Rows.Count - 1
-                If dt.Rows(count1)("TABLE_TYPE").ToString() = "TABLE" Then
+                If count1 < dt.Rows.Count AndAlso dt.Rows(count1)("TABLE_TYPE").ToString() = "TABLE" Then
 
                     ' The codes are OleDbType values. Only the numeric group is listed, tagged "
                     ' (N)". Text, date and currency (6) columns are skipped. 131 appears twice,
@@ -64,6 +67,8 @@ Partial Public Class Frm_ListToFind
             MyConnection.Close()
         Catch ex As Exception
 
+        Finally
+            MyConnection.Close()
         End Try
     End Sub
 
@@ -144,18 +149,25 @@ Partial Public Class Frm_ListToFind
             MyConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
 
-        MyConnection.Open()
-        Dim commandq As OleDbCommand = New OleDbCommand(query, MyConnection)
-        commandq.CommandType = Data.CommandType.Text
-        Dim rdrq As OleDbDataReader
-        rdrq = commandq.ExecuteReader() 'Executing the Command and Getting the DataReader 
-        While rdrq.Read()
-            ' An empty column gives DBNull, which converts to an empty string.
-            resultqry = rdrq.Item(0).ToString() ' Result of the query
-        End While
-        rdrq.Close()
-        resultvar = resultqry
-        MyConnection.Close()
+        Dim rdrq As OleDbDataReader = Nothing
+        Try
+            MyConnection.Open()
+            Dim commandq As OleDbCommand = New OleDbCommand(query, MyConnection)
+            commandq.CommandType = Data.CommandType.Text
+            rdrq = commandq.ExecuteReader() 'Executing the Command and Getting the DataReader 
+            While rdrq.Read()
+                ' An empty column gives DBNull, which converts to an empty string.
+                resultqry = rdrq.Item(0).ToString() ' Result of the query
+            End While
+            rdrq.Close()
+            resultvar = resultqry
+            MyConnection.Close()
+        Catch ex As Exception
+            Return
+        Finally
+            If rdrq IsNot Nothing Then rdrq.Close()
+            MyConnection.Close()
+        End Try
 
         DateTimePicker1.Text = resultvar
     End Sub
