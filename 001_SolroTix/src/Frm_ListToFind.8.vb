@@ -115,7 +115,12 @@ Partial Public Class Frm_ListToFind
                 End With
                 Globals.ThisAddIn.Application.Worksheets(varActSheetName).Cells(1, 1).Select()
             Catch ex As Exception
-
+                ' Without the sort the groups are not contiguous: the user is told, and the trend
+                ' sheet is left active for the caller's AdditionalOptions.
+                EndPrb()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.Worksheets(varSortSheet).Activate()
+                Throw
             End Try
 
 
