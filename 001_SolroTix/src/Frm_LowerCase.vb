@@ -42,7 +42,7 @@ Public Class Frm_LowerCase
 
     Private Sub buttonOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonOK.Click
 
-        ' Screen updating and alerts stay off for the whole loop; errors are swallowed inside, so
+        ' Screen updating and alerts stay off for the whole loop; errors are caught inside, so
         ' the restore at the end always runs.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -62,9 +62,8 @@ Public Class Frm_LowerCase
 
                 Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
                 Globals.ThisAddIn.Application.ScreenUpdating = False
-                ' Headers are only checked in columns 1 to the number of listed fields, so a
-                ' matching header further right is never converted.
-                For rcnt As Integer = ItmCnt To 1 Step -1
+                ' Headers are checked in every column from 1 to the last used column.
+                For rcnt As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 To 1 Step -1
                     For chk As Integer = 0 To Ary_SelectedFlds.Count - 1
                         Dim sTrimStr As String = Ary_SelectedFlds(chk).ToString()
                         ' Option Compare Text makes this header match case-insensitive, so "Name"
@@ -119,6 +118,9 @@ Public Class Frm_LowerCase
                     Next
                 Next
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Throw
             End Try
 
 
@@ -160,7 +162,7 @@ Public Class Frm_LowerCase
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         Dim FrmTip As New Frm_TipOftheDay
         FrmTip.ShowDialog()
-
+        FrmTip.Dispose()
     End Sub
 
     Private Sub Chk_SelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_SelectAll.CheckedChanged
