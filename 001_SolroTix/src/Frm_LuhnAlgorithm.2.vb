@@ -76,7 +76,8 @@ Partial Public Class Frm_LuhnAlgorithm
                     End If
                 End If
             Catch ex As Exception
-
+                MessageBox.Show("Please select a value in every option before continuing.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
 
             Try
@@ -217,7 +218,7 @@ Partial Public Class Frm_LuhnAlgorithm
                                 Dim AddEvenMul As Integer
                                 AddOdd = 0
                                 AddEvenMul = 0
-                                If pan.Length = Cbo_SelectNoofDigit.SelectedItem.ToString Then
+                                If pan.Length = Cbo_SelectNoofDigit.SelectedItem.ToString AndAlso IsDigitsOnly(pan) Then
                                     ' The parity comes from the selected digit count, which
                                     ' the test above has just made equal to the value's
                                     ' length.
@@ -241,10 +242,8 @@ Partial Public Class Frm_LuhnAlgorithm
                                                 Dim NewPan As String = Nothing
                                                 NewPan = CStr(pan(i))
                                                 OddAryLst.Add(NewPan)
-                                                ' Any character other than a digit makes this
-                                                ' conversion throw. The Catch sits outside the row
-                                                ' loop, so the remaining rows get no mark and the
-                                                ' Save after the loop is skipped.
+                                                ' Only digits reach this conversion, since the
+                                                ' test above also turns away any other character.
                                                 Dim NewPanInt As Integer = CInt(NewPan)
                                                 AddOdd += NewPan
                                             End If
@@ -325,8 +324,9 @@ Partial Public Class Frm_LuhnAlgorithm
                                         End If
                                     End If
                                 Else
-                                    ' A value of the wrong length is marked invalid without
-                                    ' computing a checksum.
+                                    ' A value of the wrong length, or one holding a character
+                                    ' other than a digit, is marked invalid without computing
+                                    ' a checksum.
                                     sMsg = "False"
                                 End If
                                 If sMsg = "True" Then
@@ -370,8 +370,12 @@ Partial Public Class Frm_LuhnAlgorithm
                                 AddEvenMul = 0
                                 ' This mode has no fixed digit count. The parity comes from
                                 ' each value's own length, so one column may mix lengths and
-                                ' each value is checked on its own terms.
-                                If pan.Length Mod 2 = 0 Then
+                                ' each value is checked on its own terms. A value holding a
+                                ' character other than a digit is marked invalid.
+                                If Not IsDigitsOnly(pan) Then
+                                    CaseCheck = 0
+                                    sMsg = "False"
+                                ElseIf pan.Length Mod 2 = 0 Then
                                     CaseCheck = 1
                                 Else
                                     CaseCheck = 2
@@ -518,7 +522,7 @@ Partial Public Class Frm_LuhnAlgorithm
                                     AddEvenMul = 0
                                     ' Every checked column must have the single digit count
                                     ' chosen in Cbo_Mul_NoofDigits.
-                                    If pan.Length = Cbo_Mul_NoofDigits.SelectedItem.ToString Then
+                                    If pan.Length = Cbo_Mul_NoofDigits.SelectedItem.ToString AndAlso IsDigitsOnly(pan) Then
                                         If Cbo_Mul_NoofDigits.SelectedItem.ToString Mod 2 = 0 Then
                                             CaseCheck = 1
                                         Else
@@ -663,7 +667,10 @@ Partial Public Class Frm_LuhnAlgorithm
                                     AddEvenMul = 0
                                     ' This is the same per-value parity rule as in the
                                     ' single-column mode above.
-                                    If pan.Length Mod 2 = 0 Then
+                                    If Not IsDigitsOnly(pan) Then
+                                        CaseCheck = 0
+                                        sMsg = "False"
+                                    ElseIf pan.Length Mod 2 = 0 Then
                                         CaseCheck = 1
                                     Else
                                         CaseCheck = 2
