@@ -168,5 +168,6 @@ Partial Public Class Frm_LuhnAlgorithm
         Dim frm = New Frm_TipOftheDay()
         ' The tip dialog is modal, so this form waits until it closes.
         frm.ShowDialog()
+        frm.Dispose()
     End Sub
 End Class
