@@ -11,8 +11,8 @@ Partial Public Class Frm_LuhnAlgorithm
         Dim Col As Integer = 0
         Dim Column As Integer = 0
         Dim Rows As Integer = 0
-        ' If a combo box has no selection, SelectedItem is Nothing and ToString throws. The empty
-        ' Catch then lets the run continue past these checks.
+        ' If a combo box has no selection, SelectedItem is Nothing and ToString throws. The
+        ' Catch then reports it and stops the run.
         Try
             If Rb_SingleCol.Checked = True Then
                 If Rb_Uniform.Checked = True Then
@@ -49,6 +49,8 @@ Partial Public Class Frm_LuhnAlgorithm
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show("Please select a value in every option before continuing.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
 
         Try
@@ -199,12 +201,12 @@ Partial Public Class Frm_LuhnAlgorithm
                             For k = 2 To Rows
                                 Dim cell
                                 cell = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col)
-                                If cell.Value Is DBNull.Value Then
+                                If cell.Value Is Nothing OrElse cell.Value Is DBNull.Value Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Column + 1).Value = ""
                                 Else
                                     pan = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col).Value
                                     ' Only spaces are stripped. Other separators, such as hyphens,
-                                    ' stay in pan and make the numeric conversion below throw.
+                                    ' stay in pan, and such values are flagged Invalid Pattern.
                                     pan = pan.Replace(" ", "")
                                     ' These lists are shared across rows. They must be cleared
                                     ' before each value, or digits from the previous row would be
@@ -220,7 +222,7 @@ Partial Public Class Frm_LuhnAlgorithm
                                     ' differs from the chosen digit count is flagged Invalid
                                     ' Pattern without running the checksum. The combo text is
                                     ' converted to a number for this comparison.
-                                    If pan.Length = Cbo_SelectNoofDigit.SelectedItem.ToString Then
+                                    If pan.Length = Cbo_SelectNoofDigit.SelectedItem.ToString AndAlso IsDigitsOnly(pan) Then
                                         ' The length already equals the chosen count at this
                                         ' point, so this parity is the same as the parity of
                                         ' pan.Length.
@@ -361,7 +363,7 @@ Partial Public Class Frm_LuhnAlgorithm
                             For k = 2 To Rows
                                 Dim cell
                                 cell = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col)
-                                If cell.Value Is DBNull.Value Then
+                                If cell.Value Is Nothing OrElse cell.Value Is DBNull.Value Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Column + 1).Value = ""
                                 Else
                                     pan = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col).Value
@@ -377,7 +379,10 @@ Partial Public Class Frm_LuhnAlgorithm
                                     ' length decides which positions are doubled. A value made
                                     ' only of spaces leaves pan empty; both sums stay 0, and 0 Mod
                                     ' 10 is 0, so that value is flagged Valid Pattern.
-                                    If pan.Length Mod 2 = 0 Then
+                                    If Not IsDigitsOnly(pan) Then
+                                        CaseCheck = 0
+                                        sMsg = "False"
+                                    ElseIf pan.Length Mod 2 = 0 Then
                                         CaseCheck = 1
                                     Else
                                         CaseCheck = 2
@@ -519,7 +524,7 @@ Partial Public Class Frm_LuhnAlgorithm
                                 For k = 2 To Rows
                                     Dim cell
                                     cell = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col)
-                                    If cell.Value Is DBNull.Value Then
+                                    If cell.Value Is Nothing OrElse cell.Value Is DBNull.Value Then
                                         Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Column + 1).Value = ""
                                     Else
                                         pan = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col).Value
@@ -534,7 +539,7 @@ Partial Public Class Frm_LuhnAlgorithm
                                         ' This applies the same length rule and parity choice as
                                         ' the single-column uniform check, using
                                         ' Cbo_Mul_NoofDigits as the required count.
-                                        If pan.Length = Cbo_Mul_NoofDigits.SelectedItem.ToString Then
+                                        If pan.Length = Cbo_Mul_NoofDigits.SelectedItem.ToString AndAlso IsDigitsOnly(pan) Then
                                             If Cbo_Mul_NoofDigits.SelectedItem.ToString Mod 2 = 0 Then
                                                 CaseCheck = 1
                                             Else
@@ -677,7 +682,7 @@ Partial Public Class Frm_LuhnAlgorithm
                                 For k = 2 To Rows
                                     Dim cell
                                     cell = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col)
-                                    If cell.Value Is DBNull.Value Then
+                                    If cell.Value Is Nothing OrElse cell.Value Is DBNull.Value Then
                                         Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Column + 1).Value = ""
                                     Else
                                         pan = Globals.ThisAddIn.Application.ActiveSheet.Cells(k, Col).Value
@@ -692,7 +697,10 @@ Partial Public Class Frm_LuhnAlgorithm
                                         ' This applies the same per-value parity rule as the
                                         ' single-column non-uniform check, including the
                                         ' empty-value case.
-                                        If pan.Length Mod 2 = 0 Then
+                                        If Not IsDigitsOnly(pan) Then
+                                            CaseCheck = 0
+                                            sMsg = "False"
+                                        ElseIf pan.Length Mod 2 = 0 Then
                                             CaseCheck = 1
                                         Else
                                             CaseCheck = 2
@@ -870,8 +878,8 @@ Partial Public Class Frm_LuhnAlgorithm
                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
-                        ' This Exit Sub also skips the remaining sheets and workbooks and the
-                        ' DisplayAlerts reset at the end.
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        ' This Exit Sub also skips the remaining sheets and workbooks.
                         Exit Sub
                     End Try
 
@@ -892,9 +900,19 @@ Partial Public Class Frm_LuhnAlgorithm
 
         Call EndProgressBar()
         Me.Close()
-        ' Alerts are restored only here. Any earlier Exit Sub leaves DisplayAlerts as it was set.
+        ' Alerts are restored here and in the export Catch. Other earlier Exit Sub paths leave
+        ' DisplayAlerts as it was set.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
+
+    Private Function IsDigitsOnly(ByVal value As String) As Boolean
+        For Each c As Char In value
+            If "0123456789".IndexOf(c) < 0 Then
+                Return False
+            End If
+        Next
+        Return True
+    End Function
 
 End Class
