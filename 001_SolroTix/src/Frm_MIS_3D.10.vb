@@ -13,12 +13,12 @@ Partial Public Class Frm_MIS_3D
         If Cbo_DateFld.SelectedItem = "--Select Date Field--" Then
             Exit Sub
         End If
+        Dim myConnection As OleDbConnection = Nothing
         Try
             Dim strQ As Object
             ' Doubling ] keeps a column or table name that contains ] inside its bracketed
             ' identifier.
             strQ = "select min([" & Replace(sender.text, "]", "]]") & "]),max([" & Replace(sender.text, "]", "]]") & "]) from [" & Replace(tabname, "]", "]]") & "]"
-            Dim myConnection As OleDbConnection
             If gREeCAATDemo = True Then
                 myConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Else
@@ -31,8 +31,8 @@ Partial Public Class Frm_MIS_3D
             myCommand.CommandType = CommandType.Text
             Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
             ' The aggregate query returns one row. If the column holds no values, both results are
-            ' DBNull, the assignments below fail, and the empty Catch ends the handler with the
-            ' pickers left at full range.
+            ' DBNull, the assignments below fail, and the Catch closes the connection and ends the
+            ' handler with the pickers left at full range.
             Do While myReader.Read()
                 DMin = myReader(0)
                 DMax = myReader(1)
@@ -55,7 +55,7 @@ Partial Public Class Frm_MIS_3D
             txtWeekEndingDate.MaxDate = DMax
             txtWeekEndingDate.MinDate = DMin
         Catch ex As Exception
-
+            If myConnection IsNot Nothing Then myConnection.Close()
         End Try
     End Sub
 
