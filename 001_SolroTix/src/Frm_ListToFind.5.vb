@@ -220,13 +220,13 @@ Partial Public Class Frm_ListToFind
         Try
 
             ' The list is cleared before anything can fail. Any error, including no field being
-            ' selected, leaves it empty, and every exception here is swallowed.
+            ' selected, leaves it empty, and the error is shown in a message.
             ListBox2.Items.Clear()
 
             If Me.Radio_CharacterFromWorkbooks.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks.Item(cbo_WB_NameCharacter.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Character.Text
             End If
             Try
                 strFldName = Nothing
@@ -264,11 +264,14 @@ Partial Public Class Frm_ListToFind
                         conDisplay.Close()
                     Catch ex As Exception
                         conDisplay.Close()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -369,7 +372,7 @@ Partial Public Class Frm_ListToFind
             If Me.Radio_CharacterFromWorkbooks.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks.Item(cbo_WB_NameCharacter.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Character.Text
             End If
             strCon = "Provider=Microsoft.Ace.OLEDB.12.0" & _
             ";Data Source=" & SelWBFilePath & _
@@ -386,7 +389,7 @@ Partial Public Class Frm_ListToFind
             ' example, My Sheet becomes 'My Sheet$', while Data becomes Data$.
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
-            ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
+            ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
                 setabname = "'" & setabname & "$'"
             ElseIf setabname.StartsWith("@") Or setabname.StartsWith("!") Or setabname.StartsWith("#") Or setabname.StartsWith("$") Or setabname.StartsWith("%") Or setabname.StartsWith("^") Or setabname.StartsWith("&") Or setabname.StartsWith("*") Or setabname.StartsWith("`") Then
                 setabname = "'" & setabname & "$'"
@@ -398,6 +401,9 @@ Partial Public Class Frm_ListToFind
             ' Only character columns are listed, each tagged " (C)". The numeric, date and
             ' currency cases add nothing, so such fields never reach cbo_Fld_NameCharacter.
             ColmnConcat = dbconn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+            For i = 0 To DbSchemaTable.Rows.Count - 1
+                If DbSchemaTable.Rows(i)("TABLE_NAME").ToString.Trim("'"c) = setabname.Trim("'"c) Then Exit For
+            Next
             For n As Integer = 0 To ColmnConcat.Rows.Count - 1
                 If DbSchemaTable.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
                     Select Case ColmnConcat.Rows(n)("DATA_TYPE")
@@ -414,6 +420,7 @@ Partial Public Class Frm_ListToFind
             Next
             dbconn.Close()
         Catch ex As Exception
+            dbconn.Close()
         End Try
     End Sub
 
