@@ -885,6 +885,23 @@ Public Class Investigate2Tests
         Assert.Equal({"Valid Pattern", "Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
     End Sub
 
+    ''' <summary>With no fixed digit count, a number written with dashes is marked invalid and the rows after it still get their mark.</summary>
+    <Fact>
+    Public Sub Mnu_LuhnAlgorithm_MarksADashedNumberInvalidAndGoesOn()
+        Dim a As New AddIn({"Name", "Card"}, {"A", "4000-0000-0002"}, {"B", 123456789015.0})
+        a.Press("Mnu_LuhnAlgorithm",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleCol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Multiple").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Both").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Mul_ColName"), "Card")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Name", "Card")
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 2).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_DebitCredit_SplitsAnAmountColumnBySign()
         Dim a As New AddIn({"Party", "Amount"}, {"A", 100}, {"B", -50}, {"C", 30})

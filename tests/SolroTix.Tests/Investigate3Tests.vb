@@ -428,6 +428,42 @@ Public Class Investigate3Tests
         Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200"}, grid)
     End Sub
 
+    ''' <summary>Details of a list of dates holding "Blanks" (as a pasted empty line adds it): the records of the listed
+    ''' date and those with no date.</summary>
+    <Fact>
+    Public Sub Mnu_ListToFind_ListOfDatesWithBlanksAlsoListsTheRecordsWithNoDate()
+        Dim grid As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Posted", "Amount"}, New Object() {"Acme", New Date(2024, 1, 5), 100},
+                     New Object() {"Bolt", New Date(2024, 2, 10), 250}, New Object() {"Core", Nothing, 10},
+                     New Object() {"Axis", New Date(2024, 1, 5), 40}}, "Mnu_ListToFind",
+                    Sub(f)
+                        Pick(Field(Of ComboBox)(f, "Cbo_DateField"), "Posted")
+                        Field(Of DateTimePicker)(f, "DateTimePicker1").Value = New Date(2024, 1, 5)
+                        Field(Of Button)(f, "Btn_DateAdd").PerformClick()
+                        Field(Of ListBox)(f, "ListBox1").Items.Add("Blanks")
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party", "Acme", "Core", "Axis"}, grid.Select(Function(l) l.Split("|"c)(0)).ToArray())
+    End Sub
+
+    ''' <summary>A character list holding only "Blanks", whole cell: the records with no party.</summary>
+    <Fact>
+    Public Sub Mnu_ListToFind_OnlyBlanksListedListsTheRecordsWithNoValue()
+        Dim grid As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
+                     New Object() {Nothing, "West", 5}, New Object() {"Bolt", "South", 75}}, "Mnu_ListToFind",
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                        Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                        Field(Of ListBox)(f, "ListBox2").Items.Add("Blanks")
+                        Field(Of RadioButton)(f, "Rb_EntireMatch").Checked = True
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|Region|Amount", "|West|5"}, grid)
+    End Sub
+
     <Fact>
     Public Sub Mnu_List_To_Delete_SplitsTheRecordsIntoDeletedAndKept()
         Dim a = Run(Amounts, "Mnu_List_To_Delete", ListOfAcme("Btn_OK"))
