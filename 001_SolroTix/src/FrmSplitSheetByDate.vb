@@ -257,7 +257,7 @@ Public Class FrmSplitSheetByDate
                 Else
                     sName = sName & "$"
                 End If
-                sName = sName.Replace("$", "")
+                sName = NewName
                 If (sName.Contains(" ")) Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & sName & "'!A1", TextToDisplay:=sName)
                 ElseIf (sName.StartsWith("1") Or sName.StartsWith("2") Or sName.StartsWith("3") Or sName.StartsWith("4") Or sName.StartsWith("5") Or sName.StartsWith("6") Or sName.StartsWith("7") Or sName.StartsWith("8") Or sName.StartsWith("9")) Then

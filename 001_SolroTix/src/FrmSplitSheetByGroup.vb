@@ -766,7 +766,7 @@ Public Class FrmsplitsheetbyGroup
                 Else
                     SheetName2 = SheetName2 & "$"
                 End If
-                SheetName2 = SheetName2.Replace("$", "")
+                SheetName2 = SheetName1
 
                 If SheetName2.Contains(" ") Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)

@@ -89,9 +89,9 @@ Partial Public Class GlobalVariable1
                     sheetname = sheetname & "$"
 
                 End If
-                ' Every "$" is stripped here, including any in the real name. For example, "Q1
-                ' Data" becomes "'Q1 Data$'" and then "'Q1 Data'".
-                sheetname = sheetname.Replace("$", "")
+                ' The checks below add the quotes a link needs, so the untouched sheet name is
+                ' restored here.
+                sheetname = wkshtname
 
                 If sheetname.Contains(" ") Then
                     ' Rows start at i + 1 = 2, so entries sit below the header row.
