@@ -20,6 +20,7 @@ Partial Public Class Frm_MIS_3D
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         Dim QP As New Frm_TipOftheDay
         QP.ShowDialog()
+        QP.Dispose()
     End Sub
 
     Private Sub buttonHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles buttonHelp.Click
