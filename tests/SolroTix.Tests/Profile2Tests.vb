@@ -203,6 +203,20 @@ Public Class Profile2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_SplitSheetByGroup_IndexLinksASheetWhoseNameStartsWithADigitByItsOwnName()
+        MakeTemporaryFilesFolder()
+        Dim a As New AddIn({"Party", "Amount"}, {"9Lives", 100}, {"Bolt", 50})
+        a.Press("Mnu_SplitSheetByGroup",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "CboGroupBy").SelectedItem = "Party"
+                    Click(f, "LoadResult")
+                End Sub)
+        Dim index = OpenSplitWorkbook(a).Worksheets("IndexSheet")
+        Assert.Contains("9Lives|Sheet|2|2|4", DataRows(index))
+        Assert.Contains("'9Lives'!A1", CType(index.Hyperlinks, IEnumerable).Cast(Of Object)().Select(Function(h) CStr(h.SubAddress)))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SplitSheetByDate_SavesOneSheetPerYearInANewWorkbook()
         MakeTemporaryFilesFolder()
         Dim a As New AddIn(Booked())
