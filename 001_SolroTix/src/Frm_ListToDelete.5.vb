@@ -257,13 +257,15 @@ Partial Public Class Frm_ListToDelete
                         MyConnection.Close()
                     Catch ex As Exception
                         MyConnection.Close()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
 
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
@@ -339,8 +341,8 @@ Partial Public Class Frm_ListToDelete
         End Try
     End Sub
     Private Sub cbo_WS_NameCharacter_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbo_WS_NameCharacter.SelectedIndexChanged
+        Dim connexcel As OleDbConnection = New OleDbConnection()
         Try
-            Dim connexcel As OleDbConnection = New OleDbConnection()
             Dim WSdt As DataTable = New DataTable()
             Dim FLDdt As DataTable = New DataTable()
             Dim i As Integer
@@ -362,7 +364,7 @@ Partial Public Class Frm_ListToDelete
             ' for the value load.
             If setabname.Contains(" ") Then
                 setabname = "'" & setabname & "$'"
-            ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
+            ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
                 setabname = "'" & setabname & "$'"
             ElseIf setabname.StartsWith("@") Or setabname.StartsWith("!") Or setabname.StartsWith("#") Or setabname.StartsWith("$") Or setabname.StartsWith("%") Or setabname.StartsWith("^") Or setabname.StartsWith("&") Or setabname.StartsWith("*") Or setabname.StartsWith("`") Then
                 setabname = "'" & setabname & "$'"
@@ -372,6 +374,10 @@ Partial Public Class Frm_ListToDelete
                 setabname = setabname & "$"
             End If
             FLDdt = connexcel.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+            ' The type test below reads the schema row of the sheet these columns belong to.
+            For i = 0 To WSdt.Rows.Count - 1
+                If FLDdt.Rows.Count > 0 AndAlso WSdt.Rows(i)("TABLE_NAME").ToString = FLDdt.Rows(0)("TABLE_NAME").ToString Then Exit For
+            Next
             For f = 0 To FLDdt.Rows.Count - 1
                 If WSdt.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
                     Dim dt = FLDdt.Rows(f)("DATA_TYPE")
@@ -392,6 +398,7 @@ Partial Public Class Frm_ListToDelete
             Next
             connexcel.Close()
         Catch ex As Exception
+            connexcel.Close()
         End Try
     End Sub
 #End Region
