@@ -473,6 +473,23 @@ Public Class Investigate3Tests
         Assert.Equal(999.0, CDbl(kept.Cells(4, 3).Value))
     End Sub
 
+    ''' <summary>Days of the week to delete, Monday and Tuesday: the records left are those of the other days only.</summary>
+    <Fact>
+    Public Sub Mnu_List_To_Delete_TwoWeekdaysAreBothLeftOut()
+        Dim a = Run({New Object() {"Party", "Amount", "InvDate"}, New Object() {"Acme", 100, #1/1/2024#}, New Object() {"Bolt", 75, #1/2/2024#},
+                     New Object() {"Core", 10, #1/3/2024#}, New Object() {"Axis", 999, #1/5/2024#}}, "Mnu_List_To_Delete",
+                    Sub(f)
+                        Pick(Field(Of ComboBox)(f, "Cbo_DateField"), "InvDate")
+                        Field(Of RadioButton)(f, "Rb_DateHolidayList").Checked = True
+                        Field(Of CheckBox)(f, "Chk_Date_Monday").Checked = True
+                        Field(Of CheckBox)(f, "Chk_Date_Tuesday").Checked = True
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub)
+        Dim kept = SheetNamed(a, "List_After_Deletion")
+        Assert.Equal({"Party", "Core", "Axis", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
+    End Sub
+
     ' 2nd MVF leaves out the records holding the sheet's highest amount (Bolt 250): Acme 100/40, Bolt 60 alone, Core 10.
     <Fact>
     Public Sub Mnu_MVF_SecondMVFLeavesOutTheHighestAmount()
