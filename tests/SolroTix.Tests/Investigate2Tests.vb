@@ -278,6 +278,36 @@ Public Class Investigate2Tests
         Assert.Equal({"p_Party|p_Region|p_Amount||", "Gamma|North|75||", "||||", "||||", "||||"}, rows(SheetNamed(a, "Only_In_Primary")))
     End Sub
 
+    ''' <summary>A secondary sheet picked after another one: its own columns are taken, all of them ticked.</summary>
+    <Fact>
+    Public Sub Mnu_Link_Analysis_TwoFilesTakeTheColumnsOfTheSecondarySheetPickedLast()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim notes = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        notes.Name = "Notes"
+        notes.Cells(1, 1).Value = "Party" : notes.Cells(1, 2).Value = "Note"
+        notes.Cells(2, 1).Value = "Acme" : notes.Cells(2, 2).Value = "late"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_FullyMatched").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Notes")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = SheetNamed(a, "Fully_Matched")
+        Assert.Equal({"p_Party|p_Region|p_Amount|s_Party|s_Paid", "Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120", "||||"},
+                     Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     ''' <summary>The grid of the result form (FrmNavigate) as "a|b|c" rows; given to each form after the dialog, as the
     ''' wait window may come before or after the result form.</summary>
     Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
