@@ -308,6 +308,34 @@ Public Class Investigate2Tests
                      Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
+    ''' <summary>The two "available in one file only" results, on a plain key column and on a GSTIN one (whose condition
+    ''' the file selection leaves with a bracket open).</summary>
+    <Theory>
+    <InlineData("Party")>
+    <InlineData("GSTIN")>
+    Public Sub Mnu_Link_Analysis_TwoFilesWritesTheRowsAvailableInOneFileOnly(key As String)
+        Dim a = TwoSheets({key, "Paid"}, {"Acme", 120}, {"Delta", 9})
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(1, 1).Value = key
+        a.Excel.ActiveWorkbook.Save()
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_Pri_NotIn_Sec").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_Sec_NotIn_Pri").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = key
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = key
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Assert.Empty(a.Messages)
+        Dim rows = Function(ws As Object) Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"p_" & key & "|p_Region|p_Amount", "Beta|South|200", "Gamma|North|75", "||"}, rows(SheetNamed(a, "Avl_In_Pri")))
+        Assert.Equal({"s_" & key & "|s_Paid|", "Delta|9|", "||", "||"}, rows(SheetNamed(a, "Avl_In_Sec")))
+    End Sub
+
     ''' <summary>The grid of the result form (FrmNavigate) as "a|b|c" rows; given to each form after the dialog, as the
     ''' wait window may come before or after the result form.</summary>
     Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
