@@ -771,7 +771,7 @@ Public Class FrmsplitsheetbyGroup
                 If SheetName2.Contains(" ") Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)
 
-                ElseIf SheetName2.StartsWith("1") Or SheetName2.StartsWith("2") Or SheetName2.StartsWith("3") Or SheetName2.StartsWith("4") Or SheetName2.StartsWith("5") Or SheetName2.StartsWith("6") Or SheetName2.StartsWith("7") Or SheetName2.StartsWith("8") Or SheetName2.StartsWith("9") Then
+                ElseIf SheetName2.StartsWith("0") Or SheetName2.StartsWith("1") Or SheetName2.StartsWith("2") Or SheetName2.StartsWith("3") Or SheetName2.StartsWith("4") Or SheetName2.StartsWith("5") Or SheetName2.StartsWith("6") Or SheetName2.StartsWith("7") Or SheetName2.StartsWith("8") Or SheetName2.StartsWith("9") Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)
 
 

@@ -63,7 +63,7 @@ Partial Public Class Frm_AppendFiles
             ' same form or it returns no columns.
             If GlobalVariable1.tabname.Contains(" ") Then
                 GlobalVariable1.tabname = "'" & GlobalVariable1.tabname & "$'"
-            ElseIf GlobalVariable1.tabname.StartsWith("1") Or GlobalVariable1.tabname.StartsWith("2") Or GlobalVariable1.tabname.StartsWith("3") Or GlobalVariable1.tabname.StartsWith("4") Or GlobalVariable1.tabname.StartsWith("5") Or GlobalVariable1.tabname.StartsWith("6") Or GlobalVariable1.tabname.StartsWith("7") Or GlobalVariable1.tabname.StartsWith("8") Or GlobalVariable1.tabname.StartsWith("9") Then
+            ElseIf GlobalVariable1.tabname.StartsWith("0") Or GlobalVariable1.tabname.StartsWith("1") Or GlobalVariable1.tabname.StartsWith("2") Or GlobalVariable1.tabname.StartsWith("3") Or GlobalVariable1.tabname.StartsWith("4") Or GlobalVariable1.tabname.StartsWith("5") Or GlobalVariable1.tabname.StartsWith("6") Or GlobalVariable1.tabname.StartsWith("7") Or GlobalVariable1.tabname.StartsWith("8") Or GlobalVariable1.tabname.StartsWith("9") Then
                 GlobalVariable1.tabname = "'" & GlobalVariable1.tabname & "$'"
             ElseIf GlobalVariable1.tabname.StartsWith("@") Or GlobalVariable1.tabname.StartsWith("!") Or GlobalVariable1.tabname.StartsWith("#") Or GlobalVariable1.tabname.StartsWith("$") Or GlobalVariable1.tabname.StartsWith("%") Or GlobalVariable1.tabname.StartsWith("^") Or GlobalVariable1.tabname.StartsWith("&") Or GlobalVariable1.tabname.StartsWith("*") Or GlobalVariable1.tabname.StartsWith("`") Then
                 GlobalVariable1.tabname = "'" & GlobalVariable1.tabname & "$'"

@@ -54,7 +54,7 @@ Partial Public Class Frm_AppendFiles
                     ' use this exact form, or it returns no rows.
                     If (setabname.Contains(" ")) Then
                         setabname = "'" + setabname + "$'"
-                    ElseIf (setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9")) Then
+                    ElseIf (setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9")) Then
                         setabname = "'" + setabname + "$'"
                     ElseIf (setabname.StartsWith("@") Or setabname.StartsWith("!") Or setabname.StartsWith("#") Or setabname.StartsWith("$") Or setabname.StartsWith("%") Or setabname.StartsWith("^") Or setabname.StartsWith("&") Or setabname.StartsWith("*") Or setabname.StartsWith("`")) Then
                         setabname = "'" + setabname + "$'"

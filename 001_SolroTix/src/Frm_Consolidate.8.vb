@@ -120,7 +120,7 @@ Partial Public Class Frm_Consolidate
             ' Data$.
             If tabname.Contains(" ") Then
                 tabname = "'" & tabname & "$'"
-            ElseIf tabname.StartsWith("1") = True Or tabname.StartsWith("2") = True Or tabname.StartsWith("3") = True _
+            ElseIf tabname.StartsWith("0") = True Or tabname.StartsWith("1") = True Or tabname.StartsWith("2") = True Or tabname.StartsWith("3") = True _
                         Or tabname.StartsWith("4") = True Or tabname.StartsWith("5") = True Or tabname.StartsWith("6") = True _
                         Or tabname.StartsWith("7") = True Or tabname.StartsWith("8") = True Or tabname.StartsWith("9") = True Then
                 tabname = "'" & tabname & "$'"

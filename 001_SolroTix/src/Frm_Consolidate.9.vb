@@ -45,7 +45,7 @@ Partial Public Class Frm_Consolidate
         ' becomes "Data$".
         If setabname.Contains(" ") Then
             setabname = "'" & setabname & "$'"
-        ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or
+        ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or
             setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or
             setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
             setabname = "'" & setabname & "$'"
@@ -156,7 +156,7 @@ lastline:
                     setabname = cboAppendSecondaryFile.Items(c1).ToString
                     If setabname.Contains(" ") Then
                         setabname = "'" & setabname & "$'"
-                    ElseIf setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or
+                    ElseIf setabname.StartsWith("0") Or setabname.StartsWith("1") Or setabname.StartsWith("2") Or setabname.StartsWith("3") Or
                         setabname.StartsWith("4") Or setabname.StartsWith("5") Or setabname.StartsWith("6") Or
                         setabname.StartsWith("7") Or setabname.StartsWith("8") Or setabname.StartsWith("9") Then
                         setabname = "'" & setabname & "$'"
