@@ -225,7 +225,7 @@ Partial Public Class Frm_ListToDelete
                 ' saved in Excel are not seen.
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks.Item(cbo_WB_NameCharacter.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Character.Text
             End If
             Try
                 Dim FieldName As String = Nothing
@@ -351,7 +351,7 @@ Partial Public Class Frm_ListToDelete
             If Radio_CharacterFromWorkbooks.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks.Item(cbo_WB_NameCharacter.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Character.Text
             End If
             connexcel = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & SelWBFilePath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             connexcel.Open()

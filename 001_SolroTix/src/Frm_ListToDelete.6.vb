@@ -19,7 +19,7 @@ Partial Public Class Frm_ListToDelete
                 ' provider opens the file at FullName, so it reads the saved file, not unsaved
                 ' changes.
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(CBoWB_Name_Date.Text).FullName
-            Else : SelWBFilePath = FileLocation
+            Else : SelWBFilePath = TextFilePath.Text
             End If
             Try
                 Dim FieldName As String = Nothing
@@ -185,7 +185,7 @@ Partial Public Class Frm_ListToDelete
             ' GET THE SELECTED WB PATH 
             If RadioExcel_Date.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(CBoWB_Name_Date.Text).FullName
-            Else : SelWBFilePath = FileLocation
+            Else : SelWBFilePath = TextFilePath.Text
             End If
             ' OPEN A CONNECTION WITH SELECTED WB/WS
             objSheetConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & SelWBFilePath & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
@@ -389,7 +389,7 @@ Partial Public Class Frm_ListToDelete
             ' LOCATION WHERE FILE NEEDS TO BE STORED - SELECTED WB
             If Radio_NumericFromWorkbooks.Checked = True Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(cbo_WB_NameNumeric.Text).FullName
-            Else : SelWBFilePath = FileLocation
+            Else : SelWBFilePath = TextFilePath_Numeric.Text
             End If
 
             Try

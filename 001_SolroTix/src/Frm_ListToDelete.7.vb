@@ -22,11 +22,11 @@ Partial Public Class Frm_ListToDelete
             ' one list.
             cbo_Fld_NameNumeric.Items.Clear()
             ' The source is either an open workbook, looked up by its name in the combo box, or
-            ' the file at FileLocation.
+            ' the file that TextFilePath_Numeric shows.
             If Radio_NumericFromWorkbooks.Checked Then
                 SelWBFilePath = Globals.ThisAddIn.Application.Workbooks(cbo_WB_NameNumeric.Text).FullName
             Else
-                SelWBFilePath = FileLocation
+                SelWBFilePath = TextFilePath_Numeric.Text
             End If
 
             ' HDR=YES makes the first row of the sheet supply the column names.
