@@ -134,6 +134,9 @@ Partial Public Class Frm_LinkAnalysis
                 Globals.ThisAddIn.Application.ScreenUpdating = True
             ElseIf Rb_GreaterThenThree.Checked = True Then
                 GreaterThreeFile_Matching()
+                ' Its early exits too leave alerts and screen updating off.
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End If
         Catch ex As Exception
             Globals.ThisAddIn.Application.DisplayAlerts = True

@@ -211,7 +211,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 If Svr_sCAAT_Active = False Then
                     ' Row 1 is taken as the header row, matching HDR=YES on the OLE DB connection;
                     ' empty header cells are skipped.
-                    For i As Object = 1 To Globals.ThisAddIn.Application.Worksheets(Auto_cboJoinSecFiles.SelectedItem.ToString()).UsedRange.Columns.Count()
+                    For i As Object = 1 To Globals.ThisAddIn.Application.Worksheets(Auto_cboJoinSecFiles.SelectedItem.ToString()).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Auto_cboJoinSecFiles.SelectedItem.ToString()).UsedRange.Columns.Count() - 1
                         If Globals.ThisAddIn.Application.Worksheets(Auto_cboJoinSecFiles.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
                             TempList.Add(Globals.ThisAddIn.Application.Worksheets(Auto_cboJoinSecFiles.SelectedItem.ToString()).Cells(1, i).value)
                         End If
@@ -230,7 +230,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 If Svr_sCAAT_Active = False Then
                     Dim schemaTable As New DataTable()
                     Dim schemaTable1 As New DataTable()
-                    Dim TableRow As Integer
                     ' HDR=YES makes ACE use the first row as column names, so the schema names
                     ' match the row-1 headers.
                     cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -251,7 +250,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
                     schemaTable1 = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
                     For i As Integer = 0 To schemaTable1.Rows.Count - 1
-                        If schemaTable.Rows(TableRow)("TABLE_TYPE").ToString() = "TABLE" Then
+                        If schemaTable.Select("TABLE_NAME = '" & schemaTable1.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                             Dim BADataType = schemaTable1.Rows(i)("DATA_TYPE")
 
                             ' DATA_TYPE is the OLE DB type code from the columns schema; a column

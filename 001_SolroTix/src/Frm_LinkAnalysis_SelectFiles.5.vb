@@ -13,7 +13,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             If Svr_sCAAT_Active = False Then
                 ' This reads the header row through Excel Interop, only for a local sheet. Any
                 ' error is swallowed, so SFList may be empty or partial.
-                sheetcount = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count
+                sheetcount = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count - 1
                 For Col1 = 1 To sheetcount Step 1
                     If Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).Cells(1, Col1).value IsNot Nothing Then
                         SFList.Add(Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).Cells(1, Col1).value)
@@ -27,7 +27,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
         Dim exccn As OleDbConnection
         Dim sn As DataTable
         Dim dttable As DataTable
-        Dim tabrow As Integer
         Try
             SecFieldList = New ArrayList
             lstJoinSecFlds.Items.Clear()
@@ -56,7 +55,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' A column is listed only if its DATA_TYPE code is in one of these branches. Every
                 ' branch adds it the same way, and any other type is skipped.
                 For j = 0 To dttable.Rows.Count - 1 Step 1
-                    If sn.Rows(tabrow).Item("TABLE_TYPE").ToString = "TABLE" Then
+                    If sn.Select("TABLE_NAME = '" & dttable.Rows(j)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                         If dttable.Rows(j)("DATA_TYPE") = 130 Or dttable.Rows(j)("DATA_TYPE") = 201 Or dttable.Rows(j)("DATA_TYPE") = 129 Or dttable.Rows(j)("DATA_TYPE") = 202 Then
                             lstJoinSecFlds.Items.Add(dttable.Rows(j)("COLUMN_NAME").ToString)
                             Lst_SF_2_SecFld.Items.Add(dttable.Rows(j)("COLUMN_NAME").ToString)

@@ -273,7 +273,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Next
                         gReMaxVal1 = gReMaxVal1.TrimEnd(",")
                         ' The third sheet's columns go into SecFldToDisplay with the "tf." and
-                        ' "t_" prefixes, so "Ref" becomes "tf.Ref As [t_Ref]".
+                        ' "t_" prefixes, so "Ref" becomes "tf.[Ref] As [t_Ref]".
                         For l = 0 To Lst_SF_3_ThdFld.Items.Count - 1
                             If Lst_SF_3_ThdFld.GetItemChecked(l) = True Then
                                 SecFldToDisplay = SecFldToDisplay & "tf.[" & Lst_SF_3_ThdFld.Items(l).ToString & "] As [t_" & Lst_SF_3_ThdFld.Items(l).ToString & "],"

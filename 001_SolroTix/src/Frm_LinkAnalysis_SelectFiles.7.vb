@@ -160,7 +160,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Else
                     ' Row 1 of the sheet is read as the header row, one cell per column of
                     ' UsedRange.
-                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Columns.Count
+                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Columns.Count - 1
                         ' Blank header cells are skipped, so an item's position in these lists is
                         ' not its column number.
                         If Not Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).Cells(1, mjc).value Is Nothing Then
@@ -205,7 +205,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Try
                     If Server_Connection.Svr_sCAAT_Active Then
                     Else
-                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Columns.Count
+                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Columns.Count - 1
                             If Not Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).Cells(1, oa).value Is Nothing Then
                                 Dim TempFields As String = Nothing
                                 TempFields = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).Cells(1, oa).value
@@ -355,7 +355,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Try
                 If Server_Connection.Svr_sCAAT_Active Then
                 Else
-                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                         If Not Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).Cells(1, mjc).value Is Nothing Then
                             Dim TempFields As String = Nothing
                             TempFields = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).Cells(1, mjc).value
@@ -393,7 +393,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Try
                     If Server_Connection.Svr_sCAAT_Active Then
                     Else
-                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                             If Not Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, oa).value Is Nothing Then
                                 Dim TempFields As String = Nothing
                                 TempFields = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, oa).value

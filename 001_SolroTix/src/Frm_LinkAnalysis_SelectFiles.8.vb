@@ -26,7 +26,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     ' Only columns within the sheet's UsedRange are scanned, and empty header
                     ' cells in row 1 are skipped, so PriFileFldOrder holds the non-empty headers
                     ' in sheet order.
-                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count - 1
 
                     For columns As Object = 1 To lastColumn
                         If Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, columns).value IsNot Nothing Then
@@ -74,10 +74,9 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' sheet's columns.
                 dt1 = sConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
                 Dim cntt = dt1.Rows.Count
-                Dim tblIndx As Integer
                 Dim i As Integer
                 For i = 0 To dt1.Rows.Count - 1
-                    If dt.Rows(tblIndx)("TABLE_TYPE").ToString = "TABLE" Then  ' This If condition is used to restrict Aceess Tables
+                    If dt.Select("TABLE_NAME = '" & dt1.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then  ' This If condition is used to restrict Aceess Tables
                         Dim CMDataType = dt1.Rows(i)("DATA_TYPE")
                         ' The branches are tested in order and the first match wins, so each
                         ' column lands in at most one type list. Columns of any other type are

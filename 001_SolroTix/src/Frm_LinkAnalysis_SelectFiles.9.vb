@@ -13,7 +13,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             For i As Integer = 0 To cboAppendSecondaryFile.Items.Count - 1
 
                 Dim Lrow As Object
-                Dim j As Integer
                 ' This is cleared per sheet so that only the current sheet's header order gets
                 ' shown.
                 SecFileFldOrder.Clear()
@@ -23,7 +22,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' the next sheet.
                 Try
                     If Svr_sCAAT_Active = False Then
-                        For Lrow = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).UsedRange.Columns.Count
+                        For Lrow = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).UsedRange.Columns.Count - 1
                             ' Empty header cells are skipped, so gaps in row 1 do not appear in
                             ' the field order.
                             If Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).Cells(1, Lrow).value IsNot Nothing Then
@@ -78,7 +77,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                                 PriLst.Add(lstRelationAppendFiles.Items(x))
                             Next
                             For y As Integer = 0 To Sec_pritablecul.Rows.Count - 1
-                                If prischema.Rows(j)("TABLE_TYPE").ToString = "TABLE" Then
+                                If prischema.Select("TABLE_NAME = '" & Sec_pritablecul.Rows(y)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                                     ' Columns whose DATA_TYPE is in none of these lists are left
                                     ' out of Seclst, so that sheet cannot match the reference.
                                     If Sec_pritablecul.Rows(y)("DATA_TYPE") = 130 Or Sec_pritablecul.Rows(y)("DATA_TYPE") = 201 Or Sec_pritablecul.Rows(y)("DATA_TYPE") = 129 Or Sec_pritablecul.Rows(y)("DATA_TYPE") = 202 Then
