@@ -308,6 +308,29 @@ Public Class Investigate2Tests
                      Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
+    ''' <summary>A secondary sheet whose table starts in column B: its headers are read from there.</summary>
+    <Fact>
+    Public Sub Mnu_Link_Analysis_TwoFilesTakeASecondarySheetStartingInColumnB()
+        Dim a = TwoSheets({Nothing, "Party", "Paid"}, {Nothing, "Acme", 120}, {Nothing, "Beta", 200}, {Nothing, "Delta", 9})
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_FullyMatched").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Assert.Empty(a.Messages)
+        Dim ws = SheetNamed(a, "Fully_Matched")
+        Assert.Equal({"p_Party|p_Region|p_Amount|s_Party|s_Paid", "Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120", "||||"},
+                     Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     ''' <summary>The two "available in one file only" results, on a plain key column and on a GSTIN one (whose condition
     ''' the file selection leaves with a bracket open).</summary>
     <Theory>
