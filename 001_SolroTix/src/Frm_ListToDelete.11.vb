@@ -17,8 +17,8 @@ Partial Public Class Frm_ListToDelete
 
     ''' <summary>
     ''' Builds one query from the form's choices, stores it and the audit log values in globals,
-    ''' then runs it on every chosen sheet of every chosen workbook and exports the results. The
-    ''' outer Catch is empty, so any exception ends the method silently.
+    ''' then runs it on every chosen sheet of every chosen workbook and exports the results. An
+    ''' exception that reaches the outer Catch is shown to the user, and the method ends there.
     ''' </summary>
     Private Sub eLambda_ListToDelete()
         ErrorProvider1.Clear()
@@ -106,8 +106,10 @@ Partial Public Class Frm_ListToDelete
                                     End If
                                 End If
                             Next
-                            ' Removes the trailing comma so the list fits inside Not In (...).
-                            SelDatesStr = SelDatesStr.TrimEnd(",")
+                            ' Removes the trailing comma so the list fits inside Not In (...). With
+                            ' only "Blanks" listed SelDatesStr stays Nothing, and the queries below
+                            ' then leave out no date (Is Not Null in place of Not In).
+                            If SelDatesStr IsNot Nothing Then SelDatesStr = SelDatesStr.TrimEnd(",")
                         End If
                     ElseIf Rb_DateHolidayList.Checked Then
                         If Chk_Date_Monday.Checked = False And Chk_Date_Tuesday.Checked = False And Chk_Date_Wednesday.Checked = False And Chk_Date_Thursday.Checked = False And Chk_Date_Friday.Checked = False And Chk_Date_Saturday.Checked = False And Chk_Date_Sunday.Checked = False Then
@@ -120,47 +122,48 @@ Partial Public Class Frm_ListToDelete
                             ' Weekday() defaults to Sunday = 1 through Saturday = 7, so Monday is
                             ' 2 and Sunday is 1.
                             If Chk_Date_Monday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>2 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>2 and "
                                 WorkingDays.Add("Monday")
                             End If
 
                             If Chk_Date_Tuesday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>3 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>3 and "
                                 WorkingDays.Add("Tuesday")
                             End If
 
                             If Chk_Date_Wednesday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>4 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>4 and "
                                 WorkingDays.Add("Wednesday")
                             End If
 
                             If Chk_Date_Thursday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>5 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>5 and "
                                 WorkingDays.Add("Thursday")
 
                             End If
 
                             If Chk_Date_Friday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>6 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>6 and "
                                 WorkingDays.Add("Friday")
                             End If
 
                             If Chk_Date_Saturday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>7 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>7 and "
                                 WorkingDays.Add("Saturday")
                             End If
 
                             If Chk_Date_Sunday.Checked = True Then
-                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>1 or "
+                                SelDatesStr = SelDatesStr + "weekday(" & gReFirstFld & ")<>1 and "
                                 WorkingDays.Add("Sunday")
                             End If
                         End If
-                        ' Strips the trailing " or " one character class at a time: space, then
-                        ' "r", then "o". TrimEnd is case sensitive whatever Option Compare says,
+                        ' Strips the trailing " and " one character class at a time: space, then
+                        ' "d", "n" and "a". TrimEnd is case sensitive whatever Option Compare says,
                         ' so these letters must match the case of the joiner appended above.
                         SelDatesStr = SelDatesStr.TrimEnd(" ")
-                        SelDatesStr = SelDatesStr.TrimEnd("r")
-                        SelDatesStr = SelDatesStr.TrimEnd("o")
+                        SelDatesStr = SelDatesStr.TrimEnd("d")
+                        SelDatesStr = SelDatesStr.TrimEnd("n")
+                        SelDatesStr = SelDatesStr.TrimEnd("a")
 
                     End If
 
@@ -181,6 +184,7 @@ Partial Public Class Frm_ListToDelete
                         Dim MaxVal As String = Nothing
                         Dim Maxcnt As String = Nothing
                         If Svr_sCAAT_Active = False Then
+                            Dim cnn As OleDbConnection = Nothing
                             Try
                                 ' A pre-query over the whole table (filtered by gReActualcond)
                                 ' fetches the total sum and row count. These become the fixed
@@ -188,7 +192,6 @@ Partial Public Class Frm_ListToDelete
                                 ' stand here; the sheet loop reassigns them only later.
                                 dumsql = "select sum([" + rw.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
 
-                                Dim cnn As OleDbConnection
                                 ' Demo mode reads a fixed Access file. Otherwise the workbook at
                                 ' path s is opened through the ACE Excel driver, where HDR=YES
                                 ' makes the first row the column names.
@@ -205,11 +208,13 @@ Partial Public Class Frm_ListToDelete
                                 ' The aggregate returns one row. The loop keeps the last values
                                 ' read.
                                 While Dr.Read
-                                    MaxVal = Dr.Item(0)
+                                    MaxVal = CDbl(Dr.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                     Maxcnt = Dr.Item(1)
                                 End While
                                 Dr.Close()
                             Catch ex As Exception
+                            Finally
+                                If cnn IsNot Nothing Then cnn.Dispose()
                             End Try
                         End If
                         If Svr_sCAAT_Active = False Then
@@ -237,7 +242,12 @@ Partial Public Class Frm_ListToDelete
                                 ' IsNull returns True or False and never Null, so Count counts
                                 ' every row of the group. Its share is taken against the total row
                                 ' count: 30 of 120 rows gives 25.
-                                gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "], ((Count(isnull([" & rw.Cells(0).Value & "])))/" & Maxcnt & ")*100 As [PercentageOfCount_" & fldnam & "],"
+                                ' Without a row count the percentage column is left empty.
+                                If String.IsNullOrEmpty(Maxcnt) Then
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "],'' As [PercentageOfCount_" & fldnam & "],"
+                                Else
+                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "], ((Count(isnull([" & rw.Cells(0).Value & "])))/" & Maxcnt & ")*100 As [PercentageOfCount_" & fldnam & "],"
+                                End If
                             End If
                         End If
 
@@ -267,9 +277,9 @@ Partial Public Class Frm_ListToDelete
                                 ' calendar day share an offset even if their times differ. dateadd
                                 ' turns the offset back into a date, and a Null offset is shown as
                                 ' an empty string.
-                                SqlCmd = "SELECT iif(x.MonthOffset is Null,"""",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM (  SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & gReFirstFld & " Not In (" & SelDatesStr & ") or " & gReFirstFld & " IS NULL) x  GROUP BY MonthOffset ORDER BY MonthOffset "
+                                SqlCmd = "SELECT iif(x.MonthOffset is Null,"""",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM (  SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & If(SelDatesStr Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & SelDatesStr & ")") & " or " & gReFirstFld & " IS NULL) x  GROUP BY MonthOffset ORDER BY MonthOffset "
                             Else
-                                SqlCmd = "SELECT iif(x.MonthOffset is Null,"""",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM (  SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & gReFirstFld & " Not In (" & SelDatesStr & ")) x  GROUP BY MonthOffset ORDER BY MonthOffset "
+                                SqlCmd = "SELECT iif(x.MonthOffset is Null,"""",dateadd('y',x.MonthOffset,0)) as [Day], " & gRePeriodType & " FROM (  SELECT datediff('y',0, " & gReFirstFld & ") as MonthOffset, " & gReSecFld & "  FROM [" & tabname & "] where " & If(SelDatesStr Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & SelDatesStr & ")") & ") x  GROUP BY MonthOffset ORDER BY MonthOffset "
                             End If
                         ElseIf Rb_Details.Checked = True Then
                             ' Details mode discards the aggregate list and reuses gRePeriodType as
@@ -279,7 +289,7 @@ Partial Public Class Frm_ListToDelete
                                 gRePeriodType = gRePeriodType & "[" & gRESelFld_ToDis(i).ToString & "],"
                             Next
                             gRePeriodType = gRePeriodType.TrimEnd(",")
-                            SqlCmd = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & SelDatesStr & ")"
+                            SqlCmd = "Select " & gRePeriodType & " from [" & tabname & "] where " & If(SelDatesStr Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & SelDatesStr & ")")
 
                         End If
 
@@ -299,13 +309,14 @@ Partial Public Class Frm_ListToDelete
                             Next
                             gRePeriodType = gRePeriodType.TrimEnd(",")
                             For i = 0 To WorkingDays.Count - 1
-                                SelDatesStr = SelDatesStr & "Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday') <> '" & WorkingDays(i).ToString & "' Or "
+                                SelDatesStr = SelDatesStr & "Switch((weekday(" & gReFirstFld & "))=1,'Sunday',(weekday(" & gReFirstFld & "))=2,'Monday',(weekday(" & gReFirstFld & "))=3,'Tuesday',(weekday(" & gReFirstFld & "))=4,'Wednesday',(weekday(" & gReFirstFld & "))=5,'Thursday',(weekday(" & gReFirstFld & "))=6,'Friday',(weekday(" & gReFirstFld & "))=7,'Saturday') <> '" & WorkingDays(i).ToString & "' And "
                             Next
-                            ' The joiner here is " Or ", so the trims use "r" and then "O",
+                            ' The joiner here is " And ", so the trims use "d", "n" and then "A",
                             ' followed by the leftover space.
                             SelDatesStr = SelDatesStr.TrimEnd(" ")
-                            SelDatesStr = SelDatesStr.TrimEnd("r")
-                            SelDatesStr = SelDatesStr.TrimEnd("O")
+                            SelDatesStr = SelDatesStr.TrimEnd("d")
+                            SelDatesStr = SelDatesStr.TrimEnd("n")
+                            SelDatesStr = SelDatesStr.TrimEnd("A")
                             SelDatesStr = SelDatesStr.TrimEnd(" ")
                             SqlCmd = "Select " & gRePeriodType & " from [" & tabname & "] where " & SelDatesStr & ""
 
@@ -340,21 +351,24 @@ Partial Public Class Frm_ListToDelete
                                 If Rb_EntireMatch.Checked = True Then
                                     ' Entire match builds a quoted literal list for Not In.
                                     ' Contains builds Not Like with % wildcards, the ANSI form the
-                                    ' OLE DB provider uses.
+                                    ' OLE DB provider uses, joined by AND.
                                     CharCondition = CharCondition & " ('" & ListBox2.Items(i).ToString.Replace("'", "''") & "'),"
                                 ElseIf Rb_CellContains.Checked = True Then
-                                    CharCondition = CharCondition & gReFirstFld & " Not Like ('%" & ListBox2.Items(i).ToString.Replace("'", "''") & "%') OR "
+                                    CharCondition = CharCondition & gReFirstFld & " Not Like ('%" & ListBox2.Items(i).ToString.Replace("'", "''") & "%') AND "
                                 End If
                             End If
                         Next
                         If Rb_EntireMatch.Checked = True Then
-                            CharCondition = CharCondition.TrimEnd(",")
+                            If CharCondition IsNot Nothing Then CharCondition = CharCondition.TrimEnd(",")
                         ElseIf Rb_CellContains.Checked = True Then
-                            ' Trims the trailing " OR " in upper case to match the joiner used
+                            ' With only "Blanks" listed no text is left out: every filled cell stays.
+                            If CharCondition Is Nothing Then CharCondition = gReFirstFld & " Is Not Null"
+                            ' Trims the trailing " AND " in upper case to match the joiner used
                             ' just above.
                             CharCondition = CharCondition.TrimEnd(" ")
-                            CharCondition = CharCondition.TrimEnd("R")
-                            CharCondition = CharCondition.TrimEnd("O")
+                            CharCondition = CharCondition.TrimEnd("D")
+                            CharCondition = CharCondition.TrimEnd("N")
+                            CharCondition = CharCondition.TrimEnd("A")
                             CharCondition = CharCondition.TrimEnd(" ")
                         End If
                     End If
@@ -376,11 +390,11 @@ Partial Public Class Frm_ListToDelete
                             Dim dumsql As String = Nothing
                             Dim MaxVal As String = Nothing
                             Dim Maxcnt As String = Nothing
+                            Dim cnn As OleDbConnection = Nothing
                             Try
                                 If Svr_sCAAT_Active = False Then
                                     dumsql = "select sum([" + rw.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
 
-                                    Dim cnn As OleDbConnection
                                     If gREeCAATDemo Then
                                         cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT" & "\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
@@ -392,12 +406,14 @@ Partial Public Class Frm_ListToDelete
                                     Dim Dr As OleDbDataReader
                                     Dr = dtcmd.ExecuteReader
                                     While Dr.Read
-                                        MaxVal = Dr.Item(0)
+                                        MaxVal = CDbl(Dr.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                         Maxcnt = Dr.Item(1)
                                     End While
                                     Dr.Close()
                                 End If
                             Catch ex As Exception
+                            Finally
+                                If cnn IsNot Nothing Then cnn.Dispose()
                             End Try
                             If Svr_sCAAT_Active = False Then
                                 If rw.Cells(1).Value = True Then
@@ -418,7 +434,11 @@ Partial Public Class Frm_ListToDelete
                                     gRePeriodType = gRePeriodType & "(Min([" & rw.Cells(0).Value & "])) As [Min_" & fldnam & "],"
                                 End If
                                 If rw.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "], ((Count(isnull([" & rw.Cells(0).Value & "])))/" & Maxcnt & ")*100 As [PercentageOfCount_" & fldnam & "],"
+                                    If String.IsNullOrEmpty(Maxcnt) Then
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "],'' As [PercentageOfCount_" & fldnam & "],"
+                                    Else
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "], ((Count(isnull([" & rw.Cells(0).Value & "])))/" & Maxcnt & ")*100 As [PercentageOfCount_" & fldnam & "],"
+                                    End If
                                 End If
                             End If
                         End If
@@ -432,7 +452,7 @@ Partial Public Class Frm_ListToDelete
                         If Rb_EntireMatch.Checked = True Then
                             ' Grouping on the chosen field gives one summary row per distinct
                             ' value.
-                            SqlCmd = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & CharCondition & ") group by " & gReFirstFld & " "
+                            SqlCmd = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & If(CharCondition Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & CharCondition & ")") & " group by " & gReFirstFld & " "
                         ElseIf Rb_CellContains.Checked = True Then
                             SqlCmd = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & CharCondition & " group by " & gReFirstFld & " "
                         End If
@@ -441,13 +461,13 @@ Partial Public Class Frm_ListToDelete
                     If Svr_sCAAT_Active = False Then
                         If BlankCnt >= 1 Then
                             If Rb_EntireMatch.Checked = True Then
-                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & CharCondition & ") or " & gReFirstFld & " IS NULL"
+                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & If(CharCondition Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & CharCondition & ")") & " or " & gReFirstFld & " IS NULL"
                             ElseIf Rb_CellContains.Checked = True Then
                                 SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & CharCondition & " Or " & gReFirstFld & " IS NULL"
                             End If
                         Else
                             If Rb_EntireMatch.Checked = True Then
-                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & CharCondition & ")"
+                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & If(CharCondition Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & CharCondition & ")")
                             ElseIf Rb_CellContains.Checked = True Then
                                 SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & CharCondition & ""
                             End If
@@ -501,17 +521,19 @@ Partial Public Class Frm_ListToDelete
                                     ' numbers.
                                     numericsel = numericsel & " (" & ListBox3.Items(i).ToString & "),"
                                 ElseIf Rb_CellContains1.Checked = True Then
-                                    numericsel = numericsel & gReFirstFld & " Not Like ('%" & ListBox3.Items(i).ToString & "%') OR "
+                                    numericsel = numericsel & gReFirstFld & " Not Like ('%" & ListBox3.Items(i).ToString & "%') AND "
                                 End If
                             End If
                         Next
                         If Rb_EntireMatch1.Checked = True Then
-                            numericsel = numericsel.TrimEnd(",")
+                            If numericsel IsNot Nothing Then numericsel = numericsel.TrimEnd(",")
                         ElseIf Rb_CellContains1.Checked = True Then
-                            ' Same " OR " trim as the character branch.
+                            If numericsel Is Nothing Then numericsel = gReFirstFld & " Is Not Null"
+                            ' Same " AND " trim as the character branch.
                             numericsel = numericsel.TrimEnd(" ")
-                            numericsel = numericsel.TrimEnd("R")
-                            numericsel = numericsel.TrimEnd("O")
+                            numericsel = numericsel.TrimEnd("D")
+                            numericsel = numericsel.TrimEnd("N")
+                            numericsel = numericsel.TrimEnd("A")
                             numericsel = numericsel.TrimEnd(" ")
                         End If
                     End If
@@ -532,11 +554,11 @@ Partial Public Class Frm_ListToDelete
                             Dim dumsql As String = Nothing
                             Dim MaxVal As String = Nothing
                             Dim Maxcnt As String = Nothing
+                            Dim cnn As OleDbConnection = Nothing
                             Try
                                 If Svr_sCAAT_Active = False Then
                                     dumsql = "select sum([" + rw.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
 
-                                    Dim cnn As OleDbConnection
                                     If gREeCAATDemo Then
                                         cnn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & "C:\ProgramData\PRISAREX\eCAAT" & "\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
@@ -548,12 +570,14 @@ Partial Public Class Frm_ListToDelete
                                     Dim Dr As OleDbDataReader
                                     Dr = dtcmd.ExecuteReader
                                     While Dr.Read
-                                        MaxVal = Dr.Item(0)
+                                        MaxVal = CDbl(Dr.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                         Maxcnt = Dr.Item(1)
                                     End While
                                     Dr.Close()
                                 End If
                             Catch ex As Exception
+                            Finally
+                                If cnn IsNot Nothing Then cnn.Dispose()
                             End Try
                             If Svr_sCAAT_Active = False Then
                                 If rw.Cells(1).Value = True Then
@@ -574,7 +598,11 @@ Partial Public Class Frm_ListToDelete
                                     gRePeriodType = gRePeriodType & "(Min([" & rw.Cells(0).Value & "])) As [Min_" & fldnam & "],"
                                 End If
                                 If rw.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "], ((Count(isnull([" & rw.Cells(0).Value & "])))/" & Maxcnt & ")*100 As [PercentageOfCount_" & fldnam & "],"
+                                    If String.IsNullOrEmpty(Maxcnt) Then
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "],'' As [PercentageOfCount_" & fldnam & "],"
+                                    Else
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & rw.Cells(0).Value & "]))) As [Count_" & fldnam & "], ((Count(isnull([" & rw.Cells(0).Value & "])))/" & Maxcnt & ")*100 As [PercentageOfCount_" & fldnam & "],"
+                                    End If
                                 End If
                             End If
                         End If
@@ -585,7 +613,7 @@ Partial Public Class Frm_ListToDelete
                     gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
                     If Svr_sCAAT_Active = False Then
                         If Rb_EntireMatch1.Checked = True Then
-                            SqlCmd = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & numericsel & ") group by " & gReFirstFld & " "
+                            SqlCmd = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & If(numericsel Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & numericsel & ")") & " group by " & gReFirstFld & " "
                         ElseIf Rb_CellContains1.Checked = True Then
                             SqlCmd = " SELECT " & gReFirstFld & "," & gRePeriodType & " from [" & tabname & "] where " & numericsel & " group by " & gReFirstFld & " "
                         End If
@@ -594,13 +622,13 @@ Partial Public Class Frm_ListToDelete
                     If Svr_sCAAT_Active = False Then
                         If BlankCnt >= 1 Then
                             If Rb_EntireMatch1.Checked = True Then
-                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & numericsel & ") or " & gReFirstFld & " is NULL"
+                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & If(numericsel Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & numericsel & ")") & " or " & gReFirstFld & " is NULL"
                             ElseIf Rb_CellContains1.Checked = True Then
                                 SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & numericsel & " Or " & gReFirstFld & " is NULL"
                             End If
                         Else
                             If Rb_EntireMatch1.Checked = True Then
-                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & gReFirstFld & " Not In (" & numericsel & ")"
+                                SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & If(numericsel Is Nothing, gReFirstFld & " Is Not Null", gReFirstFld & " Not In (" & numericsel & ")")
                             ElseIf Rb_CellContains1.Checked = True Then
                                 SqlCmd = " SELECT " & seld & " from [" & tabname & "] where " & numericsel & ""
                             End If
@@ -708,6 +736,8 @@ Partial Public Class Frm_ListToDelete
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Next
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 

@@ -162,9 +162,13 @@ Partial Public Class Frm_ListToDelete
                             End If
                         End If
                     Next
-                    ' If every listed entry is "Blanks", the string is still Nothing here. TrimEnd
-                    ' then throws, and the run ends through the outer Catch with no message.
-                    msAccessDoubleQuoteDateTime = msAccessDoubleQuoteDateTime.TrimEnd(","c)
+                    ' If every listed entry is "Blanks", the string is still Nothing here, so Null
+                    ' stands in for the list and only the IS NULL test can match.
+                    If msAccessDoubleQuoteDateTime Is Nothing Then
+                        msAccessDoubleQuoteDateTime = "Null"
+                    Else
+                        msAccessDoubleQuoteDateTime = msAccessDoubleQuoteDateTime.TrimEnd(","c)
+                    End If
                 ElseIf Me.Rb_DateHolidayList.Checked Then
                     If Me.Chk_Date_Monday.Checked = False And Me.Chk_Date_Tuesday.Checked = False And Me.Chk_Date_Wednesday.Checked = False And Me.Chk_Date_Thursday.Checked = False And Me.Chk_Date_Friday.Checked = False And Me.Chk_Date_Saturday.Checked = False And Me.Chk_Date_Sunday.Checked = False Then
                         System.Windows.Forms.MessageBox.Show("Please Select the Day to Perform.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -250,6 +254,7 @@ Partial Public Class Frm_ListToDelete
                         Dim strSelect_Copy As String = Nothing
 
                         If Server_Connection.Svr_sCAAT_Active = False Then
+                            Dim objConnection As OleDbConnection = Nothing
                             Try
                                 ' This pre-query gets two totals per summary field over the whole
                                 ' table, filtered by gReActualcond. The first column, the sum,
@@ -258,8 +263,6 @@ Partial Public Class Frm_ListToDelete
                                 ' denominator for PercentageOfCount. Any failure is swallowed and
                                 ' both stay Nothing.
                                 strResult = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-
-                                Dim objConnection As OleDbConnection
 
                                 ' The demo run reads a fixed Access file. Otherwise the workbook
                                 ' at GlobalVariable1.s is opened through ACE as Excel 12.0 with
@@ -277,11 +280,13 @@ Partial Public Class Frm_ListToDelete
                                 Dim dr As OleDbDataReader = objCommand.ExecuteReader()
 
                                 While dr.Read
-                                    CntResult = CStr(dr(0))
+                                    CntResult = CDbl(dr(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                     strSelect_Copy = CStr(dr(1))
                                 End While
                                 dr.Close()
                             Catch ex As Exception
+                            Finally
+                                If objConnection IsNot Nothing Then objConnection.Dispose()
                             End Try
                         End If
 
@@ -314,7 +319,12 @@ Partial Public Class Frm_ListToDelete
                                 ' counts every row in the group, blanks included. The percentage
                                 ' is that count over all rows from 221. For example, 30 of 120
                                 ' rows gives 25.
-                                gRePeriodType = gRePeriodType + "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "], ((Count(isnull([" & row.Cells(0).Value & "])))/" + strSelect_Copy + ")*100 As [PercentageOfCount_" + sValue + "],"
+                                ' Without a row count the percentage column is left empty.
+                                If String.IsNullOrEmpty(strSelect_Copy) Then
+                                    gRePeriodType = gRePeriodType + "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "],'' As [PercentageOfCount_" + sValue + "],"
+                                Else
+                                    gRePeriodType = gRePeriodType + "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "], ((Count(isnull([" & row.Cells(0).Value & "])))/" + strSelect_Copy + ")*100 As [PercentageOfCount_" + sValue + "],"
+                                End If
                             End If
                         End If
                     End If
@@ -390,6 +400,7 @@ Partial Public Class Frm_ListToDelete
                             gRePeriodType = gRePeriodType.TrimEnd(","c)
 
                             strSelect = "Select " & gRePeriodType & " from [" & tabname & "] where " & gReFirstFld & " in (" & msAccessDoubleQuoteDateTime & ")"
+                            If count >= 1 Then strSelect = strSelect & " or " & gReFirstFld & " IS NULL"
                         End If
                     ElseIf Rb_DateHolidayList.Checked Then
                         gReIncrVal = "WeekDay"
@@ -469,6 +480,7 @@ Partial Public Class Frm_ListToDelete
                             End If
                         End If
                     Next
+                    If msAccessDoubleQuoteText Is Nothing Then msAccessDoubleQuoteText = "Null"
 
                     If Rb_EntireMatch.Checked Then
                         msAccessDoubleQuoteText = msAccessDoubleQuoteText.TrimEnd(","c)
@@ -507,11 +519,11 @@ Partial Public Class Frm_ListToDelete
                             Dim strResult As Object
                             Dim CntResult As String = Nothing
                             Dim strSelect_Copy As String = Nothing
+                            Dim objConnection As OleDbConnection = Nothing
 
                             Try
                                 If Server_Connection.Svr_sCAAT_Active = False Then
                                     strResult = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                    Dim objConnection As OleDbConnection
                                     If gREeCAATDemo Then
                                         objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
@@ -524,12 +536,14 @@ Partial Public Class Frm_ListToDelete
                                     Dim dr As OleDbDataReader = objCommand.ExecuteReader()
 
                                     While dr.Read
-                                        CntResult = CStr(dr(0))
+                                        CntResult = CDbl(dr(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                         strSelect_Copy = CStr(dr(1))
                                     End While
                                     dr.Close()
                                 End If
                             Catch ex As Exception
+                            Finally
+                                If objConnection IsNot Nothing Then objConnection.Dispose()
                             End Try
 
                             If Server_Connection.Svr_sCAAT_Active = False Then
@@ -554,7 +568,11 @@ Partial Public Class Frm_ListToDelete
                                 End If
 
                                 If row.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "], ((Count(isnull([" & row.Cells(0).Value & "])))/" + strSelect_Copy + ")*100 As [PercentageOfCount_" + sValue + "],"
+                                    If String.IsNullOrEmpty(strSelect_Copy) Then
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "],'' As [PercentageOfCount_" + sValue + "],"
+                                    Else
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "], ((Count(isnull([" & row.Cells(0).Value & "])))/" + strSelect_Copy + ")*100 As [PercentageOfCount_" + sValue + "],"
+                                    End If
                                 End If
                             End If
                         End If
@@ -635,6 +653,7 @@ Partial Public Class Frm_ListToDelete
                             End If
                         End If
                     Next
+                    If msAccessDoubleQuoteText Is Nothing Then msAccessDoubleQuoteText = "Null"
 
                     If Rb_EntireMatch1.Checked Then
                         msAccessDoubleQuoteText = msAccessDoubleQuoteText.TrimEnd(","c)
@@ -669,11 +688,11 @@ Partial Public Class Frm_ListToDelete
                             Dim strResult As Object
                             Dim CntResult As String = Nothing
                             Dim strSelect_Copy As String = Nothing
+                            Dim objConnection As OleDbConnection = Nothing
 
                             Try
                                 If Server_Connection.Svr_sCAAT_Active = False Then
                                     strResult = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                    Dim objConnection As OleDbConnection
                                     If gREeCAATDemo Then
                                         objConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                     Else
@@ -686,12 +705,14 @@ Partial Public Class Frm_ListToDelete
                                     Dim dr As OleDbDataReader = objCommand.ExecuteReader()
 
                                     While dr.Read
-                                        CntResult = CStr(dr(0))
+                                        CntResult = CDbl(dr(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                         strSelect_Copy = CStr(dr(1))
                                     End While
                                     dr.Close()
                                 End If
                             Catch ex As Exception
+                            Finally
+                                If objConnection IsNot Nothing Then objConnection.Dispose()
                             End Try
 
                             If Server_Connection.Svr_sCAAT_Active = False Then
@@ -716,7 +737,11 @@ Partial Public Class Frm_ListToDelete
                                 End If
 
                                 If row.Cells(5).Value = True Then
-                                    gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "], ((Count(isnull([" & row.Cells(0).Value & "])))/" + strSelect_Copy + ")*100 As [PercentageOfCount_" + sValue + "],"
+                                    If String.IsNullOrEmpty(strSelect_Copy) Then
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "],'' As [PercentageOfCount_" + sValue + "],"
+                                    Else
+                                        gRePeriodType = gRePeriodType & "(Count(isnull([" & row.Cells(0).Value & "]))) As [Count_" + sValue + "], ((Count(isnull([" & row.Cells(0).Value & "])))/" + strSelect_Copy + ")*100 As [PercentageOfCount_" + sValue + "],"
+                                    End If
                                 End If
                             End If
                         End If
@@ -801,8 +826,8 @@ Partial Public Class Frm_ListToDelete
                         End If
 
                         ' These are switched off for LoadClassify and ExportToExcel and restored
-                        ' at 742. An exception in between goes to the outer Catch, which does not
-                        ' restore them, so keep the pair together.
+                        ' at 742. An exception in between goes to the outer Catch, which also
+                        ' restores them and shows the message.
                         Globals.ThisAddIn.Application.DisplayAlerts = False
                         Globals.ThisAddIn.Application.ScreenUpdating = False
                         .LoadClassify()
@@ -870,7 +895,11 @@ Partial Public Class Frm_ListToDelete
             End With
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.Cursor = excel.XlMousePointer.xlDefault
+            EndProgressBar()
+            System.Windows.Forms.MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
