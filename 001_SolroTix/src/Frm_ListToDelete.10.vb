@@ -209,7 +209,7 @@ Partial Public Class Frm_ListToDelete
                                 Do While dr.Read
                                     ' The aggregate returns a single row. If more rows came back,
                                     ' the last one would win.
-                                    total_val = dr.Item(0)
+                                    total_val = CDbl(dr.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                     total_rec_val = dr.Item(1)
                                 Loop
                                 dr.Close()
@@ -407,7 +407,7 @@ Partial Public Class Frm_ListToDelete
                                     Dim dr As OleDbDataReader
                                     dr = objCmd.ExecuteReader
                                     Do While dr.Read
-                                        total_val = dr.Item(0)
+                                        total_val = CDbl(dr.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                         total_rec_val = dr.Item(1)
                                     Loop
                                     dr.Close()
@@ -557,7 +557,7 @@ Partial Public Class Frm_ListToDelete
                                     Dim dr As OleDbDataReader
                                     dr = objCmd.ExecuteReader
                                     Do While dr.Read
-                                        total_val = dr.Item(0)
+                                        total_val = CDbl(dr.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                         total_rec_val = dr.Item(1)
                                     Loop
                                     dr.Close()

@@ -217,7 +217,7 @@ Partial Public Class Frm_ListToDelete
                                 ' The aggregate returns one row; if more were read, the last one
                                 ' would win.
                                 Do While theDataReader.Read()
-                                    gFileTotalRecordCount = theDataReader.Item(0)
+                                    gFileTotalRecordCount = CDbl(theDataReader.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                     gFilenodeRecordCount = theDataReader.Item(1)
                                 Loop
                                 theDataReader.Close()
@@ -468,7 +468,7 @@ Partial Public Class Frm_ListToDelete
                                         comm.CommandType = System.Data.CommandType.Text
                                         Dim theDataReader As OleDb.OleDbDataReader = comm.ExecuteReader()
                                         Do While theDataReader.Read()
-                                            gFileTotalRecordCount = theDataReader.Item(0)
+                                            gFileTotalRecordCount = CDbl(theDataReader.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                             gFilenodeRecordCount = theDataReader.Item(1)
                                         Loop
                                         theDataReader.Close()
@@ -668,7 +668,7 @@ Partial Public Class Frm_ListToDelete
                                         Dim theDataReader As OleDb.OleDbDataReader = comm.ExecuteReader()
 
                                         Do While theDataReader.Read()
-                                            gFileTotalRecordCount = theDataReader.Item(0)
+                                            gFileTotalRecordCount = CDbl(theDataReader.Item(0)).ToString(Globalization.CultureInfo.InvariantCulture)
                                             gFilenodeRecordCount = theDataReader.Item(1)
 
                                         Loop
