@@ -490,6 +490,28 @@ Public Class Investigate3Tests
         Assert.Equal({"Party", "Core", "Axis", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it: parties that contain "cm" or "ol" to delete, in the cell: the records left are
+    ''' those of the other parties only.</summary>
+    <Fact>
+    Public Sub Mnu_List_To_Delete_ViaELambda_CellContainsLeavesOutEachListedText()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_List_To_Delete",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                    Field(Of ListBox)(f, "ListBox2").Items.Add("cm")
+                    Field(Of ListBox)(f, "ListBox2").Items.Add("ol")
+                    Field(Of RadioButton)(f, "Rb_CellContains").Checked = True
+                    Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim kept = SheetNamed(a, "List_After_Deletion")
+        Assert.Equal({"Party", "Core", "Axis", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
+    End Sub
+
     ' 2nd MVF leaves out the records holding the sheet's highest amount (Bolt 250): Acme 100/40, Bolt 60 alone, Core 10.
     <Fact>
     Public Sub Mnu_MVF_SecondMVFLeavesOutTheHighestAmount()
