@@ -69,13 +69,13 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         DataGridView1.ForeColor = GlobalVariable1.gOptionsMainGrid_ForeColor
         DataGridView1.Font = GlobalVariable1.gOptionsResultsGrid_Font
 
-        ' The option is compared as text. Codes "0" to "2" all give Raised, and any unlisted value
+        ' The option is compared as text. Codes "0" and "2" give Raised, "1" Single, and any unlisted value
         ' gives Custom.
         Select Case GlobalVariable1.gOptionsMainGrid_GridLines
             Case "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "1"
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             Case "2"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "3"

@@ -38,12 +38,12 @@ Partial Public Class FrmAnalysisStatistics
             Dim sValue As Single
 
             sValue = gOptionsMainGrid_GridLines
-            ' Values 0, 1 and 2 all give Raised borders. Any value outside 0 to 10, including a
+            ' Values 0 and 2 give Raised borders, 1 Single. Any value outside 0 to 10, including a
             ' fractional one, falls through to Single.
             If sValue = CSng("0") Then
                 DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf sValue = CSng("1") Then
-                DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf sValue = CSng("2") Then
                 DataGridViewNumStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf sValue = CSng("3") Then
@@ -196,12 +196,12 @@ Partial Public Class FrmAnalysisStatistics
             Dim sValue As Single
 
             sValue = gOptionsMainGrid_GridLines
-            ' Values 0, 1 and 2 all give Raised borders. Any value outside 0 to 10 falls through
+            ' Values 0 and 2 give Raised borders, 1 Single. Any value outside 0 to 10 falls through
             ' to Single.
             If sValue = CSng("0") Then
                 DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf sValue = CSng("1") Then
-                DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf sValue = CSng("2") Then
                 DataGridViewDateStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf sValue = CSng("3") Then

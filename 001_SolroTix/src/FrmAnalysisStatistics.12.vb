@@ -27,12 +27,12 @@ Partial Public Class FrmAnalysisStatistics
 
             Dim Line As Single
             Line = gOptionsMainGrid_GridLines
-            ' Line is a Single, so each string here is compared as a number; 0, 1 and 2 all give
-            ' Raised, and any value outside 0 to 10 gives Single.
+            ' Line is a Single, so each string here is compared as a number; 0 and 2 give
+            ' Raised, and 1 or any value outside 0 to 10 gives Single.
             If Line = "0" Then
                 Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf Line = "1" Then
-                Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf Line = "2" Then
                 Me.DataGridViewCharStat.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf Line = "3" Then

@@ -171,12 +171,12 @@ Public Class FrmDrillDownResult
         DataGridView1.Font = gOptionsResultsGrid_Font
 
 
-        ' Options "0" to "2" all give Raised borders. Any value outside "0" to "10" gives Custom.
+        ' Options "0" and "2" give Raised borders, "1" Single. Any value outside "0" to "10" gives Custom.
         Select Case gOptionsMainGrid_GridLines
             Case Is = "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case Is = "1"
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             Case Is = "2"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case Is = "3"

@@ -383,12 +383,12 @@ Public Class FrmDynamicFilter
         DataGridView1.RowHeadersDefaultCellStyle.SelectionForeColor = gOptionsResultsGrid_ForeColor
         DataGridView1.ForeColor = gOptionsMainGrid_ForeColor
         DataGridView1.Font = gOptionsResultsGrid_Font
-        ' Options "0" to "2" all give Raised borders, and any value not listed gives Custom.
+        ' Options "0" and "2" give Raised borders, "1" Single, and any value not listed gives Custom.
         Select Case gOptionsMainGrid_GridLines
             Case "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "1"
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             Case "2"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "3"

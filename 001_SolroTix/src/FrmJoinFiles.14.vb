@@ -39,12 +39,12 @@ Partial Public Class FrmJoinFiles
             iGridLines = gOptionsMainGrid_GridLines
 
             ' iGridLines is a Single, so each string literal is converted to a number before
-            ' comparing. Values 0, 1 and 2 all give Raised, and anything outside 0 to 10,
+            ' comparing. Values 0 and 2 give Raised, 1 Single, and anything outside 0 to 10,
             ' including fractions, falls through to Custom.
             If iGridLines = "0" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf iGridLines = "1" Then
-                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf iGridLines = "2" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf iGridLines = "3" Then

@@ -1242,11 +1242,11 @@ Public Class FrmJoinFiles1
             DataGridView2.Font = gOptionsResultsGrid_Font
             'Sets the GridLines based on User Options
             Select Case gOptionsMainGrid_GridLines
-                ' Options 0, 1 and 2 all give raised borders, and any unlisted value gives Custom.
+                ' Options 0 and 2 give raised borders, 1 single, and any unlisted value gives Custom.
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
                 Case "2"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "3"

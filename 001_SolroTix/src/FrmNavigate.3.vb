@@ -38,7 +38,7 @@ Partial Public Class FrmNavigate
             DataGridView1.Font = gOptionsResultsGrid_Font
 
             ' The Select compares this Single with string labels, so the value 3 matches "3".
-            ' Values 0 to 2 all give Raised. Any value outside 0 to 10, or with a fraction, gives
+            ' Values 0 and 2 give Raised, 1 Single. Any value outside 0 to 10, or with a fraction, gives
             ' Custom.
             Dim LGridLine As Single = gOptionsMainGrid_GridLines
 
@@ -46,7 +46,7 @@ Partial Public Class FrmNavigate
                 Case "0"
                     DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
-                    DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                    DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
                 Case "2"
                     DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "3"

@@ -38,7 +38,7 @@ Partial Public Class FrmResultForm
         'Holds the value used for Grid Lines - 0 to 10 
         'possible Values as follows
         '   0  | DataGridViewCellBorderStyle.Raised
-        '   1  | DataGridViewCellBorderStyle.Raised
+        '   1  | DataGridViewCellBorderStyle.Single
         '   2  | DataGridViewCellBorderStyle.Raised
         '   3  | DataGridViewCellBorderStyle.Sunken
         '   4  | DataGridViewCellBorderStyle.None
@@ -53,8 +53,8 @@ Partial Public Class FrmResultForm
         Select Case gOptionsMainGrid_GridLines
             Case "0" 'Raised
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
-            Case "1" ' Raised
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+            Case "1" ' Single
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             Case "2" ' Raised
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "3" '    DataGridViewCellBorderStyle.Sunken

@@ -36,7 +36,7 @@ Partial Public Class FrmResultMain
             Case "0"
                 Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "1"
-                Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             Case "2"
                 Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "3"

@@ -310,12 +310,12 @@ ReportD:
 
 
         DataGridView1.Font = GlobalVariable1.gOptionsResultsGrid_Font
-        ' Options "0", "1" and "2" all give Raised. Any value outside "0" to "10" gives Custom.
+        ' Options "0" and "2" give Raised, "1" Single. Any value outside "0" to "10" gives Custom.
         Select Case GlobalVariable1.gOptionsMainGrid_GridLines
             Case "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "1"
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             Case "2"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             Case "3"

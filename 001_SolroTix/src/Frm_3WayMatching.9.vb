@@ -30,12 +30,12 @@ Partial Public Class Frm_3WayMatching
             DataGridView2.Font = gOptionsResultsGrid_Font
             Dim i As Single
             i = gOptionsMainGrid_GridLines
-            ' The option is read into a Single and compared with numeric strings. The values 0, 1
-            ' and 2 all give Raised, and any value outside 0 to 10 gives Custom.
+            ' The option is read into a Single and compared with numeric strings. The values 0
+            ' and 2 give Raised, 1 Single, and any value outside 0 to 10 gives Custom.
             If i = "0" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf i = "1" Then
-                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf i = "2" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf i = "3" Then

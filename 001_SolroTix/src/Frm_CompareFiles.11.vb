@@ -53,13 +53,13 @@ Partial Public Class Frm_CompareFiles
             Dim colstyle As Single
             colstyle = gOptionsMainGrid_GridLines
 
-            ' A Single compared with these strings is compared as a number. 0, 1 and 2 all give
-            ' Raised, and a fractional value or one outside 0 to 10 gives Custom.
+            ' A Single compared with these strings is compared as a number. 0 and 2 give
+            ' Raised, 1 Single, and a fractional value or one outside 0 to 10 gives Custom.
             Select Case colstyle
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
                 Case "2"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "3"

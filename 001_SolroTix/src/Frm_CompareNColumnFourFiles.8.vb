@@ -40,13 +40,13 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Me.DataGridView2.Font = gOptionsResultsGrid_Font
             Dim n As Single = gOptionsMainGrid_GridLines
             ' n is a Single, so each string literal is converted and compared as a number. Values
-            ' 0, 1 and 2 all give Raised, and anything fractional or outside 0 to 10 gives Custom.
+            ' 0 and 2 give Raised, 1 Single, and anything fractional or outside 0 to 10 gives Custom.
             ' If the option cannot convert to Single, the assignment above throws and the empty
             ' Catch skips every later step.
             If (n = "0") Then
                 Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf (n = "1") Then
-                Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf (n = "2") Then
                 Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf (n = "3") Then

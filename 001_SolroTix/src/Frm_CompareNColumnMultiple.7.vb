@@ -43,12 +43,12 @@ Partial Public Class Frm_CompareNColumnMultiple
             MyGridLine = gOptionsMainGrid_GridLines
 
             ' The option is a Single, and each branch compares it with a numeric string that VB
-            ' converts to a number. Values 0, 1 and 2 all give Raised, and any value outside 0 to
+            ' converts to a number. Values 0 and 2 give Raised, 1 Single, and any value outside 0 to
             ' 10, a fraction included, gives Custom.
             If MyGridLine = "0" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf MyGridLine = "1" Then
-                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             ElseIf MyGridLine = "2" Then 'Inset/Raised
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf MyGridLine = "3" Then 'sunken/outset

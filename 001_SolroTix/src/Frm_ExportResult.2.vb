@@ -101,12 +101,12 @@ Partial Public Class Frm_ExportResult
             DataGridView2.ForeColor = gOptionsResultsGrid_ForeColor
             DataGridView2.Font = gOptionsResultsGrid_Font
 
-            ' Codes 0 to 2 all give Raised borders, and any value other than 0 to 10 gives Custom.
+            ' Codes 0 and 2 give Raised borders, 1 Single, and any value other than 0 to 10 gives Custom.
             Select Case gOptionsMainGrid_GridLines
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
                 Case "2"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "3"

@@ -140,12 +140,12 @@ Partial Public Class Frm_JoinFilesTest
             DataGridView2.ForeColor = gOptionsResultsGrid_ForeColor
 
             DataGridView2.Font = gOptionsResultsGrid_Font
-            ' "0" to "2" all give Raised; any value not listed gives Custom.
+            ' "0" and "2" give Raised, "1" Single; any value not listed gives Custom.
             Select Case gOptionsMainGrid_GridLines
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
                 Case "2"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "3"
