@@ -50,9 +50,9 @@ Partial Public Class GlobalVariable1
                 Dim Isnullfoun As [String] = reader.Read().ToString()
                 Dim count As Integer = reader.FieldCount
                 For i As Integer = 1 To count
-                    Dim valueof As Long = CLng(reader(i - 1).ToString())
+                    Dim valueof As Decimal = If(IsDBNull(reader(i - 1)), 0D, CDec(reader(i - 1)))
 
-                    AccumofSelectedfld.Add(IIf(valueof = 0, 1, valueof))
+                    AccumofSelectedfld.Add(IIf(valueof = 0, "1", valueof.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 Next
 
                 reader.Close()

@@ -53,7 +53,7 @@ Partial Public Class GlobalVariable1
                 FieldCount = ItemReader.FieldCount
                 Dim i1 As Integer
                 For i1 = 1 To FieldCount
-                    Dim strItem As Long = ItemReader.Item(i1 - 1).ToString
+                    Dim strItem As Decimal = If(IsDBNull(ItemReader.Item(i1 - 1)), 0D, CDec(ItemReader.Item(i1 - 1)))
                     SelectionnFlds.Add(IIf(strItem = 0, 1, strItem))
                 Next
                 ItemReader.Close()
