@@ -209,6 +209,19 @@ Public Class Investigate3Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Compute_Compare_ConditionMatchingNoRecordSaysNoRecordsFound()
+        Dim a = Run(Lines, "Mnu_Compute_Compare",
+                    Sub(f)
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Qty", "Rate")
+                        AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "Qty * Rate"
+                        Shown(Of Button)(f, "Btn_Add").PerformClick()
+                        AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Qty > 100"
+                        Click(f, "cmdOK")
+                    End Sub)
+        Assert.Equal({"No Records Found"}, a.Messages)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_Compute_Compare_ConditionNotAddedGivesItsMessage()
         Dim a = Run(Lines, "Mnu_Compute_Compare",
                     Sub(f)
