@@ -326,15 +326,16 @@ Partial Public Class GlobalVariable1
                 AgeingReader = AgeingQuery.ExecuteReader()
                 ' Moves to the single row the aggregate query returns.
                 Dim Fld_Val As String = AgeingReader.Read().ToString()
-                Dim Fld1Value As Long
+                Dim Fld1Value As Decimal
                 For i = 1 To AgeingReader.FieldCount()
-                    ' Each total is converted to Long, so fractional sums are rounded before they
-                    ' are embedded in the query text.
-                    Fld1Value = AgeingReader(i - 1).ToString()
+                    ' Each total keeps its fraction (a Null total, when no row passes
+                    ' gReActualcond, counts as 0) and is embedded in the query text in the
+                    ' invariant culture.
+                    Fld1Value = If(IsDBNull(AgeingReader(i - 1)), 0D, CDec(AgeingReader(i - 1)))
                     ' A zero grand total is replaced by 1 so the percentage expression built below
                     ' never divides by zero; otherwise each group's share is its sum times 100
                     ' over the grand total.
-                    secondValues.Add(IIf(Fld1Value = 0, 1, Fld1Value))
+                    secondValues.Add(IIf(Fld1Value = 0, "1", Fld1Value.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 Next
                 AgeingReader.Close()
                 ' secondValues(i) lines up with SecondFlds(i) because both follow the column order
@@ -422,10 +423,10 @@ Partial Public Class GlobalVariable1
                 AgeingQuery = New OleDbCommand(Fld1Names, ConnExcel)
                 AgeingReader = AgeingQuery.ExecuteReader()
                 Dim Fld_Val As String = AgeingReader.Read().ToString()
-                Dim Fld1Value As Long
+                Dim Fld1Value As Decimal
                 For i = 1 To AgeingReader.FieldCount()
-                    Fld1Value = AgeingReader(i - 1).ToString()
-                    secondValues.Add(IIf(Fld1Value = 0, 1, Fld1Value))
+                    Fld1Value = If(IsDBNull(AgeingReader(i - 1)), 0D, CDec(AgeingReader(i - 1)))
+                    secondValues.Add(IIf(Fld1Value = 0, "1", Fld1Value.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 Next
                 AgeingReader.Close()
                 Try

@@ -48,11 +48,11 @@ Partial Public Class GlobalVariable1
                 CmdActual = New OleDbCommand(str, Con)
                 Dr = CmdActual.ExecuteReader
                 Dr.Read().ToString()
-                Dim ActualSum As Long
+                Dim ActualSum As Decimal
 
                 For i As Integer = 1 To Dr.FieldCount
-                    ActualSum = Dr(i - 1).ToString
-                    ActualCount.Add(IIf(ActualSum = Nothing, 1, ActualSum))
+                    ActualSum = If(IsDBNull(Dr(i - 1)), 0D, CDec(Dr(i - 1)))
+                    ActualCount.Add(IIf(ActualSum = Nothing, "1", ActualSum.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 Next
                 Dr.Close()
                 For k As Integer = 0 To strArr.Count - 1
@@ -134,11 +134,11 @@ Partial Public Class GlobalVariable1
                 CmdActual = New OleDbCommand(str, Con)
                 Dr = CmdActual.ExecuteReader
                 Dr.Read().ToString()
-                Dim ActualSum As Long
+                Dim ActualSum As Decimal
 
                 For i As Integer = 1 To Dr.FieldCount
-                    ActualSum = Dr(i - 1).ToString
-                    ActualCount.Add(IIf(ActualSum = Nothing, 1, ActualSum))
+                    ActualSum = If(IsDBNull(Dr(i - 1)), 0D, CDec(Dr(i - 1)))
+                    ActualCount.Add(IIf(ActualSum = Nothing, "1", ActualSum.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 Next
                 Dr.Close()
 

@@ -69,20 +69,18 @@ Partial Public Class GlobalVariable1
                 ' An aggregate query without GROUP BY returns exactly one row, so a single Read is
                 ' enough. Its result is not checked.
                 Dim selnm As String = selread.Read().ToString
-                Dim mVal As Long
+                Dim mVal As Decimal
                 ' Reader columns are zero based, hence st - 1. One entry is added for each field
                 ' in vals.
                 For st As Integer = 1 To selread.FieldCount
-                    ' The value passes through its text form into a Long, so a fractional sum is
-                    ' rounded to a whole number before it becomes a divisor. A Null sum comes back
-                    ' when no row matches the condition, and it does not convert. The exception
-                    ' lands in the empty Catch below, Firstqry stays empty, and the query is built
-                    ' without the numeric columns.
-                    mVal = selread(st - 1).ToString
+                    ' The sum keeps its fraction and is written into the query text in the
+                    ' invariant culture. A Null sum comes back when no row matches the condition
+                    ' (or the field has no numbers), and it counts as 0.
+                    mVal = If(IsDBNull(selread(st - 1)), 0D, CDec(selread(st - 1)))
                     ' A zero sum is replaced by 1, so the percentage columns built below never
                     ' divide by zero. A field whose total is zero then shows its group sums times
                     ' 100 instead of a share.
-                    arfirstrecord.Add(IIf(mVal = 0, 1, mVal))
+                    arfirstrecord.Add(IIf(mVal = 0, "1", mVal.ToString(System.Globalization.CultureInfo.InvariantCulture)))
                 Next
                 selread.Close()
                 ' Numeric columns are built only when OnlyCharacter is "No"; for any other value

@@ -6,7 +6,7 @@ Imports WindowsApplication16
 Partial Public Class GlobalVariable1
     Public Shared Function CharacterStratification() As String
         Dim NoofRecords As Long
-        Dim myTotal As Long
+        Dim myTotal As Decimal
         Dim CSql As String
         Dim SSql As String
         Dim SSelectSql As String
@@ -339,7 +339,7 @@ Partial Public Class GlobalVariable1
                     If myTotal = 0 Or myTotal = CDbl("0") Then
                         SqlB = "SELECT t.Range1, COUNT(*) AS [COUNT_" & FirstFname & "], (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], '' AS [PercentageOf_" & SecFname & "] from ( "
                     Else
-                        SqlB = "SELECT t.Range1, COUNT(*) AS [COUNT_" & FirstFname & "], (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal & ")) AS [PercentageOf_" & SecFname & "] from ( "
+                        SqlB = "SELECT t.Range1, COUNT(*) AS [COUNT_" & FirstFname & "], (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & SecFname & "] from ( "
                     End If
                 ElseIf Stratify_CountStatus = "True" Then
                     If myTotal = 0 Or myTotal = CDbl("0") Then
@@ -351,7 +351,7 @@ Partial Public Class GlobalVariable1
                     If myTotal = 0 Or myTotal = CDbl("0") Then
                         SqlB = "SELECT t.Range1, (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], '' AS [PercentageOf_" & SecFname & "] from ( "
                     Else
-                        SqlB = "SELECT t.Range1, (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal & ")) AS [PercentageOf_" & SecFname & "] from ( "
+                        SqlB = "SELECT t.Range1, (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & SecFname & "] from ( "
                     End If
                 End If
                 Sql2 = Nothing
@@ -479,7 +479,7 @@ Partial Public Class GlobalVariable1
                     If myTotal = 0 Or myTotal = CDbl("0") Then
                         SqlBg = "SELECT t.Range1, " & gReGroupByQry & ",COUNT(*) AS [COUNT_" & FirstFname & "], (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], '' AS [PercentageOf_" & SecFname & "] from ( "
                     Else
-                        SqlBg = "SELECT t.Range1, " & gReGroupByQry & ",COUNT(*) AS [COUNT_" & FirstFname & "], (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal & ")) AS [PercentageOf_" & SecFname & "] from ( "
+                        SqlBg = "SELECT t.Range1, " & gReGroupByQry & ",COUNT(*) AS [COUNT_" & FirstFname & "], (((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & SecFname & "] from ( "
                     End If
                 ElseIf Stratify_CountStatus = "True" Then
                     If myTotal = 0 Or myTotal = CDbl("0") Then
@@ -491,7 +491,7 @@ Partial Public Class GlobalVariable1
                     If myTotal = 0 Or myTotal = CDbl("0") Then
                         SqlBg = "SELECT t.Range1, " & gReGroupByQry & ",(((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "],(SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], '' AS [PercentageOf_" & SecFname & "]  from ( "
                     Else
-                        SqlBg = "SELECT t.Range1, " & gReGroupByQry & ",(((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal & ")) AS [PercentageOf_" & SecFname & "] from ( "
+                        SqlBg = "SELECT t.Range1, " & gReGroupByQry & ",(((COUNT(*)*100)/" & NoofRecords & ")) AS [PercentageOf_" & FirstFname & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SecFname & "], ((((SUM(" & gReSecFld & "))*100)/" & myTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & SecFname & "] from ( "
                     End If
                 End If
                 Sql2G = Nothing

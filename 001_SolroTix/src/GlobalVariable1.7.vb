@@ -64,7 +64,7 @@ Partial Public Class GlobalVariable1
         '*For Total Record Count
         Dim count As Long
 
-        Dim sum As Long
+        Dim sum As Decimal
         Dim connection As OleDbConnection
         ' In demo mode the fixed database is read. Otherwise the workbook at s is read with its
         ' first row as column names.
@@ -93,7 +93,7 @@ Partial Public Class GlobalVariable1
         countcommand.Cancel()
 
         ' Errors are swallowed, so sum stays 0 when the query fails, for example when gReSecFld is
-        ' empty. sum is a Long, so a fractional total is rounded before it is used as a divisor.
+        ' empty. sum keeps its fraction and is pasted as a divisor in the invariant culture.
         Try
 
             '*For Total Sum
@@ -177,7 +177,7 @@ Partial Public Class GlobalVariable1
                     Else
                         ' Example: with a total of 5000 and a stratum sum of 1250, the stratum
                         ' shows 1250*100/5000 = 25.
-                        strsql = "SELECT t.Range1  AS [Range], COUNT(*) AS [Count_" & field1Name & "], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
+                        strsql = "SELECT t.Range1  AS [Range], COUNT(*) AS [Count_" & field1Name & "], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     End If
 
                 ElseIf Stratify_CountStatus = "True" Then
@@ -198,7 +198,7 @@ Partial Public Class GlobalVariable1
 
                         strsql = "SELECT t.Range1  AS [Range], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], '' AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     Else
-                        strsql = "SELECT t.Range1  AS [Range], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
+                        strsql = "SELECT t.Range1  AS [Range], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     End If
 
                 End If
@@ -214,7 +214,7 @@ Partial Public Class GlobalVariable1
                         ' t.Range1"). gReGroupByQry supplies the matching outer column list.
                         strsql = "SELECT t.Range1  AS [Range], " & gReGroupByQry & ",COUNT(*) AS [Count_" & field1Name & "], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], '' AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     Else
-                        strsql = "SELECT t.Range1  AS [Range], " & gReGroupByQry & ",COUNT(*) AS [Count_" & field1Name & "], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
+                        strsql = "SELECT t.Range1  AS [Range], " & gReGroupByQry & ",COUNT(*) AS [Count_" & field1Name & "], (((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     End If
 
                 ElseIf Stratify_CountStatus = "True" Then
@@ -235,7 +235,7 @@ Partial Public Class GlobalVariable1
 
                         strsql = "SELECT t.Range1  AS [Range], " & gReGroupByQry & ",(((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], '' AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     Else
-                        strsql = "SELECT t.Range1  AS [Range], " & gReGroupByQry & ",(((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
+                        strsql = "SELECT t.Range1  AS [Range], " & gReGroupByQry & ",(((COUNT(" & gReFirstFld & ")*100)/" & count & ")) AS [PercentageOf_" & field1Name & "], " & " (SUM(" & gReSecFld & ")) AS [Sum_" & field2Name & "], ((((SUM(" & gReSecFld & "))*100)/" & sum.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & field2Name & "] FROM ( " & unifiedstring
                     End If
 
                 End If

@@ -12,7 +12,7 @@ Partial Public Class GlobalVariable1
         End If
         cn.Open()
         Dim tot As Long
-        Dim RecTotal As Long
+        Dim RecTotal As Decimal
         Dim strSQL As String
         Dim strSQL1 As String
         strSQL = "SELECT COUNT(*) FROM [" & tabname & "] " & gReActualcond & ""
@@ -69,7 +69,7 @@ Partial Public Class GlobalVariable1
                 If RecTotal = 0 Or RecTotal = "0" Then
                     SelectStr1 = "SELECT t.Range1, COUNT(*) AS [COUNT_" & FieldC1 & "], (((COUNT(*)*100)/" & tot & ")) AS [PercentageOf_" & FieldC1 & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SumFieldC2 & "], '' AS [PercentageOf_" & SumFieldC2 & "] from ( "
                 Else
-                    SelectStr1 = "SELECT t.Range1, COUNT(*) AS [COUNT_" & FieldC1 & "], (((COUNT(*)*100)/" & tot & ")) AS [PercentageOf_" & FieldC1 & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SumFieldC2 & "], ((((SUM(" & gReSecFld & "))*100)/" & RecTotal & ")) AS [PercentageOf_" & SumFieldC2 & "] from ( "
+                    SelectStr1 = "SELECT t.Range1, COUNT(*) AS [COUNT_" & FieldC1 & "], (((COUNT(*)*100)/" & tot & ")) AS [PercentageOf_" & FieldC1 & "], (SUM(" & gReSecFld & ")) AS [Sum_" & SumFieldC2 & "], ((((SUM(" & gReSecFld & "))*100)/" & RecTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")) AS [PercentageOf_" & SumFieldC2 & "] from ( "
                 End If
 
                 Union1 = Nothing
@@ -191,7 +191,7 @@ Partial Public Class GlobalVariable1
                 If RecTotal = 0 Or RecTotal = "0" Then
                     Union7 = "SELECT t.Range1, " + gReGroupByQry + ",COUNT(*) AS [COUNT_" & FieldC1 & "], (((COUNT(*)*100)/" + tot.ToString + ")) AS [PercentageOf_" & FieldC1 & "], (SUM(" + gReSecFld + ")) AS [Sum_" & SumFieldC2 & "], '' AS [PercentageOf_" & SumFieldC2 & "] from ( "
                 Else
-                    Union7 = "SELECT t.Range1, " + gReGroupByQry + ",COUNT(*) AS [COUNT_" & FieldC1 & "], (((COUNT(*)*100)/" + tot.ToString + ")) AS [PercentageOf_" & FieldC1 & "], (SUM(" + gReSecFld + ")) AS [Sum_" & SumFieldC2 & "], ((((SUM(" + gReSecFld + "))*100)/" + RecTotal.ToString + ")) AS [PercentageOf_" & SumFieldC2 & "] from ( "
+                    Union7 = "SELECT t.Range1, " + gReGroupByQry + ",COUNT(*) AS [COUNT_" & FieldC1 & "], (((COUNT(*)*100)/" + tot.ToString + ")) AS [PercentageOf_" & FieldC1 & "], (SUM(" + gReSecFld + ")) AS [Sum_" & SumFieldC2 & "], ((((SUM(" + gReSecFld + "))*100)/" + RecTotal.ToString(System.Globalization.CultureInfo.InvariantCulture) + ")) AS [PercentageOf_" & SumFieldC2 & "] from ( "
                 End If
                 Union1 = Nothing
                 For i As Integer = 0 To gLowerBound.Count - 1
