@@ -182,6 +182,27 @@ Public Class ProfileTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_SatCharacterB_DecimalAmounts_SharesOfTheExactTotal()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100.5}, {"Bolt", 50}, {"Nova", 25}, {"Zeta", 10}, {"Acme", 5})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_SatCharacterB",
+                Sub(f)
+                    AddIn.Ctl(Of TextBox)(f, "txtIncrementValue").Text = "13"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "chkCount").Checked = True
+                    Click(f, "buttonOk")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        ' Of the total 190.5 (not 190): a-m 155.5, n-z 35.
+        Assert.StartsWith("Strata 1 a OR m|3|60|155.5|81.62", grid(1))
+        Assert.StartsWith("Strata 2 n OR z|2|40|35|18.37", grid(2))
+    End Sub
+
+    <Fact>
     Public Sub Mnu_SatKeyfield_CountsAndSumsEachStratum()
         Dim a As New AddIn(Rows())
         Dim grid As List(Of String) = Nothing
