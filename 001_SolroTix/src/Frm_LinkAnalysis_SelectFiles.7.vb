@@ -43,6 +43,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 AItem4 = Nothing
                 AItem5 = Nothing
                 AItem6 = Nothing
+                LA_ThreeFiles = Nothing
+                LA_ThreeFiles1 = Nothing
+                Check_Click1 = 0
+                lstJoinMatchingFlds.Items.Clear()
                 AryJoinWorkSheets.Clear()
                 Stylize(Me)
 
@@ -156,7 +160,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Else
                     ' Row 1 of the sheet is read as the header row, one cell per column of
                     ' UsedRange.
-                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Columns.Count
+                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).UsedRange.Columns.Count - 1
                         ' Blank header cells are skipped, so an item's position in these lists is
                         ' not its column number.
                         If Not Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht_Auto.SelectedItem.ToString).Cells(1, mjc).value Is Nothing Then
@@ -174,11 +178,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Next
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             'Secondary Fields....End
         Catch ex As Exception
 
         End Try
+        Lst_SF_3_SecFld_SelectAll.Checked = False
         Lst_SF_3_SecFld_SelectAll.Checked = True
 
     End Sub
@@ -199,7 +205,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Try
                     If Server_Connection.Svr_sCAAT_Active Then
                     Else
-                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Columns.Count
+                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).UsedRange.Columns.Count - 1
                             If Not Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).Cells(1, oa).value Is Nothing Then
                                 Dim TempFields As String = Nothing
                                 TempFields = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht_Auto.SelectedItem.ToString).Cells(1, oa).value
@@ -211,8 +217,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Next
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 'Three Way Fields....End
+                Lst_SF_3_ThdFld_SelectAll.Checked = False
                 Lst_SF_3_ThdFld_SelectAll.Checked = True
             End If
         Catch ex As Exception
@@ -239,6 +247,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 AItem4 = Nothing
                 AItem5 = Nothing
                 AItem6 = Nothing
+                LA_ThreeFiles = Nothing
+                LA_ThreeFiles1 = Nothing
+                Check_Click1 = 0
+                lstJoinMatchingFlds.Items.Clear()
                 AryJoinWorkSheets.Clear()
                 Stylize(Me)
 
@@ -343,7 +355,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Try
                 If Server_Connection.Svr_sCAAT_Active Then
                 Else
-                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count
+                    For mjc = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                         If Not Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).Cells(1, mjc).value Is Nothing Then
                             Dim TempFields As String = Nothing
                             TempFields = Globals.ThisAddIn.Application.Worksheets(Cbo_SecSht.SelectedItem.ToString).Cells(1, mjc).value
@@ -355,11 +367,13 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Next
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             'Secondary Fields....End
         Catch ex As Exception
 
         End Try
+        Lst_SF_3_SecFld_SelectAll.Checked = False
         Lst_SF_3_SecFld_SelectAll.Checked = True
     End Sub
 
@@ -379,7 +393,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 Try
                     If Server_Connection.Svr_sCAAT_Active Then
                     Else
-                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count
+                        For oa = 1 To Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).UsedRange.Columns.Count - 1
                             If Not Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, oa).value Is Nothing Then
                                 Dim TempFields As String = Nothing
                                 TempFields = Globals.ThisAddIn.Application.Worksheets(Cbo_3WaySht.SelectedItem.ToString).Cells(1, oa).value
@@ -391,8 +405,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         Next
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 'Three Way Fields....End
+                Lst_SF_3_ThdFld_SelectAll.Checked = False
                 Lst_SF_3_ThdFld_SelectAll.Checked = True
             End If
         Catch ex As Exception

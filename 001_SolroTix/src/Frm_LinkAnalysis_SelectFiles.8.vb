@@ -7,6 +7,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
     Inherits System.Windows.Forms.Form
 
     Private Sub cboAppendPrimaryFile_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAppendPrimaryFile.SelectedIndexChanged
+        Dim sConnection As OleDbConnection = Nothing
         Try
             ' Every selection rebuilds the field and type lists from scratch, so entries from the
             ' previously chosen sheet never carry over.
@@ -25,7 +26,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     ' Only columns within the sheet's UsedRange are scanned, and empty header
                     ' cells in row 1 are skipped, so PriFileFldOrder holds the non-empty headers
                     ' in sheet order.
-                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count
+                    lastColumn = Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).UsedRange.Columns.Count - 1
 
                     For columns As Object = 1 To lastColumn
                         If Globals.ThisAddIn.Application.Worksheets(cboAppendPrimaryFile.SelectedItem.ToString).Cells(1, columns).value IsNot Nothing Then
@@ -42,7 +43,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             Seclst.Clear()
 
             If Svr_sCAAT_Active = False Then
-                Dim sConnection As New OleDbConnection
+                sConnection = New OleDbConnection
                 Dim dt As New DataTable
                 Dim dt1 As New DataTable              ' Here, I will keep Particular sheet's Column names.
                 Dim dt3 As New DataTable
@@ -57,7 +58,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' "'Sales Q1$'" and "Ledger" becomes "Ledger$".
                 If tabname.Contains(" ") Then ' sheet name contains white spaces
                     tabname = "'" & tabname & "$'"
-                ElseIf tabname.StartsWith("1") Or tabname.StartsWith("2") Or tabname.StartsWith("3") Or tabname.StartsWith("4") Or tabname.StartsWith("5") Or tabname.StartsWith("6") Or tabname.StartsWith("7") Or tabname.StartsWith("8") Or tabname.StartsWith("9") Then ' starts with numeric value
+                ElseIf tabname.StartsWith("0") Or tabname.StartsWith("1") Or tabname.StartsWith("2") Or tabname.StartsWith("3") Or tabname.StartsWith("4") Or tabname.StartsWith("5") Or tabname.StartsWith("6") Or tabname.StartsWith("7") Or tabname.StartsWith("8") Or tabname.StartsWith("9") Then ' starts with numeric value
                     tabname = "'" & tabname & "$'"
                 ElseIf tabname.StartsWith("@") Or tabname.StartsWith("!") Or tabname.StartsWith("#") Or tabname.StartsWith("$") Or tabname.StartsWith("%") Or tabname.StartsWith("^") Or tabname.StartsWith("&") Or tabname.StartsWith("*") Or tabname.StartsWith("`") Then ' starts with Special character
                     tabname = "'" & tabname & "$'"
@@ -73,10 +74,9 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 ' sheet's columns.
                 dt1 = sConnection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
                 Dim cntt = dt1.Rows.Count
-                Dim tblIndx As Integer
                 Dim i As Integer
                 For i = 0 To dt1.Rows.Count - 1
-                    If dt.Rows(tblIndx)("TABLE_TYPE").ToString = "TABLE" Then  ' This If condition is used to restrict Aceess Tables
+                    If dt.Select("TABLE_NAME = '" & dt1.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then  ' This If condition is used to restrict Aceess Tables
                         Dim CMDataType = dt1.Rows(i)("DATA_TYPE")
                         ' The branches are tested in order and the first match wins, so each
                         ' column lands in at most one type list. Columns of any other type are
@@ -132,7 +132,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             End If
 
         Catch ex1 As Exception
+            MessageBox.Show(ex1.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
+        Finally
+            If sConnection IsNot Nothing Then sConnection.Close()
         End Try
     End Sub
 
@@ -160,6 +163,8 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
     End Sub
 
     Private Sub Btn_Equal_LAT_Click(sender As Object, e As EventArgs) Handles Btn_Equal_LAT.Click
+        ' A field already matched is not added again.
+        If CStr(AItem & "").Contains("pf.[" & lstRelationAppendFiles.SelectedItem & "] = s_1.[" & lstRelationAppendFiles.SelectedItem & "] AND ") Then Exit Sub
         lstJoinMatchingFlds.Items.Clear()
 
         For Item As Integer = 0 To ChkLB_AppendFiles.CheckedItems.Count - 1
@@ -191,16 +196,6 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                 LA_GrThreeFiles = LA_GrThreeFiles & "pf." & "[" & lstRelationAppendFiles.SelectedItem & "] <> s_" & Item + 1 & "." & "[" & lstRelationAppendFiles.SelectedItem & "]" & " AND "
                 LA_GrThreeFiles1 = LA_GrThreeFiles1 & "pf." & "[" & lstRelationAppendFiles.SelectedItem & "] = s_" & Item + 1 & "." & "[" & lstRelationAppendFiles.SelectedItem & "]" & " AND "
             End If
-        Next
-
-        For itm As Integer = 0 To lstJoinMatchingFlds.Items.Count - 1
-            Try
-                If AItem = lstJoinMatchingFlds.Items.Item(itm) Then
-                    Exit Sub
-                End If
-            Catch ex As Exception
-
-            End Try
         Next
 
         lstJoinMatchingFlds.Items.Add(AItem)

@@ -13,16 +13,16 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
             For i As Integer = 0 To cboAppendSecondaryFile.Items.Count - 1
 
                 Dim Lrow As Object
-                Dim j As Integer
                 ' This is cleared per sheet so that only the current sheet's header order gets
                 ' shown.
                 SecFileFldOrder.Clear()
+                Dim myconn3 As OleDbConnection = Nothing
 
                 ' Any error while handling one sheet is swallowed here, and the loop moves on to
                 ' the next sheet.
                 Try
                     If Svr_sCAAT_Active = False Then
-                        For Lrow = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).UsedRange.Columns.Count
+                        For Lrow = 1 To Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).UsedRange.Columns.Count - 1
                             ' Empty header cells are skipped, so gaps in row 1 do not appear in
                             ' the field order.
                             If Globals.ThisAddIn.Application.Worksheets(cboAppendSecondaryFile.Items(i).ToString).Cells(1, Lrow).value IsNot Nothing Then
@@ -35,7 +35,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                     Seclst.Clear()
 
                     If Server_Connection.Svr_sCAAT_Active = False Then
-                        Dim myconn3 As OleDbConnection = New OleDbConnection
+                        myconn3 = New OleDbConnection
                         Dim prischema As DataTable = New DataTable
                         Dim Sec_pritablecul As DataTable = New DataTable
                         Dim Sec_appendtablecul As DataTable = New DataTable
@@ -52,7 +52,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                         ' becomes "Data$" and "Q1 Sales" becomes "'Q1 Sales$'".
                         If GlobalVariable1.setabname.Contains(" ") Then
                             GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$" + "'"
-                        ElseIf GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
+                        ElseIf GlobalVariable1.setabname.StartsWith("0") Or GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
                             GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$" + "'"
                         ElseIf GlobalVariable1.setabname.StartsWith("@") Or GlobalVariable1.setabname.StartsWith("!") Or GlobalVariable1.setabname.StartsWith("#") Or GlobalVariable1.setabname.StartsWith("$") Or GlobalVariable1.setabname.StartsWith("%") Or GlobalVariable1.setabname.StartsWith("^") Or GlobalVariable1.setabname.StartsWith("&") Or GlobalVariable1.setabname.StartsWith("*") Or GlobalVariable1.setabname.StartsWith("`") Then
                             GlobalVariable1.setabname = "'" + GlobalVariable1.setabname + "$" + "'"
@@ -77,7 +77,7 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
                                 PriLst.Add(lstRelationAppendFiles.Items(x))
                             Next
                             For y As Integer = 0 To Sec_pritablecul.Rows.Count - 1
-                                If prischema.Rows(j)("TABLE_TYPE").ToString = "TABLE" Then
+                                If prischema.Select("TABLE_NAME = '" & Sec_pritablecul.Rows(y)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                                     ' Columns whose DATA_TYPE is in none of these lists are left
                                     ' out of Seclst, so that sheet cannot match the reference.
                                     If Sec_pritablecul.Rows(y)("DATA_TYPE") = 130 Or Sec_pritablecul.Rows(y)("DATA_TYPE") = 201 Or Sec_pritablecul.Rows(y)("DATA_TYPE") = 129 Or Sec_pritablecul.Rows(y)("DATA_TYPE") = 202 Then
@@ -139,6 +139,10 @@ Partial Public Class Frm_LinkAnalysis_SelectFiles
 
                 Catch ex As Exception
 
+                Finally
+                    If myconn3 IsNot Nothing Then
+                        myconn3.Close()
+                    End If
                 End Try
             Next
         Catch ex As Exception

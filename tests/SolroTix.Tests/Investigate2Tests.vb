@@ -278,6 +278,87 @@ Public Class Investigate2Tests
         Assert.Equal({"p_Party|p_Region|p_Amount||", "Gamma|North|75||", "||||", "||||", "||||"}, rows(SheetNamed(a, "Only_In_Primary")))
     End Sub
 
+    ''' <summary>A secondary sheet picked after another one: its own columns are taken, all of them ticked.</summary>
+    <Fact>
+    Public Sub Mnu_Link_Analysis_TwoFilesTakeTheColumnsOfTheSecondarySheetPickedLast()
+        Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim notes = wb.Worksheets.Add(After:=wb.Worksheets(2))
+        notes.Name = "Notes"
+        notes.Cells(1, 1).Value = "Party" : notes.Cells(1, 2).Value = "Note"
+        notes.Cells(2, 1).Value = "Acme" : notes.Cells(2, 2).Value = "late"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_FullyMatched").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Notes")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = SheetNamed(a, "Fully_Matched")
+        Assert.Equal({"p_Party|p_Region|p_Amount|s_Party|s_Paid", "Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120", "||||"},
+                     Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
+    ''' <summary>A secondary sheet whose table starts in column B: its headers are read from there.</summary>
+    <Fact>
+    Public Sub Mnu_Link_Analysis_TwoFilesTakeASecondarySheetStartingInColumnB()
+        Dim a = TwoSheets({Nothing, "Party", "Paid"}, {Nothing, "Acme", 120}, {Nothing, "Beta", 200}, {Nothing, "Delta", 9})
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_FullyMatched").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = "Party"
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Assert.Empty(a.Messages)
+        Dim ws = SheetNamed(a, "Fully_Matched")
+        Assert.Equal({"p_Party|p_Region|p_Amount|s_Party|s_Paid", "Acme|North|100|Acme|120", "Beta|South|200|Beta|200", "Acme|South|50|Acme|120", "||||"},
+                     Enumerable.Range(1, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
+    ''' <summary>The two "available in one file only" results, on a plain key column and on a GSTIN one (whose condition
+    ''' the file selection leaves with a bracket open).</summary>
+    <Theory>
+    <InlineData("Party")>
+    <InlineData("GSTIN")>
+    Public Sub Mnu_Link_Analysis_TwoFilesWritesTheRowsAvailableInOneFileOnly(key As String)
+        Dim a = TwoSheets({key, "Paid"}, {"Acme", 120}, {"Delta", 9})
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Cells(1, 1).Value = key
+        a.Excel.ActiveWorkbook.Save()
+        a.Press("Mnu_Link_Analysis",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_TwoFiles").PerformClick()
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_Pri_NotIn_Sec").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Avl_Sec_NotIn_Pri").Checked = True
+                    Click(f, "cmdOK")
+                End Sub, Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Auto_cboJoinSecFiles"), "Rates")
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinPriFlds").SelectedItem = key
+                    AddIn.Ctl(Of ListBox)(f, "Auto_lstJoinSecFlds").SelectedItem = key
+                    AddIn.Ctl(Of Button)(f, "Auto_btnEquals").PerformClick()
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Assert.Empty(a.Messages)
+        Dim rows = Function(ws As Object) Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"p_" & key & "|p_Region|p_Amount", "Beta|South|200", "Gamma|North|75", "||"}, rows(SheetNamed(a, "Avl_In_Pri")))
+        Assert.Equal({"s_" & key & "|s_Paid|", "Delta|9|", "||", "||"}, rows(SheetNamed(a, "Avl_In_Sec")))
+    End Sub
+
     ''' <summary>The grid of the result form (FrmNavigate) as "a|b|c" rows; given to each form after the dialog, as the
     ''' wait window may come before or after the result form.</summary>
     Private Shared Function ResultGrid(found As List(Of String), Optional cols As Integer = 3) As Action(Of Form)
@@ -883,6 +964,23 @@ Public Class Investigate2Tests
         Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
         Assert.Equal("Luhn_Validation", CStr(ws.Cells(1, 3).Value))
         Assert.Equal({"Valid Pattern", "Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
+    End Sub
+
+    ''' <summary>With no fixed digit count, a number written with dashes is marked invalid and the rows after it still get their mark.</summary>
+    <Fact>
+    Public Sub Mnu_LuhnAlgorithm_MarksADashedNumberInvalidAndGoesOn()
+        Dim a As New AddIn({"Name", "Card"}, {"A", "4000-0000-0002"}, {"B", 123456789015.0})
+        a.Press("Mnu_LuhnAlgorithm",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_SingleCol").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Multiple").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Both").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_Mul_ColName"), "Card")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Lst_SelInputFld"), "Name", "Card")
+                    Click(f, "Btn_Ok")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal({"Invalid Pattern", "Valid Pattern"}, Enumerable.Range(2, 2).Select(Function(r) CStr(ws.Cells(r, 3).Value)).ToArray())
     End Sub
 
     <Fact>

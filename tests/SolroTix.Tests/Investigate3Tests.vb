@@ -209,6 +209,19 @@ Public Class Investigate3Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Compute_Compare_ConditionMatchingNoRecordSaysNoRecordsFound()
+        Dim a = Run(Lines, "Mnu_Compute_Compare",
+                    Sub(f)
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Qty", "Rate")
+                        AddIn.Ctl(Of TextBox)(f, "Txt_SelectedComputeCond").Text = "Qty * Rate"
+                        Shown(Of Button)(f, "Btn_Add").PerformClick()
+                        AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Qty > 100"
+                        Click(f, "cmdOK")
+                    End Sub)
+        Assert.Equal({"No Records Found"}, a.Messages)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_Compute_Compare_ConditionNotAddedGivesItsMessage()
         Dim a = Run(Lines, "Mnu_Compute_Compare",
                     Sub(f)
@@ -428,6 +441,42 @@ Public Class Investigate3Tests
         Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200"}, grid)
     End Sub
 
+    ''' <summary>Details of a list of dates holding "Blanks" (as a pasted empty line adds it): the records of the listed
+    ''' date and those with no date.</summary>
+    <Fact>
+    Public Sub Mnu_ListToFind_ListOfDatesWithBlanksAlsoListsTheRecordsWithNoDate()
+        Dim grid As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Posted", "Amount"}, New Object() {"Acme", New Date(2024, 1, 5), 100},
+                     New Object() {"Bolt", New Date(2024, 2, 10), 250}, New Object() {"Core", Nothing, 10},
+                     New Object() {"Axis", New Date(2024, 1, 5), 40}}, "Mnu_ListToFind",
+                    Sub(f)
+                        Pick(Field(Of ComboBox)(f, "Cbo_DateField"), "Posted")
+                        Field(Of DateTimePicker)(f, "DateTimePicker1").Value = New Date(2024, 1, 5)
+                        Field(Of Button)(f, "Btn_DateAdd").PerformClick()
+                        Field(Of ListBox)(f, "ListBox1").Items.Add("Blanks")
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party", "Acme", "Core", "Axis"}, grid.Select(Function(l) l.Split("|"c)(0)).ToArray())
+    End Sub
+
+    ''' <summary>A character list holding only "Blanks", whole cell: the records with no party.</summary>
+    <Fact>
+    Public Sub Mnu_ListToFind_OnlyBlanksListedListsTheRecordsWithNoValue()
+        Dim grid As New List(Of String)
+        Dim a = Run({New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
+                     New Object() {Nothing, "West", 5}, New Object() {"Bolt", "South", 75}}, "Mnu_ListToFind",
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                        Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                        Field(Of ListBox)(f, "ListBox2").Items.Add("Blanks")
+                        Field(Of RadioButton)(f, "Rb_EntireMatch").Checked = True
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|Region|Amount", "|West|5"}, grid)
+    End Sub
+
     <Fact>
     Public Sub Mnu_List_To_Delete_SplitsTheRecordsIntoDeletedAndKept()
         Dim a = Run(Amounts, "Mnu_List_To_Delete", ListOfAcme("Btn_OK"))
@@ -435,6 +484,45 @@ Public Class Investigate3Tests
         Assert.Equal({"Party|Region|Amount", "Acme|North|100", "Acme|South|1200", "||"}, Enumerable.Range(1, 4).Select(Function(r) Row(deleted, r, 3)).ToArray())
         Assert.Equal({"Party", "Bolt", "Core", "Axis", ""}, Enumerable.Range(1, 5).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
         Assert.Equal(999.0, CDbl(kept.Cells(4, 3).Value))
+    End Sub
+
+    ''' <summary>Days of the week to delete, Monday and Tuesday: the records left are those of the other days only.</summary>
+    <Fact>
+    Public Sub Mnu_List_To_Delete_TwoWeekdaysAreBothLeftOut()
+        Dim a = Run({New Object() {"Party", "Amount", "InvDate"}, New Object() {"Acme", 100, #1/1/2024#}, New Object() {"Bolt", 75, #1/2/2024#},
+                     New Object() {"Core", 10, #1/3/2024#}, New Object() {"Axis", 999, #1/5/2024#}}, "Mnu_List_To_Delete",
+                    Sub(f)
+                        Pick(Field(Of ComboBox)(f, "Cbo_DateField"), "InvDate")
+                        Field(Of RadioButton)(f, "Rb_DateHolidayList").Checked = True
+                        Field(Of CheckBox)(f, "Chk_Date_Monday").Checked = True
+                        Field(Of CheckBox)(f, "Chk_Date_Tuesday").Checked = True
+                        Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub)
+        Dim kept = SheetNamed(a, "List_After_Deletion")
+        Assert.Equal({"Party", "Core", "Axis", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
+    End Sub
+
+    ''' <summary>As eLambda runs it: parties that contain "cm" or "ol" to delete, in the cell: the records left are
+    ''' those of the other parties only.</summary>
+    <Fact>
+    Public Sub Mnu_List_To_Delete_ViaELambda_CellContainsLeavesOutEachListedText()
+        Dim a As New AddIn(Amounts)
+        a.Press("Mnu_List_To_Delete",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_CharacterType").PerformClick()
+                    Pick(Field(Of ComboBox)(f, "Cbo_CharacterField"), "Party")
+                    Field(Of ListBox)(f, "ListBox2").Items.Add("cm")
+                    Field(Of ListBox)(f, "ListBox2").Items.Add("ol")
+                    Field(Of RadioButton)(f, "Rb_CellContains").Checked = True
+                    Field(Of RadioButton)(f, "Rb_Details").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim kept = SheetNamed(a, "List_After_Deletion")
+        Assert.Equal({"Party", "Core", "Axis", ""}, Enumerable.Range(1, 4).Select(Function(r) CStr(kept.Cells(r, 1).Value) & "").ToArray())
     End Sub
 
     ' 2nd MVF leaves out the records holding the sheet's highest amount (Bolt 250): Acme 100/40, Bolt 60 alone, Core 10.
