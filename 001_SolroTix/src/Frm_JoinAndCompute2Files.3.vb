@@ -708,7 +708,7 @@ Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Ha
 		End Try
 	End Sub
 
-	Private Function BalanceParens(ByVal expr As String) As String
+	Friend Shared Function BalanceParens(ByVal expr As String) As String
 		If expr Is Nothing Then Return expr
 		Dim opens As Integer = expr.Split("("c).Length - 1
 		Dim closes As Integer = expr.Split(")"c).Length - 1

@@ -235,7 +235,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 dtatbleAvlPriNotInSec.Columns.Clear()
                                 strAvlPriNotInSec = Nothing
                                 GSTR2_Condition1 = GSTR2_Condition1.Replace("$", "")
-                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition1)
+                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & Frm_JoinAndCompute2Files.BalanceParens(GSTR2_Condition1)
                                 cmdAvlPriNotInSec = New OleDbCommand(strAvlPriNotInSec, con)
                                 Dim adpAvlPriNotInSec As New OleDbDataAdapter(cmdAvlPriNotInSec)
                                 adpAvlPriNotInSec.Fill(dtatbleAvlPriNotInSec)
@@ -290,7 +290,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 If gReMaxVal1_Conversion.Contains("Sec_") Then
                                     gReMaxVal1_Conversion = gReMaxVal1_Conversion.Replace("Sec_", "Pri_")
                                 End If
-                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition2)
+                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & Frm_JoinAndCompute2Files.BalanceParens(GSTR2_Condition2)
                                 cmdAvlSecNotInPri = New OleDbCommand(strAvlSecNotInPri, con)
                                 adpAvlSecNotInPri = New OleDbDataAdapter(cmdAvlSecNotInPri)
                                 adpAvlSecNotInPri.Fill(dtatbleAvlSecNotInPri)
@@ -731,7 +731,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 dtatbleAvlPriNotInSec.Columns.Clear()
                                 strAvlPriNotInSec = Nothing
                                 GSTR2_Condition1 = GSTR2_Condition1.Replace("$", "")
-                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition1)
+                                strAvlPriNotInSec = "SELECT " & gReMinVal1 & " FROM [" & tabname & "] AS pf WHERE " & Frm_JoinAndCompute2Files.BalanceParens(GSTR2_Condition1)
                                 cmdAvlPriNotInSec = New OleDbCommand(strAvlPriNotInSec, con)
                                 Dim da_apnis As New OleDbDataAdapter(cmdAvlPriNotInSec)
                                 da_apnis.Fill(dtatbleAvlPriNotInSec)
@@ -786,7 +786,7 @@ Partial Public Class Frm_Link_Analysis_New
                                 If gReMaxVal1_Conversion.Contains("Sec_") Then
                                     gReMaxVal1_Conversion = gReMaxVal1_Conversion.Replace("Sec_", "Pri_")
                                 End If
-                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & CloseOpenBrackets(GSTR2_Condition2)
+                                strAvlSecNotInPri = "SELECT " & gReMaxVal1_Conversion & " FROM [" & setabname & "] AS pf WHERE " & Frm_JoinAndCompute2Files.BalanceParens(GSTR2_Condition2)
                                 cmdAvlSecNotInPri = New OleDbCommand(strAvlSecNotInPri, con)
                                 adpAvlSecNotInPri = New OleDbDataAdapter(cmdAvlSecNotInPri)
                                 adpAvlSecNotInPri.Fill(dtatbleAvlSecNotInPri)
@@ -1063,15 +1063,6 @@ Partial Public Class Frm_Link_Analysis_New
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
-
-    ''' <summary>
-    ''' The condition with the brackets it leaves open closed. The select-files form closes the
-    ''' "Not In (" of a plain field's pair but leaves one open when a GSTIN field is paired, so a
-    ''' fixed ")" after it breaks one of the two.
-    ''' </summary>
-    Private Shared Function CloseOpenBrackets(cond As String) As String
-        Return cond & New String(")"c, Math.Max(0, cond.Split("("c).Length - cond.Split(")"c).Length))
-    End Function
 
 
 End Class
