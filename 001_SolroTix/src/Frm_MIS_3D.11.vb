@@ -48,8 +48,8 @@ Partial Public Class Frm_MIS_3D
         Catch ex As Exception
         End Try
 
-        ' Both lists are cleared once per run, before any workbook or sheet is processed. Nothing
-        ' below clears them again, so their entries carry over from one sheet to the next.
+        ' Both lists are cleared here and again before each sheet is processed, so their entries
+        ' do not carry over from one sheet to the next.
         Ary_NewSheets.Clear()
         Ary_NewSheetsDel.Clear()
 
@@ -90,13 +90,14 @@ Partial Public Class Frm_MIS_3D
         For j As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim mylocal As String = eLambda_WorkbookNames(j).ToString
             Try
-                ' If activation fails, the error is ignored. The rest of this pass then works on
-                ' whichever workbook is active.
+                ' If activation fails, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(mylocal).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+            Dim srcWorkbook As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
             ' The sheet names of the current workbook are collected so that chosen sheet names
             ' absent from it can be skipped.
@@ -121,11 +122,17 @@ Partial Public Class Frm_MIS_3D
 
                 WINCER_PF.processThread.Show("Loading " & Chr(34) & mysheet & Chr(34) & " Results...Please Wait")
 
+                Ary_NewSheets.Clear()
+                Ary_NewSheetsDel.Clear()
+
                 tabname = mysheet & "$"
 
-                ' ASheetName is taken from whatever sheet is active, not from mysheet. Every
-                ' summary step below reactivates it by this name.
+                ' The chosen sheet of this workbook is activated first, so ASheetName is mysheet.
+                ' Every summary step below reactivates it by this name.
+                Globals.ThisAddIn.Application.Workbooks(srcWorkbook).Activate()
+                Globals.ThisAddIn.Application.Sheets(mysheet).Activate()
                 ASheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
+                Dim datesRead As Boolean = False
                 'MOnth 
                 Try
                     ' A blank row 1 is inserted only to hold the DMin formula in B1. The value is
@@ -162,51 +169,75 @@ Partial Public Class Frm_MIS_3D
                     Globals.ThisAddIn.Application.Selection.NumberFormat = "0.0"
                     Globals.ThisAddIn.Application.Selection.NumberFormat = "0"
                     EndingDateValue = Globals.ThisAddIn.Application.Range("C1").Value
+                    datesRead = True
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
                     Globals.ThisAddIn.Application.Application.CutCopyMode = False
                     Globals.ThisAddIn.Application.Selection.Delete(Shift:=Excel.XlDirection.xlUp)
                     Globals.ThisAddIn.Application.Range("A1").Select()
 
-                    ' The source workbook is saved after both helper rows are gone. If any step in
-                    ' this Try fails, the error is ignored and the date values are not reset here.
+                    ' The source workbook is saved after both helper rows are gone. If the date
+                    ' values cannot be read, the sheet is skipped below.
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Catch ex As Exception
 
                 End Try
 
 
+                If Not datesRead Then GoTo nextone
+
                 ' Each summary starts with ASheetName active, whatever sheet the previous one left
-                ' active. They share one Try, so a failure in one skips all later summaries for
-                ' this sheet.
+                ' active. Each has its own Try, so a failure in one does not skip the later
+                ' summaries for this sheet.
                 Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_Years.Checked = True Then
                         MIS_3D_Year()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_Quarterly.Checked = True Then
                         MIS_3D_Quarter()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_Monthly.Checked = True Then
                         MIS_3D_Months()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_Days.Checked = True Then
                         MIS_3D_Days()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_Weekly.Checked = True Then
                         MIS_Weekly()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_SumOfDays.Checked = True Then
                         MIS_SumOfDays()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_DayOfMonth.Checked = True Then
                         MIS_DayOfMonth()
                     End If
+                Catch ex As Exception
+                End Try
+                Try
                     Globals.ThisAddIn.Application.Sheets(ASheetName).Activate()
                     If Chk_DayOfWeek.Checked = True Then
                         MIS_DayOfWeek()
@@ -220,7 +251,7 @@ Partial Public Class Frm_MIS_3D
 
                     ' Copy with no destination puts the sheets into a new workbook, and that
                     ' workbook becomes the active one. The SaveAs below therefore saves the copy.
-                    ' Only 1 to 16 names are handled; with any other count nothing is copied.
+                    ' Only 1 to 16 names are handled; with no names nothing is copied or saved.
                     If Rb_NewWorkbook.Checked Then
                         Dim FilePath As String = Txt_ExistingLocation.Text + "\"
                         NewFileName = Txt_TempName.Text + ".xlsx"
@@ -301,7 +332,7 @@ Partial Public Class Frm_MIS_3D
                         ' processed sheet with the same path and name, so each pass replaces the
                         ' previous file. The xlOpenXMLWorkbook format matches the ".xlsx"
                         ' extension added above.
-                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(FilePath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False, AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
+                        If shtcount > 0 Then Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(FilePath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False, AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
                     End If
 
                 Catch ex As Exception
@@ -311,10 +342,9 @@ Partial Public Class Frm_MIS_3D
                 Try
 
                     If Rb_NewWorkbook.Checked Then
-                        ' The sheets in Ary_NewSheetsDel are deleted from the workbook that was
-                        ' active when the run started. Which workbook is being processed makes no
-                        ' difference here.
-                        Globals.ThisAddIn.Application.Workbooks(myWorkbook).Activate()
+                        ' The sheets in Ary_NewSheetsDel are deleted from the workbook being
+                        ' processed, which holds the new summary sheets.
+                        Globals.ThisAddIn.Application.Workbooks(srcWorkbook).Activate()
 
                         For i = 0 To Ary_NewSheetsDel.Count - 1
                             Dim myws As String = Nothing
