@@ -60,6 +60,7 @@ Partial Public Class Frm_MIS_3D
 
     Private Sub MIS_3D_Days()
         WINCER_PF.processThread.Show("Loading MIS-3D Day of Year Results...Please wait...")
+        Dim NewPSheet As Object = Nothing
         Try
             Dim DatRng As Microsoft.Office.Interop.Excel.Range
             Dim FirstGrpfld As String = Nothing
@@ -90,7 +91,7 @@ Partial Public Class Frm_MIS_3D
             Globals.ThisAddIn.Application.DisplayAlerts = False
             ' The new sheet is inserted after the source sheet and becomes active, which is why
             ' ActiveSheet is renamed next.
-            Globals.ThisAddIn.Application.Sheets.Add(, Globals.ThisAddIn.Application.Sheets(ASheetName))
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(, Globals.ThisAddIn.Application.Sheets(ASheetName))
 
             Try
                 PSheetName = PSheetName
@@ -160,15 +161,19 @@ Partial Public Class Frm_MIS_3D
             ElseIf Chk_PivotResults.Checked = False Then
                 Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
             End If
+            NewPSheet = Nothing
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
             Alignment()
             EndProgressBar()
         Catch ex As Exception
             EndProgressBar()
 
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            If NewPSheet IsNot Nothing Then NewPSheet.Delete()
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show("MIS-3D Day of Year results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
