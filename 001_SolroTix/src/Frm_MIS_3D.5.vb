@@ -7,11 +7,12 @@ Partial Public Class Frm_MIS_3D
     ''' <summary>
     ''' Builds a pivot of the source sheet on a new sheet: chosen fields as rows, checked fields
     ''' summed, and the date field grouped by month between StartingDateValue and EndingDateValue.
-    ''' Any failure ends in the outer Catch, which closes the progress window and turns alerts and
-    ''' screen updating back on.
+    ''' Any failure ends in the outer Catch, which closes the progress window, deletes the new pivot
+    ''' sheet, turns alerts and screen updating back on and shows the error.
     ''' </summary>
     Private Sub MIS_3D_Months()
         WINCER_PF.processThread.Show("Loading MIS-3D Monthly Results...Please wait...")
+        Dim NewPSheet As Object = Nothing
         Try
             Dim FieldName As Excel.Range
             Dim GroupByFld As String = Nothing
@@ -41,7 +42,7 @@ Partial Public Class Frm_MIS_3D
             Globals.ThisAddIn.Application.DisplayAlerts = False
 
             ' Sheets.Add leaves the new sheet active, so the rename below applies to it.
-            Globals.ThisAddIn.Application.Sheets.Add(
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(
                 After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
 
             Try
@@ -129,6 +130,7 @@ Partial Public Class Frm_MIS_3D
                     Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
                 End If
             End If
+            NewPSheet = Nothing
 
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
 
@@ -138,8 +140,11 @@ Partial Public Class Frm_MIS_3D
         Catch ex As Exception
             EndProgressBar()
 
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            If NewPSheet IsNot Nothing Then NewPSheet.Delete()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show("MIS-3D monthly results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -148,6 +153,7 @@ Partial Public Class Frm_MIS_3D
     ''' </summary>
     Private Sub MIS_3D_Quarter()
         WINCER_PF.processThread.Show("Loading MIS-3D Quarterly Results...Please wait...")
+        Dim NewPSheet As Object = Nothing
         Try
             Dim FieldName As Excel.Range
             Dim GroupByFld As String = Nothing
@@ -176,7 +182,7 @@ Partial Public Class Frm_MIS_3D
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
 
-            Globals.ThisAddIn.Application.Sheets.Add(
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(
                 After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
 
             Try
@@ -254,6 +260,7 @@ Partial Public Class Frm_MIS_3D
                     Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
                 End If
             End If
+            NewPSheet = Nothing
 
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
 
@@ -263,8 +270,11 @@ Partial Public Class Frm_MIS_3D
         Catch ex As Exception
             EndProgressBar()
 
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            If NewPSheet IsNot Nothing Then NewPSheet.Delete()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show("MIS-3D quarterly results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
