@@ -6,6 +6,7 @@ Partial Public Class Frm_MIS_3D
 
     Private Sub MIS_3D_Year()
         processThread.Show("Loading MIS-3D Yearly Results...Please wait...")
+        Dim NewPSheet As Object = Nothing
         Try
 
             Dim PTRngName As Excel.Range
@@ -34,7 +35,7 @@ Partial Public Class Frm_MIS_3D
 
             ' The new sheet goes after the data sheet and becomes the active sheet. The rename
             ' below depends on that.
-            Globals.ThisAddIn.Application.Sheets.Add(Missing.Value, Globals.ThisAddIn.Application.Sheets(ASheetName), Missing.Value, Missing.Value)
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(Missing.Value, Globals.ThisAddIn.Application.Sheets(ASheetName), Missing.Value, Missing.Value)
 
             ' If a sheet with this name already exists, the rename throws and the current second
             ' is appended, for example PT_3D_Year_42.
@@ -120,6 +121,7 @@ Partial Public Class Frm_MIS_3D
             ElseIf Chk_PivotResults.Checked = False Then
                 Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
             End If
+            NewPSheet = Nothing
 
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
 
@@ -128,12 +130,16 @@ Partial Public Class Frm_MIS_3D
 
         Catch ex As Exception
             EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            If NewPSheet IsNot Nothing Then NewPSheet.Delete()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show("Unable to create the MIS-3D Yearly results: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Private Sub MIS_Weekly()
         processThread.Show("Loading MIS-3D Weekly Results...Please wait...")
+        Dim NewPSheet As Object = Nothing
         Try
 
             Dim PTRngName As Excel.Range
@@ -160,7 +166,7 @@ Partial Public Class Frm_MIS_3D
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
 
-            Globals.ThisAddIn.Application.Sheets.Add(Missing.Value, Globals.ThisAddIn.Application.Sheets(ASheetName), Missing.Value, Missing.Value)
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(Missing.Value, Globals.ThisAddIn.Application.Sheets(ASheetName), Missing.Value, Missing.Value)
 
             Try
                 PSheetName = PSheetName
@@ -232,6 +238,7 @@ Partial Public Class Frm_MIS_3D
             ElseIf Chk_PivotResults.Checked = False Then
                 Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
             End If
+            NewPSheet = Nothing
 
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
 
@@ -240,8 +247,11 @@ Partial Public Class Frm_MIS_3D
 
         Catch ex As Exception
             EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            If NewPSheet IsNot Nothing Then NewPSheet.Delete()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show("Unable to create the MIS-3D Weekly results: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
