@@ -10,6 +10,7 @@ Partial Public Class Frm_MIS_3D
     '-----------------------------------------------------------------------------------------
     Private Sub MIS_DayOfWeek()
         Dim NewFlds As String = Nothing
+        Dim NewPSheet As Object = Nothing
         Try
             Dim LastRow As Object
             ' The row count equals the last row number only when the used range starts at row 1,
@@ -38,6 +39,7 @@ Partial Public Class Frm_MIS_3D
         Catch ex As Exception
             ' Any failure while adding the column ends the routine before the progress display,
             ' and no pivot is built.
+            System.Windows.Forms.MessageBox.Show("MIS-3D Day of Week results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Sub
         End Try
 
@@ -69,7 +71,7 @@ Partial Public Class Frm_MIS_3D
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Try
                 ' The added sheet becomes the active sheet, and the rename below depends on that.
-                Globals.ThisAddIn.Application.Sheets.Add(Before:=Globals.ThisAddIn.Application.Sheets(ASheetName))
+                NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(Before:=Globals.ThisAddIn.Application.Sheets(ASheetName))
             Catch ex As Exception
             End Try
 
@@ -135,6 +137,7 @@ Partial Public Class Frm_MIS_3D
             ElseIf Chk_PivotResults.Checked = False Then
                 Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
             End If
+            NewPSheet = Nothing
 
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
 
@@ -152,8 +155,11 @@ Partial Public Class Frm_MIS_3D
 
         Catch ex As Exception
             EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            If NewPSheet IsNot Nothing Then NewPSheet.Delete()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            System.Windows.Forms.MessageBox.Show("MIS-3D Day of Week results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Exit Try
         End Try
 
