@@ -160,6 +160,7 @@ Partial Public Class Frm_MVF
     Private Sub CmdFX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFX.Click
         Dim frm As New FrmAnaliticalFilter
         frm.ShowDialog()
+        frm.Dispose()
         ' Reads the filter from the global gSoAPAnalyticalFilter after the modal dialog closes.
         ' Whatever value it holds at that moment replaces the condition text.
         txtCondition.Text = gSoAPAnalyticalFilter
@@ -185,7 +186,7 @@ Partial Public Class Frm_MVF
                     Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "MVFTrendline.html")
                 Else
                     If Sampling_Status = True Then
-                        Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "MaximumVarianceFactor.html")
+                        Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "MVFResults.html")
                     Else
                         Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "MaximumVarianceFactor.html")
                     End If
