@@ -23,8 +23,6 @@ Partial Public Class Frm_MVF
             EmptyGlobalVariables()
             ErrorProvider1.Clear()
             ShtName.Clear()
-            Globals.ThisAddIn.Application.ScreenUpdating = False
-            Globals.ThisAddIn.Application.DisplayAlerts = False
 
             If Rb_ExcelSheet.Checked = True Then
 
@@ -51,7 +49,7 @@ Partial Public Class Frm_MVF
 
                 End If
                 If TrendLineStatus Then
-                    If txt_TrConditionVal.Text = "" Then
+                    If txt_TrConditionVal.Text = "" OrElse (Chk_Count_Occurrence.Checked AndAlso Not IsNumeric(txt_TrConditionVal.Text)) Then
                         ErrorProvider1.SetError(txt_TrConditionVal, "Please enter the value")
                         Exit Sub
                     End If
@@ -86,6 +84,7 @@ Partial Public Class Frm_MVF
                     gReMinVal = "Low"
                 End If
 
+                If cbo_MVFField.SelectedItem Is Nothing Then ErrorProvider1.SetError(cbo_MVFField, "Please Select Field") : Exit Sub
                 gReFirstFld = cbo_MVFField.SelectedItem.ToString
                 gReSecFld = Cbo_NumericField.SelectedItem.ToString
                 gReMinVal = gReMinVal
@@ -147,6 +146,8 @@ Partial Public Class Frm_MVF
                 Catch ex As Exception
 
                 End Try
+                Globals.ThisAddIn.Application.ScreenUpdating = False
+                Globals.ThisAddIn.Application.DisplayAlerts = False
                 Me.Close()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                 GFName = "MVF"
@@ -173,6 +174,9 @@ Partial Public Class Frm_MVF
                                     If cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        ansobj.Dispose()
                                         Exit Sub
                                     ElseIf Rb_ExcelSheet.Checked = True Then
                                         AryClassifyFld.Clear()
@@ -211,7 +215,11 @@ Partial Public Class Frm_MVF
 
                                             End If
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            MessageBox.Show("Unable to save the Workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Exit Sub
                                         End Try
                                         Try
                                             'Code to delete the Classifying sheets from Current Workbook if the option selected is New WB.
@@ -237,7 +245,7 @@ Partial Public Class Frm_MVF
                                         EndProgressBar()
                                         Globals.ThisAddIn.Application.DisplayAlerts = True
                                         Globals.ThisAddIn.Application.ScreenUpdating = True
-                                        Exit Sub
+                                        GoTo MVF_HighPassDone
 
 
                                     End If
@@ -261,6 +269,7 @@ Partial Public Class Frm_MVF
                                 .DataGridView1.DoubleBuffered(True)
                             End If
                         End With
+MVF_HighPassDone:
                         ansobj.Dispose()
                         ansobj = Nothing
                     End If
@@ -282,6 +291,9 @@ Partial Public Class Frm_MVF
                                     If cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        ansobj.Dispose()
                                         Exit Sub
                                     ElseIf Rb_ExcelSheet.Checked = True Then
                                         AryClassifyFld.Clear()
@@ -319,6 +331,11 @@ Partial Public Class Frm_MVF
 
                                             End If
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            MessageBox.Show("Unable to save the Workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Exit Sub
                                         End Try
                                         Try
                                             'Code to delete the Classifying sheets from Current Workbook if the option selected is New WB.
@@ -380,6 +397,9 @@ Partial Public Class Frm_MVF
                                     If cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        ansobj.Dispose()
                                         Exit Sub
                                     ElseIf Rb_ExcelSheet.Checked = True Then
                                         AryClassifyFld.Clear()
@@ -417,6 +437,11 @@ Partial Public Class Frm_MVF
 
                                             End If
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            MessageBox.Show("Unable to save the Workbook. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Exit Sub
                                         End Try
                                         Try
                                             'Code to delete the Classifying sheets from Current Workbook if the option selected is New WB.
@@ -452,7 +477,12 @@ Partial Public Class Frm_MVF
                                     cDs = New DataSet
                                     If Chk_Count_Occurrence.Checked Then
 
-                                        data2 = tblSort1.Select("[MVF %]  >" & txt_TrConditionVal.Text).CopyToDataTable
+                                        Dim trRows As DataRow() = tblSort1.Select("[MVF %]  >" & CDbl(txt_TrConditionVal.Text).ToString(System.Globalization.CultureInfo.InvariantCulture))
+                                        If trRows.Length = 0 Then
+                                            data2 = tblSort1.Clone()
+                                        Else
+                                            data2 = trRows.CopyToDataTable
+                                        End If
 
 
                                     Else
@@ -497,7 +527,7 @@ Partial Public Class Frm_MVF
                                             AddTrendLine()
                                         End If
                                     Catch ex As Exception
-
+                                        MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                     If rb_Chart.Checked Then
                                         AdditionalOptions()
