@@ -151,7 +151,7 @@ Partial Public Class Frm_MVF
                 Globals.ThisAddIn.Application.Worksheets(ExSheet).Cells(1, 1).Select()
 
             Catch ex As Exception
-
+                Throw
             End Try
 
             Dim IsMatchingTrKey As String = ""
@@ -205,12 +205,13 @@ Partial Public Class Frm_MVF
             Globals.ThisAddIn.Application.Worksheets(HostData).Activate()
 
             Try
-                ' This path restores ScreenUpdating and DisplayAlerts itself because it leaves
-                ' before the closing steps.
+                ' This path runs the closing steps itself because it leaves before them.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.UsedRange) = 0 And Globals.ThisAddIn.Application.ActiveSheet.Shapes.Count = 0 Then
                     Globals.ThisAddIn.Application.Worksheets(HostData).Cells(1, 1).Value = "No Records available"
+                    EndPrb()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Me.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
@@ -378,6 +379,7 @@ Partial Public Class Frm_MVF
             EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         End Try
 
