@@ -50,7 +50,7 @@ Partial Public Class Frm_MVF
                         str = str + LCase(GrpStr.GetValue(IndxCnt).ToString) + " IS NULL"
                     Else
                         If Not Server_Connection.Svr_sCAAT_Active Then
-                            str = str + GrpStr.GetValue(IndxCnt).ToString + " = format('" & Replace(CStr(CntValue), "'", "''") & "'.'mm/dd/yyyy'),"
+                            str = str + GrpStr.GetValue(IndxCnt).ToString + " = format('" & Replace(CStr(CntValue), "'", "''") & "','mm/dd/yyyy'),"
                         End If
                     End If
                 ElseIf GlobalVariable1.IsNumericField(GrpStr.GetValue(IndxCnt).ToString) = True Then
@@ -62,12 +62,12 @@ Partial Public Class Frm_MVF
                             ' A numeric field held as a string is written unquoted when it parses
                             ' as Decimal. Otherwise it is quoted like text.
                             If Decimal.TryParse(CStr(CntValue), NumValue) Then
-                                str = str + GrpStr.GetValue(IndxCnt).ToString + "=" & NumValue & ","
+                                str = str + GrpStr.GetValue(IndxCnt).ToString + "=" & NumValue.ToString(System.Globalization.CultureInfo.InvariantCulture) & ","
                             Else
                                 str = str + GrpStr.GetValue(IndxCnt).ToString + "='" & Replace(CStr(CntValue), "'", "''") & "',"
                             End If
                         Else
-                            str = str + GrpStr.GetValue(IndxCnt).ToString + "=" & CntValue & ","
+                            str = str + GrpStr.GetValue(IndxCnt).ToString + "=" & Convert.ToString(CntValue, System.Globalization.CultureInfo.InvariantCulture) & ","
                         End If
                     End If
                 End If
@@ -155,6 +155,7 @@ Partial Public Class Frm_MVF
         End If
         If frmNav.DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            frmNav.Dispose()
         Else
             Dim newSheets
             ' The sheet is added before the current active sheet and becomes the active sheet, so
@@ -188,7 +189,7 @@ Partial Public Class Frm_MVF
                             ' fails, the raw cell value is written instead.
                             If TempString.Contains(".") Then
                                 Try
-                                    Dim ValueString As String = CStr(CDec((TempString)))
+                                    Dim ValueString As Decimal = CDec((TempString))
                                     frmNav.DataGridView1.Rows(r).Cells(j).Value = String.Format("{0:n}", ValueString)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(r + 2, j + 1) = frmNav.DataGridView1.Rows(r).Cells(j).Value
                                 Catch ex As Exception
