@@ -20,8 +20,9 @@ Partial Public Class Frm_MVF
         ErrorProvider1.Clear()
         ShtName.Clear()
 
-        ' Screen updating and alerts stay off for the whole run and are turned back on only at the
-        ' end of the method.
+        ' Screen updating and alerts stay off for the whole run and are turned back on when the
+        ' method ends, on every path.
+        Try
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
 
@@ -43,7 +44,6 @@ Partial Public Class Frm_MVF
 
         End If
 
-        Try
             If Chk_1stMVF.Checked = False And Chk_2ndMVF.Checked = False Then
                 MessageBox.Show("Please select at least one Result Option", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -92,6 +92,7 @@ Partial Public Class Frm_MVF
                 gReMinVal = "Low"
             End If
 
+            If cbo_MVFField.SelectedItem Is Nothing Then ErrorProvider1.SetError(cbo_MVFField, "Please Select Field") : Exit Sub
             gReFirstFld = cbo_MVFField.SelectedItem.ToString
             gReSecFld = Cbo_NumericField.SelectedItem.ToString
             gReMinVal = gReMinVal
@@ -192,9 +193,8 @@ Partial Public Class Frm_MVF
 
                     Dim strwbname As String = eLambda_WorkbookNames(jq).ToString
 
-                    ' If the window cannot be activated, the error is ignored and the sheet list
-                    ' and path come from whichever workbook is active.
-                    Try : Globals.ThisAddIn.Application.Windows(strwbname & "").Activate() : Catch ex As Exception : End Try
+                    ' If the window cannot be activated, this workbook is skipped.
+                    Try : Globals.ThisAddIn.Application.Windows(strwbname & "").Activate() : Catch ex As Exception : Continue For : End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim newsheetnames As New ArrayList
 
@@ -282,7 +282,7 @@ Partial Public Class Frm_MVF
                                                 ' sixth argument turns off the backup file.
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(MyFilePath + "" + NewFileName, XlFileFormat.xlOpenXMLWorkbook, , , , False)
                                             End If
-                                        Catch ex As Exception : End Try
+                                        Catch ex As Exception : MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : EndProgressBar() : Exit Sub : End Try
 
 
                                         Try
@@ -291,9 +291,8 @@ Partial Public Class Frm_MVF
                                                 ' Returns to the workbook that was active at the
                                                 ' start (Cp) to delete the sheets listed in
                                                 ' AryClassifyDel. DisplayAlerts is False, so Excel
-                                                ' does not ask to confirm each delete. Errors here,
-                                                ' as in the copy block above, are swallowed and the
-                                                ' run goes on.
+                                                ' does not ask to confirm each delete. Errors here
+                                                ' are swallowed and the run goes on.
                                                 Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
                                                 For edl As Integer = 0 To AryClassifyDel.Count - 1
                                                     Dim temp_label As String = Nothing
@@ -382,7 +381,7 @@ NextRecord:             gReMinVal = "Low"
 
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(MyFilePath + "" + NewFileName, XlFileFormat.xlOpenXMLWorkbook, , , , False)
                                             End If
-                                        Catch ex As Exception : End Try
+                                        Catch ex As Exception : MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : EndProgressBar() : Exit Sub : End Try
 
 
                                         Try
@@ -447,7 +446,7 @@ NextWorkSheet:          EndProgressBar()
 
                     Dim strwbname As String = eLambda_WorkbookNames(jq).ToString
 
-                    Try : Globals.ThisAddIn.Application.Windows(strwbname & "").Activate() : Catch ex As Exception : End Try
+                    Try : Globals.ThisAddIn.Application.Windows(strwbname & "").Activate() : Catch ex As Exception : Continue For : End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim newsheetnames As New ArrayList
 
@@ -517,7 +516,7 @@ NextWorkSheet:          EndProgressBar()
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(MyFilePath + "" + NewFileName, XlFileFormat.xlOpenXMLWorkbook, , , , False)
                                             End If
 
-                                        Catch ex As Exception : End Try
+                                        Catch ex As Exception : MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : EndProgressBar() : Exit Sub : End Try
 
 
                                         Try
@@ -552,6 +551,10 @@ NextWorkSheet:          EndProgressBar()
                             ElseIf Rb_Descending.Checked = True Then
                                 cDs.Tables(0).DefaultView.Sort = "MVF % Desc"
                             End If
+                            If Rb_ExcelSheet.Checked = False And cDs.Tables(0).Rows.Count <> 0 Then
+                                FileName = If(gReMinVal = "Low", "2ndMVF", "1stMVF")
+                                Load_to_Excel_Sheet()
+                            End If
 
                         End With
 
@@ -573,6 +576,9 @@ NextWorkSheet1:         EndProgressBar()
             Me.Close()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
 
         Me.Close()
