@@ -36,11 +36,15 @@ Public Class Frm_MailTemplateThroughWord
     Private Sub Btn_Send_Click(sender As Object, e As EventArgs) Handles Btn_Send.Click
         Mailing_Name = Trim(Txt_MailName.Text)
         Mailing_Subject = Trim(Txt_Subject.Text)
-        ' The signature needs at least one comma, and any text after a second comma is dropped.
+        ' A signature without a comma is used as typed, and any text after a second comma is dropped.
         ' The default "Regards,…" becomes "Regards,<br />" followed by the two line breaks and the
         ' closing line.
         Dim dd() As String = Txt_Signature.Text.Split({","c})
-        Mailing_Signature = dd(0) & ",<br />" & dd(1)
+        If dd.Length > 1 Then
+            Mailing_Signature = dd(0) & ",<br />" & dd(1)
+        Else
+            Mailing_Signature = dd(0)
+        End If
 
         ' Any path containing ".doc", including ".docx", leaves the line list empty. Any other
         ' path is read as text, one entry per line.
@@ -48,6 +52,10 @@ Public Class Frm_MailTemplateThroughWord
             Mailing_SelectdeFileContent.Clear()
         Else
             Mailing_SelectdeFileContent.Clear()
+            If Not System.IO.File.Exists(Txt_SelectedFile2Send.Text) Then
+                MessageBox.Show("Please select an existing file to send.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
+            End If
             Dim lines() As String = System.IO.File.ReadAllLines(Txt_SelectedFile2Send.Text)
             Dim agg_para As String = ""
             For Each line As String In lines
@@ -64,8 +72,9 @@ Public Class Frm_MailTemplateThroughWord
     End Sub
 
     Private Sub Btn_ViewAllAttachements_Click(sender As Object, e As EventArgs) Handles Btn_ViewAllAttachements.Click
-        Dim xform As New Frm_ViewAllAttachments
-        xform.ShowDialog()
+        Using xform As New Frm_ViewAllAttachments
+            xform.ShowDialog()
+        End Using
 
     End Sub
 End Class
