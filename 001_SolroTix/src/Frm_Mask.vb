@@ -31,8 +31,7 @@ Public Class Frm_Mask
             End If
 
             ' The combo follows gCFOrderFields when that list holds every field, otherwise
-            ' gCFAllFields. The checks later use the combo index and gCFOrderFields positions as
-            ' column numbers.
+            ' gCFAllFields. The checks later use gCFOrderFields positions as column numbers.
             If gCFAllFields.Count = gCFOrderFields.Count Then
                 For i = 0 To gCFOrderFields.Count - 1
                     CBOMask.Items.Add(gCFOrderFields(i))
@@ -63,9 +62,8 @@ Public Class Frm_Mask
                     Dim date1 As Date
                     ' Date columns are turned into their serial day number, rounded, so the mask
                     ' is built from digits. For example, a serial of 45000.6 becomes 45001 and
-                    ' gives "NNNNN". This branch reads column SelectedIndex + 1, so it relies on
-                    ' the combo listing fields in sheet column order.
-                    date1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(2, CBOMask.SelectedIndex + 1).Value
+                    ' gives "NNNNN". The column comes from the field's position in gCFOrderFields.
+                    date1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(2, gCFOrderFields.IndexOf(CBOMask.SelectedItem.ToString) + 1).Value
                     Dim dateConvrt As Integer = Math.Round(date1.ToOADate)
                     Data = dateConvrt
                 Else
@@ -224,7 +222,7 @@ Public Class Frm_Mask
                                         Dim Field_Data As String = Nothing
                                         If gCFDate.Contains(CBOMask.SelectedItem.ToString) Then
                                             Dim Date1 As Date
-                                            Date1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, CBOMask.SelectedIndex + 1).Value
+                                            Date1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, yR + 1).Value
                                             Dim ODate As Integer = Math.Round(Date1.ToOADate)
                                             Field_Data = ODate
 
@@ -232,7 +230,7 @@ Public Class Frm_Mask
                                             ' Values come through text conversion, so in a number
                                             ' such as 12.5 the decimal separator counts as S,
                                             ' giving "NNSN".
-                                            Field_Data = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, CBOMask.SelectedIndex + 1).Value
+                                            Field_Data = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, yR + 1).Value
                                         End If
 
                                         Dim char1() As Char = Field_Data
@@ -309,6 +307,7 @@ Public Class Frm_Mask
                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(sheetname).activate()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Exit Try
                     Else
 
                     End If
@@ -339,7 +338,7 @@ Public Class Frm_Mask
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                             End If
                         Else
@@ -465,15 +464,15 @@ Public Class Frm_Mask
         End If
         Globals.ThisAddIn.Application.ScreenUpdating = False
         StartPrB()
-        ' Each listed workbook is activated by window caption. If that fails, the error is ignored
-        ' and the steps below act on whichever workbook is active.
+        ' Each listed workbook is activated by window caption. If that fails, the workbook is
+        ' skipped.
         For x = 0 To eLambda_WorkbookNames.Count - 1
             Dim Worbook_Title As String = eLambda_WorkbookNames(x).ToString
 
             Try
                 Globals.ThisAddIn.Application.Windows(Worbook_Title & "").Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -495,10 +494,11 @@ Public Class Frm_Mask
 
                     WINCER_PF.processThread.Show("Loading " & """" & x_eLambda_WorksheetNames & """" & " Results...Please Wait")
                     tabname = x_eLambda_WorksheetNames & "$"
+                    sheetname = x_eLambda_WorksheetNames
 
                     Try
                         If Svr_sCAAT_Active = False Then
-                            Dim SheetLength As Object = Globals.ThisAddIn.Application.ActiveSheet.name
+                            Dim SheetLength As Object = x_eLambda_WorksheetNames
                             objExcel.ActiveWorkbook.Sheets(SheetLength).Copy(after:=objExcel.ActiveWorkbook.Sheets(SheetLength))
                             Globals.ThisAddIn.Application.DisplayAlerts = False
                             Dim sheetTobechanged As String = ListOfSheetNames(SheetLength & "_OutOfMask")
@@ -561,12 +561,12 @@ Public Class Frm_Mask
                                                     Dim Field_Data As String = Nothing
                                                     If gCFDate.Contains(CBOMask.SelectedItem.ToString) Then
                                                         Dim Date1 As Date
-                                                        Date1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, CBOMask.SelectedIndex + 1).Value
+                                                        Date1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, yR + 1).Value
                                                         Dim ODate As Integer = Math.Round(Date1.ToOADate)
                                                         Field_Data = ODate
 
                                                     Else
-                                                        Field_Data = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, CBOMask.SelectedIndex + 1).Value
+                                                        Field_Data = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, yR + 1).Value
                                                     End If
 
                                                     Dim char1() As Char = Field_Data
@@ -629,6 +629,7 @@ Public Class Frm_Mask
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(sheetname).activate()
                                     Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Exit Try
                                 Else
 
                                 End If
