@@ -65,7 +65,9 @@ Public Class Frm_MergeUnMergeCells
 
                 ' Maps the list text to its character, and "Others" takes the typed text. The
                 ' result is written back into Txt_BasedOn, which every later step reads.
-                If Cbo_EntireAddDelimiters.SelectedItem.ToString = "Semi colon(;)" Then
+                If Cbo_EntireAddDelimiters.SelectedItem Is Nothing Then
+                    delimiter = ""
+                ElseIf Cbo_EntireAddDelimiters.SelectedItem.ToString = "Semi colon(;)" Then
                     delimiter = ";"
                 ElseIf Cbo_EntireAddDelimiters.SelectedItem.ToString = "Colon(:)" Then
                     delimiter = ":"
@@ -92,7 +94,9 @@ Public Class Frm_MergeUnMergeCells
             End If
         ElseIf Rb_SelectedFields.Checked = True Then
             If Chk_AddDelimiter.Checked = True Then
-                If Cbo_AddDelimiters.SelectedItem.ToString = "Semi colon(;)" Then
+                If Cbo_AddDelimiters.SelectedItem Is Nothing Then
+                    delimiter = ""
+                ElseIf Cbo_AddDelimiters.SelectedItem.ToString = "Semi colon(;)" Then
                     delimiter = ";"
                 ElseIf Cbo_AddDelimiters.SelectedItem.ToString = "Colon(:)" Then
                     delimiter = ":"
@@ -133,6 +137,8 @@ Public Class Frm_MergeUnMergeCells
                     ' Because of Trim, a delimiter made only of spaces counts as empty here.
                     If Trim(Txt_BasedOn.Text) = "" Then
                         GlobalVariable1.EndProgressBar()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         MessageBox.Show("Please enter merge/unmerge based on delimiter.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
@@ -160,11 +166,11 @@ Public Class Frm_MergeUnMergeCells
                             z = GlobalVariable1.gCFOrderFields.Count - a
                             Try
                                 ' Builds the CONCATENATE arguments for one column: the cell in the
-                                ' formula's own row (row 2) and the next Rows cells below it, each
-                                ' followed by the delimiter padded with spaces. With Rows = 3 the
-                                ' references cover rows 2 to 5.
+                                ' formula's own row (row 2) and the cells below it down to row Rows,
+                                ' each followed by the delimiter padded with spaces. With Rows = 5
+                                ' the references cover rows 2 to 5.
                                 getcellAddCol = "RC[-" & z & "],"" " & Trim(Txt_BasedOn.Text) & " "","
-                                For incre = 1 To Rows
+                                For incre = 1 To Rows - 2
                                     getcellAddCol = getcellAddCol & "R[" & incre & "]C[-" & z & "],"" " & Trim(Txt_BasedOn.Text) & " "","
                                 Next
                                 ' Strips the trailing delimiter argument so the list ends on the
@@ -208,8 +214,8 @@ Public Class Frm_MergeUnMergeCells
                             Globals.ThisAddIn.Application.CutCopyMode = False
                             Dim ColumnLetter As String = Nothing
                             Try
-                                ' Only field positions 0 to 25 map to columns A to Z. For later
-                                ' positions ColumnLetter stays Nothing.
+                                ' Field positions 0 to 25 map to columns A to Z. Later positions
+                                ' take the letters from the cell address.
                                 If a = 0 Then
                                     ColumnLetter = "A"
                                 ElseIf a = 1 Then
@@ -262,6 +268,8 @@ Public Class Frm_MergeUnMergeCells
                                     ColumnLetter = "Y"
                                 ElseIf a = 25 Then
                                     ColumnLetter = "Z"
+                                Else
+                                    ColumnLetter = Split(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, a + 1).Address, "$")(1)
                                 End If
 
                             Catch ex As Exception
@@ -393,6 +401,8 @@ Public Class Frm_MergeUnMergeCells
                 ElseIf Rb_SelectedFields.Checked = True Then      ' if selected Selecfields option
                     If Chk_SelectFlds.CheckedItems.Count = 0 Then
                         GlobalVariable1.EndProgressBar()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         MessageBox.Show("Please select atleast one field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
@@ -400,6 +410,8 @@ Public Class Frm_MergeUnMergeCells
                     ' The same trimmed check applies to the selected-fields delimiter.
                     If Trim(Txt_Delimiters.Text) = "" Then
                         GlobalVariable1.EndProgressBar()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         MessageBox.Show("Please enter merge based on delimiter.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
@@ -431,7 +443,7 @@ Public Class Frm_MergeUnMergeCells
                         Dim columnAddress As String
                         Try
                             getcellAddCol = "RC[-" & z & "],"" " & Trim(Txt_Delimiters.Text) & " "","
-                            For incre As Integer = 1 To Rows
+                            For incre As Integer = 1 To Rows - 2
                                 getcellAddCol = getcellAddCol & "R[" & incre & "]C[-" & z & "],"" " & Trim(Txt_Delimiters.Text) & " "","
                             Next
                             getcellAddCol = getcellAddCol.TrimEnd(",")
@@ -537,6 +549,8 @@ Public Class Frm_MergeUnMergeCells
                                 ColumnLetter = "Y"
                             ElseIf a = 25 Then
                                 ColumnLetter = "Z"
+                            Else
+                                ColumnLetter = Split(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, a + 1).Address, "$")(1)
                             End If
 
                         Catch ex As Exception
@@ -569,6 +583,8 @@ nextField:
                 If Rb_EntireWorksheet.Checked = True Then
                     If Trim(Txt_BasedOn.Text) = "" Then
                         GlobalVariable1.EndProgressBar()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         MessageBox.Show("Please enter merge/unmerge based on text", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
@@ -653,6 +669,8 @@ nextField:
                 ElseIf Rb_SelectedFields.Checked = True Then
                     If Chk_SelectFlds.CheckedItems.Count = 0 Then
                         GlobalVariable1.EndProgressBar()
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
                         MessageBox.Show("Please select atleast one field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
                     Else
@@ -786,6 +804,7 @@ nextField:
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         GlobalVariable1.EndProgressBar()
         ' Close runs before DisplayAlerts and ScreenUpdating are switched back on.
