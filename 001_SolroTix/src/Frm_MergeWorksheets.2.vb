@@ -62,11 +62,13 @@ Partial Public Class Frm_MergeWorksheets
             Dim i As Integer
             For i = 0 To (Me.lstAvlSheets.Items.Count - 1)
                 If Me.lstAvlSheets.GetItemChecked(i) Then
-                    SelectedSheets.Add(Me.lstAvlSheets.Items(i).ToString) 'storing selected items to the array
+                    SelectedSheets.Add(GlobalVariable1.AvailableSheets.Item(i).ToString) 'storing selected items to the array
                 End If
             Next i
             If SelectedSheets.Count = 0 Then
                 GlobalVariable1.EndProgressBar()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
                 MessageBox.Show("Please select at least one worksheet to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' Leaving here skips Close, so the dialog stays open for another choice.
                 Exit Sub
@@ -74,7 +76,9 @@ Partial Public Class Frm_MergeWorksheets
             Try
                 Dim NewFolderName, NewFilename As String
 
-                NewFolderName = Globals.ThisAddIn.Application.ActiveWorkbook.Path & "\"
+                NewFolderName = Globals.ThisAddIn.Application.ActiveWorkbook.Path
+                If NewFolderName = "" Then NewFolderName = Globals.ThisAddIn.Application.DefaultFilePath
+                NewFolderName = NewFolderName & "\"
 
                 ' Parts are not zero-padded, so day 5, month 3, hour 9, minute 7 and second 3 give
                 ' "eCAAT_MergeSh_5_3_<year>_9_7_3.xlsx".
@@ -90,7 +94,8 @@ Partial Public Class Frm_MergeWorksheets
                 ' again.
                 Globals.ThisAddIn.Application.Workbooks.Item(GlobalVariable1.WBName).Activate()
                 GlobalVariable1.EndProgressBar()
-                ' After 10000 ms tmTick sends one Enter keystroke to whatever window has focus.
+                ' After 10000 ms tmTick sends one Enter keystroke to whatever window has focus, unless
+                ' the run has ended first and stopped the timer.
                 tm.Interval = 10000
                 AddHandler tm.Tick, AddressOf Me.tmTick
                 tm.Start()
@@ -109,7 +114,7 @@ Partial Public Class Frm_MergeWorksheets
 
                     Globals.ThisAddIn.Application.Workbooks.Item(NewFilename).Activate()
                     ' The added sheet becomes the active sheet, so ActiveSheet below refers to it.
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count))
 
                     Try
                         ' If Excel rejects the name, for example because it matches an existing
@@ -160,6 +165,8 @@ Partial Public Class Frm_MergeWorksheets
             Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
         ' The form closes after both success and error.
+        tm.Stop()
+        RemoveHandler tm.Tick, AddressOf Me.tmTick
         GlobalVariable1.EndProgressBar()
         Close()
     End Sub

@@ -151,6 +151,8 @@ Namespace Microsoft.Office.Interop.Excel
             End Get
         End Property
         Public Property AltStartupPath As String = ""
+        ''' <summary>The folder that Excel offers for new files: the user's documents.</summary>
+        Public Property DefaultFilePath As String = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
         Public ReadOnly Property HinstancePtr As Object
             Get
                 Return Process.GetCurrentProcess().Handle
