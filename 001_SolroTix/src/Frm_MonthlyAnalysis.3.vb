@@ -55,17 +55,22 @@ Partial Public Class Frm_MonthlyAnalysis
                 End If
 
                 con.Open()
-                Dim cmd As New OleDbCommand(str, con)
-                cmd.CommandType = CommandType.Text
-                Dim dtr As OleDbDataReader
-                dtr = cmd.ExecuteReader
-                Do While dtr.Read()
-                    mindate = dtr(0)
-                    maxdate = dtr(1)
-                Loop
-                dtr.Close()
-                cmd.Cancel()
-                con.Close()
+                Dim dtr As OleDbDataReader = Nothing
+                Try
+                    Dim cmd As New OleDbCommand(str, con)
+                    cmd.CommandType = CommandType.Text
+                    dtr = cmd.ExecuteReader
+                    Do While dtr.Read()
+                        mindate = dtr(0)
+                        maxdate = dtr(1)
+                    Loop
+                    dtr.Close()
+                    cmd.Cancel()
+                    con.Close()
+                Finally
+                    If dtr IsNot Nothing Then dtr.Close()
+                    con.Close()
+                End Try
 
             End If
         Catch ex As Exception
