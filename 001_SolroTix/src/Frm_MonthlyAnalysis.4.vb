@@ -15,7 +15,7 @@ Partial Public Class Frm_MonthlyAnalysis
 
         Dim cnt As Int16
         Dim WBName As String
-        ' Alerts and screen updating are switched back on only at the Result_Form_Show label.
+        ' Alerts and screen updating are switched back on at the Result_Form_Show label and before each early exit.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         ' The choice is stored as the text "True" or "False", not as a Boolean.
@@ -32,22 +32,24 @@ Partial Public Class Frm_MonthlyAnalysis
                 If ExcelSheetLoc_WBLocation = Nothing Then
 
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
 
                 End If
                 If ExcelSheetLoc_WBName = Nothing Then
 
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
 
                 End If
             End If
 
         End If
-        ' The progress bar starts before the field checks, so exits after this point return with
-        ' it still running.
+        ' The progress bar starts before the field checks, so exits after this point end it
+        ' first.
         Call StartProgressBar()
         Try
             ' With nothing selected, SelectedItem is Nothing and ToString throws. The empty Catch
@@ -56,6 +58,9 @@ Partial Public Class Frm_MonthlyAnalysis
                 MessageBox.Show("Please select fields to Perform Numeric Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                Call EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -89,6 +94,9 @@ Partial Public Class Frm_MonthlyAnalysis
                 ' Keeps the dialog open so the user can correct the selection.
                 Me.DialogResult = System.Windows.Forms.DialogResult.None
                 Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                Call EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
             gReFirstFld = "[" & cboMISDate.SelectedItem & "]"
@@ -108,6 +116,7 @@ Partial Public Class Frm_MonthlyAnalysis
                     Dim Countofsc_No As String = Nothing
                     Dim TotalRecords As String = Nothing
                     If Svr_sCAAT_Active = False Then
+                        Dim oconn25 As OleDbConnection = Nothing
                         Try
                             ' gReActualcond holds the condition and range built above, so the
                             ' sum and row count cover the filtered rows. Both values
@@ -116,7 +125,6 @@ Partial Public Class Frm_MonthlyAnalysis
                             ' entry.
                             Dim cmd25 As String = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname + "] " & gReActualcond & ""
 
-                            Dim oconn25 As OleDbConnection
                             If gREeCAATDemo = True Then
                                 ' In demo mode the totals come from a fixed Access file. Otherwise
                                 ' they come from workbook s, with HDR=YES taking the first row as
@@ -128,15 +136,18 @@ Partial Public Class Frm_MonthlyAnalysis
                             oconn25.Open()
                             Dim ocmd25 As New OleDb.OleDbCommand(cmd25, oconn25)
                             ocmd25.CommandType = CommandType.Text
-                            Dim odr22 As OleDbDataReader = ocmd25.ExecuteReader
-                            While odr22.Read()
-                                Countofsc_No = odr22(0)
-                                TotalRecords = odr22(1)
+                            Using odr22 As OleDbDataReader = ocmd25.ExecuteReader
+                                While odr22.Read()
+                                    TotalRecords = odr22(1)
+                                    Countofsc_No = odr22(0)
 
-                            End While
-                            odr22.Close()
+                                End While
+                            End Using
                         Catch ex As Exception
-
+                            Countofsc_No = If(Countofsc_No, "Null")
+                            TotalRecords = If(TotalRecords, "Null")
+                        Finally
+                            If oconn25 IsNot Nothing Then oconn25.Dispose()
                         End Try
                     End If
 
@@ -176,8 +187,8 @@ Partial Public Class Frm_MonthlyAnalysis
             ' Substring(0, -1) throws, which the outer Catch reports as an error.
             gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
             ' Stays empty when Svr_sCAAT_Active is True or no statistic box is ticked. In that
-            ' case this line throws, and the outer Catch ends the run.
-            gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
+            ' case there is no trailing comma to drop and it is left empty.
+            If gRePeriodType.Length > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
             gReRngFrom = txtFrom.Text
             gReRngTo = txtTo.Text
             gReCondtoDisp = Trim(txtCondition.Text)
@@ -192,6 +203,9 @@ Partial Public Class Frm_MonthlyAnalysis
 
                             MessageBox.Show("Cannot Group By Field " & cboMISDate.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
+                            Call EndProgressBar()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
                     End If
@@ -334,6 +348,7 @@ Partial Public Class Frm_MonthlyAnalysis
 
                         If Result_Form = "ResultForm" Then
                             frmResult.ShowDialog()
+                            frmResult.Dispose()
                             ' Jumps past both loops. With the result form, only the first matching
                             ' sheet of the first workbook is processed.
                             GoTo Result_Form_Show
@@ -451,13 +466,14 @@ Partial Public Class Frm_MonthlyAnalysis
                                     Next
 
                                     ' Assumes the saved workbook is known by Name. If that fails,
-                                    ' the Catch skips it silently.
+                                    ' the Catch reports the error.
                                     Globals.ThisAddIn.Application.Workbooks(Name).Activate()
 
                                 End If
                             Catch ex As Exception
-
+                                MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
+                            frmResult.Dispose()
                         End If
 Worksheet_DoesntExist:
                         Call EndProgressBar()
@@ -478,7 +494,8 @@ Worksheet_DoesntExist:
             Call EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End Try
 Result_Form_Show:
