@@ -40,10 +40,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
             ' silently.
             SelFldfrmDis = SelFldfrmDis.TrimEnd(",")
             ' Cell 0 holds the group value and cell 1 the period value. The row comes from
-            ' CurrentCell, not from e.RowIndex.
-            CelValue = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(0).Value
+            ' e.RowIndex, which the first line of this handler has checked.
+            CelValue = DataGridView5.Rows(e.RowIndex).Cells(0).Value
             CelValue1 = Nothing
-            CelValue1 = DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value
+            CelValue1 = DataGridView5.Rows(e.RowIndex).Cells(1).Value
             ' Under string comparison Nothing equals "", so an empty grouping field also shows the
             ' message instead of building a query.
             If gReGroupBy = Nothing Then
