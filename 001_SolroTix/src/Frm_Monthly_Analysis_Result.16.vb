@@ -29,8 +29,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
         ' to Chart2 through Chart13, and Statistics maps to Chart14. Any other tab text matches no
         ' branch and nothing is changed.
         If Cbo_LoadTab.SelectedItem.ToString() = "All" Then
-            ' The Catch below is empty, so any exception in this block is dropped without notice
-            ' and the steps after the failing line are skipped. The chart can then be left half
+            ' The Catch below shows any exception in this block in a message box, and the steps
+            ' after the failing line are skipped. The chart can then be left half
             ' updated, for example bound to new fields but not sorted. Each chart must hold a
             ' series named "Series1" for these lines to run.
             Try
@@ -131,8 +131,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' smallest first. For example, Y values 40, 5 and 12 end up drawn as 5, 12, 40.
                 Me.Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Jan" Then
@@ -217,8 +217,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart2.Series("Series1").IsXValueIndexed = True
                 Me.Chart2.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
 
@@ -303,7 +303,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart3.Series("Series1").IsXValueIndexed = True
                 Me.Chart3.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Mar" Then
@@ -387,8 +388,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart4.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart4.Series("Series1").IsXValueIndexed = True
                 Me.Chart4.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
 
@@ -475,7 +476,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart5.Series("Series1").IsXValueIndexed = True
                 Me.Chart5.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "May" Then
@@ -559,8 +561,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart6.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart6.Series("Series1").IsXValueIndexed = True
                 Me.Chart6.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Jun" Then
@@ -645,8 +647,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart7.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart7.Series("Series1").IsXValueIndexed = True
                 Me.Chart7.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Jul" Then
@@ -729,8 +731,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart8.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart8.Series("Series1").IsXValueIndexed = True
                 Me.Chart8.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Aug" Then
@@ -814,8 +816,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart9.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart9.Series("Series1").IsXValueIndexed = True
                 Me.Chart9.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Sep" Then
@@ -900,8 +902,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart10.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart10.Series("Series1").IsXValueIndexed = True
                 Me.Chart10.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Oct" Then
@@ -987,8 +989,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart11.Series("Series1").IsXValueIndexed = True
                 Me.Chart11.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Nov" Then
@@ -1071,8 +1073,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart12.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart12.Series("Series1").IsXValueIndexed = True
                 Me.Chart12.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Dec" Then
@@ -1157,8 +1159,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart13.Series("Series1").IsXValueIndexed = True
                 Me.Chart13.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
@@ -1243,8 +1245,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Me.Chart14.Series("Series1").IsVisibleInLegend = CBool("true")
                 Me.Chart14.Series("Series1").IsXValueIndexed = True
                 Me.Chart14.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
-            Catch
-
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
