@@ -19,8 +19,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
         ' started.
         If Cbo_LoadTab.SelectedItem.ToString = "All" Then
             ' The Try spans the axis check, the binding, the legend flag and the sort. An
-            ' exception in any of them ends this branch early, but the code after End If still
-            ' runs and both timers start.
+            ' exception in any of them is shown in a message and ends the handler, so neither
+            ' timer is started.
             Try
                 ' The two items are compared by their text, not by reference, and case is ignored
                 ' under Option Compare Text, so "Amount" against "AMOUNT" counts as the same
@@ -117,7 +117,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
 
@@ -202,7 +203,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Feb" Then
@@ -284,7 +286,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Mar" Then
@@ -365,7 +368,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Apr" Then
@@ -373,7 +377,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             ' ElseIf evaluates it afresh.
             Try
                 ' An empty selection in either axis box throws inside this Try, so Chart5 keeps
-                ' its old members and the timers still start.
+                ' its old members and the timers are not started.
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
@@ -446,7 +450,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "May" Then
@@ -525,7 +530,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Jun" Then
@@ -602,7 +608,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Jul" Then
@@ -679,7 +686,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Aug" Then
@@ -756,7 +764,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Sep" Then
@@ -834,7 +843,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Oct" Then
@@ -912,7 +922,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Nov" Then
@@ -989,7 +1000,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart12.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Dec" Then
@@ -1066,7 +1078,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart13.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
@@ -1144,15 +1157,17 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     Chart14.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
 
         End If
 
-        ' Reached after any branch finishes or throws, and also when the tab text matched no
-        ' branch. It is skipped only by an identical-axes Exit Sub or by an exception from reading
-        ' Cbo_LoadTab. Starting a Windows Forms timer that is already running leaves it running.
+        ' Reached after any branch finishes, and also when the tab text matched no branch. It is
+        ' skipped by an identical-axes Exit Sub, by an exception caught in a branch, or by an
+        ' exception from reading Cbo_LoadTab. Starting a Windows Forms timer that is already
+        ' running leaves it running.
         Timer1.Start()
         ' Started right after Timer1 on the same UI thread, so no Tick handler can run between the
         ' two calls.
