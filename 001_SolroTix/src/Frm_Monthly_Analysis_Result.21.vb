@@ -365,7 +365,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
     ''' <summary>
     ''' Runs the export, the Charts dialog and the save in that order. Any exception from any step
-    ''' is caught and dropped without a message. A failure in an earlier step skips the steps after
+    ''' is caught and shown to the user in a message. A failure in an earlier step skips the steps after
     ''' it, including the save.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_Excel_Chart.Click
@@ -382,11 +382,13 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Try
                 ' This saves whichever workbook is active in the host Excel application when the
                 ' dialog closes. The inner Try keeps a save failure, such as having no active
-                ' workbook, from reaching the outer handler. It is ignored there as well.
+                ' workbook, from reaching the outer handler. It is shown to the user here instead.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show("The results could not be exported: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
