@@ -11,6 +11,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
     Private Sub Load_to_Excel_Sheet()
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         If Ds.Tables(0).Rows.Count <> 0 Then
             DataGridView13.DataSource = Ds.Tables(0)
@@ -56,7 +57,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             Try
 
 
-                                Dim ds_Fig As String = CDec(myString)
+                                Dim ds_Fig As Decimal = CDec(myString)
                                 ' The value written back into the grid is what the clipboard paste
                                 ' below copies.
                                 DataGridView13.Rows(i).Cells(j).Value = String.Format("{0:n}", ds_Fig)
@@ -181,8 +182,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Me.Close()
         Me.Cursor = Cursors.Default
+        Finally
         Globals.ThisAddIn.Application.ScreenUpdating = True
         Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
 
     End Sub
 
