@@ -31,6 +31,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 End If
             End If
             my_conn.Open()
+            Try
 
             ' This holds the cmd value 
             Dim cmd As New System.Data.OleDb.OleDbCommand
@@ -43,11 +44,13 @@ Partial Public Class Frm_Monthly_Analysis_Result
             SDA_d.Fill(DS)
 
             cmd.Cancel()
-            my_conn.Close()
+            Finally
+                my_conn.Close()
+            End Try
 
             MyDataGridView1.DataSource = DS.Tables(0)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
