@@ -98,7 +98,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 ' text follows the current culture. A dotted value that is not a
                                 ' number throws and is written unchanged by the catch.
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     ' This overwrites the grid cell itself, so exporting changes
                                     ' what the grid shows. It also changes the text the clipboard
                                     ' copy picks up further down.
@@ -268,7 +268,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView2.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView2.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView2.Rows(j).Cells(i).Value
                                 Else
@@ -393,7 +393,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView3.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView3.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView3.Rows(j).Cells(i).Value
                                 Else
@@ -519,7 +519,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView4.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView4.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView4.Rows(j).Cells(i).Value
                                 Else
@@ -645,7 +645,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView5.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView5.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView5.Rows(j).Cells(i).Value
                                 Else
@@ -771,7 +771,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView6.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView6.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView6.Rows(j).Cells(i).Value
                                 Else
@@ -897,7 +897,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView7.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView7.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView7.Rows(j).Cells(i).Value
                                 Else
@@ -1023,7 +1023,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView8.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView8.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView8.Rows(j).Cells(i).Value
                                 Else
@@ -1157,7 +1157,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 Str = DataGridView9.Rows(j).Cells(i).Value.ToString()
                                 Str = Str.Replace(vbCr, "")
                                 If Str.Contains(".") Then
-                                    Dim res As String = CType(Str, Decimal)
+                                    Dim res As Decimal = CType(Str, Decimal)
                                     DataGridView9.Rows(j).Cells(i).Value = String.Format("{0:n}", res)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView9.Rows(j).Cells(i).Value
                                 Else
