@@ -59,11 +59,11 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Count3 = Regex.Replace(Count3, "[^\d]", " ")
             Count3 = Count3.Trim()
 
-            Count5 = TabControl1.TabPages(3).Text
-            Count5 = Regex.Replace(Count5, "[^\d]", " ")
-            Count5 = Count5.Trim()
+            Count4 = TabControl1.TabPages(3).Text
+            Count4 = Regex.Replace(Count4, "[^\d]", " ")
+            Count4 = Count4.Trim()
 
-            Count5 = TabControl1.TabPages(5).Text
+            Count5 = TabControl1.TabPages(4).Text
             Count5 = Regex.Replace(Count5, "[^\d]", " ")
             Count5 = Count5.Trim()
 
@@ -87,15 +87,15 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Count10 = Regex.Replace(Count10, "[^\d]", " ")
             Count10 = Count10.Trim()
 
-            Count11 = TabControl1.TabPages(9).Text
+            Count11 = TabControl1.TabPages(10).Text
             Count11 = Regex.Replace(Count11, "[^\d]", " ")
             Count11 = Count11.Trim()
 
-            Count12 = TabControl1.TabPages(9).Text
+            Count12 = TabControl1.TabPages(11).Text
             Count12 = Regex.Replace(Count12, "[^\d]", " ")
             Count12 = Count12.Trim()
 
-            Count13 = TabControl1.TabPages(9).Text
+            Count13 = TabControl1.TabPages(12).Text
             Count13 = Regex.Replace(Count13, "[^\d]", " ")
             Count13 = Count13.Trim()
 
@@ -132,8 +132,12 @@ Partial Public Class Frm_Monthly_Analysis_Result
             End If
             recct = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            If Svr_sCAAT_Active = False Then
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
         End Try
-        ' Set on every call, whether or not the dialog opens.
+        ' Set whether or not the dialog opens.
         ResultFormName = "Pattern Analysis"
         If recct >= 1 Then
             Dim FrmObj As New FrmDrillDownResult
