@@ -30,7 +30,7 @@ Public Class Frm_NavSmallestHighest
     Private Sub chk_SelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chk_SelectAll.CheckedChanged
         If chk_SelectAll.Checked = True Then
             SelectAll(Chkl_NumericCols)
-        Else
+        ElseIf Chkl_NumericCols.CheckedItems.Count = Chkl_NumericCols.Items.Count Then
             UnSelectAll(Chkl_NumericCols)
         End If
     End Sub
@@ -97,7 +97,7 @@ Public Class Frm_NavSmallestHighest
                 SmallestValue = Globals.ThisAddIn.Application.WorksheetFunction.Min(Globals.ThisAddIn.Application.Selection).ToString
                 nh = Globals.ThisAddIn.Application.Selection.Rows.Count
                 nhA = Globals.ThisAddIn.Application.Selection.Columns.Count
-                For k As Object = 1 To UsedRowCount
+                For k As Object = 1 To nh
                     For k2 As Object = 1 To nhA
                         Try
                             ' Compares text forms, and Option Compare Text makes that comparison
@@ -122,6 +122,10 @@ Public Class Frm_NavSmallestHighest
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Me.Dispose()
         Catch ex As Exception
+            WINCER_PF.processThread.Close()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error)
         End Try
     End Sub
 
