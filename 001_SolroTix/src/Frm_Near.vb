@@ -15,7 +15,7 @@ Public Class Frm_Near
     ''' Holds the last computed difference, shared by the character and number checks.
     ''' Levenshtein_distance writes it as a side effect.
     ''' </summary>
-    Private res As Integer = Nothing
+    Private res As Double = Nothing
     ''' <summary>
     ''' Type name used in the "no column" and "only one column" messages.
     ''' </summary>
@@ -198,27 +198,28 @@ Public Class Frm_Near
                             Dim r As Integer
                             For r = 2 To ReEndCellIndex
                                 Try
+                                    Dim gap As Double = 0
                                     Try
                                         val1 = CStr(CDbl(Globals.ThisAddIn.Application.Cells(r, ReStartCellIndex).value))
                                         val2 = CStr(CDbl(Globals.ThisAddIn.Application.Cells(r, lastcol).value))
                                         ' val1 and val2 are strings here, so this order test
                                         ' compares text ("9" sorts after "10"). Math.Abs below
-                                        ' makes the sign of res irrelevant.
+                                        ' makes the sign of the gap irrelevant.
                                         If (val1 < val2) Then
-                                            ' res is an Integer, so the gap is rounded on
-                                            ' assignment: 10 and 12.6 give 2.6, which is stored as
-                                            ' 3.
-                                            res = (CDbl(val1) - CDbl(val2))
+                                            ' The gap is held as a Double, so it is not rounded:
+                                            ' 10 and 12.6 give 2.6.
+                                            gap = (CDbl(val1) - CDbl(val2))
                                         ElseIf (val1 > val2) Then
-                                            res = (CDbl(val2) - CDbl(val1))
+                                            gap = (CDbl(val2) - CDbl(val1))
                                         Else
-                                            res = 0
+                                            gap = 0
                                         End If
                                     Catch ek As Exception
+                                        Continue For
                                     End Try
                                     ' The bound is inclusive, so a gap of exactly Difference
                                     ' passes.
-                                    If Math.Abs(res) <= Convert.ToInt32(Nud_Interval.Value) Then
+                                    If Math.Abs(gap) <= Convert.ToInt32(Nud_Interval.Value) Then
                                         Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "True"
                                     Else
                                         Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "False"
@@ -247,7 +248,8 @@ Public Class Frm_Near
                                     res = 0
                                 End If
                             Catch el As Exception
-
+                                lb_Result.Visible = False
+                                Throw
                             End Try
                             lb_Result.Visible = True
                             If Math.Abs(res) <= Convert.ToInt32(Nud_Interval.Value) Then
@@ -296,24 +298,24 @@ Public Class Frm_Near
                                             ' Stores the time unit for the audit log copy made in
                                             ' the listing step.
                                             gReMaxVal = "Hour"
-                                            ' Hours is the hours part of the gap (0 to 23), not
-                                            ' the total: 1 day 2 hours gives 2. Minutes and
-                                            ' Seconds below work the same way, each from 0 to 59.
-                                            If ts.Hours <= Convert.ToInt32(Nud_Interval.Value) Then
+                                            ' TotalHours is the whole gap in hours: 1 day 2 hours
+                                            ' gives 26. TotalMinutes and TotalSeconds below work
+                                            ' the same way.
+                                            If ts.TotalHours <= Convert.ToInt32(Nud_Interval.Value) Then
                                                 Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "True"
                                             Else
                                                 Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "False"
                                             End If
                                         ElseIf rbtn_Minute.Checked Then
                                             gReMaxVal = "Minute"
-                                            If ts.Minutes <= Convert.ToInt32(Nud_Interval.Value) Then
+                                            If ts.TotalMinutes <= Convert.ToInt32(Nud_Interval.Value) Then
                                                 Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "True"
                                             Else
                                                 Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "False"
                                             End If
                                         ElseIf rbtn_Second.Checked Then
                                             gReMaxVal = "Second"
-                                            If ts.Seconds <= Convert.ToInt32(Nud_Interval.Value) Then
+                                            If ts.TotalSeconds <= Convert.ToInt32(Nud_Interval.Value) Then
                                                 Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "True"
                                             Else
                                                 Globals.ThisAddIn.Application.Cells(r, FirstEmptyCol).value = "False"
@@ -343,7 +345,8 @@ Public Class Frm_Near
                                     ts = k.Subtract(d)
                                 End If
                             Catch el As Exception
-
+                                lb_Result.Visible = False
+                                Throw
                             End Try
                             lb_Result.Visible = True
                             If rbtn_Date.Checked Then
@@ -354,19 +357,19 @@ Public Class Frm_Near
                                 End If
                             ElseIf rbtn_Time.Checked Then
                                 If rbtn_hour.Checked Then
-                                    If ts.Hours <= Convert.ToInt32(Nud_Interval.Value) Then
+                                    If ts.TotalHours <= Convert.ToInt32(Nud_Interval.Value) Then
                                         lb_Result.Text = "Result: True"
                                     Else
                                         lb_Result.Text = "Result: False"
                                     End If
                                 ElseIf rbtn_Minute.Checked Then
-                                    If ts.Minutes <= Convert.ToInt32(Nud_Interval.Value) Then
+                                    If ts.TotalMinutes <= Convert.ToInt32(Nud_Interval.Value) Then
                                         lb_Result.Text = "Result: True"
                                     Else
                                         lb_Result.Text = "Result: False"
                                     End If
                                 ElseIf rbtn_Second.Checked Then
-                                    If ts.Seconds <= Convert.ToInt32(Nud_Interval.Value) Then
+                                    If ts.TotalSeconds <= Convert.ToInt32(Nud_Interval.Value) Then
                                         lb_Result.Text = "Result: True"
                                     Else
                                         lb_Result.Text = "Result: False"
@@ -540,8 +543,8 @@ CheckDuplicates:
         Dim m As Integer = t.Length
 
         ' An empty side needs as many edits as the other side has characters.
-        If n = 0 Then Return m
-        If m = 0 Then Return n
+        If n = 0 Then res = m : Return m
+        If m = 0 Then res = n : Return n
 
         ' VB array bounds are inclusive, so this is (n+1) by (m+1). Row 0 and column 0 hold the
         ' cost of building a prefix from nothing.
@@ -801,6 +804,10 @@ CheckDuplicates:
                 lb_Result.Visible = False
                 Chk_Duplicates.Enabled = False
                 Chk_Duplicates_False.Enabled = False
+                If eCTemp <> "Yes" Then
+                    Chk_Duplicates.Checked = False
+                End If
+                Chk_Duplicates_False.Checked = False
             End If
         Catch ey As Exception
             MessageBox.Show("Cannot perform this operation as there are no " + store_val + " column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
