@@ -115,8 +115,8 @@ Partial Public Class Frm_NewDate
                 ValidateSelFld = SecTextChoose
                 '========================================================================
                 'code for First DateTimePicker
-                Dim SecFrom As String = dtp_PriFrom.Value.ToString
-                Dim SecTo As String = dtp_PriTo.Value.ToString
+                Dim SecFrom As String = dtp_PriFrom.Value.Date.ToString
+                Dim SecTo As String = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
 
                 ' The "$" suffix makes the sheet name an OLE DB table name. For example, sheet
                 ' Ledger is queried as [Ledger$].
@@ -158,7 +158,7 @@ Partial Public Class Frm_NewDate
                     Else
                         'DATE RANGE DETAILS
 
-                        gREQryStr = "SELECT Distinct Format([" & SecTextChoose & "],'dd-MMM-yyyy') as [" & SecTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & SecTextChoose & "] NOT BETWEEN Format('" & SecFrom & "','dd-MMM-yyyy') AND Format('" & SecTo & "','dd-MMM-yyyy')"
+                        gREQryStr = "SELECT Distinct Format([" & SecTextChoose & "],'dd-MMM-yyyy') as [" & SecTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & SecTextChoose & "] NOT BETWEEN CDate('" & SecFrom & "') AND CDate('" & SecTo & "')"
 
                         ' The connection opens the workbook by its file path with HDR=YES, so the
                         ' first row of the sheet supplies the column names used in brackets.
@@ -256,7 +256,8 @@ Partial Public Class Frm_NewDate
                                         ' call the form's ExportToExcel.
                                         Call Load_to_Excel_Sheet()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -303,17 +304,17 @@ Partial Public Class Frm_NewDate
 
                         If gReGroupBy = Nothing Then
 
-                            ' The query groups on the raw column but shows the formatted date.
-                            ' Cells on the same day with different times therefore form separate
-                            ' rows that display the same date, each with its own count. Dates
+                            ' The query groups on the formatted date that it shows.
+                            ' Cells on the same day with different times therefore fall into one
+                            ' row with one count. Dates
                             ' equal to either bound count as inside the period and are not listed.
-                            gREQryStr = "SELECT (Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [" & SecTextChoose & "], Count(Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [Count_" & SecTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & SecTextChoose & "] NOT BETWEEN CDate('" & SecFrom & "') AND CDate('" & SecTo & "') Group By [" & SecTextChoose & "]"
+                            gREQryStr = "SELECT (Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [" & SecTextChoose & "], Count(Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [Count_" & SecTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & SecTextChoose & "] NOT BETWEEN CDate('" & SecFrom & "') AND CDate('" & SecTo & "') Group By Format([" & SecTextChoose & "],'dd-MMM-yyyy')"
 
                         Else
 
                             ' Each chosen group field becomes an extra output column and splits
                             ' the counts, for example one row per date and Branch.
-                            gREQryStr = "SELECT  (Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [" & SecTextChoose & "]," + gReGroupBy + ", Count(Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [Count_" & SecTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & SecTextChoose & "] NOT BETWEEN CDate('" & SecFrom & "') AND CDate('" & SecTo & "') Group By [" & SecTextChoose & "]," + gReGroupBy + ""
+                            gREQryStr = "SELECT  (Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [" & SecTextChoose & "]," + gReGroupBy + ", Count(Format([" & SecTextChoose & "],'dd-MMM-yyyy')) as [Count_" & SecTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & SecTextChoose & "] NOT BETWEEN CDate('" & SecFrom & "') AND CDate('" & SecTo & "') Group By Format([" & SecTextChoose & "],'dd-MMM-yyyy')," + gReGroupBy + ""
 
                         End If
 
@@ -344,6 +345,7 @@ Partial Public Class Frm_NewDate
                 '----------------------------------------etc----------------------------------
             Catch ex As Exception
                 Call EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -378,8 +380,8 @@ Partial Public Class Frm_NewDate
                 ValidateSelFld = FirstTextChoose
                 '========================================================================
                 'code for First DateTimePicker
-                Dim FirstFrom As String = dtp_SecFrom.Value.ToString
-                Dim FirstTo As String = dtp_SecTo.Value.ToString
+                Dim FirstFrom As String = dtp_SecFrom.Value.Date.ToString
+                Dim FirstTo As String = dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
 
                 gReFirstFld = FirstFldname + "$"
                 GFName = "ValidateDate"
@@ -480,7 +482,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
 
                                 End If
@@ -523,11 +526,11 @@ Partial Public Class Frm_NewDate
 
                         If gReGroupBy = Nothing Then
 
-                            gREQryStr = "SELECT (Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [" & FirstTextChoose & "], Count(Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & FirstTextChoose & "] NOT BETWEEN CDate('" & FirstFrom & "') AND CDate('" & FirstTo & "') Group By [" & FirstTextChoose & "]"
+                            gREQryStr = "SELECT (Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [" & FirstTextChoose & "], Count(Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & FirstTextChoose & "] NOT BETWEEN CDate('" & FirstFrom & "') AND CDate('" & FirstTo & "') Group By Format([" & FirstTextChoose & "],'dd-MMM-yyyy')"
 
                         Else
 
-                            gREQryStr = "SELECT  (Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [" & FirstTextChoose & "]," + gReGroupBy + ", Count(Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & FirstTextChoose & "] NOT BETWEEN CDate('" & FirstFrom & "') AND CDate('" & FirstTo & "') Group By [" & FirstTextChoose & "]," + gReGroupBy + ""
+                            gREQryStr = "SELECT  (Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [" & FirstTextChoose & "]," + gReGroupBy + ", Count(Format([" & FirstTextChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstTextChoose & "] FROM [" & gReFirstFld & "] WHERE [" & FirstTextChoose & "] NOT BETWEEN CDate('" & FirstFrom & "') AND CDate('" & FirstTo & "') Group By Format([" & FirstTextChoose & "],'dd-MMM-yyyy')," + gReGroupBy + ""
 
                         End If
 
@@ -558,6 +561,7 @@ Partial Public Class Frm_NewDate
                 '----------------------------------------etc----------------------------------
             Catch ex As Exception
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -716,7 +720,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
 
                                 End If
@@ -763,15 +768,15 @@ Partial Public Class Frm_NewDate
                         If gReGroupBy = Nothing Then
 
                             ' This counts how many secondary rows hold each missing value.
-                            ' Grouping is on the raw m1 value, so the same day with different
-                            ' times gives separate rows.
-                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "],Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By m1.[" & FirstSecColChoose & "]"
+                            ' Grouping is on the formatted m1 day, so the same day with different
+                            ' times gives one row.
+                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "],Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')"
 
                         Else
 
                             ' gReGroupBy stays unprefixed. In this block it only decides whether
                             ' to group, and the query itself uses the m1 list.
-                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "]," + gReGroupByPriHavFields + ",Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By m1.[" & FirstSecColChoose & "]," + gReGroupByPriHavFields + ""
+                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "]," + gReGroupByPriHavFields + ",Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')," + gReGroupByPriHavFields + ""
 
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -806,6 +811,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
 
@@ -952,7 +958,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
 
                                 End If
@@ -996,11 +1003,11 @@ Partial Public Class Frm_NewDate
 
                         If gReGroupBy = Nothing Then
 
-                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "],Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By m1.[" & FirstSecColChoose & "]"
+                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "],Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')"
 
                         Else
 
-                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "]," + gReGroupByPriHavFields + ",Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By m1.[" & FirstSecColChoose & "]," + gReGroupByPriHavFields + ""
+                            gREQryStr = "SELECT Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy') as [" & FirstSecColChoose & "]," + gReGroupByPriHavFields + ",Count(Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')) as [Count_" & FirstSecColChoose & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & FirstSecColChoose & "] = m2.[" & SecFirstColChoose & "]) WHERE m2.[" & SecFirstColChoose & "] IS NULL Group By Format(m1.[" & FirstSecColChoose & "],'dd-MMM-yyyy')," + gReGroupByPriHavFields + ""
 
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -1030,6 +1037,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
 
             End Try
