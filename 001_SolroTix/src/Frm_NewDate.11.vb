@@ -41,9 +41,9 @@ Partial Public Class Frm_NewDate
         gRESelFld_ToDis.Clear()
         For i As Integer = 0 To lstSelFldsToDisplay.CheckedItems.Count - 1
             gRESelFld_ToDis.Add(lstSelFldsToDisplay.CheckedItems(i))
-            ' Names are joined without brackets; for example, Amount and Vendor give
-            ' "Amount,Vendor," and then "Amount,Vendor" after the trim.
-            FieldstoDisplay = FieldstoDisplay & lstSelFldsToDisplay.CheckedItems(i).ToString() & ","
+            ' Each name is bracketed; for example, Amount and Vendor give
+            ' "[Amount],[Vendor]," and then "[Amount],[Vendor]" after the trim.
+            FieldstoDisplay = FieldstoDisplay & "[" & lstSelFldsToDisplay.CheckedItems(i).ToString() & "],"
         Next
 
         ' With no display field ticked, the loop never runs and FieldstoDisplay is still Nothing.
@@ -74,11 +74,11 @@ Partial Public Class Frm_NewDate
                 ' period.
                 SelectCol = cb_SecDateCol.SelectedItem.ToString()
                 ValidateSelFld = SelectCol
-                ' DateTimePicker.Value keeps its time of day, and ToString uses the current
-                ' culture. The text is read back by CDate inside the query, so it must be in a
-                ' form CDate accepts.
-                dtpPriFrom = dtp_PriFrom.Value.ToString()
-                dtpPriTo = dtp_PriTo.Value.ToString()
+                ' The From day counts from midnight and the To day up to its last second, whatever
+                ' time of day the pickers hold. ToString uses the current culture; the text is read
+                ' back by CDate inside the query, so it must be in a form CDate accepts.
+                dtpPriFrom = dtp_PriFrom.Value.Date.ToString()
+                dtpPriTo = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString()
 
                 ' The trailing "$" is how the Excel OLE DB provider names a whole worksheet as a
                 ' table; for example, Sheet1 becomes [Sheet1$].
@@ -199,7 +199,7 @@ Partial Public Class Frm_NewDate
 
                                         ' If every drill query failed, DrillDataSet has no table.
                                         ' Tables(0) then throws, and the outer Catch ends this
-                                        ' branch with no export and no message.
+                                        ' branch with no export and shows a message.
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         ' From here on, cDs holds the detail rows instead of the
@@ -212,7 +212,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -254,17 +255,17 @@ Partial Public Class Frm_NewDate
 
                     Else
                         If gReGroupBy = Nothing Then
-                            ' Counts rows per date outside the period. Grouping is on the raw cell
-                            ' value, so entries on the same day with different times give separate
-                            ' rows that show the same date.
+                            ' Counts rows per date outside the period. Grouping is on the formatted
+                            ' day, so entries on the same day with different times give one row
+                            ' with one count.
                             gREQryStr = "SELECT Format([" & SelectCol & "],'dd-MMM-yyyy') as [" & SelectCol & "],Count(Format([" & SelectCol & "],'dd-MMM-yyyy')) as [Count_" & SelectCol & "] FROM [" & gReSecFld & "] WHERE [" & SelectCol &
-                            "] NOT BETWEEN CDate('" & dtpPriFrom & "') AND CDate('" & dtpPriTo & "') Group by [" & SelectCol & "]"
+                            "] NOT BETWEEN CDate('" & dtpPriFrom & "') AND CDate('" & dtpPriTo & "') Group by Format([" & SelectCol & "],'dd-MMM-yyyy')"
 
                         Else
                             ' In this form the count column has no alias, so its header is
                             ' whatever name the provider assigns.
                             gREQryStr = "SELECT  Format([" & SelectCol & "],'dd-MMM-yyyy') as [" & SelectCol & "]," & gReGroupBy & ",Count(Format([" & SelectCol & "],'dd-MMM-yyyy')) FROM [" & gReSecFld & "] WHERE [" & SelectCol &
-                            "] NOT BETWEEN CDate('" & dtpPriFrom & "') AND CDate('" & dtpPriTo & "') Group by [" & SelectCol & "]," & gReGroupBy & ""
+                            "] NOT BETWEEN CDate('" & dtpPriFrom & "') AND CDate('" & dtpPriTo & "') Group by Format([" & SelectCol & "],'dd-MMM-yyyy')," & gReGroupBy & ""
 
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -291,10 +292,10 @@ Partial Public Class Frm_NewDate
                     End If
                 End If
             Catch ex As Exception
-                ' Any error in this check only ends the progress bar. No message is shown, and the
+                ' Any error in this check ends the progress bar and is shown. The
                 ' following checks still run.
                 EndProgressBar()
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -321,16 +322,16 @@ Partial Public Class Frm_NewDate
                 ' secondary period.
                 SelectCol = cb_PriDateCol.SelectedItem.ToString()
                 ValidateSelFld = SelectCol
-                dtpSecFrom = dtp_SecFrom.Value.ToString()
-                dtpSecTo = dtp_SecTo.Value.ToString()
+                dtpSecFrom = dtp_SecFrom.Value.Date.ToString()
+                dtpSecTo = dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1).ToString()
 
                 gReFirstFld = TSTN & "$"
-                gReSecFld = SecSht & "$"
+                gReSecFld = TSTN & "$"
                 GFName = "ValidateDate"
                 gReIncrVal = "Beyond_Avl_In_Sec"
                 If rb_Details.Checked = True Then
                     DetailsOrSummary = "Details"
-                    gReSecFld = SelectCol
+                    gReRngFrom = SelectCol
                     gReMinVal = dtpSecFrom
                     gReMaxVal = dtpSecTo
                     gReintFld = TypeofValidation
@@ -417,7 +418,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -432,7 +434,7 @@ Partial Public Class Frm_NewDate
                 Else
                     DetailsOrSummary = "Summary"
 
-                    gReSecFld = SelectCol
+                    gReRngFrom = SelectCol
                     gReMinVal = dtpSecFrom
                     gReMaxVal = dtpSecTo
                     gReintFld = TypeofValidation
@@ -458,11 +460,11 @@ Partial Public Class Frm_NewDate
                     Else
                         If gReGroupBy = Nothing Then
                             gREQryStr = "SELECT Format([" & SelectCol & "],'dd-MMM-yyyy') as [" & SelectCol & "],Count(Format([" & SelectCol & "],'dd-MMM-yyyy')) as [Count_" & SelectCol & "] FROM [" & gReSecFld & "] WHERE [" & SelectCol &
-                            "] NOT BETWEEN CDate('" & dtpSecFrom & "') AND CDate('" & dtpSecTo & "') Group by [" & SelectCol & "]"
+                            "] NOT BETWEEN CDate('" & dtpSecFrom & "') AND CDate('" & dtpSecTo & "') Group by Format([" & SelectCol & "],'dd-MMM-yyyy')"
 
                         Else
                             gREQryStr = "SELECT  Format([" & SelectCol & "],'dd-MMM-yyyy') as [" & SelectCol & "]," & gReGroupBy & ",Count(Format([" & SelectCol & "],'dd-MMM-yyyy')) FROM [" & gReSecFld & "] WHERE [" & SelectCol &
-                            "] NOT BETWEEN CDate('" & dtpSecFrom & "') AND CDate('" & dtpSecTo & "') Group by [" & SelectCol & "]," & gReGroupBy & ""
+                            "] NOT BETWEEN CDate('" & dtpSecFrom & "') AND CDate('" & dtpSecTo & "') Group by Format([" & SelectCol & "],'dd-MMM-yyyy')," & gReGroupBy & ""
 
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -489,7 +491,7 @@ Partial Public Class Frm_NewDate
             Catch ex As Exception
 
                 EndProgressBar()
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -626,7 +628,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -642,7 +645,7 @@ Partial Public Class Frm_NewDate
                     DetailsOrSummary = "Summary"
 
                     gReRngFrom = s_DateCol
-                    gReSecFld = s_SecDtpDateCol
+                    gReSecFld = cb_SecSht.SelectedItem.ToString() & "$"
                     gReMinVal = dtpPriFrom
                     gReMaxVal = dtpPriTo
                     gReintFld = TypeofValidation
@@ -669,11 +672,11 @@ Partial Public Class Frm_NewDate
                         ' Tests the local m1-prefixed list, not gReGroupBy.
                         If gReGroupBy1 = Nothing Then
                             gREQryStr = "SELECT Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy') as [" & s_SecDtpDateCol & "],Count(Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')) as [Count_" & s_SecDtpDateCol & "]  FROM [" & gReSecFld &
-                                "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by [" & s_SecDtpDateCol & "]"
+                                "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')"
 
                         Else
                             gREQryStr = "SELECT Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy') as [" & s_SecDtpDateCol & "], " & gReGroupBy1 & ", Count(Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')) as [Count_" & s_SecDtpDateCol & "]  FROM [" & gReSecFld &
-                                "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by [" & s_SecDtpDateCol & "]," & gReGroupBy1 & ""
+                                "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')," & gReGroupBy1 & ""
 
 
                         End If
@@ -708,6 +711,7 @@ Partial Public Class Frm_NewDate
                 EndProgressBar()
                 ' Close does not leave this method, so the remaining sections still run after the
                 ' form is closed.
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
 
             End Try
@@ -745,7 +749,7 @@ Partial Public Class Frm_NewDate
                 dtpSecFrom = dtp_SecFrom.Value.ToString()
                 dtpSecTo = dtp_SecTo.Value.ToString()
 
-                gReFirstFld = TSTN & "$"
+                gReFirstFld = SecSht & "$"
                 gReSecFld = cb_PrimarySht.SelectedItem.ToString & "$"
 
                 GFName = "ValidateDate"
@@ -842,7 +846,8 @@ Partial Public Class Frm_NewDate
 
                                         .ExportToExcel()
                                     Catch ex As Exception
-
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -858,7 +863,7 @@ Partial Public Class Frm_NewDate
                     DetailsOrSummary = "Summary"
 
                     gReRngFrom = s_DateCol
-                    gReSecFld = s_SecDtpDateCol
+                    gReSecFld = cb_PrimarySht.SelectedItem.ToString & "$"
                     gReMinVal = dtpSecFrom
                     gReMaxVal = dtpSecTo
                     gReintFld = TypeofValidation
@@ -885,11 +890,11 @@ Partial Public Class Frm_NewDate
                         If gReGroupBy1 = Nothing Then
                             gREQryStr = "SELECT Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy') as [" & s_SecDtpDateCol & "],Count(Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')) as [Count_" & s_SecDtpDateCol & "]  FROM [" & gReSecFld &
                             "] m1 LEFT JOIN [" & gReFirstFld &
-                            "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by [" & s_SecDtpDateCol & "]"
+                            "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')"
                         Else
                             gREQryStr = "SELECT Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy') as [" & s_SecDtpDateCol & "], " & gReGroupBy1 & ", Count(Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')) as [Count_" & s_SecDtpDateCol & "]  FROM [" & gReSecFld &
                             "] m1 LEFT JOIN [" & gReFirstFld &
-                            "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by [" & s_SecDtpDateCol & "]," & gReGroupBy1 & ""
+                            "] m2 ON (m1.[" & s_SecDtpDateCol & "] = m2.[" & s_DateCol & "]) WHERE m2.[" & s_DateCol & "] IS NULL Group by Format(m1.[" & s_SecDtpDateCol & "],'dd-MMM-yyyy')," & gReGroupBy1 & ""
 
 
                         End If
@@ -920,12 +925,13 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
 
             End Try
-            ' Reached only when this last check is ticked.
-            EndProgressBar()
         End If
+        ' Ends the progress bar whether or not this last check is ticked.
+        EndProgressBar()
 
     End Sub
 End Class
