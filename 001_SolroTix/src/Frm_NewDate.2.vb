@@ -152,9 +152,9 @@ Partial Public Class Frm_NewDate
                         command.Connection = Svr_con
                         dr = command.ExecuteReader
                         ' MIN and MAX always return exactly one row, so resultqry ends up holding
-                        ' that single value. On an empty table, that value is DBNull.
+                        ' that single value. On an empty table, that value is DBNull, kept as "".
                         While dr.Read
-                            resultqry = dr(0)
+                            resultqry = If(IsDBNull(dr(0)), "", dr(0))
                         End While
                         dr.Close()
                     End Using
@@ -165,7 +165,7 @@ Partial Public Class Frm_NewDate
                         command.Connection = Svr_con
                         dr = command.ExecuteReader
                         While dr.Read
-                            resultqry = dr(0)
+                            resultqry = If(IsDBNull(dr(0)), "", dr(0))
                         End While
                         dr.Close()
                     End Using
@@ -197,6 +197,7 @@ Partial Public Class Frm_NewDate
                     ExCon = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 ExCon.Open()
+                Try
                 Dim Excmd As OleDbCommand
                 Excmd = New OleDbCommand(sqlstring, ExCon)
                 Excmd.CommandType = CommandType.Text
@@ -223,7 +224,9 @@ Partial Public Class Frm_NewDate
                 dr.Close()
                 dtmax = resultqry
 
+                Finally
                 ExCon.Close()
+                End Try
                 Me.dtp_PriFrom.Text = dtmin
                 Me.dtp_PriTo.Text = dtmax
             Catch ex As Exception
