@@ -89,12 +89,12 @@ Partial Public Class Frm_NewDate
                 PriDateColnl = cb_SecDateCol.SelectedItem.ToString
                 ValidateSelFld = PriDateColnl
                 Dim DateFrom As String = Nothing
-                ' DateTimePicker.Value.ToString uses the current culture's date and time pattern
-                ' and includes the picker's time of day. This text is placed straight into the SQL
-                ' as the period bound.
-                DateFrom = dtp_PriFrom.Value.ToString
+                ' DateTimePicker.Value.ToString uses the current culture's date and time pattern. The
+                ' From day counts from midnight and the To day up to its last second, whatever time
+                ' of day the pickers hold. This text is placed straight into the SQL as the period bound.
+                DateFrom = dtp_PriFrom.Value.Date.ToString
                 Dim DateTo As String = Nothing
-                DateTo = dtp_PriTo.Value.ToString
+                DateTo = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
                 ' ACE addresses a worksheet as a table named after the sheet with a trailing "$".
                 ' For example, sheet Data becomes [Data$] in the queries.
                 gReFirstFld = PrimarySht & "" & "$"
@@ -124,18 +124,18 @@ Partial Public Class Frm_NewDate
                     ALgReRngTo = gReRngTo
                     ALgReTblNo = gReTblNo
 
-                    ' In template mode the step is logged and Exit Sub leaves the whole method.
-                    ' Any later ticked check is then neither run nor logged in this call.
+                    ' In template mode the step is logged and Exit Try leaves only this block, so
+                    ' the next ticked check still runs.
                     If eCTemp = "Yes" Then
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         ' BETWEEN includes both ends, so a date equal to DateFrom or DateTo is not
                         ' an outlier. DISTINCT returns one row per formatted day, which then
                         ' drives the drill-down loop.
-                        gREQryStr = "SELECT Distinct Format([" & PriDateColnl & "],'dd-MMM-yyyy') as [" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN Format('" & DateFrom & "','dd-MMM-yyyy') AND Format('" & DateTo & "','dd-MMM-yyyy')"
+                        gREQryStr = "SELECT Distinct Format([" & PriDateColnl & "],'dd-MMM-yyyy') as [" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "')"
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim frm As FrmNavigate = New FrmNavigate()
                         With frm
@@ -143,10 +143,10 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    ' Exit Sub leaves the whole method, not just this block. An
-                                    ' empty result here stops every later ticked check from
-                                    ' running.
-                                    Exit Sub
+                                    ' Exit Try leaves only this block, so an empty result
+                                    ' here still lets every later ticked check run.
+                                    .Dispose()
+                                    Exit Try
                                 Else
                                     Try
                                         .DataGridView1.DataSource = cDs.Tables(0)
@@ -154,6 +154,7 @@ Partial Public Class Frm_NewDate
                                         Dim DrillDown_OleDbCommand As OleDbCommand = Nothing
                                         Dim DrillDown_OleDbDataAdapter As OleDbDataAdapter = Nothing
                                         Dim DrillDown_DS As DataSet = New DataSet
+                                        Dim DrillErr As String = Nothing
                                         ' HDR=YES makes the first worksheet row the column names,
                                         ' which is why every column is addressed by its header
                                         ' text in brackets.
@@ -167,9 +168,9 @@ Partial Public Class Frm_NewDate
                                             ' day differs from the grid value still matches.
                                             DrillSqlStmt = "Select " & selFldsByDet & " From [" & gReFirstFld & "] WHERE Format([" & PriDateColnl & "],'dd-MMM-yyyy') = Format('" & CelValue & "','dd-MMM-yyyy')"
 
-                                            ' A drill query that throws is swallowed and the loop
+                                            ' A drill query that throws is noted and the loop
                                             ' goes on. The rows for that date are then absent from
-                                            ' DrillDataSet and no message is shown.
+                                            ' DrillDataSet, and one message after the loop names it.
                                             Try
                                                 DrillDown_DS = New DataSet
                                                 DrillDown_OleDbCommand = New OleDbCommand(DrillSqlStmt, myDrillDown_OleDbConnection)
@@ -193,10 +194,11 @@ Partial Public Class Frm_NewDate
                                                     DrillDataSet.Merge(DrillDown_DS)
                                                 End If
                                             Catch Excep As Exception
-
+                                                DrillErr = CelValue & vbCrLf & Excep.Message
                                             End Try
                                         Next
                                         myDrillDown_OleDbConnection.Close()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         ' From here on, the grid and cDs hold the full drill-down
                                         ' rows, with only the checked display fields, instead of
@@ -222,6 +224,8 @@ Partial Public Class Frm_NewDate
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -231,6 +235,7 @@ Partial Public Class Frm_NewDate
                                 Globals.ThisAddIn.Application.ScreenUpdating = True
                                 MessageBox.Show("Error in Result Binding" & vbCrLf & WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End If
+                            .Dispose()
                         End With
                     End If
                 Else
@@ -260,20 +265,20 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     End If
                     ' A VB string compared with = Nothing is also true for "". With no group
                     ' fields ticked, gReGroupBy stays Nothing and the ungrouped query is chosen.
                     If gReGroupBy = Nothing Then
-                        ' The SELECT shows the formatted day, but GROUP BY uses the raw column.
-                        ' Values on the same day with different times of day therefore give
-                        ' separate rows with the same date text, each with its own count.
-                        gREQryStr = "SELECT (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "], Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By [" & PriDateColnl & "]"
+                        ' The SELECT shows the formatted day and GROUP BY uses the same formatted
+                        ' day, so values on the same day with different times of day fall into
+                        ' one row with one count.
+                        gREQryStr = "SELECT (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "], Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By Format([" & PriDateColnl & "],'dd-MMM-yyyy')"
                     Else
                         ' Extra group columns split each day's count further. For example, ticking
                         ' Branch gives one row per day and branch, with columns date, Branch and
                         ' Count_<column>.
-                        gREQryStr = "SELECT  (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "]," & gReGroupBy & ", Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By [" & PriDateColnl & "]," & gReGroupBy & ""
+                        gREQryStr = "SELECT  (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "]," & gReGroupBy & ", Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By Format([" & PriDateColnl & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                     End If
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim frm As FrmNavigate = New FrmNavigate()
@@ -282,7 +287,7 @@ Partial Public Class Frm_NewDate
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                Exit Sub
+                                Exit Try
                             Else
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -299,10 +304,11 @@ Partial Public Class Frm_NewDate
                     End With
                 End If
             Catch ex As Exception
-                ' This only stops the progress bar, and execution continues with the next ticked
-                ' check. The within-date blocks also restore Excel's alerts and screen updating
-                ' and close the form.
+                ' This stops the progress bar and shows the error, and execution continues with the
+                ' next ticked check. The within-date blocks also restore Excel's alerts and screen
+                ' updating and close the form.
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -325,9 +331,9 @@ Partial Public Class Frm_NewDate
                 PriDateColnl = cb_PriDateCol.SelectedItem.ToString
                 ValidateSelFld = PriDateColnl
                 Dim DateFrom As String = Nothing
-                DateFrom = dtp_SecFrom.Value.ToString
+                DateFrom = dtp_SecFrom.Value.Date.ToString
                 Dim DateTo As String = Nothing
-                DateTo = dtp_SecTo.Value.ToString
+                DateTo = dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
                 gReFirstFld = PrimarySht & "" & "$"
                 GFName = "ValidateDate"
 
@@ -356,7 +362,7 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         ' The bounds reach the query as text and are turned back into dates by
                         ' CDate inside the SQL.
@@ -368,7 +374,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 Else
                                     Try
                                         .DataGridView1.DataSource = cDs.Tables(0)
@@ -420,6 +426,8 @@ Partial Public Class Frm_NewDate
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -457,12 +465,12 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         If gReGroupBy = Nothing Then
-                            gREQryStr = "SELECT (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "], Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By [" & PriDateColnl & "]"
+                            gREQryStr = "SELECT (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "], Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By Format([" & PriDateColnl & "],'dd-MMM-yyyy')"
                         Else
-                            gREQryStr = "SELECT  (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "]," & gReGroupBy & ", Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By [" & PriDateColnl & "]," & gReGroupBy & ""
+                            gREQryStr = "SELECT  (Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [" & PriDateColnl & "]," & gReGroupBy & ", Count(Format([" & PriDateColnl & "],'dd-MMM-yyyy')) as [Count_" & PriDateColnl & "] FROM [" & gReFirstFld & "] WHERE [" & PriDateColnl & "] NOT BETWEEN CDate('" & DateFrom & "') AND CDate('" & DateTo & "') Group By Format([" & PriDateColnl & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim frm As FrmNavigate = New FrmNavigate()
@@ -471,7 +479,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 Else
                                     If resultform = False Then
                                         .ExportToExcel()
@@ -491,6 +499,7 @@ Partial Public Class Frm_NewDate
                 End If
             Catch ex As Exception
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -554,7 +563,7 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         ' The sheet is joined to itself: m1 supplies the secondary date and m2 is
                         ' any row whose primary date equals it. Rows with no such match keep a
@@ -571,7 +580,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 Else
                                     Try
                                         .DataGridView1.DataSource = cDs.Tables(0)
@@ -621,6 +630,8 @@ Partial Public Class Frm_NewDate
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -659,14 +670,14 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         If gReGroupBy = Nothing Then
-                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "],Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By m1.[" & SecDateColnl & "]"
+                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "],Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')"
                         Else
                             ' Group fields are selected and grouped with their m1. prefix, so the
                             ' count is per missing day and per value of those fields.
-                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "]," & selFldsGrp & ",Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By m1.[" & SecDateColnl & "]," & selFldsGrp & ""
+                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "]," & selFldsGrp & ",Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')," & selFldsGrp & ""
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim frm As FrmNavigate = New FrmNavigate()
@@ -675,7 +686,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 Else
                                     If resultform = False Then
                                         .ExportToExcel()
@@ -699,6 +710,7 @@ Partial Public Class Frm_NewDate
                 EndProgressBar()
                 ' Close does not leave the method. After this handler, execution still reaches the
                 ' chk_WithinDate1 block below.
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
 
@@ -759,7 +771,7 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         gREQryStr = "SELECT DISTINCT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL"
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -769,7 +781,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 Else
                                     Try
                                         .DataGridView1.DataSource = cDs.Tables(0)
@@ -819,6 +831,8 @@ Partial Public Class Frm_NewDate
                                         End If
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 End If
                             Else
@@ -858,12 +872,12 @@ Partial Public Class Frm_NewDate
                         gReReRunStatus = False
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
-                        Exit Sub
+                        Exit Try
                     Else
                         If gReGroupBy = Nothing Then
-                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "],Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By m1.[" & SecDateColnl & "]"
+                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "],Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')"
                         Else
-                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "]," & selFldsGrp & ",Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By m1.[" & SecDateColnl & "]," & selFldsGrp & ""
+                            gREQryStr = "SELECT Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy') as [" & SecDateColnl & "]," & selFldsGrp & ",Count(Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')) as [Count_" & SecDateColnl & "] FROM [" & gReFirstFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecDateColnl & "] = m2.[" & PriDateColnl & "]) WHERE m2.[" & PriDateColnl & "] IS NULL Group By Format(m1.[" & SecDateColnl & "],'dd-MMM-yyyy')," & selFldsGrp & ""
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim frm As FrmNavigate = New FrmNavigate()
@@ -872,7 +886,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 Else
                                     If resultform = False Then
                                         .ExportToExcel()
@@ -893,6 +907,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
             ' Only this last block ends the progress bar on its normal path. Earlier blocks end it
