@@ -53,12 +53,12 @@ Partial Public Class Frm_NewDate
         StartPrB()
         Dim SelFlds As String = Nothing
         gRESelFld_ToDis.Clear()
-        ' gRESelFld_ToDis is rebuilt from scratch on each run. SelFlds becomes the plain comma
+        ' gRESelFld_ToDis is rebuilt from scratch on each run. SelFlds becomes the bracketed comma
         ' list used as the drill-down SELECT list, e.g. checking Amount and Branch gives
-        ' "Amount,Branch".
+        ' "[Amount],[Branch]".
         For i As Integer = 0 To lstSelFldsToDisplay.CheckedItems.Count - 1
             gRESelFld_ToDis.Add(lstSelFldsToDisplay.CheckedItems.Item(i))
-            SelFlds = SelFlds + lstSelFldsToDisplay.CheckedItems(i).ToString + ","
+            SelFlds = SelFlds + "[" + lstSelFldsToDisplay.CheckedItems(i).ToString + "],"
         Next
         ' With no display field checked, SelFlds is still Nothing when TrimEnd runs. That throws
         ' outside any Try, so at least one field must be checked before this runs.
@@ -82,9 +82,9 @@ Partial Public Class Frm_NewDate
                 SecFromDate = cb_SecDateCol.SelectedItem.ToString()
                 ValidateSelFld = SecFromDate
                 Dim FromDate As String
-                FromDate = dtp_PriFrom.Value.ToString()
+                FromDate = dtp_PriFrom.Value.Date.ToString()
                 Dim ToDate As String
-                ToDate = dtp_PriTo.Value.ToString()
+                ToDate = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString()
 
                 ' The ACE Excel provider addresses a worksheet as a table with a trailing "$", so
                 ' sheet Sales is queried as [Sales$].
@@ -137,12 +137,12 @@ Partial Public Class Frm_NewDate
                             If FrmResultsEarlyBinding() Then
                                 'Code added on 16-10-2024 for Zero records
                                 If cDs.Tables(0).Rows.Count = 0 Then
-                                    ' Exit Sub leaves the whole method, not just this check. An
-                                    ' empty result here therefore also skips every ticked check
-                                    ' still waiting further down.
+                                    ' Exit Try leaves only this check. An empty result here does
+                                    ' not skip the ticked checks still waiting further
+                                    ' down.
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 Try
                                     ' The distinct dates are bound first because the loop below
@@ -227,6 +227,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
 
@@ -272,9 +274,9 @@ Partial Public Class Frm_NewDate
                         ' the count column no alias, which means its header is whatever name the
                         ' provider chooses.
                         If gReGroupBy = Nothing Then
-                            gREQryStr = "SELECT Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "],Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) as [Count_" & SecFromDate & "] FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by [" & SecFromDate & "]"
+                            gREQryStr = "SELECT Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "],Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) as [Count_" & SecFromDate & "] FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by Format([" & SecFromDate & "],'dd-MMM-yyyy')"
                         Else
-                            gREQryStr = "SELECT  Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "]," & gReGroupBy & ",Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by [" & SecFromDate & "]," & gReGroupBy & ""
+                            gREQryStr = "SELECT  Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "]," & gReGroupBy & ",Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by Format([" & SecFromDate & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim nform As FrmNavigate = New FrmNavigate
@@ -284,7 +286,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -302,9 +304,10 @@ Partial Public Class Frm_NewDate
                 End If
 
             Catch ex As Exception
-                ' Any failure in this check only ends the progress bar, including an empty
-                ' date-column combo. The checks that follow still run.
+                ' Any failure in this check ends the progress bar and is reported, including an
+                ' empty date-column combo. The checks that follow still run.
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -331,17 +334,17 @@ Partial Public Class Frm_NewDate
                 SecFromDate = cb_PriDateCol.SelectedItem.ToString()
                 ValidateSelFld = SecFromDate
                 Dim FromDate As String
-                FromDate = dtp_SecFrom.Value.ToString()
+                FromDate = dtp_SecFrom.Value.Date.ToString()
                 Dim ToDate As String
-                ToDate = dtp_SecTo.Value.ToString()
+                ToDate = dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1).ToString()
 
                 gReFirstFld = PrimarySheet & "$"
-                gReSecFld = SecSheet & "$"
+                gReSecFld = PrimarySheet & "$"
                 GFName = "ValidateDate"
                 gReIncrVal = "Beyond_Avl_In_Sec"
                 If rb_Details.Checked Then
                     DetailsOrSummary = "Details"
-                    gReSecFld = SecFromDate
+                    gReRngFrom = SecFromDate
                     gReMinVal = FromDate
                     gReMaxVal = ToDate
                     gReintFld = TypeofValidation
@@ -374,7 +377,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 Try
                                     .DataGridView1.DataSource = cDs.Tables(0)
@@ -428,6 +431,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
 
@@ -439,7 +444,7 @@ Partial Public Class Frm_NewDate
                     End If
                 Else
                     DetailsOrSummary = "Summary"
-                    gReSecFld = SecFromDate
+                    gReRngFrom = SecFromDate
                     gReMinVal = FromDate
                     gReMaxVal = ToDate
                     gReintFld = TypeofValidation
@@ -464,9 +469,9 @@ Partial Public Class Frm_NewDate
                         If gReGroupBy = Nothing Then
                             ' The same empty-equals-Nothing rule applies: no checked group field
                             ' gives the ungrouped, aliased count.
-                            gREQryStr = "SELECT Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "],Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) as [Count_" & SecFromDate & "] FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by [" & SecFromDate & "]"
+                            gREQryStr = "SELECT Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "],Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) as [Count_" & SecFromDate & "] FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by Format([" & SecFromDate & "],'dd-MMM-yyyy')"
                         Else
-                            gREQryStr = "SELECT  Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "]," & gReGroupBy & ",Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by [" & SecFromDate & "]," & gReGroupBy & ""
+                            gREQryStr = "SELECT  Format([" & SecFromDate & "],'dd-MMM-yyyy') as [" & SecFromDate & "]," & gReGroupBy & ",Count(Format([" & SecFromDate & "],'dd-MMM-yyyy')) FROM [" & gReSecFld & "] WHERE [" & SecFromDate & "] NOT BETWEEN CDate('" & FromDate & "') AND CDate('" & ToDate & "') Group by Format([" & SecFromDate & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim nform As FrmNavigate = New FrmNavigate
@@ -476,7 +481,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
                                 If resultform = False Then
@@ -498,6 +503,7 @@ Partial Public Class Frm_NewDate
 
             Catch ex As Exception
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -576,7 +582,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 Try
                                     .DataGridView1.DataSource = cDs.Tables(0)
@@ -632,6 +638,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
 
@@ -644,7 +652,7 @@ Partial Public Class Frm_NewDate
                 Else
                     DetailsOrSummary = "Summary"
                     gReRngFrom = PrimaryDate
-                    gReSecFld = SecondaryDate
+                    gReSecFld = SecSheet & "$"
                     gReMinVal = FromDate
                     gReMaxVal = ToDate
                     gReintFld = TypeofValidation
@@ -671,9 +679,9 @@ Partial Public Class Frm_NewDate
                         ' is chosen. Both variants alias the count as Count_ plus the date column
                         ' name.
                         If CmbFields = Nothing Then
-                            gREQryStr = "SELECT Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy') as [" & SecondaryDate & "],Count(Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy')) as [Count_" & SecondaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecondaryDate & "] = m2.[" & PrimaryDate & "]) WHERE m2.[" & PrimaryDate & "] IS NULL Group by [" & SecondaryDate & "]"
+                            gREQryStr = "SELECT Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy') as [" & SecondaryDate & "],Count(Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy')) as [Count_" & SecondaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecondaryDate & "] = m2.[" & PrimaryDate & "]) WHERE m2.[" & PrimaryDate & "] IS NULL Group by Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy')"
                         Else
-                            gREQryStr = "SELECT Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy') as [" & SecondaryDate & "], " & CmbFields & ", Count(Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy')) as [Count_" & SecondaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecondaryDate & "] = m2.[" & PrimaryDate & "]) WHERE m2.[" & PrimaryDate & "] IS NULL Group by [" & SecondaryDate & "]," & CmbFields & ""
+                            gREQryStr = "SELECT Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy') as [" & SecondaryDate & "], " & CmbFields & ", Count(Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy')) as [Count_" & SecondaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & SecondaryDate & "] = m2.[" & PrimaryDate & "]) WHERE m2.[" & PrimaryDate & "] IS NULL Group by Format(m1.[" & SecondaryDate & "],'dd-MMM-yyyy')," & CmbFields & ""
                         End If
 
 
@@ -685,7 +693,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -711,6 +719,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
 
@@ -745,7 +754,7 @@ Partial Public Class Frm_NewDate
                 Dim ToDate As String
                 ToDate = dtp_SecTo.Value.ToString()
 
-                gReFirstFld = PrimarySheet & "$"
+                gReFirstFld = SecSheet & "$"
                 gReSecFld = cb_PrimarySht.SelectedItem.ToString & "$"
                 GFName = "ValidateDate"
                 gReIncrVal = "Within_Avl_In_Sec"
@@ -786,7 +795,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 Try
                                     .DataGridView1.DataSource = cDs.Tables(0)
@@ -842,6 +851,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
 
@@ -854,7 +865,7 @@ Partial Public Class Frm_NewDate
                 Else
                     DetailsOrSummary = "Summary"
                     gReRngFrom = SecondaryDate
-                    gReSecFld = PrimaryDate
+                    gReSecFld = PrimarySheet & "$"
                     gReMinVal = FromDate
                     gReMaxVal = ToDate
                     gReintFld = TypeofValidation
@@ -878,9 +889,9 @@ Partial Public Class Frm_NewDate
                         AddTo_TemplateLog(1)
                     Else
                         If CmbFields = Nothing Then
-                            gREQryStr = "SELECT Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy') as [" & PrimaryDate & "],Count(Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy')) as [Count_" & PrimaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & PrimaryDate & "] = m2.[" & SecondaryDate & "]) WHERE m2.[" & SecondaryDate & "] IS NULL Group by [" & PrimaryDate & "]"
+                            gREQryStr = "SELECT Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy') as [" & PrimaryDate & "],Count(Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy')) as [Count_" & PrimaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & PrimaryDate & "] = m2.[" & SecondaryDate & "]) WHERE m2.[" & SecondaryDate & "] IS NULL Group by Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy')"
                         Else
-                            gREQryStr = "SELECT Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy') as [" & PrimaryDate & "], " & CmbFields & ", Count(Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy')) as [Count_" & PrimaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & PrimaryDate & "] = m2.[" & SecondaryDate & "]) WHERE m2.[" & SecondaryDate & "] IS NULL Group by [" & PrimaryDate & "]," & CmbFields & ""
+                            gREQryStr = "SELECT Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy') as [" & PrimaryDate & "], " & CmbFields & ", Count(Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy')) as [Count_" & PrimaryDate & "]  FROM [" & gReSecFld & "] m1 LEFT JOIN [" & gReFirstFld & "] m2 ON (m1.[" & PrimaryDate & "] = m2.[" & SecondaryDate & "]) WHERE m2.[" & SecondaryDate & "] IS NULL Group by Format(m1.[" & PrimaryDate & "],'dd-MMM-yyyy')," & CmbFields & ""
                         End If
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         Dim nform As FrmNavigate = New FrmNavigate
@@ -890,7 +901,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -913,10 +924,11 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
 
-            EndProgressBar()
         End If
+        EndProgressBar()
     End Sub
 End Class
