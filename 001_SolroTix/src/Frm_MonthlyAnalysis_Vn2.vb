@@ -49,9 +49,13 @@ Partial Public Class Frm_MonthlyAnalysis
                 ' before the progress bar starts.
                 If GlobalVariable1.ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 ElseIf GlobalVariable1.ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -67,6 +71,9 @@ Partial Public Class Frm_MonthlyAnalysis
                 MessageBox.Show("Please select fields to Perform Numeric Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -104,6 +111,9 @@ Partial Public Class Frm_MonthlyAnalysis
                 ' chosen.
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             Else
 
@@ -131,12 +141,12 @@ Partial Public Class Frm_MonthlyAnalysis
                         ' False.
                         If Svr_sCAAT_Active = False Then
                             ' to remove extra zero in the result
+                            Dim assetConn As OleDbConnection = Nothing
                             Try
                                 ' This returns a single row with the column total and the row
                                 ' count of the filtered rows, which the percentage columns divide
                                 ' by.
                                 Dim assetcommand = "select sum([" + row_DGV.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                                Dim assetConn As OleDbConnection
                                 If GlobalVariable1.gREeCAATDemo Then
                                     assetConn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                                 Else
@@ -147,19 +157,21 @@ Partial Public Class Frm_MonthlyAnalysis
                                 assetConn.Open()
                                 Dim assetcmd As OleDbCommand = New OleDbCommand(assetcommand, assetConn)
                                 assetcmd.CommandType = CommandType.Text
-                                Dim assetdataReader As OleDbDataReader = assetcmd.ExecuteReader()
+                                Using assetdataReader As OleDbDataReader = assetcmd.ExecuteReader()
 
-                                ' Only one row comes back, so the loop keeps that row's values. If
-                                ' the read fails, the empty Catch leaves both totals as Nothing.
-                                While assetdataReader.Read()
-                                    _Total_SumValue = assetdataReader.Item(0)
-                                    _Total_Records = assetdataReader.Item(1)
-                                End While
-
-                                assetdataReader.Close()
+                                    ' Only one row comes back, so the loop keeps that row's values. If
+                                    ' the read fails or the sum is null, the Catch puts Null in its place.
+                                    While assetdataReader.Read()
+                                        _Total_Records = assetdataReader.Item(1)
+                                        _Total_SumValue = assetdataReader.Item(0)
+                                    End While
+                                End Using
 
                             Catch ex As Exception
-
+                                _Total_SumValue = If(_Total_SumValue, "Null")
+                                _Total_Records = If(_Total_Records, "Null")
+                            Finally
+                                If assetConn IsNot Nothing Then assetConn.Dispose()
                             End Try
                         End If
 
@@ -195,7 +207,7 @@ Partial Public Class Frm_MonthlyAnalysis
                 ' Every fragment added in the loop ends with a comma, so dropping the last
                 ' character leaves a valid column list.
                 gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)     'To remove last character comma(,)
-                gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)    'To remove last character comma(,)
+                If gRePeriodType.Length > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)    'To remove last character comma(,)
 
                 gReRngFrom = txtFrom.Text
                 gReRngTo = txtTo.Text
@@ -218,6 +230,9 @@ Partial Public Class Frm_MonthlyAnalysis
                             If cboMISDate.SelectedItem.ToString = lstGrpSelFlds.Items(i) Then
                                 MessageBox.Show("Cannot Group By Field " & cboMISDate.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                                EndProgressBar()
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Exit Sub
 
                             End If
@@ -344,6 +359,7 @@ Partial Public Class Frm_MonthlyAnalysis
                         ' The modal result form blocks until it is closed; then execution
                         ' continues to the final restore at 409.
                         Frm_Monthly_Analysis_Result.ShowDialog()
+                        Frm_Monthly_Analysis_Result.Dispose()
                     ElseIf GlobalVariable1.Result_Form = "ExcelSheet" Then
                         STartProgressBar()
                         ' The result form's load logic runs without showing the form, so
@@ -468,8 +484,9 @@ Partial Public Class Frm_MonthlyAnalysis
 
                             End If
                         Catch ex As Exception
-
+                            MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
+                        Frm_Monthly_Analysis_Result.Dispose()
 
                         ' The Excel-sheet route restores alerts and screen updating here and
                         ' leaves early, skipping the final restore at 409.
@@ -497,6 +514,8 @@ Partial Public Class Frm_MonthlyAnalysis
             EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End Try
 
