@@ -278,22 +278,22 @@ Partial Public Class Frm_Monthly_Analysis_Result
             ' Bmp stays as the format whenever no ending below matches. For example, "report.txt"
             ' chosen under "All files" is written as a bitmap.
             Dim format As ChartImageFormat = ChartImageFormat.Bmp
-            ' String.EndsWith does not follow Option Compare Text and compares case-sensitively
-            ' here. "CHART.JPG" matches none of these tests and is saved as Bmp. The test also has
+            ' String.EndsWith does not follow Option Compare Text, so each test passes
+            ' OrdinalIgnoreCase and "CHART.JPG" is saved as Jpeg. The test also has
             ' no dot, so any name ending in these letters counts.
-            If saveFileDialog1.FileName.EndsWith("bmp") Then
+            If saveFileDialog1.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Bmp
-            ElseIf saveFileDialog1.FileName.EndsWith("jpg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Jpeg
-            ElseIf saveFileDialog1.FileName.EndsWith("emf") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Emf
-            ElseIf saveFileDialog1.FileName.EndsWith("gif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Gif
-            ElseIf saveFileDialog1.FileName.EndsWith("png") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Png
-            ElseIf saveFileDialog1.FileName.EndsWith("tif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Tiff
-            ElseIf saveFileDialog1.FileName.EndsWith("svg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Jpeg
             End If
 
