@@ -116,7 +116,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                         MinValue1 = 0
                     End Try
 
-                    For i As Integer = 0 To DataGridView1.RowCount - 1
+                    For i As Integer = 0 To SelectedRuleRowCount() - 1
 
                         ' Both are declared inside the loop, so each row starts from Nothing and a
                         ' failure on one row carries no value into the next.
@@ -124,21 +124,21 @@ Partial Public Class Frm_Monthly_Analysis_Result
                         Dim IsSignificant As Object = Nothing
                         Try
                             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-                                CheckValue = DataGridView1.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView1.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
-                                CheckValue = DataGridView2.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView2.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
-                                CheckValue = DataGridView3.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView3.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
-                                CheckValue = DataGridView4.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView4.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
-                                CheckValue = DataGridView5.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView5.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
-                                CheckValue = DataGridView6.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView6.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
-                                CheckValue = DataGridView7.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView7.Rows(i).Cells(ColumnName).Value
                             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
-                                CheckValue = DataGridView8.Rows(0).Cells(ColumnName).Value
+                                CheckValue = DataGridView8.Rows(i).Cells(ColumnName).Value
                             End If
 
                             ' Comparing a string with Nothing treats Nothing as "", so an empty
@@ -153,8 +153,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                         Catch ex As Exception
                             ' Replacing the value with 0 keeps the ToString calls below from
-                            ' throwing. That 0 still takes part in the max/min comparison as the
-                            ' string "0".
+                            ' throwing. That 0 is not compared for max/min.
                             CheckValue = 0
                             IsSignificant = 0
                         End Try
@@ -163,16 +162,17 @@ Partial Public Class Frm_Monthly_Analysis_Result
                         ' the Double counter.
                         CountOfNonNullValues += IsSignificant
 
-                        If IsNothing(CheckValue.ToString) = False Then
+                        ' Null cells are not compared, and the first non-null cell replaces the seed.
+                        If IsSignificant = 1 Then
                             ' Under Option Compare Text these are case-insensitive,
                             ' culture-ordered string comparisons, not numeric ones. "10" sorts
                             ' before "9", and "abc" equals "ABC". An equal value replaces the
                             ' current maximum, which changes nothing visible.
-                            If MaxValue1.ToString <= CheckValue.ToString Then
+                            If CountOfNonNullValues = 1 OrElse MaxValue1.ToString <= CheckValue.ToString Then
                                 MaxValue1 = CheckValue.ToString
                             End If
                             'Minimum Value
-                            If MinValue1.ToString >= CheckValue.ToString Then
+                            If CountOfNonNullValues = 1 OrElse MinValue1.ToString >= CheckValue.ToString Then
                                 MinValue1 = CheckValue.ToString
                             End If
                         End If
@@ -201,7 +201,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                     ' The "#,#" custom format prints nothing for zero, so a count of 0 leaves an
                     ' empty gap after its caption. 1234567 prints as "1,234,567", using the
                     ' current culture's group separator.
-                    lblStat.Text = "Count Of Null Values:   " & CountOfNullValues.ToString("#,#") & "                             " & "Count of Non-Null Values:   " & CountOfNonNullValues.ToString("#,#") & "                          " & "Maximum Value:  " & MaxValue1.ToString("#,#") & "            " & "Minimum Value:     " & MinValue1.ToString("#,#") & ""
+                    lblStat.Text = "Count Of Null Values:   " & CountOfNullValues.ToString("#,#") & "                             " & "Count of Non-Null Values:   " & CountOfNonNullValues.ToString("#,#") & "                          " & "Maximum Value:  " & MaxValue1.ToString() & "            " & "Minimum Value:     " & MinValue1.ToString() & ""
                     lblStat.Visible = True
 
 
@@ -214,8 +214,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 'End Getting Max and Min Values
             Case "D", "System.DateTime", "System.TimeSpan"
 #Region "DateTime"
-                ' Every row reaches a month bucket, including rows replaced by Today, so the bucket
-                ' total equals the row count and can exceed Count.
+                ' Only rows that hold a date reach a month bucket, so the bucket total equals Count.
                 Dim countJan As Integer = 0
                 Dim countFeb As Integer = 0
                 Dim countMar As Integer = 0
@@ -305,9 +304,9 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             Dim IsSignificant As Double
                             Try
                                 ' A DBNull or non-date cell throws when converted to DateTime. The
-                                ' Catch substitutes Today, so that row is left out of Count but
-                                ' still lands in today's month bucket and is compared as today for
-                                ' Min and Max.
+                                ' Catch substitutes Today, so that row is left out of Count and of
+                                ' the month buckets. It is not compared for Min
+                                ' and Max.
                                 CurrentValue = DataGridView1.Rows(i).Cells(ColumnName).Value
                                 IsSignificant = 1
                             Catch ex As Exception
@@ -316,7 +315,9 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             ' The month is found by the date's month number, under any culture.
                             ' Each date has one month, so the ElseIf order does not matter.
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                                ' A blank or non-date cell, replaced by Today above, lands in no month.
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -345,13 +346,14 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                             ' DateDiff returns whole days, and a result of 0 also replaces the
                             ' current minimum. Among values DateDiff puts 0 days apart, the later
-                            ' row wins, so the time of day shown depends on row order.
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            ' row wins, so the time of day shown depends on row order. The first
+                            ' counted row replaces the seed.
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
                             ' Same tie rule for the maximum: a difference of 0 days replaces the
                             ' current value.
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -369,7 +371,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -395,10 +398,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -417,7 +420,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -443,10 +447,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -465,7 +469,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -491,10 +496,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -512,7 +517,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -538,10 +544,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -560,7 +566,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -586,10 +593,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -608,7 +615,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -634,10 +642,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -655,7 +663,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = Today
                                 IsSignificant = 0
                             End Try
-                            If CurrentValue.Month = 1 Then
+                            If IsSignificant = 0 Then
+                            ElseIf CurrentValue.Month = 1 Then
                                 countJan += 1
                             ElseIf CurrentValue.Month = 2 Then
                                 countFeb += 1
@@ -681,10 +690,10 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 countDec += 1
                             End If
                             TotalSignificant += IsSignificant
-                            If (DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MinValue, CurrentValue) <= 0) Then
                                 MinValue = CurrentValue
                             End If
-                            If (DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse DateDiff(DateInterval.Day, MaxValue, CurrentValue) >= 0) Then
                                 MaxValue = CurrentValue
                             End If
                         Next
@@ -719,8 +728,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 Try
 
                     ' Row 0 seeds Max and Min. A DBNull or non-numeric first cell, an empty grid
-                    ' or a missing column seeds 0 instead, and that 0 then competes with the real
-                    ' values in the loop.
+                    ' or a missing column seeds 0 instead, which the first counted value in the
+                    ' loop replaces.
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                             MaxValue = DataGridView1.Rows(0).Cells(ColumnName).Value
@@ -778,15 +787,15 @@ Partial Public Class Frm_Monthly_Analysis_Result
                                 CurrentValue = DataGridView1.Rows(i).Cells(ColumnName).Value
                                 IsSignificant = 1
                             Catch ex As Exception
-                                ' The substituted 0 adds nothing to the sum but is still compared
+                                ' The substituted 0 adds nothing to the sum and is not compared
                                 ' for Max and Min.
                                 CurrentValue = 0
                                 IsSignificant = 0
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant += IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
 
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -804,8 +813,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant += IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
 
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
@@ -824,8 +833,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant = TotalSignificant + IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
 
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
@@ -843,11 +852,11 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant = TotalSignificant + IsSignificant
-                            If (MaxValue <= CurrentValue) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then
                                 MaxValue = CurrentValue
                             End If
 
-                            If (MinValue >= CurrentValue) Then
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then
                                 MinValue = CurrentValue
                             End If
                         Next
@@ -869,8 +878,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant = TotalSignificant + IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
 
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
@@ -889,8 +898,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant = TotalSignificant + IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
 
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
@@ -910,8 +919,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant = TotalSignificant + IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
 
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
@@ -929,8 +938,8 @@ Partial Public Class Frm_Monthly_Analysis_Result
                             End Try
                             totalSum = totalSum + CurrentValue
                             TotalSignificant = TotalSignificant + IsSignificant
-                            If (MaxValue <= CurrentValue) Then MaxValue = CurrentValue
-                            If (MinValue >= CurrentValue) Then MinValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MaxValue <= CurrentValue) Then MaxValue = CurrentValue
+                            If IsSignificant = 1 AndAlso (TotalSignificant = 1 OrElse MinValue >= CurrentValue) Then MinValue = CurrentValue
                         Next
                     End If
                     ' If no cell converted to a number, TotalSignificant is 0 and 0/0 gives NaN.
@@ -960,6 +969,17 @@ Partial Public Class Frm_Monthly_Analysis_Result
         End Select
 
     End Sub
+
+    Private Function SelectedRuleRowCount() As Integer
+        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
+        Return DataGridView1.RowCount
+    End Function
 
 
 End Class
