@@ -213,9 +213,8 @@ Partial Public Class Frm_MIS_3D
                 SheetCount = Ary_NewSheets.Count
 
                 ' The name array passed to Sheets must hold exactly the collected names, which is
-                ' why each case lists them out. Only counts 1 to 16 are handled. With 0 or more
-                ' than 16 names nothing is copied, and SaveAs then acts on whatever workbook is
-                ' active.
+                ' why each case lists them out. Counts 1 to 16 are handled (eight reports, each a
+                ' result sheet and a kept pivot sheet). With 0 names nothing is copied or saved.
                 Select Case SheetCount
 
                     Case 1
@@ -310,7 +309,7 @@ Partial Public Class Frm_MIS_3D
                 ' xlOpenXMLWorkbook matches the .xlsx extension given to NewFileName. With
                 ' DisplayAlerts off, an existing file of the same name is replaced without a
                 ' prompt.
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Filename:=NewLocation & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
+                If SheetCount > 0 Then Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Filename:=NewLocation & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
             End If
 
         Catch ex As Exception
@@ -342,7 +341,11 @@ Partial Public Class Frm_MIS_3D
 
         End Try
 
-        Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+        Try
+            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End Try
 
 
         EndProgressBar()
