@@ -80,10 +80,6 @@ Public Class Frm_MoveNegativeSign
     End Sub
 
     Private Sub Btn_OK_Click(sender As System.Object, e As System.EventArgs) Handles Btn_OK.Click
-        ' Alerts and screen updating are turned back on only after the form closes at the end.
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-
          Try
             If Rb_SelectedFields.Checked Then
                 If Chk_SelectFlds.CheckedItems.Count = 0 Then
@@ -100,6 +96,10 @@ Public Class Frm_MoveNegativeSign
                     Exit Sub
                 End If
             End If
+
+            ' Alerts and screen updating are turned back on only after the form closes at the end.
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.ScreenUpdating = False
 
             ' Cleared first so a failed save leaves Nothing rather than the previous undo path.
             UndoFileLocation = Nothing
@@ -144,8 +144,8 @@ Public Class Frm_MoveNegativeSign
                 Next
                 Globals.ThisAddIn.Application.Range("A1").Select()
             Else
-                ' Works on the current Excel selection. The text boxes are only checked for being
-                ' non-empty.
+                ' Works on the range in the boxes, which start out as the current selection.
+                Globals.ThisAddIn.Application.Range(Trim(Txt_StartingRange.Text) & ":" & Trim(Txt_EndingRange.Text)).Select()
                 MoveNegativeSign()
             End If
         Catch ex As Exception
@@ -185,11 +185,10 @@ Public Class Frm_MoveNegativeSign
                                 ' Worked example: "150-" loses its last character to become "150",
                                 ' and multiplying by -1 turns it into -150 through implicit
                                 ' conversion. If the rest is not numeric, this throws and the
-                                ' catch exits the whole routine, so later cells stay unchanged.
+                                ' cell is left as it is.
                                 Globals.ThisAddIn.Application.Selection.Cells(r, c).Value = (-1) * Strings.Left(Globals.ThisAddIn.Application.Selection.Cells(r, c).Value, Len(Globals.ThisAddIn.Application.Selection.Cells(r, c).Value) - 1)
                             End If
                         Catch ex As Exception
-                            Exit Sub
                         End Try
                     Else
                         Dim n = Globals.ThisAddIn.Application.Selection.Cells(r, c)
@@ -201,7 +200,6 @@ Public Class Frm_MoveNegativeSign
                                 Globals.ThisAddIn.Application.Selection.Cells(r, c).Value = (-1) * Strings.Left(Globals.ThisAddIn.Application.Selection.Cells(r, c).Value, Len(Globals.ThisAddIn.Application.Selection.Cells(r, c).Value) - 1)
                             End If
                         Catch ex As Exception
-                            Exit Sub
                         End Try
                     End If
                 Next
