@@ -25,6 +25,7 @@ Partial Public Class Frm_MIS_3D
       Dim SrcDataRowCount
       Dim ActiveShtColLtr As String
       Dim NewColName As String
+      Dim NewPSheet As Object = Nothing
 
 
       Try
@@ -88,7 +89,7 @@ Partial Public Class Frm_MIS_3D
          Try
             ' Alerts are off so Excel prompts cannot stop the sheet being added and renamed.
             Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
 
             Try
                PSheetName = PSheetName
@@ -180,16 +181,21 @@ Partial Public Class Frm_MIS_3D
             Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
 
          End If
+         NewPSheet = Nothing
 
          Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
          Alignment()
          EndProgressBar()
 
       Catch ex As Exception
-         ' On failure, alerts and screen updating are turned back on.
+         ' On failure, the new pivot sheet is deleted, alerts and screen updating are turned back
+         ' on and the error is shown.
          EndProgressBar()
+         Globals.ThisAddIn.Application.DisplayAlerts = False
+         If NewPSheet IsNot Nothing Then NewPSheet.Delete()
          Globals.ThisAddIn.Application.DisplayAlerts = True
          Globals.ThisAddIn.Application.ScreenUpdating = True
+         MessageBox.Show("MIS-3D Day of Month results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       End Try
 
@@ -209,6 +215,7 @@ Partial Public Class Frm_MIS_3D
       Dim SrcDataRowCount
       Dim ActiveShtColLtr As String
       Dim NewColName As String
+      Dim NewPSheet As Object = Nothing
 
       Try
 
@@ -262,7 +269,7 @@ Partial Public Class Frm_MIS_3D
 
          Try
             Globals.ThisAddIn.Application.DisplayAlerts = False
-            Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
+            NewPSheet = Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
 
             Try
                PSheetName = PSheetName
@@ -332,6 +339,7 @@ Partial Public Class Frm_MIS_3D
             Globals.ThisAddIn.Application.Sheets(PSheetName).Delete()
 
          End If
+         NewPSheet = Nothing
 
          Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
          Alignment()
@@ -339,8 +347,11 @@ Partial Public Class Frm_MIS_3D
 
       Catch ex As Exception
          EndProgressBar()
+         Globals.ThisAddIn.Application.DisplayAlerts = False
+         If NewPSheet IsNot Nothing Then NewPSheet.Delete()
          Globals.ThisAddIn.Application.DisplayAlerts = True
          Globals.ThisAddIn.Application.ScreenUpdating = True
+         MessageBox.Show("MIS-3D Sum of Days results could not be created: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
       End Try
 
