@@ -478,6 +478,18 @@ Partial Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_OutMask_YesNoColumnFirst_ChecksTheChosenColumn()
+        ' A Yes/No column is in no field list, so the combo lists Code first although it is column 2.
+        Dim a As New AddIn({"Flag", "Code"}, {True, "AB12"}, {False, "E5"})
+        Run(a, "Mnu_OutMask", Sub(f) f.BeginInvoke(Sub()
+                                                        AddIn.Ctl(Of ComboBox)(f, "CBOMask").SelectedItem = "Code"
+                                                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                    End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"", "Wrong Pattern"}, {If(CStr(ws.Cells(2, 3).Value), ""), If(CStr(ws.Cells(3, 3).Value), "")})
+    End Sub
+
+    <Fact>
     Public Sub Mnu_Correlation_GivesThePearsonCoefficientOfTheTwoColumns()
         Dim a As New AddIn({"Party", "X", "Y"}, {"A", 1, 2}, {"B", 2, 4}, {"C", 3, 5}, {"D", 4, 4}, {"E", 5, 5})
         Dim g As List(Of String) = Nothing

@@ -390,6 +390,29 @@ Public Class Investigate1Tests
                       "Grand Total|100|250|40|1000|60|1450"}, Enumerable.Range(1, 5).Select(Function(r) Row(ws, r, 7)).ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it on a listed sheet that is not the active one: the days come from that sheet.</summary>
+    <Fact>
+    Public Sub Mnu_MIS_3D_ViaELambda_PivotsTheListedSheet()
+        Dim a As New AddIn(Mixed)
+        AddSheet(a, "Later", {New Object() {"Party", "Region", "Amount", "Qty", "InvDate"}, New Object() {"Dyne", "West", 70, 1, New Date(2024, 2, 1)},
+                              New Object() {"Eon", "East", 30, 2, New Date(2024, 3, 1)}})
+        Try
+            Press(a, "Mnu_MIS_3D", Sub(f)
+                                       SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                       SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                                       SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Later"}
+                                       Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryFld"), "Party")
+                                       Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
+                                       AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SummarizedFlds"), "Amount")
+                                       Click(f, "buttonOK")
+                                   End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("MIS_3D_Days")
+        Assert.Equal({"Party|1-Feb|1-Mar|Grand Total", "Dyne|70||70", "Eon||30|30"}, Enumerable.Range(1, 3).Select(Function(r) Row(ws, r, 4)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_MIS_3D_WithNoSummarizedField_AsksForOne()
         Assert.Equal({"Please Select Summarized Field to perform this function."}, Mis3D(False).Messages.ToArray())
