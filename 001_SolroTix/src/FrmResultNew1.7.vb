@@ -392,21 +392,21 @@ Partial Public Class FrmResultNew1
         myFileDialog.RestoreDirectory = True
         If myFileDialog.ShowDialog() = DialogResult.OK Then
             Dim myImageFormat As ChartImageFormat = ChartImageFormat.Bmp
-            ' EndsWith is case-sensitive here, because Option Compare Text does not apply to
-            ' String methods. ".PNG", or any extension not listed, is saved with the Bmp default.
-            If myFileDialog.FileName.EndsWith("bmp") Then
+            ' Option Compare Text does not apply to String methods, so each test passes
+            ' OrdinalIgnoreCase and ".PNG" is saved as Png. Any extension not listed keeps Bmp.
+            If myFileDialog.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Bmp
-            ElseIf myFileDialog.FileName.EndsWith("jpg") Then
+            ElseIf myFileDialog.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Jpeg
-            ElseIf myFileDialog.FileName.EndsWith("emf") Then
+            ElseIf myFileDialog.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Emf
-            ElseIf myFileDialog.FileName.EndsWith("gif") Then
+            ElseIf myFileDialog.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Gif
-            ElseIf myFileDialog.FileName.EndsWith("png") Then
+            ElseIf myFileDialog.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Png
-            ElseIf myFileDialog.FileName.EndsWith("tif") Then
+            ElseIf myFileDialog.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Tiff
-            ElseIf myFileDialog.FileName.EndsWith("svg") Then
+            ElseIf myFileDialog.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 myImageFormat = ChartImageFormat.Jpeg
             End If
             Chart2.SaveImage(myFileDialog.FileName, myImageFormat)

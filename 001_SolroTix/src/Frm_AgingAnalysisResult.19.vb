@@ -230,22 +230,22 @@ Partial Public Class Frm_AgingAnalysisResult
             ' Bmp is kept when no extension below matches.
             Dim ImgFormat As ChartImageFormat = ChartImageFormat.Bmp
 
-            ' EndsWith is case-sensitive and is not affected by Option Compare Text. It also
-            ' checks the letters without a leading dot, so "a.BMP" keeps the default and "mybmp"
+            ' EndsWith is not affected by Option Compare Text, so each test passes
+            ' OrdinalIgnoreCase. It checks the letters without a leading dot, so "mybmp"
             ' matches.
-            If saveFileDialog1.FileName.EndsWith("bmp") Then
+            If saveFileDialog1.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Bmp
-            ElseIf saveFileDialog1.FileName.EndsWith("jpg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Jpeg
-            ElseIf saveFileDialog1.FileName.EndsWith("emf") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Emf
-            ElseIf saveFileDialog1.FileName.EndsWith("gif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Gif
-            ElseIf saveFileDialog1.FileName.EndsWith("png") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Png
-            ElseIf saveFileDialog1.FileName.EndsWith("tif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Tiff
-            ElseIf saveFileDialog1.FileName.EndsWith("svg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 ImgFormat = ChartImageFormat.Jpeg
             End If
             ' Cancelling the dialog skips this step, so no chart is written.

@@ -263,22 +263,22 @@ Partial Public Class Frm_Analysis_Pattern_Result
             ' Make sure the user did not press cancel.
             Dim format As ChartImageFormat = ChartImageFormat.Bmp
 
-            ' The first matching ending wins. String.EndsWith compares case-sensitively, so a name
-            ' with none of these endings, or different casing, keeps the Bmp default set above.
+            ' The first matching ending wins, in any casing (OrdinalIgnoreCase). A name with none
+            ' of these endings keeps the Bmp default set above.
             Select Case True
-                Case saveFileDialog1.FileName.EndsWith("bmp")
+                Case saveFileDialog1.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Bmp
-                Case saveFileDialog1.FileName.EndsWith("jpg")
+                Case saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Jpeg
-                Case saveFileDialog1.FileName.EndsWith("emf")
+                Case saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Emf
-                Case saveFileDialog1.FileName.EndsWith("gif")
+                Case saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Gif
-                Case saveFileDialog1.FileName.EndsWith("png")
+                Case saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Png
-                Case saveFileDialog1.FileName.EndsWith("tif")
+                Case saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Tiff
-                Case saveFileDialog1.FileName.EndsWith("svg")
+                Case saveFileDialog1.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase)
                     format = ChartImageFormat.Jpeg
             End Select
 

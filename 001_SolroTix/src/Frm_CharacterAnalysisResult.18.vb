@@ -233,22 +233,22 @@ Partial Public Class Frm_CharacterAnalysisResult
             ' BMP is the default for any name whose ending matches none of the tests below,
             ' including names saved under "All files".
             ImageFormat__1 = ChartImageFormat.Bmp
-            ' EndsWith is a .NET call, so Option Compare Text does not affect it and the test is
-            ' case-sensitive. A name such as "CHART.PNG" matches no test and is written as BMP.
+            ' EndsWith is a .NET call, so Option Compare Text does not affect it; each test passes
+            ' OrdinalIgnoreCase, so a name such as "CHART.PNG" is written as PNG.
             ' Only the final letters are checked, not the dot before them.
-            If SFD.FileName.EndsWith("bmp") Then
+            If SFD.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Bmp
-            ElseIf SFD.FileName.EndsWith("jpg") Then
+            ElseIf SFD.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Jpeg
-            ElseIf SFD.FileName.EndsWith("emf") Then
+            ElseIf SFD.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Emf
-            ElseIf SFD.FileName.EndsWith("gif") Then
+            ElseIf SFD.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Gif
-            ElseIf SFD.FileName.EndsWith("png") Then
+            ElseIf SFD.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Png
-            ElseIf SFD.FileName.EndsWith("tif") Then
+            ElseIf SFD.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Tiff
-            ElseIf SFD.FileName.EndsWith("svg") Then
+            ElseIf SFD.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 ImageFormat__1 = ChartImageFormat.Jpeg
             End If
             ' If no tab name matches, the user has confirmed the dialog but no file is written.

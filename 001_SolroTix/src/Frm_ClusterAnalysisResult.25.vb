@@ -257,29 +257,29 @@ Partial Public Class Frm_ClusterAnalysisResult
         If sfd.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' Fine tune the right image format
             sif = ChartImageFormat.Bmp
-            ' EndsWith is a method call, so Option Compare Text does not apply to it and the match
-            ' is case-sensitive. A name ending in "PNG" matches none of these tests and keeps the
-            ' Bmp format set just above. A name with no listed extension, for example one typed
-            ' under "All files", is also saved as Bmp.
-            If sfd.FileName.EndsWith("bmp") Then
+            ' EndsWith is a method call, so Option Compare Text does not apply to it; each test
+            ' passes OrdinalIgnoreCase, so a name ending in "PNG" is saved as Png. A name with no
+            ' listed extension, for example one typed under "All files", keeps the Bmp format set
+            ' just above.
+            If sfd.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 sif = ChartImageFormat.Bmp
             Else
-                If sfd.FileName.EndsWith("jpg") Then
+                If sfd.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                     sif = ChartImageFormat.Jpeg
                 Else
-                    If sfd.FileName.EndsWith("emf") Then
+                    If sfd.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                         sif = ChartImageFormat.Emf
                     Else
-                        If sfd.FileName.EndsWith("gif") Then
+                        If sfd.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                             sif = ChartImageFormat.Gif
                         Else
-                            If sfd.FileName.EndsWith("png") Then
+                            If sfd.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                                 sif = ChartImageFormat.Png
                             Else
-                                If sfd.FileName.EndsWith("tif") Then
+                                If sfd.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                                     sif = ChartImageFormat.Tiff
                                 Else
-                                    If sfd.FileName.EndsWith("svg") Then
+                                    If sfd.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                                         sif = ChartImageFormat.Jpeg
                                     End If
                                 End If

@@ -201,28 +201,28 @@ Partial Public Class Frm_DateAnalysisResult
             ' files".
             Dim format As ChartImageFormat = ChartImageFormat.Bmp
 
-            ' String.EndsWith is case-sensitive and is not affected by Option Compare Text, so
-            ' "chart.PNG" keeps the Bmp default. The check has no dot, so any name ending in these
-            ' letters matches.
-            If sfd.FileName.EndsWith("bmp") Then
+            ' String.EndsWith is not affected by Option Compare Text, so each test passes
+            ' OrdinalIgnoreCase and "chart.PNG" is saved as Png. The check has no dot, so any name
+            ' ending in these letters matches.
+            If sfd.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Bmp
 
-            ElseIf sfd.FileName.EndsWith("jpg") Then
+            ElseIf sfd.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Jpeg
 
-            ElseIf sfd.FileName.EndsWith("emf") Then
+            ElseIf sfd.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Emf
 
-            ElseIf sfd.FileName.EndsWith("gif") Then
+            ElseIf sfd.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Gif
 
-            ElseIf sfd.FileName.EndsWith("png") Then
+            ElseIf sfd.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Png
 
-            ElseIf sfd.FileName.EndsWith("tif") Then
+            ElseIf sfd.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Tiff
 
-            ElseIf sfd.FileName.EndsWith("svg") Then
+            ElseIf sfd.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 format = ChartImageFormat.Jpeg
             End If
 

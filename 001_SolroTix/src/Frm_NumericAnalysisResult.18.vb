@@ -228,22 +228,21 @@ Partial Public Class Frm_NumericAnalysisResult
         If dialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
             'Save using any format allowed. If not, defaults to bmp
             Dim format As ChartImageFormat = ChartImageFormat.Bmp
-            ' EndsWith is a method call, so Option Compare Text does not apply to it and the match
-            ' is case-sensitive. "Chart.JPG" matches no branch and keeps the Bmp default, written
-            ' under the chosen name.
-            If (dialog.FileName.EndsWith("bmp")) Then
+            ' EndsWith is a method call, so Option Compare Text does not apply to it; each test
+            ' passes OrdinalIgnoreCase, so "Chart.JPG" is saved as Jpeg.
+            If (dialog.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Bmp
-            ElseIf (dialog.FileName.EndsWith("jpg")) Then
+            ElseIf (dialog.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Jpeg
-            ElseIf (dialog.FileName.EndsWith("emf")) Then
+            ElseIf (dialog.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Emf
-            ElseIf (dialog.FileName.EndsWith("gif")) Then
+            ElseIf (dialog.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Gif
-            ElseIf (dialog.FileName.EndsWith("png")) Then
+            ElseIf (dialog.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Png
-            ElseIf (dialog.FileName.EndsWith("tif")) Then
+            ElseIf (dialog.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Tiff
-            ElseIf (dialog.FileName.EndsWith("svg")) Then
+            ElseIf (dialog.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase)) Then
                 format = ChartImageFormat.Jpeg
             End If
             ' If the tab text matches none of these names, nothing is saved, even though the user

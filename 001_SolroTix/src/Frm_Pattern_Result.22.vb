@@ -257,22 +257,22 @@ Partial Public Class Frm_Pattern_Result
             ' Set image file format
             Dim imageFormat As System.Windows.Forms.DataVisualization.Charting.ChartImageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Bmp
 
-            ' EndsWith here is case-sensitive, because Option Compare Text does not affect it. A
-            ' name whose extension matches none of these checks is saved as BMP, the default set
+            ' Option Compare Text does not affect EndsWith, so each check passes OrdinalIgnoreCase.
+            ' A name whose extension matches none of these checks is saved as BMP, the default set
             ' above.
-            If saveFileDialog1.FileName.EndsWith("bmp") Then
+            If saveFileDialog1.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Bmp
-            ElseIf saveFileDialog1.FileName.EndsWith("jpg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg
-            ElseIf saveFileDialog1.FileName.EndsWith("emf") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Emf
-            ElseIf saveFileDialog1.FileName.EndsWith("gif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Gif
-            ElseIf saveFileDialog1.FileName.EndsWith("png") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Png
-            ElseIf saveFileDialog1.FileName.EndsWith("tif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Tiff
-            ElseIf saveFileDialog1.FileName.EndsWith("svg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg
             End If
 

@@ -341,28 +341,28 @@ Partial Public Class Frm_PercAnalysisResult
             ' Bmp is kept for any name that none of the checks below matches, for example one
             ' saved under "All files" with another extension.
             Dim imgfmt As ChartImageFormat = ChartImageFormat.Bmp
-            ' EndsWith is a .NET string method, so Option Compare Text does not apply to it. The
-            ' check is case-sensitive: "chart.JPG" is not matched and falls through to Bmp. The
+            ' EndsWith is a .NET string method, so Option Compare Text does not apply to it. Each
+            ' check passes OrdinalIgnoreCase, so "chart.JPG" is saved as Jpeg. The
             ' suffix is checked without the dot.
-            If saveImgDLG.FileName.EndsWith("bmp") Then
+            If saveImgDLG.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 imgfmt = ChartImageFormat.Bmp
             Else
-                If saveImgDLG.FileName.EndsWith("jpg") Then
+                If saveImgDLG.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                     imgfmt = ChartImageFormat.Jpeg
                 Else
-                    If saveImgDLG.FileName.EndsWith("emf") Then
+                    If saveImgDLG.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                         imgfmt = ChartImageFormat.Emf
                     Else
-                        If saveImgDLG.FileName.EndsWith("gif") Then
+                        If saveImgDLG.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                             imgfmt = ChartImageFormat.Gif
                         Else
-                            If saveImgDLG.FileName.EndsWith("png") Then
+                            If saveImgDLG.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                                 imgfmt = ChartImageFormat.Png
                             Else
-                                If saveImgDLG.FileName.EndsWith("tif") Then
+                                If saveImgDLG.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                                     imgfmt = ChartImageFormat.Tiff
                                 Else
-                                    If saveImgDLG.FileName.EndsWith("svg") Then
+                                    If saveImgDLG.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
 
                                         imgfmt = ChartImageFormat.Jpeg
                                     End If

@@ -195,22 +195,22 @@ Partial Public Class Frm_PercAnalysisResultData
             ' Bmp is the fallback for any name that matches none of the branches below, including
             ' names saved under "All files".
             Dim format As System.Windows.Forms.DataVisualization.Charting.ChartImageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Bmp
-            ' EndsWith is a .NET string method, so Option Compare Text does not apply. It compares
-            ' case-sensitively, and a name ending in "PNG" keeps the Bmp default. The dot is not
+            ' EndsWith is a .NET string method, so Option Compare Text does not apply. Each test
+            ' passes OrdinalIgnoreCase, so a name ending in "PNG" is saved as Png. The dot is not
             ' checked, so any name ending in these letters matches.
-            If sfd.FileName.EndsWith("bmp") Then
+            If sfd.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Bmp
-            ElseIf sfd.FileName.EndsWith("jpg") Then
+            ElseIf sfd.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg
-            ElseIf sfd.FileName.EndsWith("emf") Then
+            ElseIf sfd.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Emf
-            ElseIf sfd.FileName.EndsWith("gif") Then
+            ElseIf sfd.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Gif
-            ElseIf sfd.FileName.EndsWith("png") Then
+            ElseIf sfd.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Png
-            ElseIf sfd.FileName.EndsWith("tif") Then
+            ElseIf sfd.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Tiff
-            ElseIf sfd.FileName.EndsWith("svg") Then
+            ElseIf sfd.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg
             End If
             ' Same order and same index offset as the rotation handler. If no branch matches, the

@@ -335,21 +335,21 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             'A Chart control can export the current image of the chart into a bitmap, JPEG, PNG, EMF, TIFF, GIF file directly: 
             Dim imageFormat As ChartImageFormat = ChartImageFormat.Bmp
             ' EndsWith is an ordinary .NET call, so Option Compare Text does not apply here. The
-            ' match is case-sensitive and checks no dot, and a name matching none of these keeps
-            ' the Bmp default.
-            If saveFileDialog1.FileName.EndsWith("bmp") Then
+            ' match passes OrdinalIgnoreCase and checks no dot, and a name matching none of these
+            ' keeps the Bmp default.
+            If saveFileDialog1.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Bmp
-            ElseIf saveFileDialog1.FileName.EndsWith("jpg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Jpeg
-            ElseIf saveFileDialog1.FileName.EndsWith("emf") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Emf
-            ElseIf saveFileDialog1.FileName.EndsWith("gif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Gif
-            ElseIf saveFileDialog1.FileName.EndsWith("png") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Png
-            ElseIf saveFileDialog1.FileName.EndsWith("tif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Tiff
-            ElseIf saveFileDialog1.FileName.EndsWith("svg") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Jpeg
             End If
 

@@ -453,28 +453,28 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             ' Any name that matches none of the endings below, "All files" choices included, is
             ' saved as Bmp.
             Dim format As System.Windows.Forms.DataVisualization.Charting.ChartImageFormat = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Bmp
-            ' String.EndsWith is not affected by Option Compare Text. It is case-sensitive, so
-            ' "chart.JPG" does not match "jpg" and is saved as Bmp. No dot is checked: a name
+            ' String.EndsWith is not affected by Option Compare Text, so each test passes
+            ' OrdinalIgnoreCase and "chart.JPG" is saved as Jpeg. No dot is checked: a name
             ' ending in "xbmp" also matches.
-            If saveFileDialog1.FileName.EndsWith("bmp") Then
+            If saveFileDialog1.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Bmp
             Else
-                If saveFileDialog1.FileName.EndsWith("jpg") Then
+                If saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                     format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg
                 Else
-                    If saveFileDialog1.FileName.EndsWith("emf") Then
+                    If saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                         format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Emf
                     Else
-                        If saveFileDialog1.FileName.EndsWith("gif") Then
+                        If saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                             format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Gif
                         Else
-                            If saveFileDialog1.FileName.EndsWith("png") Then
+                            If saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                                 format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Png
                             Else
-                                If saveFileDialog1.FileName.EndsWith("tif") Then
+                                If saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                                     format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Tiff
                                 Else
-                                    If saveFileDialog1.FileName.EndsWith("svg") Then
+                                    If saveFileDialog1.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                                         format = System.Windows.Forms.DataVisualization.Charting.ChartImageFormat.Jpeg
                                     End If
                                 End If

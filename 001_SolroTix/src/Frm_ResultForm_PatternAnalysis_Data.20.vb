@@ -372,22 +372,22 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             ' files with no extension.
             Dim imgFormat As ChartImageFormat = ChartImageFormat.Bmp
 
-            ' String.EndsWith ignores Option Compare Text and is case-sensitive, so "chart.PNG"
-            ' matches nothing and keeps the Bmp default. The test has no dot, so any name ending
+            ' String.EndsWith ignores Option Compare Text, so each test passes OrdinalIgnoreCase
+            ' and "chart.PNG" is saved as Png. The test has no dot, so any name ending
             ' in these letters counts.
-            If dialog.FileName.EndsWith("bmp") Then
+            If dialog.FileName.EndsWith("bmp", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Bmp
-            ElseIf dialog.FileName.EndsWith("jpg") Then
+            ElseIf dialog.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Jpeg
-            ElseIf dialog.FileName.EndsWith("emf") Then
+            ElseIf dialog.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Emf
-            ElseIf dialog.FileName.EndsWith("gif") Then
+            ElseIf dialog.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Gif
-            ElseIf dialog.FileName.EndsWith("png") Then
+            ElseIf dialog.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Png
-            ElseIf dialog.FileName.EndsWith("tif") Then
+            ElseIf dialog.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Tiff
-            ElseIf dialog.FileName.EndsWith("svg") Then
+            ElseIf dialog.FileName.EndsWith("svg", StringComparison.OrdinalIgnoreCase) Then
                 imgFormat = ChartImageFormat.Jpeg
             End If
 

@@ -555,15 +555,15 @@ Partial Public Class FrmNavigate
         saveFileDialog1.RestoreDirectory = True
         If saveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             Dim imageFormat As ChartImageFormat = ChartImageFormat.Bmp
-            If saveFileDialog1.FileName.EndsWith("jpg") Then
+            If saveFileDialog1.FileName.EndsWith("jpg", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Jpeg
-            ElseIf saveFileDialog1.FileName.EndsWith("emf") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("emf", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Emf
-            ElseIf saveFileDialog1.FileName.EndsWith("gif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("gif", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Gif
-            ElseIf saveFileDialog1.FileName.EndsWith("png") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("png", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Png
-            ElseIf saveFileDialog1.FileName.EndsWith("tif") Then
+            ElseIf saveFileDialog1.FileName.EndsWith("tif", StringComparison.OrdinalIgnoreCase) Then
                 imageFormat = ChartImageFormat.Tiff
             End If
             Chart1.SaveImage(saveFileDialog1.FileName, imageFormat)
