@@ -178,9 +178,9 @@ Public Class FrmMIS_Sampling
                     FldnameRE = FldnameRE.TrimStart("'")
                     Dim FldSum As String = Nothing
                     Dim FldCount As String = Nothing
+                    Dim myConnection As System.Data.OleDb.OleDbConnection = Nothing
                     Try
                         Dim myCommand As String = "select sum([" + Datararow.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
-                        Dim myConnection As System.Data.OleDb.OleDbConnection
                         If gREeCAATDemo = True Then
                             myConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;" + "Jet OLEDB:Database Password=" + ";")
                         Else
@@ -193,11 +193,15 @@ Public Class FrmMIS_Sampling
                         Dim myDataReader As System.Data.OleDb.OleDbDataReader
                         myDataReader = myCounter.ExecuteReader()
                         While (myDataReader.Read())
-                            FldSum = myDataReader(0)
                             FldCount = myDataReader(1)
+                            FldSum = myDataReader(0)
                         End While
                         myDataReader.Close()
                     Catch ex As Exception
+                        FldSum = If(FldSum, "Null")
+                        FldCount = If(FldCount, "Null")
+                    Finally
+                        If myConnection IsNot Nothing Then myConnection.Dispose()
                     End Try
                     If Datararow.Cells(1).Value = True Then
                         gRePeriodType = gRePeriodType + "(Count(isnull([" & Datararow.Cells(0).Value & "]))) As [Count_" & FldnameRE & "], ((Count(isnull([" & Datararow.Cells(0).Value & "])))/" & FldCount & ")*100 As [PercentageOfCount_" & FldnameRE & "],"

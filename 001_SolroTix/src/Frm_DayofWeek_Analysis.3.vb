@@ -125,8 +125,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                         ' FieldPerSum and FieldPewCount stay Nothing when concatenated into the
                         ' percentage expressions.
                         If Server_Connection.Svr_sCAAT_Active = False Then
-                            ' Any failure while reading totals is ignored, which leaves both
-                            ' totals as Nothing.
+                            ' A failure while reading totals (or a null sum) sets the total not
+                            ' read to Null.
                             Dim eConn1 As OleDb.OleDbConnection = Nothing
                             Try
 
@@ -154,11 +154,13 @@ Partial Public Class Frm_DayofWeek_Analysis
                                 ' The query returns a single aggregate row; if more rows came
                                 ' back, the last one read would win.
                                 While eRs.Read()
-                                    FieldPerSum = eRs(0)
                                     FieldPewCount = eRs(1)
+                                    FieldPerSum = eRs(0)
                                 End While
                                 eRs.Close()
                             Catch ex As Exception
+                                FieldPerSum = If(FieldPerSum, "Null")
+                                FieldPewCount = If(FieldPewCount, "Null")
                             Finally
                                 If eConn1 IsNot Nothing Then eConn1.Dispose()
                             End Try
@@ -193,9 +195,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                     ' An empty grid leaves gReSecFld empty, so Substring(0, -1) throws here and
                     ' control passes to the outer Catch.
                     GlobalVariable1.gReSecFld = GlobalVariable1.gReSecFld.Substring(0, GlobalVariable1.gReSecFld.Length - 1)
-                    ' If no aggregate box is ticked on any row, gRePeriodType is empty and this
-                    ' line throws in the same way.
-                    GlobalVariable1.gRePeriodType = GlobalVariable1.gRePeriodType.Substring(0, GlobalVariable1.gRePeriodType.Length - 1)
+                    ' If no aggregate box is ticked on any row, gRePeriodType is empty and is left so.
+                    If GlobalVariable1.gRePeriodType.Length > 0 Then GlobalVariable1.gRePeriodType = GlobalVariable1.gRePeriodType.Substring(0, GlobalVariable1.gRePeriodType.Length - 1)
 
                     GlobalVariable1.gReRngFrom = txtFrom.Text
                     GlobalVariable1.gReRngTo = txtTo.Text

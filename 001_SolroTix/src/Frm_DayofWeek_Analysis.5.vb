@@ -130,8 +130,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                                 Using oreader As OleDbDataReader = oledbcommand.ExecuteReader()
 
                                     While oreader.Read()
-                                        AmountMIS = oreader(0)
                                         countMIS = oreader(1)
+                                        AmountMIS = oreader(0)
                                     End While
 
                                     oreader.Close()
@@ -139,7 +139,8 @@ Partial Public Class Frm_DayofWeek_Analysis
                             End Using
 
                         Catch ex As Exception
-
+                            AmountMIS = If(AmountMIS, "Null")
+                            countMIS = If(countMIS, "Null")
                         End Try
 
                     End If
@@ -166,7 +167,7 @@ Partial Public Class Frm_DayofWeek_Analysis
             Next
 
             gReSecFld = gReSecFld.Substring(0, gReSecFld.Length() - 1)
-            gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length() - 1)
+            If gRePeriodType.Length() > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length() - 1)
 
             gReRngFrom = txtFrom.Text
             gReRngTo = txtTo.Text

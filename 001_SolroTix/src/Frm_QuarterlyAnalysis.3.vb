@@ -111,11 +111,11 @@ Partial Public Class Frm_QuarterlyAnalysis
                     ' The totals query gives each field's overall sum and row count, which are the
                     ' denominators of the percentage columns. gReActualcond holds the condition
                     ' and range built above, so the totals cover the filtered rows.
-                    ' Any failure is swallowed and leaves both values Nothing.
+                    ' On a failure (or a null sum) the value not read is set to Null.
                     If Svr_sCAAT_Active = False Then
+                        Dim csb As OleDbConnection = Nothing
                         Try
                             Dim gRe_DBFumAmt As Object = "select sum([" + row.Cells(0).Value + "]),count(*) from [" + tabname + "] " & gReActualcond & ""
-                            Dim csb As OleDbConnection
                             ' Demo mode reads a local Access database. Otherwise the workbook at
                             ' GlobalVariable1.s is read through ACE with its first row used as
                             ' column names.
@@ -133,12 +133,15 @@ Partial Public Class Frm_QuarterlyAnalysis
                             Drb1 = comb4.ExecuteReader()
                             ' The aggregate query returns a single row, so the loop reads it once.
                             Do While Drb1.Read()
-                                gRe_FillSum = Drb1.Item(0)
                                 gre_fillcount = Drb1.Item(1)
+                                gRe_FillSum = Drb1.Item(0)
                             Loop
                             Drb1.Close()
                         Catch ex As Exception
-
+                            gRe_FillSum = If(gRe_FillSum, "Null")
+                            gre_fillcount = If(gre_fillcount, "Null")
+                        Finally
+                            If csb IsNot Nothing Then csb.Dispose()
                         End Try
                     End If
 
@@ -168,11 +171,11 @@ Partial Public Class Frm_QuarterlyAnalysis
                     End If
                 End If
             Next
-            ' Both Substring calls drop the trailing comma. If nothing was appended, the string is
-            ' empty, Substring throws, and the outer catch closes the dialog and shows the general
-            ' error message.
+            ' Both lines drop the trailing comma. If no field was appended, gReSecFld is empty,
+            ' Substring throws, and the outer catch closes the dialog and shows the general error
+            ' message. gRePeriodType is left empty when no statistic was appended.
             gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
-            gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
+            If gRePeriodType.Length > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
 
             gReRngFrom = txtFrom.Text
             gReRngTo = txtTo.Text

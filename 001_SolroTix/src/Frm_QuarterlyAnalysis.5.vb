@@ -102,9 +102,11 @@ Partial Public Class Frm_QuarterlyAnalysis
                     Dim SumFld As String = Nothing
                     Dim CounFld As String = Nothing
                     If Not Server_Connection.Svr_sCAAT_Active Then
+                        Dim oledbConn As OleDbConnection = Nothing
                         Try
                             ' One aggregate row gives the denominators for the percentage columns
-                            ' below. If the query fails, SumFld and CounFld stay Nothing.
+                            ' below. If the query fails (or the sum is null), the value not read
+                            ' is set to Null.
                             Dim SumCon As String = "select sum([" + Row.Cells(0).Value + "]),count(*) from [" + tabname & "] " & gReActualcond & ""
                             Dim Con_Str As String
                             ' The demo reads a fixed Access database. Otherwise the workbook file
@@ -115,7 +117,6 @@ Partial Public Class Frm_QuarterlyAnalysis
                             Else
                                 Con_Str = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;"""
                             End If
-                            Dim oledbConn As OleDbConnection
                             oledbConn = New OleDbConnection(Con_Str)
                             oledbConn.Open()
                             Dim Cmd As OleDbCommand = New OleDbCommand(SumCon, oledbConn)
@@ -124,11 +125,15 @@ Partial Public Class Frm_QuarterlyAnalysis
                             ' An aggregate without GROUP BY returns one row, so the last row read
                             ' is the only one.
                             Do While SumReader.Read()
-                                SumFld = SumReader.Item(0)
                                 CounFld = SumReader.Item(1)
+                                SumFld = SumReader.Item(0)
                             Loop
                             SumReader.Close()
                         Catch ex As Exception
+                            SumFld = If(SumFld, "Null")
+                            CounFld = If(CounFld, "Null")
+                        Finally
+                            If oledbConn IsNot Nothing Then oledbConn.Dispose()
                         End Try
                     End If
 
@@ -161,11 +166,10 @@ Partial Public Class Frm_QuarterlyAnalysis
                     End If
                 End If
             Next
-            ' Drops the trailing comma. An empty string here, or an empty gRePeriodType on the
-            ' next line, makes Substring throw. The outer Catch then reports the error and ends
-            ' the run.
+            ' Drops the trailing comma. An empty string here makes Substring throw. The outer
+            ' Catch then reports the error and ends the run. An empty gRePeriodType is left empty.
             gReSecFld = gReSecFld.Substring(0, gReSecFld.Length - 1)
-            gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
+            If gRePeriodType.Length > 0 Then gRePeriodType = gRePeriodType.Substring(0, gRePeriodType.Length - 1)
             gReRngFrom = txtFrom.Text
             gReRngTo = txtTo.Text
 
