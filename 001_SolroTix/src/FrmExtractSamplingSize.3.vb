@@ -205,7 +205,7 @@ Partial Public Class FrmExtractSamplingSize
                             ' current culture.
                             gDrillDownOptional = gDrillDownOptional & x.GetValue(i).ToString & " = " & "'" & dt.ToString("dd MMMM yyyy") & "'" & ","
                         ElseIf Svr_sCAAT_Active = False Then
-                            gDrillDownOptional = gDrillDownOptional & x.GetValue(i).ToString & " = " & "format('" & Replace(CStr(FieldValue), "'", "''") & "'.'mm/dd/yyyy')," 'Have to change .  to / For mysql when change to / D B says invalid date time value so, as such work
+                            gDrillDownOptional = gDrillDownOptional & x.GetValue(i).ToString & " = " & "format('" & Replace(CStr(FieldValue), "'", "''") & "','mm/dd/yyyy'),"
                         End If
 
                     End If

@@ -248,7 +248,7 @@ Partial Public Class Frm_Trendline
                     If IsDBNull(CntValue) Then
                         dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " IS NULL"
                     Else
-                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " = format('" & CntValue & "'.'mm/dd/yyyy'),"
+                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " = format('" & CntValue & "','mm/dd/yyyy'),"
                     End If
                 ElseIf isNumericField(SplitColumn.GetValue(cnt).ToString) Then
                     If IsDBNull(CntValue) Then

@@ -61,7 +61,7 @@ Partial Public Class GlobalVariable1
                     If varcurrentValueGroupBy = Nothing Then
                         strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " IS NULL"
                     Else
-                        strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " = format('" & varcurrentValueGroupBy & "'.'mm/dd/yyyy'),"
+                        strText = strText & lsArr_NewGroupByFields.GetValue(i).ToString & " = format('" & varcurrentValueGroupBy & "','mm/dd/yyyy'),"
                     End If
                 ElseIf isNumericField(lsArr_NewGroupByFields.GetValue(i).ToString) Then
                     If varcurrentValueGroupBy = Nothing Then
