@@ -552,6 +552,25 @@ Public Class Investigate3Tests
         Assert.Contains("Please select at least one Result Option", a.Messages)
     End Sub
 
+    ' A condition no record meets: the job says so and gives Excel back its screen updating and alerts (read before
+    ' the ribbon button's own reset after the dialog).
+    <Fact>
+    Public Sub Mnu_MVF_NoRecordsGivesExcelBackItsScreen()
+        Dim a As New AddIn(Parties)
+        Dim screenOn As Boolean
+        a.Press("Mnu_MVF", Sub(f)
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                               AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Amount] > 1000"
+                               f.BeginInvoke(New Action(Sub()
+                                                            AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                            screenOn = a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts
+                                                            If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                        End Sub))
+                           End Sub)
+        Assert.Contains("No Records Found", a.Messages)
+        Assert.True(screenOn)
+    End Sub
+
     ' Low: 1st min over 2nd min. Acme 40/100 = 0.4 (-60 %), Bolt 60/250 = 0.24 (-76 %).
     <Fact>
     Public Sub Mnu_RSF_LowComparesTheSmallestWithTheNextSmallest()
