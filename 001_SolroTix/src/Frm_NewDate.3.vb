@@ -36,9 +36,9 @@ Partial Public Class Frm_NewDate
                     Using Ordercmd As New SqlClient.SqlCommand(OrderQuery)
                         Ordercmd.Connection = PoCon
                         PoRea = Ordercmd.ExecuteReader()
-                        ' MIN and MAX return a single row, so the loop keeps that one value.
+                        ' MIN and MAX return a single row, so the loop keeps that one value (NULL as "").
                         Do While PoRea.Read = True
-                            resultqry = PoRea.Item(0)
+                            resultqry = If(IsDBNull(PoRea.Item(0)), "", PoRea.Item(0))
                         Loop
                         PoRea.Close()
                     End Using
@@ -49,7 +49,7 @@ Partial Public Class Frm_NewDate
                         Ordercmd1.Connection = PoCon
                         PoRea = Ordercmd1.ExecuteReader()
                         Do While PoRea.Read = True
-                            resultqry = PoRea.Item(0)
+                            resultqry = If(IsDBNull(PoRea.Item(0)), "", PoRea.Item(0))
                         Loop
                         PoRea.Close()
                     End Using
@@ -86,6 +86,7 @@ Partial Public Class Frm_NewDate
 
 
                 OrderCon.Open()
+                Try
                 Dim Ordercmd1 As New OleDbCommand(OrderCommand1, OrderCon)
                 Ordercmd1.CommandType = CommandType.Text
                 Dim Orderreader1 As OleDbDataReader = Ordercmd1.ExecuteReader
@@ -108,7 +109,9 @@ Partial Public Class Frm_NewDate
                 Loop
                 Orderreader2.Close()
                 MxDte = resultqry
+                Finally
                 OrderCon.Close()
+                End Try
                 dtp_SecFrom.Text = PstDte
                 dtp_SecTo.Text = MxDte
             End If
@@ -136,7 +139,7 @@ Partial Public Class Frm_NewDate
 
             End Try
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
@@ -184,7 +187,7 @@ Partial Public Class Frm_NewDate
                         Svrcon.Close()
                     End Using
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
                 For index As Integer = 0 To DateField.Count - 1
@@ -257,6 +260,7 @@ Partial Public Class Frm_NewDate
                 chk_SelectAllFields.Checked = False
                 chk_SelectAllFields.Checked = True
             Catch ex As Exception
+                If oleConn IsNot Nothing Then oleConn.Close()
                 EndProgressBar()
             End Try
         End If
