@@ -417,6 +417,48 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_Date_AnEmptyFirstCheckStillRunsTheNextTickedCheck()
+        Dim a As New AddIn({"Party", "Invoiced", "Paid"}, {"Acme", #1/5/2024#, #1/20/2024#}, {"Beta", #2/5/2024#, #2/10/2024#})
+        a.Press("Mnu_Date",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleSheet").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriDateCol"), "Invoiced")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecDateCol"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_outliers").Checked = True
+                    AddIn.Ctl(Of CheckBox)(f, "chk_outliers1").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriFrom").Value = #1/1/2024#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriTo").Value = #3/1/2024#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_SecFrom").Value = #1/10/2024#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_SecTo").Value = #3/1/2024#
+                    Click(f, "btn_Validate")
+                End Sub)
+        ' every paid date is inside the primary period; Acme's invoice (5 Jan) is before the secondary one
+        Assert.Contains("No Records Found", a.Messages)
+        Assert.Equal("Acme", CStr(SheetNamed(a, "Beyond_Avl_In_Sec").Cells(2, 1).Value))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Date_SummaryCountsTheTimesOfOneDayInOneRow()
+        Dim a As New AddIn({"Party", "Invoiced", "Paid"}, {"Acme", #1/5/2024#, #4/15/2024 10:00:00 AM#}, {"Beta", #2/5/2024#, #4/15/2024 2:00:00 PM#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        a.Press("Mnu_Date",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_SingleSheet").Checked = True
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriDateCol"), "Invoiced")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecDateCol"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_outliers").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriFrom").Value = #1/5/2024#
+                    AddIn.Ctl(Of DateTimePicker)(f, "dtp_PriTo").Value = #3/5/2024#
+                    Click(f, "btn_Validate")
+                End Sub, res, res, res)
+        ' both paid times fall on 15 Apr 2024: one row, counted twice
+        Assert.Equal({"15-Apr-2024|2"}, found.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_ECE_FilterAndExtract_ShowsEveryRowOfTheVouchersThatHoldTheValue()
         Dim a As New AddIn({"Voucher", "Ledger", "Amount"}, {"V1", "Cash", 100}, {"V1", "Acme", -100}, {"V2", "Bank", 50},
                            {"V2", "Beta", -50}, {"V3", "Cash", 30}, {"V3", "Acme", -30})
