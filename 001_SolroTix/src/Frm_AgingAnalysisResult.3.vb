@@ -240,7 +240,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView2.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -342,7 +342,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView3.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -445,7 +445,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView4.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -552,7 +552,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView5.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -658,7 +658,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView6.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -761,7 +761,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView7.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -864,7 +864,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView8.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()
@@ -970,7 +970,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Dim dataObj As DataObject = DataGridView9.GetClipboardContent()
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
-                oSheet.Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount, Missing).Select()
+                oSheet.Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount + 1, Missing).Select()
                 oSheet.Paste()
                 ''Clear the CLipboard
                 Clipboard.Clear()

@@ -229,9 +229,9 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView2.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    ' Here the last row is RowCount itself: 5 grid rows with data starting at row
-                    ' 2 give a range ending at row 5.
-                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount, misValue).Select()
+                    ' Here too the last row is RowCount + 1: 5 grid rows with data starting at row
+                    ' 2 give a range ending at row 6.
+                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -276,7 +276,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView3 and TabPages(2), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet2 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm2 As String = Nothing
@@ -323,7 +323,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView3.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -368,7 +368,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView4 and TabPages(3), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet3 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm3 As String = Nothing
@@ -415,7 +415,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView4.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -460,7 +460,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView5 and TabPages(4), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet4 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm4 As String = Nothing
@@ -507,7 +507,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView5.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -552,7 +552,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView6 and TabPages(5), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet5 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm5 As String = Nothing
@@ -599,7 +599,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView6.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -644,7 +644,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView7 and TabPages(6), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet6 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm6 As String = Nothing
@@ -691,7 +691,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView7.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -736,7 +736,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView8 and TabPages(7), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet7 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm7 As String = Nothing
@@ -783,7 +783,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView8.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -828,7 +828,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView9 and TabPages(8), with the paste range ending at
-            ' row RowCount.
+            ' row RowCount + 1.
             Dim objSheet8 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm8 As String = Nothing
@@ -875,7 +875,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView9.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With
@@ -920,7 +920,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             End Try
 
             ' The same steps run for DataGridView10 and TabPages(9), with the paste range ending
-            ' at row RowCount.
+            ' at row RowCount + 1.
             Dim objSheet9 As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
             Dim SheetNm9 As String = Nothing
@@ -969,7 +969,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Dim dataobj As DataObject = DataGridView10.GetClipboardContent()
                     Dim xs As String = TryCast(dataobj.GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(xs, TextDataFormat.UnicodeText)
-                    .Range("A2:" & ConvertToLetter(DataGridView10.ColumnCount) & DataGridView10.RowCount, misValue).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView10.ColumnCount) & DataGridView10.RowCount + 1, misValue).Select()
                     .Paste()
                     System.Windows.Forms.Clipboard.Clear()
                 End With

@@ -248,7 +248,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -358,7 +358,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -468,7 +468,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -578,7 +578,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -688,7 +688,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -798,7 +798,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -908,7 +908,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()
@@ -1019,7 +1019,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim data As String = TryCast(dataObj.GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(data, TextDataFormat.UnicodeText)
                 With objSheet
-                    .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount, objRng).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount + 1, objRng).Select()
 
                     .Paste()
                     Clipboard.Clear()

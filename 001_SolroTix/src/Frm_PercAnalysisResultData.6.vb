@@ -196,10 +196,9 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        ' The end row here is RowCount, not RowCount + 1 as on the first sheet: 10
-                        ' grid rows select rows 2 to 10. The remaining sheets use the same
-                        ' RowCount form.
-                        .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount, oMissing12).Select
+                        ' The end row here is RowCount + 1, as on the first sheet: 10 grid rows
+                        ' select rows 2 to 11. The remaining sheets use the same form.
+                        .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     ' As on the first sheet, the grid's text was placed on the clipboard and is
@@ -250,7 +249,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -296,7 +295,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -342,7 +341,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -388,7 +387,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView6.ColumnCount) & DataGridView6.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -434,7 +433,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView7.ColumnCount) & DataGridView7.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -480,7 +479,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView8.ColumnCount) & DataGridView8.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -526,7 +525,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView9.ColumnCount) & DataGridView9.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -572,7 +571,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet2
-                        .Range("A2:" & ConvertToLetter(DataGridView10.ColumnCount) & DataGridView10.RowCount, oMissing12).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView10.ColumnCount) & DataGridView10.RowCount + 1, oMissing12).Select
                         .Paste()
                     End With
                     Clipboard.Clear()
@@ -620,7 +619,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Clipboard.SetText(clipText, TextDataFormat.UnicodeText)
 
                     With oWSheet11
-                        .Range("A2:" & ConvertToLetter(DataGridView11.ColumnCount) & DataGridView11.RowCount, oMissing11).Select
+                        .Range("A2:" & ConvertToLetter(DataGridView11.ColumnCount) & DataGridView11.RowCount + 1, oMissing11).Select
                         .Paste()
                     End With
                     Clipboard.Clear()

@@ -218,9 +218,9 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 DataGridView2.SelectAll()
                 Dim txtval As String = TryCast(DataGridView2.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(txtval, TextDataFormat.UnicodeText)
-                ' Here the last row of the target is RowCount itself. With 10 grid rows the
-                ' selection ends at row 10.
-                objSht.Range("A2:" + ConvertToLetter(DataGridView2.ColumnCount) + CStr(DataGridView2.RowCount), missing).Select()
+                ' Here too the last row of the target is RowCount + 1. With 10 grid rows the
+                ' selection ends at row 11.
+                objSht.Range("A2:" + ConvertToLetter(DataGridView2.ColumnCount) + CStr(DataGridView2.RowCount + 1), missing).Select()
                 objSht.Paste()
                 Clipboard.Clear()
                 releaseObject1(objSht)
@@ -311,7 +311,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 DataGridView3.SelectAll()
                 Dim txtval As String = TryCast(DataGridView3.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(txtval, TextDataFormat.UnicodeText)
-                objSht.Range("A2:" + ConvertToLetter(DataGridView3.ColumnCount) + CStr(DataGridView3.RowCount), missing).Select()
+                objSht.Range("A2:" + ConvertToLetter(DataGridView3.ColumnCount) + CStr(DataGridView3.RowCount + 1), missing).Select()
                 objSht.Paste()
                 Clipboard.Clear()
                 releaseObject1(objSht)
@@ -402,7 +402,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 DataGridView4.SelectAll()
                 Dim txtval As String = TryCast(DataGridView4.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                 Clipboard.SetText(txtval, TextDataFormat.UnicodeText)
-                objSht.Range("A2:" + ConvertToLetter(DataGridView4.ColumnCount) + CStr(DataGridView4.RowCount), missing).Select()
+                objSht.Range("A2:" + ConvertToLetter(DataGridView4.ColumnCount) + CStr(DataGridView4.RowCount + 1), missing).Select()
                 objSht.Paste()
                 Clipboard.Clear()
                 releaseObject1(objSht)
