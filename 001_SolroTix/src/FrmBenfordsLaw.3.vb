@@ -756,7 +756,7 @@ Partial Public Class FrmBenfordsLaw
                 Dim gArylenBenfordFld As Integer = 0
                 gArylenBenfordFld = AryBenfordFld.Count
 
-                ' Only one to five sheet names are handled, as one Case per count.
+                ' One to five sheet names are listed one Case a count, more are copied as one array.
                 Select Case gArylenBenfordFld
 
                     Case 1
@@ -814,6 +814,11 @@ Partial Public Class FrmBenfordsLaw
                                                                     AryBenfordFld(2),
                                                                     AryBenfordFld(3),
                                                                     AryBenfordFld(4)}).Copy()
+
+                    Case Is > 5
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(AryBenfordFld.ToArray(GetType(String))).Select()
+                        Globals.ThisAddIn.Application.Sheets(AryBenfordFld(0)).Activate()
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(AryBenfordFld.ToArray(GetType(String))).Copy()
                 End Select
 
                 ' SaveAs is given the full path, so it does not depend on the current directory

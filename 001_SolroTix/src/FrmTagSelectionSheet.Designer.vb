@@ -67,7 +67,7 @@ Partial Class FrmTagSelectionSheet
         '
         'Btn_Help
         '
-        Me.Btn_Help.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Btn_Help.DialogResult = System.Windows.Forms.DialogResult.None
         resources.ApplyResources(Me.Btn_Help, "Btn_Help")
         Me.Btn_Help.Name = "Btn_Help"
         Me.Btn_Help.UseVisualStyleBackColor = True

@@ -338,9 +338,9 @@ Partial Public Class Frm_Cluster
                                                 Dim newWbName As String = GlobalVariable1.WB_Name
                                                 Dim sheetCount As Integer = 0
                                                 sheetCount = GlobalVariable1.AryClassifyFld.Count
-                                                ' Only 1 to 15 sheet names are handled. With 0 or
-                                                ' more than 15, nothing is copied and the SaveAs
-                                                ' below acts on whichever workbook is active.
+                                                ' 1 to 15 sheet names are listed one Case a count,
+                                                ' more are copied as one array. With 0 names (no
+                                                ' interval holds a value) nothing is copied or saved.
                                                 Select Case sheetCount
                                                     Case 1
                                                         ' Sheets(array).Copy with no Before or After puts
@@ -407,6 +407,10 @@ Partial Public Class Frm_Cluster
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {CStr(GlobalVariable1.AryClassifyFld(0)), CStr(GlobalVariable1.AryClassifyFld(1)), CStr(GlobalVariable1.AryClassifyFld(2)), CStr(GlobalVariable1.AryClassifyFld(3)), CStr(GlobalVariable1.AryClassifyFld(4)), CStr(GlobalVariable1.AryClassifyFld(5)), CStr(GlobalVariable1.AryClassifyFld(6)), CStr(GlobalVariable1.AryClassifyFld(7)), CStr(GlobalVariable1.AryClassifyFld(8)), CStr(GlobalVariable1.AryClassifyFld(9)), CStr(GlobalVariable1.AryClassifyFld(10)), CStr(GlobalVariable1.AryClassifyFld(11)), CStr(GlobalVariable1.AryClassifyFld(12)), CStr(GlobalVariable1.AryClassifyFld(13)), CStr(GlobalVariable1.AryClassifyFld(14))}).Select()
                                                         Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {CStr(GlobalVariable1.AryClassifyFld(0)), CStr(GlobalVariable1.AryClassifyFld(1)), CStr(GlobalVariable1.AryClassifyFld(2)), CStr(GlobalVariable1.AryClassifyFld(3)), CStr(GlobalVariable1.AryClassifyFld(4)), CStr(GlobalVariable1.AryClassifyFld(5)), CStr(GlobalVariable1.AryClassifyFld(6)), CStr(GlobalVariable1.AryClassifyFld(7)), CStr(GlobalVariable1.AryClassifyFld(8)), CStr(GlobalVariable1.AryClassifyFld(9)), CStr(GlobalVariable1.AryClassifyFld(10)), CStr(GlobalVariable1.AryClassifyFld(11)), CStr(GlobalVariable1.AryClassifyFld(12)), CStr(GlobalVariable1.AryClassifyFld(13)), CStr(GlobalVariable1.AryClassifyFld(14))}).Copy()
+                                                    Case Is > 15
+                                                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(GlobalVariable1.AryClassifyFld.ToArray(GetType(String))).Select()
+                                                        Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
+                                                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(GlobalVariable1.AryClassifyFld.ToArray(GetType(String))).Copy()
                                                 End Select
                                                 ' The current directory is changed to the save
                                                 ' location before SaveAs.
@@ -415,7 +419,7 @@ Partial Public Class Frm_Cluster
                                                 ' so the location must already end with a path
                                                 ' separator for the file to land inside that folder.
                                                 ' xlOpenXMLWorkbook saves in the .xlsx format.
-                                                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(wbLocation & newWbName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, False, Microsoft.Office.Interop.Excel.XlSaveAsAccessMode.xlNoChange, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value)
+                                                If sheetCount > 0 Then Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(wbLocation & newWbName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, False, Microsoft.Office.Interop.Excel.XlSaveAsAccessMode.xlNoChange, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value)
                                                 ' Return to the source workbook so the sheets listed
                                                 ' in AryClassifyDel are deleted there and not in the
                                                 ' new copy.
