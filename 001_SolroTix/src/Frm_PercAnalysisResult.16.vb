@@ -25,8 +25,8 @@ Partial Public Class Frm_PercAnalysisResult
             ' The empty Catch swallows any exception from here to the end of the branch. A failure
             ' part way leaves Chart1 holding a partly built chart, and nothing is reported.
             Try
-                ' Every call puts a new chart object in Chart1; this method does not take an
-                ' earlier one out of Panel2.
+                ' Every call puts a new chart object in Chart1; the earlier charts are taken out of
+                ' Panel2 just before it is parented.
                 Chart1 = New DataVisualization.Charting.Chart
                 ' Empty collections mean the names added below cannot collide, since Legends,
                 ' Series and ChartAreas reject a second item with the same name.
@@ -40,6 +40,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart1.DataSource = cDs.Tables(0).DefaultView
                 ' Assigning Parent adds the chart to Panel2's Controls, which is what makes it
                 ' visible. Dock Fill then sizes it to the whole panel.
+                RemovePanel2Charts()
                 Chart1.Parent = SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -145,6 +146,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P1_cDs must hold at least one table; otherwise the empty Catch ends the branch
                 ' after Chart2 has already been replaced.
                 Chart2.DataSource = P1_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -212,6 +214,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P2_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart3.DataSource = P2_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -279,6 +282,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P3_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart4.DataSource = P3_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -346,6 +350,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P4_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart5.DataSource = P4_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -413,6 +418,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P5_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart6.DataSource = P5_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -480,6 +486,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P6_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart7.DataSource = P6_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart7.Parent = SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
 
@@ -547,6 +554,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P7_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart8.DataSource = P7_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart8.Parent = SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
 
@@ -614,6 +622,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P8_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart9.DataSource = P8_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart9.Parent = SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
 
@@ -681,6 +690,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P9_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart10.DataSource = P9_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart10.Parent = SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
 
@@ -749,6 +759,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P10_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart11.DataSource = P10_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart11.Parent = SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
 
@@ -817,6 +828,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' PercS_cDs must hold at least one table; otherwise Chart12 is left replaced but
                 ' never parented or styled.
                 Chart12.DataSource = PercS_cDs.Tables(0).DefaultView
+                RemovePanel2Charts()
                 Chart12.Parent = SplitContainer1.Panel2
                 Chart12.Dock = DockStyle.Fill
 
@@ -878,6 +890,19 @@ Partial Public Class Frm_PercAnalysisResult
 
         End If
 
+    End Sub
+
+    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
+    ' The shared title1 is detached first so it can be added to the new chart.
+    Private Sub RemovePanel2Charts()
+        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
+            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
+            If oldChart IsNot Nothing Then
+                oldChart.Titles.Clear()
+                SplitContainer1.Panel2.Controls.RemoveAt(i)
+                oldChart.Dispose()
+            End If
+        Next
     End Sub
 
 End Class
