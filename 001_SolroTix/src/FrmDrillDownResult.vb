@@ -742,9 +742,9 @@ Public Class FrmDrillDownResult
                     s = DataGridView1.Rows(row).Cells(col).Value.ToString
                     s = s.Replace(vbCr, "")
                     If s.Contains(".") Then
-                        ' n1 is a String, so "{0:n}" leaves the CDec text unchanged. The grid cell
-                        ' itself is overwritten with that text.
-                        Dim n1 As String = CDec(s)
+                        ' n1 is a Decimal, so "{0:n}" gives group separators and two decimals. The
+                        ' grid cell itself is overwritten with that text.
+                        Dim n1 As Decimal = CDec(s)
                         DataGridView1.Rows(row).Cells(col).Value = String.Format("{0:n}", n1)
                         ' The leading apostrophe makes Excel store the cell as text. The later
                         ' paste over the same range replaces these values.

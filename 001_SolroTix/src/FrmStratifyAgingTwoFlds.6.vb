@@ -119,7 +119,7 @@ Partial Public Class FrmStratifyAgingTwoFlds
                         str = DtGrdForm.DataGridView1.Rows(row).Cells(d).Value.ToString()
                         If str.Contains(".") Then
                             Try
-                                Dim strval As String = CDec(str)
+                                Dim strval As Decimal = CDec(str)
                                 DtGrdForm.DataGridView1.Rows(row).Cells(d).Value = String.Format("{0:n}", strval)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(row + 2, d + 1) = DtGrdForm.DataGridView1.Rows(row).Cells(d).Value
                             Catch ex As Exception

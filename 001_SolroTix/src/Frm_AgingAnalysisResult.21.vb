@@ -49,7 +49,7 @@ Partial Public Class Frm_AgingAnalysisResult
                             dmrValue = DataGridView10.Rows(xlmaxRowIndex).Cells(xlColumnIndex).Value.ToString()
                             If dmrValue.Contains(".") Then
                                 Try
-                                    Dim str As String = CDec(dmrValue)
+                                    Dim str As Decimal = CDec(dmrValue)
                                     DataGridView10.Rows(xlmaxRowIndex).Cells(xlColumnIndex).Value = String.Format("{0:n}", str)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(xlmaxRowIndex + 2, xlColumnIndex + 1) = DataGridView10.Rows(xlmaxRowIndex).Cells(xlColumnIndex).Value
                                 Catch ex As Exception

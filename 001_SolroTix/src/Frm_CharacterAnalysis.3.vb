@@ -187,7 +187,7 @@ Partial Public Class Frm_CharacterAnalysis
                         ' Only values containing "." go through CDec. If the conversion fails, the
                         ' Catch below writes the raw cell value instead.
                         If tmp.Contains(".") Then
-                            Dim tmp_str As String = CDec(tmp)
+                            Dim tmp_str As Decimal = CDec(tmp)
                             oFrm2.DataGridView1.Rows(IntRowCnt).Cells(IntColCnt).Value = String.Format("{0:n}", tmp_str)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(IntRowCnt + 2, IntColCnt + 1) = oFrm2.DataGridView1.Rows(IntRowCnt).Cells(IntColCnt).Value
                         Else

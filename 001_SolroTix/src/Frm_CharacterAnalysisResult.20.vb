@@ -64,7 +64,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                                 ' If CDec fails on text that contains a dot, the Catch writes the
                                 ' unconverted value.
                                 Try
-                                    Dim num1 As String = CDec(mystring)
+                                    Dim num1 As Decimal = CDec(mystring)
                                     Me.DataGridView1.Rows(II).Cells(J).Value = String.Format("{0:n}", num1)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(II + 2, J + 1) = Me.DataGridView1.Rows(II).Cells(J).Value
                                 Catch ex As Exception

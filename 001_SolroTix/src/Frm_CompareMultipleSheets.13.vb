@@ -100,7 +100,7 @@ Partial Public Class Frm_CompareMultipleSheets
                             cellvalues = FrmGrid.DataGridView1.Rows(i).Cells(p).Value.ToString
                             If cellvalues.Contains(".") Then
                                 Try
-                                    Dim rvalues As String = CDec(cellvalues)
+                                    Dim rvalues As Decimal = CDec(cellvalues)
                                     FrmGrid.DataGridView1.Rows(i).Cells(p).Value = String.Format("{0:n}", rvalues)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, p + 1) = FrmGrid.DataGridView1.Rows(i).Cells(p).Value
                                 Catch ex As Exception

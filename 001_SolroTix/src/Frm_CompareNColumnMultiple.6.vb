@@ -63,7 +63,7 @@ Partial Public Class Frm_CompareNColumnMultiple
                         ' and is written unchanged by the catch. The grid cell itself is
                         ' overwritten, and the clipboard copy below picks that up.
                         If sTFR.Contains(".") Then
-                            Dim VarValnumab As String = CDec(sTFR)
+                            Dim VarValnumab As Decimal = CDec(sTFR)
                             DataGridView2.Rows(row).Cells(col).Value = String.Format("{0:n}", VarValnumab)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(row + 2, col + 1) = DataGridView2.Rows(row).Cells(col).Value
                         Else

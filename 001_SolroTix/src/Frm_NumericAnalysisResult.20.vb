@@ -55,7 +55,7 @@ Partial Public Class Frm_NumericAnalysisResult
                         ' cell value is written.
                         If content.Contains(".") Then
                             Try
-                                Dim decvalue As String = CDec(content)
+                                Dim decvalue As Decimal = CDec(content)
                                 DataGridView1.Rows(row).Cells(col).Value = String.Format("{0:n}", decvalue)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(row + 2, col + 1) = DataGridView1.Rows(row).Cells(col).Value
                             Catch ex As Exception

@@ -54,7 +54,7 @@ Partial Public Class Frm_Pattern_Result
 
                                     ' Text that contains a dot but is not a number fails CDec and
                                     ' is written unchanged by the catch.
-                                    Dim aa As String = CDec(k)
+                                    Dim aa As Decimal = CDec(k)
                                     DataGridView10.Rows(j).Cells(i).Value = String.Format("{0:n}", aa)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = DataGridView10.Rows(j).Cells(i).Value
                                 Catch ex As Exception

@@ -74,7 +74,7 @@ Partial Public Class Frm_PercAnalysisResult
 
                                     ' Text that contains "." but is not numeric makes CDec throw,
                                     ' so the unconverted value is written.
-                                    Dim abc As String = CDec(value)
+                                    Dim abc As Decimal = CDec(value)
 
                                     DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", abc)
 

@@ -98,7 +98,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 ' "v1.2". The Catch then writes the value unchanged. The result is
                                 ' written back into the grid cell itself, so the clipboard copy
                                 ' below picks it up as well.
-                                Dim strVal As String = CDec(strCellValue)
+                                Dim strVal As Decimal = CDec(strCellValue)
                                 DataGridView1.Rows(r).Cells(i).Value = String.Format("{0:n}", strVal)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(r + 2, i + 1) = DataGridView1.Rows(r).Cells(i).Value
                             Else
@@ -284,7 +284,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             strCellValue = DataGridView2.Rows(r).Cells(i).Value.ToString
                             strCellValue = strCellValue.Replace(vbCr, "")
                             If strCellValue.Contains(".") Then
-                                Dim strVal As String = CDec(strCellValue)
+                                Dim strVal As Decimal = CDec(strCellValue)
                                 DataGridView2.Rows(r).Cells(i).Value = String.Format("{0:n}", strVal)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(r + 2, i + 1) = DataGridView2.Rows(r).Cells(i).Value
                             Else
@@ -430,7 +430,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             strCellValue = DataGridView3.Rows(r).Cells(i).Value.ToString
                             strCellValue = strCellValue.Replace(vbCr, "")
                             If strCellValue.Contains(".") Then
-                                Dim strVal As String = CDec(strCellValue)
+                                Dim strVal As Decimal = CDec(strCellValue)
                                 DataGridView3.Rows(r).Cells(i).Value = String.Format("{0:n}", strVal)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(r + 2, i + 1) = DataGridView3.Rows(r).Cells(i).Value
                             Else
@@ -578,7 +578,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             strCellValue = DataGridView4.Rows(r).Cells(i).Value.ToString
                             strCellValue = strCellValue.Replace(vbCr, "")
                             If strCellValue.Contains(".") Then
-                                Dim strVal As String = CDec(strCellValue)
+                                Dim strVal As Decimal = CDec(strCellValue)
                                 DataGridView4.Rows(r).Cells(i).Value = String.Format("{0:n}", strVal)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(r + 2, i + 1) = DataGridView4.Rows(r).Cells(i).Value
                             Else
@@ -722,7 +722,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             strCellValue = DataGridView5.Rows(r).Cells(i).Value.ToString
                             strCellValue = strCellValue.Replace(vbCr, "")
                             If strCellValue.Contains(".") Then
-                                Dim strVal As String = CDec(strCellValue)
+                                Dim strVal As Decimal = CDec(strCellValue)
                                 DataGridView5.Rows(r).Cells(i).Value = String.Format("{0:n}", strVal)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(r + 2, i + 1) = DataGridView5.Rows(r).Cells(i).Value
                             Else

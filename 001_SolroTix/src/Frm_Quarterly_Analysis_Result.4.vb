@@ -92,7 +92,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                     ' fails the conversion and the Catch writes the value as it
                                     ' is.
                                     If s.Contains(".") Then
-                                        Dim myvalue As String = CDec(s)
+                                        Dim myvalue As Decimal = CDec(s)
                                         ' This writes the converted text back into the grid cell
                                         ' itself, so the grid on the form changes and the
                                         ' clipboard copy below carries the new value.
@@ -289,7 +289,7 @@ Nxt_Val1:
                                     s = DataGridView4.Rows(x).Cells(y).Value.ToString
                                     s = s.Replace(vbCr, "")
                                     If s.Contains(".") Then
-                                        Dim myvalue As String = CDec(s)
+                                        Dim myvalue As Decimal = CDec(s)
                                         ' Rewrites the grid cell, so DataGridView4 on the form
                                         ' shows the converted text afterwards.
                                         DataGridView4.Rows(x).Cells(y).Value = String.Format("{0:n}", myvalue)
@@ -439,7 +439,7 @@ Nxt_Val2:
                                     s = DataGridView3.Rows(x).Cells(y).Value.ToString
                                     s = s.Replace(vbCr, "")
                                     If s.Contains(".") Then
-                                        Dim myvalue As String = CDec(s)
+                                        Dim myvalue As Decimal = CDec(s)
                                         ' Rewrites the grid cell, so DataGridView3 on the form
                                         ' shows the converted text afterwards.
                                         DataGridView3.Rows(x).Cells(y).Value = String.Format("{0:n}", myvalue)
@@ -589,7 +589,7 @@ Nxt_Val3:
                                     s = DataGridView2.Rows(x).Cells(y).Value.ToString
                                     s = s.Replace(vbCr, "")
                                     If s.Contains(".") Then
-                                        Dim myvalue As String = CDec(s)
+                                        Dim myvalue As Decimal = CDec(s)
                                         ' Rewrites the grid cell, so DataGridView2 on the form
                                         ' shows the converted text afterwards.
                                         DataGridView2.Rows(x).Cells(y).Value = String.Format("{0:n}", myvalue)
@@ -740,7 +740,7 @@ Nxt_Val4:
                                     s = DataGridView1.Rows(x).Cells(y).Value.ToString
                                     s = s.Replace(vbCr, "")
                                     If s.Contains(".") Then
-                                        Dim myvalue As String = CDec(s)
+                                        Dim myvalue As Decimal = CDec(s)
                                         ' Rewrites the grid cell, so DataGridView1 on the form
                                         ' shows the converted text afterwards.
                                         DataGridView1.Rows(x).Cells(y).Value = String.Format("{0:n}", myvalue)
@@ -886,7 +886,7 @@ Nxt_Val5:
                                     s = DataGridView7.Rows(x).Cells(y).Value.ToString
                                     s = s.Replace(vbCr, "")
                                     If s.Contains(".") Then
-                                        Dim myvalue As String = CDec(s)
+                                        Dim myvalue As Decimal = CDec(s)
                                         ' Rewrites the grid cell, so DataGridView7 on the form
                                         ' shows the converted text afterwards.
                                         DataGridView7.Rows(x).Cells(y).Value = String.Format("{0:n}", myvalue)

@@ -57,7 +57,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         val = Me.DataGridView1.Rows(row_number).Cells(column).Value.ToString
                         If val.Contains(".") Then
                             Try
-                                Dim pk As String = CDec(val)
+                                Dim pk As Decimal = CDec(val)
                                 Me.DataGridView1.Rows(row_number).Cells(column).Value = String.Format("{0:n}", pk)
                                 ' Sheet rows are one-based and row 1 holds the headers, hence the
                                 ' +2.

@@ -109,7 +109,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 ClipBoardValue = ClipBoardValue.Replace(vbCr, "")
                                 If ClipBoardValue.Contains(".") Then
 
-                                    Dim Percng As String = CDec(ClipBoardValue)
+                                    Dim Percng As Decimal = CDec(ClipBoardValue)
                                     ' This rewrites the grid cell itself, not just the sheet, so
                                     ' the form's grid shows the new text and the clipboard copy
                                     ' below picks it up.
@@ -317,7 +317,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 ClipBoardValue = ClipBoardValue.Replace(vbCr, "")
                                 If ClipBoardValue.Contains(".") Then
 
-                                    Dim Percng As String = CDec(ClipBoardValue)
+                                    Dim Percng As Decimal = CDec(ClipBoardValue)
                                     DataGridView2.Rows(k).Cells(j).Value = String.Format("{0:n}", Percng)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView2.Rows(k).Cells(j).Value
 
@@ -479,7 +479,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 ClipBoardValue = ClipBoardValue.Replace(vbCr, "")
                                 If ClipBoardValue.Contains(".") Then
 
-                                    Dim Percng As String = CDec(ClipBoardValue)
+                                    Dim Percng As Decimal = CDec(ClipBoardValue)
                                     DataGridView3.Rows(k).Cells(j).Value = String.Format("{0:n}", Percng)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView3.Rows(k).Cells(j).Value
 
@@ -640,7 +640,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 ClipBoardValue = ClipBoardValue.Replace(vbCr, "")
                                 If ClipBoardValue.Contains(".") Then
 
-                                    Dim Percng As String = CDec(ClipBoardValue)
+                                    Dim Percng As Decimal = CDec(ClipBoardValue)
                                     DataGridView4.Rows(k).Cells(j).Value = String.Format("{0:n}", Percng)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView4.Rows(k).Cells(j).Value
 
@@ -797,7 +797,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 ClipBoardValue = ClipBoardValue.Replace(vbCr, "")
                                 If ClipBoardValue.Contains(".") Then
 
-                                    Dim Percng As String = CDec(ClipBoardValue)
+                                    Dim Percng As Decimal = CDec(ClipBoardValue)
                                     DataGridView5.Rows(k).Cells(j).Value = String.Format("{0:n}", Percng)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView5.Rows(k).Cells(j).Value
 
@@ -958,7 +958,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                     ClipBoardValue = ClipBoardValue.Replace(vbCr, "")
                                     If ClipBoardValue.Contains(".") Then
 
-                                        Dim Percng As String = CDec(ClipBoardValue)
+                                        Dim Percng As Decimal = CDec(ClipBoardValue)
                                         DataGridView6.Rows(k).Cells(j).Value = String.Format("{0:n}", Percng)
                                         Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView6.Rows(k).Cells(j).Value
 
