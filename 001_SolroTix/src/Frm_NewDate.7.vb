@@ -68,9 +68,9 @@ Partial Public Class Frm_NewDate
 
                 ValidateSelFld = fldnm
                 Dim msfrom As String = Nothing
-                msfrom = dtp_PriFrom.Value.ToString
+                msfrom = dtp_PriFrom.Value.Date.ToString
                 Dim msto As String = Nothing
-                msto = dtp_PriTo.Value.ToString
+                msto = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
 
                 gReFirstFld = Pri
                 gReSecFld = Sec
@@ -116,7 +116,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
                                 Try
@@ -213,10 +213,10 @@ Partial Public Class Frm_NewDate
                     Else
 
                         If gReGroupBy = vbNullString Then
-                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by " & QuoteSqlName(fldnm)
+                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')"
                         Else
                             'In case Group By is selected then we will also select Group By fld in sql query
-                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by " & QuoteSqlName(fldnm) & "," & gReGroupBy & ""
+                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
                         Dim frmNav As New FrmNavigate
@@ -226,7 +226,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 'Check whether the result is to be shown in Excel or eCAATv10 form
                                 If resultform = False Then
@@ -275,12 +275,12 @@ Partial Public Class Frm_NewDate
 
                 ValidateSelFld = fldnm
                 Dim msfrom As String = Nothing
-                msfrom = dtp_SecFrom.Value.ToString
+                msfrom = dtp_SecFrom.Value.Date.ToString
                 Dim msto As String = Nothing
-                msto = dtp_SecTo.Value.ToString
+                msto = dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
 
                 gReFirstFld = Pri
-                gReSecFld = Sec
+                gReSecFld = Pri
                 'Set Common variables which are passed in arguments of GroupBy Function
                 GFName = "ValidateDate"
 
@@ -289,7 +289,7 @@ Partial Public Class Frm_NewDate
                 If rb_Details.Checked = True Then
 
                     DetailsOrSummary = "Details"
-                    gReSecFld = fldnm
+                    gReRngFrom = fldnm
                     gReMinVal = msfrom
                     gReMaxVal = msto
                     gReintFld = TypeofValidation
@@ -322,7 +322,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
                                 Try
@@ -390,7 +390,7 @@ Partial Public Class Frm_NewDate
                 Else
                     '-------Summary flow-----
                     DetailsOrSummary = "Summary"
-                    gReSecFld = fldnm
+                    gReRngFrom = fldnm
                     gReMinVal = msfrom
                     gReMaxVal = msto
                     gReintFld = TypeofValidation
@@ -416,11 +416,11 @@ Partial Public Class Frm_NewDate
                         AddTo_TemplateLog(1)
                     Else
                         If gReGroupBy = vbNullString Then
-                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by " & QuoteSqlName(fldnm)
+                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')"
                         Else
                             'In case Group By is selected then we will also select Group By fld in sql query
 
-                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by " & QuoteSqlName(fldnm) & "," & gReGroupBy & ""
+                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
                         Dim frmNav As New FrmNavigate
@@ -429,7 +429,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
                                 'Check whether the result is to be shown in Excel or eCAATv10 form
@@ -535,7 +535,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
 
@@ -606,7 +606,7 @@ Partial Public Class Frm_NewDate
 
                     DetailsOrSummary = "Summary"
                     gReRngFrom = Priclm
-                    gReSecFld = Secclm
+                    gReSecFld = Sec
                     gReMinVal = msfrom
                     gReMaxVal = msto
                     gReintFld = TypeofValidation
@@ -633,11 +633,11 @@ Partial Public Class Frm_NewDate
                         AddTo_TemplateLog(1)
                     Else
                         If grpPri = vbNullString Then
-                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Secclm) & ",Count(Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Secclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Secclm) & " = m2." & QuoteSqlName(Priclm) & ") WHERE m2." & QuoteSqlName(Priclm) & " IS NULL Group by " & QuoteSqlName(Secclm)
+                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Secclm) & ",Count(Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Secclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Secclm) & " = m2." & QuoteSqlName(Priclm) & ") WHERE m2." & QuoteSqlName(Priclm) & " IS NULL Group by Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy')"
 
                         Else
                             'In case Group By is selected then we will also select Group By fld in sql query
-                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Secclm) & ", " & grpPri & ", Count(Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Secclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Secclm) & " = m2." & QuoteSqlName(Priclm) & ") WHERE m2." & QuoteSqlName(Priclm) & " IS NULL Group by " & QuoteSqlName(Secclm) & "," & grpPri & ""
+                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Secclm) & ", " & grpPri & ", Count(Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Secclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Secclm) & " = m2." & QuoteSqlName(Priclm) & ") WHERE m2." & QuoteSqlName(Priclm) & " IS NULL Group by Format(m1." & QuoteSqlName(Secclm) & ",'dd-MMM-yyyy')," & grpPri & ""
 
                         End If
 
@@ -647,7 +647,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
 
@@ -707,7 +707,7 @@ Partial Public Class Frm_NewDate
                 msfrom = dtp_SecFrom.Value.ToString
                 Dim msto As String = Nothing
                 msto = dtp_SecTo.Value.ToString
-                gReFirstFld = Pri
+                gReFirstFld = Sec
                 gReSecFld = cb_PrimarySht.SelectedItem.ToString
                 'Set Common variables which are passed in arguments of GroupBy Function
                 GFName = "ValidateDate"
@@ -751,7 +751,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
                                 Try
@@ -821,7 +821,7 @@ Partial Public Class Frm_NewDate
 
                     DetailsOrSummary = "Summary"
                     gReRngFrom = Secclm
-                    gReSecFld = Priclm
+                    gReSecFld = Pri
                     gReMinVal = msfrom
                     gReMaxVal = msto
                     gReintFld = TypeofValidation
@@ -848,10 +848,10 @@ Partial Public Class Frm_NewDate
                         AddTo_TemplateLog(1)
                     Else
                         If grpPri = vbNullString Then
-                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Priclm) & ",Count(Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Priclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Priclm) & " = m2." & QuoteSqlName(Secclm) & ") WHERE m2." & QuoteSqlName(Secclm) & " IS NULL Group by " & QuoteSqlName(Priclm)
+                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Priclm) & ",Count(Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Priclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Priclm) & " = m2." & QuoteSqlName(Secclm) & ") WHERE m2." & QuoteSqlName(Secclm) & " IS NULL Group by Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy')"
                         Else
                             'In case Group By is selected then we will also select Group By fld in sql query
-                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Priclm) & ", " & grpPri & ", Count(Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Priclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Priclm) & " = m2." & QuoteSqlName(Secclm) & ") WHERE m2." & QuoteSqlName(Secclm) & " IS NULL Group by " & QuoteSqlName(Priclm) & "," & grpPri & ""
+                            gREQryStr = "SELECT Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(Priclm) & ", " & grpPri & ", Count(Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & Priclm) & "  FROM " & QuoteSqlName(gReSecFld) & " m1 LEFT JOIN " & QuoteSqlName(gReFirstFld) & " m2 ON (m1." & QuoteSqlName(Priclm) & " = m2." & QuoteSqlName(Secclm) & ") WHERE m2." & QuoteSqlName(Secclm) & " IS NULL Group by Format(m1." & QuoteSqlName(Priclm) & ",'dd-MMM-yyyy')," & grpPri & ""
 
                         End If
 
@@ -861,7 +861,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
 
                                 'Check whether the result is to be shown in Excel or eCAATv10 form

@@ -84,12 +84,12 @@ Partial Public Class Frm_NewDate
                 gReVFldSec = cb_SecDateCol.SelectedItem.ToString
                 ValidateSelFld = gReVFldSec
                 Dim gRePeriodFrom As String = Nothing
-                ' DateTime.ToString uses the current culture's format and includes the picker's
-                ' time of day. The text goes into the SQL as a string literal that the server
-                ' converts to a date.
-                gRePeriodFrom = dtp_PriFrom.Value.ToString
+                ' DateTime.ToString uses the current culture's format. The From day counts from
+                ' midnight and the To day up to its last second, whatever time of day the pickers
+                ' hold. The text goes into the SQL as a string literal that the server converts to a date.
+                gRePeriodFrom = dtp_PriFrom.Value.Date.ToString
                 Dim gRePeriodTo As String = Nothing
-                gRePeriodTo = dtp_PriTo.Value.ToString
+                gRePeriodTo = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
                 gReFirstFld = gRefFirst
                 GFName = "ValidateDate"
 
@@ -137,12 +137,12 @@ Partial Public Class Frm_NewDate
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
-                                ' Zero rows ends the whole method with Exit Sub, so any validation
-                                ' checked after this one does not run at all.
+                                ' Zero rows leaves only this check with Exit Try, so any validation
+                                ' checked after this one still runs.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 'SHOW RESULT FORM '
                                 Try
@@ -262,15 +262,14 @@ Partial Public Class Frm_NewDate
                         ' when it is empty. An empty group list therefore takes the query without
                         ' extra columns.
                         If gReGroupBy = Nothing Then
-                            ' Grouping is on the raw column, not the formatted text. Values on the
-                            ' same day with different times therefore form separate rows that show
-                            ' the same date. Count of the formatted value counts the non-null rows
-                            ' in each group.
+                            ' Grouping is on the formatted day, so values on the same day with
+                            ' different times form one row. Count of the formatted value counts the
+                            ' non-null rows in each group.
                             gREQryStr = "SELECT (Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [" & EscapeIdentifier(gReVFldSec) & "], " & _
                                         "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "] " & _
                                         "FROM [" & EscapeIdentifier(gReFirstFld) & "] WHERE [" & EscapeIdentifier(gReVFldSec) & "] " & _
                                         "NOT BETWEEN '" & gRePeriodFrom & "' AND '" & gRePeriodTo & "' " & _
-                                        "Group By [" & EscapeIdentifier(gReVFldSec) & "]"
+                                        "Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')"
                         Else
                             ' Each combination of date and group fields gets its own count. For
                             ' example, one shown date with 2 rows under one group value and 1
@@ -279,18 +278,18 @@ Partial Public Class Frm_NewDate
                                         "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "] " & _
                                         "FROM [" & EscapeIdentifier(gReFirstFld) & "] WHERE [" & EscapeIdentifier(gReVFldSec) & "] " & _
                                         "NOT BETWEEN '" & gRePeriodFrom & "' AND '" & gRePeriodTo & "' " & _
-                                        "Group By [" & EscapeIdentifier(gReVFldSec) & "]," & gReGroupBy & ""
+                                        "Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
-                                ' Zero rows ends the whole method, so later checked validations do
-                                ' not run.
+                                ' Zero rows leaves only this check, so later checked validations
+                                ' still run.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -331,9 +330,9 @@ Partial Public Class Frm_NewDate
                 gReVFldSec = cb_PriDateCol.SelectedItem.ToString
                 ValidateSelFld = gReVFldSec
                 Dim gRePeriodFrom As String = Nothing
-                gRePeriodFrom = dtp_SecFrom.Value.ToString
+                gRePeriodFrom = dtp_SecFrom.Value.Date.ToString
                 Dim gRePeriodTo As String = Nothing
-                gRePeriodTo = dtp_SecTo.Value.ToString
+                gRePeriodTo = dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
 
                 gReFirstFld = gRefFirst
                 GFName = "ValidateDate"
@@ -374,12 +373,12 @@ Partial Public Class Frm_NewDate
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
-                                ' Zero rows ends the whole method, so later checked validations do
-                                ' not run.
+                                ' Zero rows leaves only this check, so later checked validations
+                                ' still run.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 'SHOW RESULT FORM '
                                 Try
@@ -476,7 +475,7 @@ Partial Public Class Frm_NewDate
                                 " WHERE [" & EscapeIdentifier(gReVFldSec) & "]" & _
                                 " NOT BETWEEN '" & gRePeriodFrom & "'" & _
                                 " AND '" & gRePeriodTo & "'" & _
-                                " Group By [" & EscapeIdentifier(gReVFldSec) & "]"
+                                " Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')"
                         Else
                             gREQryStr = "SELECT  (Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [" & EscapeIdentifier(gReVFldSec) & "]," & gReGroupBy & ", " & _
                                 "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "]" & _
@@ -484,18 +483,18 @@ Partial Public Class Frm_NewDate
                                 " WHERE [" & EscapeIdentifier(gReVFldSec) & "]" & _
                                 " NOT BETWEEN '" & gRePeriodFrom & "'" & _
                                 " AND '" & gRePeriodTo & "'" & _
-                                " Group By [" & EscapeIdentifier(gReVFldSec) & "]," & gReGroupBy & ""
+                                " Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
-                                ' Zero rows ends the whole method, so later checked validations do
-                                ' not run.
+                                ' Zero rows leaves only this check, so later checked validations
+                                ' still run.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -591,12 +590,12 @@ Partial Public Class Frm_NewDate
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
-                                ' Zero rows ends the whole method, so the primary-missing check
-                                ' after this does not run.
+                                ' Zero rows leaves only this check, so the primary-missing check
+                                ' after this still runs.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 'SHOW RESULT FORM '
                                 Try
@@ -697,7 +696,7 @@ Partial Public Class Frm_NewDate
                                         " LEFT JOIN [" & EscapeIdentifier(gReFirstFld) & "] m2" & _
                                         " ON (m1.[" & EscapeIdentifier(gReVFldSec) & "] = m2.[" & EscapeIdentifier(gReVFldPri) & "])" & _
                                         " WHERE m2.[" & EscapeIdentifier(gReVFldPri) & "] IS NULL" & _
-                                        " Group By m1.[" & EscapeIdentifier(gReVFldSec) & "]"
+                                        " Group By Format(m1.[" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')"
                         Else
                             ' The extra group columns carry the m1. prefix because both aliases
                             ' expose the same columns, and unqualified names would be ambiguous.
@@ -706,18 +705,18 @@ Partial Public Class Frm_NewDate
                                 " LEFT JOIN [" & EscapeIdentifier(gReFirstFld) & "] m2" & _
                                 " ON (m1.[" & EscapeIdentifier(gReVFldSec) & "] = m2.[" & EscapeIdentifier(gReVFldPri) & "])" & _
                                 " WHERE m2.[" & EscapeIdentifier(gReVFldPri) & "] IS NULL" & _
-                                " Group By m1.[" & EscapeIdentifier(gReVFldSec) & "]," & gRegroupBy1
+                                " Group By Format(m1.[" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')," & gRegroupBy1
                         End If
 
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
-                                ' Zero rows ends the whole method, so the primary-missing check
-                                ' after this does not run.
+                                ' Zero rows leaves only this check, so the primary-missing check
+                                ' after this still runs.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
@@ -813,11 +812,11 @@ Partial Public Class Frm_NewDate
                         With objFrmNevigate
                             If FrmResultsEarlyBinding() Then
 
-                                ' Zero rows ends the method here as in the other blocks.
+                                ' Zero rows leaves only this check here as in the other blocks.
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 'SHOW RESULT FORM '
                                 Try
@@ -913,14 +912,14 @@ Partial Public Class Frm_NewDate
                                     " LEFT JOIN [" & EscapeIdentifier(gReFirstFld) & "] m2" & _
                                     " ON (m1.[" & EscapeIdentifier(gReVFldSec) & "] = m2.[" & EscapeIdentifier(gReVFldPri) & "])" & _
                                     " WHERE m2.[" & EscapeIdentifier(gReVFldPri) & "] IS NULL" & _
-                                    " Group By m1.[" & EscapeIdentifier(gReVFldSec) & "]"
+                                    " Group By Format(m1.[" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')"
                         Else
                             gREQryStr = "SELECT Format(m1.[" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy') as [" & EscapeIdentifier(gReVFldSec) & "]," & gRegroupBy1 & ",Count(Format(m1.[" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "]" & _
                                 " FROM [" & EscapeIdentifier(gReFirstFld) & "] m1" & _
                                 " LEFT JOIN [" & EscapeIdentifier(gReFirstFld) & "] m2" & _
                                 " ON (m1.[" & EscapeIdentifier(gReVFldSec) & "] = m2.[" & EscapeIdentifier(gReVFldPri) & "])" & _
                                 " WHERE m2.[" & EscapeIdentifier(gReVFldPri) & "] IS NULL" & _
-                                " Group By m1.[" & EscapeIdentifier(gReVFldSec) & "]," & gRegroupBy1
+                                " Group By Format(m1.[" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')," & gRegroupBy1
 
                         End If
 
@@ -931,7 +930,7 @@ Partial Public Class Frm_NewDate
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     Call EndProgressBar()
                                     MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                    Exit Sub
+                                    Exit Try
                                 End If
                                 If resultform = False Then
                                     .ExportToExcel()
