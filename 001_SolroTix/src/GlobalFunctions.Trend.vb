@@ -48,6 +48,7 @@ Partial Public Class GlobalFunctions
             EndProgressBar()
         Catch ex As Exception
             EndProgressBar()
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Finally
             cDs = keepDs
         End Try
