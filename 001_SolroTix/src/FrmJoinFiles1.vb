@@ -1035,7 +1035,7 @@ Public Class FrmJoinFiles1
                     If chk Then
                         ' CDec throws on text that contains a dot but is not a number, such as
                         ' "v1.2". The Catch then writes the cell value unchanged.
-                        Dim imy As String = CStr(CDec(aStr))
+                        Dim imy As Decimal = CDec(aStr)
                         DataGridView2.Rows.Item(p).Cells(q).Value = String.Format("{0:n}", imy)
                         Globals.ThisAddIn.Application.ActiveSheet.cells(p + 2, q + 1) = DataGridView2.Rows.Item(p).Cells(q).Value
                     Else

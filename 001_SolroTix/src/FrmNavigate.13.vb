@@ -683,7 +683,7 @@ Partial Public Class FrmNavigate
                         ' cannot parse, such as a dotted name, throws and is written raw by the
                         ' Catch.
                         If Str.Contains(".") Then
-                            Dim Str1 As String
+                            Dim Str1 As Decimal
                             Str1 = CDec(Str)
                             DataGridView1.Rows(i).Cells(J).Value = String.Format("{0:n}", Str1)
 

@@ -38,7 +38,7 @@ Partial Public Class FrmStatifyCharacter
             Next
 
             Dim str1 As String
-            Dim G1 As String
+            Dim G1 As Decimal
             ' Data starts in row 2, so grid row i goes to sheet row i + 2.
             For i = 0 To frm.DataGridView1.Rows.Count - 1
                 Try

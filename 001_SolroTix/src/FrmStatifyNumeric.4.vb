@@ -127,7 +127,7 @@ Partial Public Class FrmStatifyNumeric
                         s = NavigatorForm.DataGridView1.Rows(i).Cells(j).Value.ToString
                         If s.Contains(".") Then
                             Try
-                                Dim temp As String = CStr(CDec(s))
+                                Dim temp As Decimal = CDec(s)
                                 NavigatorForm.DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", temp)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, j + 1) = NavigatorForm.DataGridView1.Rows(i).Cells(j).Value
                             Catch ex As Exception

@@ -181,7 +181,7 @@ Partial Public Class Frm_Add_Remarks
                         ' fails, the Catch still writes the cell, so no value is skipped.
                         If strval2.Contains(".") = True Then
                             Try
-                                Dim decresult As String
+                                Dim decresult As Decimal
                                 decresult = CDec(strval2)
                                 FrmMyFrm.DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", decresult)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, j + 1) =

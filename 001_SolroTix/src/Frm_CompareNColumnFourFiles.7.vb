@@ -64,7 +64,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
 
                     If s.Contains(".") Then
 
-                        Dim FromMafun As String = CStr(CDec(s))
+                        Dim FromMafun As Decimal = CDec(s)
                         ' This also overwrites the grid cell in place, so the clipboard text
                         ' copied later carries the reformatted value.
                         DataGridView2.Rows(i).Cells(j).Value = String.Format("{0:n}", FromMafun)

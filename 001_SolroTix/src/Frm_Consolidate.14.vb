@@ -68,8 +68,7 @@ Partial Public Class Frm_Consolidate
                         v = .DataGridView1.Rows(j).Cells(i).Value.ToString
                         v = v.Replace(vbCr, "")
                         If v.Contains(".") Then
-                            Dim newValue As String = v
-                            newValue = CDec(newValue)
+                            Dim newValue As Decimal = CDec(v)
                             .DataGridView1.Rows(j).Cells(i).Value = String.Format("{0:n}", newValue)
                             Globals.ThisAddIn.Application.ActiveSheet.cells(j + 2, i + 1) = .DataGridView1.Rows(j).Cells(i).Value
                         Else

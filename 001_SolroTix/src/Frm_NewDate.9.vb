@@ -106,7 +106,7 @@ Partial Public Class Frm_NewDate
                             validate = .DataGridView1.Rows(i).Cells(j).Value.ToString
                             If validate.Contains(".") Then
                                 Try
-                                    Dim num As String
+                                    Dim num As Decimal
                                     num = CDec(validate)
                                     .DataGridView1.Rows(i).Cells(j).Value = String.Format("{0:n}", num)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, j + 1) = .DataGridView1.Rows(i).Cells(j).Value

@@ -65,7 +65,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         If xlCellValue.Contains(".") Then
                             Try
                                 Dim strDecimal As Decimal
-                                Dim StrVal As String
+                                Dim StrVal As Decimal
                                 strDecimal = xlCellValue
                                 StrVal = strDecimal
                                 DataGridView5.Rows(row_counter).Cells(i).Value = String.Format("{0:n}", StrVal)

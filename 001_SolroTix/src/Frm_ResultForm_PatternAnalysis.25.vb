@@ -126,11 +126,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                                 If ErrorMsg.Contains(".") Then
 
-                                    Dim num As String
+                                    Dim num As Decimal
 
                                     ' Text that contains a dot but is not a number makes CDec
                                     ' throw, and the catch writes the raw value instead.
-                                    num = CStr(CDec(ErrorMsg))
+                                    num = CDec(ErrorMsg)
 
                                     ' This writes back into the grid itself, so the changed value
                                     ' is also what the clipboard copy below picks up for the
@@ -371,9 +371,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                                 If ErrorMsg.Contains(".") Then
 
-                                    Dim num As String
+                                    Dim num As Decimal
 
-                                    num = CStr(CDec(ErrorMsg))
+                                    num = CDec(ErrorMsg)
 
                                     DataGridView2.Rows(k).Cells(j).Value = String.Format("{0:n}", num)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView2.Rows(k).Cells(j).Value
@@ -563,9 +563,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                                 If ErrorMsg.Contains(".") Then
 
-                                    Dim num As String
+                                    Dim num As Decimal
 
-                                    num = CStr(CDec(ErrorMsg))
+                                    num = CDec(ErrorMsg)
 
                                     DataGridView3.Rows(k).Cells(j).Value = String.Format("{0:n}", num)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView3.Rows(k).Cells(j).Value
@@ -753,9 +753,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                                 If ErrorMsg.Contains(".") Then
 
-                                    Dim num As String
+                                    Dim num As Decimal
 
-                                    num = CStr(CDec(ErrorMsg))
+                                    num = CDec(ErrorMsg)
 
                                     DataGridView4.Rows(k).Cells(j).Value = String.Format("{0:n}", num)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView4.Rows(k).Cells(j).Value
@@ -944,9 +944,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                                 If ErrorMsg.Contains(".") Then
 
-                                    Dim num As String
+                                    Dim num As Decimal
 
-                                    num = CStr(CDec(ErrorMsg))
+                                    num = CDec(ErrorMsg)
 
                                     DataGridView5.Rows(k).Cells(j).Value = String.Format("{0:n}", num)
                                     Globals.ThisAddIn.Application.ActiveSheet.cells(k + 2, j + 1) = DataGridView5.Rows(k).Cells(j).Value

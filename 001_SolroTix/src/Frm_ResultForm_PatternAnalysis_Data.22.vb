@@ -44,7 +44,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         ' conversion, such as text with a dot, are written unchanged by the catch.
                         If value.Contains(".") Then
                             Try
-                                Dim TestDesc1 As String
+                                Dim TestDesc1 As Decimal
                                 TestDesc1 = CDec(value)
                                 DataGridView1.Rows(Count).Cells(column_count).Value = String.Format("{0:n}", TestDesc1)
                                 ' Data starts at row 2 because row 1 holds the headers. The +1 on

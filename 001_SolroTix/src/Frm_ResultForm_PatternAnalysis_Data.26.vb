@@ -115,10 +115,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             SelectedCell = SelectedCell.Replace(vbCr, "")
                             ' Any text containing a dot is run through CDec. Text that is not a
                             ' valid decimal, such as a dotted date, makes CDec throw, and the
-                            ' Catch writes the raw value instead. Because res is already a String,
-                            ' String.Format applies no numeric formatting to it.
+                            ' Catch writes the raw value instead. res is a Decimal, so "{0:n}"
+                            ' writes it with group separators and two decimals.
                             If SelectedCell.Contains(".") Then
-                                Dim res As String = CStr(CDec(SelectedCell))
+                                Dim res As Decimal = CDec(SelectedCell)
                                 ' The converted text is stored back into the grid itself before
                                 ' the clipboard copy below, so the pasted data carries the
                                 ' converted value too.
@@ -306,7 +306,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             SelectedCell = DataGridView2.Rows(RowFind).Cells(ColumnFind).Value.ToString
                             SelectedCell = SelectedCell.Replace(vbCr, "")
                             If SelectedCell.Contains(".") Then
-                                Dim res As String = CStr(CDec(SelectedCell))
+                                Dim res As Decimal = CDec(SelectedCell)
                                 DataGridView2.Rows(RowFind).Cells(ColumnFind).Value = String.Format("{0:n}", res)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(RowFind + 2, ColumnFind + 1) = DataGridView2.Rows(RowFind).Cells(ColumnFind).Value
 
@@ -465,7 +465,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             SelectedCell = DataGridView3.Rows(RowFind).Cells(ColumnFind).Value.ToString
                             SelectedCell = SelectedCell.Replace(vbCr, "")
                             If SelectedCell.Contains(".") Then
-                                Dim res As String = CStr(CDec(SelectedCell))
+                                Dim res As Decimal = CDec(SelectedCell)
                                 DataGridView3.Rows(RowFind).Cells(ColumnFind).Value = String.Format("{0:n}", res)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(RowFind + 2, ColumnFind + 1) = DataGridView3.Rows(RowFind).Cells(ColumnFind).Value
 
@@ -625,7 +625,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             SelectedCell = DataGridView4.Rows(RowFind).Cells(ColumnFind).Value.ToString
                             SelectedCell = SelectedCell.Replace(vbCr, "")
                             If SelectedCell.Contains(".") Then
-                                Dim res As String = CStr(CDec(SelectedCell))
+                                Dim res As Decimal = CDec(SelectedCell)
                                 DataGridView4.Rows(RowFind).Cells(ColumnFind).Value = String.Format("{0:n}", res)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(RowFind + 2, ColumnFind + 1) = DataGridView4.Rows(RowFind).Cells(ColumnFind).Value
 
@@ -789,7 +789,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             SelectedCell = DataGridView5.Rows(RowFind).Cells(ColumnFind).Value.ToString
                             SelectedCell = SelectedCell.Replace(vbCr, "")
                             If SelectedCell.Contains(".") Then
-                                Dim res As String = CStr(CDec(SelectedCell))
+                                Dim res As Decimal = CDec(SelectedCell)
                                 DataGridView5.Rows(RowFind).Cells(ColumnFind).Value = String.Format("{0:n}", res)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(RowFind + 2, ColumnFind + 1) = DataGridView5.Rows(RowFind).Cells(ColumnFind).Value
 

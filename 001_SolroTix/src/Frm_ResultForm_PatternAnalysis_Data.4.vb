@@ -129,7 +129,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 ' Only text containing a dot goes through CDec. Text such as "a.b"
                                 ' makes CDec throw, and the catch writes the raw value instead.
                                 If str.Contains(".") = True Then
-                                    Dim xstr As String
+                                    Dim xstr As Decimal
                                     xstr = CDec(str)
 
 
@@ -385,7 +385,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 str = str.Replace(vbCr, "")
 
                                 If str.Contains(".") = True Then
-                                    Dim xstr As String
+                                    Dim xstr As Decimal
                                     xstr = CDec(str)
 
 
@@ -606,7 +606,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 str = str.Replace(vbCr, "")
 
                                 If str.Contains(".") = True Then
-                                    Dim xstr As String
+                                    Dim xstr As Decimal
                                     xstr = CDec(str)
 
 
@@ -827,7 +827,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 str = str.Replace(vbCr, "")
 
                                 If str.Contains(".") = True Then
-                                    Dim xstr As String
+                                    Dim xstr As Decimal
                                     xstr = CDec(str)
 
 
@@ -1048,7 +1048,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                 str = str.Replace(vbCr, "")
 
                                 If str.Contains(".") = True Then
-                                    Dim xstr As String
+                                    Dim xstr As Decimal
                                     xstr = CDec(str)
 
 
@@ -1269,7 +1269,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                                     str = str.Replace(vbCr, "")
 
                                     If str.Contains(".") = True Then
-                                        Dim xstr As String
+                                        Dim xstr As Decimal
                                         xstr = CDec(str)
 
 

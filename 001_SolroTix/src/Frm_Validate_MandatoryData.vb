@@ -440,7 +440,7 @@ Public Class Frm_Validate_MandatoryData
                             ' Text containing a dot that CDec cannot read drops to the Catch and
                             ' is written unchanged.
                             Try
-                                Dim resu As String = Nothing
+                                Dim resu As Decimal
                                 resu = CDec(out)
                                 fm.DataGridView1.Rows(p).Cells(q).Value = String.Format("{0:n}", resu)
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(p + 2, q + 1) = fm.DataGridView1.Rows(p).Cells(q).Value
