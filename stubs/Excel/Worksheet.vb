@@ -382,6 +382,8 @@ Namespace Microsoft.Office.Interop.Excel
             Get
                 Dim l = List()
                 If TypeOf Index Is Range Then Index = DirectCast(Index, Range).Value
+                ' Sheets(Array(names or indexes)) is the group of those sheets, in that order.
+                If TypeOf Index Is Array Then Return New Sheets(_wb, DirectCast(Index, Array).Cast(Of Object)().Select(Function(k) DirectCast(Item(k), Worksheet)).ToList())
                 If TypeOf Index Is String Then
                     Dim w = l.FirstOrDefault(Function(s) String.Equals(s.Name, CStr(Index), StringComparison.OrdinalIgnoreCase))
                     If w IsNot Nothing Then Return w
@@ -416,10 +418,14 @@ Namespace Microsoft.Office.Interop.Excel
                 w.Delete()
             Next
         End Sub
+        ''' <summary>Copies the sheets before/after a sheet, or with neither given into ONE new workbook (in order, the first copy active).</summary>
         Public Sub Copy(Optional Before As Object = Nothing, Optional After As Object = Nothing)
+            Dim toNew = IsMissing(Before) AndAlso IsMissing(After), first As Object = Nothing
             For Each w In List().ToList()
                 w.Copy(Before, After)
+                If toNew Then After = Application.ActiveSheet : first = If(first, After)
             Next
+            If first IsNot Nothing Then DirectCast(first, Worksheet).Activate()
         End Sub
         Public Sub Move(Optional Before As Object = Nothing, Optional After As Object = Nothing)
             For Each w In List().ToList()
