@@ -371,12 +371,18 @@ Public Class Investigate1Tests
         Assert.Equal({"Please fill the Intervals"}, Strata(False).Messages.ToArray())
     End Sub
 
-    Private Shared Function Mis3D(summarize As Boolean) As AddIn
+    Private Shared Function Mis3D(summarize As Boolean, Optional newBook As String = Nothing) As AddIn
         Dim a As New AddIn(Mixed)
         Press(a, "Mnu_MIS_3D", Sub(f)
                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_PrimaryFld"), "Party")
                                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_DateFld"), "InvDate")
                                    If summarize Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SummarizedFlds"), "Amount")
+                                   If newBook IsNot Nothing Then
+                                       AddIn.Ctl(Of CheckBox)(f, "Chk_Monthly").Checked = True
+                                       AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                                       AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.GetTempPath().TrimEnd("/"c)
+                                       AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = newBook
+                                   End If
                                    Click(f, "buttonOK")
                                End Sub)
         Return a
@@ -411,6 +417,20 @@ Public Class Investigate1Tests
         End Try
         Dim ws = a.Excel.ActiveWorkbook.Worksheets("MIS_3D_Days")
         Assert.Equal({"Party|1-Feb|1-Mar|Grand Total", "Dyne|70||70", "Eon||30|30"}, Enumerable.Range(1, 3).Select(Function(r) Row(ws, r, 4)).ToArray())
+    End Sub
+
+    ''' <summary>Saved to a new workbook: its result sheets are copied, together, into one new workbook saved under the
+    ''' given name, and the source keeps its name and its data sheet.</summary>
+    <Fact>
+    Public Sub Mnu_MIS_3D_ToANewWorkbook_SavesTheResultSheetsThere()
+        Dim name = "mis3d_" & Guid.NewGuid().ToString("N")
+        Dim a = Mis3D(True, name)
+        Dim src = a.Excel.Workbooks(1)
+        Dim saved = a.Excel.Workbooks.Open(IO.Path.Combine(IO.Path.GetTempPath(), name & ".xlsx"))
+        Assert.Equal({"MIS_3D_Monthly", "MIS_3D_Days"}, saved.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).ToArray())
+        Assert.Equal("Acme|100||40|||140", Row(saved.Worksheets("MIS_3D_Days"), 2, 7))
+        Assert.StartsWith("job_", src.Name)
+        Assert.Equal({"Sheet1"}, src.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).ToArray())
     End Sub
 
     <Fact>
