@@ -347,7 +347,7 @@ Partial Public Class FrmNavigate
             Chart1.Legends.Clear()
             Chart1.Series.Clear()
             Chart1.DataSource = cDs.Tables(0).DefaultView
-            RemovePanel2Charts()
+            RemovePanel2Charts(SplitContainer1.Panel2)
             Chart1.Parent = SplitContainer1.Panel2
             Chart1.Dock = DockStyle.Fill
 
@@ -410,19 +410,6 @@ Partial Public Class FrmNavigate
 
         Catch ex As Exception
         End Try
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -38,7 +38,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart1.DataSource = GlobalVariable1.AA_cDs.Tables(0).DefaultView
                 ' Setting Parent adds the chart to Panel2's controls, and Dock Fill then sizes it
                 ' to the whole panel.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = Me.SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -134,7 +134,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' skips that step and relies on a new chart having no area named "Default".
                 Chart2.ChartAreas.Clear()
                 Chart2.DataSource = GlobalVariable1.A1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = Me.SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -200,7 +200,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' If A2_cDs has no first table, this line throws before the chart is parented, and
                 ' the empty Catch leaves the panel unchanged.
                 Chart3.DataSource = GlobalVariable1.A2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = Me.SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -261,7 +261,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart4.Series.Clear()
                 Chart4.ChartAreas.Clear()
                 Chart4.DataSource = GlobalVariable1.A3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = Me.SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -321,7 +321,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart5.Series.Clear()
                 Chart5.ChartAreas.Clear()
                 Chart5.DataSource = GlobalVariable1.A4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = Me.SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -382,7 +382,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart6.Series.Clear()
                 Chart6.ChartAreas.Clear()
                 Chart6.DataSource = GlobalVariable1.A5_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = Me.SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -443,7 +443,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart7.Series.Clear()
                 Chart7.ChartAreas.Clear()
                 Chart7.DataSource = GlobalVariable1.A6_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = Me.SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
 
@@ -504,7 +504,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart8.Series.Clear()
                 Chart8.ChartAreas.Clear()
                 Chart8.DataSource = GlobalVariable1.A7_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = Me.SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
 
@@ -565,7 +565,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart9.Series.Clear()
                 Chart9.ChartAreas.Clear()
                 Chart9.DataSource = GlobalVariable1.A8_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = Me.SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
 
@@ -626,7 +626,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 Chart10.Series.Clear()
                 Chart10.ChartAreas.Clear()
                 Chart10.DataSource = GlobalVariable1.A9_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = Me.SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
 
@@ -689,7 +689,7 @@ Partial Public Class Frm_AgingAnalysisResult
                 ' As in every branch, only Tables(0) is bound. Any other tables in AS_cDs are not
                 ' shown.
                 Chart11.DataSource = GlobalVariable1.AS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = Me.SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
 
@@ -746,19 +746,6 @@ Partial Public Class Frm_AgingAnalysisResult
 
 
         End If
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -555,7 +555,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             Chart1.DataSource = Ds.Tables(0).DefaultView
             ' Setting Parent adds the chart to Panel2.Controls. Dock Fill then sizes it to the
             ' panel and follows the splitter when it moves.
-            RemovePanel2Charts()
+            RemovePanel2Charts(SplitContainer1.Panel2)
             Chart1.Parent = SplitContainer1.Panel2
             Chart1.Dock = DockStyle.Fill
 
@@ -628,19 +628,6 @@ Partial Public Class Frm_Analysis_Pattern_Result
         Catch
         End Try
 
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -33,7 +33,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart1.DataSource = Ds.Tables(0).DefaultView
                 ' Setting Parent adds the chart to Panel2's Controls. Dock Fill then sizes it to
                 ' the whole panel and keeps it sized when the splitter moves.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = Me.SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -112,7 +112,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 ' C1_cDs must hold at least one table. Otherwise the branch stops here, before
                 ' Parent is set, and nothing is shown.
                 Chart2.DataSource = C1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = Me.SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
                 ' The area, legend and series are new on every call. Of the chart elements, only
@@ -169,7 +169,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart3.ChartAreas.Clear()
                 ' C2_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart3.DataSource = C2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = Me.SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -221,7 +221,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart4.ChartAreas.Clear()
                 ' C3_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart4.DataSource = C3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = Me.SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -273,7 +273,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart5.ChartAreas.Clear()
                 ' C4_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart5.DataSource = C4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = Me.SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -325,7 +325,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart6.ChartAreas.Clear()
                 ' C5_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart6.DataSource = C5_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = Me.SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -377,7 +377,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart7.ChartAreas.Clear()
                 ' C6_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart7.DataSource = C6_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = Me.SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -429,7 +429,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart8.ChartAreas.Clear()
                 ' C7_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart8.DataSource = C7_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = Me.SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -481,7 +481,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart9.ChartAreas.Clear()
                 ' C8_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart9.DataSource = C8_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = Me.SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -533,7 +533,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart10.ChartAreas.Clear()
                 ' C9_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart10.DataSource = C9_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = Me.SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -585,7 +585,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                 Chart11.ChartAreas.Clear()
                 ' CS_cDs must hold at least one table, or the branch ends here with nothing shown.
                 Chart11.DataSource = CS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = Me.SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
                 Dim SelfChartArea As New ChartArea()
@@ -631,18 +631,5 @@ Partial Public Class Frm_ClusterAnalysisResult
         End If
     End Sub
 #End Region
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
-    End Sub
 
 End Class

@@ -49,7 +49,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 ' Setting Parent adds the chart to Panel2's controls. Dock Fill then sizes it to
                 ' the whole panel and keeps it filled when the splitter moves.
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -147,7 +147,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart2.DataSource = GlobalVariable1.D1_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -213,7 +213,7 @@ Partial Public Class Frm_DateAnalysisResult
                 Chart3.ChartAreas.Clear()
                 Chart3.DataSource = GlobalVariable1.D2_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -281,7 +281,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart4.DataSource = GlobalVariable1.D3_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -348,7 +348,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart5.DataSource = GlobalVariable1.D4_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -415,7 +415,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart6.DataSource = GlobalVariable1.D5_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -481,7 +481,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart7.DataSource = GlobalVariable1.D6_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
 
@@ -548,7 +548,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart8.DataSource = GlobalVariable1.D7_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
 
@@ -614,7 +614,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart9.DataSource = GlobalVariable1.D8_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
 
@@ -681,7 +681,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                 Chart10.DataSource = GlobalVariable1.D9_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
 
@@ -749,7 +749,7 @@ Partial Public Class Frm_DateAnalysisResult
                 ' not read here.
                 Chart11.DataSource = GlobalVariable1.DS_cDs.Tables(0).DefaultView
 
-                RemovePanelCharts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
 
@@ -806,14 +806,6 @@ Partial Public Class Frm_DateAnalysisResult
 
         End If
 
-    End Sub
-
-    Private Sub RemovePanelCharts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            If TypeOf SplitContainer1.Panel2.Controls(i) Is Chart Then
-                SplitContainer1.Panel2.Controls(i).Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -34,7 +34,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
 
                 ' Setting Parent adds the chart to Panel2's controls, and Dock Fill on the next
                 ' line makes it take the panel's whole client area.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = SplitContainer1.Panel2
                 Chart1.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -144,7 +144,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' before the chart is parented, and Panel2 is left as it was.
                 Chart2.DataSource = GlobalVariable1.Month1_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -218,7 +218,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart3.DataSource = GlobalVariable1.Month2_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -292,7 +292,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart4.DataSource = GlobalVariable1.Month3_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -366,7 +366,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart5.DataSource = GlobalVariable1.Month4_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -440,7 +440,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart6.DataSource = GlobalVariable1.Month5_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -514,7 +514,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart7.DataSource = GlobalVariable1.Month6_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = SplitContainer1.Panel2
                 Chart7.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -588,7 +588,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart8.DataSource = GlobalVariable1.Month7_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = SplitContainer1.Panel2
                 Chart8.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -662,7 +662,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart9.DataSource = GlobalVariable1.Month8_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = SplitContainer1.Panel2
                 Chart9.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -736,7 +736,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart10.DataSource = GlobalVariable1.Month9_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = SplitContainer1.Panel2
                 Chart10.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -810,7 +810,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' because the Catch swallows the exception before Parent is set.
                 Chart11.DataSource = GlobalVariable1.Month10_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = SplitContainer1.Panel2
                 Chart11.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -884,7 +884,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' because the Catch swallows the exception before Parent is set.
                 Chart12.DataSource = GlobalVariable1.Month11_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart12.Parent = SplitContainer1.Panel2
                 Chart12.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -958,7 +958,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' because the Catch swallows the exception before Parent is set.
                 Chart13.DataSource = GlobalVariable1.Month12_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart13.Parent = SplitContainer1.Panel2
                 Chart13.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -1032,7 +1032,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                 ' the Catch swallows the exception before Parent is set.
                 Chart14.DataSource = GlobalVariable1.MonthS_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart14.Parent = SplitContainer1.Panel2
                 Chart14.Dock = System.Windows.Forms.DockStyle.Fill
 
@@ -1094,19 +1094,6 @@ Partial Public Class Frm_Monthly_Analysis_Result
             Catch ex As Exception
             End Try
         End If
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -33,7 +33,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart1.DataSource = GlobalVariable1.NA_cDs.Tables(0).DefaultView
                 ' Setting Parent adds the chart to Panel2's controls. Dock Fill then sizes it to
                 ' the whole pane and keeps it sized when the splitter moves.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -139,7 +139,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' A missing data set or an empty Tables collection throws here, after Chart2 is
                 ' replaced but before it is parented.
                 Chart2.DataSource = GlobalVariable1.N1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -208,7 +208,7 @@ Partial Public Class Frm_NumericAnalysisResult
 
                 ' As in the other branches, only the first table of N2_cDs is bound.
                 Chart3.DataSource = GlobalVariable1.N2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -276,7 +276,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' A failure here leaves Chart4 unparented, so the pane keeps what it showed
                 ' before.
                 Chart4.DataSource = GlobalVariable1.N3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -341,7 +341,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart5.ChartAreas.Clear()
 
                 Chart5.DataSource = GlobalVariable1.N4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -407,7 +407,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart6.ChartAreas.Clear()
 
                 Chart6.DataSource = GlobalVariable1.N5_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -473,7 +473,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart7.ChartAreas.Clear()
 
                 Chart7.DataSource = GlobalVariable1.N6_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
 
@@ -539,7 +539,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart8.ChartAreas.Clear()
 
                 Chart8.DataSource = GlobalVariable1.N7_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
 
@@ -605,7 +605,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart9.ChartAreas.Clear()
 
                 Chart9.DataSource = GlobalVariable1.N8_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
 
@@ -671,7 +671,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart10.ChartAreas.Clear()
 
                 Chart10.DataSource = GlobalVariable1.N9_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
 
@@ -739,7 +739,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' As in every branch, only the first table of NS_cDs is bound. A failure here is
                 ' swallowed, and the new Chart11 is never parented.
                 Chart11.DataSource = GlobalVariable1.NS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
 
@@ -799,19 +799,6 @@ Partial Public Class Frm_NumericAnalysisResult
             Catch
             End Try
         End If
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

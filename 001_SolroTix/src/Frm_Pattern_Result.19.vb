@@ -513,7 +513,7 @@ Partial Public Class Frm_Pattern_Result
 
             ' Setting Parent puts the chart on Panel2 before the area, series and title are added.
             ' A failure in a later step therefore still leaves a partly set up chart on screen.
-            RemovePanel2Charts()
+            RemovePanel2Charts(SplitContainer1.Panel2)
             Chart1.Parent = SplitContainer1.Panel2
             Chart1.Dock = DockStyle.Fill
 
@@ -567,18 +567,5 @@ Partial Public Class Frm_Pattern_Result
         End Try
     End Sub
 #End Region
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
-    End Sub
 
 End Class

@@ -40,7 +40,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart1.DataSource = cDs.Tables(0).DefaultView
                 ' Assigning Parent adds the chart to Panel2's Controls, which is what makes it
                 ' visible. Dock Fill then sizes it to the whole panel.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -146,7 +146,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P1_cDs must hold at least one table; otherwise the empty Catch ends the branch
                 ' after Chart2 has already been replaced.
                 Chart2.DataSource = P1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -214,7 +214,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P2_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart3.DataSource = P2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -282,7 +282,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P3_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart4.DataSource = P3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -350,7 +350,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P4_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart5.DataSource = P4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -418,7 +418,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P5_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart6.DataSource = P5_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -486,7 +486,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P6_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart7.DataSource = P6_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
 
@@ -554,7 +554,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P7_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart8.DataSource = P7_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
 
@@ -622,7 +622,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P8_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart9.DataSource = P8_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
 
@@ -690,7 +690,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P9_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart10.DataSource = P9_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
 
@@ -759,7 +759,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' P10_cDs must hold at least one table, or the rest of this branch is skipped
                 ' silently.
                 Chart11.DataSource = P10_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
 
@@ -828,7 +828,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' PercS_cDs must hold at least one table; otherwise Chart12 is left replaced but
                 ' never parented or styled.
                 Chart12.DataSource = PercS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart12.Parent = SplitContainer1.Panel2
                 Chart12.Dock = DockStyle.Fill
 
@@ -890,19 +890,6 @@ Partial Public Class Frm_PercAnalysisResult
 
         End If
 
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

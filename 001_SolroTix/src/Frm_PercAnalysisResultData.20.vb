@@ -50,7 +50,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart1.DataSource = GlobalVariable1.cDs.Tables(0).DefaultView
                 ' Setting Parent adds the chart to Panel2's controls, and Dock Fill then sizes it
                 ' to the whole panel.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -149,7 +149,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 ' P1_cDs must hold at least one table, or Tables(0) throws and the catch below
                 ' ends the branch before the chart gets a parent.
                 Chart2.DataSource = GlobalVariable1.P1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -209,7 +209,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P2_cDs must hold at least one table for this band to get a chart.
                 Chart3.DataSource = GlobalVariable1.P2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -269,7 +269,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P3_cDs must hold at least one table for this band to get a chart.
                 Chart4.DataSource = GlobalVariable1.P3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -329,7 +329,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P4_cDs must hold at least one table for this band to get a chart.
                 Chart5.DataSource = GlobalVariable1.P4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -389,7 +389,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P5_cDs must hold at least one table for this band to get a chart.
                 Chart6.DataSource = GlobalVariable1.P5_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -449,7 +449,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P6_cDs must hold at least one table for this band to get a chart.
                 Chart7.DataSource = GlobalVariable1.P6_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart7.Parent = SplitContainer1.Panel2
                 Chart7.Dock = DockStyle.Fill
 
@@ -509,7 +509,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P7_cDs must hold at least one table for this band to get a chart.
                 Chart8.DataSource = GlobalVariable1.P7_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart8.Parent = SplitContainer1.Panel2
                 Chart8.Dock = DockStyle.Fill
 
@@ -569,7 +569,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P8_cDs must hold at least one table for this band to get a chart.
                 Chart9.DataSource = GlobalVariable1.P8_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart9.Parent = SplitContainer1.Panel2
                 Chart9.Dock = DockStyle.Fill
 
@@ -629,7 +629,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P9_cDs must hold at least one table for this band to get a chart.
                 Chart10.DataSource = GlobalVariable1.P9_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart10.Parent = SplitContainer1.Panel2
                 Chart10.Dock = DockStyle.Fill
 
@@ -690,7 +690,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' P10_cDs must hold at least one table for this band to get a chart.
                 Chart11.DataSource = GlobalVariable1.P10_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = SplitContainer1.Panel2
                 Chart11.Dock = DockStyle.Fill
 
@@ -755,7 +755,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 ' PercS_cDs must hold at least one table, or Tables(0) throws and the catch below
                 ' ends the branch before the chart gets a parent.
                 Chart12.DataSource = GlobalVariable1.PercS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart12.Parent = SplitContainer1.Panel2
                 Chart12.Dock = DockStyle.Fill
 
@@ -809,18 +809,5 @@ Partial Public Class Frm_PercAnalysisResultData
 
     End Sub
 
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
-    End Sub
 
 End Class

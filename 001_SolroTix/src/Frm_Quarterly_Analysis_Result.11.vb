@@ -30,7 +30,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Chart1.DataSource = GlobalVariable1.Qty5_cDs.Tables(0).DefaultView
                 ' Setting Parent adds the chart to Panel2's controls. Dock Fill then sizes it to
                 ' that panel.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = Me.SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
                 ' Each branch repeats this same setup, and only the Chart field and the data set
@@ -111,7 +111,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Me.Chart2.Series.Clear()
                 Me.Chart2.ChartAreas.Clear()
                 Chart2.DataSource = GlobalVariable1.Qty1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = Me.SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
                 Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
@@ -161,7 +161,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Me.Chart3.Series.Clear()
                 Me.Chart3.ChartAreas.Clear()
                 Chart3.DataSource = GlobalVariable1.Qty2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = Me.SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
                 Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
@@ -211,7 +211,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Me.Chart4.Series.Clear()
                 Me.Chart4.ChartAreas.Clear()
                 Chart4.DataSource = GlobalVariable1.Qty3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = Me.SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
                 Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
@@ -261,7 +261,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Me.Chart5.Series.Clear()
                 Me.Chart5.ChartAreas.Clear()
                 Chart5.DataSource = GlobalVariable1.Qty4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = Me.SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
                 Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
@@ -311,7 +311,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Me.Chart6.Series.Clear()
                 Me.Chart6.ChartAreas.Clear()
                 Chart6.DataSource = GlobalVariable1.QtyS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = Me.SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
                 Dim ChartArea1 As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea
@@ -354,19 +354,6 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Catch
             End Try
         End If
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -40,7 +40,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                 ' Setting Parent adds the chart to Panel2's Controls. Dock Fill then sizes it to
                 ' the panel's client area.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = Me.SplitContainer1.Panel2
                 Chart1.Dock = DockStyle.Fill
 
@@ -122,7 +122,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Chart2.ChartAreas.Clear()
                 Chart2.DataSource = GlobalVariable1.Q1_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = Me.SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
 
@@ -181,7 +181,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Chart3.ChartAreas.Clear()
                 Chart3.DataSource = GlobalVariable1.Q2_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = Me.SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
 
@@ -240,7 +240,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Chart4.ChartAreas.Clear()
                 Chart4.DataSource = GlobalVariable1.Q3_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = Me.SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
 
@@ -299,7 +299,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Chart5.ChartAreas.Clear()
                 Chart5.DataSource = GlobalVariable1.Q4_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = Me.SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
 
@@ -358,7 +358,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Chart6.ChartAreas.Clear()
                 Chart6.DataSource = GlobalVariable1.QS_cDs.Tables(0).DefaultView
 
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = Me.SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
 
@@ -407,19 +407,6 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Catch
             End Try
         End If
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -49,7 +49,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 ' Setting Parent adds the chart to Panel2.Controls. From here on, a failure in
                 ' this Try leaves a docked chart on screen with only part of its area, series or
                 ' title set.
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart1.Parent = SplitContainer1.Panel2
                 ' Fill keeps the chart sized to the panel when the splitter moves or the form is
                 ' resized.
@@ -130,7 +130,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart2.ChartAreas.Clear()
 
                 Chart2.DataSource = Q1_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart2.Parent = SplitContainer1.Panel2
                 Chart2.Dock = DockStyle.Fill
                 Dim chrtArea As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
@@ -182,7 +182,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart3.ChartAreas.Clear()
 
                 Chart3.DataSource = Q2_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart3.Parent = SplitContainer1.Panel2
                 Chart3.Dock = DockStyle.Fill
                 Dim chrtArea As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
@@ -234,7 +234,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart4.ChartAreas.Clear()
 
                 Chart4.DataSource = Q3_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart4.Parent = SplitContainer1.Panel2
                 Chart4.Dock = DockStyle.Fill
                 Dim chrtArea As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
@@ -286,7 +286,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart5.ChartAreas.Clear()
 
                 Chart5.DataSource = Q4_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart5.Parent = SplitContainer1.Panel2
                 Chart5.Dock = DockStyle.Fill
                 Dim chrtArea As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
@@ -338,7 +338,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Chart6.ChartAreas.Clear()
 
                 Chart6.DataSource = QS_cDs.Tables(0).DefaultView
-                RemovePanel2Charts()
+                RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart6.Parent = SplitContainer1.Panel2
                 Chart6.Dock = DockStyle.Fill
                 Dim chrtArea As System.Windows.Forms.DataVisualization.Charting.ChartArea = New System.Windows.Forms.DataVisualization.Charting.ChartArea()
@@ -382,19 +382,6 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Catch
             End Try
         End If
-    End Sub
-
-    ' Takes the charts built by earlier calls out of Panel2 so the new chart is the one shown.
-    ' The shared title1 is detached first so it can be added to the new chart.
-    Private Sub RemovePanel2Charts()
-        For i As Integer = SplitContainer1.Panel2.Controls.Count - 1 To 0 Step -1
-            Dim oldChart = TryCast(SplitContainer1.Panel2.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
-            If oldChart IsNot Nothing Then
-                oldChart.Titles.Clear()
-                SplitContainer1.Panel2.Controls.RemoveAt(i)
-                oldChart.Dispose()
-            End If
-        Next
     End Sub
 
 End Class

@@ -76,4 +76,17 @@ Partial Public Class GlobalVariable1
     Private Shared QryString As String
     Public Shared TallyRequest As Net.WebRequest
 
+    ' Takes the charts built by earlier calls out of a result form's chart pane, so the new chart is the one shown.
+    ' Their titles are detached first, so a title the forms share can be added to the new chart.
+    Friend Shared Sub RemovePanel2Charts(panel As Control)
+        For i As Integer = panel.Controls.Count - 1 To 0 Step -1
+            Dim oldChart = TryCast(panel.Controls(i), System.Windows.Forms.DataVisualization.Charting.Chart)
+            If oldChart IsNot Nothing Then
+                oldChart.Titles.Clear()
+                panel.Controls.RemoveAt(i)
+                oldChart.Dispose()
+            End If
+        Next
+    End Sub
+
 End Class
