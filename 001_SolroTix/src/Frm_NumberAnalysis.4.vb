@@ -84,34 +84,38 @@ Partial Public Class Frm_NumberAnalysis
     End Sub
 
     Private Sub NumericUpDownBegin_TextChanged(sender As Object, e As EventArgs) Handles NumericUpDownBegin.TextChanged
-        If CDbl(NumericUpDownBegin.Text) > 9 Then
+        If IsNumeric(NumericUpDownBegin.Text) AndAlso CDbl(NumericUpDownBegin.Text) > 9 Then
             ErrorProvider1.SetError(NumericUpDownBegin, "Please enter value > 10")
 
         Else
+            ErrorProvider1.SetError(NumericUpDownBegin, "")
         End If
     End Sub
 
     Private Sub NumericUpDownEndswith_TextChanged(sender As Object, e As EventArgs) Handles NumericUpDownEndswith.TextChanged
-        If CDbl(NumericUpDownEndswith.Text) > 9 Then
+        If IsNumeric(NumericUpDownEndswith.Text) AndAlso CDbl(NumericUpDownEndswith.Text) > 9 Then
             ErrorProvider1.SetError(NumericUpDownEndswith, "Please enter value > 10")
 
         Else
+            ErrorProvider1.SetError(NumericUpDownEndswith, "")
         End If
     End Sub
 
     Private Sub NumericUpDown1_TextChanged(sender As System.Object, e As System.EventArgs) Handles NumericUpDown1.TextChanged
-        If CDbl(NumericUpDown1.Text) > 9 Then
+        If IsNumeric(NumericUpDown1.Text) AndAlso CDbl(NumericUpDown1.Text) > 9 Then
             ErrorProvider1.SetError(NumericUpDown1, "Please enter value > 10")
 
         Else
+            ErrorProvider1.SetError(NumericUpDown1, "")
         End If
     End Sub
 
     Private Sub NumericUpDown2_TextChanged(sender As System.Object, e As System.EventArgs) Handles NumericUpDown2.TextChanged
-        If CDbl(NumericUpDown2.Text) > 9 Then
+        If IsNumeric(NumericUpDown2.Text) AndAlso CDbl(NumericUpDown2.Text) > 9 Then
             ErrorProvider1.SetError(NumericUpDown2, "Please enter value > 10")
 
         Else
+            ErrorProvider1.SetError(NumericUpDown2, "")
         End If
     End Sub
 
@@ -135,8 +139,9 @@ Partial Public Class Frm_NumberAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TD As New Frm_TipOftheDay()
-        TD.ShowDialog()
+        Using TD As New Frm_TipOftheDay()
+            TD.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged
@@ -223,9 +228,13 @@ Partial Public Class Frm_NumberAnalysis
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' If the name is already taken, the current second is appended, for example
-                ' PT_3D_NumAnalysis_42. A clash is still possible if that name exists too.
-                PSheetName = PSheetName & "_" & Now.Second
+                ' If the name is already taken, a suffix is appended that starts at the current
+                ' second and counts up until the name is unused, for example PT_3D_NumAnalysis_42.
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
 
