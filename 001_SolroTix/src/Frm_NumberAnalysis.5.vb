@@ -22,9 +22,14 @@ Partial Public Class Frm_NumberAnalysis
             ResultShtName = "3D_NumericAnalysis"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' Renaming fails when a sheet with this name already exists. The fallback adds the
-            ' current second (0–59) as a suffix.
-            ResultShtName = "3D_NumericAnalysis_" & Now.Second
+            ' Renaming fails when a sheet with this name already exists. The fallback adds a
+            ' suffix that starts at the current second and counts up until the name is unused.
+            Dim Suffix As Integer = Now.Second
+            ResultShtName = "3D_NumericAnalysis_" & Suffix
+            Do While SheetExists(ResultShtName)
+                Suffix += 1
+                ResultShtName = "3D_NumericAnalysis_" & Suffix
+            Loop
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 
@@ -72,6 +77,13 @@ Partial Public Class Frm_NumberAnalysis
         Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
     End Sub
+
+    Private Function SheetExists(ByVal Name As String) As Boolean
+        For Each Sht As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            If Sht.Name = Name Then Return True
+        Next
+        Return False
+    End Function
 
     Private Sub Alignment()
 
