@@ -6,8 +6,6 @@ Partial Public Class Frm_NumberAnalysis
     Inherits System.Windows.Forms.Form
 
     Private Sub eLambda_QueryNumeric_Function()
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         EmptyGlobalVariables()
 
         Dim secFld As String = Nothing
@@ -109,6 +107,7 @@ Partial Public Class Frm_NumberAnalysis
                 secFld = secFld & gReintFld
                 secFld = secFld.TrimEnd("R"c)
                 secFld = secFld.TrimEnd("O"c)
+                If gReintFld = "AND" Then secFld = If(secFld = "AND", Nothing, Strings.Left(secFld, Len(secFld) - 6) & "AND ")
             End If
 
             If chk_Identify999Transactions.Checked = True Then
@@ -247,6 +246,8 @@ Partial Public Class Frm_NumberAnalysis
         ALgReActualcond = gReActualcond
         ALgReCondtoDisp = gReCondtoDisp
         'Populate Parameters for AuditLog / Screenshot - End
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
         Me.Close()
         Try
             ' Any exception inside this loop ends every remaining workbook and sheet at once, and
@@ -348,6 +349,9 @@ Partial Public Class Frm_NumberAnalysis
                                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)    'Creating new workbook with selected sheet
                                         End If
                                     Catch ex As Exception
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                                        Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                        GoTo goTo1
                                     End Try
                                     Try
                                         If ExcelSheetLoc_NewWB = "New_WB" Then         'Delete sheets from main workbooks
@@ -380,7 +384,7 @@ goTo1:
                             Else
                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                                 EndProgressBar()
-                                Exit Sub
+                                GoTo goTo2
                             End If
                         End If
                     End With
