@@ -63,8 +63,6 @@ Public Class Frm_NumberChecker
         End If
         EmptyGlobalVariables()
         StartPrB()
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-        Globals.ThisAddIn.Application.DisplayAlerts = False
         Dim tabname1 As String
         tabname1 = tabname
         Try
@@ -80,6 +78,8 @@ Public Class Frm_NumberChecker
             EndPrb()
             MessageBox.Show("Select any one option ", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
+            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = False
 
             Try
                 ' When a saved template is being updated, it is marked modified and its selected row
@@ -113,11 +113,15 @@ Public Class Frm_NumberChecker
 
                     Try
                         ' The new sheet goes after the source sheet and becomes the active sheet
-                        ' that the rename and NewSheet act on. If the Add fails, the steps below
-                        ' act on whatever sheet is active.
+                        ' that the rename and NewSheet act on. If the Add fails, the check stops
+                        ' before any sheet is renamed or written.
                         newWorkSheet = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(, Globals.ThisAddIn.Application.Sheets(temp_name1))
                     Catch ex As Exception
-
+                        EndPrb()
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        MessageBox.Show("Cannot add the result sheet to this workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit Sub
                     End Try
                     Sheet_Num = Sheetname_1
                     Sheet_Num = ListOfSheetNames(Trim(Sheet_Num))
@@ -193,10 +197,10 @@ TryAgain2:
                             For str_count As Integer = 0 To arr_org.Length - 1
                                 Try
                                     If arr_sec(str_count) <> arr_org(str_count) Then
-                                        ' Indexes are appended as decimal text and read back one
-                                        ' character at a time below, so they map back one-to-one
-                                        ' only while the value has at most 9 characters.
-                                        str_const = str_const & str_count & ""
+                                        ' Indexes are appended as decimal text separated by commas
+                                        ' and split apart below, so each maps back to one
+                                        ' position.
+                                        str_const = str_const & str_count & ","
                                         str_val = str_val & arr_org(str_count) & ""
 
                                     End If
@@ -204,26 +208,26 @@ TryAgain2:
                                     ' When the shorter value has run out, the
                                     ' IndexOutOfRangeException lands here and the position counts
                                     ' as a difference, so every extra leading character is marked.
-                                    str_const = str_const & str_count & ""
+                                    str_const = str_const & str_count & ","
                                     str_val = str_val & arr_org(str_count) & ""
                                 End Try
                             Next
                             If str_const = Nothing Then Continue For
 
-                            Dim str_arry As Char() = str_const.ToCharArray()
-                            Dim StrNum As Integer = str_const.Length - 1
+                            Dim str_arry As String() = str_const.TrimEnd(","c).Split(","c)
+                            Dim StrNum As Integer = str_arry.Length - 1
                             For I As Integer = 0 To StrNum
                                 Dim str_Id As String = str_arry(I)
                                 ' Length - index turns a reversed 0-based index into a 1-based
                                 ' position from the left. For "12345" against "1245" the indexes
-                                ' "234" become "321", so the 1, 2 and 3 of "12345" are colored.
-                                str_Replacement = str_Replacement & (arr_org.Length - CInt(str_Id))
+                                ' 2, 3, 4 become 3, 2, 1, so the 1, 2 and 3 of "12345" are colored.
+                                str_Replacement = str_Replacement & (arr_org.Length - CInt(str_Id)) & ","
                             Next
                             If pendingProcess_ = True Then GoTo reflash_
 
 
                             If str_Replacement = Nothing Then Continue For
-                            Dim str_arry1 As Char() = str_Replacement.ToCharArray()
+                            Dim str_arry1 As String() = str_Replacement.TrimEnd(","c).Split(","c)
                             ' Writing the value back into a cell already formatted as text stores
                             ' it as a text string, which Characters needs in order to color single
                             ' digits; a numeric cell cannot take per-character font colors.
@@ -237,20 +241,20 @@ TryAgain2:
                             For str_count As Integer = 0 To arr_sec.Length - 1
                                 Try
                                     If arr_sec(str_count) <> arr_org(str_count) Then
-                                        str_const = str_const & str_count & ""
+                                        str_const = str_const & str_count & ","
                                         str_val = str_val & arr_sec(str_count) & ""
 
                                     End If
                                 Catch ex As Exception
-                                    str_const = str_const & str_count & ""
+                                    str_const = str_const & str_count & ","
                                     str_val = str_val & arr_sec(str_count) & ""
 
                                 End Try
                             Next
                             If str_const = Nothing Then Continue For
-                            Dim str_arry As Char() = str_const.ToCharArray()
+                            Dim str_arry As String() = str_const.TrimEnd(","c).Split(","c)
                             For Each strx As String In str_arry
-                                str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx))
+                                str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx)) & ","
                             Next
                             pendingProcess_ = True
 
@@ -258,22 +262,22 @@ TryAgain2:
                             For str_count As Integer = 0 To arr_sec.Length - 1
                                 Try
                                     If arr_sec(str_count) <> arr_org(str_count) Then
-                                        str_const = str_const & str_count & ""
+                                        str_const = str_const & str_count & ","
                                         str_val = str_val & arr_sec(str_count) & ""
                                     End If
                                 Catch ex As Exception
-                                    str_const = str_const & str_count & ""
+                                    str_const = str_const & str_count & ","
                                     str_val = str_val & arr_sec(str_count) & ""
                                 End Try
                             Next
 
                             If str_const = Nothing Then Continue For
-                            Dim str_arry As Char() = str_const.ToCharArray()
+                            Dim str_arry As String() = str_const.TrimEnd(","c).Split(","c)
                             For Each strx As String In str_arry
                                 ' Equal lengths are marked in the comparison value: 1234 against
-                                ' 1243 gives indexes "01", positions "43", so the 3 and 4 of 1243
-                                ' are colored.
-                                str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx))
+                                ' 1243 gives indexes 0 and 1, positions 4 and 3, so the 3 and 4 of
+                                ' 1243 are colored.
+                                str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx)) & ","
 
                             Next
                             pendingProcess_ = True
@@ -284,7 +288,7 @@ reflash_:
                         If pendingProcess_ = True Then
                             If str_Replacement = Nothing Then Continue For
 
-                            Dim str_arry1 As Char() = str_Replacement.ToCharArray()
+                            Dim str_arry1 As String() = str_Replacement.TrimEnd(","c).Split(","c)
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(loopIndexoutter1, Secondval).FormulaR1C1 = sec_val
                             For Each j As String In str_arry1
                                 Dim indexNo1 As Integer = CType(j, Integer)
@@ -405,8 +409,9 @@ reflash_:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -418,8 +423,6 @@ reflash_:
         'Frm_Selection_NumberChecker
         EmptyGlobalVariables()
         StartPrB()
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-        Globals.ThisAddIn.Application.DisplayAlerts = False
         Dim tabname1 As String = tabname
         Try
             tabname1 = tabname1.Replace("'", "")
@@ -432,6 +435,8 @@ reflash_:
             MessageBox.Show("Select any one option ", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = False
 
         For x1 As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wb_Name As String = eLambda_WorkbookNames(x1).ToString
@@ -463,6 +468,7 @@ reflash_:
                 WINCER_PF.processThread.Show("Loading """ & SheetName1 & """ Results" & "...Please Wait")
                 '_______________________________________________________________________
                 tabname = SheetName1 & "$"
+                tabname1 = tabname.Replace("'", "")
 
                 If Svr_sCAAT_Active = False Then
                     If chk_MissingDigitCheck.Checked = True Then
@@ -483,7 +489,9 @@ reflash_:
                         Try
                             newWorkSheet = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(, Globals.ThisAddIn.Application.Sheets(temp_name1))
                         Catch ex As Exception
-
+                            EndPrb()
+                            MessageBox.Show("Cannot add the result sheet to this workbook", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            GoTo SkipSheet
                         End Try
                         Sheet_Num = Sheetname_1
                         Sheet_Num = ListOfSheetNames(Trim(Sheet_Num))
@@ -542,28 +550,28 @@ TryAgain2:
                                 For str_count As Integer = 0 To arr_org.Length - 1
                                     Try
                                         If arr_sec(str_count) <> arr_org(str_count) Then
-                                            str_const = str_const & str_count & ""
+                                            str_const = str_const & str_count & ","
                                             str_val = str_val & arr_org(str_count) & ""
 
                                         End If
                                     Catch ex As Exception
-                                        str_const = str_const & str_count & ""
+                                        str_const = str_const & str_count & ","
                                         str_val = str_val & arr_org(str_count) & ""
                                     End Try
                                 Next
                                 If str_const = Nothing Then Continue For
 
-                                Dim str_arry As Char() = str_const.ToCharArray()
-                                Dim StrNum As Integer = str_const.Length - 1
+                                Dim str_arry As String() = str_const.TrimEnd(","c).Split(","c)
+                                Dim StrNum As Integer = str_arry.Length - 1
                                 For I As Integer = 0 To StrNum
                                     Dim str_Id As String = str_arry(I)
-                                    str_Replacement = str_Replacement & (arr_org.Length - CInt(str_Id))
+                                    str_Replacement = str_Replacement & (arr_org.Length - CInt(str_Id)) & ","
                                 Next
                                 If pendingProcess_ = True Then GoTo reflash_
 
 
                                 If str_Replacement = Nothing Then Continue For
-                                Dim str_arry1 As Char() = str_Replacement.ToCharArray()
+                                Dim str_arry1 As String() = str_Replacement.TrimEnd(","c).Split(","c)
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(loopIndexoutter1, initialval).FormulaR1C1 = Org
                                 For Each j As String In str_arry1
                                     Dim indexNo1 As Integer = CType(j, Integer)
@@ -574,20 +582,20 @@ TryAgain2:
                                 For str_count As Integer = 0 To arr_sec.Length - 1
                                     Try
                                         If arr_sec(str_count) <> arr_org(str_count) Then
-                                            str_const = str_const & str_count & ""
+                                            str_const = str_const & str_count & ","
                                             str_val = str_val & arr_sec(str_count) & ""
 
                                         End If
                                     Catch ex As Exception
-                                        str_const = str_const & str_count & ""
+                                        str_const = str_const & str_count & ","
                                         str_val = str_val & arr_sec(str_count) & ""
 
                                     End Try
                                 Next
                                 If str_const = Nothing Then Continue For
-                                Dim str_arry As Char() = str_const.ToCharArray()
+                                Dim str_arry As String() = str_const.TrimEnd(","c).Split(","c)
                                 For Each strx As String In str_arry
-                                    str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx))
+                                    str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx)) & ","
                                 Next
                                 pendingProcess_ = True
 
@@ -595,19 +603,19 @@ TryAgain2:
                                 For str_count As Integer = 0 To arr_sec.Length - 1
                                     Try
                                         If arr_sec(str_count) <> arr_org(str_count) Then
-                                            str_const = str_const & str_count & ""
+                                            str_const = str_const & str_count & ","
                                             str_val = str_val & arr_sec(str_count) & ""
                                         End If
                                     Catch ex As Exception
-                                        str_const = str_const & str_count & ""
+                                        str_const = str_const & str_count & ","
                                         str_val = str_val & arr_sec(str_count) & ""
                                     End Try
                                 Next
 
                                 If str_const = Nothing Then Continue For
-                                Dim str_arry As Char() = str_const.ToCharArray()
+                                Dim str_arry As String() = str_const.TrimEnd(","c).Split(","c)
                                 For Each strx As String In str_arry
-                                    str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx))
+                                    str_Replacement = str_Replacement & (arr_sec.Length - CInt(strx)) & ","
 
                                 Next
                                 pendingProcess_ = True
@@ -616,7 +624,7 @@ reflash_:
                             If pendingProcess_ = True Then
                                 If str_Replacement = Nothing Then Continue For
 
-                                Dim str_arry1 As Char() = str_Replacement.ToCharArray()
+                                Dim str_arry1 As String() = str_Replacement.TrimEnd(","c).Split(","c)
                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(loopIndexoutter1, Secondval).FormulaR1C1 = sec_val
                                 For Each j As String In str_arry1
                                     Dim indexNo1 As Integer = CType(j, Integer)
