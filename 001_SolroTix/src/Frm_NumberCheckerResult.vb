@@ -110,7 +110,7 @@ Public Class Frm_NumberCheckerResult
                         StringChars1_P1 = val1_P1
                         StringChars1_P2 = val1_P2
 
-                        For xx As Integer = 0 To StringChars1_P1.Count - 1
+                        For xx As Integer = 0 To StringChars2_P1.Count - 1
                             If Not (StringChars1_P1.Contains(StringChars2_P1(xx))) Then
                                 IsMatched = False
                                 Exit For
@@ -119,14 +119,16 @@ Public Class Frm_NumberCheckerResult
                             End If
                         Next
 
-                        For xx As Integer = 0 To StringChars1_P2.Count - 1
-                            If Not (StringChars1_P2.Contains(StringChars2_P2(xx))) Then
-                                IsMatched = False
-                                Exit For
-                            Else
-                                IsMatched = True
-                            End If
-                        Next
+                        If IsMatched = True Then
+                            For xx As Integer = 0 To StringChars2_P2.Count - 1
+                                If Not (StringChars1_P2.Contains(StringChars2_P2(xx))) Then
+                                    IsMatched = False
+                                    Exit For
+                                Else
+                                    IsMatched = True
+                                End If
+                            Next
+                        End If
                     Else
                         IsMatched = False
                     End If
