@@ -323,8 +323,9 @@ Partial Public Class Frm_NumericAnalysis
                                 Dim i1 As Integer = 0
                                 i1 = AryClassifyFld.Count
                                 ' Copying an array of sheets with no destination creates a new
-                                ' workbook holding those sheets and makes it active. Only counts
-                                ' from 1 to 15 match a case. Any other count makes no copy.
+                                ' workbook holding those sheets and makes it active. Counts above
+                                ' 15 are copied from an array built from the list. A count of zero
+                                ' (no grid had rows) copies and saves nothing.
                                 Select Case i1
                                     Case 1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -386,7 +387,18 @@ Partial Public Class Frm_NumericAnalysis
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Is > 15
+                                        Dim SheetNames(i1 - 1) As String
+                                        For i9 As Integer = 0 To i1 - 1
+                                            SheetNames(i9) = AryClassifyFld(i9).ToString
+                                        Next
+                                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetNames).Select()
+                                        Globals.ThisAddIn.Application.Sheets(SheetNames(0)).Activate()
+                                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetNames).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                 ChDir(WbLoc)
                                 ' The location and name are joined with no separator, so WbLoc
                                 ' must end with a path separator. For example, "Reports\" and
@@ -406,9 +418,10 @@ Partial Public Class Frm_NumericAnalysis
                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                     Globals.ThisAddIn.Application.Sheets(DeleteSheet).Delete()
                                 Next
-                                Globals.ThisAddIn.Application.Workbooks.Item(WBNAme).Activate()
+                                NewWorkBook.Activate()
                             End If
-                        Catch
+                        Catch exSave As Exception
+                            MessageBox.Show("The workbook could not be saved: " & exSave.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                         EndProgressBar()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -430,6 +443,8 @@ Partial Public Class Frm_NumericAnalysis
                     Me.Close()
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Exit Sub
