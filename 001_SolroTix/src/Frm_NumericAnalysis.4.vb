@@ -92,12 +92,12 @@ Partial Public Class Frm_NumericAnalysis
 
                 stratumCount = stratumCount + 1
                 ' The count is checked after the row is added, so a tenth band clears the whole
-                ' grid and aborts.
+                ' grid and aborts: the result form has nine strata tabs.
                 If stratumCount >= 10 Then
 
                     dgIntervals.Rows.Clear()
 
-                    MessageBox.Show("Stratification cannot be set for more than 10 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Stratification cannot be set for more than 9 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                     Exit Sub
                 End If
@@ -252,7 +252,7 @@ Partial Public Class Frm_NumericAnalysis
 
 
     Private Sub dgIntervals_CellParsing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellParsingEventArgs) Handles dgIntervals.CellParsing
-        If Not IsNumeric(e.ToString) Then
+        If Not IsNumeric(e.Value) Then
             e.Value = Nothing
         End If
 
@@ -304,6 +304,7 @@ Partial Public Class Frm_NumericAnalysis
         End If
 
         ' One connection serves both the MIN and the MAX query and is closed after the second.
+        Try
         conn.Open()
         Dim cmd As New OleDbCommand(queryText, conn)
         cmd.CommandType = CommandType.Text
@@ -332,15 +333,18 @@ Partial Public Class Frm_NumericAnalysis
         End While
         dr1.Close()
 
-        conn.Close()
+        Finally
+            conn.Close()
+        End Try
 
         txtResultMaxValue.Text = resultqry
 
         'ONE TENTH OF THE RANGE, ROUNDED
         Dim incValue As Long
         ' Assigning to a Long rounds to even. Example: min 3, max 128 gives 12.5, stored as 12. A
-        ' range of 5 or less gives 0.
+        ' range of 5 or less gives 1, the smallest whole step.
         incValue = Val(Val(txtResultMaxValue.Text) - Val(txtResultMinValue.Text)) / 10
+        If incValue < 1 Then incValue = 1
         txtResultIncrementValue.Text = incValue
 
 
