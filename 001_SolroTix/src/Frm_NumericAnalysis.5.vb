@@ -299,14 +299,15 @@ Partial Public Class Frm_NumericAnalysis
 
                 ALgReActualFuncName = "Analysis_SNumeric"
 
-                ' Each workbook is activated by its window caption. If activation fails, the error
-                ' is ignored and the workbook that is already active is processed instead.
+                ' Each workbook is activated by its window caption. If activation fails, that
+                ' workbook is skipped.
                 For ifiles = 0 To eLambda_WorkbookNames.Count - 1
                     Dim iWbk As String
                     iWbk = eLambda_WorkbookNames(ifiles).ToString()
                     Try
                         Globals.ThisAddIn.Application.Windows(iWbk).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName   'as work book already loaded, selected in left nav pane of eLambda when function started.
                     Dim SheetsInWb As New ArrayList
@@ -349,8 +350,8 @@ Partial Public Class Frm_NumericAnalysis
                                 ' the sheets from this export.
                                 AryClassifyFld.Clear()
                                 AryClassifyDel.Clear()
-                                ' Alerts and screen updating are only turned back on at 491 and
-                                ' 492, after a run that completes without error.
+                                ' Alerts and screen updating are turned back on at the end of
+                                ' the run, or in the outer handler if an error reaches it.
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.ScreenUpdating = False
                                 Frm_Numericanalysisufssobj.ExportToExcel()
@@ -368,8 +369,7 @@ Partial Public Class Frm_NumericAnalysis
                                         ' Copy with no destination puts the listed sheets into a
                                         ' new workbook, which becomes the active one. Only counts
                                         ' of 1 to 15 are handled. With any other count nothing is
-                                        ' copied, and the SaveAs below acts on whichever workbook
-                                        ' is active.
+                                        ' copied or saved as a new workbook.
                                         Select Case iReOrder
                                             Case 1
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -485,8 +485,10 @@ Partial Public Class Frm_NumericAnalysis
                                                            AryClassifyFld(12), AryClassifyFld(13),
                                                            AryClassifyFld(14)}).Copy()
 
-
+                                            Case Else
+                                                Exit Try
                                         End Select
+                                        Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                         ' The location and the name are joined directly, so the
                                         ' location must end with a path separator, e.g.
                                         ' "D:\Reports\" & "Result". The file is saved in the .xlsx
@@ -509,10 +511,11 @@ Partial Public Class Frm_NumericAnalysis
                                         Next
                                         ' The new workbook is made active again, so the save at
                                         ' 471 writes to it rather than to the source.
-                                        Globals.ThisAddIn.Application.Workbooks(NameWB).Activate()
+                                        NewWorkBook.Activate()
                                     End If
 
                                 Catch ex As Exception
+                                    MessageBox.Show("The workbook could not be saved: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             End If
@@ -562,6 +565,8 @@ Partial Public Class Frm_NumericAnalysis
             Catch ex As Exception
                 Me.Close()
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Call EndProgressBar()
                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
