@@ -18,8 +18,8 @@ Partial Public Class Frm_NumericAnalysisResult
 
         'to all loaded strata table
         If (Cbo_LoadTab.SelectedItem.ToString = "Strata-All") Then
-            ' The empty Catch swallows every error here, so a failure leaves the chart only as far
-            ' as it got. If the data set is Nothing or has no tables, the read of Tables(0) throws
+            ' The Catch shows the message of any error here, but a failure still leaves the chart
+            ' only as far as it got. If the data set is Nothing or has no tables, the read of Tables(0) throws
             ' after Chart1 has been replaced but before it is parented, and no new chart appears
             ' in the pane.
             Try
@@ -46,7 +46,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' chartArea1
                 chartArea1.Area3DStyle.Enable3D = True
                 ' Tilt in degrees. The library accepts -90 to 90 and throws outside that range.
-                ' The Catch would hide that, leaving a parented chart with no area, because the
+                ' The Catch would report that, but leave a parented chart with no area, because the
                 ' Add below is skipped.
                 chartArea1.Area3DStyle.Inclination = 15
 
@@ -123,12 +123,13 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' holds.
                 Chart1.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
             'to stratum 1 table
         ElseIf (Cbo_LoadTab.SelectedItem.ToString = "Strata-1") Then
             ' Stratum 1 goes to Chart2 with data from N1_cDs. The steps match the all-strata
-            ' block, and errors are swallowed the same way.
+            ' block, but errors here are swallowed.
             Try
 
                 Chart2 = New Chart
@@ -736,8 +737,9 @@ Partial Public Class Frm_NumericAnalysisResult
                 Chart11.Series.Clear()
                 Chart11.ChartAreas.Clear()
 
-                ' As in every branch, only the first table of NS_cDs is bound. A failure here is
-                ' swallowed, and the new Chart11 is never parented.
+                ' As in every branch, only the first table of NS_cDs is bound. NS_cDs has a table
+                ' only once statistics were built; without one the Catch shows the error, and the
+                ' new Chart11 is never parented.
                 Chart11.DataSource = GlobalVariable1.NS_cDs.Tables(0).DefaultView
                 RemovePanel2Charts(SplitContainer1.Panel2)
                 Chart11.Parent = SplitContainer1.Panel2
@@ -796,7 +798,8 @@ Partial Public Class Frm_NumericAnalysisResult
                 title1.ShadowOffset = 3
                 Chart11.Titles.Add(title1)
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
