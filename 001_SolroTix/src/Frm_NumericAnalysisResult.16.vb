@@ -23,9 +23,9 @@ Partial Public Class Frm_NumericAnalysisResult
         ' before any chart or timer is touched. A tab name that matches none of the branches binds
         ' nothing but still starts both timers.
         If Cbo_LoadTab.SelectedItem.ToString = "Strata-All" Then
-            ' The empty Catch drops anything thrown inside this Try, such as a missing X or Y
+            ' The Catch reports anything thrown inside this Try, such as a missing X or Y
             ' selection or a chart without a series named "Series1". The chart then keeps its
-            ' earlier binding and the timers still start.
+            ' earlier binding and neither timer starts.
             Try
 
                 ' The equality check runs before any binding, so a refused pair leaves the chart
@@ -34,7 +34,8 @@ Partial Public Class Frm_NumericAnalysisResult
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ' Exit Sub returns past Timer1.Start and Timer2.Start at the end, so a refused
-                    ' pair starts neither timer. A failed or unmatched binding still starts both.
+                    ' pair starts neither timer, nor does a failed binding. An unmatched one still
+                    ' starts both.
                     Exit Sub
                 End If
                 ' The chart type is matched case-insensitively as well, and every listed type
@@ -115,7 +116,9 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' only the points the series holds at this moment, and the series name must match
                 ' the one bound above.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Strata-1" Then
             ' "Strata-1" drives Chart2, not Chart1. Its check, binding and sort match the
@@ -776,7 +779,8 @@ Partial Public Class Frm_NumericAnalysisResult
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
 
             ' The "Statistics" tab drives Chart11. It is bound and sorted the same way as the
-            ' strata charts and follows the same failure rules.
+            ' strata charts; a failure is reported as in the "Strata-All" branch, since Chart11
+            ' has no "Series1" when the statistics had no table to chart.
             Try
 
                 ' A refused pair exits here without starting either timer.
@@ -845,11 +849,14 @@ Partial Public Class Frm_NumericAnalysisResult
                 ' Sorts Chart11's "Series1" by first Y value, lowest first; indexing above makes
                 ' the new order visible.
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
-        ' Reached after any branch except a refused pair, including when a binding inside a Try
-        ' failed silently or no tab name matched.
+        ' Reached after any branch except a refused pair or a failed "Strata-All" or "Statistics"
+        ' binding, including when a binding inside another Try failed silently or no tab name
+        ' matched.
         Timer1.Start()
         Timer2.Start()
     End Sub
