@@ -183,7 +183,7 @@ Partial Public Class Frm_NumericAnalysisResult
 
     ''' <summary>
     ''' Fills the Excel sheet, opens the Charts dialog, then saves the active workbook. Every
-    ''' failure is caught and dropped, so the user sees no message when a step fails.
+    ''' failure is caught and reported to the user in a message box.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(sender As Object, e As EventArgs) Handles Btn_Excel_Chart.Click
         Try
@@ -195,16 +195,17 @@ Partial Public Class Frm_NumericAnalysisResult
             ' ShowDialog is modal, so the save below runs only after the user closes the Charts
             ' dialog.
             FrmChart.ShowDialog()
+            FrmChart.Dispose()
             Try
                 ' This saves whichever workbook is active when the dialog closes. A failed save,
                 ' including the case where no workbook is open, is caught here on its own, and the
-                ' click ends without a message.
+                ' click ends with a message.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show(ex.Message)
             End Try
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
