@@ -135,14 +135,18 @@ Partial Public Class Frm_NumericAnalysisResult
                 End If
 
                 conStr1.Open()
-                cmd = New OleDbCommand
-                cmd.Connection = conStr1
-                cmd.CommandText = sSqlQuery
-                Dr = cmd.ExecuteReader()
-                da = New OleDbDataAdapter(sSqlQuery, conStr1)
-                da.Fill(Ds)
-                cmd.Cancel()
-                conStr1.Close()
+                Try
+                    cmd = New OleDbCommand
+                    cmd.Connection = conStr1
+                    cmd.CommandText = sSqlQuery
+                    Dr = cmd.ExecuteReader()
+                    da = New OleDbDataAdapter(sSqlQuery, conStr1)
+                    da.Fill(Ds)
+                    cmd.Cancel()
+                Finally
+                    If Dr IsNot Nothing Then Dr.Close()
+                    conStr1.Close()
+                End Try
             End If
 
             If i = 0 Then
