@@ -25,7 +25,7 @@ Partial Public Class Frm_NumericAnalysisResult
             ' order they were loaded. While any column is still Automatic, the grid also refuses a
             ' column-header selection mode.
             dgvc.SortMode = DataGridViewColumnSortMode.NotSortable
-            ' Cases 0 and 1 sit outside any Try and always index columns 2 and 4. A grid with one
+            ' Cases 0 and 1 sit outside any Try and index the same columns as case 2. A grid with one
             ' to four columns throws ArgumentOutOfRangeException out of the method, and every grid
             ' handled after it keeps its old sort modes and formats.
             Select Case DecimalPlaces
@@ -36,33 +36,33 @@ Partial Public Class Frm_NumericAnalysisResult
                         ' # before the point does not cap the width: 12345678901 still shows all
                         ' eleven digits. 1234.56 shows as 1235. The format only applies when the
                         ' cell holds a number; text values are shown as they are.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
                         ' The commas only switch grouping on. Group sizes come from the culture's
                         ' number format, not from where the commas sit in the pattern. With
                         ' three-digit groups, 1234567 shows as 1,234,567. Only a culture whose
                         ' group sizes are 3 then 2 gives 12,34,567.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 ' Same columns as case 0. A # after the point means at most one decimal: 1234.56
                 ' shows as 1234.6, 12 shows as 12 with no trailing point, and 0.5 shows as .5 with
                 ' no leading zero.
                 Case 1
                     If ThouSep = False Then
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
                         ' Grouped and one decimal: 1234567.89 shows as 1,234,567.9 with
                         ' three-digit groups. The separator characters come from the culture, so
                         ' under a culture that uses a comma for decimals the same value shows with
                         ' dots for grouping.
-                        DataGridView1.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView1.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 4, If(DataGridView1.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView1.Columns(If(DataGridView1.ColumnCount = 7, 6, If(DataGridView1.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
-                ' Only this case picks its columns by the grid's column count, so the amount
-                ' columns for two decimals can differ from those used by cases 0 and 1.
+                ' Like cases 0 and 1, this case picks its columns by the grid's column count, so
+                ' all three cases format the same amount columns.
                 Case 2
                     ' The Try sits inside the column loop, so a failure is caught for that column
                     ' and the loop goes on to the next. In the last branch, a grid with three or
@@ -120,19 +120,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView2.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView2.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 4, If(DataGridView2.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView2.Columns(If(DataGridView2.ColumnCount = 7, 6, If(DataGridView2.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -174,19 +174,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView3.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView3.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 4, If(DataGridView3.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView3.Columns(If(DataGridView3.ColumnCount = 7, 6, If(DataGridView3.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -228,19 +228,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView4.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView4.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 4, If(DataGridView4.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView4.Columns(If(DataGridView4.ColumnCount = 7, 6, If(DataGridView4.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -281,19 +281,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView5.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView5.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 4, If(DataGridView5.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView5.Columns(If(DataGridView5.ColumnCount = 7, 6, If(DataGridView5.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -335,19 +335,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView6.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView6.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 4, If(DataGridView6.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView6.Columns(If(DataGridView6.ColumnCount = 7, 6, If(DataGridView6.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -387,19 +387,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView7.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView7.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 4, If(DataGridView7.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView7.Columns(If(DataGridView7.ColumnCount = 7, 6, If(DataGridView7.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -444,19 +444,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView8.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView8.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 4, If(DataGridView8.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView8.Columns(If(DataGridView8.ColumnCount = 7, 6, If(DataGridView8.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -497,19 +497,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView9.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView9.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 4, If(DataGridView9.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView9.Columns(If(DataGridView9.ColumnCount = 7, 6, If(DataGridView9.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
@@ -552,19 +552,19 @@ Partial Public Class Frm_NumericAnalysisResult
             Select Case DecimalPlaces
                 Case 0
                     If ThouSep = False Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########"
                     Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###"
                     End If
                 Case 1
                     If ThouSep = False Then
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "#########.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "#########.#"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "#########.#"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "#########.#"
                     Else
-                        DataGridView10.Columns(2).DefaultCellStyle.Format = "##,##,##,###.#"
-                        DataGridView10.Columns(4).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 4, If(DataGridView10.ColumnCount = 6, 3, 2))).DefaultCellStyle.Format = "##,##,##,###.#"
+                        DataGridView10.Columns(If(DataGridView10.ColumnCount = 7, 6, If(DataGridView10.ColumnCount = 6, 5, 4))).DefaultCellStyle.Format = "##,##,##,###.#"
                     End If
                 Case 2
                     Try
