@@ -13,7 +13,7 @@ Partial Public Class Frm_NumericAnalysisResult
         End Try
         Try
             ' With no display fields, selcol stays Nothing and TrimEnd throws. The outer Catch
-            ' then ends the handler without a message.
+            ' then shows the error and ends the handler.
             Dim selcol As String = Nothing
             For i = 0 To gRESelFld_ToDis.Count - 1
                 selcol = selcol + "[" & gRESelFld_ToDis(i).ToString() & "],"
@@ -52,11 +52,11 @@ Partial Public Class Frm_NumericAnalysisResult
                 End If
 
             End If
-            ' Any error while building or running the query is swallowed here.
+            ' Any error while building or running the query is shown to the user here.
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -98,7 +98,7 @@ Partial Public Class Frm_NumericAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -138,7 +138,7 @@ Partial Public Class Frm_NumericAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
