@@ -7,12 +7,13 @@ Imports WINCER_PF
 ''' </summary>
 Public Class Frm_OneClickFunctions
     ''' <summary>
-    ''' Holds "True" only after the user declines a repair prompt; Load then stops. "False" or
-    ''' Nothing lets it carry on.
+    ''' Holds "True" only after the user declines a repair prompt; Load then closes the window.
+    ''' "False" or Nothing lets it carry on.
     ''' </summary>
     Dim CloseForm As String = Nothing
     Dim ds As New DataSet
     Dim ModuleName As String = Nothing
+    Private descToolTip As ToolTip = Nothing
     Private Sub Frm_OneClickFunctions_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
         Try
             ' Menu_List has to be rebuilt before Load_Events reads it. Errors are swallowed, so
@@ -30,6 +31,8 @@ Public Class Frm_OneClickFunctions
             LoadGlobalVariables4OneClick()
             RemovingSpecialCharctersFromColumnName()
             If CloseForm = "True" Then
+                processThread.Close()
+                BeginInvoke(New MethodInvoker(AddressOf Close))
                 Exit Sub
             End If
             ' CheckVal is 1 when LoadGlobalVariables4OneClick has already reported a problem (too
@@ -145,6 +148,7 @@ Public Class Frm_OneClickFunctions
             mconn.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            mconn.Dispose()
         End Try
     End Sub
 
@@ -176,6 +180,7 @@ Public Class Frm_OneClickFunctions
         ' In VB, a string equals Nothing when it is empty as well, so an empty Function cell also
         ' counts as no selection.
         If MName = Nothing Then
+            EndProgressBar()
             MessageBox.Show("Please select a function to Run", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         Else
@@ -202,6 +207,7 @@ Public Class Frm_OneClickFunctions
             End Try
         Next
         If MName = Nothing Then
+            EndProgressBar()
             MessageBox.Show("Please select a function to Run", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         Else
@@ -379,7 +385,9 @@ Public Class Frm_OneClickFunctions
             If e.Button = MouseButtons.Right Then
                 If (Not e.RowIndex = -1) And e.ColumnIndex = 2 Then
                     ' Create ToolTip
+                    If descToolTip IsNot Nothing Then descToolTip.Dispose()
                     Dim toolTip1 As New ToolTip()
+                    descToolTip = toolTip1
                     ' Remove ToolTip from control
                     toolTip1.SetToolTip(Panel1, "")
                     ' Open ToolTip
@@ -409,6 +417,7 @@ Public Class Frm_OneClickFunctions
     Private Sub DGVResults1_CellMouseLeave(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DGVResults1.CellMouseLeave
         Dim toolTip1 As New ToolTip()
         toolTip1.SetToolTip(Panel1, "")
+        toolTip1.Dispose()
     End Sub
 
     Private Sub Txt_PanelName_TextChanged(sender As System.Object, e As System.EventArgs) Handles Txt_PanelName.TextChanged
@@ -461,6 +470,7 @@ Public Class Frm_OneClickFunctions
                 mconn.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+                mconn.Dispose()
             End Try
         Catch ex As Exception
         End Try
@@ -510,6 +520,7 @@ Public Class Frm_OneClickFunctions
             mconn.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            mconn.Dispose()
         End Try
     End Sub
 
@@ -557,6 +568,7 @@ Public Class Frm_OneClickFunctions
             mconn.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+            mconn.Dispose()
         End Try
     End Sub
 
@@ -598,6 +610,7 @@ Public Class Frm_OneClickFunctions
                     ' reloading the globals, which pick up the new sheet name.
                     GoTo Final
                 ElseIf result = DialogResult.No Then
+                    CloseForm = "True"
                     Exit Sub
                 End If
             End If
@@ -675,7 +688,7 @@ RemoveEmptyRows1:
             Dim columncount As Object = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
             For last As Object = 1 To columncount Step 1
                 If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, last).Value Is Nothing Then
-                    sh = "FullEmpty"
+                    If sh Is Nothing Then sh = "FullEmpty"
                 Else
                     sh = "SomeEmpty"
                 End If
@@ -930,11 +943,11 @@ Final:
         Catch ex As Exception
             connection.Close()
             ' Any failure while reading the schema is reported as a read-only file. OK saves a
-            ' copy named from the text before the first dot of the full path. For example,
+            ' copy named from the text before the first dot of the file name. For example,
             ' C:\Work\Q1.Sales.xlsx becomes C:\Work\Q1_Copy.XLSX. Loading then goes on against the
             ' original path.
             If (MessageBox.Show("Read Only Excel File ! You can not perform any eCAAT Functionality in this file. " + vbCr + vbLf + " If you want to perform any eCAAT Functions on this file, " + vbCr + vbLf + " Please create a Copy of the File. " + vbCr + vbLf + " Click OK to Create a Copy of this file. ", "eCAAT", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK) Then
-                Dim sourcePath() As String = (s.Split("."))
+                Dim sourcePath() As String = {System.IO.Path.Combine(System.IO.Path.GetDirectoryName(s), System.IO.Path.GetFileName(s).Split(".")(0))}
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(sourcePath(0) + "_Copy.XLSX")
@@ -959,6 +972,7 @@ Final:
             While dr.Read()
                 gCFTotalRows = CInt(dr.Item(0).ToString())
             End While
+            dr.Close()
         Catch ex As Exception
             ' The provider's "object not found" message means no table exists by that name, which
             ' happens with a blank or unsaved sheet. This returns early without the field checks
@@ -971,6 +985,7 @@ Final:
                 Else
 
                 End If
+                connection.Close()
                 Return String.Empty
             Else
                 ' Any other failure leaves the row count at 0, which makes the header checks exit
@@ -990,6 +1005,7 @@ Final:
                 cmd1 = New OleDbCommand(query1, connection)
                 cmd1.CommandType = CommandType.Text
                 dr1 = cmd1.ExecuteReader()
+                dr1.Close()
             Catch ex As Exception
                 ErrorCols.Add("[" + gCFAllFields(i).ToString() + "]")
                 CheckVal = 1
@@ -1013,6 +1029,10 @@ FINAL1:
         End If
         Return String.Empty
     End Function
+
+    Private Sub Frm_OneClickFunctions_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        If descToolTip IsNot Nothing Then descToolTip.Dispose()
+    End Sub
 
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click
     End Sub
