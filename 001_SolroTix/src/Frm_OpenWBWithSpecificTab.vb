@@ -77,6 +77,7 @@ Public Class Frm_OpenWBWithSpecificTab
             Cbo_SelectWorkbook.SelectedIndex = 0
             Txt_AutoOpenLocation.Text = AutoOpenLocation
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -130,6 +131,7 @@ Public Class Frm_OpenWBWithSpecificTab
             Try
                 Dim FileName As String = Nothing
                 For Rw = 0 To DGV_AutoOpen.Rows.Count - 1
+                    Try
                     If DGV_AutoOpen.Rows(Rw).Cells(2).Value = True Then
                         FileName = DGV_AutoOpen.Rows(Rw).Cells(1).Value.ToString
                         If File.Exists(FileName) Then
@@ -166,9 +168,12 @@ Public Class Frm_OpenWBWithSpecificTab
                             MessageBox.Show("File not available in this specified location", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End If
                     End If
+                    Catch ex As Exception
+                        MessageBox.Show(CStr(DGV_AutoOpen.Rows(Rw).Cells(0).Value) & ": " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End Try
                 Next
             Catch ex As Exception
-                ' An exception stops the loop, so later rows are not opened or saved. Control then
+                ' An exception outside a row stops the loop. Control then
                 ' falls through to close the form.
                 EndProgressBar()
             End Try
@@ -248,6 +253,14 @@ Public Class Frm_OpenWBWithSpecificTab
 
     Private Sub Btn_NextWB_Click(sender As Object, e As EventArgs) Handles Btn_NextWB.Click
         Try
+            If Cbo_SelectWorkbook.SelectedItem Is Nothing OrElse Cbo_SelectWorkbook.SelectedItem = "--Please select workbook--" Then
+                MessageBox.Show("Please select valid workbook to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
+            If Rb_MWB_SpecifiedSheet.Checked = True AndAlso (Cbo_SelectedSheet.SelectedItem Is Nothing OrElse Cbo_SelectedSheet.SelectedItem = "--Please select worksheet--") Then
+                MessageBox.Show("Please select valid worksheet to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            End If
             DGV_AutoOpen.Rows.Add()
             Dim wb As String = Nothing
             wb = CStr(Cbo_SelectWorkbook.SelectedItem.ToString)
@@ -279,6 +292,13 @@ Public Class Frm_OpenWBWithSpecificTab
         If Rb_SingleWorkbook.Checked = True Then
             Grp_SingleWorkBook.Visible = True
             Grp_SelectOption.Visible = False
+            DGV_AutoOpen.Rows.Clear()
+            If Cbo_SWorkBook.SelectedItem IsNot Nothing AndAlso Cbo_SWorkBook.SelectedItem <> "--Please select workbook--" Then
+                DGV_AutoOpen.Rows.Add()
+                DGV_AutoOpen.Rows(DGV_AutoOpen.RowCount - 1).Cells(0).Value = Cbo_SWorkBook.SelectedItem.ToString
+                DGV_AutoOpen.Rows(DGV_AutoOpen.RowCount - 1).Cells(1).Value = AutoOpenLocation & "\" & Cbo_SWorkBook.SelectedItem.ToString
+                DGV_AutoOpen.Rows(DGV_AutoOpen.RowCount - 1).Cells(2).Value = True
+            End If
         ElseIf Rb_MultipleWorkbook.Checked = True Then
             Grp_SelectOption.Visible = True
             Grp_SingleWorkBook.Visible = False
@@ -314,6 +334,8 @@ Public Class Frm_OpenWBWithSpecificTab
             Grp_SingleWorkBook.Visible = False
             Try
                 DGV_AutoOpen.Rows.Clear()
+                Ary_SelectedSheet.Clear()
+                If Rb_MWB_SpecifiedSheet.Checked = True Then Exit Try
                 Dim files = From nm In Directory.GetFiles(AutoOpenLocation, "*.xls") Select Path.GetFileName(nm)
                 For Each fn In files
                     If Not fn.StartsWith("~$") Then
@@ -363,6 +385,9 @@ Public Class Frm_OpenWBWithSpecificTab
 
     Private Sub Rb_MWB_FirstSheetAsDefault_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_MWB_FirstSheetAsDefault.CheckedChanged
         If Rb_MWB_FirstSheetAsDefault.Checked = True Then
+            If Rb_MultipleWorkbook.Checked = True Then
+                Rb_MultipleWorkbook_CheckedChanged(sender, e)
+            End If
             Label1.Visible = False
             Cbo_SelectWorkbook.Visible = False
             Label2.Visible = False
@@ -389,6 +414,7 @@ Public Class Frm_OpenWBWithSpecificTab
     Private Sub Rb_MWB_SpecifiedSheet_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_MWB_SpecifiedSheet.CheckedChanged
         If Rb_MWB_SpecifiedSheet.Checked = True Then
             DGV_AutoOpen.Rows.Clear()
+            Ary_SelectedSheet.Clear()
             Label1.Visible = True
             Cbo_SelectWorkbook.Visible = True
             Label2.Visible = True
@@ -412,7 +438,7 @@ Public Class Frm_OpenWBWithSpecificTab
     Private Sub Cbo_SWorkBook_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_SWorkBook.SelectedIndexChanged
         Try
             If Rb_SWB_DefaultAsFirst.Checked = True Then
-            ElseIf Rb_SWB_SpecifiedSheet.Checked = True Then
+            ElseIf Rb_SWB_SpecifiedSheet.Checked = True AndAlso Cbo_SWorkBook.SelectedItem <> "--Please select workbook--" Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 STartProgressBar()
