@@ -390,6 +390,15 @@ Partial Public Class Frm_PANValidation
             End If
         End If
 
+        Dim max_end As Integer = end_val
+        For r = 0 To Dgv_Others.RowCount - 1
+            If CInt(Dgv_Others.Rows(r).Cells(1).Value) > max_end Then max_end = CInt(Dgv_Others.Rows(r).Cells(1).Value)
+        Next
+        If Len(defaultFormat) < max_end Then
+            MessageBox.Show("Default Format is shorter than the specified End Position.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
         Dgv_Others.Rows.Add()
         Dgv_Others.Rows(Dgv_Others.RowCount - 1).Cells(0).Value = start_val
         Dgv_Others.Rows(Dgv_Others.RowCount - 1).Cells(1).Value = end_val
@@ -405,16 +414,26 @@ Partial Public Class Frm_PANValidation
         End If
         Txt_OthersValue.Text = ""
         ' Moves the range to the next free position. For example, 2..3 becomes 4..4. This only
-        ' happens while the start is below the character count.
-        If Nud_OtherStartPos.Value < Nud_OtherNoOFChar.Value Then
+        ' happens while the end is below the character count.
+        If Nud_OtherEndPos.Value < Nud_OtherNoOFChar.Value Then
             Nud_OtherStartPos.Value = Nud_OtherEndPos.Value + 1
             Nud_OtherEndPos.Value = Nud_OtherEndPos.Value + 1
         End If
 
-        ' Rows are applied in grid order, each one replacing its positions in the running string.
+        ' Rows are applied from the highest start position down, each one replacing its positions in
+        ' the running string.
         Dim Fin_format As String = Txt_FinalFormat.Text
 
-        For index = 0 To Dgv_Others.RowCount - 1
+        Dim order(Dgv_Others.RowCount - 1) As Integer
+        Dim orderKeys(Dgv_Others.RowCount - 1) As Long
+        For o = 0 To Dgv_Others.RowCount - 1
+            order(o) = o
+            orderKeys(o) = CLng(Dgv_Others.Rows(o).Cells(0).Value) * Dgv_Others.RowCount - o
+        Next
+        Array.Sort(orderKeys, order)
+        Array.Reverse(order)
+
+        For Each index In order
             ' Under Option Compare Text, this comparison and the others in this loop ignore case.
             If (Dgv_Others.Rows(index).Cells(3).Value = "Multiple") Then
                 Dim start_pos As String
