@@ -96,7 +96,9 @@ Public Class Frm_PanelSettingOptions
                     ' HKCU\Software is opened writable. CreateSubKey opens the subkey if present
                     ' or creates it, and returns a writable key.
                     Dim rkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
+                    Dim softwareKey As Microsoft.Win32.RegistryKey = rkey
                     rkey = rkey.CreateSubKey(path)
+                    softwareKey.Close()
 
                     ' Values are stored as the strings "1" and "0", the same text the load handler
                     ' tests PanelStatus_Arry entries against.
@@ -153,6 +155,7 @@ Public Class Frm_PanelSettingOptions
                         Globals.Ribbons.Ribbon1.Group_Utilities.Visible = False
                         rkey.SetValue("gReP6", "0")
                     End If
+                    rkey.Close()
 
                 Catch ex As Exception
                 End Try
@@ -491,6 +494,9 @@ Public Class Frm_PanelSettingOptions
             childnode.Tag = "Profile-Data-Hide/Unhide Sheets"
 
             '******************** Analyse ********************
+            Parentnode = m_ctlTriStateTreeView.AddTreeNode(Mainnode.Nodes, "Analyse", 1, CheckBoxState.Unchecked)
+            Parentnode.Tag = "Analyse"
+
             childnode = m_ctlTriStateTreeView.AddTreeNode(Parentnode.Nodes, "Identify Changes", 2, CheckBoxState.Unchecked)
             childnode.Tag = "Analyse-IdentifyChanges"
 
@@ -800,7 +806,9 @@ Public Class Frm_PanelSettingOptions
             Try
                 Dim path As String = "MicrosoftWave3XL\\JavaSVM"
                 Dim rkey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software", True)
+                Dim softwareKey As Microsoft.Win32.RegistryKey = rkey
                 rkey = rkey.CreateSubKey(path)
+                softwareKey.Close()
 
                 If Ch_Curate.Checked = True Then
                     Globals.Ribbons.Ribbon1.Group_Curate.Visible = True
@@ -855,6 +863,7 @@ Public Class Frm_PanelSettingOptions
                     Globals.Ribbons.Ribbon1.Group_Utilities.Visible = False
                     rkey.SetValue("gReP6", "0")
                 End If
+                rkey.Close()
 
             Catch ex As Exception
             End Try
