@@ -170,7 +170,9 @@ Partial Public Class Frm_ParatoAnalysis
                 Chk_Count_Occurrence.Visible = False
                 txt_TrendCondtion.Visible = False
                 Grp_ResultOption.Visible = True
-                Chk_GrowthFactor.Visible = True
+                If Not Sampling_Status Then
+                    Chk_GrowthFactor.Visible = True
+                End If
             End If
         Catch ex As Exception
         End Try
