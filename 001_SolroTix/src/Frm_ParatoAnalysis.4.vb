@@ -21,7 +21,6 @@ Partial Public Class Frm_ParatoAnalysis
             End Try
 
             EmptyGlobalVariables()
-            StartPrB()
             gReCondtoDisp = Nothing
             gReActualcond = Nothing
             P_cDs1 = New DataSet
@@ -110,6 +109,8 @@ Partial Public Class Frm_ParatoAnalysis
             Catch ex As Exception
 
             End Try
+
+            StartPrB()
 
             Try
                 If (SavedTemplate_UpdateStatus = "True") Then
@@ -247,7 +248,15 @@ Partial Public Class Frm_ParatoAnalysis
 
                         Dim cond As Integer
 
-                        cond = CInt(txt_TrendCondtion.Text)
+                        If Chk_Count_Occurrence.Checked Then
+                            Try
+                                cond = CInt(txt_TrendCondtion.Text)
+                            Catch ex As Exception
+                                EndPrb()
+                                MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Exit Sub
+                            End Try
+                        End If
 
                         EndPrb()
                         If cbo_TrendLineValue.SelectedItem.ToString = "Pareto - " + temp_values(0) Then
@@ -264,6 +273,7 @@ Partial Public Class Frm_ParatoAnalysis
                                 End If
 
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -309,6 +319,7 @@ Partial Public Class Frm_ParatoAnalysis
                                 End If
 
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End Try
@@ -350,6 +361,7 @@ Partial Public Class Frm_ParatoAnalysis
                                 End If
 
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End Try
@@ -388,7 +400,7 @@ Partial Public Class Frm_ParatoAnalysis
                                 AddTrendLine()
                             End If
                         Catch ex As Exception
-
+                            MessageBox.Show("Unable to add trendline: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
 
 
@@ -490,6 +502,7 @@ Partial Public Class Frm_ParatoAnalysis
                 EndPrb()
             Catch ex As Exception
                 EndPrb()
+                MessageBox.Show("Pareto Analysis could not be completed: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             EndPrb()
         End If
