@@ -157,6 +157,7 @@ Partial Public Class Frm_ParatoAnalysis
                 End If
                 Globals.ThisAddIn.Application.Worksheets(cName).Cells(1, 1).Select()
             Catch ex As Exception
+                Throw
             End Try
             ' Grouping relies on the sort above. TP holds the rows of the current run, and a run
             ' closes when row i+1 has a different key. Its summary-field cells are then pasted
@@ -485,8 +486,8 @@ Partial Public Class Frm_ParatoAnalysis
             Catch ex As Exception
             End Try
             ' The normal path and the error path both restore screen updating and alerts and close
-            ' the form. Errors inside the inner Try blocks are swallowed and never reach this
-            ' handler.
+            ' the form; the error path also says why. Errors inside the inner Try blocks, except a
+            ' failed sort, are swallowed and never reach this handler.
             GlobalVariable1.EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -495,6 +496,7 @@ Partial Public Class Frm_ParatoAnalysis
             GlobalVariable1.EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Close()
         End Try
     End Sub
