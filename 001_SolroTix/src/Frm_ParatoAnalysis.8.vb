@@ -24,6 +24,7 @@ Partial Public Class Frm_ParatoAnalysis
                ' they are switched back on at the end.
                .DisplayAlerts = False
                .ScreenUpdating = False
+               Try
                .Rows("1:1").Select
                ' Pushes the data down one row so row 1 is free for the headers written below.
                .Selection.Insert(Shift:=XlDirection.xlDown, CopyOrigin:=XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
@@ -152,7 +153,7 @@ Partial Public Class Frm_ParatoAnalysis
                        .Range("B2:G2").Select()
                        ' Relative references fill down, so each row computes statistics over its
                        ' own values only.
-                       .Selection.AutoFill(Destination:=.Range("B2:G" & LastRows), Type:=XlAutoFillType.xlFillDefault)
+                       If LastRows > 2 Then .Selection.AutoFill(Destination:=.Range("B2:G" & LastRows), Type:=XlAutoFillType.xlFillDefault)
                        .Range("B2:G" & LastRows).Select()
 
                        'Copy & Paste formula As Value
@@ -198,7 +199,7 @@ Partial Public Class Frm_ParatoAnalysis
 
                            'Fill Formula
                            .Range("C2:H2").Select()
-                           .Selection.AutoFill(Destination:=.Range("C2:H" & LastRows), Type:=XlAutoFillType.xlFillDefault)
+                           If LastRows > 2 Then .Selection.AutoFill(Destination:=.Range("C2:H" & LastRows), Type:=XlAutoFillType.xlFillDefault)
                            .Range("C2:H" & LastRows).Select()
 
                            'Copy & Paste formula As Value
@@ -298,8 +299,10 @@ Partial Public Class Frm_ParatoAnalysis
                ' Widths are fitted after the deletions so they match the final columns.
                .ActiveSheet.Columns.Autofit
                .Range("A1").Select()
-               .DisplayAlerts = True
-               .ScreenUpdating = True
+               Finally
+                   .DisplayAlerts = True
+                   .ScreenUpdating = True
+               End Try
            End With
 	End Sub
 
