@@ -42,10 +42,10 @@ Partial Public Class Frm_ParatoAnalysis
             For i As Integer = 0 To ReqGroupBy.Count - 1
                 StrFina = Nothing
                 Try
-                    ' If the column lookup fails, CntValue keeps whatever value it held before.
+                    ' If the column lookup fails, this field adds no term.
                     CntValue = Grp_DataGridView1.Rows(selRowNum).Cells(CurrGroupBy.GetValue(i).ToString).Value
                 Catch ex As Exception
-
+                    Continue For
                 End Try
 
                 ' Each branch adds a trailing comma only to value comparisons, never to IS NULL
@@ -96,11 +96,14 @@ Partial Public Class Frm_ParatoAnalysis
             ' These trims must run in this order to strip the final " and". Each call removes only
             ' trailing runs of its own character. Example: "WHERE [A]=1 and [B] IS NULL and "
             ' becomes "WHERE [A]=1 and [B] IS NULL ", and one trailing space remains. If no field
-            ' added a term, the result is just "WHERE".
+            ' added a term, the result is Nothing.
             gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd(" ")
             gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd("d")
             gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd("n")
             gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimEnd("a")
+            If gDGVcurrentValueGroupBy = "WHERE" Then
+                gDGVcurrentValueGroupBy = Nothing
+            End If
 
         End If
     End Sub
@@ -129,6 +132,7 @@ Partial Public Class Frm_ParatoAnalysis
         If Rb_ExcelSheet.Checked = True Then
             Dim WBForm As New Frm_ExcelSheet_Location
             WBForm.ShowDialog()
+            WBForm.Dispose()
 
         ElseIf Rb_ResultForm.Checked = True Then
         End If
@@ -136,6 +140,7 @@ Partial Public Class Frm_ParatoAnalysis
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         Dim TipFrm As New Frm_TipOftheDay
         TipFrm.ShowDialog()
+        TipFrm.Dispose()
     End Sub
     Private Sub Cbo_SecondaryFld_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_SecondaryFld.SelectedIndexChanged
         Dim AnaFld As String = Nothing
@@ -171,8 +176,6 @@ Partial Public Class Frm_ParatoAnalysis
     Private Sub eLambda_ParetoAnalysis_Function()
 
         EmptyGlobalVariables()
-
-        StartPrB()
 
         gReCondtoDisp = Nothing
 
@@ -281,6 +284,8 @@ Partial Public Class Frm_ParatoAnalysis
 
         End Try
 
+
+        StartPrB()
 
         If rb_Chart.Checked = True Then
             If Rb_WorkSheet.Checked = True Then
@@ -419,11 +424,10 @@ Partial Public Class Frm_ParatoAnalysis
                     Dim wname As String = eLambda_WorkbookNames.Item(k).ToString
 
                     Try
-                        ' If activating the window fails, this workbook step runs against
-                        ' whichever workbook is already active.
+                        ' If activating the window fails, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(If(wname, "")).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
 
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -462,7 +466,7 @@ Partial Public Class Frm_ParatoAnalysis
                     Try
                         Globals.ThisAddIn.Application.Windows(If(wname, "")).Activate()
                     Catch ex As Exception
-
+                        Continue For
                     End Try
 
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -490,13 +494,13 @@ Partial Public Class Frm_ParatoAnalysis
             End If
 
             ' EndPrb runs on success, on error and again after the Try. The early Exit Sub returns
-            ' above skip it and also skip the alert and screen updating restore below.
+            ' above come before StartPrB.
             Close()
             EndPrb()
 
         Catch ex As Exception
             EndPrb()
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
 
