@@ -31,6 +31,7 @@ Public Class Frm_PasteCopiedContent
         Mailing_Subject = Trim(Txt_Subject.Text)
         ' One message is built and sent per recipient, with CC, BCC and attachments added to each.
         ' With 3 recipients and 2 CC addresses, each CC address receives 3 copies.
+        Dim failures As New System.Collections.Generic.List(Of String)
         For i = 0 To Mail_Ids.Count - 1
             Dim address As String = ""
             address = Mail_Ids(i).ToString
@@ -46,7 +47,7 @@ Public Class Frm_PasteCopiedContent
                         mail.Subject = If(Mailing_Subject, "")
                         mail.Body = Txt_BodyMsg.DocumentText
                         mail.IsBodyHtml = True
-                        Dim smtpClient As New SmtpClient()
+                        Using smtpClient As New SmtpClient()
                         smtpClient.Host = If(server, "")
                         ' Option Compare Text makes this match regardless of case. Any other value
                         ' leaves EnableSsl at its default of False.
@@ -58,8 +59,8 @@ Public Class Frm_PasteCopiedContent
                         Dim credential As New System.Net.NetworkCredential(If(emailID, ""), If(emailIDPwd, ""))
                         mail.From = from
                         mail.[To].Add(New MailAddress(mailaddress))
-                        ' An invalid CC or BCC address stops adding the rest, but the message is
-                        ' still sent.
+                        ' An invalid CC or BCC address stops this message, and the failure is
+                        ' reported with the others.
                         Try
                             If Mailing_CCStatus = "True" Then
                                 For j = 0 To Mailing_CCMailIDs.Count - 1
@@ -77,9 +78,10 @@ Public Class Frm_PasteCopiedContent
                                 Next
                             End If
                         Catch ex As Exception
+                            Throw
                         End Try
-                        ' A path that cannot be opened stops the remaining attachments. The
-                        ' message still goes with those already added.
+                        ' A path that cannot be opened stops this message, and the failure is
+                        ' reported with the others.
                         Try
                             For j = 0 To Mailing_Attachment.Count - 1
                                 Dim address1 As String = ""
@@ -88,6 +90,7 @@ Public Class Frm_PasteCopiedContent
                                 mail.Attachments.Add(attachdata)
                             Next
                         Catch ex As Exception
+                            Throw
                         End Try
 
                         ' Credentials is set after UseDefaultCredentials, so the explicit
@@ -97,11 +100,17 @@ Public Class Frm_PasteCopiedContent
                         smtpClient.Credentials = credential
                         smtpClient.Port = CInt(port)
                         smtpClient.Send(mail)
+                        End Using
                     End Using
                 Catch ex As Exception
+                    failures.Add(address & ": " & ex.Message)
                 End Try
             End If
         Next
+        If failures.Count > 0 Then
+            EndProgressBar()
+            MessageBox.Show("Mail could not be sent to the following recipients:" & vbCrLf & String.Join(vbCrLf, failures), "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
         Me.Close()
         EndProgressBar()
     End Sub
