@@ -23,13 +23,6 @@ Partial Public Class Frm_Pattern
             Exit Sub
         End If
 
-        ' Alerts and screen updating stay off for the whole run. The exits in the trendline and
-        ' worksheet paths turn both back on themselves, because Exit Sub skips the restore at the
-        ' end of the method.
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-
-
         ' Stored as the strings "True" and "False", not as a Boolean.
         If Chk_Statistics.Checked = True Then
             GlobalVariable1.D_PatternStatistics = "True"
@@ -196,6 +189,11 @@ Partial Public Class Frm_Pattern
                 GlobalVariable1.gReCondtoDisp = txtCondition.Text
                 GlobalVariable1.gReActualcond = " WHERE " + txtCondition.Text
             End If
+            ' Alerts and screen updating stay off for the rest of the run, once the checks above
+            ' have passed. The exits in the trendline and worksheet paths turn both back on
+            ' themselves, because Exit Sub skips the restore at the end of the method.
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.ScreenUpdating = False
             ' Started before the intervals are read. EndPrb is reached after the Try on every path
             ' that does not exit early, including the Catch.
             GlobalVariable1.StartPrB()
@@ -397,11 +395,10 @@ Partial Public Class Frm_Pattern
 
                     ' Count_PS is the occurrence column the filter tests.
                     Dim strCount_Occurrence As String = "Count_PS"
-                    ' txt_TrendCondtion must hold a number even when the occurrence filter is off,
-                    ' because CInt runs here regardless. Otherwise it throws and the outer Catch
-                    ' ends the run without a message. CInt rounds halves to even: "2.5" gives 2
-                    ' and "3.5" gives 4.
-                    Dim strOccurrence_Value As Integer = CInt(txt_TrendCondtion.Text)
+                    ' txt_TrendCondtion is read only when the occurrence filter is on. If it then
+                    ' does not hold a number, CInt throws and the outer Catch ends the run. CInt
+                    ' rounds halves to even: "2.5" gives 2 and "3.5" gives 4.
+                    Dim strOccurrence_Value As Integer = If(Chk_Count_Occurrence.Checked, CInt(txt_TrendCondtion.Text), 0)
 
                     ' Each branch takes the same steps for one pattern table. It copies the table,
                     ' replaces its DataSet, filters, re-adds the result and binds the grid. It
@@ -941,7 +938,7 @@ Partial Public Class Frm_Pattern
                     GlobalVariable1.EndPrb()
 
                     ' A display-form chart is drawn from DrillDataSet.Tables(0); otherwise
-                    ' AddTrendLine is called. Failures in either are ignored so AdditionalOptions
+                    ' AddTrendLine is called. A failure in either is shown, and AdditionalOptions
                     ' still runs.
                     PRISAREX_PF.processThread.Show("Adding Trendline...Please wait...")
                     Try
@@ -952,6 +949,7 @@ Partial Public Class Frm_Pattern
                         End If
 
                     Catch ex As Exception
+                        MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
                     ' Both branches call AdditionalOptions, so it runs whether or not rb_Chart is
                     ' checked.
@@ -973,6 +971,7 @@ Partial Public Class Frm_Pattern
                     Dim PatternResultForm As New Frm_Pattern_Result
                     If GlobalVariable1.Result_Form = "ResultForm" Then
                         PatternResultForm.ShowDialog()
+                        PatternResultForm.Dispose()
 
                     ElseIf GlobalVariable1.Result_Form = "ExcelSheet" Then
 
@@ -1096,18 +1095,20 @@ Partial Public Class Frm_Pattern
                             End If
 
                         Catch ex As Exception
-
+                            MessageBox.Show("The result workbook could not be saved. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         End Try
                         ' This path returns here, so the audit log and the EndPrb calls below do
                         ' not run for it.
                         GlobalVariable1.EndProgressBar()
+                        PatternResultForm.Dispose()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Exit Sub
                     End If
                     ' The audit entry records the row count of cDs.Tables(0) and is written only
-                    ' when Svr_sCAAT_Active is False.
-                    If Server_Connection.Svr_sCAAT_Active = False Then
+                    ' when Svr_sCAAT_Active is False and cDs holds a table (the pattern results
+                    ' are kept in PA1_cDs to PA_cDs, not in cDs).
+                    If Server_Connection.Svr_sCAAT_Active = False AndAlso GlobalVariable1.cDs.Tables.Count > 0 Then
                         GlobalVariable1.AddToAuditLog(GlobalVariable1.cDs.Tables(0).Rows.Count)
                     End If
                 End If
@@ -1115,6 +1116,7 @@ Partial Public Class Frm_Pattern
                 ' On any failure in the run the progress display is ended here and once more just
                 ' below.
                 GlobalVariable1.EndPrb()
+                MessageBox.Show("The pattern analysis could not be completed. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
 
             GlobalVariable1.EndPrb()
