@@ -102,6 +102,7 @@ Partial Public Class Frm_Pattern
                 End If
                 Globals.ThisAddIn.Application.Worksheets(oSheetName).Cells(1, 1).Select()
             Catch ex As Exception
+                Throw
             End Try
             Dim owftLine As String = ""
             Dim oPrevRowVal As New List(Of Integer)
@@ -292,6 +293,7 @@ Partial Public Class Frm_Pattern
             Call GlobalVariable1.EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         End Try
     End Sub
