@@ -100,6 +100,7 @@ Partial Public Class Frm_Pattern
             Dim ObjExcelLocation As New Frm_ExcelSheet_Location
             ' Modal, so this handler waits until the location dialog closes.
             ObjExcelLocation.ShowDialog()
+            ObjExcelLocation.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If
@@ -108,5 +109,6 @@ Partial Public Class Frm_Pattern
         ' Modal, so the pattern dialog is blocked while the tips window is open.
         Dim ObjQuick As New Frm_TipOftheDay
         ObjQuick.ShowDialog()
+        ObjQuick.Dispose()
     End Sub
 End Class
