@@ -52,6 +52,7 @@ Partial Public Class Frm_Pattern
     Private Sub eLambda_ClassificationPatterns_Function()
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         ' Stored as the text "True" or "False", not as a Boolean.
         If Chk_Statistics.Checked = True Then
@@ -334,12 +335,13 @@ Partial Public Class Frm_Pattern
                     Empty_Gridview_on_page_Load()
                 End If
                 ' The sheet list below is applied to every workbook in this list. If a window
-                ' cannot be activated, processing continues against whichever workbook is active.
+                ' cannot be activated, that workbook is skipped.
                 For w = 0 To eLambda_WorkbookNames.Count - 1
                     Dim wName As String = eLambda_WorkbookNames(w).ToString()
                     Try
                         Globals.ThisAddIn.Application.Windows(If(wName, "")).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -361,6 +363,7 @@ Partial Public Class Frm_Pattern
                             ' the active workbook is saved even though nothing was processed.
                             GoTo NextSheet
                         End If
+                        Globals.ThisAddIn.Application.Windows(If(wName, "")).Activate()
                         Call processThread.Show("Loading " & ControlChars.Quote & sheetname & ControlChars.Quote & " Results...Please Wait")
 
 
@@ -485,8 +488,10 @@ Partial Public Class Frm_Pattern
                                     Globals.ThisAddIn.Application.Workbooks(WB_neName).Activate()
                                 End If
                             Catch ex As Exception
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End Try
                         End If
+                        objFrm_Pattern_Result.Dispose()
 NextSheet:
                         Call EndProgressBar()
                         ' Saves whichever workbook is active at this moment. That is the new
@@ -497,12 +502,16 @@ NextSheet:
                 Next
             Catch ex As Exception
                 Call EndPrb()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             Call EndPrb()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 End Class
