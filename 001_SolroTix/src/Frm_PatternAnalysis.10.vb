@@ -101,16 +101,16 @@ Partial Public Class Frm_PatternAnalysis
 
     ''' <summary>
     ''' A string that parses as a Decimal is written unquoted, so "42" becomes 42. Any other string
-    ''' is quoted with its quotes doubled, so A'1 becomes 'A''1'. Non-string values are written as
-    ''' CStr gives them.
+    ''' is quoted with its quotes doubled, so A'1 becomes 'A''1'. Numbers and non-string values are
+    ''' written with the invariant culture, so the decimal separator is always a point.
     ''' </summary>
     Private Shared Function NumericCriteriaValue(ByVal value As Object) As String
         If TypeOf value Is String Then
             Dim number As Decimal
-            If Decimal.TryParse(CStr(value), number) Then Return CStr(number)
+            If Decimal.TryParse(CStr(value), number) Then Return number.ToString(System.Globalization.CultureInfo.InvariantCulture)
             Return Chr(39) & Replace(CStr(value), "'", "''") & Chr(39)
         End If
-        Return CStr(value)
+        Return Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Private Sub rb_SparkLine_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_SparkLine.CheckedChanged
