@@ -86,9 +86,8 @@ Partial Public Class Frm_PatternAnalysis
             End If
         Catch ex As Exception
         End Try
-        ' This check runs in both modes, so the analysis and summary picks must differ even for a
-        ' single-field run.
-        If cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
+        ' This check runs only in two-field mode, where the summary pick is shown and used.
+        If Rb_SingleFld.Checked = False AndAlso cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
             MessageBox.Show("Analysis and Summary column cannot be the same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -275,11 +274,11 @@ Partial Public Class Frm_PatternAnalysis
                 For wbIndex As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim eLwb As String = eLambda_WorkbookNames(wbIndex).ToString
                     Try
-                        ' If the window cannot be activated, the run continues on whichever
-                        ' workbook is already active.
+                        ' If the window cannot be activated, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(eLwb).Activate()
 
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim listTableNames As New ArrayList
@@ -317,6 +316,7 @@ Partial Public Class Frm_PatternAnalysis
                         Globals.ThisAddIn.Application.Windows(eLwb).Activate()
 
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim listTableNames As New ArrayList
@@ -344,6 +344,7 @@ Partial Public Class Frm_PatternAnalysis
             Me.Close()
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         EndPrb()
         ' Screen updating and alerts are restored only by runs that get past validation. The early
