@@ -7,9 +7,11 @@ Partial Public Class Frm_PatternAnalysis
         ' The shared list is cleared so fields from an earlier opening of the form don't carry
         ' over.
         GlobalVariable1.SamplingLoadFields.Clear()
-        ' This line is outside any Try, so the load fails if the Excel application has no active
+        ' Cp is only set when the Excel application has an active
         ' workbook.
-        Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        If Globals.ThisAddIn.Application.ActiveWorkbook IsNot Nothing Then
+            Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
+        End If
 
         ' With Option Compare Text this match ignores case, so "TRUE" or "true" also selects the
         ' sheet output.
