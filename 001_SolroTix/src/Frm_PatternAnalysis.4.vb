@@ -164,9 +164,9 @@ Partial Public Class Frm_PatternAnalysis
         End Try
 
 
-        ' This comparison runs in both modes. Option Compare Text makes it case-insensitive, so
+        ' This comparison runs only in two-field mode. Option Compare Text makes it case-insensitive, so
         ' "Amount" and "AMOUNT" count as the same column.
-        If cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
+        If Rb_SingleFld.Checked = False AndAlso cboAnalysisField.SelectedItem.ToString = Cbo_SummaryField.SelectedItem.ToString Then
             MessageBox.Show("Analysis and Summary column cannot be the same", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -434,10 +434,9 @@ Partial Public Class Frm_PatternAnalysis
                     ' The occurrence filter relies on the result tables having a column named
                     ' "Count_" plus the first field.
                     Dim Countofrec As String = "Count_" & gReFirstFld
-                    ' CInt throws on empty or non-numeric text. This line is outside the inner Try
-                    ' blocks, so the outer Catch at 766 handles it: the progress bar ends and
-                    ' Me.Close is skipped.
-                    Dim CondtionValue As Integer = CInt(txt_TrendCondtion.Text)
+                    ' The count is read only when the occurrence filter uses it, so a blank box
+                    ' does not stop a run without that filter.
+                    Dim CondtionValue As Integer = If(Chk_Count_Occurrence.Checked = True, CInt(txt_TrendCondtion.Text), 0)
 
                     ' Each band choice works on its own DataSet, ABCD_cDs1..4. "All" works on cDs
                     ' instead.
@@ -466,6 +465,7 @@ Partial Public Class Frm_PatternAnalysis
 
                         Catch ex As Exception
                             MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
                             Return
                         End Try
 
@@ -497,6 +497,7 @@ Partial Public Class Frm_PatternAnalysis
                         Trendforn.DataGridView1.DataSource = Nothing
                         Dim nns As New FrmNavigate
                         nns.TrendLIne_Export_Data_From_DataSet(cDs)
+                        EndPrb()
 
                         Try
                             ' TL_ExtractValue is read after the export. "Empty" stops before any
@@ -528,6 +529,7 @@ Partial Public Class Frm_PatternAnalysis
 
                         Catch ex As Exception
                             MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
                             Return
                         End Try
 
@@ -578,6 +580,7 @@ Partial Public Class Frm_PatternAnalysis
 
                         Catch ex As Exception
                             MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
                             Return
                         End Try
                         EndPrb()
@@ -624,6 +627,7 @@ Partial Public Class Frm_PatternAnalysis
 
                         Catch ex As Exception
                             MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
                             Return
                         End Try
                         EndPrb()
@@ -673,6 +677,7 @@ Partial Public Class Frm_PatternAnalysis
 
                         Catch ex As Exception
                             MessageBox.Show("Please select a valid constion for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            EndPrb()
                             Return
                         End Try
 
