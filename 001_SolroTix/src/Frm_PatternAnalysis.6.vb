@@ -61,7 +61,7 @@ Partial Public Class Frm_PatternAnalysis
                 GlobalVariable1.gDGVcurrentValueGroupBy = Microsoft.VisualBasic.Strings.Replace(LCase(GlobalVariable1.gDGVcurrentValueGroupBy), ".", " , ")
                 If Server_Connection.Svr_sCAAT_Active = False Then
                     If GlobalVariable1.gRePeriodType = "Summary" Then
-                        If GlobalVariable1.CelValue.ToString = Nothing Then
+                        If Convert.ToString(GlobalVariable1.CelValue) = Nothing Then
                             selectQuery = "Select " + selectFields + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null  " + GlobalVariable1.gDGVcurrentValueGroupBy + "  " + Microsoft.VisualBasic.Strings.Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
                         Else
                             If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) Then
@@ -74,7 +74,7 @@ Partial Public Class Frm_PatternAnalysis
                             End If
                         End If
                     ElseIf GlobalVariable1.gRePeriodType = "Details" Then
-                        If GlobalVariable1.CelValue.ToString = Nothing Then
+                        If Convert.ToString(GlobalVariable1.CelValue) = Nothing Then
                             selectQuery = "Select " + selectFields + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null and [" + GlobalVariable1.gReSecFld + "]=" & SqlNumberLiteral(DataGridView1.Rows(j).Cells(1).Value) & "  " & GlobalVariable1.gDGVcurrentValueGroupBy & "  " + Microsoft.VisualBasic.Strings.Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         Else
                             If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) Then
@@ -87,7 +87,7 @@ Partial Public Class Frm_PatternAnalysis
                             End If
                         End If
                     Else
-                        If GlobalVariable1.CelValue.ToString = Nothing Then
+                        If Convert.ToString(GlobalVariable1.CelValue) = Nothing Then
                             selectQuery = "Select " + selectFields + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null " + GlobalVariable1.gDGVcurrentValueGroupBy + " " + Microsoft.VisualBasic.Strings.Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) + " "
                         Else
                             If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) Then
@@ -169,7 +169,10 @@ Partial Public Class Frm_PatternAnalysis
             Next
             ds1.Tables.Add(GlobalVariable1.SamplingDataAdapter)
         Catch ex As Exception
-
+            If GlobalVariable1.SamplingDataAdapter IsNot Nothing AndAlso ds1.Tables.Count = 0 Then
+                ds1.Tables.Add(GlobalVariable1.SamplingDataAdapter)
+            End If
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return ds1
     End Function
