@@ -456,9 +456,10 @@ Partial Public Class Frm_PatternAnalysis
                         Globals.ThisAddIn.Application.ActiveSheet.Name = strChartSheetName
                     Catch ex As Exception
                         ' A name already taken or longer than Excel allows makes the rename throw.
-                        ' The fallback appends the current second (0 to 59). If that name also
-                        ' fails, the outer catch ends the method.
-                        strChartSheetName = strNewSheet & "_Chart" & Now.Second
+                        ' The fallback shortens the name to fit and appends the current second
+                        ' (0 to 59). If that name also fails, the outer catch ends the method.
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        strChartSheetName = Strings.Left(strNewSheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = strChartSheetName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(strChartSheetName).Activate()
@@ -540,6 +541,7 @@ Partial Public Class Frm_PatternAnalysis
             EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         End Try
     End Sub
