@@ -39,12 +39,11 @@ Partial Public Class Frm_PatternAnalysis
 
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 If rb_ResultsSummary.Checked = True Then
-                    ' This throws when nothing is selected; the empty Catch then skips the
-                    ' remaining headers, and the formatting below applies to whatever is selected
-                    ' at that point.
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cb_SummaryCol.SelectedItem.ToString
+                    ' An empty header is written when nothing is selected, so the remaining
+                    ' headers and the formatting below still apply to the header range.
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(cb_SummaryCol.SelectedItem)
                 Else
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Cbo_AnalysisFld.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(Cbo_AnalysisFld.SelectedItem)
                 End If
 
                 Globals.ThisAddIn.Application.Range("B1").Select()
@@ -85,9 +84,9 @@ Partial Public Class Frm_PatternAnalysis
                 Globals.ThisAddIn.Application.Range("B1").Select()
 
                 If rb_ResultsSummary.Checked = True Then
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cb_SummaryCol.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(cb_SummaryCol.SelectedItem)
                 Else
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Cbo_AnalysisFld.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(Cbo_AnalysisFld.SelectedItem)
                 End If
 
 
