@@ -39,7 +39,7 @@ Partial Public Class Frm_NewDate
         For m As Integer = 0 To lstSelFldsToDisplay.CheckedItems.Count - 1
 
             gRESelFld_ToDis.Add(lstSelFldsToDisplay.CheckedItems(m))
-            str_ToDis = str_ToDis & lstSelFldsToDisplay.CheckedItems(m).ToString() & ","
+            str_ToDis = str_ToDis & QuoteSqlName(lstSelFldsToDisplay.CheckedItems(m).ToString()) & ","
         Next m
 
 
@@ -108,7 +108,7 @@ Partial Public Class Frm_NewDate
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
                     Else
-                        gREQryStr = "SELECT Distinct Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "'"
+                        gREQryStr = "SELECT Distinct Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & SqlDateLiteral(dtp_PriFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1)) & "'"
 
                         Dim frmNav As New FrmNavigate
                         With frmNav
@@ -126,6 +126,7 @@ Partial Public Class Frm_NewDate
                                     Dim SqlDrill As SqlCommand = Nothing
                                     Dim SqlDillDa As SqlDataAdapter = Nothing
                                     Dim DrillDs As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SqlDrillCon As New SqlConnection(Svr_ConnectionString)
                                     SqlDrillCon.Open()
                                     For i As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -151,11 +152,12 @@ Partial Public Class Frm_NewDate
                                             End If
 
                                         Catch ex As Exception
-
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
 
                                     Next i
                                     SqlDrillCon.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                     cDs = New DataSet
                                     cDs = DrillDataSet
@@ -172,7 +174,8 @@ Partial Public Class Frm_NewDate
 
 
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -213,10 +216,10 @@ Partial Public Class Frm_NewDate
                     Else
 
                         If gReGroupBy = vbNullString Then
-                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')"
+                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & SqlDateLiteral(dtp_PriFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')"
                         Else
                             'In case Group By is selected then we will also select Group By fld in sql query
-                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')," & gReGroupBy & ""
+                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & SqlDateLiteral(dtp_PriFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
                         Dim frmNav As New FrmNavigate
@@ -249,6 +252,7 @@ Partial Public Class Frm_NewDate
 
             Catch ex As Exception
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
         StartPrB()
@@ -314,7 +318,7 @@ Partial Public Class Frm_NewDate
                         temp_GFunName = "ValidateDate"
                         AddTo_TemplateLog(1)
                     Else
-                        gREQryStr = "SELECT Distinct Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "'"
+                        gREQryStr = "SELECT Distinct Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & SqlDateLiteral(dtp_SecFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1)) & "'"
 
                         Dim frmNav As New FrmNavigate
                         With frmNav
@@ -332,6 +336,7 @@ Partial Public Class Frm_NewDate
                                     Dim SqlDrill As SqlCommand = Nothing
                                     Dim SqlDillDa As SqlDataAdapter = Nothing
                                     Dim DrillDs As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SqlDrillCon As New SqlConnection(Svr_ConnectionString)
                                     SqlDrillCon.Open()
                                     For i As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -356,11 +361,12 @@ Partial Public Class Frm_NewDate
                                             End If
 
                                         Catch ex As Exception
-
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
 
                                     Next i
                                     SqlDrillCon.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                     cDs = New DataSet
                                     cDs = DrillDataSet
@@ -377,7 +383,8 @@ Partial Public Class Frm_NewDate
 
 
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -416,11 +423,11 @@ Partial Public Class Frm_NewDate
                         AddTo_TemplateLog(1)
                     Else
                         If gReGroupBy = vbNullString Then
-                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')"
+                            gREQryStr = "SELECT Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) as " & QuoteSqlName("Count_" & fldnm) & " FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & SqlDateLiteral(dtp_SecFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')"
                         Else
                             'In case Group By is selected then we will also select Group By fld in sql query
 
-                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & msfrom & "' AND '" & msto & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')," & gReGroupBy & ""
+                            gREQryStr = "SELECT  Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy') as " & QuoteSqlName(fldnm) & "," & gReGroupBy & ",Count(Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')) FROM " & QuoteSqlName(gReSecFld) & " WHERE " & QuoteSqlName(fldnm) & " NOT BETWEEN '" & SqlDateLiteral(dtp_SecFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' Group by Format(" & QuoteSqlName(fldnm) & ",'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
                         Dim frmNav As New FrmNavigate
@@ -451,6 +458,7 @@ Partial Public Class Frm_NewDate
                 End If
             Catch ex As Exception
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
         StartPrB()
@@ -546,6 +554,7 @@ Partial Public Class Frm_NewDate
                                     Dim SqlDrill As SqlCommand = Nothing
                                     Dim SqlDillDa As SqlDataAdapter = Nothing
                                     Dim DrillDs As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SqlDrillCon As New SqlConnection(Svr_ConnectionString)
                                     SqlDrillCon.Open()
                                     For i As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -570,11 +579,12 @@ Partial Public Class Frm_NewDate
                                             End If
 
                                         Catch ex As Exception
-
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
 
                                     Next i
                                     SqlDrillCon.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                     cDs = New DataSet
                                     cDs = DrillDataSet
@@ -591,7 +601,8 @@ Partial Public Class Frm_NewDate
 
 
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -674,6 +685,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
         End If
@@ -761,6 +773,7 @@ Partial Public Class Frm_NewDate
                                     Dim SqlDrill As SqlCommand = Nothing
                                     Dim SqlDillDa As SqlDataAdapter = Nothing
                                     Dim DrillDs As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SqlDrillCon As New SqlConnection(Svr_ConnectionString)
                                     SqlDrillCon.Open()
                                     For i As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -785,11 +798,12 @@ Partial Public Class Frm_NewDate
                                             End If
 
                                         Catch ex As Exception
-
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
 
                                     Next i
                                     SqlDrillCon.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                     cDs = New DataSet
                                     cDs = DrillDataSet
@@ -806,7 +820,8 @@ Partial Public Class Frm_NewDate
 
 
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -887,6 +902,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
         End If
@@ -894,6 +910,11 @@ Partial Public Class Frm_NewDate
 
     Private Shared Function QuoteSqlName(ByVal name As String) As String
         Return "[" & name.Replace("]", "]]") & "]"
+    End Function
+
+    ' The server reads yyyyMMdd HH:mm:ss the same way whatever its language or date format.
+    Private Shared Function SqlDateLiteral(ByVal value As Date) As String
+        Return value.ToString("yyyyMMdd HH:mm:ss", System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
 End Class
