@@ -86,7 +86,8 @@ Partial Public Class Frm_NewDate
                 Dim gRePeriodFrom As String = Nothing
                 ' DateTime.ToString uses the current culture's format. The From day counts from
                 ' midnight and the To day up to its last second, whatever time of day the pickers
-                ' hold. The text goes into the SQL as a string literal that the server converts to a date.
+                ' hold. This text is kept for the audit values; the SQL takes the same bounds as
+                ' culture-free text (SqlDateLiteral) that the server converts to a date.
                 gRePeriodFrom = dtp_PriFrom.Value.Date.ToString
                 Dim gRePeriodTo As String = Nothing
                 gRePeriodTo = dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1).ToString
@@ -132,7 +133,7 @@ Partial Public Class Frm_NewDate
                         gREQryStr = "SELECT Distinct " & _
                                     "Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy') as [" & EscapeIdentifier(gReVFldSec) & "] " & _
                                     "FROM [" & EscapeIdentifier(gReFirstFld) & "] " & _
-                                    "WHERE [" & EscapeIdentifier(gReVFldSec) & "] NOT BETWEEN '" & gRePeriodFrom & "' AND '" & gRePeriodTo & "' "
+                                    "WHERE [" & EscapeIdentifier(gReVFldSec) & "] NOT BETWEEN '" & SqlDateLiteral(dtp_PriFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' "
 
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
@@ -153,6 +154,7 @@ Partial Public Class Frm_NewDate
                                     Dim icmd As SqlCommand = Nothing
                                     Dim ida As SqlDataAdapter = Nothing
                                     Dim ids As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     ' One connection serves every per-date query and is closed
                                     ' after the loop.
                                     Dim oleconnection As New SqlConnection(Svr_ConnectionString)
@@ -167,7 +169,7 @@ Partial Public Class Frm_NewDate
                                         queryCols = "Select " & gRESelfld & " From [" & EscapeIdentifier(gReFirstFld) & "] WHERE Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy') = @CelValue"
 
                                         ' A date whose query fails is left out and the loop goes
-                                        ' on with the next date. No message is shown.
+                                        ' on with the next date; one message after the loop names it.
                                         Try
                                             ids = New DataSet
                                             icmd = New SqlCommand(queryCols, oleconnection)
@@ -193,9 +195,11 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(ids)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
                                     oleconnection.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
@@ -219,6 +223,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    Call EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -268,7 +274,7 @@ Partial Public Class Frm_NewDate
                             gREQryStr = "SELECT (Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [" & EscapeIdentifier(gReVFldSec) & "], " & _
                                         "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "] " & _
                                         "FROM [" & EscapeIdentifier(gReFirstFld) & "] WHERE [" & EscapeIdentifier(gReVFldSec) & "] " & _
-                                        "NOT BETWEEN '" & gRePeriodFrom & "' AND '" & gRePeriodTo & "' " & _
+                                        "NOT BETWEEN '" & SqlDateLiteral(dtp_PriFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' " & _
                                         "Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')"
                         Else
                             ' Each combination of date and group fields gets its own count. For
@@ -277,7 +283,7 @@ Partial Public Class Frm_NewDate
                             gREQryStr = "SELECT  (Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [" & EscapeIdentifier(gReVFldSec) & "]," & gReGroupBy & ", " & _
                                         "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "] " & _
                                         "FROM [" & EscapeIdentifier(gReFirstFld) & "] WHERE [" & EscapeIdentifier(gReVFldSec) & "] " & _
-                                        "NOT BETWEEN '" & gRePeriodFrom & "' AND '" & gRePeriodTo & "' " & _
+                                        "NOT BETWEEN '" & SqlDateLiteral(dtp_PriFrom.Value.Date) & "' AND '" & SqlDateLiteral(dtp_PriTo.Value.Date.AddDays(1).AddSeconds(-1)) & "' " & _
                                         "Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
@@ -307,6 +313,7 @@ Partial Public Class Frm_NewDate
                 End If
             Catch ex As Exception
                 Call EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
 
@@ -367,8 +374,8 @@ Partial Public Class Frm_NewDate
                             " Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy') as [" & EscapeIdentifier(gReVFldSec) & "]" & _
                             " FROM [" & EscapeIdentifier(gReFirstFld) & "]" & _
                             " WHERE [" & EscapeIdentifier(gReVFldSec) & "]" & _
-                            " NOT BETWEEN '" & gRePeriodFrom & "'" & _
-                            " AND '" & gRePeriodTo & "'"
+                            " NOT BETWEEN '" & SqlDateLiteral(dtp_SecFrom.Value.Date) & "'" & _
+                            " AND '" & SqlDateLiteral(dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1)) & "'"
 
                         Dim objFrmNevigate As New FrmNavigate
                         With objFrmNevigate
@@ -387,6 +394,7 @@ Partial Public Class Frm_NewDate
                                     Dim icmd As SqlCommand = Nothing
                                     Dim ida As SqlDataAdapter = Nothing
                                     Dim ids As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim oleconnection As New SqlConnection(Svr_ConnectionString)
                                     oleconnection.Open()
 
@@ -414,9 +422,11 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(ids)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
                                     oleconnection.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
@@ -434,6 +444,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    Call EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -473,16 +485,16 @@ Partial Public Class Frm_NewDate
                                 "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "]" & _
                                 " FROM [" & EscapeIdentifier(gReFirstFld) & "]" & _
                                 " WHERE [" & EscapeIdentifier(gReVFldSec) & "]" & _
-                                " NOT BETWEEN '" & gRePeriodFrom & "'" & _
-                                " AND '" & gRePeriodTo & "'" & _
+                                " NOT BETWEEN '" & SqlDateLiteral(dtp_SecFrom.Value.Date) & "'" & _
+                                " AND '" & SqlDateLiteral(dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1)) & "'" & _
                                 " Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')"
                         Else
                             gREQryStr = "SELECT  (Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [" & EscapeIdentifier(gReVFldSec) & "]," & gReGroupBy & ", " & _
                                 "Count(Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')) as [Count_" & EscapeIdentifier(gReVFldSec) & "]" & _
                                 " FROM [" & EscapeIdentifier(gReFirstFld) & "]" & _
                                 " WHERE [" & EscapeIdentifier(gReVFldSec) & "]" & _
-                                " NOT BETWEEN '" & gRePeriodFrom & "'" & _
-                                " AND '" & gRePeriodTo & "'" & _
+                                " NOT BETWEEN '" & SqlDateLiteral(dtp_SecFrom.Value.Date) & "'" & _
+                                " AND '" & SqlDateLiteral(dtp_SecTo.Value.Date.AddDays(1).AddSeconds(-1)) & "'" & _
                                 " Group By Format([" & EscapeIdentifier(gReVFldSec) & "],'dd-MMM-yyyy')," & gReGroupBy & ""
                         End If
 
@@ -512,6 +524,7 @@ Partial Public Class Frm_NewDate
                 End If
             Catch ex As Exception
                 Call EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
 
@@ -604,6 +617,7 @@ Partial Public Class Frm_NewDate
                                     Dim icmd As SqlCommand = Nothing
                                     Dim ida As SqlDataAdapter = Nothing
                                     Dim ids As New DataSet
+                                    Dim DrillErr As String = Nothing
 
                                     Dim oleconnection As New SqlConnection(Svr_ConnectionString)
                                     oleconnection.Open()
@@ -632,9 +646,11 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(ids)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
                                     oleconnection.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
                                     cDs = New DataSet
@@ -651,6 +667,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    Call EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -739,6 +757,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Call EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
         End If
@@ -825,6 +844,7 @@ Partial Public Class Frm_NewDate
                                     Dim icmd As SqlCommand = Nothing
                                     Dim ida As SqlDataAdapter = Nothing
                                     Dim ids As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim oleconnection As New SqlConnection(Svr_ConnectionString)
                                     oleconnection.Open()
 
@@ -850,9 +870,11 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(ids)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
                                     oleconnection.Close()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                     cDs = New DataSet
@@ -869,6 +891,8 @@ Partial Public Class Frm_NewDate
                                     End If
 
                                 Catch ex As Exception
+                                    Call EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -952,6 +976,7 @@ Partial Public Class Frm_NewDate
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Call EndProgressBar()
+                MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
             End Try
         End If
