@@ -11,10 +11,6 @@ Partial Public Class Frm_NumberAnalysis
         If eLambda_Status = "True" Then
             eLambda_QueryNumeric_Function()
         Else
-            With Globals.ThisAddIn
-                .Application.DisplayAlerts = False
-                .Application.ScreenUpdating = False
-            End With
             EmptyGlobalVariables()
             Dim lstrWhere, lstrand, lstrWhere1 As String
             lstrWhere = Nothing
@@ -98,6 +94,7 @@ Partial Public Class Frm_NumberAnalysis
                     lstrWhere = lstrWhere + gReintFld
                     lstrWhere = lstrWhere.TrimEnd("R")
                     lstrWhere = lstrWhere.TrimEnd("O")
+                    If gReintFld = "AND" Then lstrWhere = If(lstrWhere = "AND", Nothing, Strings.Left(lstrWhere, Len(lstrWhere) - 6) & "AND ")
                 End If
                 If chk_Identify999Transactions.Checked = True Then
                     lstrWhere = lstrWhere + "[" & gReFirstFld & "] = 999 " & gReintFld & " "
@@ -218,6 +215,10 @@ Partial Public Class Frm_NumberAnalysis
 
             End If
 
+            With Globals.ThisAddIn
+                .Application.DisplayAlerts = False
+                .Application.ScreenUpdating = False
+            End With
             GFName = "NumberAnalysis"
             EmptyAuditLogVariables()
             ALgReFirstFld = gReFirstFld
@@ -298,6 +299,9 @@ Partial Public Class Frm_NumberAnalysis
                                                     Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
                                             End If
                                         Catch ex As Exception
+                                            Call EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            GoTo AddtoLog
                                         End Try
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -331,9 +335,14 @@ Partial Public Class Frm_NumberAnalysis
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Call EndProgressBar()
-                                    Exit Sub
+                                    GoTo AddtoLog
                                 End If
+                                Call AddToAuditLog(cDs.Tables(0).Rows.Count)
                             End If
+                            Call EndProgressBar()
+                            ExtensionMethods.ExtensionMethods.DoubleBuffered(frm2.DataGridView1, True)
+                            .ShowDialog()
+                            .Dispose()
                         End With
                     End If
                 Else
@@ -394,6 +403,9 @@ Partial Public Class Frm_NumberAnalysis
                                                 Missing.Value, Missing.Value, Missing.Value, Missing.Value, Missing.Value)
                                         End If
                                     Catch ex As Exception
+                                        Call EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo AddtoLog
                                     End Try
 
                                     Try
@@ -428,7 +440,7 @@ Partial Public Class Frm_NumberAnalysis
                             Else
                                 MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Call EndProgressBar()
-                                Exit Sub
+                                GoTo AddtoLog
                             End If
                             Call AddToAuditLog(cDs.Tables(0).Rows.Count)
                         End If
@@ -440,6 +452,8 @@ Partial Public Class Frm_NumberAnalysis
                     End With
                 End If
             Catch ex As Exception
+                Call EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             Me.Close()
             EndProgressBar()
