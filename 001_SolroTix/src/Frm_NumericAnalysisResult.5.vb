@@ -44,10 +44,10 @@ Partial Public Class Frm_NumericAnalysisResult
 
                Dim Max_String As Object = Nothing
 
-               ' Seeding from row 0 means the running maximum and minimum start from a real value
-               ' of the column. An empty grid or a missing column throws here. The seed then
-               ' becomes 0, which is compared afterwards as the text "0". A selected tab outside
-               ' TabPage_Rule1 to TabPage_Rule10 leaves the seed as Nothing.
+               ' The row 0 seed is shown only when the column has no non-null value; the first
+               ' non-null value read below replaces it. An empty grid or a missing column throws
+               ' here and the seed becomes 0. A selected tab outside TabPage_Rule1 to
+               ' TabPage_Rule10 leaves the seed as Nothing.
                Try
                   If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                      Max_String = DataGridView1.Rows(0).Cells(curr_Col_heading).Value
@@ -105,30 +105,30 @@ Partial Public Class Frm_NumericAnalysisResult
                   Min_String = 0
                End Try
 
-               For i As Integer = 0 To (DataGridView1.RowCount() - 1)
+               For i As Integer = 0 To (SelectedGridRowCount() - 1)
                   Dim CV_string_Val As Object = Nothing
                   Dim count_String As Object = Nothing
                   Try
                      If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-                        CV_string_Val = DataGridView1.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView1.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
-                        CV_string_Val = DataGridView2.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView2.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
-                        CV_string_Val = DataGridView3.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView3.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
-                        CV_string_Val = DataGridView4.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView4.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
-                        CV_string_Val = DataGridView5.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView5.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
-                        CV_string_Val = DataGridView6.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView6.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
-                        CV_string_Val = DataGridView7.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView7.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
-                        CV_string_Val = DataGridView8.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView8.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
-                        CV_string_Val = DataGridView9.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView9.Rows(i).Cells(curr_Col_heading).Value
                      ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
-                        CV_string_Val = DataGridView10.Rows(0).Cells(curr_Col_heading).Value
+                        CV_string_Val = DataGridView10.Rows(i).Cells(curr_Col_heading).Value
                      End If
                      ' DBNull.Value.ToString() is an empty string, and VB's = treats Nothing as
                      ' "". Both a DBNull cell and an empty-text cell therefore count as null. A
@@ -147,18 +147,19 @@ Partial Public Class Frm_NumericAnalysisResult
                   End Try
 
                   count2 = count2 + count_String
-                  If IsNothing(CV_string_Val.ToString) = False Then
+                  ' A null cell stays out of max and min; the first non-null value replaces both seeds.
+                  If count_String = 1 Then
 
                      ' Under Option Compare Text this comparison ignores case and orders digits as
                      ' text, so "9" ranks above "10". On a tie the Else branch takes the current
                      ' value, so after "abc" a later "ABC" replaces it and the last spelling read
                      ' is the one shown.
-                     If Max_String.ToString > CV_string_Val.ToString Then
+                     If count2 > 1 AndAlso Max_String.ToString > CV_string_Val.ToString Then
                      Else
                         Max_String = CV_string_Val.ToString
 
                      End If
-                     If Min_String.ToString < CV_string_Val.ToString Then
+                     If count2 > 1 AndAlso Min_String.ToString < CV_string_Val.ToString Then
                      Else
                         Min_String = CV_string_Val.ToString
 
@@ -224,7 +225,8 @@ Partial Public Class Frm_NumericAnalysisResult
             Try
                ' minDate is seeded through the cell's text, which is parsed back to a Date using
                ' the current culture. MaxDate is converted from the cell value directly. An empty
-               ' grid, a DBNull first cell or a missing column makes either seed Today.
+               ' grid, a DBNull first cell or a missing column leaves the seeds to the first date
+               ' read below, or Today when there is none.
                Dim minDate As Date
                Dim MaxDate As Date
                Try
@@ -250,7 +252,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      minDate = DataGridView10.Rows(0).Cells(curr_Col_heading).Value.ToString
                   End If
                Catch ex As Exception
-                  minDate = Today
+                  minDate = Date.MaxValue
                End Try
                Try
                   If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -275,15 +277,15 @@ Partial Public Class Frm_NumericAnalysisResult
                      MaxDate = DataGridView10.Rows(0).Cells(curr_Col_heading).Value
                   End If
                Catch ex As Exception
-                  MaxDate = Today
+                  MaxDate = Date.MinValue
                End Try
 
                ' The ten branches differ only in which grid they read, so any change to the
                ' per-row logic has to be repeated in all ten.
                If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                   For i As Integer = 0 To (DataGridView1.RowCount() - 1)
-                     ' A cell that cannot convert to Date, such as DBNull, falls back to Today
-                     ' with count_Date 0, so it adds nothing to Count.
+                     ' A cell that cannot convert to Date, such as DBNull, is skipped, so it adds
+                     ' nothing to Count, to a month or to Min and Max.
                      Dim CV_Date As Date
                      Dim count_Date As Double
                      Try
@@ -292,6 +294,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      ' The month number of the date picks the counter, whatever the culture's month
@@ -348,6 +351,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      If CV_Date.Month = 1 Then
@@ -397,6 +401,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      If CV_Date.Month = 1 Then
@@ -445,6 +450,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      If CV_Date.Month = 1 Then
@@ -494,6 +500,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      If CV_Date.Month = 1 Then
@@ -543,6 +550,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      If CV_Date.Month = 1 Then
@@ -591,6 +599,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
 
                      If CV_Date.Month = 1 Then
@@ -640,6 +649,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
                      If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
@@ -687,6 +697,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
                      If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
@@ -734,6 +745,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Date = Today
                         count_Date = 0
+                        Continue For
                      End Try
                      If CV_Date.Month = 1 Then
                         Pop_Jan = Pop_Jan + 1
@@ -773,6 +785,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      End If
                   Next
                End If
+               If Count = 0 Then minDate = Today : MaxDate = Today
                ' Each month count uses "#,#", so a month with no rows prints blank rather than 0.
                ' Dates print as day, full month name and four-digit year in the current culture.
                lblStat.Text = "     Count: " + Count.ToString("#,#") + "     Min: " + minDate.ToString("dd MMMM yyyy") + "        Max: " + MaxDate.ToString("dd MMMM yyyy") + "    Populations in Jan: " + Pop_Jan.ToString("#,#") + "    Feb: " + Pop_Feb.ToString("#,#") + "    March: " + Pop_Mar.ToString("#,#") + "    April: " + Pop_April.ToString("#,#") + "    May: " + Pop_May.ToString("#,#") + "    June: " + Pop_June.ToString("#,#") + "    July: " + Pop_July.ToString("#,#") + "    August: " + Pop_Aug.ToString("#,#") + "    September: " + Pop_Sept.ToString("#,#") + "    October: " + Pop_Oct.ToString("#,#") + "    November: " + Pop_Nov.ToString("#,#") + "    December: " + Pop_Dec.ToString("#,#")
@@ -788,7 +801,7 @@ Partial Public Class Frm_NumericAnalysisResult
             lblStat.Text = Nothing
             Try
                ' Both seeds come from row 0, as in the other branches. An empty grid, a missing
-               ' column or a non-numeric first cell makes the seed 0.
+               ' column or a non-numeric first cell leaves the seeds to the first number read below.
                Try
                   If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                      max = DataGridView1.Rows(0).Cells(curr_Col_heading).Value
@@ -812,7 +825,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      max = DataGridView10.Rows(0).Cells(curr_Col_heading).Value
                   End If
                Catch ex As Exception
-                  max = 0
+                  max = Double.MinValue
                End Try
                Try
                   If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -838,7 +851,7 @@ Partial Public Class Frm_NumericAnalysisResult
                   End If
 
                Catch ex As Exception
-                  min = 0
+                  min = Double.MaxValue
                End Try
                ' As in the date branch, the ten loops differ only in the grid they read, so
                ' per-row changes belong in all ten.
@@ -848,13 +861,14 @@ Partial Public Class Frm_NumericAnalysisResult
                      Dim count_Val As Double
                      Try
                         ' Late-bound conversion to Double accepts numeric values and numeric text.
-                        ' DBNull or other text throws, giving a value of 0 that is left out of
-                        ' Count and adds nothing to Sum.
+                        ' DBNull or other text throws, and that row is skipped, so it is left out
+                        ' of Count, Sum, Max and Min.
                         CV_Val = DataGridView1.Rows(i).Cells(curr_Col_heading).Value
                         count_Val = 1
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
                      Sum = Sum + CV_Val
                      Count = Count + count_Val
@@ -877,6 +891,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
                      Sum = Sum + CV_Val
                      Count = Count + count_Val
@@ -897,6 +912,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
                      Sum = Sum + CV_Val
                      Count = Count + count_Val
@@ -917,6 +933,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
                      Sum = Sum + CV_Val
                      Count = Count + count_Val
@@ -937,6 +954,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
 
                      Sum = Sum + CV_Val
@@ -959,6 +977,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
 
                      Sum = Sum + CV_Val
@@ -981,6 +1000,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
 
                      Sum = Sum + CV_Val
@@ -1003,6 +1023,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
 
                      Sum = Sum + CV_Val
@@ -1025,6 +1046,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
 
                      Sum = Sum + CV_Val
@@ -1047,6 +1069,7 @@ Partial Public Class Frm_NumericAnalysisResult
                      Catch ex As Exception
                         CV_Val = 0
                         count_Val = 0
+                        Continue For
                      End Try
 
                      Sum = Sum + CV_Val
@@ -1086,5 +1109,19 @@ Partial Public Class Frm_NumericAnalysisResult
 
       End Select
    End Sub
+
+   ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+   Private Function SelectedGridRowCount() As Integer
+      If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount()
+      If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount()
+      Return DataGridView1.RowCount()
+   End Function
 
 End Class
