@@ -87,6 +87,7 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             Call DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -129,6 +130,7 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             Call DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -171,6 +173,7 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             Call DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
