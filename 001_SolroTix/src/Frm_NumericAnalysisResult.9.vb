@@ -25,7 +25,7 @@ Partial Public Class Frm_NumericAnalysisResult
             Dim TmpField As String = Nothing
             ' Builds the bracketed select list, e.g. Amount and Date give "[Amount],[Date],"; the
             ' trailing comma is trimmed next. With no fields TmpField stays Nothing, TrimEnd
-            ' throws, and the Catch ends the handler with no drill-down.
+            ' throws, and the Catch shows the error and ends the handler with no drill-down.
             For iLoop As Integer = 0 To gRESelFld_ToDis.Count - 1
                 TmpField = TmpField & "[" & gRESelFld_ToDis(iLoop).ToString & "],"
             Next
@@ -65,6 +65,7 @@ Partial Public Class Frm_NumericAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -112,6 +113,7 @@ Partial Public Class Frm_NumericAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -158,6 +160,7 @@ Partial Public Class Frm_NumericAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
