@@ -7,9 +7,10 @@ Partial Public Class Frm_NumericAnalysisResult
 
     Private Sub Load_to_Excel_Sheet()
         ' Screen updating and alerts are off while the sheet is built, so the save below raises no
-        ' prompt. Both are turned back on at the end of this method.
+        ' prompt. Both are turned back on when this method ends, also on an early exit or an error.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         If GlobalVariable1.Ds.Tables(0).Rows.Count <> 0 Then
             DataGridView1.DataSource = GlobalVariable1.Ds.Tables(0)
@@ -153,8 +154,10 @@ Partial Public Class Frm_NumericAnalysisResult
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Me.Close()
         Me.Cursor = Cursors.Default
-        Globals.ThisAddIn.Application.ScreenUpdating = True
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
     End Sub
 
     Private Sub Cbo_LoadTab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_LoadTab.SelectedIndexChanged
