@@ -136,6 +136,87 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
     End Sub
 
+    ''' <summary>Runs Search and Run's "Stratify Numeric", which opens the numeric stratum (Frm_NumericAnalysis): each
+    ''' dialog it opens is given to the answer once (on its own turn, so that its modal steps are answered too); message
+    ''' boxes and wait windows are closed.</summary>
+    Private Shared Sub StratifyNumeric(a As AddIn, answer As Action(Of Form))
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 8000 ' the add-in's start-up work rebuilds the function list
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = "Stratify Numeric").Selected = True
+        Dim answered As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x IsNot s).ToList()
+                    If f.Name = "" OrElse f.GetType().Name = "MessageBoxForm" Then
+                        If f.GetType().Name = "MessageBoxForm" Then f.Close()
+                    ElseIf answered.Add(f) Then
+                        f.BeginInvoke(New Action(Sub() answer(f)))
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
+        Finally
+            timer.Stop()
+            s.Close()
+        End Try
+    End Sub
+
+    ''' <summary>The numeric stratum on quantities 1 to 4: the increment offered is one tenth of the range but at least 1,
+    ''' so Fill lays one stratum a quantity.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_NumericStratumOfASmallRangeFillsStrataOfOne()
+        Dim a As New AddIn({"Party", "Qty"}, {"Acme", 1}, {"Beta", 4}, {"Gamma", 2}, {"Delta", 3})
+        Dim increment As String = Nothing
+        Dim strata As New List(Of String)
+        StratifyNumeric(a, Sub(f)
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Qty")
+                               increment = AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text
+                               AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                               For Each row As DataGridViewRow In AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows
+                                   If Not row.IsNewRow Then strata.Add(row.Cells(0).Value & "-" & row.Cells(1).Value)
+                               Next
+                               f.Close()
+                           End Sub)
+        Assert.Equal("1", increment)
+        Assert.Equal({"1-1", "2-2", "3-3", "4-4"}, strata.ToArray())
+    End Sub
+
+    ''' <summary>The numeric stratum to a new workbook, with a condition no quantity meets: no result sheet is copied, so
+    ''' nothing is saved as the new workbook and the source workbook keeps its name.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_NumericStratumToANewWorkbookWithNoResultLeavesTheSourceItsName()
+        Dim a As New AddIn({"Party", "Qty"}, {"Acme", 1}, {"Beta", 4}, {"Gamma", 2}, {"Delta", 3})
+        Dim source = CStr(a.Excel.ActiveWorkbook.FullName)
+        Dim name = "Strata_" & Guid.NewGuid().ToString("N")
+        StratifyNumeric(a, Sub(f)
+                               If f.Name = "Frm_ExcelSheet_Location" Then
+                                   AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                                   AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.GetTempPath().TrimEnd("/"c)
+                                   AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = name
+                                   AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                   Return
+                               End If
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Qty")
+                               Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToTotal"), "Qty")
+                               AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                               AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Qty] > 100"
+                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                               Click(f, "buttonOk")
+                           End Sub)
+        Assert.Equal(name & ".xlsx", SolroTix.GlobalVariable1.WB_Name) ' the job got past its checks to the export
+        Assert.Equal(source, CStr(a.Excel.ActiveWorkbook.FullName))
+        Assert.False(IO.File.Exists(IO.Path.Combine(IO.Path.GetTempPath(), name & ".xlsx")))
+    End Sub
+
     <Fact>
     Public Sub Mnu_JoinAndCompute2Files_TotalsBothSheetsByTheCompareField()
         Dim a = TwoSheets({"Party", "Paid"}, {"Acme", 120}, {"Beta", 200}, {"Delta", 9})
@@ -978,6 +1059,45 @@ Public Class Investigate2Tests
         Assert.Equal("A", CStr(ws.Cells(2, 1).Value))
         Assert.Equal("C", CStr(ws.Cells(3, 1).Value))
         Assert.Null(ws.Cells(4, 1).Value)
+    End Sub
+
+    ''' <summary>Numbers of 10 digits and more: the differing positions are coloured, also those past the ninth. Read back
+    ''' from the saved workbook.</summary>
+    <Fact>
+    Public Sub Mnu_VerifyNumbers_ColoursTheDifferingDigitsOfLongNumbers()
+        Dim a As New AddIn({"Ref", "Booked", "Paid"}, {"A", 9112345678901.0, 112345678901.0}, {"B", 112345678901.0, 122345678901.0})
+        a.Press("Mnu_VerifyNumbers",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column1"), "Booked")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column2"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_MissingDigitCheck").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub)
+        Dim name = CStr(SheetNamed(a, "NC_MissingNumber").Name)
+        a.Excel.ActiveWorkbook.Save()
+        Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
+            Dim red = ClosedXML.Excel.XLColor.FromArgb(255, 0, 0)
+            Dim runs = Function(r As Integer, c As Integer) String.Concat(wb.Worksheet(name).Cell(r, c).GetRichText().Where(Function(t) t.FontColor = red).Select(Function(t) t.Text))
+            ' The extra leading 9 of the longer Booked value; the second digit of the Paid value of the same length.
+            Assert.Equal({"9", "2"}, {runs(2, 2), runs(3, 3)})
+        End Using
+    End Sub
+
+    ''' <summary>Decimals of the same length whose integer parts differ in length are compared, not a failure of the check.</summary>
+    <Fact>
+    Public Sub Mnu_VerifyNumbers_TranspositionCheckTakesDecimalsOfUnequalIntegerParts()
+        Dim a As New AddIn({"Ref", "Booked", "Paid"}, {"A", 123.45, 12.345}, {"B", 678, 687})
+        a.Press("Mnu_VerifyNumbers",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column1"), "Booked")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_Column2"), "Paid")
+                    AddIn.Ctl(Of CheckBox)(f, "chk_TranspositionErrorCheck").Checked = True
+                    Click(f, "btn_Ok")
+                End Sub)
+        Assert.Contains("Transposition check completed.", a.Messages)
+        Dim ws = SheetNamed(a, "NC_TranspositionError")
+        Assert.Equal("B", CStr(ws.Cells(2, 1).Value))
+        Assert.Null(ws.Cells(3, 1).Value)
     End Sub
 
     <Fact>

@@ -189,6 +189,49 @@ Public Class Investigate3Tests
         Assert.Equal({"Bolt:310", "Acme:140", "", "Core:10"}, cats)
     End Sub
 
+    ''' <summary>Single Field after a look at Sum of Pri/Sec Fields: the secondary field picked there is hidden and unused,
+    ''' so it may be the field analysed.</summary>
+    <Fact>
+    Public Sub Mnu_ABCD_Analysis_SingleFieldIgnoresTheHiddenSecondaryField()
+        Dim cats As New List(Of String)
+        Dim a = Run(Parties, "Mnu_ABCD_Analysis",
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Sum2Flds").Checked = True
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField"), "Amount")
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_SingleFld").Checked = True
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Amount")
+                        Click(f, "Btn_OK")
+                    End Sub, ReadCategories(cats, "DataGridView1", "DataGridView2", "DataGridView3", "DataGridView4"))
+        Assert.Equal({"Bolt:310", "Acme:140", "", "Core:10"}, cats)
+    End Sub
+
+    ''' <summary>As eLambda runs it: a listed workbook that is not open is skipped, not analysed in the active one's place,
+    ''' so the open one's sheet gives one result.</summary>
+    <Fact>
+    Public Sub Mnu_ABCD_Analysis_ViaELambda_SkipsAListedWorkbookThatIsNotOpen()
+        Dim results = 0
+        Dim count As Action(Of Form) = Sub(f)
+                                           results += 1
+                                           f.Close()
+                                       End Sub
+        Try
+            Run(Parties, "Mnu_ABCD_Analysis",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add("Closed.xlsx")
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(IO.Path.GetFileName(SolroTix.GlobalVariable1.s))
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld"), "Party")
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField"), "Amount")
+                    Click(f, "Btn_OK")
+                End Sub, count, count)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal(1, results)
+    End Sub
+
     <Fact>
     Public Sub Mnu_ABCD_Analysis_NoFieldChosenGivesItsMessage()
         Dim a = Run(Parties, "Mnu_ABCD_Analysis", Sub(f) Click(f, "Btn_OK"))
@@ -371,6 +414,22 @@ Public Class Investigate3Tests
                         Click(f, "btn_OK")
                     End Sub, ReadGrid(grid))
         ' The code asks for [Amount] = 100 (not every multiple of 100: 1200 is left out).
+        Assert.Equal({"Party|Region|Amount", "Acme|North|100"}, grid)
+    End Sub
+
+    ''' <summary>With the AND connector the rounding levels end in AND, not in OR AND.</summary>
+    <Fact>
+    Public Sub Mnu_NumberAnalysis_WithAndFindsTheAmountsOf100()
+        Dim grid As New List(Of String)
+        Dim a = Run(Amounts, "Mnu_NumberAnalysis",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_AmountColumn"), "Amount")
+                        AddIn.Ctl(Of RadioButton)(f, "Opt_AND").Checked = True
+                        AddIn.Ctl(Of RadioButton)(f, "Opt_RoundedTrans").Checked = True
+                        AddIn.Ctl(Of CheckBox)(f, "chk_IdentifyRoundedNum").Checked = True
+                        AddIn.Ctl(Of CheckBox)(f, "rbtn_100").Checked = True
+                        Click(f, "btn_OK")
+                    End Sub, ReadGrid(grid))
         Assert.Equal({"Party|Region|Amount", "Acme|North|100"}, grid)
     End Sub
 

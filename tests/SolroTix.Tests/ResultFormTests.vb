@@ -49,4 +49,23 @@ Public Class ResultFormTests
         Assert.Equal("P6", CStr(sheet.Cells(2, 1).Value))
         Assert.True(String.IsNullOrEmpty(CStr(sheet.Cells(3, 1).Value)))
     End Sub
+
+    ''' <summary>Numeric Analysis result: a click on a column's header states its statistics over the numbers only; a
+    ''' blank amount (here the first row) is left out, so the minimum is the smallest amount, not 0 (which prints blank).</summary>
+    <Fact>
+    Public Sub FrmNumericAnalysisResult_HeaderClickLeavesABlankAmountOutOfTheStatistics()
+        Using f As New SolroTix.Frm_NumericAnalysisResult()
+            Dim t As New Data.DataTable
+            t.Columns.Add("Amount", GetType(Double))
+            For Each v In New Object() {DBNull.Value, 500, 300}
+                t.Rows.Add(v)
+            Next
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+            g.DataSource = t
+            Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+            g.GetType().GetMethod("OnColumnHeaderMouseClick", flags).Invoke(g, {New DataGridViewCellMouseEventArgs(0, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+            Dim stat = CType(f.GetType().GetProperty("lblStat", flags).GetValue(f), ToolStripStatusLabel).Text
+            Assert.Contains("Count: 2             Sum: 800             Max: 500            Min: 300            Avg: 400", stat)
+        End Using
+    End Sub
 End Class

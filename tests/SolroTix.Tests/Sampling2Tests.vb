@@ -66,6 +66,32 @@ Public Class Sampling2Tests
             Select(Function(r) r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)).ToArray()).ToList()
     End Function
 
+    ''' <summary>Runs the job as eLambda does, over a listed workbook that is not open and then the add-in's own, on
+    ''' Sheet1: fills the dialog and presses OK, and gives how many result forms (of that type name) it showed.</summary>
+    Private Shared Function ResultsViaELambda(a As AddIn, button As String, resultForm As String, fill As Action(Of Form)) As Integer
+        Dim results = 0, asked = False
+        Dim answer As Action(Of Form) = Sub(f)
+                                            If f.GetType().Name = resultForm Then
+                                                results += 1
+                                                f.BeginInvoke(New Action(AddressOf f.Close))
+                                            ElseIf f.GetType() IsNot GetType(Form) AndAlso Not asked Then
+                                                asked = True
+                                                SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add("Closed.xlsx")
+                                                SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                                                SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                                                fill(f)
+                                                Click(f, "Btn_OK")
+                                            End If
+                                        End Sub
+        Try
+            a.Press(button, Enumerable.Repeat(answer, 8).ToArray())
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Return results
+    End Function
+
     ''' <summary>Default percentiles split the ten amounts into ten groups of one (10 percent each).</summary>
     <Fact>
     Public Sub Mnu_Sampling_Percentile_SplitsAmountsIntoTenPercentiles()
@@ -105,6 +131,21 @@ Public Class Sampling2Tests
         Assert.True(got IsNot Nothing, String.Join("|", a.Messages) & Failure)
         ' One tab per pattern: 100-350 holds 100..300, 351-700 holds 400..700, 701-1000 holds 800..1000.
         Assert.Equal({"C 1.1|3|600", "C 2.1|4|2200", "C 3.1|3|2700"}, got.Select(Function(r) String.Join("|", r)).ToArray())
+    End Sub
+
+    ''' <summary>Patterns as eLambda runs them: the listed workbook that is not open is skipped, not run again on the
+    ''' open one, so Sheet1 gives one result.</summary>
+    <Fact>
+    Public Sub Mnu_Sampl_Pattern_ViaELambda_SkipsAListedWorkbookThatIsNotOpen()
+        Dim a = Book()
+        Dim results = ResultsViaELambda(a, "Mnu_Sampl_Pattern", "Frm_Pattern_Result",
+                                        Sub(f)
+                                            AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                            Dim g = AddIn.Ctl(Of DataGridView)(f, "dgIntervals")
+                                            g.Rows.Add(100, 1000)
+                                            g.Rows.Add()
+                                        End Sub)
+        Assert.True(results = 1, results & " results: " & String.Join("|", a.Messages))
     End Sub
 
     ''' <summary>The stratified chooser opens the dialog of the chosen data type.</summary>
@@ -267,6 +308,19 @@ Public Class Sampling2Tests
         Assert.Equal({"P10", "P9", "P8", "P7", "P6", "P5"}, top.Select(Function(r) r(0)).ToArray())
         Assert.Equal("4500", top.Last()(5))
         Assert.Equal({"P4", "P3", "P2", "P1"}, rest.Select(Function(r) r(0)).ToArray())
+    End Sub
+
+    ''' <summary>Pareto sampling as eLambda runs it: the listed workbook that is not open is skipped, not run again on
+    ''' the open one, so Sheet1 gives one result.</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_ParetoAnalysis_ViaELambda_SkipsAListedWorkbookThatIsNotOpen()
+        Dim a = Book()
+        Dim results = ResultsViaELambda(a, "Mnu_Sampling_ParetoAnalysis", "Frm_ParatoAnalysisResult",
+                                        Sub(f)
+                                            AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                                            AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Amount"
+                                        End Sub)
+        Assert.True(results = 1, results & " results: " & String.Join("|", a.Messages))
     End Sub
 
     ''' <summary>ABC 60-30-10 sampling: A up to the party taking the running share past 60%, B past 90%, C the rest.</summary>

@@ -232,6 +232,20 @@ Public Class UtilitiesTests
         Assert.Equal(250.0, CDbl(a.Sheet.Cells(3, 3).Value))
     End Sub
 
+    ''' <summary>No ("exit") to removing the special characters of the sheet's name closes the window and keeps the name.</summary>
+    <Fact>
+    Public Sub Mnu_OneClick_NoToTheSheetNamePromptClosesTheWindow()
+        Dim a = Book()
+        a.Sheet.Name = "Q1-Sales"
+        a.Excel.ActiveWorkbook.Save()
+        Settle()
+        ' The window is answered with nothing, so that the test, not Press, finds it open or closed.
+        WithMessageAnswer("No", Sub() a.Press("Mnu_OneClick", Sub(f) f.Refresh()))
+        Settle(1000)
+        Assert.Empty(Application.OpenForms.OfType(Of SolroTix.Frm_OneClickFunctions)().Where(Function(f) Not f.IsDisposed))
+        Assert.Equal("Q1-Sales", CStr(a.Sheet.Name))
+    End Sub
+
     ''' <summary>A file under the add-in's ProgramData folder, as the add-in names it.</summary>
     Private Shared Function DataFile(name As String) As String
         Return SolroTix.GlobalVariable1.pfFolderPath & "\PRISAREX\eCAAT\" & name

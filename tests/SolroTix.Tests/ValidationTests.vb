@@ -87,6 +87,28 @@ Public Class ValidationTests
         Assert.Equal({"Valid", "Valid", "Invalid", "Invalid"}, SheetRows(a, 3).Select(Function(r) r.Split("|"c)(2)).ToArray())
     End Sub
 
+    ''' <summary>Others built with two Adds, one of 1 or 9 at 3, then "23" at 4..5 (the last positions): each keeps its own
+    ''' positions, CC(1|9)23.</summary>
+    <Fact>
+    Public Sub Mnu_PANValidation_Others_EachAddedRangeKeepsItsOwnPositions()
+        Dim a As New AddIn({"Party", "Id"}, {"A", "AB123"}, {"B", "AC923"}, {"C", "AB124"}, {"D", "AB523"})
+        a.Press("Mnu_PANValidation", Sub(f)
+                                         Check(f, "RB_Others", "Rb_ExcelSheet")
+                                         AddIn.Ctl(Of ComboBox)(f, "Cbo_OtherField").SelectedItem = "Id" ' default format CCNNN
+                                         AddIn.Ctl(Of NumericUpDown)(f, "Nud_OtherEndPos").Value = 3
+                                         AddIn.Ctl(Of NumericUpDown)(f, "Nud_OtherStartPos").Value = 3
+                                         Check(f, "RBtn_Multiple")
+                                         AddIn.Ctl(Of TextBox)(f, "Txt_OthersValue").Text = "1,9"
+                                         AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                         AddIn.Ctl(Of NumericUpDown)(f, "Nud_OtherEndPos").Value = 5 ' the start moved on to 4
+                                         Check(f, "RBtn_Single")
+                                         AddIn.Ctl(Of TextBox)(f, "Txt_OthersValue").Text = "23"
+                                         AddIn.Ctl(Of Button)(f, "Btn_Add").PerformClick()
+                                         AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                     End Sub)
+        Assert.Equal({"Valid", "Valid", "Invalid", "Invalid"}, SheetRows(a, 3).Select(Function(r) r.Split("|"c)(2)).ToArray())
+    End Sub
+
     ''' <summary>Detailed, "Display Name of State": each GSTIN's assessee type, state code, status, state and dealer type, of
     ''' the Normal dealer type (ticked) or none (Fox); the tax deductor (Cask) is left out; Invalid leaves out the valid one.</summary>
     <Theory>
