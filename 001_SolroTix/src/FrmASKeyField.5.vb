@@ -174,8 +174,9 @@ Partial Public Class FrmASKeyField
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim QuickTip As New Frm_TipOftheDay
-        QuickTip.ShowDialog()
+        Using QuickTip As New Frm_TipOftheDay
+            QuickTip.ShowDialog()
+        End Using
     End Sub
     Private Sub lstGrpSelFlds_ItemCheck(sender As System.Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles lstGrpSelFlds.ItemCheck
         If Chk_GrowthFactor.Checked = True Then

@@ -243,8 +243,9 @@ Public Class FrmAddDateColumn
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ob As New Frm_TipOftheDay
-        ob.ShowDialog()
+        Using ob As New Frm_TipOftheDay
+            ob.ShowDialog()
+        End Using
     End Sub
     Private Sub sCAAT_Ok_Button_Click_Event()
         Try

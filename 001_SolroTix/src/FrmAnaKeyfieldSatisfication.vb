@@ -624,8 +624,9 @@ Public Class FrmAnaKeyfieldSatisfication
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmTipOft As New Frm_TipOftheDay
-        objfrmTipOft.ShowDialog()
+        Using objfrmTipOft As New Frm_TipOftheDay
+            objfrmTipOft.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_SingleFld_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles Rb_SingleFld.CheckedChanged

@@ -510,8 +510,9 @@ Gotolabel:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTIP As New Frm_TipOftheDay
-        objTIP.ShowDialog()
+        Using objTIP As New Frm_TipOftheDay
+            objTIP.ShowDialog()
+        End Using
     End Sub
 
 

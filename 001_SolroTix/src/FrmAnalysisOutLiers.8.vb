@@ -44,8 +44,9 @@ Partial Public Class FrmAnalysisOutLiers
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Criteria As New Frm_TipOftheDay
-        Criteria.ShowDialog()
+        Using Criteria As New Frm_TipOftheDay
+            Criteria.ShowDialog()
+        End Using
 
     End Sub
 

@@ -389,8 +389,9 @@ Public Class FrmAnalysisTotal
   End Sub
 
   Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-    Dim Frm_TipOftheDay As New Frm_TipOftheDay
-    Frm_TipOftheDay.ShowDialog()
+    Using Frm_TipOftheDay As New Frm_TipOftheDay
+        Frm_TipOftheDay.ShowDialog()
+    End Using
   End Sub
   ''' <summary>
   ''' This builds the same query as the OK path, without the MVF column. It then runs the query for

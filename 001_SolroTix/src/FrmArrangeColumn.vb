@@ -259,8 +259,9 @@ Public Class FrmArrangeColumn
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tipSheet As New Frm_TipOftheDay
-        tipSheet.ShowDialog()
+        Using tipSheet As New Frm_TipOftheDay
+            tipSheet.ShowDialog()
+        End Using
     End Sub
 
 #Region "Column Sorting"

@@ -353,8 +353,9 @@ Partial Public Class FrmBenfordsLaw
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frmtip As New Frm_TipOftheDay
-        frmtip.ShowDialog()
+        Using frmtip As New Frm_TipOftheDay
+            frmtip.ShowDialog()
+        End Using
     End Sub
     Private Sub Chk_LstSelFldSelAll_CheckedChanged(sender As Object, e As System.EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged
         If Chk_LstSelFldSelAll.Checked = True Then

@@ -562,8 +562,9 @@ Public Class FrmColumnProperties
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim rtt As New Frm_TipOftheDay
-        rtt.ShowDialog()
+        Using rtt As New Frm_TipOftheDay
+            rtt.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -421,8 +421,9 @@ Public Class FrmCombineColumn
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm_TipoftheDay As New Frm_TipOftheDay
-        frm_TipoftheDay.ShowDialog()
+        Using frm_TipoftheDay As New Frm_TipOftheDay
+            frm_TipoftheDay.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -312,8 +312,9 @@ Public Class FrmCombineSheets
         Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Quick_Tip As New Frm_TipOftheDay
-        Quick_Tip.ShowDialog()
+        Using Quick_Tip As New Frm_TipOftheDay
+            Quick_Tip.ShowDialog()
+        End Using
 
     End Sub
 

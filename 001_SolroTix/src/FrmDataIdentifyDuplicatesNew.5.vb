@@ -279,8 +279,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
 	End Sub
 
 	Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-		Dim objFrm_Tip As Frm_TipOftheDay = New Frm_TipOftheDay
-		objFrm_Tip.ShowDialog()
+		Using objFrm_Tip As Frm_TipOftheDay = New Frm_TipOftheDay
+		    objFrm_Tip.ShowDialog()
+		End Using
 	End Sub
 
 	Private Sub RadioDetails_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioDetails.CheckedChanged

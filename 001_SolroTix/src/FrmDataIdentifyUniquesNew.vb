@@ -458,8 +458,9 @@ Public Class FrmDataIdentifyUniquesNew
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim SF As New Frm_TipOftheDay
-        SF.ShowDialog()
+        Using SF As New Frm_TipOftheDay
+            SF.ShowDialog()
+        End Using
     End Sub
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then

@@ -473,8 +473,9 @@ RestoreExcel:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim pForm As New Frm_TipOftheDay
-        pForm.ShowDialog()
+        Using pForm As New Frm_TipOftheDay
+            pForm.ShowDialog()
+        End Using
 
     End Sub
 

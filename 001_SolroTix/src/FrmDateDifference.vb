@@ -652,8 +652,9 @@ RestoreExcelSettings:
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim my_QuickTipForm As New Frm_TipOftheDay
-        my_QuickTipForm.ShowDialog()
+        Using my_QuickTipForm As New Frm_TipOftheDay
+            my_QuickTipForm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_3DReports_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Chk_3DReports.CheckedChanged

@@ -326,7 +326,8 @@ Public Class FrmDeleteSheets
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim F As New Frm_TipOftheDay
-        F.ShowDialog()
+        Using F As New Frm_TipOftheDay
+            F.ShowDialog()
+        End Using
     End Sub
 End Class

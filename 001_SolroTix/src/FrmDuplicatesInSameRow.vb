@@ -660,8 +660,9 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
 
     'Added for BI issue-478
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim QuickTip As New Frm_TipOftheDay
-        QuickTip.ShowDialog()
+        Using QuickTip As New Frm_TipOftheDay
+            QuickTip.ShowDialog()
+        End Using
     End Sub
     'Added for eLambda
     Private Sub eLambda_InSameRow_Function()

@@ -569,8 +569,9 @@ ylp:
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmQTip As New Frm_TipOftheDay
-        FrmQTip.ShowDialog()
+        Using FrmQTip As New Frm_TipOftheDay
+            FrmQTip.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Repeats the OK validation, then runs the analysis for every workbook in

@@ -498,8 +498,9 @@ linkmethod:
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim form As New Frm_TipOftheDay
-        form.ShowDialog()
+        Using form As New Frm_TipOftheDay
+            form.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -456,8 +456,9 @@ NoResultsFound:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipForm As New Frm_TipOftheDay
-        TipForm.ShowDialog()
+        Using TipForm As New Frm_TipOftheDay
+            TipForm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

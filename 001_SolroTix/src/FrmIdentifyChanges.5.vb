@@ -106,7 +106,8 @@ Partial Public Class FrmIdentifyChanges
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm_TipOftheDay As New Frm_TipOftheDay
-        Frm_TipOftheDay.ShowDialog()
+        Using Frm_TipOftheDay As New Frm_TipOftheDay
+            Frm_TipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -267,8 +267,9 @@ Public Class FrmImportFolderAndFileListings
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim TipSTart As New Frm_TipOftheDay
-        TipSTart.ShowDialog()
+        Using TipSTart As New Frm_TipOftheDay
+            TipSTart.ShowDialog()
+        End Using
     End Sub
 
 End Class

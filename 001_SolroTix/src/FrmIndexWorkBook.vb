@@ -253,8 +253,9 @@ Public Class FrmIndexWorkBook
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FTip As New Frm_TipOftheDay
+        Using FTip As New Frm_TipOftheDay
 
-        FTip.ShowDialog()
+            FTip.ShowDialog()
+        End Using
     End Sub
 End Class

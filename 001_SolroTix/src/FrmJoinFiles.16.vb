@@ -252,8 +252,9 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tp As New Frm_TipOftheDay
-        tp.ShowDialog()
+        Using tp As New Frm_TipOftheDay
+            tp.ShowDialog()
+        End Using
     End Sub
 
     Private Sub tabCtrlRelationJoinFiles_Click(sender As Object, e As EventArgs) Handles tabCtrlRelationJoinFiles.Click

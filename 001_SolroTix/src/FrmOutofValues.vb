@@ -424,8 +424,9 @@ GoTolblEnd: 'GotoLabel to end program
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim qTip As New Frm_TipOftheDay
-        qTip.ShowDialog()
+        Using qTip As New Frm_TipOftheDay
+            qTip.ShowDialog()
+        End Using
     End Sub
     Private Sub Chk_3DReports_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then

@@ -828,8 +828,9 @@ Public Class FrmQueryByValues
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim qtip As New Frm_TipOftheDay
-        qtip.ShowDialog()
+        Using qtip As New Frm_TipOftheDay
+            qtip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged

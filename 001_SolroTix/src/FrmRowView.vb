@@ -398,8 +398,9 @@ Public Class FrmRowView
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm_Tip As New Frm_TipOftheDay
-        Frm_Tip.ShowDialog()
+        Using Frm_Tip As New Frm_TipOftheDay
+            Frm_Tip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Btn_ExcelView_Click(sender As Object, e As EventArgs) Handles Btn_ExcelView.Click

@@ -573,8 +573,9 @@ Public Class FrmSequence
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim New_Frm As New Frm_TipOftheDay()
-        New_Frm.ShowDialog()
+        Using New_Frm As New Frm_TipOftheDay()
+            New_Frm.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Batch version of the OK run. The minimum is read once, from the file and sheet current

@@ -439,7 +439,8 @@ Public Class FrmSortToNewSheet
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm_Qtip As New Frm_TipOftheDay
-        Frm_Qtip.ShowDialog()
+        Using Frm_Qtip As New Frm_TipOftheDay
+            Frm_Qtip.ShowDialog()
+        End Using
     End Sub
 End Class

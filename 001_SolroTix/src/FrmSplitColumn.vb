@@ -1047,7 +1047,8 @@ Public Class FrmSplitColumn
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
 
-        Dim ofrmTipOftheDay As New Frm_TipOftheDay
-        ofrmTipOftheDay.ShowDialog()
+        Using ofrmTipOftheDay As New Frm_TipOftheDay
+            ofrmTipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

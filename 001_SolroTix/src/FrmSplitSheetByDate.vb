@@ -1176,8 +1176,9 @@ Public Class FrmSplitSheetByDate
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
+        Using frm As New Frm_TipOftheDay
             frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub eLambda_SplitSheetByDate_Function()

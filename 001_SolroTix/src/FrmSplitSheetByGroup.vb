@@ -1008,8 +1008,9 @@ Public Class FrmsplitsheetbyGroup
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Frmdaytip As New Frm_TipOftheDay
-        Frmdaytip.ShowDialog()
+        Using Frmdaytip As New Frm_TipOftheDay
+            Frmdaytip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub eLambda_SplitSheetByGroup_Function()

@@ -185,8 +185,9 @@ Partial Public Class FrmStatifyCharacter
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjFrmQuickTip As New Frm_TipOftheDay()
-        ObjFrmQuickTip.ShowDialog()
+        Using ObjFrmQuickTip As New Frm_TipOftheDay()
+            ObjFrmQuickTip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

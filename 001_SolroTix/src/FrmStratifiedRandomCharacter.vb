@@ -798,7 +798,8 @@ Public Class FrmStratifiedRandomCharacter
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         ' This local QuickTip hides the QuickTip value set in Load.
-        Dim QuickTip As New Frm_TipOftheDay
-        QuickTip.ShowDialog()
+        Using QuickTip As New Frm_TipOftheDay
+            QuickTip.ShowDialog()
+        End Using
     End Sub
 End Class

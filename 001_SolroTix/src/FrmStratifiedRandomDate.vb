@@ -756,9 +756,10 @@ Public Class FrmStratifiedRandomDate
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
 
-        Dim msg = New Frm_TipOftheDay
+        Using msg = New Frm_TipOftheDay
 
-        msg.ShowDialog()
+            msg.ShowDialog()
+        End Using
 
     End Sub
 

@@ -67,8 +67,9 @@ Partial Public Class FrmStratifyAgingTwoFlds
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmTopic As New Frm_TipOftheDay
-        FrmTopic.ShowDialog()
+        Using FrmTopic As New Frm_TipOftheDay
+            FrmTopic.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Load_to_Excel_Sheet()

@@ -509,7 +509,8 @@ tahi:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim obj As New Frm_TipOftheDay
-        obj.ShowDialog()
+        Using obj As New Frm_TipOftheDay
+            obj.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -461,7 +461,8 @@ Public Class FrmTagRowsByColumn
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objQuciklTin = New Frm_TipOftheDay
-        objQuciklTin.ShowDialog()
+        Using objQuciklTin = New Frm_TipOftheDay
+            objQuciklTin.ShowDialog()
+        End Using
     End Sub
 End Class

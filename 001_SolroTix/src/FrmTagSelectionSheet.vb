@@ -157,7 +157,8 @@ Public Class FrmTagSelectionSheet
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objQuick As New Frm_TipOftheDay
-        objQuick.ShowDialog()
+        Using objQuick As New Frm_TipOftheDay
+            objQuick.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -262,8 +262,9 @@ Public Class FrmTimeSeries
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Tipfrm As New Frm_TipOftheDay
-        Tipfrm.ShowDialog()
+        Using Tipfrm As New Frm_TipOftheDay
+            Tipfrm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -287,8 +287,9 @@ Partial Public Class FrmTopToLastXRecords
 
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
 
     End Sub
 

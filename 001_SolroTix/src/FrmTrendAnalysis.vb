@@ -239,8 +239,9 @@ Public Class FrmTrendAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmTipOfTheday As New Frm_TipOftheDay
-        objfrmTipOfTheday.ShowDialog()
+        Using objfrmTipOfTheday As New Frm_TipOftheDay
+            objfrmTipOfTheday.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -346,7 +346,8 @@ Public Class FrmWorkbookHistory
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim QTip As New Frm_TipOftheDay
-        QTip.ShowDialog()
+        Using QTip As New Frm_TipOftheDay
+            QTip.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -95,8 +95,9 @@ Partial Public Class Frm_3WayMatching
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmTip As New Frm_TipOftheDay()
-        FrmTip.ShowDialog()
+        Using FrmTip As New Frm_TipOftheDay()
+            FrmTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Cbo_SecSht_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles Cbo_SecSht.KeyDown

@@ -131,8 +131,9 @@ Partial Public Class Frm_ABCAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim oform = New Frm_TipOftheDay()
-        oform.ShowDialog()
+        Using oform = New Frm_TipOftheDay()
+            oform.ShowDialog()
+        End Using
     End Sub
 
 

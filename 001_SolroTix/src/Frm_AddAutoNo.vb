@@ -403,7 +403,8 @@ Public Class Frm_AddAutoNo
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim QuickTip As New Frm_TipOftheDay
-        QuickTip.ShowDialog()
+        Using QuickTip As New Frm_TipOftheDay
+            QuickTip.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -652,8 +652,9 @@ Public Class Frm_AddText
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -124,8 +124,9 @@ Partial Public Class Frm_Add_Remarks
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim TipofDay As New Frm_TipOftheDay
-        TipofDay.ShowDialog()
+        Using TipofDay As New Frm_TipOftheDay
+            TipofDay.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -305,7 +305,8 @@ Partial Public Class Frm_AgingAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FNew As New Frm_TipOftheDay
-        FNew.ShowDialog()
+        Using FNew As New Frm_TipOftheDay
+            FNew.ShowDialog()
+        End Using
     End Sub
 End Class

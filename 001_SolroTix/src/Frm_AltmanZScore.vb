@@ -560,7 +560,8 @@ Public Class Frm_AltmanZScore
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim getResult As New Frm_TipOftheDay
-        getResult.ShowDialog()
+        Using getResult As New Frm_TipOftheDay
+            getResult.ShowDialog()
+        End Using
     End Sub
 End Class

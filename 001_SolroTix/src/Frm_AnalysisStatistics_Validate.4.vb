@@ -601,8 +601,9 @@ Partial Public Class Frm_AnalysisStatistics_Validate
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         ' ShowDialog blocks this form until the tip window closes.
-        Dim objfrm As New Frm_TipOftheDay
-        objfrm.ShowDialog()
+        Using objfrm As New Frm_TipOftheDay
+            objfrm.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -79,8 +79,9 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tipfrm As New Frm_TipOftheDay
-        tipfrm.ShowDialog()
+        Using tipfrm As New Frm_TipOftheDay
+            tipfrm.ShowDialog()
+        End Using
     End Sub
 
 

@@ -152,8 +152,9 @@ Partial Public Class Frm_Analysis_Pattern
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmtipoftheday As New Frm_TipOftheDay
-        objfrmtipoftheday.ShowDialog()
+        Using objfrmtipoftheday As New Frm_TipOftheDay
+            objfrmtipoftheday.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_AddFldsSelectAll_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles Chk_AddFldsSelectAll.CheckedChanged

@@ -433,8 +433,9 @@ Public Class Frm_AnalyticalReview
 
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tip As New Frm_TipOftheDay
-        tip.ShowDialog()
+        Using tip As New Frm_TipOftheDay
+            tip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -170,8 +170,9 @@ Partial Public Class Frm_AppendFiles
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjTip As New Frm_TipOftheDay
-        ObjTip.ShowDialog()
+        Using ObjTip As New Frm_TipOftheDay
+            ObjTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_WorkBook_SelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_WorkBook_SelectAll.CheckedChanged

@@ -910,7 +910,8 @@ Public Class Frm_AppendNonMatchingColumns
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim QTip As New Frm_TipOftheDay()
-        QTip.ShowDialog()
+        Using QTip As New Frm_TipOftheDay()
+            QTip.ShowDialog()
+        End Using
     End Sub
 End Class

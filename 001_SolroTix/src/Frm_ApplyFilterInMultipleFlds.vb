@@ -130,8 +130,9 @@ Public Class Frm_ApplyFilterInMultipleFlds
         System.Windows.Forms.Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "Inconsistent_Formula(s).html")
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
     Private Sub Chk_Other_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_Other.CheckedChanged
         If Chk_Other.Checked = True Then

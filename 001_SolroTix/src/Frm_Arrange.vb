@@ -479,8 +479,9 @@ Public Class Frm_Arrange
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim openForm As New Frm_TipOftheDay
-        openForm.ShowDialog()
+        Using openForm As New Frm_TipOftheDay
+            openForm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_SoundEx_Ignore_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_SoundEx_Ignore.CheckedChanged

@@ -269,7 +269,8 @@ Public Class Frm_ArrangeSheets
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -748,8 +748,9 @@ Public Class Frm_AuditLog1
       DataGridFilterExtender1.DataGridView = dgv_DateWise
    End Sub
    Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-      Dim FrmTips As New Frm_TipOftheDay
-      FrmTips.ShowDialog()
+      Using FrmTips As New Frm_TipOftheDay
+          FrmTips.ShowDialog()
+      End Using
    End Sub
 
    Private Sub Btn_ClearRecords_Click(sender As Object, e As EventArgs) Handles Btn_ClearRecords.Click

@@ -189,8 +189,9 @@ Public Class Frm_AutoOpenWorkbooks
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim f As New Frm_TipOftheDay
-        f.ShowDialog()
+        Using f As New Frm_TipOftheDay
+            f.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

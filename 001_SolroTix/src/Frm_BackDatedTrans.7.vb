@@ -279,8 +279,9 @@ Partial Public Class Frm_BackDatedTrans
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objQuickTip As New Frm_TipOftheDay
-        objQuickTip.ShowDialog()
+        Using objQuickTip As New Frm_TipOftheDay
+            objQuickTip.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -1909,7 +1909,8 @@ Public Class Frm_BeneishMScore
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objQuickTip As New Frm_TipOftheDay
-        objQuickTip.ShowDialog()
+        Using objQuickTip As New Frm_TipOftheDay
+            objQuickTip.ShowDialog()
+        End Using
     End Sub
 End Class

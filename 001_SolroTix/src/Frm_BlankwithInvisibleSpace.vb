@@ -461,8 +461,9 @@ Public Class Frm_BlankwithInvisibleSpace
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objtip As New Frm_TipOftheDay
-        objtip.ShowDialog()
+        Using objtip As New Frm_TipOftheDay
+            objtip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -287,8 +287,9 @@ Nextvtr:
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim NewFrm As New Frm_TipOftheDay()
-        NewFrm.ShowDialog()
+        Using NewFrm As New Frm_TipOftheDay()
+            NewFrm.ShowDialog()
+        End Using
     End Sub
 
 End Class

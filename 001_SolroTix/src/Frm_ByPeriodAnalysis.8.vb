@@ -220,8 +220,9 @@ Partial Public Class Frm_ByPeriodAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTipoftheDay As New Frm_TipOftheDay
-        objTipoftheDay.ShowDialog()
+        Using objTipoftheDay As New Frm_TipOftheDay
+            objTipoftheDay.ShowDialog()
+        End Using
 
     End Sub
 

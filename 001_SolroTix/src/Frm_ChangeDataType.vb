@@ -78,7 +78,8 @@ Public Class Frm_ChangeDataType
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tipForm As New Frm_TipOftheDay
-        tipForm.ShowDialog()
+        Using tipForm As New Frm_TipOftheDay
+            tipForm.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -427,7 +427,8 @@ Public Class Frm_ChangeSignOfValues
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' Shown modally, so this dialog waits until the tip form closes.
-        Dim objfr As New Frm_TipOftheDay
-        objfr.ShowDialog()
+        Using objfr As New Frm_TipOftheDay
+            objfr.ShowDialog()
+        End Using
     End Sub
 End Class

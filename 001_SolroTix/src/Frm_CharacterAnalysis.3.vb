@@ -357,7 +357,8 @@ Partial Public Class Frm_CharacterAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim oFrm_TipOftheDay As New Frm_TipOftheDay
-        oFrm_TipOftheDay.ShowDialog()
+        Using oFrm_TipOftheDay As New Frm_TipOftheDay
+            oFrm_TipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

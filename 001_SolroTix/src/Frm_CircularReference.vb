@@ -226,8 +226,9 @@ Public Class Frm_CircularReference
         Me.Close()
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim obj As New Frm_TipOftheDay
-        obj.ShowDialog()
+        Using obj As New Frm_TipOftheDay
+            obj.ShowDialog()
+        End Using
     End Sub
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click
         If eCAAT_TS_SelectState = True Then

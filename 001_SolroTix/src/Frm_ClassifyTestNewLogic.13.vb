@@ -7,8 +7,9 @@ Partial Public Class Frm_ClassifyTestNewLogic
     Inherits System.Windows.Forms.Form
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim afrmTip As New Frm_TipOftheDay()
-        afrmTip.ShowDialog()
+        Using afrmTip As New Frm_TipOftheDay()
+            afrmTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_LstSelFldSelAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged

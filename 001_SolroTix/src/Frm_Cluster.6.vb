@@ -279,8 +279,9 @@ Partial Public Class Frm_Cluster
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objtip As New Frm_TipOftheDay()
-        objtip.ShowDialog()
+        Using objtip As New Frm_TipOftheDay()
+            objtip.ShowDialog()
+        End Using
     End Sub
     Private Sub Rb_Summary_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Rb_Summary.CheckedChanged
 

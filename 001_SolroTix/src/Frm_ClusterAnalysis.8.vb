@@ -46,8 +46,9 @@ Partial Public Class Frm_ClusterAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim aFrm_TipOfTheDay As New Frm_TipOftheDay
-        aFrm_TipOfTheDay.ShowDialog()
+        Using aFrm_TipOfTheDay As New Frm_TipOftheDay
+            aFrm_TipOfTheDay.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

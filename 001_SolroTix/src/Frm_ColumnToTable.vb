@@ -344,7 +344,8 @@ Public Class Frm_ColumnToTable
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrm As New Frm_TipOftheDay
-        objfrm.ShowDialog()
+        Using objfrm As New Frm_TipOftheDay
+            objfrm.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -19,8 +19,9 @@ Partial Public Class Frm_ColumnarDetails
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTipDialog As New Frm_TipOftheDay
-        objTipDialog.ShowDialog()
+        Using objTipDialog As New Frm_TipOftheDay
+            objTipDialog.ShowDialog()
+        End Using
     End Sub
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click
         Try

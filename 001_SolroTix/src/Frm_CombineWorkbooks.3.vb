@@ -13,8 +13,9 @@ Partial Public Class Frm_CombineWorkbooks
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objForm As New Frm_TipOftheDay
-        objForm.ShowDialog()
+        Using objForm As New Frm_TipOftheDay
+            objForm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click

@@ -56,7 +56,8 @@ Partial Public Class Frm_CompareColumns
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' Modal, so the tips window blocks this dialog until it is closed.
-        Dim TipClass As New Frm_TipOftheDay
-        TipClass.ShowDialog()
+        Using TipClass As New Frm_TipOftheDay
+            TipClass.ShowDialog()
+        End Using
     End Sub
 End Class

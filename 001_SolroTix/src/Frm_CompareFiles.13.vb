@@ -289,9 +289,10 @@ Partial Public Class Frm_CompareFiles
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Ttip As New Frm_TipOftheDay
+        Using Ttip As New Frm_TipOftheDay
 
-        Ttip.ShowDialog()
+            Ttip.ShowDialog()
+        End Using
     End Sub
 
 End Class

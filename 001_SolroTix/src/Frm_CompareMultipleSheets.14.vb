@@ -172,8 +172,9 @@ Partial Public Class Frm_CompareMultipleSheets
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim tip As New Frm_TipOftheDay
-        tip.ShowDialog()
+        Using tip As New Frm_TipOftheDay
+            tip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub releaseObject1(ByVal obj As Object)

@@ -16,9 +16,10 @@ Partial Public Class Frm_CompareNColumn
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim Frm_Obj As New Frm_TipOftheDay
-        ' Modal, so this form waits until the tip dialog closes.
-        Frm_Obj.ShowDialog()
+        Using Frm_Obj As New Frm_TipOftheDay
+            ' Modal, so this form waits until the tip dialog closes.
+            Frm_Obj.ShowDialog()
+        End Using
 
     End Sub
 

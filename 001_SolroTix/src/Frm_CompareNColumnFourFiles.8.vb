@@ -498,8 +498,9 @@ Partial Public Class Frm_CompareNColumnFourFiles
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tip As New Frm_TipOftheDay
-        tip.ShowDialog()
+        Using tip As New Frm_TipOftheDay
+            tip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_ExcelSheet_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_ExcelSheet.CheckedChanged

@@ -439,8 +439,9 @@ Partial Public Class Frm_CompareNColumnMultiple
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frmTip As New Frm_TipOftheDay
-        frmTip.ShowDialog()
+        Using frmTip As New Frm_TipOftheDay
+            frmTip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

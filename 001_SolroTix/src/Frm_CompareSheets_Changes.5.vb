@@ -105,8 +105,9 @@ Partial Public Class Frm_CompareSheets_Changes
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm_TipOftheDay = New Frm_TipOftheDay()
-        Frm_TipOftheDay.ShowDialog()
+        Using Frm_TipOftheDay = New Frm_TipOftheDay()
+            Frm_TipOftheDay.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

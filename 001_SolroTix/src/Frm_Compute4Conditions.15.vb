@@ -95,8 +95,9 @@ NextCells:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FM As New Frm_TipOftheDay
-        FM.ShowDialog()
+        Using FM As New Frm_TipOftheDay
+            FM.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

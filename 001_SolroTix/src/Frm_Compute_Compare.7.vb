@@ -85,8 +85,9 @@ Partial Public Class Frm_Compute_Compare
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim m_Frm As New Frm_TipOftheDay
-        m_Frm.ShowDialog()
+        Using m_Frm As New Frm_TipOftheDay
+            m_Frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_LstSelFldSelAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged

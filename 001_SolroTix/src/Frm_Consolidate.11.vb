@@ -256,8 +256,9 @@ one:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm8 As New Frm_TipOftheDay
-        frm8.ShowDialog()
+        Using frm8 As New Frm_TipOftheDay
+            frm8.ShowDialog()
+        End Using
 
     End Sub
 

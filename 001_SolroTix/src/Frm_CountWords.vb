@@ -264,8 +264,9 @@ Public Class Frm_CountWords
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm As New Frm_TipOftheDay
-        Frm.ShowDialog()
+        Using Frm As New Frm_TipOftheDay
+            Frm.ShowDialog()
+        End Using
 
     End Sub
 End Class

@@ -311,8 +311,9 @@ Partial Public Class Frm_Data_Aggregation1
 #End Region
 #Region "Click On Quick Tip Of The Day Image button"
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objTipOft As New Frm_TipOftheDay
-        objTipOft.ShowDialog()
+        Using objTipOft As New Frm_TipOftheDay
+            objTipOft.ShowDialog()
+        End Using
     End Sub
 #End Region
 

@@ -287,8 +287,9 @@ Partial Public Class Frm_Data_PatternAnalysis1
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm As New Frm_TipOftheDay
-        Frm.ShowDialog()
+        Using Frm As New Frm_TipOftheDay
+            Frm.ShowDialog()
+        End Using
     End Sub
 
 End Class

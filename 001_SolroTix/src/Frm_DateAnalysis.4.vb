@@ -266,8 +266,9 @@ Partial Public Class Frm_DateAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim fqt As New Frm_TipOftheDay
-        fqt.ShowDialog()
+        Using fqt As New Frm_TipOftheDay
+            fqt.ShowDialog()
+        End Using
     End Sub
 
 

@@ -167,8 +167,9 @@ Partial Public Class Frm_DayofWeek_Analysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim lobjfrm_DataSampling As New Frm_TipOftheDay
-        lobjfrm_DataSampling.ShowDialog()
+        Using lobjfrm_DataSampling As New Frm_TipOftheDay
+            lobjfrm_DataSampling.ShowDialog()
+        End Using
 
     End Sub
 

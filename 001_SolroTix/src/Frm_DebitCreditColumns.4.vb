@@ -267,8 +267,9 @@ Partial Public Class Frm_DebitCreditColumns
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipOfOddayFrm As New Frm_TipOftheDay
-        TipOfOddayFrm.ShowDialog()
+        Using TipOfOddayFrm As New Frm_TipOftheDay
+            TipOfOddayFrm.ShowDialog()
+        End Using
     End Sub
 
 

@@ -101,7 +101,8 @@ Public Class Frm_DeleteHiddenRowCols
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim _frmTipOftheDay As Frm_TipOftheDay = New Frm_TipOftheDay
-        _frmTipOftheDay.ShowDialog()
+        Using _frmTipOftheDay As Frm_TipOftheDay = New Frm_TipOftheDay
+            _frmTipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -160,8 +160,9 @@ Public Class Frm_DynamicFilter
 #End Region
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm_tip As New Frm_TipOftheDay
-        frm_tip.ShowDialog()
+        Using frm_tip As New Frm_TipOftheDay
+            frm_tip.ShowDialog()
+        End Using
     End Sub
 
 

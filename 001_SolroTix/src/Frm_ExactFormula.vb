@@ -239,8 +239,9 @@ Public Class Frm_ExactFormula
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frmTipOftheDay As New Frm_TipOftheDay
-        frmTipOftheDay.ShowDialog()
+        Using frmTipOftheDay As New Frm_TipOftheDay
+            frmTipOftheDay.ShowDialog()
+        End Using
     End Sub
 
 

@@ -51,8 +51,9 @@ Partial Public Class Frm_ExtractColumns
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm_Tip As New Frm_TipOftheDay
-        frm_Tip.ShowDialog()
+        Using frm_Tip As New Frm_TipOftheDay
+            frm_Tip.ShowDialog()
+        End Using
 
     End Sub
 End Class

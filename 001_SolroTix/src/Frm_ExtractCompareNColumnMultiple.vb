@@ -299,7 +299,8 @@ Public Class Frm_ExtractCompareNColumnMultiple
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim f As New Frm_TipOftheDay
-        f.ShowDialog()
+        Using f As New Frm_TipOftheDay
+            f.ShowDialog()
+        End Using
     End Sub
 End Class

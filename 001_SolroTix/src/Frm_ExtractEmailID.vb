@@ -727,8 +727,9 @@ Public Class Frm_ExtractEmailID
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         'Here Quick Tip show on click of Quick Tip button.
-        Dim QuickTipForm As New Frm_TipOftheDay
-        QuickTipForm.ShowDialog()
+        Using QuickTipForm As New Frm_TipOftheDay
+            QuickTipForm.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Uses Click, so only user clicks change the extract list. The display list uses

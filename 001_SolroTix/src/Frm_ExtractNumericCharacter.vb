@@ -315,8 +315,9 @@ Public Class Frm_ExtractNumericCharacter
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipForm As New Frm_TipOftheDay
-        TipForm.ShowDialog()
+        Using TipForm As New Frm_TipOftheDay
+            TipForm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

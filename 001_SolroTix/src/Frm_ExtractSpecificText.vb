@@ -465,8 +465,9 @@ Public Class Frm_ExtractSpecificText
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim f As New Frm_TipOftheDay
-        f.ShowDialog()
+        Using f As New Frm_TipOftheDay
+            f.ShowDialog()
+        End Using
 
     End Sub
 End Class

@@ -780,7 +780,8 @@ Public Class Frm_ExtractWorksheets
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' Shown modally, so this dialog waits until the tip form is closed.
-        Dim Help_Frm As New Frm_TipOftheDay()
-        Help_Frm.ShowDialog()
+        Using Help_Frm As New Frm_TipOftheDay()
+            Help_Frm.ShowDialog()
+        End Using
     End Sub
 End Class

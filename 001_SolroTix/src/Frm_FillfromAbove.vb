@@ -406,8 +406,9 @@ Public Class Frm_FillfromAbove
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm_t = New Frm_TipOftheDay()
-        frm_t.ShowDialog()
+        Using frm_t = New Frm_TipOftheDay()
+            frm_t.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

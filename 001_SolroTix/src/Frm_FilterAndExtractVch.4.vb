@@ -28,8 +28,9 @@ Partial Public Class Frm_FilterAndExtractVch
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim _TipofDay As New Frm_TipOftheDay
-        _TipofDay.ShowDialog()
+        Using _TipofDay As New Frm_TipOftheDay
+            _TipofDay.ShowDialog()
+        End Using
     End Sub
     Private Sub Btn_DateAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_DateAdd.Click
         Try

@@ -352,7 +352,8 @@ Public Class Frm_FindAllValues
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -348,7 +348,8 @@ Public Class Frm_FindErrorCells
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmDataApplication As Frm_TipOftheDay = New Frm_TipOftheDay()
-        objfrmDataApplication.ShowDialog()
+        Using objfrmDataApplication As Frm_TipOftheDay = New Frm_TipOftheDay()
+            objfrmDataApplication.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -218,8 +218,9 @@ Public Class Frm_FindInMultipleSheets
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim OBJFRM As New Frm_TipOftheDay
-        OBJFRM.ShowDialog()
+        Using OBJFRM As New Frm_TipOftheDay
+            OBJFRM.ShowDialog()
+        End Using
     End Sub
 
     Private Sub dgv_Find_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgv_Find.CellClick

@@ -1279,7 +1279,8 @@ Public Class Frm_FixDates
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objQT As Frm_TipOftheDay = New Frm_TipOftheDay()
-        objQT.ShowDialog()
+        Using objQT As Frm_TipOftheDay = New Frm_TipOftheDay()
+            objQT.ShowDialog()
+        End Using
     End Sub
 End Class

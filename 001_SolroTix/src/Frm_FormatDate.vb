@@ -118,7 +118,8 @@ Public Class Frm_FormatDate
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ToD As New Frm_TipOftheDay
-        ToD.ShowDialog()
+        Using ToD As New Frm_TipOftheDay
+            ToD.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -673,7 +673,8 @@ Public Class Frm_FormatTextFile
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipForm As New Frm_TipOftheDay()
-        TipForm.ShowDialog()
+        Using TipForm As New Frm_TipOftheDay()
+            TipForm.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -715,8 +715,9 @@ RestoreAlerts:
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frmQuickTip As New Frm_TipOftheDay
-        frmQuickTip.ShowDialog()
+        Using frmQuickTip As New Frm_TipOftheDay
+            frmQuickTip.ShowDialog()
+        End Using
     End Sub
 
 

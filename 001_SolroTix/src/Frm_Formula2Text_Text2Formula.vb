@@ -265,7 +265,8 @@ Public Class Frm_Formula2Text_Text2Formula
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm_TpList As New Frm_TipOftheDay
-        Frm_TpList.ShowDialog()
+        Using Frm_TpList As New Frm_TipOftheDay
+            Frm_TpList.ShowDialog()
+        End Using
     End Sub
 End Class

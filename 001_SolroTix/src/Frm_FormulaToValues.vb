@@ -78,7 +78,8 @@ Public Class Frm_FormulaToValues
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm_QuickTip = New Frm_TipOftheDay
-        frm_QuickTip.ShowDialog()
+        Using frm_QuickTip = New Frm_TipOftheDay
+            frm_QuickTip.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -368,8 +368,9 @@ Partial Public Class Frm_Fuzzy_Near
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTip As New Frm_TipOftheDay
-        objTip.ShowDialog()
+        Using objTip As New Frm_TipOftheDay
+            objTip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

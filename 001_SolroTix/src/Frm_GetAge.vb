@@ -472,8 +472,9 @@ Public Class Frm_GetAge
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objForm_Tip As New Frm_TipOftheDay
-        objForm_Tip.ShowDialog()
+        Using objForm_Tip As New Frm_TipOftheDay
+            objForm_Tip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Create_a_Procedure_if_does_not_exists()

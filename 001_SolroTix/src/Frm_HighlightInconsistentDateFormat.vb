@@ -471,8 +471,9 @@ Public Class Frm_HighlightInconsistentDateFormat
         End Try
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Obj As New Frm_TipOftheDay
-        Obj.ShowDialog()
+        Using Obj As New Frm_TipOftheDay
+            Obj.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Runs the same checks as OK over every workbook in eLambda_WorkbookNames. Each listed sheet

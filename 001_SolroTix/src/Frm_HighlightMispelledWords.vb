@@ -481,8 +481,9 @@ Public Class Frm_HighlightMispelledWords
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim obj As New Frm_TipOftheDay
-        obj.ShowDialog()
+        Using obj As New Frm_TipOftheDay
+            obj.ShowDialog()
+        End Using
     End Sub
 
 End Class

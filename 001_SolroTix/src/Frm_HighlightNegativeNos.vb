@@ -338,8 +338,9 @@ Public Class Frm_HighlightNegativeNos
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmQuickTip As New Frm_TipOftheDay
-        objfrmQuickTip.ShowDialog()
+        Using objfrmQuickTip As New Frm_TipOftheDay
+            objfrmQuickTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub eLambda_HighlightsNegativeNos_Function()

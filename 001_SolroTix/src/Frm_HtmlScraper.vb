@@ -399,8 +399,9 @@ Public Class Frm_HtmlScraper
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim SoftCAAT_Tip As New Frm_TipOftheDay
-        SoftCAAT_Tip.ShowDialog()
+        Using SoftCAAT_Tip As New Frm_TipOftheDay
+            SoftCAAT_Tip.ShowDialog()
+        End Using
 
     End Sub
 End Class

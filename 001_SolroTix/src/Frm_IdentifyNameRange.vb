@@ -117,7 +117,8 @@ Public Class Frm_IdentifyNameRange
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmQuick As New Frm_TipOftheDay
-        objfrmQuick.ShowDialog()
+        Using objfrmQuick As New Frm_TipOftheDay
+            objfrmQuick.ShowDialog()
+        End Using
     End Sub
 End Class

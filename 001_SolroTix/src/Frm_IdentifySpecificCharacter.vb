@@ -158,8 +158,9 @@ Public Class Frm_IdentifySpecificCharacter
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Obj_Frm As New Frm_TipOftheDay
-        Obj_Frm.ShowDialog()
+        Using Obj_Frm As New Frm_TipOftheDay
+            Obj_Frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Remove_TrailingSpaces()

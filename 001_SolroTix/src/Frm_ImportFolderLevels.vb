@@ -544,8 +544,9 @@ Public Class Frm_ImportFolderLevels
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tipForm As New Frm_TipOftheDay
-        tipForm.ShowDialog()
+        Using tipForm As New Frm_TipOftheDay
+            tipForm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -32,8 +32,9 @@ Partial Public Class Frm_JoinAndCompute2Files
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frmTipOfDay As New Frm_TipOftheDay
-        frmTipOfDay.ShowDialog()
+        Using frmTipOfDay As New Frm_TipOftheDay
+            frmTipOfDay.ShowDialog()
+        End Using
     End Sub
 
     Private Sub btnRemove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRemove.Click

@@ -327,8 +327,9 @@ Public Class Frm_LicenseInfo
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objFrmTOTD As New Frm_TipOftheDay
-        objFrmTOTD.ShowDialog()
+        Using objFrmTOTD As New Frm_TipOftheDay
+            objFrmTOTD.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click

@@ -9,9 +9,10 @@ Partial Public Class Frm_ListToDelete
     Inherits Form
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        ' ShowDialog blocks this handler and input to the list screen until the tip window closes.
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            ' ShowDialog blocks this handler and input to the list screen until the tip window closes.
+            frm.ShowDialog()
+        End Using
     End Sub
 
 End Class

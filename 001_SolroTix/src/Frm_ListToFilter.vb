@@ -380,8 +380,9 @@ Public Class Frm_ListToFilter
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm As New Frm_TipOftheDay
-        Frm.ShowDialog()
+        Using Frm As New Frm_TipOftheDay
+            Frm.ShowDialog()
+        End Using
     End Sub
 
 

@@ -24,9 +24,10 @@ Partial Public Class Frm_ListToFind
 
 #Region "Tip of the day"
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        ' Modal, so the search dialog waits until the tip window closes.
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            ' Modal, so the search dialog waits until the tip window closes.
+            frm.ShowDialog()
+        End Using
     End Sub
 #End Region
 End Class

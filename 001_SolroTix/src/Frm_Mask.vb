@@ -447,8 +447,9 @@ Public Class Frm_Mask
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim ffm As New Frm_TipOftheDay
-        ffm.ShowDialog()
+        Using ffm As New Frm_TipOftheDay
+            ffm.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Batch version of the OK path. For each listed workbook, and each listed sheet found in it,

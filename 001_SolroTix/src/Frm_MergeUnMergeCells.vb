@@ -832,8 +832,9 @@ nextField:
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tipofday As New Frm_TipOftheDay
-        tipofday.ShowDialog()
+        Using tipofday As New Frm_TipOftheDay
+            tipofday.ShowDialog()
+        End Using
     End Sub
 #End Region
 

@@ -15,9 +15,10 @@ Partial Public Class Frm_MergeWorksheets
 
 #Region " Quick Tip "
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim myQuickTip As New Frm_TipOftheDay 'Tip of the day form
-        ' Modal, so this dialog waits until the tip window closes.
-        myQuickTip.ShowDialog()
+        Using myQuickTip As New Frm_TipOftheDay 'Tip of the day form
+            ' Modal, so this dialog waits until the tip window closes.
+            myQuickTip.ShowDialog()
+        End Using
     End Sub
 #End Region
 

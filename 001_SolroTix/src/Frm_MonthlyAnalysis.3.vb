@@ -165,8 +165,9 @@ Partial Public Class Frm_MonthlyAnalysis
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim FrmTip As New Frm_TipOftheDay
-        FrmTip.ShowDialog()
+        Using FrmTip As New Frm_TipOftheDay
+            FrmTip.ShowDialog()
+        End Using
 
     End Sub
 End Class

@@ -137,7 +137,8 @@ Public Class Frm_NavSmallestHighest
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm = New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm = New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 End Class

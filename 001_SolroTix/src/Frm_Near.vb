@@ -868,7 +868,8 @@ CheckDuplicates:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim quickTip As New Frm_TipOftheDay()
-        quickTip.ShowDialog()
+        Using quickTip As New Frm_TipOftheDay()
+            quickTip.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -36,8 +36,9 @@ Partial Public Class Frm_NewDate
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' The tips dialog is modal and blocks this form until it is closed.
-        Dim objTips As New Frm_TipOftheDay
-        objTips.ShowDialog()
+        Using objTips As New Frm_TipOftheDay
+            objTips.ShowDialog()
+        End Using
     End Sub
 
 #Region "Assign Parameters SQL"

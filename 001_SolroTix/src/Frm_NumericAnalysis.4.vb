@@ -379,8 +379,9 @@ Partial Public Class Frm_NumericAnalysis
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
 
-        Dim Frm As New Frm_TipOftheDay
-        Frm.ShowDialog()
+        Using Frm As New Frm_TipOftheDay
+            Frm.ShowDialog()
+        End Using
 
     End Sub
 

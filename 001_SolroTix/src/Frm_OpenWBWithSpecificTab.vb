@@ -204,8 +204,9 @@ Public Class Frm_OpenWBWithSpecificTab
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjFrmTOP As New Frm_TipOftheDay
-        ObjFrmTOP.ShowDialog()
+        Using ObjFrmTOP As New Frm_TipOftheDay
+            ObjFrmTOP.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

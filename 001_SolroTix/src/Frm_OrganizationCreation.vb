@@ -124,8 +124,9 @@ Public Class Frm_OrganizationCreation
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrm As New Frm_TipOftheDay
-        objfrm.ShowDialog()
+        Using objfrm As New Frm_TipOftheDay
+            objfrm.ShowDialog()
+        End Using
     End Sub
 
     ' The add-in's database carries no password (every other connection to Prisarex.mdb opens it

@@ -40,8 +40,9 @@ Partial Public Class Frm_PANValidation
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         ' Modal, so input returns here only after the tip window closes.
-        Dim TipOfDay As Frm_TipOftheDay = New Frm_TipOftheDay()
-        TipOfDay.ShowDialog()
+        Using TipOfDay As Frm_TipOftheDay = New Frm_TipOftheDay()
+            TipOfDay.ShowDialog()
+        End Using
     End Sub
     ''' <summary>Validates the column of the chosen type row by row into a status column after the data (PAN: with its 4th
     ''' character and assessee type; TAN: with its city/state letters and deductor letter; GSTIN: as Validate GSTIN does;

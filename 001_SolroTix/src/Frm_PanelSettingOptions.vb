@@ -952,7 +952,8 @@ Public Class Frm_PanelSettingOptions
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim TipOfTheDay As New Frm_TipOftheDay()
-        TipOfTheDay.ShowDialog()
+        Using TipOfTheDay As New Frm_TipOftheDay()
+            TipOfTheDay.ShowDialog()
+        End Using
     End Sub
 End Class

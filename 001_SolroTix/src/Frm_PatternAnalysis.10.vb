@@ -146,8 +146,9 @@ Partial Public Class Frm_PatternAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim printFrm As New Frm_TipOftheDay
-        printFrm.ShowDialog()
+        Using printFrm As New Frm_TipOftheDay
+            printFrm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_AddFldsSelectAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_AddFldsSelectAll.CheckedChanged

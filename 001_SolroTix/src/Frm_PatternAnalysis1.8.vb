@@ -37,8 +37,9 @@ Partial Public Class Frm_PatternAnalysis1
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_AddFldsSelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_AddFldsSelectAll.CheckedChanged

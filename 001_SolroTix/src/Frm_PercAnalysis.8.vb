@@ -54,8 +54,9 @@ Partial Public Class Frm_PercAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim ShowTip As New Frm_TipOftheDay
-        ShowTip.ShowDialog()
+        Using ShowTip As New Frm_TipOftheDay
+            ShowTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_AddFldsSelectAll_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles Chk_AddFldsSelectAll.CheckedChanged

@@ -108,9 +108,10 @@ Public Class Frm_ProtectUnProtectWorksheets
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmQuickTips As New Frm_TipOftheDay
+        Using FrmQuickTips As New Frm_TipOftheDay
 
-        FrmQuickTips.ShowDialog()
+            FrmQuickTips.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_SelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_SelectAll.CheckedChanged

@@ -150,8 +150,9 @@ Partial Public Class Frm_QuarterlyAnalysis
 
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmApp As New Frm_TipOftheDay
-        FrmApp.ShowDialog()
+        Using FrmApp As New Frm_TipOftheDay
+            FrmApp.ShowDialog()
+        End Using
     End Sub
 
 

@@ -324,8 +324,9 @@ Public Class Frm_RemoveAllFromXCharacters
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmqt As New Frm_TipOftheDay
-        objfrmqt.ShowDialog()
+        Using objfrmqt As New Frm_TipOftheDay
+            objfrmqt.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

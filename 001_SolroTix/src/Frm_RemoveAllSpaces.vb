@@ -292,8 +292,9 @@ Public Class Frm_RemoveAllSpaces
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmTip As New Frm_TipOftheDay
-        FrmTip.ShowDialog()
+        Using FrmTip As New Frm_TipOftheDay
+            FrmTip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -279,7 +279,8 @@ Public Class Frm_RemoveEmptyColumn
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tiptext As New Frm_TipOftheDay
-        tiptext.ShowDialog()
+        Using tiptext As New Frm_TipOftheDay
+            tiptext.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -284,7 +284,8 @@ Public Class Frm_RemoveEmptyRows
         End Try
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ftp As New Frm_TipOftheDay
-        ftp.ShowDialog()
+        Using ftp As New Frm_TipOftheDay
+            ftp.ShowDialog()
+        End Using
     End Sub
 End Class

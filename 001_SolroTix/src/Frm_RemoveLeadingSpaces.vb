@@ -392,8 +392,9 @@ Public Class Frm_RemoveLeadingSpaces
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim qTip As New Frm_TipOftheDay
-        qTip.ShowDialog()
+        Using qTip As New Frm_TipOftheDay
+            qTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_ExistingColumn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_ExistingColumn.CheckedChanged

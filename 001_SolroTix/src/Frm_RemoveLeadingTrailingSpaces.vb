@@ -291,8 +291,9 @@ Public Class Frm_RemoveLeadingTrailingSpaces
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objFrmTipOftheDay As New Frm_TipOftheDay()
-        objFrmTipOftheDay.ShowDialog()
+        Using objFrmTipOftheDay As New Frm_TipOftheDay()
+            objFrmTipOftheDay.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

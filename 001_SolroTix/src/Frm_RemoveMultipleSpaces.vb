@@ -314,8 +314,9 @@ Public Class Frm_RemoveMultipleSpaces
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Tip As New Frm_TipOftheDay()
-        Tip.ShowDialog()
+        Using Tip As New Frm_TipOftheDay()
+            Tip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -290,8 +290,9 @@ Public Class Frm_RemoveNonAlphabeticCharacter
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim ssss As New Frm_TipOftheDay
-        ssss.ShowDialog()
+        Using ssss As New Frm_TipOftheDay
+            ssss.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_ExistingColumn_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_ExistingColumn.CheckedChanged

@@ -330,8 +330,9 @@ Public Class Frm_RemoveNonNumericCharacters
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim F As New Frm_TipOftheDay
-        F.ShowDialog()
+        Using F As New Frm_TipOftheDay
+            F.ShowDialog()
+        End Using
     End Sub
 
 

@@ -128,8 +128,9 @@ Public Class Frm_RemovePhantomLink
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjTip As New Frm_TipOftheDay
-        ObjTip.ShowDialog()
+        Using ObjTip As New Frm_TipOftheDay
+            ObjTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Delete_PhantomLink()

@@ -290,8 +290,9 @@ Public Class Frm_RemoveTrailingSpaces
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tipoftheday As New Frm_TipOftheDay
-        tipoftheday.ShowDialog()
+        Using tipoftheday As New Frm_TipOftheDay
+            tipoftheday.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_ExistingColumn_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_ExistingColumn.CheckedChanged

@@ -397,8 +397,9 @@ Public Class Frm_Remove_EndingXCharacters
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmTipOftheDay As New Frm_TipOftheDay
-        FrmTipOftheDay.ShowDialog()
+        Using FrmTipOftheDay As New Frm_TipOftheDay
+            FrmTipOftheDay.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Txt_CharToDelete_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_CharToDelete.KeyPress

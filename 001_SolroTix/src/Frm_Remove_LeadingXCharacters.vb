@@ -342,8 +342,9 @@ Public Class Frm_Remove_LeadingXCharacters
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim obj As New Frm_TipOftheDay
-        obj.ShowDialog()
+        Using obj As New Frm_TipOftheDay
+            obj.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Txt_CharToDelete_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Txt_CharToDelete.KeyPress

@@ -804,7 +804,8 @@ Public Class Frm_RenameColumns
 
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim quicktip As New Frm_TipOftheDay()
-        quicktip.ShowDialog()
+        Using quicktip As New Frm_TipOftheDay()
+            quicktip.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -425,7 +425,8 @@ Public Class Frm_ReplaceValue
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim QT As New Frm_TipOftheDay
-        QT.ShowDialog()
+        Using QT As New Frm_TipOftheDay
+            QT.ShowDialog()
+        End Using
     End Sub
 End Class

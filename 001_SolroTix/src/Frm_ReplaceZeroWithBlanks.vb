@@ -141,8 +141,9 @@ Public Class Frm_ReplaceZeroWithBlanks
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmTip As New Frm_TipOftheDay()
-        FrmTip.ShowDialog()
+        Using FrmTip As New Frm_TipOftheDay()
+            FrmTip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

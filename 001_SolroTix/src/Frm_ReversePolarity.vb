@@ -273,8 +273,9 @@ Public Class Frm_ReversePolarity
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim TOTD As New Frm_TipOftheDay
-        TOTD.ShowDialog()
+        Using TOTD As New Frm_TipOftheDay
+            TOTD.ShowDialog()
+        End Using
     End Sub
 
 End Class

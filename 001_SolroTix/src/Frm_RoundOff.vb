@@ -549,8 +549,9 @@ Public Class Frm_RoundOff
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tip As New Frm_TipOftheDay
-        tip.ShowDialog()
+        Using tip As New Frm_TipOftheDay
+            tip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -294,8 +294,9 @@ Public Class Frm_SampleFunction
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipOftheDay As New Frm_TipOftheDay
-        TipOftheDay.ShowDialog()
+        Using TipOftheDay As New Frm_TipOftheDay
+            TipOftheDay.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Btn_Help_Click(sender As Object, e As EventArgs) Handles Btn_Help.Click

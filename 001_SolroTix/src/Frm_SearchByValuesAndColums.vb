@@ -755,7 +755,8 @@ Public Class Frm_SearchByValuesAndColums
         End Try
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim QuickTipVal As Frm_TipOftheDay = New Frm_TipOftheDay
-        QuickTipVal.ShowDialog()
+        Using QuickTipVal As Frm_TipOftheDay = New Frm_TipOftheDay
+            QuickTipVal.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -819,7 +819,8 @@ Public Class Frm_SeggregateRowsFontStyle
         End Try
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm As New Frm_TipOftheDay
-        Frm.ShowDialog()
+        Using Frm As New Frm_TipOftheDay
+            Frm.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -54,7 +54,8 @@ Public Class Frm_SelectCustomNames
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTipoftheDay As New Frm_TipOftheDay
-        objTipoftheDay.ShowDialog()
+        Using objTipoftheDay As New Frm_TipOftheDay
+            objTipoftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

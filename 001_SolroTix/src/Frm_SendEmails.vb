@@ -377,8 +377,9 @@ last:
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_AddCC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_AddCC.CheckedChanged

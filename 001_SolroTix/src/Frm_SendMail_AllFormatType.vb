@@ -289,8 +289,9 @@ Public Class Frm_SendMail_AllFormatType
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Frm_obj As New Frm_TipOftheDay
-        Frm_obj.ShowDialog()
+        Using Frm_obj As New Frm_TipOftheDay
+            Frm_obj.ShowDialog()
+        End Using
     End Sub
 
 

@@ -415,8 +415,9 @@ Public Class Frm_SendMultipleMails
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
 
-        Dim FrmTipOftheDay As New Frm_TipOftheDay
-        FrmTipOftheDay.ShowDialog()
+        Using FrmTipOftheDay As New Frm_TipOftheDay
+            FrmTipOftheDay.ShowDialog()
+        End Using
 
     End Sub
 

@@ -388,8 +388,9 @@ EndMails:
 #Region "Quick Tip : Form - QuickTip"
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim quickTipForm As New Frm_TipOftheDay
-        quickTipForm.ShowDialog()
+        Using quickTipForm As New Frm_TipOftheDay
+            quickTipForm.ShowDialog()
+        End Using
     End Sub
 
 #End Region

@@ -115,8 +115,9 @@ Public Class Frm_SentenceCase
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim dlg As Frm_TipOftheDay = New Frm_TipOftheDay()
-        dlg.ShowDialog()
+        Using dlg As Frm_TipOftheDay = New Frm_TipOftheDay()
+            dlg.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_SelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_SelectAll.CheckedChanged

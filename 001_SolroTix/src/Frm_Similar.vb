@@ -689,8 +689,9 @@ Public Class Frm_Similar
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objBITip_Frm As Frm_TipOftheDay = New Frm_TipOftheDay()
-        objBITip_Frm.ShowDialog()
+        Using objBITip_Frm As Frm_TipOftheDay = New Frm_TipOftheDay()
+            objBITip_Frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

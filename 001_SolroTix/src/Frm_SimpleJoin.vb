@@ -523,8 +523,9 @@ Public Class Frm_SimpleJoin
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim frm = New Frm_TipOftheDay()
-        frm.ShowDialog()
+        Using frm = New Frm_TipOftheDay()
+            frm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub cboJoinSecFiles_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboJoinSecFiles.SelectedIndexChanged

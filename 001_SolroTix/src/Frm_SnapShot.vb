@@ -490,8 +490,9 @@ Public Class Frm_SnapShot
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjAddNewValuesDLL As New Frm_TipOftheDay
-        ObjAddNewValuesDLL.ShowDialog()
+        Using ObjAddNewValuesDLL As New Frm_TipOftheDay
+            ObjAddNewValuesDLL.ShowDialog()
+        End Using
 
     End Sub
 End Class

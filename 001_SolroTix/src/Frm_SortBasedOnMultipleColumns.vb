@@ -174,8 +174,9 @@ Public Class Frm_SortBasedOnMultipleColumns
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim obj_TipoftheDay As New Frm_TipOftheDay
-        obj_TipoftheDay.ShowDialog()
+        Using obj_TipoftheDay As New Frm_TipOftheDay
+            obj_TipoftheDay.ShowDialog()
+        End Using
 
     End Sub
 End Class

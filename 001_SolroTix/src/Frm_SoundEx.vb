@@ -251,8 +251,9 @@ Public Class Frm_SoundEx
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objTipoftheday As New Frm_TipOftheDay
-        objTipoftheday.ShowDialog()
+        Using objTipoftheday As New Frm_TipOftheDay
+            objTipoftheday.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

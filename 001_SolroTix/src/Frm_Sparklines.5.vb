@@ -159,8 +159,9 @@ Partial Public Class Frm_Sparklines
 #End Region
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tipForm As New Frm_TipOftheDay
-        tipForm.ShowDialog()
+        Using tipForm As New Frm_TipOftheDay
+            tipForm.ShowDialog()
+        End Using
     End Sub
     Private Sub txt_selectRange_Click(sender As Object, e As EventArgs) Handles txt_selectRange.Click
         Globals.ThisAddIn.Application.DisplayAlerts = True

@@ -260,8 +260,9 @@ Public Class Frm_SpecialFilter
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Abt_Form As New Frm_TipOftheDay
-        Abt_Form.ShowDialog()
+        Using Abt_Form As New Frm_TipOftheDay
+            Abt_Form.ShowDialog()
+        End Using
     End Sub
 
 

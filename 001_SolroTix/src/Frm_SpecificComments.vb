@@ -338,7 +338,8 @@ Public Class Frm_SpecificComments
     '===============================================For QuickTip Button click =====================================================
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' Shown modally, so this dialog waits until the tip window closes.
-        Dim objQuickTip As New Frm_TipOftheDay
-        objQuickTip.ShowDialog()
+        Using objQuickTip As New Frm_TipOftheDay
+            objQuickTip.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -747,7 +747,8 @@ Public Class Frm_SpecificRowsToColumns
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim TipoftheDay As New Frm_TipOftheDay
-        TipoftheDay.ShowDialog()
+        Using TipoftheDay As New Frm_TipOftheDay
+            TipoftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -345,8 +345,9 @@ Partial Public Class Frm_SplitBasedOnDelimiter
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrm As New Frm_TipOftheDay
-        objfrm.ShowDialog()
+        Using objfrm As New Frm_TipOftheDay
+            objfrm.ShowDialog()
+        End Using
     End Sub
 
 End Class

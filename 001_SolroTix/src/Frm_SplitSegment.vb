@@ -372,8 +372,9 @@ Public Class Frm_SplitSegment
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Showtip As New Frm_TipOftheDay()
-        Showtip.ShowDialog()
+        Using Showtip As New Frm_TipOftheDay()
+            Showtip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub eLambda_SplitSheetBySegment_Function()

@@ -1070,8 +1070,9 @@ SaveWorkbook:
         End With
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim f8 As New Frm_TipOftheDay()
-        f8.ShowDialog()
+        Using f8 As New Frm_TipOftheDay()
+            f8.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -669,8 +669,9 @@ Public Class Frm_SplitSheet_ByDateTime
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ash As New Frm_TipOftheDay
-        ash.ShowDialog()
+        Using ash As New Frm_TipOftheDay
+            ash.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

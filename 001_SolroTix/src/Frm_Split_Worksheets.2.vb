@@ -48,8 +48,9 @@ Partial Public Class Frm_Split_Worksheets
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
         ' ShowDialog is modal, so this form stays blocked until the tips window is closed.
-        Dim fd As Frm_TipOftheDay = New Frm_TipOftheDay
-        fd.ShowDialog()
+        Using fd As Frm_TipOftheDay = New Frm_TipOftheDay
+            fd.ShowDialog()
+        End Using
 
     End Sub
 

@@ -34,8 +34,9 @@ Partial Public Class Frm_StrataAnalysis
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim frmQuickLearning As Frm_TipOftheDay = New Frm_TipOftheDay
-        frmQuickLearning.ShowDialog()
+        Using frmQuickLearning As Frm_TipOftheDay = New Frm_TipOftheDay
+            frmQuickLearning.ShowDialog()
+        End Using
 
     End Sub
 

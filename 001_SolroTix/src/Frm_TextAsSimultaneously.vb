@@ -255,7 +255,8 @@ Public Class Frm_TextAsSimultaneously
     ''' Opens the tip form modally, so this form waits until the tip form is closed.
     ''' </summary>
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim dlg As New Frm_TipOftheDay
-        dlg.ShowDialog()
+        Using dlg As New Frm_TipOftheDay
+            dlg.ShowDialog()
+        End Using
     End Sub
 End Class

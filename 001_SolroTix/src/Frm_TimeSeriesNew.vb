@@ -863,7 +863,8 @@ Public Class Frm_TimeSeriesNew
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frmTip As New Frm_TipOftheDay
-        frmTip.ShowDialog()
+        Using frmTip As New Frm_TipOftheDay
+            frmTip.ShowDialog()
+        End Using
     End Sub
 End Class

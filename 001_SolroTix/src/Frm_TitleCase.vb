@@ -138,8 +138,9 @@ Public Class Frm_TitleCase
 
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTips As New Frm_TipOftheDay
-        objTips.ShowDialog()
+        Using objTips As New Frm_TipOftheDay
+            objTips.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_SelectAll_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_SelectAll.CheckedChanged

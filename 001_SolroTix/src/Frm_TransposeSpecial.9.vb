@@ -217,8 +217,9 @@ Partial Public Class Frm_TransposeSpecial
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Obj As New Frm_TipOftheDay
-        Obj.ShowDialog()
+        Using Obj As New Frm_TipOftheDay
+            Obj.ShowDialog()
+        End Using
         Exit Sub
     End Sub
 

@@ -691,8 +691,9 @@ Public Class Frm_TrimAndClean
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim objfrmtip As New Frm_TipOftheDay
-        objfrmtip.ShowDialog()
+        Using objfrmtip As New Frm_TipOftheDay
+            objfrmtip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_NewColumn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_NewColumn.CheckedChanged

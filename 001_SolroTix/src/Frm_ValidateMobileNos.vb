@@ -280,7 +280,8 @@ Public Class Frm_ValidateMobileNos
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Quick As New Frm_TipOftheDay
-        Quick.ShowDialog()
+        Using Quick As New Frm_TipOftheDay
+            Quick.ShowDialog()
+        End Using
     End Sub
 End Class

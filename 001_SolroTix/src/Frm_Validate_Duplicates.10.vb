@@ -44,8 +44,9 @@ Partial Public Class Frm_Validate_Duplicates
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim tipForm As New Frm_TipOftheDay
-        tipForm.ShowDialog()
+        Using tipForm As New Frm_TipOftheDay
+            tipForm.ShowDialog()
+        End Using
     End Sub
 
 #Region "eLambda Validate Duplicates Subs..."

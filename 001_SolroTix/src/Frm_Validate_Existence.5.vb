@@ -42,8 +42,9 @@ Partial Public Class Frm_Validate_Existence
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' Shown modally, so this form waits until the tip screen closes.
-        Dim frm_Quicktip As New Frm_TipOftheDay
-        frm_Quicktip.ShowDialog()
+        Using frm_Quicktip As New Frm_TipOftheDay
+            frm_Quicktip.ShowDialog()
+        End Using
     End Sub
     Private Sub eLambda_ExistenceCheck_Function()
 

@@ -1485,8 +1485,9 @@ Public Class Frm_Validate_Totals
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipofDayForm As New Frm_TipOftheDay
-        TipofDayForm.ShowDialog()
+        Using TipofDayForm As New Frm_TipOftheDay
+            TipofDayForm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub eLambda_ValidateTotals_Function()

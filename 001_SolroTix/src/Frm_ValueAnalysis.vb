@@ -1261,8 +1261,9 @@ Public Class Frm_ValueAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmQucTip As New Frm_TipOftheDay()
-        FrmQucTip.ShowDialog()
+        Using FrmQucTip As New Frm_TipOftheDay()
+            FrmQucTip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -187,7 +187,8 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim _Frm_TipOftheDay As New Frm_TipOftheDay
-        _Frm_TipOftheDay.ShowDialog()
+        Using _Frm_TipOftheDay As New Frm_TipOftheDay
+            _Frm_TipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

@@ -298,8 +298,9 @@ Public Class Frm_Worksheet_Img
     End Sub
     ''Quick Tip Clicked
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Ft As New Frm_TipOftheDay
-        Ft.ShowDialog()
+        Using Ft As New Frm_TipOftheDay
+            Ft.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Frm_Worksheet_Img_Load(sender As Object, e As EventArgs) Handles MyBase.Load

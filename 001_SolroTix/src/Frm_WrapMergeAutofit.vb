@@ -415,7 +415,8 @@ Public Class Frm_WrapMergeAutofit
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim add As New Frm_TipOftheDay
-        add.ShowDialog()
+        Using add As New Frm_TipOftheDay
+            add.ShowDialog()
+        End Using
     End Sub
 End Class

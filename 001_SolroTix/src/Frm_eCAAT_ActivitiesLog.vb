@@ -330,8 +330,9 @@ Public Class Frm_eCAAT_ActivitiesLog
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjFrm_TipOftheDayfrm As New Frm_TipOftheDay
-        ObjFrm_TipOftheDayfrm.ShowDialog()
+        Using ObjFrm_TipOftheDayfrm As New Frm_TipOftheDay
+            ObjFrm_TipOftheDayfrm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -141,8 +141,9 @@ Partial Public Class Frm_eCAAT_NewRerun
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim logop As New Frm_TipOftheDay
-        logop.ShowDialog()
+        Using logop As New Frm_TipOftheDay
+            logop.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -266,8 +266,9 @@ Partial Public Class Frm_forPivotColumns
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjFrmTipOfTheDay As New Frm_TipOftheDay
-        ObjFrmTipOfTheDay.ShowDialog()
+        Using ObjFrmTipOfTheDay As New Frm_TipOftheDay
+            ObjFrmTipOfTheDay.ShowDialog()
+        End Using
     End Sub
 
 End Class

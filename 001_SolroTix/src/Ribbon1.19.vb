@@ -318,8 +318,9 @@ Partial Public Class Ribbon1
     End Sub
 
     Private Sub Mnu_TipOfTheDay_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Mnu_TipOfTheDay.Click
-        Dim ObjFrm_TipOftheDay As New Frm_TipOftheDay
-        ObjFrm_TipOftheDay.ShowDialog()
+        Using ObjFrm_TipOftheDay As New Frm_TipOftheDay
+            ObjFrm_TipOftheDay.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Mnu_PANValidation_Click(ByVal sender As System.Object, ByVal e As Microsoft.Office.Tools.Ribbon.RibbonControlEventArgs) Handles Mnu_PANValidation.Click

@@ -211,10 +211,11 @@ Partial Public Class Samp_FrmBenfordsLaw
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmTip As New Frm_TipOftheDay    ' Initializes form instance
+        Using FrmTip As New Frm_TipOftheDay    ' Initializes form instance
 
-        ' Shown modally, so this form waits until the tip dialog closes.
-        FrmTip.ShowDialog()
+            ' Shown modally, so this form waits until the tip dialog closes.
+            FrmTip.ShowDialog()
+        End Using
     End Sub
 
 End Class

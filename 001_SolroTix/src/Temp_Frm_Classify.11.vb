@@ -6,8 +6,9 @@ Partial Public Class Temp_Frm_Classify
     Inherits System.Windows.Forms.Form
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim ObjFrm_TipOftheDay As New Frm_TipOftheDay
-        ObjFrm_TipOftheDay.ShowDialog()
+        Using ObjFrm_TipOftheDay As New Frm_TipOftheDay
+            ObjFrm_TipOftheDay.ShowDialog()
+        End Using
 
     End Sub
 

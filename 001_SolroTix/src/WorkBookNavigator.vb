@@ -310,7 +310,8 @@ Public Class WorkBookNavigator
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As System.Object, e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frmquicktip As New Frm_TipOftheDay()
-        frmquicktip.ShowDialog()
+        Using frmquicktip As New Frm_TipOftheDay()
+            frmquicktip.ShowDialog()
+        End Using
     End Sub
 End Class

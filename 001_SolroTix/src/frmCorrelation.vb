@@ -169,9 +169,10 @@ Partial Public Class frmCorrelation
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
-        Dim frm_Tip As New Frm_TipOftheDay
+        Using frm_Tip As New Frm_TipOftheDay
 
-        frm_Tip.ShowDialog()
+            frm_Tip.ShowDialog()
+        End Using
 
     End Sub
 

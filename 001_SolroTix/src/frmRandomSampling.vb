@@ -632,8 +632,9 @@ L0:
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Tipoftheday As New Frm_TipOftheDay()
-        Tipoftheday.ShowDialog()
+        Using Tipoftheday As New Frm_TipOftheDay()
+            Tipoftheday.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_Random_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_Random.CheckedChanged

@@ -692,8 +692,9 @@ Partial Public Class frm_RemoveSpecifiedCharacters
     ''' Frm_TipOftheDay.
     ''' </summary>
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim frm As New Frm_TipOftheDay
-        frm.ShowDialog()
+        Using frm As New Frm_TipOftheDay
+            frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>

@@ -720,8 +720,9 @@ L1:     Globals.ThisAddIn.Application.DisplayAlerts = True
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frmQucikTip As New Frm_TipOftheDay
-        frmQucikTip.ShowDialog()
+        Using frmQucikTip As New Frm_TipOftheDay
+            frmQucikTip.ShowDialog()
+        End Using
     End Sub
 
 
