@@ -262,7 +262,7 @@ Partial Public Class Frm_NumericAnalysisResult
                 tmpSelFieldList = tmpSelFieldList & "[" & gRESelFld_ToDis.Item(i).ToString & "],"
             Next
             ' Two fields a and b become "[a],[b]". If gRESelFld_ToDis is empty, tmpSelFieldList
-            ' stays Nothing and TrimEnd throws, and the Catch below ends the drill-down silently.
+            ' stays Nothing and TrimEnd throws, and the Catch below shows the error.
             tmpSelFieldList = tmpSelFieldList.TrimEnd(","c)
 
             CelValue = Nothing
@@ -300,6 +300,7 @@ Partial Public Class Frm_NumericAnalysisResult
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
