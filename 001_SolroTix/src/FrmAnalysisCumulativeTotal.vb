@@ -370,7 +370,9 @@ Public Class FrmAnalysisCumulativeTotal
 
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
                                         MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo Gotolabel
 
                                     End Try
                                     Try
@@ -1095,6 +1097,10 @@ Gotolabel:
 
                                             End If
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Globals.ThisAddIn.Application.Windows(CStr(eLambda_WorkbokName)).Activate()
+                                            GoTo NextSheet
 
                                         End Try
                                         Try

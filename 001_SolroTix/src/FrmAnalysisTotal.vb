@@ -277,7 +277,11 @@ Public Class FrmAnalysisTotal
                           Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Str_WbLocatin + NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                         End If
                       Catch ex As Exception
+                        EndProgressBar()
                         MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Exit Sub
                       End Try
                       Try
                         If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -585,6 +589,10 @@ Public Class FrmAnalysisTotal
                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Str_WbLocatin + NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                           End If
                         Catch ex As Exception
+                          EndProgressBar()
+                          MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                          GoTo NextSheet
                         End Try
                         Try
                           If ExcelSheetLoc_NewWB = "New_WB" Then

@@ -328,6 +328,11 @@ Public Class FrmCombineColumn
                                         Call Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewFolderPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    Exit Sub
                                 End Try
                                 Try
                                     If ExcelSheetLoc_NewWB = "New_WB" Then

@@ -229,8 +229,8 @@ SearchFormat:=False).Select
                             Try
 
 
-                                ' An error while copying or saving is caught and ignored, and the
-                                ' sheet deletion below still runs.
+                                ' An error while copying or saving is shown, and the run ends
+                                ' there, so the sheet deletion below does not run.
                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                     Dim WbLoc As String = ExcelSheetLoc_WBLocation
                                     NewFileName = ExcelSheetLoc_WBName
@@ -263,6 +263,11 @@ SearchFormat:=False).Select
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WbLoc & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                                 End If
                             Catch ex As Exception
+                                Call EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Exit Sub
 
                             End Try
 

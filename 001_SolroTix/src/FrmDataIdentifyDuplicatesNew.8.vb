@@ -644,6 +644,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(ExcelSheetLoc_WBLoc & NewFileName, WK.Excel.XlFileFormat.xlOpenXMLWorkbook)
                                                     End If
                                                 Catch ex As Exception
+                                                    EndProgressBar()
+                                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                    Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                    Continue For
                                                 End Try
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then

@@ -325,6 +325,9 @@ Public Class FrmDataRemoveDuplicatesNew
                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewWB & NewFileName, FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                             End If
                         Catch ex As Exception
+                            EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            GoTo RestoreExcel
                         End Try
                         'Delete Classification Sheets
                         Try
@@ -713,6 +716,10 @@ RestoreExcel:
                                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewWB & NewFileName, FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                        GoTo NextSheet
                                     End Try
                                     'Delete Classification Sheets
                                     Try

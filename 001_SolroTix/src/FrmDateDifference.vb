@@ -549,6 +549,9 @@ Public Class FrmDateDifference
 
                                         End If
                                     Catch ex As Exception
+                                        GlobalVariable1.EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo RestoreExcelSettings
                                     End Try
                                     'Delete Classifycodes from the sheet
                                     Try
@@ -1216,6 +1219,10 @@ RestoreExcelSettings:
 
                                                 End If
                                             Catch ex As Exception
+                                                GlobalVariable1.EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                GoTo NextSheet
                                             End Try
                                             'Delete Classifycodes from the sheet
                                             Try

@@ -395,6 +395,9 @@ Public Class FrmDuplicatesInSameRow
 
                                 End If
                             Catch ex As Exception
+                                EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                GoTo L1
 
                             End Try
 
@@ -947,6 +950,10 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                    GoTo L2
 
                                 End Try
 

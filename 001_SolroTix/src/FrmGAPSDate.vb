@@ -323,6 +323,9 @@ Public Class FrmGAPSDate
                                             XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo linkmethod
 
                                 End Try
 
@@ -721,6 +724,10 @@ linkmethod:
 
                                             End If
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                            GoTo SkipSheets
 
                                         End Try
 

@@ -298,6 +298,9 @@ Public Class FrmGAPSNumeric
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(SavePathLoc + NewFileName, FileFormat:=51, CreateBackup:=False)
                                 End If
                             Catch ex As Exception
+                                Call EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                GoTo NoResultsFound
 
                             End Try
                             Try
@@ -676,6 +679,10 @@ NoResultsFound:
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(SavePathLoc + NewFileName, FileFormat:=51, CreateBackup:=False)
                                                 End If
                                             Catch ex As Exception
+                                                Call EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                Continue For
 
                                             End Try
                                             Try

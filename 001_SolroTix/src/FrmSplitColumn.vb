@@ -592,6 +592,11 @@ Public Class FrmSplitColumn
 
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Exit Sub
                             End Try
 
                             Try

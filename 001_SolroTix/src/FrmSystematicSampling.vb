@@ -329,6 +329,9 @@ Public Class FrmSystematicSampling
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strLoc & NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                                 End If
                             Catch exx As Exception
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show(exx.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                GoTo tahi
                             End Try
                             Try
                                 'delete the copied sheets from the source workbook
@@ -398,6 +401,9 @@ Public Class FrmSystematicSampling
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strLoc & NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                                 End If
                             Catch exx As Exception
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show(exx.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                GoTo tahi
                             End Try
                             Try
                                 If GlobalVariable1.ExcelSheetLoc_NewWB = "New_WB" Then

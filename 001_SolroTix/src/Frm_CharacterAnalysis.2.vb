@@ -351,6 +351,11 @@ Partial Public Class Frm_CharacterAnalysis
                                             End If
 
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                                            Exit Sub
 
                                         End Try
 
@@ -488,6 +493,11 @@ Partial Public Class Frm_CharacterAnalysis
                                         End If
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                                        Exit Sub
 
                                     End Try
 

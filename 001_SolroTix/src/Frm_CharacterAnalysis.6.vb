@@ -247,6 +247,10 @@ Partial Public Class Frm_CharacterAnalysis
 
                                                             End If
                                                         Catch ex As Exception
+                                                            EndProgressBar()
+                                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                            Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                            Continue For
 
                                                         End Try
                                                         Try

@@ -411,6 +411,9 @@ Public Class FrmRandomSampling
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo L0
 
                                 End Try
 
@@ -490,6 +493,9 @@ Public Class FrmRandomSampling
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo L0
 
                                 End Try
 
