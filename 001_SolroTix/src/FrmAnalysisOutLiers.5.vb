@@ -298,7 +298,8 @@ Partial Public Class FrmAnalysisOutLiers
                         SearchSheetname1 = SearchSheetname & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = SearchSheetname1
                     Catch ex As Exception
-                        SearchSheetname1 = SearchSheetname & "_Chart" & Now.Second()
+                        Dim strChartSuffix As String = "_Chart" & Now.Second()
+                        SearchSheetname1 = Strings.Left(SearchSheetname, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = SearchSheetname1
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(SearchSheetname1).Activate()

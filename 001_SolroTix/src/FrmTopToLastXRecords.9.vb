@@ -269,7 +269,8 @@ Partial Public Class FrmTopToLastXRecords
                         Globals.ThisAddIn.Application.ActiveSheet.Name = sheetname
                     Catch ex As Exception
                         ' If "_Chart" is already taken, the current second (0 to 59) is appended.
-                        sheetname = shtname & "_Chart" & Now().Second
+                        Dim strChartSuffix As String = "_Chart" & Now().Second
+                        sheetname = Strings.Left(shtname, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = sheetname
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(sheetname).Activate()

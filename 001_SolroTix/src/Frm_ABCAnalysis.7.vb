@@ -426,7 +426,8 @@ Partial Public Class Frm_ABCAnalysis
                         StrSheetName2 = strNewsheet & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = StrSheetName2
                     Catch ex As Exception
-                        StrSheetName2 = strNewsheet & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        StrSheetName2 = Strings.Left(strNewsheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = StrSheetName2
                     End Try
 

@@ -526,7 +526,8 @@ Partial Public Class Frm_Analysis_Pattern
                         ' On a name clash the current second (0 to 59) is appended. If that name
                         ' exists too, this rename throws to the outer handler, which closes the
                         ' form.
-                        TrendSheetChartBPos = TrendLineSheetName & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        TrendSheetChartBPos = Strings.Left(TrendLineSheetName, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = TrendSheetChartBPos
                     End Try
 

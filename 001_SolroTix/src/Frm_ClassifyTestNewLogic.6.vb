@@ -483,10 +483,11 @@ Partial Public Class Frm_ClassifyTestNewLogic
                         newChartSheetName = newSheetname & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = newChartSheetName
                     Catch ex As Exception
-                        ' If "<name>_Chart" is taken or too long (Excel allows 31 characters), a
-                        ' suffix of the current second, 0 to 59, is tried; a second failure goes
-                        ' to the outer catch.
-                        newChartSheetName = newSheetname & "_Chart" & Now.Second
+                        ' If "<name>_Chart" is taken or too long (Excel allows 31 characters), the
+                        ' name is shortened to fit with a suffix of the current second, 0 to 59; a
+                        ' second failure goes to the outer catch.
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        newChartSheetName = Strings.Left(newSheetname, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = newChartSheetName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(newChartSheetName).Activate()

@@ -285,7 +285,8 @@ Partial Public Class Frm_Data_PatternAnalysis1
                     Catch ex As Exception
                         ' Now.Second is 0–59. If this name is also taken, the exception reaches
                         ' the outer handler.
-                        newSheetName = SheetName & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        newSheetName = Strings.Left(SheetName, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = newSheetName
                     End Try
 

@@ -255,7 +255,8 @@ Partial Public Class Frm_ListToFind
                     Catch ex As Exception
                         ' If the name is taken, the current seconds value is appended. A second
                         ' clash is only caught by the outer handler.
-                        varGraphSheet = varSortSheet & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        varGraphSheet = Strings.Left(varSortSheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = varGraphSheet
                     End Try
 

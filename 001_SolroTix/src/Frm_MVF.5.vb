@@ -292,7 +292,8 @@ Partial Public Class Frm_MVF
                         ChartSheetName = HostData & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = ChartSheetName
                     Catch ex As Exception
-                        ChartSheetName = HostData & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        ChartSheetName = Strings.Left(HostData, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = ChartSheetName
                     End Try
 

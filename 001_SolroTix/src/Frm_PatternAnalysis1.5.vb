@@ -411,12 +411,14 @@ Partial Public Class Frm_PatternAnalysis1
                     Globals.ThisAddIn.Application.Sheets(trlnSheet).Copy(After:=Globals.ThisAddIn.Application.Sheets(trlnSheet))
                     Try
                         ' The rename fails if the name already exists or goes past Excel's
-                        ' 31-character limit. The retry appends the current second, 0 to 59, for
-                        ' example "_Chart37". A failure on the retry ends in the outer Catch.
+                        ' 31-character limit. The retry shortens the name to fit and appends the
+                        ' current second, 0 to 59, for example "_Chart37". A failure on the retry
+                        ' ends in the outer Catch.
                         OldchrtSheet = trlnSheet & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = OldchrtSheet
                     Catch ex As Exception
-                        OldchrtSheet = trlnSheet & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        OldchrtSheet = Strings.Left(trlnSheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = OldchrtSheet
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(OldchrtSheet).Activate()

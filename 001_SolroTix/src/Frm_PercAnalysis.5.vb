@@ -350,7 +350,8 @@ Partial Class Frm_PercAnalysis
                     Catch ex As Exception
                         ' The fallback name adds the current second (0 to 59). If that name is
                         ' also taken, the error goes to the outer Catch.
-                        ChartNewsheetName = LSheet & "_Chart" & Now.Second.ToString
+                        Dim strChartSuffix As String = "_Chart" & Now.Second.ToString
+                        ChartNewsheetName = Strings.Left(LSheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = ChartNewsheetName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(ChartNewsheetName).Activate()

@@ -241,7 +241,8 @@ Partial Public Class Frm_PercentileAnalysisData
                         str_newTrendChartSheetName = str_newTrendSheetName & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = str_newTrendChartSheetName
                     Catch ex As Exception
-                        str_newTrendChartSheetName = str_newTrendSheetName & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        str_newTrendChartSheetName = Strings.Left(str_newTrendSheetName, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = str_newTrendChartSheetName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(str_newTrendChartSheetName).Activate()

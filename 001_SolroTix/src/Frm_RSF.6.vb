@@ -263,15 +263,16 @@ Partial Public Class Frm_RSF
                     Dim NewSheetName As String
                     NewSheetName = ""
                     ' The copied sheet becomes active. If the "_Chart" name is rejected because it
-                    ' is taken or over Excel's 31-character limit, the current second (0–59) is
-                    ' appended, e.g. "TrendLines_Sales_Chart37". A second failure falls through to
-                    ' the outer Catch.
+                    ' is taken or over Excel's 31-character limit, the name is shortened to fit and
+                    ' the current second (0–59) is appended, e.g. "TrendLines_Sales_Chart37". A
+                    ' second failure falls through to the outer Catch.
                     Globals.ThisAddIn.Application.Sheets(TrendLineSheet).Copy(After:=Globals.ThisAddIn.Application.Sheets(TrendLineSheet))
                     Try
                         NewSheetName = TrendLineSheet & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName
                     Catch ex As Exception
-                        NewSheetName = TrendLineSheet & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        NewSheetName = Strings.Left(TrendLineSheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(NewSheetName).Activate()

@@ -581,7 +581,8 @@ Partial Public Class Frm_Sparklines
                     Catch ex As Exception
                         ' On a name clash the current second (0 to 59) is appended, e.g.
                         ' "_Chart37".
-                        SparklineChartSheetName = s & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        SparklineChartSheetName = Strings.Left(s, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = SparklineChartSheetName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(SparklineChartSheetName).Activate()

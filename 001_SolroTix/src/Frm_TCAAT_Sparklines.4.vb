@@ -734,7 +734,8 @@ REREFE28:
                             Catch ex As Exception
                                 ' On a name clash, the current second (0 to 59) is appended. A
                                 ' second clash reaches the outer Catch.
-                                chartname = SheetName & "_Chart" & Now.Second
+                                Dim strChartSuffix As String = "_Chart" & Now.Second
+                                chartname = Strings.Left(SheetName, 31 - Len(strChartSuffix)) & strChartSuffix
 
                                 Globals.ThisAddIn.Application.ActiveSheet.Name = chartname
 

@@ -544,7 +544,8 @@ Partial Public Class Frm_TransposeSpecial
                     Catch ex As Exception
                         ' On a name clash, the current second (0-59) is appended. A second clash
                         ' throws to the outer handler.
-                        Newname = SheetName + "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        Newname = Strings.Left(SheetName, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = Newname
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(Newname).Activate()

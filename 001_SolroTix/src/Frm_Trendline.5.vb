@@ -616,10 +616,11 @@ Partial Public Class Frm_Trendline
                         cSheet = newsheetname & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = cSheet
                     Catch ex As Exception
-                        ' A name that is taken or too long gets the current second (0 to 59)
-                        ' appended. This second attempt is not caught here, so a further failure
-                        ' goes to the outer handler.
-                        cSheet = newsheetname & "_Chart" & Now.Second
+                        ' A name that is taken or too long is shortened to fit and gets the current
+                        ' second (0 to 59) appended. This second attempt is not caught here, so a
+                        ' further failure goes to the outer handler.
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        cSheet = Strings.Left(newsheetname, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = cSheet
                     End Try
 

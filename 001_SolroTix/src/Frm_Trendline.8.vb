@@ -595,7 +595,8 @@ Partial Public Class Frm_Trendline
                     Catch ex As Exception
                         ' Adding the current second (0 to 59) still leaves a chance of a clash. A
                         ' second rename failure goes to the outer handler.
-                        ChartSheet = new_sheet & "_Chart" & Now.Second
+                        Dim strChartSuffix As String = "_Chart" & Now.Second
+                        ChartSheet = Strings.Left(new_sheet, 31 - Len(strChartSuffix)) & strChartSuffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = ChartSheet
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(ChartSheet).Activate()
