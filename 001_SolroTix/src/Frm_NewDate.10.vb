@@ -177,6 +177,7 @@ Partial Public Class Frm_NewDate
                                         Dim OcmdLoop As OleDbCommand = Nothing
                                         Dim OleDbDataAdapterLoop As OleDbDataAdapter = Nothing
                                         Dim CDsLoop As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         ' One connection serves every per-date query and is closed
                                         ' only after the loop.
                                         Dim OleDbConnectionLoop As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -198,9 +199,9 @@ Partial Public Class Frm_NewDate
                                             ' "05-Mar-2023".
                                             gREQryStrLoop = "Select " + SelQryStr + " From [" & gReFirstFld & "] WHERE Format([" & SecTextChoose & "],'dd-MMM-yyyy') = Format('" & CelValue & "','dd-MMM-yyyy')"
 
-                                            ' A date whose query throws is skipped silently and
-                                            ' contributes no rows. The loop goes on with the next
-                                            ' date.
+                                            ' A date whose query throws is noted and contributes
+                                            ' no rows. The loop goes on with the next date, and one
+                                            ' message after the loop names it.
                                             Try
                                                 ' A fresh DataSet for each date keeps each Fill from
                                                 ' adding to the previous date's rows. Fill names its
@@ -228,12 +229,14 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
 
                                         OleDbConnectionLoop.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         ' Tables(0) exists only if at least one per-date query
                                         ' filled. Otherwise this line throws, and the Catch below
@@ -244,8 +247,6 @@ Partial Public Class Frm_NewDate
                                         ' follows writes those rows instead of the list of
                                         ' distinct dates.
                                         cDs = DrillDataSet
-
-                                        EndProgressBar()
 
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -433,6 +434,7 @@ Partial Public Class Frm_NewDate
                                         Dim OcmdLoop As OleDbCommand = Nothing
                                         Dim OleDbDataAdapterLoop As OleDbDataAdapter = Nothing
                                         Dim CDsLoop As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim OleDbConnectionLoop As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         OleDbConnectionLoop.Open()
 
@@ -465,16 +467,17 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
                                         Next
 
                                         OleDbConnectionLoop.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
 
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -671,6 +674,7 @@ Partial Public Class Frm_NewDate
                                         Dim OcmdLoop As OleDbCommand = Nothing
                                         Dim OleDbDataAdapterLoop As OleDbDataAdapter = Nothing
                                         Dim CDsLoop As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim OleDbConnectionLoop As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         OleDbConnectionLoop.Open()
 
@@ -702,17 +706,18 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
 
                                         OleDbConnectionLoop.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
 
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -912,6 +917,7 @@ Partial Public Class Frm_NewDate
                                         Dim OcmdLoop As OleDbCommand = Nothing
                                         Dim OleDbDataAdapterLoop As OleDbDataAdapter = Nothing
                                         Dim CDsLoop As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim OleDbConnectionLoop As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         OleDbConnectionLoop.Open()
 
@@ -941,16 +947,17 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
                                         OleDbConnectionLoop.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
 
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)

@@ -147,6 +147,7 @@ Partial Public Class Frm_NewDate
                                         Dim cmdDrill As OleDbCommand = Nothing
                                         Dim adp As OleDbDataAdapter = Nothing
                                         Dim cDrill As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         ' HDR=YES takes the first row of each sheet as column
                                         ' names. Those are the names the bracketed columns in the
                                         ' queries refer to.
@@ -165,8 +166,9 @@ Partial Public Class Frm_NewDate
                                             CelValue = .DataGridView1.Rows(j).Cells(0).Value
 
                                             DrillQStr = "Select " & FieldstoDisplay & " From [" & gReSecFld & "] WHERE Format([" & SelectCol & "],'dd-MMM-yyyy') = '" & CelValue & "'"
-                                            ' A date whose drill query fails is skipped without a
-                                            ' message, and the loop moves on to the next date.
+                                            ' A date whose drill query fails is noted, and the loop
+                                            ' moves on to the next date. One message after the loop
+                                            ' names it.
                                             Try
                                                 cDrill = New DataSet
                                                 cmdDrill = New OleDbCommand(DrillQStr, aCon)
@@ -190,12 +192,14 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
 
                                         aCon.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         ' If every drill query failed, DrillDataSet has no table.
                                         ' Tables(0) then throws, and the outer Catch ends this
@@ -205,7 +209,6 @@ Partial Public Class Frm_NewDate
                                         ' From here on, cDs holds the detail rows instead of the
                                         ' date list.
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         End If
@@ -373,6 +376,7 @@ Partial Public Class Frm_NewDate
                                         Dim cmdDrill As OleDbCommand = Nothing
                                         Dim adp As OleDbDataAdapter = Nothing
                                         Dim cDrill As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim aCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" &
                                                   "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         aCon.Open()
@@ -400,17 +404,18 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
 
                                         aCon.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         End If
@@ -584,6 +589,7 @@ Partial Public Class Frm_NewDate
                                         Dim cmdDrill As OleDbCommand = Nothing
                                         Dim adp As OleDbDataAdapter = Nothing
                                         Dim cDrill As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim aCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" &
                                                   "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         aCon.Open()
@@ -611,17 +617,18 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
 
                                         aCon.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         End If
@@ -802,6 +809,7 @@ Partial Public Class Frm_NewDate
                                         Dim cmdDrill As OleDbCommand = Nothing
                                         Dim adp As OleDbDataAdapter = Nothing
                                         Dim cDrill As New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim aCon As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" &
                                                   "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         aCon.Open()
@@ -829,17 +837,18 @@ Partial Public Class Frm_NewDate
                                                 End If
 
                                             Catch ex As Exception
-
+                                                DrillErr = CelValue & vbCrLf & ex.Message
                                             End Try
 
                                         Next
 
                                         aCon.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         End If

@@ -382,6 +382,7 @@ Partial Public Class Frm_NewDate
                                         Dim DrillDown_OleDbCommand As OleDbCommand = Nothing
                                         Dim DrillDown_OleDbDataAdapter As OleDbDataAdapter = Nothing
                                         Dim DrillDown_DS As DataSet = New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim myDrillDown_OleDbConnection As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         myDrillDown_OleDbConnection.Open()
                                         For DGV_Row = 0 To .DataGridView1.Rows.Count - 1
@@ -406,14 +407,15 @@ Partial Public Class Frm_NewDate
                                                     DrillDataSet.Merge(DrillDown_DS)
                                                 End If
                                             Catch Excep As Exception
-
+                                                DrillErr = CelValue & vbCrLf & Excep.Message
                                             End Try
                                         Next
                                         myDrillDown_OleDbConnection.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If resultform = False Then
                                             If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                                 .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -588,6 +590,7 @@ Partial Public Class Frm_NewDate
                                         Dim DrillDown_OleDbCommand As OleDbCommand = Nothing
                                         Dim DrillDown_OleDbDataAdapter As OleDbDataAdapter = Nothing
                                         Dim DrillDown_DS As DataSet = New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim myDrillDown_OleDbConnection As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         myDrillDown_OleDbConnection.Open()
                                         For DGV_Row = 0 To .DataGridView1.Rows.Count - 1
@@ -610,14 +613,15 @@ Partial Public Class Frm_NewDate
                                                     DrillDataSet.Merge(DrillDown_DS)
                                                 End If
                                             Catch Excep As Exception
-
+                                                DrillErr = CelValue & vbCrLf & Excep.Message
                                             End Try
                                         Next
                                         myDrillDown_OleDbConnection.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If resultform = False Then
                                             If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                                 .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -789,6 +793,7 @@ Partial Public Class Frm_NewDate
                                         Dim DrillDown_OleDbCommand As OleDbCommand = Nothing
                                         Dim DrillDown_OleDbDataAdapter As OleDbDataAdapter = Nothing
                                         Dim DrillDown_DS As DataSet = New DataSet
+                                        Dim DrillErr As String = Nothing
                                         Dim myDrillDown_OleDbConnection As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         myDrillDown_OleDbConnection.Open()
                                         For DGV_Row = 0 To .DataGridView1.Rows.Count - 1
@@ -811,15 +816,16 @@ Partial Public Class Frm_NewDate
                                                     DrillDataSet.Merge(DrillDown_DS)
                                                 End If
                                             Catch Excep As Exception
-
+                                                DrillErr = CelValue & vbCrLf & Excep.Message
                                             End Try
                                         Next
                                         myDrillDown_OleDbConnection.Close()
+                                        EndProgressBar()
+                                        If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
                                         cDs = DrillDataSet
-                                        EndProgressBar()
                                         If resultform = False Then
                                             If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                                 .DataGridView1.DataSource = DrillDataSet.Tables(0)

@@ -157,6 +157,7 @@ Partial Public Class Frm_NewDate
                                     Dim SecCommand As OleDbCommand = Nothing
                                     Dim SecDataAdapter As OleDbDataAdapter = Nothing
                                     Dim Tmp_MainTableDataSet As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     ' HDR=YES makes the first row of each sheet the column names.
                                     ' Those header texts are what the bracketed names in every
                                     ' query refer to.
@@ -174,9 +175,9 @@ Partial Public Class Frm_NewDate
                                         ' position, and the "@CelValue" name plays no part in
                                         ' matching.
                                         Tmp_QStr = "Select " & SelFlds & " From [" & gReSecFld & "] WHERE Format([" & SecFromDate & "],'dd-MMM-yyyy') = ?"
-                                        ' A failure for one date is swallowed here. That date
-                                        ' simply adds no rows, and the loop moves on to the next
-                                        ' one.
+                                        ' A failure for one date is noted here. That date adds
+                                        ' no rows, the loop moves on to the next one, and one
+                                        ' message after the loop names it.
                                         Try
                                             Tmp_MainTableDataSet = New DataSet
                                             SecCommand = New OleDbCommand(Tmp_QStr, SecConnection3)
@@ -196,10 +197,13 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(Tmp_MainTableDataSet)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
 
                                     SecConnection3.Close()
+                                    EndProgressBar()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
                                     ' cDs now refers to the merged drill rows rather than the
@@ -207,7 +211,6 @@ Partial Public Class Frm_NewDate
                                     ' sees the detail rows.
                                     cDs = New DataSet
                                     cDs = DrillDataSet
-                                    EndProgressBar()
                                     ' Several checks ticked means export without showing the form.
                                     ' Exactly one check ticked means a modal dialog.
                                     If resultform = False Then
@@ -386,6 +389,7 @@ Partial Public Class Frm_NewDate
                                     Dim SecCommand As OleDbCommand = Nothing
                                     Dim SecDataAdapter As OleDbDataAdapter = Nothing
                                     Dim Tmp_MainTableDataSet As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SecConnection3 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     SecConnection3.Open()
                                     For rowindex = 0 To .DataGridView1.Rows.Count - 1
@@ -408,15 +412,17 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(Tmp_MainTableDataSet)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
 
                                     SecConnection3.Close()
+                                    EndProgressBar()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
                                     cDs = New DataSet
                                     cDs = DrillDataSet
-                                    EndProgressBar()
                                     If resultform = False Then
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -591,6 +597,7 @@ Partial Public Class Frm_NewDate
                                     Dim SecCommand As OleDbCommand = Nothing
                                     Dim SecDataAdapter As OleDbDataAdapter = Nothing
                                     Dim Tmp_MainTableDataSet As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SecConnection3 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     SecConnection3.Open()
                                     For rowindex = 0 To .DataGridView1.Rows.Count - 1
@@ -615,15 +622,17 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(Tmp_MainTableDataSet)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
 
                                     SecConnection3.Close()
+                                    EndProgressBar()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
                                     cDs = New DataSet
                                     cDs = DrillDataSet
-                                    EndProgressBar()
                                     If resultform = False Then
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -804,6 +813,7 @@ Partial Public Class Frm_NewDate
                                     Dim SecCommand As OleDbCommand = Nothing
                                     Dim SecDataAdapter As OleDbDataAdapter = Nothing
                                     Dim Tmp_MainTableDataSet As New DataSet
+                                    Dim DrillErr As String = Nothing
                                     Dim SecConnection3 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     SecConnection3.Open()
                                     For rowindex = 0 To .DataGridView1.Rows.Count - 1
@@ -828,15 +838,17 @@ Partial Public Class Frm_NewDate
                                                 DrillDataSet.Merge(Tmp_MainTableDataSet)
                                             End If
                                         Catch ex As Exception
+                                            DrillErr = CelValue & vbCrLf & ex.Message
                                         End Try
                                     Next
 
                                     SecConnection3.Close()
+                                    EndProgressBar()
+                                    If DrillErr <> Nothing Then MessageBox.Show("Details could not be retrieved for " & DrillErr, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
 
                                     cDs = New DataSet
                                     cDs = DrillDataSet
-                                    EndProgressBar()
                                     If resultform = False Then
                                         If DrillDataSet.Tables(0).Rows.Count <> 0 Then
                                             .DataGridView1.DataSource = DrillDataSet.Tables(0)
