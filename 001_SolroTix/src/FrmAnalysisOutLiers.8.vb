@@ -135,9 +135,14 @@ Partial Public Class FrmAnalysisOutLiers
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' If the name is refused, for example because the sheet already exists, the
-                ' current second is added, as in "PT_3D_ByNumber_37".
-                PSheetName = PSheetName & "_" & Now.Second
+                ' If the name is refused, for example because the sheet already exists, a suffix
+                ' is added that starts at the current second and counts up until the name is
+                ' unused, as in "PT_3D_ByNumber_37".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             End Try

@@ -64,9 +64,13 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' If the name is taken, the current second (0 to 59) is appended, e.g.
-                ' "PT_3D_IdenDup_42".
-                PSheetName = PSheetName & "_" & Now.Second
+                ' If the name is taken, a suffix is appended that starts at the current second and
+                ' counts up until the name is unused, e.g. "PT_3D_IdenDup_42".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True
@@ -158,7 +162,11 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
             ResultShtName = "3D_IdentifyDuplicates"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = "3D_IdentifyDuplicates_" & Now.Second
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_IdentifyDuplicates_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_IdentifyDuplicates_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 

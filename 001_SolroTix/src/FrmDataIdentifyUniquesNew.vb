@@ -556,10 +556,14 @@ Public Class FrmDataIdentifyUniquesNew
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' A name clash makes the assignment throw, and the retry appends the current
-                ' second, as in "PT_3D_IdenUniq_42". A second clash is not caught here and ends
-                ' the report through the outer catch.
-                PSheetName = PSheetName & "_" & Now.Second
+                ' A name clash makes the assignment throw, and the retry appends a suffix that
+                ' starts at the current second and counts up until the name is unused, as in
+                ' "PT_3D_IdenUniq_42".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True
@@ -641,7 +645,11 @@ Public Class FrmDataIdentifyUniquesNew
             ResultShtName = "3D_IdentifyUnique"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = "3D_IdentifyUnique_" & Now.Second
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_IdentifyUnique_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_IdentifyUnique_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 

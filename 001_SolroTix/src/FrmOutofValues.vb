@@ -496,7 +496,11 @@ GoTolblEnd: 'GotoLabel to end program
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             Catch ex As Exception
-                PSheetName = PSheetName & "_" & Now.Second
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True
@@ -565,7 +569,11 @@ GoTolblEnd: 'GotoLabel to end program
             ResultShtName = "3D_ByBound"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = "3D_ByBound_" & Now.Second
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_ByBound_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_ByBound_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
         Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteAllUsingSourceTheme, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)

@@ -79,9 +79,13 @@ Partial Public Class FrmStatifyNumeric
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' If the name is already taken, the current second is appended, for example
-                ' "PT_3D_Numeric_42".
-                PSheetName = PSheetName + "_" + CStr((Now.Second))
+                ' If the name is already taken, a suffix is appended that starts at the current
+                ' second and counts up until the name is unused, for example "PT_3D_Numeric_42".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName + "_" + CStr(Suffix))
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName + "_" + CStr(Suffix)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
 

@@ -29,9 +29,13 @@ Partial Public Class FrmStatifyNumeric
             ResultShtName = "3D_NumericStratify"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' Used when the fixed name is already taken. The suffix gives only 60 names (0 to 59),
-            ' and a clash here throws out of the method.
-            ResultShtName = "3D_NumericStratify_" & Now.Second
+            ' Used when the fixed name is already taken. The suffix starts at the current second
+            ' and counts up until the name is unused.
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_NumericStratify_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_NumericStratify_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
         ' The selection is now A1 of the new sheet, so the data lands at A1 wherever it sat in the

@@ -138,11 +138,15 @@ Partial Public Class FrmStatifyNumeric
 
                 Try
                     PSheetName = PSheetName
-                    ' Renaming fails if the name is taken. The retry adds the current second,
-                    ' which can still collide.
+                    ' Renaming fails if the name is taken. The retry adds a suffix that starts at
+                    ' the current second and counts up until the name is unused.
                     Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
                 Catch
-                    PSheetName = PSheetName & "_" & Now.Second
+                    Dim Suffix As Integer = Now.Second
+                    Do While SheetExists(PSheetName & "_" & Suffix)
+                        Suffix += 1
+                    Loop
+                    PSheetName = PSheetName & "_" & Suffix
                     Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
                 End Try
                 Globals.ThisAddIn.Application.Application.DisplayAlerts = True

@@ -24,9 +24,14 @@ Partial Public Class FrmTopToLastXRecords
             ResultShtName = "3D_TopLastX"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' Excel rejects a duplicate sheet name, so a second run falls back to a name with the
-            ' current second appended, e.g. "3D_TopLastX_42".
-            ResultShtName = "3D_TopLastX_" & Now.Second
+            ' Excel rejects a duplicate sheet name, so a second run falls back to a name with a
+            ' suffix that starts at the current second and counts up until the name is unused,
+            ' e.g. "3D_TopLastX_42".
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_TopLastX_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_TopLastX_" & Suffix
 
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try

@@ -79,9 +79,13 @@ Partial Public Class Frm_CharacterAnalysis
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' The name is already taken, so the current second is appended, e.g.
-                ' "PT_3D_CharAnalysis_42".
-                PSheetName = String.Concat(PSheetName, "_", CStr(Now.Second))
+                ' The name is already taken, so a suffix is appended that starts at the current
+                ' second and counts up until the name is unused, e.g. "PT_3D_CharAnalysis_42".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(String.Concat(PSheetName, "_", CStr(Suffix)))
+                    Suffix += 1
+                Loop
+                PSheetName = String.Concat(PSheetName, "_", CStr(Suffix))
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
 

@@ -25,12 +25,16 @@ Partial Public Class Frm_CharacterAnalysis
         Globals.ThisAddIn.Application.Sheets.Add(Missing.Value, Globals.ThisAddIn.Application.Sheets(PSheetName), Missing.Value, Missing.Value)
 
         Try
-            ' If the name is already taken, the rename throws and the fallback appends the current
-            ' second (0–59), which can also collide.
+            ' If the name is already taken, the rename throws and the fallback appends a suffix
+            ' that starts at the current second and counts up until the name is unused.
             ResultShtName = "3D_CharacterAnalysis"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = "3D_CharacterAnalysis_" & Now.Second
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_CharacterAnalysis_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_CharacterAnalysis_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 

@@ -44,14 +44,18 @@ Partial Public Class Frm_ExceptionReport
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(ASheetName))
 
-            ' If a sheet of this name already exists, the rename throws and the current second is
-            ' appended instead, for example "PT_3D_Exception_42". The second rename is not
-            ' guarded, so a clash there leaves through the outer Catch.
+            ' If a sheet of this name already exists, the rename throws and a suffix is appended
+            ' instead that starts at the current second and counts up until the name is unused,
+            ' for example "PT_3D_Exception_42".
             Try
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                PSheetName = (PSheetName & "_" & Now.Second).ToString
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = (PSheetName & "_" & Suffix).ToString
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
 
@@ -137,7 +141,11 @@ Partial Public Class Frm_ExceptionReport
             ResultShtName = "3D_Exception"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = ("3D_Exception_" & Now.Second).ToString
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_Exception_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = ("3D_Exception_" & Suffix).ToString
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
         ' Pasting formats first and then values leaves a plain copy with no link to the pivot

@@ -96,9 +96,13 @@ Partial Public Class Frm_MIS_3D
                Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             Catch ex As Exception
-               ' Excel rejects a duplicate sheet name, so the current second is appended, e.g.
-               ' PT_3D_DOM_42.
-               PSheetName = PSheetName & "_" & Now.Second
+               ' Excel rejects a duplicate sheet name, so a suffix is appended that starts at the
+               ' current second and counts up until the name is unused, e.g. PT_3D_DOM_42.
+               Dim Suffix As Integer = Now.Second
+               Do While SheetExists(PSheetName & "_" & Suffix)
+                  Suffix += 1
+               Loop
+               PSheetName = PSheetName & "_" & Suffix
                Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             End Try
@@ -276,7 +280,11 @@ Partial Public Class Frm_MIS_3D
                Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             Catch ex As Exception
-               PSheetName = PSheetName & "_" & Now.Second
+               Dim Suffix As Integer = Now.Second
+               Do While SheetExists(PSheetName & "_" & Suffix)
+                  Suffix += 1
+               Loop
+               PSheetName = PSheetName & "_" & Suffix
                Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             End Try

@@ -79,9 +79,14 @@ Partial Public Class Frm_MIS_3D
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' A sheet name already in use makes the rename throw, and the retry appends the
-                ' current second, as in PT_3D_DOW_37.
-                PSheetName = PSheetName & "_" & Now.Second
+                ' A sheet name already in use makes the rename throw, and the retry appends a
+                ' suffix that starts at the current second and counts up until the name is unused,
+                ' as in PT_3D_DOW_37.
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True

@@ -23,10 +23,13 @@ Partial Public Class Frm_MIS_3D
             ResultShtName = DisplayOption
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' Renaming fails when the name is taken or not allowed, so the current second (0 to
-            ' 59) is appended, as in "Audit_37". An error from this second attempt is not caught
-            ' here.
-            ResultShtName = DisplayOption & "_" & Now.Second
+            ' Renaming fails when the name is taken, so a suffix is appended that starts at the
+            ' current second and counts up until the name is unused, as in "MIS_3D_Days_37".
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists(DisplayOption & "_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = DisplayOption & "_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
         Ary_NewSheets.Add(ResultShtName)

@@ -78,13 +78,6 @@ Partial Public Class Frm_NumberAnalysis
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
     End Sub
 
-    Private Function SheetExists(ByVal Name As String) As Boolean
-        For Each Sht As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
-            If Sht.Name = Name Then Return True
-        Next
-        Return False
-    End Function
-
     Private Sub Alignment()
 
         '----For Perticular Columns

@@ -79,10 +79,14 @@ Partial Public Class Frm_forPivotColumns
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' The rename fails when a sheet with that name already exists. Appending "_" and
-                ' the current second (0–59) adds up to three characters and gives a different
-                ' name.
-                PSheetName = PSheetName & "_" & Now.Second
+                ' The rename fails when a sheet with that name already exists. A suffix that
+                ' starts at the current second counts up until the name is unused; the name is
+                ' cut so that it and the suffix stay within 31 characters.
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(Strings.Left(PSheetName, 31 - Len("_" & Suffix)) & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = Strings.Left(PSheetName, 31 - Len("_" & Suffix)) & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             End Try

@@ -66,9 +66,12 @@ Partial Public Class Frm_forPivotColumns
             strOriginalExcelDupSheetName = "eCDup_Sheet"
             Globals.ThisAddIn.Application.ActiveSheet.Name = strOriginalExcelDupSheetName
         Catch ex As Exception
-            ' The seconds suffix runs from 0 to 59. Any error from this second rename is not
-            ' caught here.
-            strOriginalExcelDupSheetName = "eCDup_Sheet_" & Now.Second
+            ' The suffix starts at the current second and counts up until the name is unused.
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("eCDup_Sheet_" & Suffix)
+                Suffix += 1
+            Loop
+            strOriginalExcelDupSheetName = "eCDup_Sheet_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = strOriginalExcelDupSheetName
         End Try
         Globals.ThisAddIn.Application.Cells.Select()

@@ -89,4 +89,13 @@ Partial Public Class GlobalVariable1
         Next
     End Sub
 
+    ' True when the active workbook already has a sheet of this name. Excel compares sheet names
+    ' without regard to case, so this does too.
+    Friend Shared Function SheetExists(ByVal Name As String) As Boolean
+        For Each Sht As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            If StrComp(Sht.Name, Name, CompareMethod.Text) = 0 Then Return True
+        Next
+        Return False
+    End Function
+
 End Class
