@@ -308,7 +308,9 @@ Public Class Frm_AnalyticalReview
 
                                     End If
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo SkipDelete
                                 End Try
 
                                 Try
@@ -332,7 +334,7 @@ Public Class Frm_AnalyticalReview
                                 Catch ex As Exception
 
                                 End Try
-
+SkipDelete:
                                 Try
                                     ' The sparkline is added to whichever sheet is active at this
                                     ' point.
@@ -619,7 +621,10 @@ Public Class Frm_AnalyticalReview
 
                                                 End If
                                             Catch ex As Exception
-
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                Continue For
                                             End Try
 
                                             Try

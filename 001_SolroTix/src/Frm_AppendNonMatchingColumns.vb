@@ -760,7 +760,7 @@ Public Class Frm_AppendNonMatchingColumns
 
                         End Select
                         ' If the chosen folder does not exist, ChDir throws. The Catch below then
-                        ' skips the save and the sheet move.
+                        ' shows the error and skips the save, the sheet move and the delete.
                         ChDir(ChangePath)
                         ' The xlOpenXMLWorkbook format matches the ".xlsx" extension added to
                         ' NewFileName. Keep the two in agreement.
@@ -775,7 +775,8 @@ Public Class Frm_AppendNonMatchingColumns
                         End Try
                     End If
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    GoTo SkipDelete
                 End Try
                 Try
                     If Rb_NewWorkbook.Checked = True Then
@@ -805,7 +806,7 @@ Public Class Frm_AppendNonMatchingColumns
                 Catch ex As Exception
 
                 End Try
-
+SkipDelete:
             End If
 
             ' These restore the Excel interface on both the normal path and the exception path.

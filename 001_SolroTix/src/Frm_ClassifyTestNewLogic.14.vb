@@ -591,7 +591,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Location & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
                                                             End If
                                                         Catch ex As Exception
-
+                                                            EndProgressBar()
+                                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                            Globals.ThisAddIn.Application.Workbooks(WorkBookname).Activate()
+                                                            Continue For
                                                         End Try
                                                         Try
                                                             ' After the copy, the result sheets listed in

@@ -275,6 +275,9 @@ Partial Public Class Frm_CompareColumns
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo SkipDelete
                                     End Try
                                     Try
                                         If Rb_NewWorkbook.Checked = True Then
@@ -437,6 +440,9 @@ Partial Public Class Frm_CompareColumns
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo SkipDelete
                                     End Try
                                     Try
                                         If Rb_NewWorkbook.Checked = True Then
@@ -586,6 +592,9 @@ Partial Public Class Frm_CompareColumns
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo SkipDelete
                                     End Try
                                     Try
                                         If Rb_NewWorkbook.Checked = True Then
@@ -737,6 +746,9 @@ Partial Public Class Frm_CompareColumns
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo SkipDelete
                                     End Try
                                     Try
                                         If Rb_NewWorkbook.Checked = True Then
@@ -886,6 +898,9 @@ Partial Public Class Frm_CompareColumns
 
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo SkipDelete
                                     End Try
                                     Try
                                         If Rb_NewWorkbook.Checked = True Then
@@ -1423,6 +1438,9 @@ Partial Public Class Frm_CompareColumns
 
 
             Catch ex As Exception
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                GoTo SkipDelete
             End Try
 
 
@@ -1452,6 +1470,7 @@ Partial Public Class Frm_CompareColumns
         Catch ex As Exception
         End Try
         ' Restored here even when an exception was swallowed above.
+SkipDelete:
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub

@@ -371,12 +371,16 @@ Partial Public Class Frm_CompareColumns
                                                     ' xlOpenXMLWorkbook matches the ".xlsx" extension.
                                                     ' With alerts off, an existing file of the same name
                                                     ' is replaced without asking. Any failure in this
-                                                    ' block is swallowed and the delete step still runs.
+                                                    ' block is shown and skips the delete step.
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(filename:=savVar & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook,
                                                                                                         CreateBackup:=False)
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -534,6 +538,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -681,6 +689,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -828,6 +840,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -975,6 +991,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -1534,6 +1554,14 @@ Partial Public Class Frm_CompareColumns
                                                     CreateBackup:=False)
                         End If
                     Catch ex As Exception
+                        ' After a single-option pass the saved copy is active and lacks the source
+                        ' sheet, so this block fails with nothing to delete; that stays silent.
+                        If AryBenfordFldDel.Count > 0 Then
+                            EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                            GoTo SkipTable
+                        End If
                     End Try
 
                     Try

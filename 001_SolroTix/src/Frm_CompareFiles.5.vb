@@ -562,6 +562,9 @@ Partial Public Class Frm_CompareFiles
                         ChDir(folderPath)
                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(folderPath & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
                     Catch ex As Exception
+                        EndProgressBar()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        GoTo SkipDelete
                     End Try
 
                     Try
@@ -674,6 +677,7 @@ Partial Public Class Frm_CompareFiles
                 Catch ex As Exception
                 End Try
             End If
+SkipDelete:
             Me.Close()
         Catch ex As Exception
             ' Any error while building or running the queries ends here with its message, and the

@@ -264,6 +264,9 @@ Partial Public Class Frm_CompareNColumn
 													Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(dirname & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
 												End If
 											Catch ex As Exception
+												EndProgressBar()
+												MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+												GoTo SkipDelete
 											End Try
 
 											Try
@@ -389,6 +392,9 @@ Partial Public Class Frm_CompareNColumn
 													Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(dirname & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
 												End If
 											Catch ex As Exception
+												EndProgressBar()
+												MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+												GoTo SkipDelete
 											End Try
 											Try
 												If Rb_NewWorkbook.Checked = True Then
@@ -498,6 +504,9 @@ Partial Public Class Frm_CompareNColumn
 													Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(dirname & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
 												End If
 											Catch ex As Exception
+												EndProgressBar()
+												MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+												GoTo SkipDelete
 											End Try
 											Try
 												If Rb_NewWorkbook.Checked = True Then
@@ -607,6 +616,9 @@ Partial Public Class Frm_CompareNColumn
 													Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(dirname & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
 												End If
 											Catch ex As Exception
+												EndProgressBar()
+												MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+												GoTo SkipDelete
 											End Try
 
 											Try
@@ -716,6 +728,9 @@ Partial Public Class Frm_CompareNColumn
 													Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(dirname & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
 												End If
 											Catch ex As Exception
+												EndProgressBar()
+												MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+												GoTo SkipDelete
 											End Try
 
 											Try
@@ -826,6 +841,9 @@ Partial Public Class Frm_CompareNColumn
 													Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(dirname & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook)
 												End If
 											Catch ex As Exception
+												EndProgressBar()
+												MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+												GoTo SkipDelete
 											End Try
 											Try
 												If Rb_NewWorkbook.Checked = True Then
@@ -1436,6 +1454,7 @@ Partial Public Class Frm_CompareNColumn
 		End Try
 		' Final restore for every path that reaches the end of the method, including errors
 		' swallowed by the outer Catch.
+SkipDelete:
 		Globals.ThisAddIn.Application.ScreenUpdating = True
 		Globals.ThisAddIn.Application.DisplayAlerts = True
 	End Sub

@@ -501,6 +501,9 @@ SkipToGroupBy:
 
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo SkipDelete
                                     End Try
                                     Try
                                         If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -519,6 +522,7 @@ SkipToGroupBy:
                                         End If
                                     Catch ex As Exception
                                     End Try
+SkipDelete:
                                     EndProgressBar()
                                     Globals.ThisAddIn.Application.DisplayAlerts = True
                                     Globals.ThisAddIn.Application.ScreenUpdating = True

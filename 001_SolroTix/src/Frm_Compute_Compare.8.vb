@@ -513,7 +513,10 @@ CountOnly:
                                                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(ChDriverLetter & NewFileName, XlFileFormat.xlOpenXMLWorkbook)
                                                     End If
                                                 Catch ex As Exception
-
+                                                    EndProgressBar()
+                                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                    Globals.ThisAddIn.Application.Workbooks(WBName).Activate()
+                                                    GoTo ExitLoop
                                                 End Try
 
                                                 Try

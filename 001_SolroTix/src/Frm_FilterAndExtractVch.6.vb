@@ -424,6 +424,9 @@ Partial Public Class Frm_FilterAndExtractVch
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs((strLocation & NewFileName), Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
                                 End If
                             Catch ex As Exception
+                                EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                GoTo SkipDelete
                             End Try
                             'Delete Unwanted Sheets
                             Try
@@ -446,7 +449,7 @@ Partial Public Class Frm_FilterAndExtractVch
                             Catch ex As Exception
 
                             End Try
-
+SkipDelete:
                             '****Start for Alignment for Common Macros (Select Range)******
                             Try
                                 Globals.ThisAddIn.Application.ActiveSheet.Range("A1").Select()

@@ -336,7 +336,10 @@ Partial Public Class Frm_MIS_3D
                     End If
 
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Globals.ThisAddIn.Application.Workbooks(srcWorkbook).Activate()
+                    GoTo nextone
                 End Try
 
                 Try

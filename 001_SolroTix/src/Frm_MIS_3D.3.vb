@@ -313,7 +313,9 @@ Partial Public Class Frm_MIS_3D
             End If
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            GoTo SkipDelete
         End Try
 
 
@@ -348,6 +350,7 @@ Partial Public Class Frm_MIS_3D
         End Try
 
 
+SkipDelete:
         EndProgressBar()
         Me.Close()
         Globals.ThisAddIn.Application.DisplayAlerts = True

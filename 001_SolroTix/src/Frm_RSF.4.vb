@@ -391,6 +391,9 @@ Partial Public Class Frm_RSF
                                                   Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
                         End If
                     Catch ex As Exception
+                        GlobalVariable1.EndProgressBar()
+                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        GoTo SkipDelete
                     End Try
 
                     Try
@@ -415,7 +418,7 @@ Partial Public Class Frm_RSF
                         End If
                     Catch ex As Exception
                     End Try
-
+SkipDelete:
                     GlobalVariable1.EndProgressBar()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True

@@ -393,12 +393,15 @@ Partial Public Class Frm_RSF
                                     ' The location and the name are joined with no separator, so
                                     ' the location has to end with a path separator. For example,
                                     ' "Reports\" and "RSF1" give "Reports\RSF1". The file is
-                                    ' written in the Open XML workbook format, and failures are
-                                    ' ignored by the empty Catch.
+                                    ' written in the Open XML workbook format. A failure is shown
+                                    ' and skips the delete step.
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(WBloc & NewFileName, FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                                 End If
                             Catch ex As Exception
-
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                GoTo SkipDelete
                             End Try
 
                             '*****************************************NEW WORKBOOK DELETE SELECT SHEET************************************************************************
@@ -428,7 +431,7 @@ Partial Public Class Frm_RSF
                             Catch ex As Exception
 
                             End Try
-
+SkipDelete:
 
                         End If
                     End If

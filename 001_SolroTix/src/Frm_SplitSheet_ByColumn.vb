@@ -467,7 +467,9 @@ SaveWorkbook:
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            GoTo SkipDelete
         End Try
 
         Try
@@ -490,6 +492,7 @@ SaveWorkbook:
         Catch ex As Exception
 
         End Try
+SkipDelete:
         EndProgressBar()
         Me.Close()
         EndProgressBar()
@@ -1343,7 +1346,10 @@ SaveWorkbook:
                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.Workbooks(xWb).Activate()
+                    GoTo SkipEnd
                 End Try
                 Try
                     If Rb_NewWorkbook.Checked = True Then
