@@ -993,7 +993,7 @@ Gotolabel:
                 Try
                     Globals.ThisAddIn.Application.Windows(CStr(eLambda_WorkbokName)).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim list_WorkbookSheetNames As New ArrayList

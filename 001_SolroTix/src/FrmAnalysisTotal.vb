@@ -512,13 +512,14 @@ Public Class FrmAnalysisTotal
       Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
       GFName = "Total"
       Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-      ' Each workbook is activated by its window name. If activation fails, the error is ignored
-      ' and work continues on the workbook that is active.
+      ' Each workbook is activated by its window name. If activation fails, that workbook is
+      ' skipped.
       For i = 0 To eLambda_WorkbookNames.Count - 1
         Dim exwb As String = eLambda_WorkbookNames(i).ToString
         Try
           Globals.ThisAddIn.Application.Windows(exwb & "").Activate()
         Catch ex As Exception
+          Continue For
         End Try
         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name

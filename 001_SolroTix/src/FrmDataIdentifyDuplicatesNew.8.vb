@@ -481,10 +481,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                     Dim ia As String = eLambda_WorkbookNames.Item(i).ToString
                     Try
                         ' In this branch the workbooks must already be open. If activation fails,
-                        ' the error is swallowed and the loop works on whatever workbook is
-                        ' active.
+                        ' that workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(ia).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim SheetsA As New ArrayList

@@ -897,11 +897,10 @@ Public Class FrmDataIdentifyUniquesNew
 
                 Dim RelFFN As String = eLambda_WorkbookNames(i1).ToString
                 Try
-                    ' A failed activation is ignored, and the workbook already active is processed
-                    ' instead.
+                    ' A failed activation skips this workbook.
                     Globals.ThisAddIn.Application.Windows(RelFFN & "").Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

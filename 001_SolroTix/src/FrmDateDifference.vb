@@ -1137,6 +1137,7 @@ RestoreExcelSettings:
                 Try
                     Globals.ThisAddIn.Application.Windows(ws & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -847,10 +847,10 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
         For xy As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wbname = eLambda_WorkbookNames(xy).ToString
             Try
-                ' If activation fails, the error is swallowed and the loop runs against whichever
-                ' workbook is already active.
+                ' If activation fails, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(wbname).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName 'Storing Activate Workbook Name which was opened

@@ -687,10 +687,10 @@ ylp:
             For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim sWSfld As String = eLambda_WorkbookNames(i).ToString
                 Try
-                    ' Activation is by window caption. If it fails, the previously active workbook
-                    ' is processed instead.
+                    ' Activation is by window caption. If it fails, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(sWSfld & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
 

@@ -592,15 +592,14 @@ NoResultsFound:
 
 
             ' Every workbook in eLambda_WorkbookNames is visited in turn. If its window cannot be
-            ' activated, the error is swallowed and the sheets run against whichever workbook is
-            ' active.
+            ' activated, that workbook is skipped.
             For eLambda_WorkbookName_Records As Integer = 0 To eLambda_WorkbookNames.Count - 1
 
                 Dim Section As String = eLambda_WorkbookNames(eLambda_WorkbookName_Records).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(Section).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 ' s is reset for each workbook to the active workbook's full path.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

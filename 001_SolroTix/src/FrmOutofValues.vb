@@ -757,7 +757,7 @@ Lblend:
                 Try
                     Globals.ThisAddIn.Application.Windows(WorkbookStrings).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name

@@ -674,10 +674,10 @@ Public Class FrmSequence
 
                 Dim wkbook_sCount = eLambda_WorkbookNames(sCount).ToString
                 Try
-                    ' If the window cannot be activated, the failure is ignored and the workbook
-                    ' already active is used.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(wkbook_sCount & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 ' The connection path s follows the active workbook, so each query reads that

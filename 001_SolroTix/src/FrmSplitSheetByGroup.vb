@@ -1036,7 +1036,7 @@ Public Class FrmsplitsheetbyGroup
                 Try
                     Globals.ThisAddIn.Application.Windows(eLambdaWBName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim ListOfExistsWorksheets As New ArrayList

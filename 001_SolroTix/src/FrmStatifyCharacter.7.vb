@@ -204,10 +204,10 @@ Partial Public Class FrmStatifyCharacter
 			For iPtr As Integer = 0 To eLambda_WorkbookNames.Count - 1 Step 1
 				Dim sheetsofWB As String = eLambda_WorkbookNames(iPtr).ToString
 				Try
-					' If activation fails, whichever workbook is already active is processed.
+					' If activation fails, this workbook is skipped.
 					Globals.ThisAddIn.Application.Windows(sheetsofWB).Activate()
 				Catch ex As Exception
-
+					Continue For
 				End Try
 				' s is the file the Excel OLE DB connection reads from.
 				s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

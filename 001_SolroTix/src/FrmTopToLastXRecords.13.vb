@@ -256,11 +256,10 @@ Partial Public Class FrmTopToLastXRecords
             For index = 0 To eLambda_WorkbookNames.Count - 1
                 Dim WorkbookName_str = eLambda_WorkbookNames(index).ToString
                 Try
-                    ' An Activate failure is ignored, so the steps below work on whichever
-                    ' workbook is active at that point.
+                    ' An Activate failure skips this workbook.
                     Globals.ThisAddIn.Application.Windows(WorkbookName_str).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim ALgWorkset_Names As ArrayList = New ArrayList

@@ -433,10 +433,10 @@ Partial Public Class Frm_ABCAnalysis
                     For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                         Dim CurWorkBook As String = eLambda_WorkbookNames.Item(i).ToString
                         Try
-                            ' If activation fails, the error is swallowed and the run continues on
-                            ' whichever workbook is already active.
+                            ' If activation fails, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(CurWorkBook).Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         'add Name Of workSheets in selected Workbook to arraylist
@@ -479,6 +479,7 @@ Partial Public Class Frm_ABCAnalysis
                         Try
                             Globals.ThisAddIn.Application.Windows(CurWorkBook).Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         'add Name Of workSheets in selected Workbook to arraylist

@@ -361,15 +361,14 @@ Partial Public Class Frm_Add_Remarks
 
                 End If
                 ' Multiple-column mode activates an already open window instead of opening the
-                ' file. If activation fails, that is ignored and whatever workbook is active gets
-                ' read.
+                ' file. If activation fails, that workbook is skipped.
                 For i = 0 To eLambda_WorkbookNames.Count - 1
                     Dim wb_nme As String = eLambda_WorkbookNames.Item(i).ToString
                     Try
                         Globals.ThisAddIn.Application.Windows.Item(wb_nme & "").Activate()
 
                     Catch ex As Exception
-
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                     Dim shee As New ArrayList

@@ -258,10 +258,10 @@ Partial Public Class Frm_AgingAnalysis
                 For i As Integer = 0 To GlobalVariable1.eLambda_WorkbookNames.Count - 1
                     Dim lobj_WbName As String = eLambda_WorkbookNames(i).ToString()
                     Try
-                        ' If activation fails, the error is ignored and the run uses whichever
-                        ' workbook is already active. Its path and sheets are read below.
+                        ' If activation fails, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(If(lobj_WbName, "")).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -511,11 +511,10 @@ Partial Public Class Frm_AnalysisStatistics_Validate_New
 
                 Dim wbname As String = GlobalVariable1.eLambda_WorkbookNames.Item(i).ToString
                 Try
-                    ' A failed activation is swallowed. The loop then carries on with whichever
-                    ' workbook is already active, so its sheet list, statistics and saves apply to
-                    ' that workbook instead.
+                    ' A failed activation skips this workbook.
                     Globals.ThisAddIn.Application.Windows(wbname & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -388,10 +388,10 @@ Partial Public Class Frm_Analysis_Pattern
                 For sheetnames As Integer = 0 To eLambda_WorkbookNames.Count - 1
                     Dim actwb As String = eLambda_WorkbookNames(sheetnames).ToString
                     Try
-                        ' If activation fails, the error is ignored and the loop works on
-                        ' whichever workbook is already active.
+                        ' If activation fails, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(If(actwb, "")).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
 
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

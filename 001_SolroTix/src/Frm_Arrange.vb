@@ -519,10 +519,10 @@ Public Class Frm_Arrange
             For j = 0 To eLambda_WorkbookNames.Count - 1
                 Dim wbToActivate As String = eLambda_WorkbookNames(j).ToString
                 Try
-                    ' If the window cannot be activated, the steps run on whichever workbook is
-                    ' active.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(wbToActivate & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -76,11 +76,10 @@ Partial Public Class Frm_BackDatedTrans
                             'activating different workbooks
                             Dim workbookname As String = eLambda_WorkbookNames.Item(counter1).ToString
                             Try
-                                ' If activation fails, the loop carries on with whatever workbook
-                                ' is already active.
+                                ' If activation fails, this workbook is skipped.
                                 Globals.ThisAddIn.Application.Windows(workbookname).Activate()
                             Catch ex As Exception
-
+                                Continue For
                             End Try
                             GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -488,10 +488,10 @@ Public Class Frm_BlankwithInvisibleSpace
             For Cnt1 = 0 To eLambda_WorkbookNames.Count - 1
                 Dim wbName As String = eLambda_WorkbookNames.Item(Cnt1).ToString
                 Try
-                    ' If activation fails, the error is swallowed and the loop carries on with
-                    ' whichever workbook is active at that point.
+                    ' If activation fails, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(If(wbName, "")).Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim WorkbookFound As New ArrayList

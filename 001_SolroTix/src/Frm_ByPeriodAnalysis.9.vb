@@ -34,10 +34,10 @@ Partial Public Class Frm_ByPeriodAnalysis
         For d As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim WBName As String = eLambda_WorkbookNames.Item(d).ToString
             Try
-                ' A failed activation is ignored, so the steps below act on whichever workbook is
-                ' active.
+                ' A failed activation skips this workbook.
                 Globals.ThisAddIn.Application.Windows(WBName).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

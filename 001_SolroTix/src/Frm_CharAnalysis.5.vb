@@ -229,13 +229,14 @@ Partial Public Class Frm_CharAnalysis
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             GFName = "Analysis_SCharacter"
 
-            ' Each workbook is activated through its window caption. A failed Activate is ignored,
-            ' so the sheet lookup uses whichever workbook is then active.
+            ' Each workbook is activated through its window caption. A failed Activate skips that
+            ' workbook.
             For k = 0 To eLambda_WorkbookNames.Count - 1
                 Dim wbtoactivate As String = eLambda_WorkbookNames(k).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(wbtoactivate & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim ws_Names_InWorkbook As New ArrayList

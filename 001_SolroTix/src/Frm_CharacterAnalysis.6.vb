@@ -142,11 +142,10 @@ Partial Public Class Frm_CharacterAnalysis
 
                         Try
 
-                            ' If activation fails, the error is ignored and the code below works
-                            ' on whichever workbook is already active.
+                            ' If activation fails, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(V).Activate()
                         Catch ex As Exception
-
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -449,11 +449,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
                         Dim LambdaWorkbookName As String = eLambda_WorkbookNames(a).ToString
                         Try
-                            ' If the window cannot be activated, the run continues with whichever
-                            ' workbook is active.
+                            ' If the window cannot be activated, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(LambdaWorkbookName).Activate()
                         Catch ex As Exception
-
+                            Continue For
                         End Try
                         Dim selwb As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         ' The full path of the active workbook becomes the OLE DB data source for

@@ -282,10 +282,10 @@ Partial Public Class Frm_Cluster
                             Dim wbName As String = GlobalVariable1.eLambda_WorkbookNames(wbIndex).ToString()
                             Dim sheetNames As ArrayList
                             Try
-                                ' If activation fails the error is ignored, and the sheet list
-                                ' below is read from whatever workbook is active at that point.
+                                ' If activation fails, this workbook is skipped.
                                 Globals.ThisAddIn.Application.Windows(wbName).Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             ' Holds the full path of the workbook that is active for this pass.
                             GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -109,10 +109,11 @@ Partial Public Class Frm_CompareColumns
             Dim t As String = eLambda_WorkbookNames(aa).ToString
 
             Try
-                ' The window is found by its caption. If no window has that caption, the error is
-                ' ignored and the steps below act on the workbook that is already active.
+                ' The window is found by its caption. If no window has that caption, this workbook is
+                ' skipped.
                 Globals.ThisAddIn.Application.Windows(t).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             ' s receives the full path of the workbook now active.

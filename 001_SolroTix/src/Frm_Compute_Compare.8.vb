@@ -410,10 +410,10 @@ CountOnly:
                 For Multi_WB As Integer = 0 To eLambda_WorkbookNames.Count - 1 Step 1
                     Dim eLambda_WB As String = eLambda_WorkbookNames(Multi_WB).ToString()
                     Try
-                        ' If no window has this caption, the error is ignored and the workbook
-                        ' that is already active is processed.
+                        ' If no window has this caption, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(eLambda_WB).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

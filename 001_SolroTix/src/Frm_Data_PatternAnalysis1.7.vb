@@ -294,10 +294,11 @@ Partial Public Class Frm_Data_PatternAnalysis1
             Dim s As String = Nothing
             s = eLambda_WorkbookNames(ip).ToString
             Try
-                ' If(s, "") turns Nothing into an empty name. If activation fails, the previously
-                ' active workbook is processed instead.
+                ' If(s, "") turns Nothing into an empty name. If activation fails, this workbook is
+                ' skipped.
                 Globals.ThisAddIn.Application.Windows(If(s, "")).Activate()
             Catch ex As Exception
+                Continue For
             End Try
             GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             Dim wsnames As ArrayList = New ArrayList()

@@ -268,11 +268,10 @@ Partial Public Class Frm_DateAnalysis
                 Dim gW As String = eLambda_WorkbookNames(wb).ToString
 
                 Try
-                    ' If no window has this caption the error is ignored, and the workbook that
-                    ' was already active is used for this pass.
+                    ' If no window has this caption, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(gW).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

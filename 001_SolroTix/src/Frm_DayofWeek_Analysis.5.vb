@@ -287,6 +287,7 @@ Partial Public Class Frm_DayofWeek_Analysis
                     Try
                         Globals.ThisAddIn.Application.Windows(If(exWorkbookName, "")).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
 
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -778,12 +778,11 @@ CheckOrTabBetween:
             Dim wb As String
             wb = eLambda_WorkbookNames(i).ToString
 
-            ' If Activate fails, the error is ignored and whichever workbook is already active
-            ' is processed in its place.
+            ' If Activate fails, this workbook is skipped.
             Try
                 Globals.ThisAddIn.Application.Windows(wb).Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
 
 

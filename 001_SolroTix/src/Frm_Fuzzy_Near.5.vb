@@ -58,9 +58,10 @@ Partial Public Class Frm_Fuzzy_Near
         For Wkbk As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim nWkbk As String = eLambda_WorkbookNames(Wkbk).ToString()
             Try
-                ' If activation fails, the pass runs against the workbook that is already active.
+                ' If activation fails, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(If(nWkbk, "")).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
 

@@ -753,6 +753,7 @@ Public Class Frm_GetAge
                 Try
                     Globals.ThisAddIn.Application.Windows(wbName & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

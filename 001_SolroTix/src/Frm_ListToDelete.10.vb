@@ -661,10 +661,10 @@ Partial Public Class Frm_ListToDelete
                 Dim eWorkbookName As String = eLambda_WorkbookNames(eWBN).ToString()
 
                 Try
-                    ' If activation fails, whatever workbook was already active is the one read
-                    ' and saved below.
+                    ' If activation fails, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(eWorkbookName & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 ' s is the workbook path used by the OLE DB connection strings above.

@@ -676,13 +676,14 @@ Partial Public Class Frm_ListToDelete
                 Empty_Gridview_on_page_Load()
             End If
 
-            ' Each workbook is activated by window name. If activation fails, the Catch leaves the
-            ' previous workbook active, and s and the sheet names come from that one.
+            ' Each workbook is activated by window name. If activation fails, that workbook is
+            ' skipped.
             For j = 0 To eLambda_WorkbookNames.Count - 1
                 Dim WorkbookName As String = eLambda_WorkbookNames(j).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(WorkbookName & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 ' s becomes the data source path of the OLE DB connection for this workbook.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -701,7 +701,7 @@ Partial Public Class Frm_ListToFind
                     ' to it.
                     Globals.ThisAddIn.Application.Windows(workbookName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
 
                 ' s is the Data Source that the Excel connection strings above read.

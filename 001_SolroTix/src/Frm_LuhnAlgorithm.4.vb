@@ -81,11 +81,10 @@ Partial Public Class Frm_LuhnAlgorithm
             Dim NewWb As String
             NewWb = eLambda_WorkbookNames(wbIndex).ToString  'Get sheet workbook one by one
             Try
-                ' If the window cannot be activated, the error is ignored and the loop works on
-                ' whichever workbook is already active.
+                ' If the window cannot be activated, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(NewWb).Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
             Dim sheets As ArrayList = New ArrayList()

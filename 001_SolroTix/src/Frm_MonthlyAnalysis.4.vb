@@ -312,12 +312,11 @@ Partial Public Class Frm_MonthlyAnalysis
                         Globals.ThisAddIn.Application.Windows(wcnt).Activate()
 
                     Catch ex As Exception
-
+                        Continue For
                     End Try
 
                     ' The OLE DB connection uses this path as its data source, so it must be the
-                    ' workbook just activated. If activation failed, it is the previously active
-                    ' workbook.
+                    ' workbook just activated.
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
                     Dim myArrayList As New ArrayList()

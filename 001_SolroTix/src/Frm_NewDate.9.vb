@@ -227,11 +227,10 @@ Partial Public Class Frm_NewDate
                 Dim ValidationTable_SheetName As String = eLambda_WorkbookNames(IntWrkBk).ToString
 
                 Try
-                    ' If no window has this name, the error is swallowed and the workbook that was
-                    ' already active is processed.
+                    ' If no window has this name, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(ValidationTable_SheetName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -295,7 +294,7 @@ Partial Public Class Frm_NewDate
                 Try
                     Globals.ThisAddIn.Application.Windows(ValidationTable_SheetName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

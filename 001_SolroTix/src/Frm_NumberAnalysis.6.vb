@@ -255,10 +255,10 @@ Partial Public Class Frm_NumberAnalysis
             For wbIdx As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim eLambda_WBName As String = eLambda_WorkbookNames(wbIdx).ToString
                 Try
-                    ' If the window can't be activated, the run goes on with whichever workbook is
-                    ' already active.
+                    ' If the window can't be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(eLambda_WBName).Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim eLambda_ActiveWBSheetName As New ArrayList

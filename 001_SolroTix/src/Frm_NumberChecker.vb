@@ -441,11 +441,10 @@ reflash_:
         For x1 As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wb_Name As String = eLambda_WorkbookNames(x1).ToString
             Try
-                ' Workbooks are found by window caption; if activation fails, the workbook already
-                ' active is processed instead.
+                ' Workbooks are found by window caption; if activation fails, that workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(wb_Name & "").Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
             ' s holds the path the Jet query reads from, reset for each workbook.
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -361,7 +361,7 @@ Partial Public Class Frm_PatternAnalysis1
             Try
                 Globals.ThisAddIn.Application.Windows(tbname & "").Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -766,10 +766,10 @@ Partial Public Class Frm_PercAnalysis
                             filenam = eLambda_WorkbookNames(i).ToString
                             Try
                                 ' In this branch workbooks are activated, not opened, so each one
-                                ' must already be open. If activation fails, the error is ignored
-                                ' and processing continues on whichever workbook is active.
+                                ' must already be open. If activation fails, that workbook is skipped.
                                 Globals.ThisAddIn.Application.Windows(filenam).Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             Dim sheetname As Object

@@ -1007,11 +1007,12 @@ Partial Public Class Frm_PercentileAnalysisData
                             Dim ExclWBNAme As String = eLambda_WorkbookNames(w).ToString
                             Try
                                 ' In this mode the workbooks are activated instead of opened, so
-                                ' each one must already be open. If activation fails, the error is
-                                ' ignored and the work runs on whichever workbook is active.
+                                ' each one must already be open. If activation fails, that workbook is
+                                ' skipped.
                                 ' Workbooks here are saved but never closed.
                                 Globals.ThisAddIn.Application.Windows(ExclWBNAme & "").Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             Dim sWS As New System.Collections.ArrayList

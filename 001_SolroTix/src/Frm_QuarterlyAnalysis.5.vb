@@ -287,10 +287,10 @@ Partial Public Class Frm_QuarterlyAnalysis
                 For i = 0 To w
                     Dim WorkbookCount As String = eLambda_WorkbookNames(i).ToString
                     Try
-                        ' If the window cannot be activated, the error is swallowed and the
-                        ' currently active workbook is processed instead.
+                        ' If the window cannot be activated, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(WorkbookCount).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
 
                     ' s is the file the OLE DB data source opens for this workbook's queries.

@@ -92,10 +92,10 @@ Partial Public Class Frm_RSF
 
                 '************************************ACTIVATE FILE******************************
                 Try
-                    ' If the window cannot be activated, the error is ignored. Everything that
-                    ' follows then works on whichever workbook was already active.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(WorkbookName).Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 ' The Excel OLE DB connection below opens this path as its data source, so the

@@ -720,10 +720,10 @@ Public Class Frm_Similar
         For Ind As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wbnames = eLambda_WorkbookNames(Ind).ToString
             Try
-                ' If the window cannot be activated, the loop carries on with whichever workbook
-                ' is active.
+                ' If the window cannot be activated, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(wbnames).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -565,11 +565,10 @@ Partial Public Class Frm_SplitBasedOnDelimiter
             For j = 0 To eLambda_WorkbookNames.Count - 1 Step 1
                 Dim WName As String = eLambda_WorkbookNames(j).ToString()
                 Try
-                    ' If no window has this name, the failure is ignored and the previously active
-                    ' workbook is used instead.
+                    ' If no window has this name, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(WName & "").Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim Sheetnames As New ArrayList

@@ -399,11 +399,11 @@ Public Class Frm_SplitSegment
             Dim asWorkbook As String
             asWorkbook = eLambda_WorkbookNames(EachWorkbook).ToString
             Try
-                ' Workbooks are activated by their window caption. If that fails, the error is
-                ' ignored and whichever workbook is active gets processed.
+                ' Workbooks are activated by their window caption. If that fails, the workbook is
+                ' skipped.
                 Globals.ThisAddIn.Application.Windows(asWorkbook & "").Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
 
 

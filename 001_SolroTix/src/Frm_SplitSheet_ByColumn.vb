@@ -1168,10 +1168,10 @@ SkipDelete:
         For NoSh As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim WBname As String = eLambda_WorkbookNames(NoSh).ToString
             Try
-                ' If the window cannot be activated, the error is ignored and the workbook that
-                ' was already active is used.
+                ' If the window cannot be activated, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(WBname).Activate()
             Catch ex As Exception
+                Continue For
             End Try
             ' s is the path the OLE DB connection in CboSplitBy_SelectedIndexChanged opens.
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -700,11 +700,10 @@ Public Class Frm_SplitSheet_ByDateTime
             For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim WName As String = eLambda_WorkbookNames(i).ToString
                 Try
-                    ' If the window cannot be activated, the error is swallowed and the loop goes
-                    ' on with whichever workbook is active.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows("" & WName & "").Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

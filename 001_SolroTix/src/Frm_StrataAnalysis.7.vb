@@ -90,11 +90,10 @@ Partial Public Class Frm_StrataAnalysis
                 strwbname = eLambda_WorkbookNames(intcnt).ToString
 
                 Try
-                    ' If the window cannot be activated, the error is ignored and the next line
-                    ' takes whichever workbook is already active.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(strwbname & "").Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

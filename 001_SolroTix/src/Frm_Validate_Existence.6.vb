@@ -122,10 +122,10 @@ Partial Public Class Frm_Validate_Existence
                         For cm = 0 To eLambda_WorkbookNames.Count - 1
                             Dim eLambda_WorkbookNames1 As String = eLambda_WorkbookNames(cm).ToString
                             Try
-                                ' A failed Activate is ignored. The workbook that was already
-                                ' active is then processed again under this name.
+                                ' If the window cannot be activated, this workbook is skipped.
                                 Globals.ThisAddIn.Application.Windows(If(eLambda_WorkbookNames1 Is Nothing, "", eLambda_WorkbookNames1)).Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             ' s is the file the ACE connection opens. The provider reads the file
                             ' on disk, so the queries see the workbook as it was last saved.
@@ -378,6 +378,7 @@ NextSheet1:
                             Try
                                 Globals.ThisAddIn.Application.Windows(If(eLambda_WorkbookNames1 Is Nothing, "", eLambda_WorkbookNames1)).Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             Dim wbSheetNames As New ArrayList
@@ -538,6 +539,7 @@ NextSheet2:
                             Try
                                 Globals.ThisAddIn.Application.Windows(If(eLambda_WorkbookNames1 Is Nothing, "", eLambda_WorkbookNames1)).Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             Dim wbSheetNames As New ArrayList
@@ -740,6 +742,7 @@ NextSheet3:
                             Try
                                 Globals.ThisAddIn.Application.Windows(If(eLambda_WorkbookNames1 Is Nothing, "", eLambda_WorkbookNames1)).Activate()
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             Dim wbSheetNames As New ArrayList

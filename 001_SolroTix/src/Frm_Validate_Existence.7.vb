@@ -84,11 +84,10 @@ Partial Public Class Frm_Validate_Existence
                             Dim eLambda_WorkbookName As String = eLambda_WorkbookNames(WB).ToString
                             'Switch to the Selected Workbook
                             Try
-                                ' Activation errors are swallowed. ActiveWorkbook then stays the
-                                ' previously active one, and that workbook's path and sheets are
-                                ' used for this pass.
+                                ' If the window cannot be activated, this workbook is skipped.
                                 Globals.ThisAddIn.Application.Windows(eLambda_WorkbookName).Activate() ' Select
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             'Execute Operation for selected Sheets in the Selected WorkBook
@@ -357,6 +356,7 @@ Nextlab:
                             Try
                                 Globals.ThisAddIn.Application.Windows(eLambda_WorkbookName).Activate() ' Select
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             'Execute Operation for selected Sheets in the Selected WorkBook
@@ -513,6 +513,7 @@ Nextlab2:
                             Try
                                 Globals.ThisAddIn.Application.Windows(eLambda_WorkbookName).Activate() ' Select
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             'Execute Operation for selected Sheets in the Selected WorkBook
@@ -718,6 +719,7 @@ Nextlab3:
                             Try
                                 Globals.ThisAddIn.Application.Windows(eLambda_WorkbookName).Activate() ' Select
                             Catch ex As Exception
+                                Continue For
                             End Try
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                             'Execute Operation for selected Sheets in the Selected WorkBook

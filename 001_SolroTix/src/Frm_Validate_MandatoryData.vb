@@ -609,9 +609,10 @@ Public Class Frm_Validate_MandatoryData
             For Q As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim FileNamtr As String = eLambda_WorkbookNames(Q).ToString
                 Try
-                    ' If activation fails, the workbook that was already active is processed.
+                    ' If activation fails, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(If(FileNamtr, "")).Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -480,11 +480,11 @@ ClassifyCompleted:
                         Try
                             Globals.ThisAddIn.Application.Windows(strVariableWB).Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         ' s is also the data source of the OLE DB connection opened earlier in the
                         ' field loop. Every classification field after the first therefore totals
-                        ' from the workbook activated last here. A failed Activate above is
-                        ' ignored, so s then names whichever workbook is active.
+                        ' from the workbook activated last here.
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         'Code to check specific worksheet exist in workbook or not
                         'Check worksheet code start
