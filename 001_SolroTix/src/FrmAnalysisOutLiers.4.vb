@@ -179,7 +179,7 @@ Partial Public Class FrmAnalysisOutLiers
                 Dim qryParams As OleDbParameter() = Nothing
                 If Svr_sCAAT_Active = False Then
                     ' An empty group value matches empty-string rows and takes no parameters.
-                    If CelValue.ToString = Nothing Then
+                    If Convert.ToString(CelValue) = Nothing Then
                         qryvarlue0 = "Select " & strFields & " from [" & tabname & "] WHERE " & gReSecFld & " = '' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & " "
                     Else
                         ' Group value is inlined with single quotes doubled; the first field's
@@ -252,6 +252,11 @@ Partial Public Class FrmAnalysisOutLiers
             Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
 
         Catch ex As Exception
+            If SamplingDataAdapter IsNot Nothing AndAlso Extract_Result_from_CDs.Tables.Count = 0 Then
+                Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
+            End If
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Return Extract_Result_from_CDs

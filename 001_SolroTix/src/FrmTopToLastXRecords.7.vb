@@ -184,6 +184,11 @@ Partial Public Class FrmTopToLastXRecords
             Next
             ds.Tables.Add(SamplingDataAdapter)
         Catch ex As Exception
+            If SamplingDataAdapter IsNot Nothing AndAlso ds.Tables.Count = 0 Then
+                ds.Tables.Add(SamplingDataAdapter)
+            End If
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Return ds

@@ -79,7 +79,7 @@ Partial Public Class Frm_ABCAnalysis
 
                 If Svr_sCAAT_Active = False Then
                     If gRePeriodType = "Summary" Then
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             SQLString = "Select  " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
@@ -93,7 +93,7 @@ Partial Public Class Frm_ABCAnalysis
                         End If
                     ElseIf gRePeriodType = "Details" Then
 
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & DataGridView1.Rows(r).Cells(1).Value & " " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
@@ -105,7 +105,7 @@ Partial Public Class Frm_ABCAnalysis
                             End If
                         End If
                     Else
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             SQLString = "Select " & ResultDisplay & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null " & gDGVcurrentValueGroupBy & " " & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) = True Then
@@ -208,7 +208,11 @@ Partial Public Class Frm_ABCAnalysis
             FinResult.Tables.Add(SamplingDataAdapter)
 
         Catch ex As Exception
-
+            If SamplingDataAdapter IsNot Nothing AndAlso FinResult.Tables.Count = 0 Then
+                FinResult.Tables.Add(SamplingDataAdapter)
+            End If
+            EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return FinResult
     End Function

@@ -86,7 +86,7 @@ Partial Public Class Frm_MVF
                 Dim wResultCond As String = Nothing
 
                 If Not Server_Connection.Svr_sCAAT_Active Then
-                    If CelValue.ToString = Nothing Then
+                    If Convert.ToString(CelValue) = Nothing Then
                         wResultCond = "Select " & gCFOrderFldExtract & " from [" & GlobalVariable1.tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
@@ -170,6 +170,11 @@ Partial Public Class Frm_MVF
 
             Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
         Catch ex As Exception
+            If SamplingDataAdapter IsNot Nothing AndAlso Extract_Result_from_CDs.Tables.Count = 0 Then
+                Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
+            End If
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Return Extract_Result_from_CDs
     End Function
