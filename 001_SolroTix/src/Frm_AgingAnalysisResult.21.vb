@@ -9,6 +9,7 @@ Partial Public Class Frm_AgingAnalysisResult
     Private Sub Load_to_Excel_Sheet()
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         If Ds.Tables(0).Rows.Count <> 0 Then
             DataGridView10.DataSource = Ds.Tables(0)
         End If
@@ -146,8 +147,10 @@ Partial Public Class Frm_AgingAnalysisResult
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Close()
         Cursor = System.Windows.Forms.Cursors.Default
-        Globals.ThisAddIn.Application.ScreenUpdating = True
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
     End Sub
 
     Private Sub Cbo_LoadTab_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_LoadTab.SelectedIndexChanged

@@ -9,6 +9,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
 
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         If Ds.Tables(0).Rows.Count <> 0 Then
             DataGridView10.DataSource = Ds.Tables(0)
         End If
@@ -179,8 +180,10 @@ Partial Public Class Frm_Analysis_Pattern_Result
 
         Me.Close()
         Me.Cursor = Cursors.Default
-        Globals.ThisAddIn.Application.ScreenUpdating = True
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
 
 
     End Sub

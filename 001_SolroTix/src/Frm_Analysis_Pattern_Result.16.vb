@@ -216,21 +216,24 @@ Partial Class Frm_Analysis_Pattern_Result
                 ' Open is outside any Try, so a missing source file or a missing provider raises
                 ' its exception to the caller of Load_Event_Code.
                 cn1.Open()
-                Dim cmd As New System.Data.OleDb.OleDbCommand
-                cmd.Connection = cn1
-                cmd.CommandText = strSelFields
-                Dim r1 As System.Data.OleDb.OleDbDataReader
-                r1 = cmd.ExecuteReader
-                Dim da1 As New System.Data.OleDb.OleDbDataAdapter(strSelFields, cn1)
-                da1.Fill(Ds)
-                ' DataGridView1 and DT1 refer to the same table, so a sort or edit made through
-                ' either one shows in both.
-                DataGridView1.DataSource = Ds.Tables(0)
-                DT1 = Ds.Tables(0)
-                cmd.Cancel()
-                ' Fill leaves an already-open connection open, which is why the connection is
-                ' closed here.
-                cn1.Close()
+                Try
+                    Dim cmd As New System.Data.OleDb.OleDbCommand
+                    cmd.Connection = cn1
+                    cmd.CommandText = strSelFields
+                    Dim r1 As System.Data.OleDb.OleDbDataReader
+                    r1 = cmd.ExecuteReader
+                    Dim da1 As New System.Data.OleDb.OleDbDataAdapter(strSelFields, cn1)
+                    da1.Fill(Ds)
+                    ' DataGridView1 and DT1 refer to the same table, so a sort or edit made through
+                    ' either one shows in both.
+                    DataGridView1.DataSource = Ds.Tables(0)
+                    DT1 = Ds.Tables(0)
+                    cmd.Cancel()
+                Finally
+                    ' Fill leaves an already-open connection open, which is why the connection is
+                    ' closed here.
+                    cn1.Close()
+                End Try
             End If
             Try
                 ' Pages are removed highest index first, as in the other path. Only DataGridView1
@@ -640,18 +643,21 @@ Partial Class Frm_Analysis_Pattern_Result
                             End If
                         End If
                         cn1.Open()
-                        Dim cmd As New System.Data.OleDb.OleDbCommand
-                        cmd.Connection = cn1
-                        cmd.CommandText = strSrc
-                        Dim r1 As System.Data.OleDb.OleDbDataReader
-                        r1 = cmd.ExecuteReader
-                        Dim da1 As New System.Data.OleDb.OleDbDataAdapter(strSrc, cn1)
-                        ' Fill puts the result in Tables(0). A sub-cluster that matches no record
-                        ' has a GROUP BY, so it adds no row at all, unlike the ungrouped parts in
-                        ' the FreeInterval path.
-                        da1.Fill(Ds)
-                        cmd.Cancel()
-                        cn1.Close()
+                        Try
+                            Dim cmd As New System.Data.OleDb.OleDbCommand
+                            cmd.Connection = cn1
+                            cmd.CommandText = strSrc
+                            Dim r1 As System.Data.OleDb.OleDbDataReader
+                            r1 = cmd.ExecuteReader
+                            Dim da1 As New System.Data.OleDb.OleDbDataAdapter(strSrc, cn1)
+                            ' Fill puts the result in Tables(0). A sub-cluster that matches no record
+                            ' has a GROUP BY, so it adds no row at all, unlike the ungrouped parts in
+                            ' the FreeInterval path.
+                            da1.Fill(Ds)
+                            cmd.Cancel()
+                        Finally
+                            cn1.Close()
+                        End Try
                     End If
                     'Updated on 11-Apr-2022
                     'To get the sort order format

@@ -122,19 +122,22 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                ' The same query runs once more for each Fill, after the ExecuteReader above. Ds
-                ' feeds the grid and dt; Ds1 gets its own rows.
-                adp.Fill(Ds)
-                adp.Fill(Ds1)
-                cmd.Cancel()
-                ' The connection is closed at the end of each stratum, and the next stratum opens
-                ' a new one.
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    ' The same query runs once more for each Fill, after the ExecuteReader above. Ds
+                    ' feeds the grid and dt; Ds1 gets its own rows.
+                    adp.Fill(Ds)
+                    adp.Fill(Ds1)
+                    cmd.Cancel()
+                Finally
+                    ' The connection is closed at the end of each stratum, also when the query fails,
+                    ' and the next stratum opens a new one.
+                    cn.Close()
+                End Try
 
                 DataGridView1.DataSource = Ds.Tables(0)
 
@@ -185,15 +188,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds2)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds2)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView2.DataSource = Ds.Tables(0)
 
@@ -240,15 +246,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds3)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds3)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView3.DataSource = Ds.Tables(0)
 
@@ -298,15 +307,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds4)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds4)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView4.DataSource = Ds.Tables(0)
 
@@ -355,15 +367,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds5)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds5)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView5.DataSource = Ds.Tables(0)
 
@@ -412,15 +427,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds6)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds6)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView6.DataSource = Ds.Tables(0)
 
@@ -469,15 +487,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds7)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds7)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView7.DataSource = Ds.Tables(0)
 
@@ -526,15 +547,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds8)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds8)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
 
                 DataGridView8.DataSource = Ds.Tables(0)
 
@@ -587,15 +611,18 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 cn.Open()
-                cmd = New OleDbCommand()
-                cmd.Connection = cn
-                cmd.CommandText = sqlstring
-                Dim myReader As OleDbDataReader = cmd.ExecuteReader()
-                adp = New OleDbDataAdapter(sqlstring, cn)
-                adp.Fill(Ds)
-                adp.Fill(Ds9)
-                cmd.Cancel()
-                cn.Close()
+                Try
+                    cmd = New OleDbCommand()
+                    cmd.Connection = cn
+                    cmd.CommandText = sqlstring
+                    Dim myReader As OleDbDataReader = cmd.ExecuteReader()
+                    adp = New OleDbDataAdapter(sqlstring, cn)
+                    adp.Fill(Ds)
+                    adp.Fill(Ds9)
+                    cmd.Cancel()
+                Finally
+                    cn.Close()
+                End Try
                 ' Binding happens after the connection is closed. The grid reads only the table
                 ' already filled, not the data source.
                 DataGridView9.DataSource = Ds.Tables(0)
@@ -1019,30 +1046,30 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
         ' The first two columns are right-aligned after the type-based pass, overriding it. In
         ' grouped mode these are the group field and the first field. All column 0 lines run
-        ' before any column 1 line. A grid with no columns, such as one whose stratum failed,
-        ' throws and ends the block, so grids after it keep the type-based alignment.
+        ' before any column 1 line. A grid without the column, such as one whose stratum failed,
+        ' is skipped for it.
         Try
-            Me.DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView1.Columns.Count > 0 Then Me.DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView2.Columns.Count > 0 Then Me.DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView3.Columns.Count > 0 Then Me.DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView4.Columns.Count > 0 Then Me.DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView5.Columns.Count > 0 Then Me.DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView6.Columns.Count > 0 Then Me.DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView7.Columns.Count > 0 Then Me.DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView8.Columns.Count > 0 Then Me.DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView9.Columns.Count > 0 Then Me.DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView10.Columns.Count > 0 Then Me.DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
 
-            Me.DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            Me.DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView1.Columns.Count > 1 Then Me.DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView2.Columns.Count > 1 Then Me.DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView3.Columns.Count > 1 Then Me.DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView4.Columns.Count > 1 Then Me.DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView5.Columns.Count > 1 Then Me.DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView6.Columns.Count > 1 Then Me.DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView7.Columns.Count > 1 Then Me.DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView8.Columns.Count > 1 Then Me.DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView9.Columns.Count > 1 Then Me.DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If Me.DataGridView10.Columns.Count > 1 Then Me.DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
         Catch ex As Exception
 
         End Try

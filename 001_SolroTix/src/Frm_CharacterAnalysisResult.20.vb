@@ -8,6 +8,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Globals.ThisAddIn.Application.ScreenUpdating = False
         ' This suppresses Excel prompts during the rename and the Save below.
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         ' An empty table leaves the grid's current binding unchanged, and the RowCount test then
         ' decides whether to export.
@@ -178,10 +179,11 @@ Partial Public Class Frm_CharacterAnalysisResult
 
             Me.Close()
             Me.Cursor = Cursors.Default
-
+        End If
+        Finally
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
-        End If
+        End Try
 
     End Sub
 

@@ -78,18 +78,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds1)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds1)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView1.DataSource = Ds.Tables(0)
             DtSum1 = Ds.Tables(0)
@@ -132,18 +135,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds2)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds2)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView2.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-2")
@@ -187,18 +193,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds3)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds3)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView3.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-3")
@@ -241,18 +250,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds4)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds4)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView4.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-4")
@@ -297,18 +309,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds5)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds5)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView5.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-5")
@@ -352,18 +367,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds6)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds6)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView6.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-6")
@@ -407,18 +425,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds7)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds7)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView7.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-7")
@@ -462,18 +483,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds8)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds8)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView8.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-8")
@@ -517,18 +541,21 @@ Partial Public Class Frm_CharacterAnalysisResult
                     End If
                 End If
                 Cn1.Open()
+                Try
 
-                Cmd1 = New OleDbCommand
-                Cmd1.Connection = Cn1
+                    Cmd1 = New OleDbCommand
+                    Cmd1.Connection = Cn1
 
-                Cmd1.CommandText = sql
-                Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
-                Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
-                Dpt1.Fill(Ds)
-                Dpt1.Fill(Ds9)
+                    Cmd1.CommandText = sql
+                    Dim dr As OleDbDataReader = Cmd1.ExecuteReader()
+                    Dpt1 = New OleDbDataAdapter(sql, Cn1)    'Getting The Command Into DataAdapter
+                    Dpt1.Fill(Ds)
+                    Dpt1.Fill(Ds9)
 
-                Cmd1.Cancel()
-                Cn1.Close()
+                    Cmd1.Cancel()
+                Finally
+                    Cn1.Close()
+                End Try
             End If
             DataGridView9.DataSource = Ds.Tables(0)
             Cbo_LoadTab.Items.Add("CharStrata-9")
@@ -936,26 +963,26 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
 
         Try
-            DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
-            DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView1.Columns.Count > 0 Then DataGridView1.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView2.Columns.Count > 0 Then DataGridView2.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView3.Columns.Count > 0 Then DataGridView3.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView4.Columns.Count > 0 Then DataGridView4.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView5.Columns.Count > 0 Then DataGridView5.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView6.Columns.Count > 0 Then DataGridView6.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView7.Columns.Count > 0 Then DataGridView7.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView8.Columns.Count > 0 Then DataGridView8.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView9.Columns.Count > 0 Then DataGridView9.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView10.Columns.Count > 0 Then DataGridView10.Columns(0).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView1.Columns.Count > 1 Then DataGridView1.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView2.Columns.Count > 1 Then DataGridView2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView3.Columns.Count > 1 Then DataGridView3.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView4.Columns.Count > 1 Then DataGridView4.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView5.Columns.Count > 1 Then DataGridView5.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView6.Columns.Count > 1 Then DataGridView6.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView7.Columns.Count > 1 Then DataGridView7.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView8.Columns.Count > 1 Then DataGridView8.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView9.Columns.Count > 1 Then DataGridView9.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
+            If DataGridView10.Columns.Count > 1 Then DataGridView10.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomRight
         Catch ex As Exception
 
         End Try

@@ -16,6 +16,7 @@ Partial Public Class Frm_ClusterAnalysisResult
     Private Sub Load_to_Excel_Sheet()
         ' Alerts stay off so Excel prompts do not interrupt the sheet creation and save below.
         Globals.ThisAddIn.Application.ScreenUpdating = False : Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         ' Rebinds only when Ds has rows. With an empty result the grid keeps its earlier source,
         ' and the RowCount check below decides from that.
         If Ds.Tables(0).Rows.Count <> 0 Then DataGridView10.DataSource = Ds.Tables(0)
@@ -144,8 +145,11 @@ Partial Public Class Frm_ClusterAnalysisResult
             Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).select()
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             ' The form is closed before Excel screen updating and alerts are turned back on.
-            Me.Close() : Me.Cursor = Cursors.Default : Globals.ThisAddIn.Application.ScreenUpdating = True : Globals.ThisAddIn.Application.DisplayAlerts = True
+            Me.Close() : Me.Cursor = Cursors.Default
         End If
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True : Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
     End Sub
     Private Sub Cbo_LoadTab_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cbo_LoadTab.SelectedIndexChanged
         Try
