@@ -212,7 +212,7 @@ Partial Public Class Frm_ParatoAnalysis
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 If Svr_sCAAT_Active = False Then
                     If gRePeriodType = "Summary" Then
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
@@ -224,7 +224,7 @@ Partial Public Class Frm_ParatoAnalysis
                             End If
                         End If
                     ElseIf gRePeriodType = "Details" Then
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
@@ -236,7 +236,7 @@ Partial Public Class Frm_ParatoAnalysis
                             End If
                         End If
                     Else
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null   " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
