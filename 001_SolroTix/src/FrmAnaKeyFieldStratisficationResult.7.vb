@@ -231,15 +231,15 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                             bValue = 0
                         End Try
                         xCount += bValue
-                        If IsNothing(aValue.ToString) = False Then
+                        If bValue = 1 Then
                             ' The comparison is textual and ignores case under Option Compare
                             ' Text, so "9" ranks above "10". Empty cells and the 0 from the Catch
-                            ' also take part, so one empty cell makes the minimum empty.
-                            If objNumericMax.ToString > aValue.ToString Then
+                            ' are skipped, and the first non-empty value replaces both seeds.
+                            If xCount > 1 AndAlso objNumericMax.ToString > aValue.ToString Then
                             Else
                                 objNumericMax = aValue.ToString
                             End If
-                            If objNumericMin.ToString < aValue.ToString Then
+                            If xCount > 1 AndAlso objNumericMin.ToString < aValue.ToString Then
                             Else
                                 objNumericMin = aValue.ToString
                             End If

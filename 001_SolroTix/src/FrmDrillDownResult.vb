@@ -404,14 +404,15 @@ Public Class FrmDrillDownResult
                         ' Despite its name, gNullCount adds 1 for each non-empty cell. A cell that
                         ' cannot be read counts 0.
                         gNullCount += MyCount 'Summation of population value, count the population
-                        If Not IsNothing(MyValue.ToString) Then
+                        If MyCount = 1 Then
                             ' Option Compare Text makes these string comparisons case-insensitive.
                             ' They order text, not numbers, so "9" counts as greater than "10".
-                            If MyValueMax.ToString > MyValue.ToString Then
+                            ' Empty cells are skipped, and the first non-empty value replaces both seeds.
+                            If gNullCount > 1 AndAlso MyValueMax.ToString > MyValue.ToString Then
                             Else
                                 MyValueMax = MyValue.ToString
                             End If
-                            If MyValeMin.ToString < MyValue.ToString Then
+                            If gNullCount > 1 AndAlso MyValeMin.ToString < MyValue.ToString Then
                             Else
                                 MyValeMin = MyValue.ToString
                             End If
@@ -444,25 +445,25 @@ Public Class FrmDrillDownResult
                     Try
                         MyValueMax = DataGridView1.Rows(0).Cells(lbl).Value
                     Catch
-                        MyValueMax = 0
+                        MyValueMax = Double.MinValue
 
                     End Try
                     Try
                         MyValeMin = DataGridView1.Rows(0).Cells(lbl).Value
                     Catch
-                        MyValeMin = 0
+                        MyValeMin = Double.MaxValue
                     End Try
 
                     For r As Integer = 0 To DataGridView1.RowCount - 1 Step 1
                         Try
-                            ' A value that cannot convert to Double, such as DBNull, is taken as 0
-                            ' and not counted. It still enters the Min/Max comparison, so it can
-                            ' pull Min down to 0 or lift Max up to 0.
+                            ' A value that cannot convert to Double, such as DBNull, is skipped: it
+                            ' is not summed, counted or compared for Min/Max.
                             MyValue = DataGridView1.Rows(r).Cells(lbl).Value
                             MyCount = 1
                         Catch ex As Exception
                             MyValue = 0
                             MyCount = 0
+                            Continue For
                         End Try
                         gTotal = gTotal + MyValue 'Summation of population value, count the population
                         gNullCount = gNullCount + MyCount
@@ -517,16 +518,16 @@ Public Class FrmDrillDownResult
                     Try
                         MyValueMax = DataGridView1.Rows(0).Cells(lbl).Value.ToString
                     Catch
-                        MyValueMax = Today
+                        MyValueMax = Date.MinValue
                     End Try
                     Try
                         MyValeMin = DataGridView1.Rows(0).Cells(lbl).Value
                     Catch
-                        MyValeMin = Today
+                        MyValeMin = Date.MaxValue
                     End Try
 
-                    ' A cell that cannot be read as a date is taken as Today with a count of 0. It
-                    ' still adds to Today's month and takes part in Max/Min.
+                    ' A cell that cannot be read as a date is skipped: it is not counted, not added
+                    ' to a month and takes no part in Max/Min.
                     For r As Integer = 0 To DataGridView1.RowCount - 1 Step 1
                         'Check the value is date or not
                         Try
@@ -537,6 +538,7 @@ Public Class FrmDrillDownResult
                         Catch ex As Exception
                             MyValue = Today
                             MyCount = 0
+                            Continue For
                         End Try
                         'check month of the date
                         If MyValue.Month = 1 Then
@@ -577,6 +579,7 @@ Public Class FrmDrillDownResult
 
                     Next
 
+                    If gNullCount = 0 Then MyValueMax = Today : MyValeMin = Today
                     ' Date statistics are written to lblRecords, not lblStat. They replace the
                     ' visible/total record text until UpDateMyStatus runs again.
                     lblRecords.Text = "     " & "Count: " & gNullCount.ToString("#,#").ToString & "     " & "Max: " & MyValueMax.ToString("dd MMMM yyyy").ToString & "        " & "Min: " & MyValeMin.ToString("dd MMMM yyyy").ToString & "    " & "Populations in Jan: " & m1Count.ToString("#,#").ToString & "    " & "Feb: " & m2Count.ToString("#,#").ToString & "    " & "March: " & m3Count.ToString("#,#").ToString & "    " & "April: " & m4Count.ToString("#,#").ToString & "    " & "May: " & m5Count.ToString("#,#").ToString & "    " & "June: " & m6Count.ToString("#,#").ToString & "    " & "July: " & m7Count.ToString("#,#").ToString & "    " & "August: " & m8Count.ToString("#,#").ToString & "    " & "September: " & m9Count.ToString("#,#").ToString & "    " & "October: " & m10Count.ToString("#,#").ToString & "    " & "November: " & m11Count.ToString("#,#").ToString & "    " & "December: " & m12Count.ToString("#,#").ToString & ""

@@ -224,11 +224,12 @@ Public Class FrmDynamicFilter
                             IsN = 0
                         End Try
                         nonNull += IsN
-                        If IsNothing(MYV.ToString) = False Then
+                        If IsN = 1 Then
                             ' Option Compare Text makes these comparisons case-insensitive text
                             ' order, so "apple" ties with "Apple" and "10" sorts before "9".
-                            If maxText.ToString <= MYV.ToString Then maxText = MYV.ToString
-                            If minText.ToString >= MYV.ToString Then minText = MYV.ToString
+                            ' Empty cells are skipped, and the first non-empty value replaces both seeds.
+                            If nonNull = 1 OrElse maxText.ToString <= MYV.ToString Then maxText = MYV.ToString
+                            If nonNull = 1 OrElse minText.ToString >= MYV.ToString Then minText = MYV.ToString
                         End If
                     Next
                     ' Nulls are the rows minus the non-null cells, e.g. 500 rows with 480 filled
@@ -261,22 +262,23 @@ Public Class FrmDynamicFilter
                     Try
                         maxDate = DataGridView1.Rows(0).Cells(columnName).Value.ToString
                     Catch
-                        maxDate = Today
+                        maxDate = Date.MinValue
                     End Try
                     Try
                         minDate = DataGridView1.Rows(0).Cells(columnName).Value
                     Catch
-                        minDate = Today
+                        minDate = Date.MaxValue
                     End Try
                     For rowcount = 0 To DataGridView1.RowCount - 1
                         Try
-                            ' A cell that cannot be converted to Date throws here, and IsN 0 keeps
-                            ' it out of the count.
+                            ' A cell that cannot be converted to Date throws here and is skipped: it
+                            ' stays out of the count, the months and the max and min.
                             MYV = DataGridView1.Rows(rowcount).Cells(columnName).Value
                             IsN = 1
                         Catch ex As Exception
                             MYV = Today
                             IsN = 0
+                            Continue For
                         End Try
                         '--MONTHS ANALYSIS--
                         If MYV.Month = 1 Then
@@ -314,6 +316,7 @@ Public Class FrmDynamicFilter
                         End If
                     Next
 
+                    If nonNull = 0 Then maxDate = Today : minDate = Today
                     lblRecords.Text = "     Count: " & nonNull.ToString("#,#") & "     Max: " & maxDate.ToString("dd MMMM yyyy") & "        Min: " & minDate.ToString("dd MMMM yyyy") & "    Populations in Jan: " & JanCount.ToString("#,#") & "    Feb: " & FebCount.ToString("#,#") & "    March: " & MarCount.ToString("#,#") & "    April: " & AprCount.ToString("#,#") & "    May: " & MayCount.ToString("#,#") & "    June: " & JunCount.ToString("#,#") & "    July: " & JuLCount.ToString("#,#") & "    August: " & AugCount.ToString("#,#") & "    September: " & SepCount.ToString("#,#") & "    October: " & OctCount.ToString("#,#") & "    November: " & NovCount.ToString("#,#") & "    December: " & DecCount.ToString("#,#")
                     lblStat.Visible = True
                 Catch ex As Exception
@@ -324,24 +327,25 @@ Public Class FrmDynamicFilter
                     Try
                         maxVal = DataGridView1.Rows(0).Cells(columnName).Value
                     Catch
-                        maxVal = 0
+                        maxVal = Double.MinValue
                     End Try
                     Try
                         minVal = DataGridView1.Rows(0).Cells(columnName).Value
                     Catch
-                        minVal = 0
+                        minVal = Double.MaxValue
                     End Try
                     For rowcount = 0 To DataGridView1.RowCount - 1
                         Dim MYV As Double
                         Dim IsN As Double
                         Try
                             ' A cell that cannot be converted to Double, such as DBNull, throws
-                            ' here. It adds 0 to the sum and is not counted.
+                            ' here. It is skipped: it is not summed, counted or compared for max and min.
                             MYV = DataGridView1.Rows(rowcount).Cells(columnName).Value
                             IsN = 1
                         Catch ex As Exception
                             MYV = 0
                             IsN = 0
+                            Continue For
                         End Try
                         SumVal += MYV
                         nonNull += IsN

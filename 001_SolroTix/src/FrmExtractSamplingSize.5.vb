@@ -56,12 +56,13 @@ Partial Public Class FrmExtractSamplingSize
                             BlankCount = 0
                         End Try
                         CountOfValues += BlankCount
-                        If IsNothing(BlankValue.ToString) = False Then
+                        If BlankCount = 1 Then
                             ' Option Compare Text makes these string comparisons case-insensitive,
                             ' so "abc" and "ABC" tie and the later cell wins as max and min.
-                            ' Values are compared as text, so "10" sorts before "9".
-                            If MaxValue.ToString <= BlankValue.ToString Then MaxValue = BlankValue.ToString
-                            If MinValue.ToString >= BlankValue.ToString Then MinValue = BlankValue.ToString
+                            ' Values are compared as text, so "10" sorts before "9". Blank cells are
+                            ' skipped, and the first non-blank cell replaces both seeds.
+                            If CountOfValues = 1 OrElse MaxValue.ToString <= BlankValue.ToString Then MaxValue = BlankValue.ToString
+                            If CountOfValues = 1 OrElse MinValue.ToString >= BlankValue.ToString Then MinValue = BlankValue.ToString
                         End If
                     Next
                     ' The null count is total rows minus non-blank cells: 100 rows with 92 filled
@@ -92,21 +93,21 @@ Partial Public Class FrmExtractSamplingSize
                     Dim MinValue As DateTime
                     Try
                         MinValue = CDate(DataGridView1.Rows(0).Cells(ColumnName).Value.ToString)
-                    Catch : MinValue = Today : End Try
+                    Catch : MinValue = Date.MaxValue : End Try
                     Dim MaxValue As DateTime
                     Try
                         MaxValue = CDate(DataGridView1.Rows(0).Cells(ColumnName).Value)
-                    Catch : MaxValue = Today : End Try
+                    Catch : MaxValue = Date.MinValue : End Try
                     For a As Integer = 0 To DataGridView1.RowCount - 1
                         Dim BlankValue As DateTime
                         Dim BlankCount As Double
                         Try
-                            ' A cell that cannot convert to a date becomes Today with a count of
-                            ' 0. It still reaches the month tally and the min/max checks below.
+                            ' A cell that cannot convert to a date is skipped: it is not counted,
+                            ' tallied or compared below.
                             BlankValue = CDate(DataGridView1.Rows(a).Cells(ColumnName).Value)
                             BlankCount = 1d
                         Catch ex As Exception
-                            BlankValue = Today : BlankCount = 0d
+                            BlankValue = Today : BlankCount = 0d : Continue For
                         End Try
                         ' The month is found by the date's month number, so the tally does not
                         ' depend on the current culture.
@@ -142,6 +143,7 @@ Partial Public Class FrmExtractSamplingSize
                         If DateDiff(DateInterval.Day, MaxValue, BlankValue) >= 0 Then MaxValue = BlankValue
                     Next
 
+                    If CountOfValues = 0 Then MinValue = Today : MaxValue = Today
                     lblStat.Text = "     Count: " & CountOfValues.ToString("#,#") & "     Min: " & MinValue.ToString("dd MMMM yyyy") & "        Max: " & MaxValue.ToString("dd MMMM yyyy") _
                     & "    Populations in Jan: " & JanCount.ToString("#,#") & "    Feb: " & FebCount.ToString("#,#") & "    March: " & MarchCount.ToString("#,#") _
                     & "    April: " & AprilCount.ToString("#,#") & "    May: " & MayCount.ToString("#,#") & "    June: " & JunCount.ToString("#,#") _
@@ -157,11 +159,11 @@ Partial Public Class FrmExtractSamplingSize
                     Dim MaxValue As Double
                     Try
                         MaxValue = CDbl(DataGridView1.Rows(0).Cells(ColumnName).Value)
-                    Catch : MaxValue = 0d : End Try
+                    Catch : MaxValue = Double.MinValue : End Try
                     Dim MinValue As Double
                     Try
                         MinValue = CDbl(DataGridView1.Rows(0).Cells(ColumnName).Value)
-                    Catch : MinValue = 0d : End Try
+                    Catch : MinValue = Double.MaxValue : End Try
 
                     For a As Integer = 0 To DataGridView1.RowCount - 1
                         Dim BlankValue As Double
@@ -170,7 +172,7 @@ Partial Public Class FrmExtractSamplingSize
                             BlankValue = CDbl(DataGridView1.Rows(a).Cells(ColumnName).Value)
                             BlankCount = 1d
                         Catch ex As Exception
-                            BlankValue = 0d : BlankCount = 0d
+                            BlankValue = 0d : BlankCount = 0d : Continue For
                         End Try
 
                         TotalOfValues += BlankValue

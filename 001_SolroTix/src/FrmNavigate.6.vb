@@ -264,15 +264,15 @@ Partial Public Class FrmNavigate
                         bs = 0
                     End Try
                     Cnt += bs
-                    If Not IsNothing(bol.ToString) Then
+                    If bs = 1 Then
                         ' Option Compare Text makes these <= and >= case-insensitive text
                         ' comparisons, so numbers stored as text rank by characters: "9" ranks
-                        ' above "10". Empty cells take part too, so any empty value becomes the
-                        ' minimum.
-                        If biggest.ToString <= bol.ToString Then
+                        ' above "10". Empty cells are skipped, and the first non-empty value
+                        ' replaces both seeds.
+                        If Cnt = 1 OrElse biggest.ToString <= bol.ToString Then
                             biggest = bol.ToString
                         End If
-                        If smallest.ToString >= bol.ToString Then
+                        If Cnt = 1 OrElse smallest.ToString >= bol.ToString Then
                             smallest = bol.ToString
                         End If
                     Else
@@ -293,26 +293,27 @@ Partial Public Class FrmNavigate
                 Try
                     biggest = DataGridView1.Rows(0).Cells(sX).Value
                 Catch
-                    biggest = 0
+                    biggest = Double.MinValue
                 End Try
                 Dim smallest As Double
                 Try
                     smallest = DataGridView1.Rows(0).Cells(sX).Value
                 Catch
-                    smallest = 0
+                    smallest = Double.MaxValue
                 End Try
                 For i As Integer = 0 To DataGridView1.RowCount - 1
                     Dim bol As Double
                     Dim bs As Double
                     Try
-                        ' A cell that will not convert to Double, such as DBNull or text, adds 0
-                        ' to Sum and to the min/max check but not to Cnt. Example: 5, null, 15
-                        ' gives Count 2, Sum 20, Min 0, Max 15, Avg 10.
+                        ' A cell that will not convert to Double, such as DBNull or text, is skipped:
+                        ' it adds nothing to Sum, Cnt or the min/max check. Example: 5, null, 15
+                        ' gives Count 2, Sum 20, Min 5, Max 15, Avg 10.
                         bol = DataGridView1.Rows(i).Cells(sX).Value
                         bs = 1
                     Catch ex As Exception
                         bol = 0
                         bs = 0
+                        Continue For
                     End Try
                     Sum += bol
                     Cnt += bs
@@ -356,25 +357,26 @@ Partial Public Class FrmNavigate
                 Try
                     smallest = DataGridView1.Rows(0).Cells(sX).Value.ToString
                 Catch
-                    smallest = Today()
+                    smallest = Date.MaxValue
                 End Try
                 Dim biggest As Date
                 Try
                     biggest = DataGridView1.Rows(0).Cells(sX).Value
                 Catch
-                    biggest = Today()
+                    biggest = Date.MinValue
                 End Try
                 For i As Integer = 0 To DataGridView1.RowCount - 1
                     Dim bol As Date
                     Dim bs As Double
                     Try
-                        ' An unconvertible cell becomes today's date. It is not counted, yet it
-                        ' still lands in the current month's bucket and in the min/max.
+                        ' An unconvertible cell is skipped: it is not counted, put in a month's
+                        ' bucket or compared for the min/max.
                         bol = DataGridView1.Rows(i).Cells(sX).Value
                         bs = 1
                     Catch ex As Exception
                         bol = Today()
                         bs = 0
+                        Continue For
                     End Try
                     ' These checks read the month number, so every culture fills the months.
                     If bol.Month = 1 Then
@@ -414,6 +416,7 @@ Partial Public Class FrmNavigate
                     End If
                 Next
 
+                If Cnt = 0 Then smallest = Today() : biggest = Today()
                 ' Date results are written to lblRecords, overwriting its text, while lblStat only
                 ' has Visible set.
                 lblRecords.Text = "     Count: " & Cnt.ToString("#,#") & "     Min: " & smallest.ToString("dd MMMM yyyy") & "        Max: " & biggest.ToString("dd MMMM yyyy") & "    Populations in Jan: " & Jan.ToString("#,#") & "    Feb: " & Feb.ToString("#,#") & "    March: " & Mar.ToString("#,#") & "    April: " & Apr.ToString("#,#") & "    May: " & May.ToString("#,#") & "    June: " & Jun.ToString("#,#") & "    July: " & Jul.ToString("#,#") & "    August: " & Aug.ToString("#,#") & "    September: " & Sep.ToString("#,#") & "    October: " & Oct.ToString("#,#") & "    November: " & Nov.ToString("#,#") & "    December: " & Dec.ToString("#,#")

@@ -262,22 +262,23 @@ Partial Public Class FrmResultForm
                         Catch ex As Exception
 
                             ' A cell holding Nothing makes ToString throw. It is counted as null,
-                            ' and its 0 stands in during the max/min comparison.
+                            ' and it is left out of the max/min comparison.
                             CTmp = 0
                             CpTmp = 0
                         End Try
 
                         CN = CN + CpTmp
 
-                        If Not IsNothing(CTmp.ToString) Then
+                        If CpTmp = 1 Then
                             ' The comparison is textual and case-insensitive under Option Compare
                             ' Text, so "9" ranks above "10". cvm keeps the maximum and cvx the
-                            ' minimum.
-                            If cvm.ToString <= CTmp.ToString Then
+                            ' minimum. Empty cells are skipped, and the first non-empty one replaces
+                            ' both seeds.
+                            If CN = 1 OrElse cvm.ToString <= CTmp.ToString Then
                                 cvm = CTmp.ToString
                             End If
 
-                            If cvx.ToString >= CTmp.ToString Then
+                            If CN = 1 OrElse cvx.ToString >= CTmp.ToString Then
                                 cvx = CTmp.ToString
                             End If
                         Else
@@ -312,14 +313,14 @@ Mtd:
                         cvm = DataGridView1.Rows(0).Cells(cellName).Value
                     Catch
 
-                        cvm = 0
+                        cvm = Double.MinValue
                     End Try
 
                     Try
                         cvx = DataGridView1.Rows(0).Cells(cellName).Value
                     Catch
 
-                        cvx = 0
+                        cvx = Double.MaxValue
                     End Try
 
 
@@ -327,8 +328,8 @@ Mtd:
                         Dim CTmp As Double
                         Dim CpTmp As Double
                         Try
-                            ' Cells that fail to convert to Double add 0 to the sum and are not
-                            ' counted, yet their 0 still takes part in min/max.
+                            ' Cells that fail to convert to Double are skipped: they add nothing to
+                            ' the sum or the count and take no part in min/max.
                             CTmp = DataGridView1.Rows(counter).Cells(cellName).Value
                             CpTmp = 1
 
@@ -336,6 +337,7 @@ Mtd:
 
                             CTmp = 0
                             CpTmp = 0
+                            Continue For
                         End Try
 
                         CV = CV + CTmp
@@ -396,16 +398,16 @@ Mtd:
                         cvm = CDate(DataGridView1.Rows(0).Cells(cellName).Value.ToString)
                     Catch
 
-                        ' With an empty grid or an unreadable first cell, both bounds start at
-                        ' today's date.
-                        cvm = CDate(Today)
+                        ' With an empty grid or an unreadable first cell, the bounds start at the
+                        ' far ends of the date range, which the first date read below replaces.
+                        cvm = Date.MinValue
                     End Try
 
                     Try
                         cvx = CDate(DataGridView1.Rows(0).Cells(cellName).Value)
                     Catch
 
-                        cvx = CDate(Today)
+                        cvx = Date.MaxValue
                     End Try
 
 
@@ -419,10 +421,11 @@ Mtd:
 
                         Catch ex As Exception
 
-                            ' Unreadable cells count as today's date in the month tally and in
-                            ' max/min, but not in Count.
+                            ' Unreadable cells are skipped: they are not tallied, compared for
+                            ' max/min or counted.
                             CTmp = CDate(Today)
                             CpTmp = 0
+                            Continue For
                         End Try
 
                         ' The month number is tested, so this works under any culture.
@@ -467,6 +470,7 @@ Mtd:
 
                     Next
 
+                    If CN = 0 Then cvm = CDate(Today) : cvx = CDate(Today)
                     ' Date results go to lblRecords, replacing the record count text.
                     lblRecords.Text = "     Count: " & CN.ToString("#,#") & "     Max: " &
                         cvm.ToString("dd MMMM yyyy") & "        Min: " & cvx.ToString("dd MMMM yyyy") &

@@ -67,21 +67,22 @@ Partial Public Class FrmResultNew1
 
 
                         Catch ex As Exception
-                            ' A Nothing cell throws on ToString and lands here. It is then
-                            ' compared as "0" in the max and min below.
+                            ' A Nothing cell throws on ToString and lands here. It is then left
+                            ' out of the max and min below.
                             value1 = 0
                             NPnumber = 0
                         End Try
                         pnumber = pnumber + NPnumber
-                        If Not IsNothing(value1.ToString) Then
+                        If NPnumber = 1 Then
                             ' With Option Compare Text, ordering ignores case, so "apple" and
-                            ' "Apple" rank equal. On a tie the later value wins.
-                            If (max1.ToString > value1.ToString) Then
+                            ' "Apple" rank equal. On a tie the later value wins. The first non-empty
+                            ' value replaces both seeds.
+                            If pnumber > 1 AndAlso (max1.ToString > value1.ToString) Then
                             Else
                                 max1 = value1.ToString
                             End If
 
-                            If (min1.ToString < value1.ToString) Then
+                            If pnumber > 1 AndAlso (min1.ToString < value1.ToString) Then
                             Else
                                 min1 = value1.ToString
                             End If
@@ -111,15 +112,16 @@ RePort:
                     Dim min2 As Double
                     Try
                         ' Max and min are seeded from the first row. An empty grid throws on
-                        ' Rows(0), so both fall back to 0.
+                        ' Rows(0), so both fall back to the far ends of the Double range, which the
+                        ' first number read below replaces.
                         max2 = DataGridView1.Rows(0).Cells(ColName).Value()
                     Catch
-                        max2 = 0
+                        max2 = Double.MinValue
                     End Try
                     Try
                         min2 = DataGridView1.Rows(0).Cells(ColName).Value()
                     Catch
-                        min2 = 0
+                        min2 = Double.MaxValue
                     End Try
 
                     For intRow = 0 To DataGridView1.RowCount - 1
@@ -127,12 +129,13 @@ RePort:
                         Dim Npnumber2 As Double
                         Try
                             ' A null or non-numeric cell throws on conversion to Double. It is
-                            ' left out of the count, but its 0 still enters the sum, max and min.
+                            ' skipped, so it stays out of the count, the sum, max and min.
                             value2 = DataGridView1.Rows(intRow).Cells(ColName).Value
                             Npnumber2 = 1
                         Catch ex As Exception
                             value2 = 0
                             Npnumber2 = 0
+                            Continue For
 
                         End Try
                         sum = sum + value2
@@ -193,12 +196,12 @@ ReportD:
                         ' format.
                         max6 = DataGridView1.Rows(0).Cells(ColName).Value.ToString
                     Catch
-                        max6 = Today
+                        max6 = Date.MinValue
                     End Try
                     Try
                         min6 = DataGridView1.Rows(0).Cells(ColName).Value()
                     Catch
-                        min6 = Today
+                        min6 = Date.MaxValue
                     End Try
 
 
@@ -206,13 +209,14 @@ ReportD:
                         Dim value6 As DateTime
                         Dim pnumber6 As Double
                         Try
-                            ' A cell that fails conversion is counted in today's month but not in
-                            ' Count.
+                            ' A cell that fails conversion is skipped: it is not counted in a month,
+                            ' in Count or in the max and min.
                             value6 = DataGridView1.Rows(intRow).Cells(ColName).Value()
                             pnumber6 = 1
                         Catch ex As Exception
                             value6 = Today
                             pnumber6 = 0
+                            Continue For
                         End Try
 
                         ' The month number is tested, so the counts fill under any culture.
@@ -254,6 +258,7 @@ ReportD:
                             min6 = value6
                         End If
                     Next
+                    If pnumber = 0 Then max6 = Today : min6 = Today
                     ' Date results are written to lblRecords. lblStat was cleared above and stays
                     ' empty for this branch.
                     lblRecords.Text = "     Count: " + pnumber.ToString("#,#") + _

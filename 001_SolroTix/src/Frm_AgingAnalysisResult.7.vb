@@ -88,30 +88,30 @@ Partial Public Class Frm_AgingAnalysisResult
           xMin = 0
         End Try
 
-        For n = 0 To CInt(Me.DataGridView1.RowCount - 1)
+        For n = 0 To CInt(SelectedGridRowCount() - 1)
           Dim xValue As Object = Nothing
           Dim xCount As Object = Nothing
           Try
             If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-              xValue = Me.DataGridView1.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView1.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
-              xValue = Me.DataGridView2.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView2.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
-              xValue = Me.DataGridView3.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView3.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
-              xValue = Me.DataGridView4.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView4.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
-              xValue = Me.DataGridView5.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView5.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
-              xValue = Me.DataGridView6.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView6.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
-              xValue = Me.DataGridView7.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView7.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
-              xValue = Me.DataGridView8.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView8.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
-              xValue = Me.DataGridView9.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView9.Rows(n).Cells(strColName).Value
             ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
-              xValue = Me.DataGridView10.Rows(0).Cells(strColName).Value
+              xValue = Me.DataGridView10.Rows(n).Cells(strColName).Value
             End If
 
             ' Under VB rules a string compared with Nothing is equal only when it is empty, so ""
@@ -129,12 +129,12 @@ Partial Public Class Frm_AgingAnalysisResult
 
           xCountNotNA += xCount
 
-          If Not IsNothing(xValue.ToString) Then
+          If xCount = 1 Then
             ' These are text comparisons, case-insensitive under Option Compare Text, so digits
             ' sort as characters: "10" ranks below "9", and "abc" ties with "ABC". On a tie the
-            ' later value replaces the one held.
-            If xMax.ToString <= xValue.ToString Then xMax = xValue.ToString
-            If xMin.ToString >= xValue.ToString Then xMin = xValue.ToString
+            ' later value replaces the one held. The first non-empty value replaces the seeds.
+            If xCountNotNA = 1 OrElse xMax.ToString <= xValue.ToString Then xMax = xValue.ToString
+            If xCountNotNA = 1 OrElse xMin.ToString >= xValue.ToString Then xMin = xValue.ToString
           End If
         Next
 
@@ -186,7 +186,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
       Try
         ' Seeded from the first row. CDbl throws for DBNull, for text that does not parse, and
-        ' when the grid has no rows; the seed is then 0.0.
+        ' when the grid has no rows; the first number read below then replaces the seed.
         Dim xMax As Double
         Try
           If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -211,7 +211,7 @@ Partial Public Class Frm_AgingAnalysisResult
             xMax = CDbl(Me.DataGridView10.Rows(0).Cells(strColName).Value)
           End If
         Catch
-          xMax = 0.0
+          xMax = Double.MinValue
         End Try
 
         Dim xMin As Double
@@ -238,7 +238,7 @@ Partial Public Class Frm_AgingAnalysisResult
             xMin = CDbl(Me.DataGridView10.Rows(0).Cells(strColName).Value)
           End If
         Catch
-          xMin = 0.0
+          xMin = Double.MaxValue
         End Try
 
         ' Only the grid on the selected tab is scanned. If the tab name matches no branch, Sum and
@@ -254,9 +254,10 @@ Partial Public Class Frm_AgingAnalysisResult
               xValue = CDbl(Me.DataGridView1.Rows(n).Cells(strColName).Value)
               xCount = 1
             Catch ex As Exception
-              ' A cell that fails conversion is left out of Count and adds nothing to Sum.
+              ' A cell that fails conversion is skipped: it adds nothing to Count, Sum, Max or Min.
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -275,6 +276,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -293,6 +295,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -311,6 +314,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -329,6 +333,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -347,6 +352,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -365,6 +371,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -383,6 +390,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -401,6 +409,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -419,6 +428,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = 0.0
               xCount = 0.0
+              Continue For
             End Try
 
             xSum += xValue
@@ -481,7 +491,7 @@ Partial Public Class Frm_AgingAnalysisResult
           If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
             ' Assigning a String to a Date converts it with the current culture's date rules. A
             ' DBNull cell gives "", which cannot convert, and an empty grid makes Rows(0) throw;
-            ' both cases end at Today.
+            ' both cases leave the seed to the first date read below.
             xMin = Me.DataGridView1.Rows(0).Cells(strColName).Value.ToString
           ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
             xMin = Me.DataGridView2.Rows(0).Cells(strColName).Value.ToString
@@ -503,13 +513,14 @@ Partial Public Class Frm_AgingAnalysisResult
             xMin = Me.DataGridView10.Rows(0).Cells(strColName).Value.ToString
           End If
         Catch
-          xMin = Today
+          xMin = Date.MaxValue
         End Try
 
         Dim xMax As Date
         Try
           If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-            ' Text that is not a date, DBNull, and an empty grid all fall to Today.
+            ' Text that is not a date, DBNull, and an empty grid leave the seed to the first date
+            ' read below.
             xMax = CDate(Me.DataGridView1.Rows(0).Cells(strColName).Value)
           ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
             xMax = CDate(Me.DataGridView2.Rows(0).Cells(strColName).Value)
@@ -532,7 +543,7 @@ Partial Public Class Frm_AgingAnalysisResult
           End If
         Catch
           'Some times it happens the values available on column is not date
-          xMax = Today
+          xMax = Date.MinValue
         End Try
 
         If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -546,6 +557,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             ' The month number of the date picks the tally, so any culture fills them.
@@ -594,6 +606,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -637,6 +650,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -680,6 +694,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -724,6 +739,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -767,6 +783,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -810,6 +827,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -853,6 +871,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -896,6 +915,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -939,6 +959,7 @@ Partial Public Class Frm_AgingAnalysisResult
             Catch ex As Exception
               xValue = Today
               xCount = 0.0
+              Continue For
             End Try
 
             If xValue.Month = 1 Then
@@ -974,6 +995,7 @@ Partial Public Class Frm_AgingAnalysisResult
           Next
         End If
 
+        If xCountNotNA = 0 Then xMin = Today : xMax = Today
         ' Dates show as "dd MMMM yyyy" with month names of the current culture. A month with no
         ' dates shows an empty string because of "#,#".
         Me.lblStat.Text = "" &
@@ -1001,5 +1023,19 @@ Partial Public Class Frm_AgingAnalysisResult
     End If
 
   End Sub
+
+  ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+  Private Function SelectedGridRowCount() As Integer
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return Me.DataGridView2.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return Me.DataGridView3.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return Me.DataGridView4.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return Me.DataGridView5.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return Me.DataGridView6.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return Me.DataGridView7.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return Me.DataGridView8.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return Me.DataGridView9.RowCount
+    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return Me.DataGridView10.RowCount
+    Return Me.DataGridView1.RowCount
+  End Function
 
 End Class

@@ -107,7 +107,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                         End With
                     Catch
                         ' An empty grid or a missing column lands here. The seed becomes the
-                        ' number 0, and its text "0" takes part in the comparisons that follow.
+                        ' number 0, which the first non-empty value read below replaces.
                         MaxS = 0
                     End Try
                     '-------------------------------------
@@ -199,29 +199,28 @@ Partial Public Class Frm_Analysis_Pattern_Result
                                 value1 = 1
                             End If
                         Catch ex As Exception
-                            ' After a failed read, value is the number 0. Its text "0" then enters
-                            ' the maximum and minimum comparisons below.
+                            ' After a failed read, value is the number 0. It is left out of the
+                            ' maximum and minimum comparisons below.
                             value = 0
                             value1 = 0
                         End Try
                         '-------------------------------------
                         countNotNull = countNotNull + value1
                         '-------------------------------------
-                        If IsNothing(value.ToString) = False Then
+                        If value1 = 1 Then
                             ' Under Option Compare Text this comparison ignores case and follows
                             ' the culture's text order, not numeric order. For example, "9" ranks
                             ' above "10", and "apple" ties with "APPLE". On a tie the Else branch
                             ' runs, so the later row's text replaces the held value.
-                            If MaxS.ToString > value.ToString Then
+                            If countNotNull > 1 AndAlso MaxS.ToString > value.ToString Then
                             Else
                                 MaxS = value.ToString
                             End If
                             '-------------------------------------
-                            If MinS.ToString < value.ToString Then
+                            If countNotNull > 1 AndAlso MinS.ToString < value.ToString Then
                             Else
-                                ' The minimum uses the same case-insensitive order. An empty cell
-                                ' renders as "", which sorts before any other text, so one empty
-                                ' cell makes the reported minimum empty.
+                                ' The minimum uses the same case-insensitive order. Empty cells are
+                                ' not compared, and the first non-empty value replaces both seeds.
                                 MinS = value.ToString
                             End If
                         Else
@@ -280,7 +279,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     ' The first cell seeds both MaxValue and MinValue. Assigning the cell's value
                     ' to a Double converts it by Visual Basic's rules: text such as "12.5"
                     ' converts under the current culture, while a database null throws and the
-                    ' seed falls back to 0.
+                    ' first number read below replaces the seed.
                     Try
                         '-------------------------------------
                         With TabControl1
@@ -308,10 +307,9 @@ Partial Public Class Frm_Analysis_Pattern_Result
                         End With
                         '-------------------------------------
                     Catch
-                        ' With a fallback seed of 0, that 0 stays in the running bounds. If every
-                        ' later value is positive, the reported minimum is 0; if every value is
-                        ' negative, the reported maximum is 0.
-                        MaxValue = 0
+                        ' The fallback seeds lie outside every value, so the first number read
+                        ' below replaces them.
+                        MaxValue = Double.MinValue
                     End Try
                     '-------------------------------------
                     Try
@@ -341,7 +339,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                         End With
                         '-------------------------------------
                     Catch
-                        MinValue = 0
+                        MinValue = Double.MaxValue
                     End Try
                     '-------------------------------------
 HERE10:
@@ -355,16 +353,16 @@ HERE10:
                             '-------------------------------------
                             Try
                                 ' A cell that cannot convert to Double, such as a database null or
-                                ' non-numeric text, throws here. The Catch adds it to the sum as 0
-                                ' and leaves it out of Count.
+                                ' non-numeric text, throws here. The Catch skips the row, leaving it out
+                                ' of Sum and Count.
                                 value = DataGridView1.Rows(row).Cells(colname).Value
                                 NoNullValue = 1
                             Catch ex As Exception
-                                ' A failed row still enters the maximum and minimum comparisons as
-                                ' 0. The reported range can therefore include 0 even when no cell
-                                ' holds 0.
+                                ' A failed row is skipped, so it does not enter the maximum and minimum
+                                ' comparisons.
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -397,6 +395,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -423,6 +422,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -449,6 +449,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -475,6 +476,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -501,6 +503,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -527,6 +530,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -553,6 +557,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -579,6 +584,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -605,6 +611,7 @@ HERE10:
                             Catch ex As Exception
                                 value = 0
                                 NoNullValue = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             sum1 = sum1 + value
@@ -655,7 +662,8 @@ HERE10:
                     ' The date branch seeds MinValueD and MaxValueD from the first cell. The
                     ' minimum seed converts the cell's text to a Date using string-to-date
                     ' conversion under the current culture. The maximum seed converts the value
-                    ' itself. A database null fails both, and each seed becomes Today.
+                    ' itself. A database null fails both, and the first date read below replaces each
+                    ' seed.
                     Try
                         '-------------------------------------
                         With TabControl1
@@ -683,9 +691,9 @@ HERE10:
                         End With
                         '-------------------------------------
                     Catch
-                        ' If the first cell cannot be read, Today becomes the starting bound for
-                        ' both ends. The reported range then always reaches Today.
-                        MinValueD = Today
+                        ' If the first cell cannot be read, the bounds start at the far ends of the
+                        ' date range, so the first date read below replaces them.
+                        MinValueD = Date.MaxValue
                     End Try
                     '-------------------------------------
                     Try
@@ -717,7 +725,7 @@ HERE10:
                         End With
                         '-------------------------------------
                     Catch
-                        MaxValueD = Today
+                        MaxValueD = Date.MinValue
                     End Try
                     '-------------------------------------
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -730,15 +738,16 @@ HERE10:
                             ' converted to Date and 0 otherwise, and only that flag feeds Count.
                             Try
                                 ' A database null, or any value that does not convert to Date,
-                                ' throws here and the Catch substitutes Today. A TimeSpan cell
+                                ' throws here and the Catch skips the row. A TimeSpan cell
                                 ' does not convert to Date, so it takes this path.
                                 datevalue = DataGridView1.Rows(row).Cells(colname).Value
                                 countrecoards = 1
                             Catch ex As Exception
-                                ' A failed row is left out of Count. It still adds to the month
-                                ' counter of Today's month and takes part in Min and Max as Today.
+                                ' A failed row is skipped: it is left out of Count, the month counters
+                                ' and Min and Max.
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -802,6 +811,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -853,6 +863,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -904,6 +915,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -955,6 +967,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -1006,6 +1019,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -1057,6 +1071,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -1108,6 +1123,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -1159,6 +1175,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -1210,6 +1227,7 @@ HERE10:
                             Catch ex As Exception
                                 datevalue = Today
                                 countrecoards = 0
+                                Continue For
                             End Try
                             '-------------------------------------
                             If datevalue.Month = 1 Then
@@ -1251,6 +1269,7 @@ HERE10:
                         '-------------------------------------------
                     End If
                     '-------------------------------------
+                    If countRecords = 0 Then MinValueD = Today : MaxValueD = Today
                     lblStat.Text = "     Count: " & countRecords.ToString("#,#") & "     Min: " & MinValueD.ToString("dd MMMM yyyy") & "        Max: " & MaxValueD.ToString("dd MMMM yyyy") & "    Populations in Jan: " & Jan.ToString("#,#") & "    Feb: " & Feg.ToString("#,#") & "    March: " & Mar.ToString("#,#") & "    April: " & Avr.ToString("#,#") & "    May: " & May.ToString("#,#") & "    June: " & Jun.ToString("#,#") & "    July: " & Jul.ToString("#,#") & "    August: " & Aug.ToString("#,#") & "    September: " & Sep.ToString("#,#") & "    October: " & Oct.ToString("#,#") & "    November: " & Nov.ToString("#,#") & "    December: " & Dec.ToString("#,#")
                     ' The label above shows Min and Max in the "dd MMMM yyyy" format of the
                     ' current culture and each month count with "#,#". A month with no rows shows

@@ -67,8 +67,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                         decimal_max_value = DataGridView10.Rows.Item(0).Cells(str_column_name).Value
                     End If
                 Catch
-                    ' A failed read seeds 0, whose string "0" then competes with the text values
-                    ' in the loop.
+                    ' A failed read seeds 0, which the first non-empty value read in the loop
+                    ' replaces.
                     decimal_max_value = 0
                 End Try
 
@@ -103,31 +103,31 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim int_count As Double = 0
                 Dim int_count_null As Double = 0
 
-                For i As Integer = 0 To DataGridView1.RowCount - 1
+                For i As Integer = 0 To SelectedGridRowCount() - 1
                     Dim val01 As Object = Nothing
                     Dim val02 As Object = Nothing
 
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-                            val01 = DataGridView1.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView1.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
-                            val01 = DataGridView2.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView2.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
-                            val01 = DataGridView3.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView3.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
-                            val01 = DataGridView4.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView4.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
-                            val01 = DataGridView5.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView5.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
-                            val01 = DataGridView6.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView6.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
-                            val01 = DataGridView7.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView7.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
-                            val01 = DataGridView8.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView8.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
-                            val01 = DataGridView9.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView9.Rows.Item(i).Cells(str_column_name).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
-                            val01 = DataGridView10.Rows.Item(0).Cells(str_column_name).Value
+                            val01 = DataGridView10.Rows.Item(i).Cells(str_column_name).Value
                         End If
                         ' Comparing a String with Nothing treats Nothing as an empty string. So
                         ' val02 is 0 for an empty string and for DBNull, whose ToString is empty.
@@ -141,8 +141,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         End If
                     Catch ex As Exception
                         ' Any failure in the read lands here, including a grid with no column of
-                        ' this name. The value 0 then enters the max and min tests below as the
-                        ' string "0".
+                        ' this name. The value 0 is left out of the max and min tests below.
                         val01 = 0
                         val02 = 0
                     End Try
@@ -150,19 +149,19 @@ Partial Public Class Frm_CharacterAnalysisResult
                     ' int_count_null therefore sums the non-empty cells, despite its name.
                     int_count_null = int_count_null + val02
 
-                    If IsNothing(val01.ToString) = False Then
+                    If val02 = 1 Then
                         ' Under Option Compare Text these string comparisons are case-insensitive
                         ' and go character by character, not numerically. "apple" and "APPLE"
                         ' compare equal, and "9" ranks above "10" because "9" sorts after "1". On
                         ' a tie, the Else branch assigns the same text again.
-                        If decimal_max_value.ToString > val01.ToString Then
+                        ' The first non-empty value replaces both seeds.
+                        If int_count_null > 1 AndAlso decimal_max_value.ToString > val01.ToString Then
                         Else
                             decimal_max_value = val01.ToString
                         End If
 
-                        ' Same rules for the minimum. An empty string ranks below any non-empty
-                        ' text, so an empty value that reaches this test becomes the minimum.
-                        If decimal_min_value.ToString < val01.ToString Then
+                        ' Same rules for the minimum. Empty values do not reach this test.
+                        If int_count_null > 1 AndAlso decimal_min_value.ToString < val01.ToString Then
 
                         Else
                             decimal_min_value = val01.ToString
@@ -231,8 +230,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                         ' Seeding max and min from row 0 keeps both extremes inside the data. With
                         ' a seed of 0, an all-negative column would report a max of 0 and an
                         ' all-positive column a min of 0. When row 0 cannot be read or converted,
-                        ' the Catch seeds 0 anyway, and that 0 then takes part in both
-                        ' comparisons.
+                        ' the Catch seeds the far ends of the Double range, which the first number
+                        ' read below replaces.
                         decimal_max_value = DataGridView1.Rows.Item(0).Cells(str_column_name).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                         decimal_max_value = DataGridView2.Rows.Item(0).Cells(str_column_name).Value
@@ -254,7 +253,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         decimal_max_value = DataGridView10.Rows.Item(0).Cells(str_column_name).Value
                     End If
                 Catch
-                    decimal_max_value = 0
+                    decimal_max_value = Double.MinValue
                 End Try
 
                 Dim decimal_min_value As Double = 0
@@ -282,7 +281,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         decimal_min_value = DataGridView10.Rows.Item(0).Cells(str_column_name).Value
                     End If
                 Catch
-                    decimal_min_value = 0
+                    decimal_min_value = Double.MaxValue
                 End Try
 
                 ' The ten branches below differ only in the grid they read. Any change to the
@@ -302,8 +301,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Try
                             ' Converting the cell Value to Double turns Nothing into 0 without an
                             ' exception, so that row is counted. DBNull, or text that does not
-                            ' parse under the current culture, throws. The row then adds 0 to the
-                            ' sum and nothing to the count. If the grid allows adding rows,
+                            ' parse under the current culture, throws. The row is then skipped: it
+                            ' adds nothing to the sum, the count, max or min. If the grid allows adding rows,
                             ' RowCount includes the new-row placeholder, which is read like any
                             ' other row.
                             val01 = DataGridView1.Rows.Item(i).Cells(str_column_name).Value
@@ -311,15 +310,15 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
                         '-----Accumulators
                         '---------------------------------------------------
                         decimal_tot = decimal_tot + val01
-                        ' Because a failed row adds 0 to decimal_tot and 0 here, the count and the
-                        ' average cover only converted cells. The 0 still reaches the max and min
-                        ' tests below.
+                        ' Because a failed row skipped the rest of the loop, the count and the
+                        ' average cover only converted cells.
                         int_count = int_count + val02
 
                         '----------------------------------------------------
@@ -356,6 +355,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -396,6 +396,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -436,6 +437,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -476,6 +478,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -516,6 +519,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -556,6 +560,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -596,6 +601,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -636,6 +642,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -676,6 +683,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = 0
                             val02 = 0
+                            Continue For
                         End Try
 
                         '----------------------------------------------------
@@ -770,7 +778,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                         ' This seed goes through ToString and CDate, so a string value is parsed
                         ' with the current culture. A Nothing value makes ToString throw, and the
-                        ' Catch supplies Today.
+                        ' Catch leaves the seed to the first date read below.
                         date_min_value = CDate(DataGridView1.Rows.Item(0).Cells(str_column_name).Value.ToString)
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                         date_min_value = CDate(DataGridView2.Rows.Item(0).Cells(str_column_name).Value.ToString)
@@ -792,9 +800,8 @@ Partial Public Class Frm_CharacterAnalysisResult
                         date_min_value = CDate(DataGridView10.Rows.Item(0).Cells(str_column_name).Value.ToString)
                     End If
                 Catch
-                    ' Today then takes part in the range: the minimum stays Today unless some cell
-                    ' falls on an earlier calendar day.
-                    date_min_value = Today
+                    ' The latest possible date, which the first date read below replaces.
+                    date_min_value = Date.MaxValue
                 End Try
 
 
@@ -802,7 +809,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                         ' Unlike the minimum seed, the Value is converted directly. A Nothing
                         ' value becomes the earliest Date without an exception, so it does not
-                        ' take the Today fallback.
+                        ' take the fallback.
                         date_max_value = DataGridView1.Rows.Item(0).Cells(str_column_name).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                         date_max_value = DataGridView2.Rows.Item(0).Cells(str_column_name).Value
@@ -824,9 +831,9 @@ Partial Public Class Frm_CharacterAnalysisResult
                         date_max_value = DataGridView10.Rows.Item(0).Cells(str_column_name).Value
                     End If
                 Catch
-                    ' Likewise, the maximum stays Today unless some cell falls on a later calendar
-                    ' day.
-                    date_max_value = Today
+                    ' Likewise, the earliest possible date, which the first date read below
+                    ' replaces.
+                    date_max_value = Date.MinValue
                 End Try
 
 
@@ -845,14 +852,15 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Try
                             ' A Nothing value converts to the earliest Date, year 1, without
                             ' throwing. It is therefore counted, tallied under January and becomes
-                            ' the minimum. DBNull or unparseable text throws, and the row then
-                            ' uses Today. That adds to Today's month tally and to the min and max
-                            ' tests, but not to int_count.
+                            ' the minimum. DBNull or unparseable text throws, and the row is then
+                            ' skipped: it adds nothing to a month tally, the min and max tests or
+                            ' int_count.
                             val01 = DataGridView1.Rows.Item(i).Cells(str_column_name).Value
                             val02 = 1
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -933,6 +941,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1003,6 +1012,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1073,6 +1083,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1143,6 +1154,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1213,6 +1225,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1283,6 +1296,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1354,6 +1368,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1425,6 +1440,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1496,6 +1512,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                         Catch ex As Exception
                             val01 = Today
                             val02 = 0
+                            Continue For
                         End Try
 
 
@@ -1551,6 +1568,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                     Next
 
                 End If
+                If int_count = 0 Then date_min_value = Today : date_max_value = Today
 
                 '-------------------------------------------------------------------------
                 '----------------------------------------------------
@@ -1569,5 +1587,19 @@ Partial Public Class Frm_CharacterAnalysisResult
         End If
 
     End Sub
+
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount
+        Return DataGridView1.RowCount
+    End Function
 
 End Class

@@ -49,7 +49,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     '
                     Dim max1 As Object = Nothing
                     ' Seeds the running maximum from row 0 so the comparisons start from a real
-                    ' value. An empty grid or a missing column throws, and the seed becomes 0.
+                    ' value. An empty grid or a missing column throws, and the seed becomes 0, which
+                    ' the first non-null value read below replaces.
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then : max1 = DataGridView1.Rows(0).Cells(sColumnName).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then : max1 = DataGridView2.Rows(0).Cells(sColumnName).Value
@@ -84,7 +85,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         min1 = 0
                     End Try
                     '
-                    For jj As Integer = 0 To DataGridView1.RowCount - 1
+                    For jj As Integer = 0 To SelectedGridRowCount() - 1
                         ' Reset on every row so a value from the previous row never carries over
                         ' when the read below fails.
                         Dim ii As Object = Nothing
@@ -116,8 +117,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                         Catch ex As Exception
                             '
                             ii = 0
-                            ' A failed read is left out of the non-null count, and ii becomes 0 so
-                            ' the comparisons below still have a value.
+                            ' A failed read is left out of the non-null count and of the comparisons
+                            ' below.
                             mycount = 0
                             '
 
@@ -125,17 +126,18 @@ Partial Public Class Frm_ClusterAnalysisResult
                         'Count Of Non-Null Values
                         Count += mycount
                         '
-                        If Not IsNothing(ii.ToString) Then
+                        If mycount = 1 Then
                             ' Option Compare Text makes <= and >= a case-insensitive text
                             ' comparison under the current culture. "apple" and "APPLE" tie, and
                             ' numbers held as text sort by character, so "9" ranks above "10". On
                             ' a tie the later row replaces the kept value.
-                            If (max1.ToString <= ii.ToString) Then
+                            ' The first non-null row replaces both seeds.
+                            If Count = 1 OrElse (max1.ToString <= ii.ToString) Then
                                 ' From here on max1 holds a String, whatever the cell type was;
                                 ' the same applies to min1 below.
                                 max1 = ii.ToString
                             End If
-                            If (min1.ToString >= ii.ToString) Then
+                            If Count = 1 OrElse (min1.ToString >= ii.ToString) Then
                                 min1 = ii.ToString
                             End If
                         Else
@@ -167,9 +169,9 @@ Partial Public Class Frm_ClusterAnalysisResult
 
                 End Try
             ' Numeric types plus the "N" and "c" codes; Case Else also jumps to label 3 inside
-            ' this branch. Max and min are seeded from row 0, or 0 if that read fails. Each cell
-            ' is converted implicitly to Double. A cell that cannot convert, such as DBNull,
-            ' throws, adds 0 to Sum and is left out of Count. When Count is 0, Sum / Count is NaN
+            ' this branch. Max and min are seeded from row 0, or from the far ends of the Double
+            ' range if that read fails. Each cell is converted implicitly to Double. A cell that
+            ' cannot convert, such as DBNull, throws and is skipped. When Count is 0, Sum / Count is NaN
             ' and Convert.ToDecimal throws, so the outer Catch leaves the label empty. Avg is
             ' rounded to two places but printed with "#,#", so 1234.56 shows as "1,235". For
             ' columns whose name contains "PercentageOf", Sum is rounded first with Math.Round's
@@ -198,7 +200,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         End If
 
 19:                 Catch
-20:                     max = 0
+20:                     max = Double.MinValue
 21:                 End Try
                     '
 23:                 Dim min As Double
@@ -216,7 +218,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         End If
 
 35:                 Catch
-36:                     min = 0
+36:                     min = Double.MaxValue
 37:                 End Try
                     '
 
@@ -231,6 +233,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 47:                             '
 48:                             myvalue = 0
 49:                             mycount = 0
+                                Continue For
 50:                             '
 51:                         End Try
 52:                         Sum += myvalue
@@ -254,6 +257,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 69:                             '
 70:                             myvalue = 0
 71:                             mycount = 0
+                                Continue For
 72:                             '
 73:                         End Try
 74:                         Sum += myvalue
@@ -276,6 +280,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 91:                             '
 92:                             myvalue = 0
 93:                             mycount = 0
+                                Continue For
 94:                             '
 95:                         End Try
 96:                         Sum += myvalue
@@ -298,6 +303,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 113:                            '
 114:                            myvalue = 0
 115:                            mycount = 0
+                                Continue For
 116:                            '
 117:                        End Try
 118:                        Sum += myvalue
@@ -320,6 +326,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 135:                            '
 136:                            myvalue = 0
 137:                            mycount = 0
+                                Continue For
 138:                            '
 139:                        End Try
 140:                        Sum += myvalue
@@ -342,6 +349,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 157:                            '
 158:                            myvalue = 0
 159:                            mycount = 0
+                                Continue For
 160:                            '
 161:                        End Try
 162:                        Sum += myvalue
@@ -364,6 +372,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 179:                            '
 180:                            myvalue = 0
 181:                            mycount = 0
+                                Continue For
 182:                            '
 183:                        End Try
 184:                        Sum += myvalue
@@ -386,6 +395,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 201:                            '
 202:                            myvalue = 0
 203:                            mycount = 0
+                                Continue For
 204:                            '
 205:                        End Try
 206:                        Sum += myvalue
@@ -408,6 +418,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 223:                            '
 224:                            myvalue = 0
 225:                            mycount = 0
+                                Continue For
 226:                            '
 227:                        End Try
 228:                        Sum += myvalue
@@ -430,6 +441,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 245:                            '
 246:                            myvalue = 0
 247:                            mycount = 0
+                                Continue For
 248:                            '
 249:                        End Try
 250:                        Sum += myvalue
@@ -487,8 +499,8 @@ Partial Public Class Frm_ClusterAnalysisResult
                     Dim min As Date
                     ' The minimum is seeded from row 0's string form, which the assignment
                     ' converts back to Date under the current culture. The maximum below is seeded
-                    ' from the raw value. If the read or the conversion fails, today's date
-                    ' becomes the seed, so with no rows both bounds show today.
+                    ' from the raw value. If the read or the conversion fails, the far end of the
+                    ' date range becomes the seed, which the first date read below replaces.
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then : min = DataGridView1.Rows(0).Cells(sColumnName).Value.ToString()
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then : min = DataGridView2.Rows(0).Cells(sColumnName).Value.ToString()
@@ -503,7 +515,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         End If
 
                     Catch
-                        min = Today
+                        min = Date.MaxValue
                     End Try
                     '
                     Dim max As Date
@@ -521,7 +533,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                         End If
 
                     Catch
-                        max = Today
+                        max = Date.MinValue
                     End Try
 
                     '
@@ -537,9 +549,10 @@ Partial Public Class Frm_ClusterAnalysisResult
                             Catch ex As Exception
                                 '
                                 myvalue = Today
-                                ' A failed read, including DBNull, substitutes today's date and is
-                                ' left out of Count.
+                                ' A failed read, including DBNull, is skipped: it is left out of
+                                ' Count, the month tallies and the min and max.
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -595,6 +608,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -643,6 +657,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -691,6 +706,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -738,6 +754,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -785,6 +802,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -832,6 +850,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -879,6 +898,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -926,6 +946,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -973,6 +994,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                                 '
                                 myvalue = Today
                                 mycount = 0
+                                Continue For
                                 '
                             End Try
                             '
@@ -1010,6 +1032,7 @@ Partial Public Class Frm_ClusterAnalysisResult
                             End If
                         Next ii
                     End If
+                    If Count = 0 Then min = Today : max = Today
                     '
                     lblStat.Text = "     " &
                                 "Count: " & Count.ToString("#,#") &
@@ -1041,5 +1064,19 @@ Partial Public Class Frm_ClusterAnalysisResult
         End Select
 
     End Sub
+
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount
+        Return DataGridView1.RowCount
+    End Function
 
 End Class

@@ -129,7 +129,7 @@ Partial Public Class Frm_DateAnalysisResult
                         ScanMinString = 0
                     End Try
 
-                    For vLine As Integer = 0 To Me.DataGridView1.RowCount - 1
+                    For vLine As Integer = 0 To SelectedGridRowCount() - 1
 
 
                         Dim ColVal_As_String = Nothing
@@ -140,25 +140,25 @@ Partial Public Class Frm_DateAnalysisResult
                             Select Case Me.TabControl1.SelectedTab.Name
 
                                 Case "TabPage_Rule1"
-                                    ColVal_As_String = Me.DataGridView1.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView1.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule2"
-                                    ColVal_As_String = Me.DataGridView2.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView2.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule3"
-                                    ColVal_As_String = Me.DataGridView3.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView3.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule4"
-                                    ColVal_As_String = Me.DataGridView4.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView4.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule5"
-                                    ColVal_As_String = Me.DataGridView5.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView5.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule6"
-                                    ColVal_As_String = Me.DataGridView6.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView6.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule7"
-                                    ColVal_As_String = Me.DataGridView7.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView7.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule8"
-                                    ColVal_As_String = Me.DataGridView8.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView8.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule9"
-                                    ColVal_As_String = Me.DataGridView9.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView9.Rows(vLine).Cells(SelectedColumnName).Value
                                 Case "TabPage_Rule10"
-                                    ColVal_As_String = Me.DataGridView10.Rows(0).Cells(SelectedColumnName).Value
+                                    ColVal_As_String = Me.DataGridView10.Rows(vLine).Cells(SelectedColumnName).Value
                             End Select
 
 
@@ -178,7 +178,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                         Catch ex As Exception
                             ' A cell that throws is counted as null and its value becomes 0.
-                            ' The max and min checks below then compare it as the text "0".
+                            ' It is left out of the max and min checks below.
                             ColVal_As_String = 0
                             CountingString = 0
                         End Try
@@ -187,7 +187,7 @@ Partial Public Class Frm_DateAnalysisResult
                         ' below is derived from this total.
                         NoOfNotNullValues = NoOfNotNullValues + CountingString
 
-                        If IsNothing(ColVal_As_String.ToString) Then
+                        If CountingString = 0 Then
 
                             GoTo SkipLabel
 
@@ -197,8 +197,8 @@ Partial Public Class Frm_DateAnalysisResult
                         ' case-insensitively in the culture's text order, character by
                         ' character. So "9" is greater than "10", and "apple" ties with
                         ' "Apple". On a tie the Else branch runs, and the later row's text
-                        ' replaces the current maximum.
-                        If ScanMaxString.ToString > ColVal_As_String.ToString Then
+                        ' replaces the current maximum. The first non-null row replaces both seeds.
+                        If NoOfNotNullValues > 1 AndAlso ScanMaxString.ToString > ColVal_As_String.ToString Then
 
                         Else
 
@@ -209,7 +209,7 @@ Partial Public Class Frm_DateAnalysisResult
 
                         ' The minimum uses the same text comparison, and a tie also replaces
                         ' the current value.
-                        If ScanMinString.ToString < ColVal_As_String.ToString Then
+                        If NoOfNotNullValues > 1 AndAlso ScanMinString.ToString < ColVal_As_String.ToString Then
 
                         Else
 
@@ -270,7 +270,7 @@ SkipLabel:
 
                     ' The "#,#" format prints nothing for zero, so a column with no nulls
                     ' shows an empty value after its caption. 1234 prints as "1,234".
-                    Me.lblStat.Text = "Count Of Null Values:   " & NoOfNullValues.ToString("#,#") & "                             Count of Non-Null Values:   " & NoOfNotNullValues.ToString("#,#") & "                          Maximum Value:  " & ScanMaxString.ToString("#,#") & "            Minimum Value:     " & ScanMinString.ToString("#,#") & ""
+                    Me.lblStat.Text = "Count Of Null Values:   " & NoOfNullValues.ToString("#,#") & "                             Count of Non-Null Values:   " & NoOfNotNullValues.ToString("#,#") & "                          Maximum Value:  " & ScanMaxString.ToString() & "            Minimum Value:     " & ScanMinString.ToString() & ""
                     ' Visible is set only after the text is complete. When the text branch
                     ' throws, the label keeps its earlier visibility with empty text.
                     Me.lblStat.Visible = True
@@ -292,7 +292,7 @@ tryCaseNumber:
                 Try
                     ' Both numeric bounds are seeded from the first row, so they start inside
                     ' the data. When that cell does not convert with CDbl (DBNull, empty or
-                    ' non-numeric text, or no rows), the seed is 0.
+                    ' non-numeric text, or no rows), the first number read below replaces the seed.
                     Dim ScanMaxNumeric_as_Double As Double
                     Dim ColVal_As_Double As Double
 
@@ -325,7 +325,7 @@ tryCaseNumber:
 
 
                     Catch
-                        ScanMaxNumeric_as_Double = 0
+                        ScanMaxNumeric_as_Double = Double.MinValue
                     End Try
 
                     Try
@@ -356,7 +356,7 @@ tryCaseNumber:
 
 
                     Catch
-                        ScanMinNumeric = 0
+                        ScanMinNumeric = Double.MaxValue
                     End Try
 
                     ' Each loop below repeats the same steps on the grid of one rule tab. A
@@ -372,13 +372,12 @@ tryCaseNumber:
                                 ColVal_As_Double = CDbl(Me.DataGridView1.Rows(vLine).Cells(SelectedColumnName).Value)
                                 CountingEnable = 1
                             Catch ex As Exception
-                                ' A failed cell adds 0 to Sum and stays out of the count, but
-                                ' the checks below still compare it as 0. It can therefore
-                                ' become the minimum, or the maximum when every value is
-                                ' negative. Example: 10, a blank cell and 30 give Count 2, Sum
-                                ' 40, Avg 20, Max 30 and Min 0.
+                                ' A failed cell is skipped: it adds nothing to Sum or the count
+                                ' and is not compared for Max and Min. Example: 10, a blank
+                                ' cell and 30 give Count 2, Sum 40, Avg 20, Max 30 and Min 10.
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -408,6 +407,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -437,6 +437,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -465,6 +466,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -493,6 +495,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -521,6 +524,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -548,6 +552,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -575,6 +580,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -602,6 +608,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -629,6 +636,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Double = 0
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             Sum = Sum + ColVal_As_Double
@@ -740,9 +748,9 @@ tryCaseNumber:
 
                     Catch
                         ' When the first row cannot be read (empty grid, missing column or
-                        ' unparsable text), the earliest date starts at today. Today is then
-                        ' reported as the minimum unless some row compares earlier.
-                        ScanMinDate = Today
+                        ' unparsable text), the earliest date starts at the latest possible date,
+                        ' which the first date read below replaces.
+                        ScanMinDate = Date.MaxValue
                     End Try
 
 
@@ -777,9 +785,9 @@ tryCaseNumber:
 
                     Catch
                         ' The same rule applies to the latest date. With an unreadable first
-                        ' row it starts at today and moves only when a row compares later or
-                        ' equal.
-                        ScanMaxDate = Today
+                        ' row it starts at the earliest possible date, which the first date read
+                        ' below replaces.
+                        ScanMaxDate = Date.MinValue
                     End Try
 
                     ' Each loop below repeats the same date steps on the grid of one rule tab.
@@ -796,13 +804,13 @@ tryCaseNumber:
                                 ColVal_As_Date = Me.DataGridView1.Rows(vLine).Cells(SelectedColumnName).Value
                                 CountingEnable = 1
                             Catch ex As Exception
-                                ' A cell that fails to convert becomes today's date and is not
-                                ' counted. The month tally and the earliest and latest checks
-                                ' below still see it, though. So it raises the counter of the
-                                ' current month and can move either bound to today. A DBNull
-                                ' cell takes this path, since DBNull does not convert to Date.
+                                ' A cell that fails to convert is skipped: it is not counted, not
+                                ' tallied under a month and not compared for the earliest and
+                                ' latest date. A DBNull cell takes this path, since DBNull does
+                                ' not convert to Date.
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -832,8 +840,7 @@ tryCaseNumber:
                                 CountOfDatesInDEC += 1
                             End If
                             ' CountingEnable is 1 only when the conversion above did not
-                            ' throw. So the count leaves out cells that threw, while the month
-                            ' counters above include them.
+                            ' throw; a cell that threw skipped the rest of the loop above.
                             NoOfNotNullValues = NoOfNotNullValues + CountingEnable
 
 
@@ -864,6 +871,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -918,6 +926,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -972,6 +981,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1026,6 +1036,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1080,6 +1091,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1134,6 +1146,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1188,6 +1201,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1242,6 +1256,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1296,6 +1311,7 @@ tryCaseNumber:
                             Catch ex As Exception
                                 ColVal_As_Date = Today
                                 CountingEnable = 0
+                                Continue For
                             End Try
 
                             'To count Dates in months 
@@ -1342,6 +1358,7 @@ tryCaseNumber:
                         Next
 
                     End If
+                    If NoOfNotNullValues = 0 Then ScanMinDate = Today : ScanMaxDate = Today
                     ' Dates print as "dd MMMM yyyy" in the current culture. "#,#" prints
                     ' nothing for zero, so a month with no dates shows an empty value after
                     ' its name. 1500 prints as "1,500".
@@ -1364,5 +1381,19 @@ tryCaseNumber:
 
 
     End Sub
+
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return Me.DataGridView2.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return Me.DataGridView3.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return Me.DataGridView4.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return Me.DataGridView5.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return Me.DataGridView6.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return Me.DataGridView7.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return Me.DataGridView8.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return Me.DataGridView9.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return Me.DataGridView10.RowCount
+        Return Me.DataGridView1.RowCount
+    End Function
 
 End Class

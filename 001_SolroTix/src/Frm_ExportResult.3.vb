@@ -56,16 +56,17 @@ Partial Public Class Frm_ExportResult
 
                         NonNullCount += isNotNULLValue ' Total values
 
-                        If IsNothing(currVal.ToString) Then
+                        If isNotNULLValue = 0 Then
                         Else
                             ' Option Compare Text makes these comparisons case-insensitive and
                             ' textual, so numbers stored as text order by characters: "9" ranks
-                            ' above "10".
-                            If maxval.ToString > currVal.ToString Then
+                            ' above "10". Null cells are skipped, and the first non-null value
+                            ' replaces both seeds.
+                            If NonNullCount > 1 AndAlso maxval.ToString > currVal.ToString Then
                             Else
                                 maxval = currVal.ToString
                             End If
-                            If MinVal.ToString < currVal.ToString Then
+                            If NonNullCount > 1 AndAlso MinVal.ToString < currVal.ToString Then
                             Else
                                 MinVal = currVal.ToString
                             End If
@@ -103,25 +104,26 @@ Partial Public Class Frm_ExportResult
                     Try
                         minVal = DataGridView2.Rows(0).Cells(col).Value.ToString
                     Catch
-                        minVal = Today
+                        minVal = Date.MaxValue
                     End Try
                     Try
                         maxVal = DataGridView2.Rows(0).Cells(col).Value
                     Catch
-                        maxVal = Today
+                        maxVal = Date.MinValue
                     End Try
                     Dim i As Integer
                     For i = 0 To DataGridView2.RowCount - 1
                         Dim currentVal As Date
                         Dim isNotNULLValue As Double
                         Try
-                            ' A value that will not convert to Date is taken as today. It is left
-                            ' out of Count but still lands in a month bucket and in Min and Max.
+                            ' A value that will not convert to Date is skipped: it is left out of
+                            ' Count, the month buckets and Min and Max.
                             currentVal = DataGridView2.Rows(i).Cells(col).Value
                             isNotNULLValue = 1
                         Catch ex As Exception
                             currentVal = Today
                             isNotNULLValue = 0
+                            Continue For
                         End Try
 
                         ' Months are matched by the month number of the date.
@@ -165,6 +167,7 @@ Partial Public Class Frm_ExportResult
                         End If
                     Next
 
+                    If Count = 0 Then minVal = Today : maxVal = Today
                     lblStat.Text = "     Count: " + Count.ToString("#,#") + "     Min: " & minVal.ToString("dd MMMM yyyy") & "        Max: " & maxVal.ToString("dd MMMM yyyy") & "    Populations in Jan: " + JanCount.ToString("#,#") + "    Feb: " + FebCount.ToString("#,#") + "    March: " + MarCount.ToString("#,#") + "    April: " + AprCount.ToString("#,#") + "    May: " + MayCount.ToString("#,#") + "    June: " + JunCount.ToString("#,#") + "    July: " + JulCount.ToString("#,#") + "    August: " + AugCount.ToString("#,#") + "    September: " + SepCount.ToString("#,#") + "    October: " + OctCount.ToString("#,#") + "    November: " + AovCount.ToString("#,#") + "    December: " + DecCount.ToString("#,#")
                     lblStat.Visible = True
                 Catch ex As Exception
@@ -178,25 +181,26 @@ Partial Public Class Frm_ExportResult
                     Try
                         maxVal = DataGridView2.Rows(0).Cells(col).Value
                     Catch
-                        maxVal = 0
+                        maxVal = Double.MinValue
                     End Try
                     Try
                         minVal = DataGridView2.Rows(0).Cells(col).Value
                     Catch
-                        minVal = 0
+                        minVal = Double.MaxValue
                     End Try
                     Dim i As Integer
                     For i = 0 To DataGridView2.RowCount - 1
                         Dim currentVal As Double
                         Dim isNotNULLValue As Double
                         Try
-                            ' A value that will not convert to Double is taken as 0. It is left
-                            ' out of Count but still takes part in Min and Max.
+                            ' A value that will not convert to Double is skipped: it is left out
+                            ' of Count, Sum, Min and Max.
                             currentVal = DataGridView2.Rows(i).Cells(col).Value
                             isNotNULLValue = 1
                         Catch ex As Exception
                             currentVal = 0
                             isNotNULLValue = 0
+                            Continue For
                         End Try
 
                         Total = Total + currentVal

@@ -659,7 +659,7 @@ Public Class Frm_PatternAnalysisResult1
                     Catch
                         min = 0
                     End Try
-                    For i As Integer = 0 To DataGridView1.RowCount - 1
+                    For i As Integer = 0 To If(TabControl1.SelectedIndex = 0, DataGridView1, DataGridView2).RowCount - 1
                         Dim nn As Object
                         Dim xx As Object
                         Try
@@ -680,16 +680,16 @@ Public Class Frm_PatternAnalysisResult1
                             xx = 0
                         End Try
                         iNoNull = iNoNull + xx
-                        If Not (IsNothing(nn.ToString)) Then
+                        If xx = 1 Then
                             ' Option Compare Text makes this a case-insensitive text comparison.
-                            ' "10" sorts before "9", and "apple" equals "Apple". An empty value
-                            ' sorts below everything, so any empty cell becomes the minimum.
-                            If (max.ToString > nn.ToString) Then
+                            ' "10" sorts before "9", and "apple" equals "Apple". Empty values are
+                            ' skipped, and the first non-empty value replaces both seeds.
+                            If iNoNull > 1 AndAlso (max.ToString > nn.ToString) Then
 
                             Else
                                 max = nn.ToString
                             End If
-                            If (min.ToString < nn.ToString) Then
+                            If iNoNull > 1 AndAlso (min.ToString < nn.ToString) Then
 
                             Else
                                 min = nn.ToString
@@ -723,7 +723,7 @@ reset:          lblStat.Text = Nothing
                             max = DataGridView2.Rows(0).Cells(val).Value
                         End If
                     Catch
-                        max = 0
+                        max = Double.MinValue
                     End Try
                     Dim min As Double
                     Try
@@ -733,20 +733,21 @@ reset:          lblStat.Text = Nothing
                             min = DataGridView2.Rows(0).Cells(val).Value
                         End If
                     Catch
-                        min = 0
+                        min = Double.MaxValue
                     End Try
                     If (TabControl1.SelectedIndex = 0) Then
                         For i As Integer = 0 To DataGridView1.RowCount - 1
                             Dim nn, xx As Double
                             Try
                                 ' A DBNull or non-numeric cell throws on conversion to Double. It
-                                ' then adds nothing to the count, but 0 still enters the sum, max
-                                ' and min, so such a cell makes the minimum at most 0.
+                                ' is then skipped, so it adds nothing to the count, the sum, max
+                                ' or min.
                                 nn = DataGridView1.Rows(i).Cells(val).Value
                                 xx = 1
                             Catch ex As Exception
                                 nn = 0
                                 xx = 0
+                                Continue For
                             End Try
                             iSum = iSum + nn
                             iNoNull = iNoNull + xx
@@ -762,6 +763,7 @@ reset:          lblStat.Text = Nothing
                             Catch ex As Exception
                                 nn = 0
                                 xx = 0
+                                Continue For
                             End Try
                             iSum = iSum + nn
                             iNoNull = iNoNull + xx
@@ -805,13 +807,14 @@ reset:          lblStat.Text = Nothing
                     Try
                         If (TabControl1.SelectedIndex = 0) Then
                             ' The cell's text is converted back to Date under the current culture.
-                            ' A failure, or an empty grid, seeds min with today's date.
+                            ' A failure, or an empty grid, seeds the far ends of the date range,
+                            ' which the first date read below replaces.
                             min = DataGridView1.Rows(0).Cells(val).Value.ToString
                         Else
                             min = DataGridView2.Rows(0).Cells(val).Value.ToString
                         End If
                     Catch
-                        min = Today
+                        min = Date.MaxValue
                     End Try
                     Try
                         If (TabControl1.SelectedIndex = 0) Then
@@ -820,20 +823,21 @@ reset:          lblStat.Text = Nothing
                             max = DataGridView2.Rows(0).Cells(val).Value
                         End If
                     Catch
-                        max = Today
+                        max = Date.MinValue
                     End Try
                     If (TabControl1.SelectedIndex = 0) Then
                         For i As Integer = 0 To DataGridView1.RowCount - 1
                             Dim dateval As Date
                             Dim xx As Double
                             Try
-                                ' A null or unconvertible cell is not counted. Today's date still
-                                ' enters the month tally and the min and max in its place.
+                                ' A null or unconvertible cell is skipped: it is not counted, tallied
+                                ' or compared for the min and max.
                                 dateval = DataGridView1.Rows(i).Cells(val).Value
                                 xx = 1
                             Catch ex As Exception
                                 dateval = Today
                                 xx = 0
+                                Continue For
                             End Try
 
                             ' The month number is tested, so the counts fill under any culture.
@@ -883,6 +887,7 @@ reset:          lblStat.Text = Nothing
                             Catch ex As Exception
                                 dateval = Today
                                 xx = 0
+                                Continue For
                             End Try
 
 
@@ -922,6 +927,7 @@ reset:          lblStat.Text = Nothing
                         Next
                     End If
 
+                    If iNoNull = 0 Then min = Today : max = Today
                     lblStat.Text = "     Count: " + iNoNull.ToString("#,#") + "     Min: " + min.ToString("dd MMMM yyyy") + "        Max: " + max.ToString("dd MMMM yyyy") + "    Populations in Jan: " + ipopJanN.ToString("#,#") + "    Feb: " + ipopFebN.ToString("#,#") + "    March: " + ipopMarchN.ToString("#,#") + "    April: " + ipopAprilN.ToString("#,#") + "    May: " + ipopMayN.ToString("#,#") + "    June: " + ipopJuneN.ToString("#,#") + "    July: " + ipopJulyN.ToString("#,#") + "    August: " + ipopAugN.ToString("#,#") + "    September: " + ipopSepN.ToString("#,#") + "    October: " + ipopOctN.ToString("#,#") + "    November: " + ipopNovN.ToString("#,#") + "    December: " + ipopDecN.ToString("#,#")
                     lblStat.Visible = True
                 Catch ex As Exception

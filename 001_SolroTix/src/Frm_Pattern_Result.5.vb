@@ -80,7 +80,7 @@ Partial Public Class Frm_Pattern_Result
             End If
           Catch exp As Exception
             ' Rows(0) throws when the grid has no rows or no column with this name. The maximum
-            ' then starts at 0, and its text "0" is compared with the cells below.
+            ' then starts at 0, which the first non-null cell read below replaces.
             MaxValue = 0
           End Try
 
@@ -115,9 +115,8 @@ Partial Public Class Frm_Pattern_Result
 
 
 
-          ' The bound is DataGridView1's row count whichever tab is selected. An index past the
-          ' selected grid's last row throws, lands in the Catch, and adds 0 to the non-null count.
-          For i As Integer = 0 To DataGridView1.RowCount - 1
+          ' The bound is the row count of the grid the selected tab reads.
+          For i As Integer = 0 To SelectedGridRowCount() - 1
             Dim CellValue As Object
             Dim cspercent As Object
             Try
@@ -160,23 +159,21 @@ Partial Public Class Frm_Pattern_Result
             ' cspercent is 1 for a non-empty cell and 0 otherwise, so ShowSampleData counts
             ' non-null cells, held as a Double.
             ShowSampleData += cspercent
-            ' For the cell types routed to this branch, ToString returns a string, so every row
-            ' takes part in the extremes. That includes empty cells and rows that failed to read,
-            ' which contribute the text "0".
-            If Not IsNothing(CellValue.ToString) Then
+            ' Only non-null cells take part in the extremes; the first one replaces both
+            ' seeds.
+            If cspercent = 1 Then
 
               ' Under Option Compare Text this is a case-insensitive text comparison, not a
               ' numeric one. "10" sorts before "9", and "apple" equals "APPLE". A tie falls to the
               ' Else and takes the current cell, so among equal values the last one visited is
               ' kept.
-              If MaxValue.ToString > CellValue.ToString Then
+              If ShowSampleData > 1 AndAlso MaxValue.ToString > CellValue.ToString Then
               Else
                 MaxValue = CellValue.ToString
 
               End If
-              ' This is the same text ordering as the maximum test above. An empty text sorts
-              ' below any other, so a single empty cell makes the reported minimum blank.
-              If MinValue.ToString < CellValue.ToString Then
+              ' This is the same text ordering as the maximum test above.
+              If ShowSampleData > 1 AndAlso MinValue.ToString < CellValue.ToString Then
               Else
                 MinValue = CellValue.ToString
               End If
@@ -243,7 +240,8 @@ Partial Public Class Frm_Pattern_Result
             If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
               ' The starting minimum is parsed from the first cell's text using the current
               ' culture's date rules. The starting maximum below converts the cell value directly.
-              ' If either fails, it starts from today.
+              ' If either fails, it starts from the far end of the date range, which the first
+              ' date read below replaces.
               MinValue = DataGridView1.Rows(0).Cells.Item(strHeading).Value.ToString
             ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
               MinValue = DataGridView2.Rows(0).Cells.Item(strHeading).Value.ToString
@@ -267,10 +265,9 @@ Partial Public Class Frm_Pattern_Result
               MinValue = DataGridView10.Rows(0).Cells.Item(strHeading).Value.ToString
             End If
           Catch exp As Exception
-            ' Starting from Today means a grid with an unreadable first row always reports a range
-            ' that includes today's date, because the minimum only moves down and the maximum only
-            ' moves up.
-            MinValue = Today
+            ' The latest possible date, so the first date read below replaces it, as the
+            ' minimum only moves down and the maximum only moves up.
+            MinValue = Date.MaxValue
           End Try
 
 
@@ -299,7 +296,7 @@ Partial Public Class Frm_Pattern_Result
               MaxValue = DataGridView10.Rows(0).Cells.Item(strHeading).Value
             End If
           Catch exp As Exception
-            MaxValue = Today
+            MaxValue = Date.MinValue
           End Try
 
           ' Each tab has its own copy of the date loop, and only the one for the selected tab
@@ -312,12 +309,11 @@ Partial Public Class Frm_Pattern_Result
                 CellValue = DataGridView1.Rows(i).Cells.Item(strHeading).Value
                 cspercent = 1.0
               Catch ex As Exception
-                ' A cell that cannot convert to a date, such as DBNull or plain text, is replaced
-                ' by today. It is not counted in the total, but it still goes through the month
-                ' tally and the extremes below. It therefore adds one to the counter for today's
-                ' month.
+                ' A cell that cannot convert to a date, such as DBNull or plain text, is skipped:
+                ' it is not counted in the total, the month tally or the extremes below.
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               ' The month number of the date picks the counter, under any culture, and each date
@@ -373,6 +369,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -423,6 +420,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -473,6 +471,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -523,6 +522,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -573,6 +573,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -623,6 +624,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -673,6 +675,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -723,6 +726,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -773,6 +777,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = Today
                 cspercent = 0.00
+                Continue For
               End Try
 
               If CellValue.Month = 1 Then
@@ -816,6 +821,7 @@ Partial Public Class Frm_Pattern_Result
 
           End If
 
+          If ShowSampleData = 0 Then MinValue = Today : MaxValue = Today
           ' Min and Max show only the date part. A month with no rows prints blank, because "#,#"
           ' turns 0 into an empty string.
           lblStat.Text = "     Count: " & ShowSampleData.ToString("#,#") & "     Min: " & MinValue.ToString("dd MMMM yyyy") & "        Max: " & MaxValue.ToString("dd MMMM yyyy") & "    Populations in Jan: " & janpop.ToString("#,#") & "    Feb: " & feb.ToString("#,#") & "    March: " & mar.ToString("#,#") & "    April: " & apr.ToString("#,#") & "    May: " & may.ToString("#,#") & "    June: " & jun.ToString("#,#") & "    July: " & jul.ToString("#,#") & "    August: " & aug.ToString("#,#") & "    September: " & sep.ToString("#,#") & "    October: " & oct.ToString("#,#") & "    November: " & nov.ToString("#,#") & "    December: " & dec.ToString("#,#") & ""
@@ -859,9 +865,8 @@ Partial Public Class Frm_Pattern_Result
             End If
           Catch exp As Exception
             ' A grid with no rows, or a first cell that does not convert, starts both extremes at
-            ' 0. That 0 then stays as the minimum for all-positive data and as the maximum for
-            ' all-negative data.
-            MaxValue = 0.00
+            ' the far ends of the Double range, which the first number read below replaces.
+            MaxValue = Double.MinValue
           End Try
 
 
@@ -889,7 +894,7 @@ Partial Public Class Frm_Pattern_Result
               MinValue = DataGridView10.Rows(0).Cells.Item(strHeading).Value
             End If
           Catch exp As Exception
-            MinValue = 0.00
+            MinValue = Double.MaxValue
           End Try
           ' As with dates, each tab has its own copy of the numeric loop. The copies must match
           ' apart from the grid, since only the selected tab's loop feeds the sum, count and
@@ -901,19 +906,19 @@ Partial Public Class Frm_Pattern_Result
               Try
                 ' Assigning the Object to a Double converts implicitly, so numeric text such as
                 ' "12.5" is accepted under the current culture. DBNull or non-numeric text throws.
-                ' The Catch then adds 0 to the sum but does not count the row.
+                ' The Catch then skips the row: no sum, count, maximum or minimum.
                 CellValue = DataGridView1.Rows(i).Cells.Item(strHeading).Value
                 cspercent = 1.0
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
               ShowSum += CellValue
               ShowSampleData += cspercent
-              ' A row that failed to read still reaches these tests as 0. It can set the minimum
-              ' to 0 when all real values are positive, or the maximum to 0 when all are negative.
+              ' A row that failed to read does not reach these tests.
               If MaxValue <= CellValue Then
                 MaxValue = CellValue
               Else
@@ -935,6 +940,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -961,6 +967,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -987,6 +994,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1013,6 +1021,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1039,6 +1048,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1065,6 +1075,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1091,6 +1102,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1117,6 +1129,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1145,6 +1158,7 @@ Partial Public Class Frm_Pattern_Result
               Catch ex As Exception
                 CellValue = 0.00
                 cspercent = 0.00
+                Continue For
               End Try
 
 
@@ -1190,6 +1204,20 @@ Partial Public Class Frm_Pattern_Result
     End Select
 
   End Sub
+
+  ' Row count of the grid the selected tab reads; any other tab reads DataGridView10, as the loops do.
+  Private Function SelectedGridRowCount() As Integer
+    If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then Return DataGridView1.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
+    If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
+    Return DataGridView10.RowCount
+  End Function
 
 
 End Class

@@ -64,8 +64,8 @@ Partial Public Class Frm_PercAnalysisResult
                             objMax = Me.DataGridView11.Rows(0).Cells(strColName).Value
                         End If
                     Catch ex As Exception
-                        ' The fallback 0 takes part in the later comparisons as the text "0". The
-                        ' same holds for the min seed below.
+                        ' The fallback 0 is shown only when no row has a value; the first non-empty
+                        ' row read below replaces it. The same holds for the min seed below.
                         objMax = 0
                     End Try
 
@@ -98,11 +98,8 @@ Partial Public Class Frm_PercAnalysisResult
                         objMin = 0
                     End Try
 
-                    ' The bound comes from DataGridView1 whatever tab is selected. On another tab,
-                    ' indexes past the selected grid's last row throw and are caught, so they
-                    ' score as empty. Rows of the selected grid beyond DataGridView1's count are
-                    ' not visited.
-                    For i As Integer = 0 To Me.DataGridView1.RowCount - 1
+                    ' The bound is the selected tab's grid's row count.
+                    For i As Integer = 0 To SelectedGridRowCount() - 1
                         Dim _Value As Object = Nothing
                         Dim intValue As Object = Nothing
                         Try
@@ -151,17 +148,17 @@ Partial Public Class Frm_PercAnalysisResult
                         dblNulls += intValue
                         ' Option Compare Text makes the > and < tests below case-insensitive text
                         ' comparisons in the current culture. "apple" and "Apple" rank equal, and
-                        ' numbers held as text order by character, so "10" sorts before "9". An
-                        ' empty cell sorts lowest and becomes the minimum shown. Rows that failed
-                        ' to read arrive as 0 and compete as the text "0".
-                        If Not IsNothing(_Value.ToString) Then
+                        ' numbers held as text order by character, so "10" sorts before "9". Empty
+                        ' cells and rows that failed to read are left out, and the first non-empty
+                        ' row replaces both seeds.
+                        If intValue = 1 Then
                             'get maximum and minimum value
-                            If objMax.ToString > _Value.ToString() Then
+                            If dblNulls > 1 AndAlso objMax.ToString > _Value.ToString() Then
 
                             Else
                                 objMax = _Value.ToString
                             End If
-                            If objMin.ToString < _Value.ToString() Then
+                            If dblNulls > 1 AndAlso objMin.ToString < _Value.ToString() Then
 
                             Else
                                 objMin = _Value.ToString
@@ -217,9 +214,8 @@ Partial Public Class Frm_PercAnalysisResult
                     Try
                         If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                             ' The cell value converts implicitly, and DBNull or non-numeric text
-                            ' throws, giving a seed of 0. That seed then competes like any row, so
-                            ' it stays as Max when every value is negative. Row 0 is visited again
-                            ' by the loop, which leaves the seed unchanged.
+                            ' throws, and the first number read below replaces the seed. Row 0 is
+                            ' visited again by the loop, which leaves the seed unchanged.
                             dblMax = Me.DataGridView1.Rows(0).Cells(strColName).Value
                         ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                             dblMax = Me.DataGridView2.Rows(0).Cells(strColName).Value
@@ -243,7 +239,7 @@ Partial Public Class Frm_PercAnalysisResult
                             dblMax = Me.DataGridView11.Rows(0).Cells(strColName).Value
                         End If
                     Catch ex As Exception
-                        dblMax = 0
+                        dblMax = Double.MinValue
                     End Try
 
                     Try
@@ -271,7 +267,7 @@ Partial Public Class Frm_PercAnalysisResult
                             dblmin = Me.DataGridView11.Rows(0).Cells(strColName).Value
                         End If
                     Catch ex As Exception
-                        dblmin = 0
+                        dblmin = Double.MaxValue
                     End Try
 
                     ' Unlike the text branch, each tab's loop here runs over its own grid's
@@ -292,12 +288,12 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
-                            ' A cell that failed conversion still adds 0 here and still meets the
-                            ' max and min tests as 0. With all-positive data, one unreadable cell
-                            ' makes Min show 0, while Count leaves that cell out.
+                            ' A cell that failed conversion skipped the rest of the loop, so it
+                            ' adds nothing here and meets no max or min test.
                             dblsum += intValue
                             dblCount += intCount
 
@@ -320,6 +316,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -345,6 +342,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -370,6 +368,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -395,6 +394,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -420,6 +420,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -445,6 +446,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -470,6 +472,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -495,6 +498,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -520,6 +524,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -545,6 +550,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 intValue = 0
                                 intCount = 0
+                                Continue For
                             End Try
 
 
@@ -584,7 +590,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Catch ex As Exception
                 End Try
             ' TimeSpan columns reach this branch, but a TimeSpan does not convert to Date. Every
-            ' row goes to the catches, is left out of Count and is treated as today.
+            ' row goes to the catches and is skipped.
             Case "D", "System.DateTime", "System.TimeSpan"
 
                 ' Month counters print with "#,#", so a month with no rows shows blank rather than
@@ -611,8 +617,8 @@ Partial Public Class Frm_PercAnalysisResult
                         If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                             ' The min seed passes through ToString and is parsed back under
                             ' current-culture rules, while the max seed below converts the cell
-                            ' value directly. Either falls back to today when row 0 is missing or
-                            ' does not convert to a date.
+                            ' value directly. Either falls back to the far end of the date range, which
+                            ' the first date read below replaces, when row 0 is missing or not a date.
                             dtmDateMin = Me.DataGridView1.Rows(0).Cells(strColName).Value.ToString
                         ElseIf Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                             dtmDateMin = Me.DataGridView2.Rows(0).Cells(strColName).Value.ToString
@@ -636,7 +642,7 @@ Partial Public Class Frm_PercAnalysisResult
                             dtmDateMin = Me.DataGridView11.Rows(0).Cells(strColName).Value.ToString
                         End If
                     Catch ex As Exception
-                        dtmDateMin = Today
+                        dtmDateMin = Date.MaxValue
                     End Try
 
                     Dim dtmDateMax As Date
@@ -665,11 +671,11 @@ Partial Public Class Frm_PercAnalysisResult
                             dtmDateMax = Me.DataGridView11.Rows(0).Cells(strColName).Value
                         End If
                     Catch ex As Exception
-                        dtmDateMax = Today
+                        dtmDateMax = Date.MinValue
                     End Try
 
                     ' When no tab name matches, no loop runs and no seed is assigned. The label
-                    ' then shows a blank count, with both dates at 1 January of year 1.
+                    ' then shows a blank count, with both dates at today.
                     If Me.TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                         ' The per-row rules here are repeated in every tab's copy below, so a
                         ' change to one loop has to be made in all eleven.
@@ -686,12 +692,11 @@ Partial Public Class Frm_PercAnalysisResult
                                 dtmDate = Me.DataGridView1.Rows(i).Cells(strColName).Value
                                 intCount = 1
                             Catch ex As Exception
-                                ' A failed row is kept out of Count but still reaches the month
-                                ' tally and the min and max tests as today. Month totals can
-                                ' therefore exceed Count. For example 5 rows with 2 failures give
-                                ' Count 3, while the current month gains 2 extra.
+                                ' A failed row is skipped: it is kept out of Count, the month
+                                ' tally and the min and max tests.
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -747,6 +752,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -798,6 +804,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -849,6 +856,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -900,6 +908,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -951,6 +960,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -1002,6 +1012,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -1053,6 +1064,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -1104,6 +1116,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -1155,6 +1168,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -1206,6 +1220,7 @@ Partial Public Class Frm_PercAnalysisResult
                             Catch ex As Exception
                                 dtmDate = Today
                                 intCount = 0
+                                Continue For
                             End Try
 
                             'Count how many populations are in each month
@@ -1249,6 +1264,7 @@ Partial Public Class Frm_PercAnalysisResult
                         Next
                     End If
 
+                    If dblCount = 0 Then dtmDateMin = Today : dtmDateMax = Today
                     ' Display the metrics
 
                     lblStat.Text = "     Count: " & dblCount.ToString("#,#") & "     Min: " & dtmDateMin.ToString("dd MMMM yyyy") & "        Max: " & dtmDateMax.ToString("dd MMMM yyyy") & "    Populations in Jan: " & dblJan.ToString("#,#") & "    Feb: " & dblFeb.ToString("#,#") & "    March: " & dblMar.ToString("#,#") & "    April: " & dblApr.ToString("#,#") & "    May: " & dblMay.ToString("#,#") & "    June: " & dblJun.ToString("#,#") & "    July: " & dblJul.ToString("#,#") & "    August: " & dblAug.ToString("#,#") & "    September: " & dblSep.ToString("#,#") & "    October: " & dblOct.ToString("#,#") & "    November: " & dblNov.ToString("#,#") & "    December: " & dblDec.ToString("#,#")
@@ -1260,5 +1276,20 @@ Partial Public Class Frm_PercAnalysisResult
 
     End Sub
 
+
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return Me.DataGridView2.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return Me.DataGridView3.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return Me.DataGridView4.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return Me.DataGridView5.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return Me.DataGridView6.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return Me.DataGridView7.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return Me.DataGridView8.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return Me.DataGridView9.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return Me.DataGridView10.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_RuleAll" Then Return Me.DataGridView11.RowCount
+        Return Me.DataGridView1.RowCount
+    End Function
 
 End Class

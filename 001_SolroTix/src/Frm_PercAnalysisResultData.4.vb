@@ -131,7 +131,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     StringMin = 0
                 End Try
 
-                For I = 0 To DataGridView1.RowCount - 1
+                For I = 0 To SelectedGridRowCount() - 1
                     ' A Dim inside a Visual Basic loop keeps its value from the previous iteration
                     ' unless it has an initializer. The = Nothing resets both variables on every
                     ' row, so a row never inherits the previous row's value.
@@ -182,12 +182,13 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' StringOneValue is 0 or 1 at this point, so this counts the cells with
                     ' non-empty text.
                     CountOfNonNullValues += StringOneValue
-                    If IsNothing(StringValue.ToString) = False Then
+                    If StringOneValue = 1 Then
                         ' Under Option Compare Text this > and the < below are culture-aware and
                         ' ignore case. The comparison is on text, so for a Byte column "9" ranks
                         ' above "10". An equal value falls to Else and replaces the current one,
                         ' so of "apple" and "Apple" the later row's spelling is shown.
-                        If StringMax.ToString > StringValue.ToString = True Then
+                        ' Empty cells are not compared, and the first non-empty one replaces both seeds.
+                        If CountOfNonNullValues > 1 AndAlso StringMax.ToString > StringValue.ToString = True Then
 
                         Else
                             StringMax = StringValue.ToString
@@ -195,7 +196,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                         ' This is the same case-insensitive text comparison as above, and an equal
                         ' value again replaces the current minimum.
-                        If StringMin.ToString < StringValue.ToString = True Then
+                        If CountOfNonNullValues > 1 AndAlso StringMin.ToString < StringValue.ToString = True Then
 
                         Else
                             StringMin = StringValue.ToString
@@ -294,8 +295,8 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Catch ex As Exception
                     ' An empty grid has no row 0, so this Catch also runs when the tab has no
-                    ' rows.
-                    Max = 0
+                    ' rows. The first number read below replaces the seed.
+                    Max = Double.MinValue
                 End Try
 
                 Try
@@ -324,7 +325,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
 
                 Catch ex As Exception
-                    Min = 0
+                    Min = Double.MaxValue
                 End Try
 
                 ' Each branch below runs the same loop over the active tab's grid, so a change to
@@ -348,9 +349,10 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
-                        ' A cell that failed to convert adds 0 to TotalSum and 0 to
-                        ' CountOfRecordsRemained, and that count is the divisor for the average.
+                        ' A cell that failed to convert is skipped: it adds nothing to TotalSum,
+                        ' CountOfRecordsRemained (the divisor for the average), Max or Min.
                         ' So an unreadable cell does not pull the average down: cells 4, empty and
                         ' 6 give Sum 10, Count 2 and Avg 5.
                         TotalSum += Value
@@ -375,6 +377,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -398,6 +401,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -421,6 +425,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -444,6 +449,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -467,6 +473,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -489,6 +496,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -511,6 +519,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -533,6 +542,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -555,6 +565,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -577,6 +588,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = 0
                             IsOneValue = 0
+                            Continue For
                         End Try
                         TotalSum += Value
                         CountOfRecordsRemained += IsOneValue
@@ -674,7 +686,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         DateTimeMin = DataGridView11.Rows(0).Cells(ColumnName).Value.ToString
                     End If
                 Catch ex As Exception
-                    DateTimeMin = Date.Today
+                    DateTimeMin = Date.MaxValue
                 End Try
 
                 Try
@@ -702,7 +714,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         DateTimeMax = DataGridView11.Rows(0).Cells(ColumnName).Value
                     End If
                 Catch ex As Exception
-                    DateTimeMax = Date.Today
+                    DateTimeMax = Date.MinValue
                 End Try
 
                 If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -710,14 +722,15 @@ Partial Public Class Frm_PercAnalysisResultData
                         Dim Value As Date
                         Dim IsOneValue As Double
                         Try
-                            ' DBNull or text that is not a date throws here, and IsOneValue 0
-                            ' keeps such a cell out of Count.
+                            ' DBNull or text that is not a date throws here, and the row is skipped:
+                            ' it stays out of Count, the month tallies, Min and Max.
                             Value = DataGridView1.Rows(I).Cells(ColumnName).Value
                             IsOneValue = 1
                         Catch ex As Exception
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
 
                         ' The month is the date's month number, whatever the culture. With ElseIf
@@ -774,6 +787,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -822,6 +836,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -868,6 +883,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -916,6 +932,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -963,6 +980,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -1010,6 +1028,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -1056,6 +1075,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -1102,6 +1122,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -1149,6 +1170,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -1197,6 +1219,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Dim eMessage = ex
                             Value = Date.Today
                             IsOneValue = 0
+                            Continue For
                         End Try
                         If Value.Month = 1 Then
                             Jan = Jan + 1
@@ -1234,6 +1257,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Next
                 End If
 
+                If CountOfRecordsRemained = 0 Then DateTimeMin = Date.Today : DateTimeMax = Date.Today
                 ' Dates print as day, full month name and year in the current culture. A month
                 ' with no entries shows blank after its name, because "#,#" prints nothing for
                 ' zero.
@@ -1254,5 +1278,20 @@ Partial Public Class Frm_PercAnalysisResultData
         End If
 
     End Sub
+
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount
+        If TabControl1.SelectedTab.Name = "All" Then Return DataGridView11.RowCount
+        Return DataGridView1.RowCount
+    End Function
 
 End Class

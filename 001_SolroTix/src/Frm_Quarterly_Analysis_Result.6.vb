@@ -121,24 +121,24 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _Flag = 1
                             End If
                         Catch ex As Exception
-                            ' A failed read stores 0, and its text "0" then takes part in the
-                            ' highest and lowest comparison below.
+                            ' A failed read stores 0, which is left out of the highest and lowest
+                            ' comparison below.
                             _Exepltion = 0
                             _Flag = 0
                         End Try
 
                         _NumNulls += _Flag
-                        ' This only skips a value whose ToString returns Nothing. A failed read
-                        ' never does, because it was replaced by 0.
-                        If Not IsNothing(_Exepltion.ToString) Then
+                        ' Empty cells and failed reads are skipped, and the first non-empty value
+                        ' replaces both seeds.
+                        If _Flag = 1 Then
                             ' Under Option Compare Text these are case-insensitive text
                             ' comparisons, not numeric ones, so "9" ranks above "10". _Date1 ends
                             ' as the highest text and _Date2 as the lowest.
-                            If _Date1.ToString > _Exepltion.ToString Then
+                            If _NumNulls > 1 AndAlso _Date1.ToString > _Exepltion.ToString Then
                             Else
                                 _Date1 = _Exepltion.ToString
                             End If
-                            If _Date2.ToString < _Exepltion.ToString Then
+                            If _NumNulls > 1 AndAlso _Date2.ToString < _Exepltion.ToString Then
                             Else
                                 _Date2 = _Exepltion.ToString
                             End If
@@ -210,9 +210,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             _Date1 = CDate(DataGridView5.Rows(0).Cells(_ColumnName).Value.ToString)
                         End If
                     Catch
-                        ' If row 0 cannot be read as a date, both ends start at today. Today can
-                        ' then appear as Min or Max even when no cell holds it.
-                        _Date1 = Today
+                        ' If row 0 cannot be read as a date, both ends start at the far ends of the
+                        ' date range, which the first date read below replaces.
+                        _Date1 = Date.MaxValue
                     End Try
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -229,7 +229,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             _Date2 = CDate(DataGridView5.Rows(0).Cells(_ColumnName).Value)
                         End If
                     Catch
-                        _Date2 = Today
+                        _Date2 = Date.MinValue
                     End Try
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                         For i As Integer = 0 To DataGridView1.RowCount - 1
@@ -240,11 +240,11 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _flage = 1
                             Catch ex As Exception
                                 ' A cell that fails CDate, including an empty or DBNull one, is
-                                ' counted in today's month and compared as today's date. It adds
-                                ' nothing to _num3, so the month totals can add up to more than
-                                ' the Count shown.
+                                ' skipped: it is counted in no month, not compared for Min or Max
+                                ' and adds nothing to _num3.
                                 _Date3 = Today
                                 _flage = 0
+                                Continue For
                             End Try
                             ' The month test looks for English month names, but "MMMM" writes the
                             ' current culture's names. Under another UI language no branch matches
@@ -299,6 +299,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _Date3 = Today
                                 _flage = 0
+                                Continue For
                             End Try
                             If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
                                 _Month1 += 1
@@ -343,6 +344,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _Date3 = Today
                                 _flage = 0
+                                Continue For
                             End Try
                             If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
                                 _Month1 += 1
@@ -387,6 +389,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _Date3 = Today
                                 _flage = 0
+                                Continue For
                             End Try
                             If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
                                 _Month1 += 1
@@ -431,6 +434,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _Date3 = Today
                                 _flage = 0
+                                Continue For
                             End Try
 
 
@@ -470,6 +474,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Next
                     End If
 
+                    If _num3 = 0 Then _Date1 = Today : _Date2 = Today
                     ' Min shows _Date1 and Max _Date2, with month names in the current culture. A
                     ' month counter of 0 prints blank under "#,#".
                     lblStat.Text =
@@ -493,8 +498,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                             ' Max and Min are seeded from row 0 so that values of any sign work.
-                            ' If row 0 fails to convert, the seed is 0 and competes like a real
-                            ' value, so a column of only negative numbers can show Max 0. The loop
+                            ' If row 0 fails to convert, the seeds are the far ends of the Double range,
+                            ' which the first number read below replaces. The loop
                             ' visits row 0 again, which changes nothing.
                             _Number1 = CDbl(DataGridView1.Rows(0).Cells(_ColumnName).Value)
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
@@ -507,7 +512,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             _Number1 = CDbl(DataGridView5.Rows(0).Cells(_ColumnName).Value)
                         End If
                     Catch
-                        _Number1 = 0
+                        _Number1 = Double.MinValue
                     End Try
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -522,7 +527,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             _Number2 = CDbl(DataGridView5.Rows(0).Cells(_ColumnName).Value)
                         End If
                     Catch
-                        _Number2 = 0
+                        _Number2 = Double.MaxValue
                     End Try
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                         For i As Integer = 0 To DataGridView1.RowCount - 1
@@ -531,12 +536,12 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _num2 = CDbl(DataGridView1.Rows(i).Cells(_ColumnName).Value)
                                 _num1NoneNulls = 1
                             Catch ex As Exception
-                                ' A cell that fails CDbl, such as an empty or DBNull one, adds 0
-                                ' to the sum and is left out of the count. The 0 still competes
-                                ' for Max and Min, so a column of positive numbers with one blank
-                                ' cell shows Min 0.
+                                ' A cell that fails CDbl, such as an empty or DBNull one, is
+                                ' skipped: it adds nothing to the sum or the count and is not
+                                ' compared for Max and Min.
                                 _num2 = 0
                                 _num1NoneNulls = 0
+                                Continue For
                             End Try
                             _NumSum += _num2
                             _num3 += _num1NoneNulls
@@ -556,6 +561,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _num2 = 0
                                 _num1NoneNulls = 0
+                                Continue For
                             End Try
                             _NumSum += _num2
                             _num3 += _num1NoneNulls
@@ -575,6 +581,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _num2 = 0
                                 _num1NoneNulls = 0
+                                Continue For
                             End Try
                             _NumSum += _num2
                             _num3 += _num1NoneNulls
@@ -594,6 +601,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _num2 = 0
                                 _num1NoneNulls = 0
+                                Continue For
                             End Try
                             _NumSum += _num2
                             _num3 += _num1NoneNulls
@@ -613,6 +621,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Catch ex As Exception
                                 _num2 = 0
                                 _num1NoneNulls = 0
+                                Continue For
                             End Try
                             _NumSum += _num2
                             _num3 += _num1NoneNulls

@@ -50,7 +50,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Dim MaxValue
 
                     ' Max and min start from the first row's value. If that row can't be read,
-                    ' both start at 0.
+                    ' both start at 0, which the first non-null value read below replaces.
                     Try
 
                         ' Tab names must match these literals, including "TabPage1_Rule5" for the
@@ -91,7 +91,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Catch
                         MinValue = 0
                     End Try
-                    For countRows As Integer = 0 To DataGridView1.RowCount - 1
+                    For countRows As Integer = 0 To SelectedGridRowCount() - 1
 
                         Dim currentValue = Nothing
                         Dim nonNullValue = Nothing
@@ -127,18 +127,19 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' count holds the non-null values only, not the rows visited.
                         count += nonNullValue
 
-                        If Not IsNothing(currentValue.ToString) Then
+                        If nonNullValue = 1 Then
 
                             ' Under Option Compare Text this is a case-insensitive text
                             ' comparison, so "apple" and "APPLE" tie, and digits sort as text:
-                            ' between "9" and "10", "9" is the maximum.
-                            If MaxValue.ToString <= currentValue.ToString Then
+                            ' between "9" and "10", "9" is the maximum. Null cells are skipped,
+                            ' and the first non-null value replaces both seeds.
+                            If count = 1 OrElse MaxValue.ToString <= currentValue.ToString Then
                                 MaxValue = currentValue.ToString
                             End If
 
                             ' Ties replace the current minimum with an equal value, which leaves
                             ' the result unchanged.
-                            If MinValue.ToString >= currentValue.ToString Then
+                            If count = 1 OrElse MinValue.ToString >= currentValue.ToString Then
                                 MinValue = currentValue.ToString
                             End If
 
@@ -185,7 +186,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
 
                 ' Typed as Double, so the first row's cell is converted on assignment. A failed
-                ' conversion seeds the value with 0.
+                ' conversion seeds the far end of the Double range, which the first number read
+                ' below replaces.
                 Dim MaxValue As Double
                 Dim MinValue As Double
 
@@ -209,7 +211,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         End If
 
                     Catch
-                        MaxValue = 0
+                        MaxValue = Double.MinValue
                     End Try
 
                     Try
@@ -228,7 +230,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         End If
 
                     Catch
-                        MinValue = 0
+                        MinValue = Double.MaxValue
                     End Try
 
                     If (TabControl1.SelectedTab.Name = "TabPage_Rule1") Then
@@ -238,12 +240,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                             Try
                                 ' The cell is converted to Double. A cell that can't convert, such
-                                ' as DBNull, throws, so it adds 0 to the sum and is not counted.
+                                ' as DBNull, throws, so it is skipped: not summed, counted or compared.
                                 value = DataGridView1.Rows(i).Cells(name).Value
                                 num2 = 1
                             Catch ex As Exception
                                 value = 0
                                 num2 = 0
+                                Continue For
                             End Try
 
                             sum += value
@@ -273,6 +276,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = 0
                                 num2 = 0
+                                Continue For
                             End Try
 
                             sum += value
@@ -298,6 +302,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = 0
                                 num2 = 0
+                                Continue For
                             End Try
 
                             sum += value
@@ -325,6 +330,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = 0
                                 num2 = 0
+                                Continue For
                             End Try
 
                             sum += value
@@ -352,6 +358,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = 0
                                 num2 = 0
+                                Continue For
                             End Try
 
                             sum += value
@@ -424,7 +431,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         If (TabControl1.SelectedTab.Name = "TabPage_Rule1") Then
                             ' The first row's value is turned into text and converted back to Date
                             ' under the current culture. If that fails, the earliest date starts
-                            ' at Today.
+                            ' at the latest possible date, which the first date read below replaces.
                             firstDate = DataGridView1.Rows(0).Cells(name).Value.ToString
 
                         ElseIf (TabControl1.SelectedTab.Name = "TabPage_Rule2") Then
@@ -438,13 +445,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         End If
 
                     Catch
-                        firstDate = Today
+                        firstDate = Date.MaxValue
                     End Try
                     Try
 
                         If (TabControl1.SelectedTab.Name = "TabPage_Rule1") Then
                             ' The latest date is seeded from the first row's value directly. If
-                            ' that can't convert, it starts at Today.
+                            ' that can't convert, it starts at the earliest possible date.
                             lastDate = DataGridView1.Rows(0).Cells(name).Value
 
                         ElseIf (TabControl1.SelectedTab.Name = "TabPage_Rule2") Then
@@ -458,20 +465,21 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         End If
 
                     Catch
-                        lastDate = Today
+                        lastDate = Date.MinValue
                     End Try
 
                     If (TabControl1.SelectedTab.Name = "TabPage_Rule1") Then
                         For i As Integer = 0 To DataGridView1.RowCount - 1
                             Dim value As Date
                             Try
-                                ' A cell that can't convert to Date becomes Today and is left out
-                                ' of the count.
+                                ' A cell that can't convert to Date is skipped: it is left out of the
+                                ' count, the month buckets and the earliest and latest dates.
                                 value = DataGridView1.Rows(i).Cells(name).Value
                                 num2 = 1
                             Catch ex As Exception
                                 value = Today
                                 num2 = 0
+                                Continue For
                             End Try
                             ' Month buckets are found by the date's month number, e.g. 05 March
                             ' 2021 goes to March, under any culture.
@@ -527,6 +535,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                                 value = Today
 
                                 num2 = 0
+                                Continue For
                             End Try
                             If value.Month = 1 Then
                                 JanCount = JanCount + 1
@@ -574,6 +583,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = Today
                                 num2 = 0
+                                Continue For
                             End Try
                             If value.Month = 1 Then
                                 JanCount = JanCount + 1
@@ -623,6 +633,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = Today
                                 num2 = 0
+                                Continue For
                             End Try
                             If value.Month = 1 Then
                                 JanCount = JanCount + 1
@@ -672,6 +683,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             Catch ex As Exception
                                 value = Today
                                 num2 = 0
+                                Continue For
                             End Try
                             If value.Month = 1 Then
                                 JanCount = JanCount + 1
@@ -714,6 +726,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                     End If
 
+                    If count = 0 Then firstDate = Today : lastDate = Today
                     ' Month counts use "#,#", so a month with no rows shows blank rather than 0.
                     ' Both dates use the "dd MMMM yyyy" pattern.
                     lblStat.Text = "     Count: " & count.ToString("#,#") & "     Min: " & firstDate.ToString("dd MMMM yyyy") & "        Max: " & lastDate.ToString("dd MMMM yyyy") & "    Populations in Jan: " & JanCount.ToString("#,#") & "    Feb: " & FebCount.ToString("#,#") & "    March: " & MarchCount.ToString("#,#") & "    April: " & AprCount.ToString("#,#") & "    May: " & MyCount.ToString("#,#") & "    June: " & JunCount.ToString("#,#") & "    July: " & JulCount.ToString("#,#") & "    August: " & AugCount.ToString("#,#") & "    September: " & SepCount.ToString("#,#") & "    October: " & OctCount.ToString("#,#") & "    November: " & NovCount.ToString("#,#") & "    December: " & DecCount.ToString("#,#") & ""
@@ -726,4 +739,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         End Select
 
     End Sub
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then Return DataGridView5.RowCount
+        Return DataGridView1.RowCount
+    End Function
+
 End Class

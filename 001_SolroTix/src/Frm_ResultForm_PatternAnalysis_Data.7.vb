@@ -45,7 +45,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Dim _Temp_Max As Object = Nothing
                 ' Seeds the running maximum from row 0 so the first comparison is against a real
                 ' value. An empty grid makes Rows.Item(0) throw, and the seed then falls back to
-                ' 0.
+                ' 0, which the first non-null value read below replaces.
                 Try
                     ' The fifth tab is matched by the name "TabPage1_Rule5", not "TabPage_Rule5".
                     ' Every tab chain in this method must use that same string.
@@ -83,22 +83,22 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End Try
 
 
-                For i = 0 To DataGridView1.RowCount - 1 Step 1
+                For i = 0 To SelectedGridRowCount() - 1 Step 1
 
                     Dim _FieldVal As Object = Nothing
                     Dim _InLine As Object = Nothing
 
                     Try
                         If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
-                            _FieldVal = DataGridView1.Rows.Item(0).Cells(_FieldName).Value
+                            _FieldVal = DataGridView1.Rows.Item(i).Cells(_FieldName).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
-                            _FieldVal = DataGridView2.Rows.Item(0).Cells(_FieldName).Value
+                            _FieldVal = DataGridView2.Rows.Item(i).Cells(_FieldName).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
-                            _FieldVal = DataGridView3.Rows.Item(0).Cells(_FieldName).Value
+                            _FieldVal = DataGridView3.Rows.Item(i).Cells(_FieldName).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
-                            _FieldVal = DataGridView4.Rows.Item(0).Cells(_FieldName).Value
+                            _FieldVal = DataGridView4.Rows.Item(i).Cells(_FieldName).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then
-                            _FieldVal = DataGridView5.Rows.Item(0).Cells(_FieldName).Value
+                            _FieldVal = DataGridView5.Rows.Item(i).Cells(_FieldName).Value
                         End If
 
                         ' In Visual Basic a string compared with Nothing is treated as "", so an
@@ -117,10 +117,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     ' number of non-null cells.
                     _Count += _InLine
 
-                    If Not IsNothing(_FieldVal.ToString) Then
+                    If _InLine = 1 Then
 
                         'Check Maximum and Minumum
-                        If _Temp_Max.ToString > _FieldVal.ToString Then
+                        ' Null cells are skipped, and the first non-null value replaces both seeds.
+                        If _Count > 1 AndAlso _Temp_Max.ToString > _FieldVal.ToString Then
                         Else
                             ' Reached when the current maximum is not greater than the value.
                             ' Under Option Compare Text the comparison ignores case and goes
@@ -129,7 +130,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             _Temp_Max = _FieldVal.ToString
                         End If
 
-                        If _Temp_Min.ToString < _FieldVal.ToString Then
+                        If _Count > 1 AndAlso _Temp_Min.ToString < _FieldVal.ToString Then
                         Else
                             _Temp_Min = _FieldVal.ToString
                         End If
@@ -157,7 +158,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                 ' The "#,#" format groups thousands (1234567 becomes "1,234,567") and prints
                 ' nothing at all for 0, so a zero count shows as a blank.
-                lblStat.Text = "Count Of Null Values:   " & _Count_Null.ToString("#,#") & "                             Count of Non-Null Values:   " & _Count.ToString("#,#") & "                          Maximum Value:  " & _Temp_Max.ToString("#,#") & "            Minimum Value:     " & _Temp_Min.ToString("#,#") & ""
+                lblStat.Text = "Count Of Null Values:   " & _Count_Null.ToString("#,#") & "                             Count of Non-Null Values:   " & _Count.ToString("#,#") & "                          Maximum Value:  " & _Temp_Max.ToString() & "            Minimum Value:     " & _Temp_Min.ToString() & ""
                 lblStat.Visible = True
 
             Catch ex As Exception
@@ -177,7 +178,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 'Check Maximum and Minumum
                 Dim _Temp_Max As Double
                 ' Seeds the numeric maximum from row 0. A DBNull or non-numeric first cell fails
-                ' the implicit conversion to Double, and the seed becomes 0.
+                ' the implicit conversion to Double, and the first number read below replaces the seed.
                 Try
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                         _Temp_Max = DataGridView1.Rows.Item(0).Cells(_FieldName).Value
@@ -191,7 +192,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         _Temp_Max = DataGridView5.Rows.Item(0).Cells(_FieldName).Value
                     End If
                 Catch ex As Exception
-                    _Temp_Max = 0
+                    _Temp_Max = Double.MinValue
                 End Try
 
                 Dim _Temp_Min As Double
@@ -208,7 +209,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         _Temp_Min = DataGridView5.Rows.Item(0).Cells(_FieldName).Value
                     End If
                 Catch ex As Exception
-                    _Temp_Min = 0
+                    _Temp_Min = Double.MaxValue
                 End Try
 
                 ' The loop is repeated per tab so each one walks the grid that belongs to the
@@ -223,13 +224,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                         Try
                             ' The implicit conversion to Double throws on DBNull or text that is
-                            ' not a number. Such a row adds 0 to the sum and is left out of the
-                            ' count.
+                            ' not a number. Such a row is skipped: it adds nothing to the sum or the
+                            ' count and is not compared.
                             _FieldVal = DataGridView1.Rows.Item(i).Cells(_FieldName).Value
                             _InLine = 1
                         Catch ex As Exception
                             _FieldVal = 0
                             _InLine = 0
+                            Continue For
                         End Try
 
                         ' _Sum and _Count are shared across the whole loop. The average below
@@ -257,6 +259,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Catch ex As Exception
                             _FieldVal = 0
                             _InLine = 0
+                            Continue For
                         End Try
 
                         _Sum += _FieldVal
@@ -280,6 +283,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Catch ex As Exception
                             _FieldVal = 0
                             _InLine = 0
+                            Continue For
                         End Try
 
                         _Sum += _FieldVal
@@ -303,6 +307,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Catch ex As Exception
                             _FieldVal = 0
                             _InLine = 0
+                            Continue For
                         End Try
 
                         _Sum += _FieldVal
@@ -326,6 +331,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Catch ex As Exception
                             _FieldVal = 0
                             _InLine = 0
+                            Continue For
                         End Try
 
                         _Sum += _FieldVal
@@ -398,8 +404,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         End If
                     Catch ex As Exception
                         ' Fallback when the grid is empty, the column is missing or the text does
-                        ' not parse as a date.
-                        _Temp_Min = Today
+                        ' not parse as a date; the first date read below replaces it.
+                        _Temp_Min = Date.MaxValue
                     End Try
 
                     Dim _Temp_Max As Date = Nothing
@@ -416,7 +422,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             _Temp_Max = DataGridView5.Rows.Item(0).Cells(_FieldName).Value
                         End If
                     Catch ex As Exception
-                        _Temp_Max = Today
+                        _Temp_Max = Date.MinValue
                     End Try
 
                     If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
@@ -427,13 +433,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             Dim _InLine As Double = Nothing
 
                             Try
-                                ' A DBNull or non-date cell throws here. _InLine then stays 0, so
-                                ' the row is left out of the non-null count.
+                                ' A DBNull or non-date cell throws here and the row is skipped, so it
+                                ' is left out of the non-null count, the months and the min and max.
                                 _FieldVal = DataGridView1.Rows.Item(i).Cells(_FieldName).Value
                                 _InLine = 1
                             Catch ex As Exception
                                 _FieldVal = Today
                                 _InLine = 0
+                                Continue For
                             End Try
 
                             ' The month is found by the date's month number, under any culture. The
@@ -500,6 +507,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             Catch ex As Exception
                                 _FieldVal = Today
                                 _InLine = 0
+                                Continue For
                             End Try
 
                             If _FieldVal.Month = 1 Then
@@ -558,6 +566,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             Catch ex As Exception
                                 _FieldVal = Today
                                 _InLine = 0
+                                Continue For
                             End Try
 
                             If _FieldVal.Month = 1 Then
@@ -615,6 +624,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             Catch ex As Exception
                                 _FieldVal = Today
                                 _InLine = 0
+                                Continue For
                             End Try
 
                             If _FieldVal.Month = 1 Then
@@ -673,6 +683,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                             Catch ex As Exception
                                 _FieldVal = Today
                                 _InLine = 0
+                                Continue For
                             End Try
 
                             If _FieldVal.Month = 1 Then
@@ -719,6 +730,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     End If
 
+                    If _Count_NotNull = 0 Then _Temp_Min = Today : _Temp_Max = Today
                     ' Dates are shown as "dd MMMM yyyy", for example "05 March 2021". Month counts
                     ' use "#,#", so a month with no rows shows an empty count.
                     lblStat.Text = "     Count: " & _Count_NotNull.ToString("#,#") & "     Min: " & _Temp_Min.ToString("dd MMMM yyyy") & "        Max: " & _Temp_Max.ToString("dd MMMM yyyy") &
@@ -737,5 +749,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             End If
 
     End Sub
+
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then Return DataGridView5.RowCount
+        Return DataGridView1.RowCount
+    End Function
 
 End Class

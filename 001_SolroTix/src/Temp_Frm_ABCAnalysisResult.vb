@@ -572,7 +572,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                 Catch ex As Exception
                     vmin = 0
                 End Try
-                For i As Integer = 0 To DataGridView1.RowCount - 1
+                For i As Integer = 0 To If(TabControl1.SelectedIndex = 0, DataGridView1, DataGridView2).RowCount - 1
                     Dim cval As Object
                     Dim cont As Object
                     Try
@@ -591,13 +591,13 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         cont = 0
                     End Try
                     ValCnt += cont
-                    If Not IsNothing(cval.ToString) Then
-                        If vmax.ToString > cval.ToString Then
+                    If cont = 1 Then
+                        If ValCnt > 1 AndAlso vmax.ToString > cval.ToString Then
 
                         Else
                             vmax = cval.ToString
                         End If
-                        If vmin.ToString < cval.ToString Then
+                        If ValCnt > 1 AndAlso vmin.ToString < cval.ToString Then
 
                         Else
                             vmin = cval.ToString
@@ -628,7 +628,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         vmax = DataGridView2.Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
-                    vmax = 0
+                    vmax = Double.MinValue
                 End Try
                 Try
                     If TabControl1.SelectedIndex = 0 Then
@@ -637,7 +637,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         vmin = DataGridView2.Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
-                    vmin = 0
+                    vmin = Double.MaxValue
                 End Try
                 If TabControl1.SelectedIndex = 0 Then
                     For i As Integer = 0 To DataGridView1.RowCount - 1
@@ -649,6 +649,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         Catch ex As Exception
                             cval = 0
                             cont = 0
+                            Continue For
                         End Try
                         SumVal += cval
                         ValCnt += cont
@@ -669,6 +670,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         Catch ex As Exception
                             cval = 0
                             cont = 0
+                            Continue For
                         End Try
                         SumVal += cval
                         ValCnt += cont
@@ -715,7 +717,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         vmax = DataGridView2.Rows(0).Cells(ColName).Value.ToString
                     End If
                 Catch ex As Exception
-                    vmax = Today
+                    vmax = Date.MinValue
                 End Try
                 Try
                     If TabControl1.SelectedIndex = 0 Then
@@ -724,7 +726,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         vmin = DataGridView2.Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
-                    vmin = Today
+                    vmin = Date.MaxValue
                 End Try
                 If TabControl1.SelectedIndex = 0 Then
                     For i As Integer = 0 To DataGridView1.RowCount - 1
@@ -736,6 +738,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         Catch ex As Exception
                             cval = Today
                             cont = 0
+                            Continue For
                         End Try
                         If cval.Month = 1 Then
                             jancnt += 1
@@ -785,6 +788,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                         Catch ex As Exception
                             cval = Today
                             cont = 0
+                            Continue For
                         End Try
                         If cval.Month = 1 Then
                             jancnt += 1
@@ -826,6 +830,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
                     Next
                 End If
 
+                If ValCnt = 0 Then vmin = Today : vmax = Today
                 lblStat.Text = "     Count: " & ValCnt.ToString("#,#") & "     Min: " & vmin.ToString("dd MMMM yyyy") & "        Max: " & vmax.ToString("dd MMMM yyyy") & "    Populations in Jan: " & jancnt.ToString("#,#") & "    Feb: " & febcnt.ToString("#,#") & "    March: " & marcnt.ToString("#,#") & "    April: " & aprcnt.ToString("#,#") & "    May: " & maycnt.ToString("#,#") & "    June: " & juncnt.ToString("#,#") & "    July: " & julcnt.ToString("#,#") & "    August: " & augcnt.ToString("#,#") & "    September: " & sepcnt.ToString("#,#") & "    October: " & octcnt.ToString("#,#") & "    November: " & novcnt.ToString("#,#") & "    December: " & deccnt.ToString("#,#")
                 lblStat.Visible = True
             Catch ex As Exception

@@ -36,7 +36,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 Try
 
                     ' Seeds from row 0 so the comparisons start from a real value. An empty grid
-                    ' throws here, and the seed becomes 0.
+                    ' throws here, and the seed becomes 0, which the first non-null cell replaces.
                     Try
                         If TabControl1.SelectedTab.Name = ("TabPage_Rule1") Then
                             mnM = Me.DataGridView1.Rows(0).Cells(y).Value
@@ -79,7 +79,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     End Try
 
 
-                    For i = 0 To Me.DataGridView1.RowCount - 1 Step 1
+                    For i = 0 To SelectedGridRowCount() - 1 Step 1
                         Dim pbxP As Object = Nothing
                         Dim Cntr As Object = Nothing
                         Try
@@ -115,8 +115,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             End If
 
                         Catch ex As Exception
-                            ' A cell that could not be read takes part in the comparisons below as
-                            ' the text "0".
+                            ' A cell that could not be read is left out of the comparisons below.
                             pbxP = 0
                             Cntr = 0
 
@@ -125,14 +124,15 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         x_NumberOfNonNulldRecords = x_NumberOfNonNulldRecords + Cntr
 
 
-                        If Not IsNothing(pbxP.ToString()) Then
+                        If Cntr = 1 Then
 
 
                             ' Under Option Compare Text this is a case-insensitive text
                             ' comparison, not a numeric one, so "10" sorts before "9". mnM is
                             ' replaced whenever it is not greater than the cell, so it ends
-                            ' holding the greatest text and is shown as the maximum.
-                            If mnM.ToString > pbxP.ToString Then
+                            ' holding the greatest text and is shown as the maximum. Null cells are
+                            ' skipped, and the first non-null cell replaces both seeds.
+                            If x_NumberOfNonNulldRecords > 1 AndAlso mnM.ToString > pbxP.ToString Then
                             Else
 
                                 mnM = pbxP.ToString
@@ -140,7 +140,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             End If
                             ' mxM is replaced whenever it is not less than the cell, so it ends
                             ' holding the smallest text and is shown as the minimum.
-                            If mxM.ToString < pbxP.ToString Then
+                            If x_NumberOfNonNulldRecords > 1 AndAlso mxM.ToString < pbxP.ToString Then
                             Else
                                 mxM = pbxP.ToString
                             End If
@@ -192,8 +192,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                 Try
 
                     ' Seeds from row 0. An empty grid, or a row 0 cell that does not convert to
-                    ' Double, gives a seed of 0, and that 0 then takes part in the max and min
-                    ' tests.
+                    ' Double, gives a seed at the far end of the Double range, which the first
+                    ' number read below replaces.
                     Try
                         If TabControl1.SelectedTab.Name = ("TabPage_Rule1") Then
                             mxM = Me.DataGridView1.Rows(0).Cells(y).Value
@@ -210,7 +210,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         End If
 
                     Catch ex As Exception
-                        mxM = 0
+                        mxM = Double.MinValue
 
                     End Try
 
@@ -230,7 +230,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         End If
 
                     Catch ex As Exception
-                        mnM = 0
+                        mnM = Double.MaxValue
 
                     End Try
 
@@ -239,16 +239,17 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         For i = 0 To Me.DataGridView1.RowCount - 1 Step 1
 
                             Try
-                                ' A DBNull or non-numeric cell throws on conversion, so it adds
-                                ' nothing to the sum or the count. CdeV is then 0 and still enters
-                                ' the max and min tests. Example: 10, blank, 30 gives Count 2, Sum
-                                ' 40, Avg 20, Max 30, Min 0.
+                                ' A DBNull or non-numeric cell throws on conversion, so it is skipped:
+                                ' it adds nothing to the sum or the count and does not enter the max
+                                ' and min tests. Example: 10, blank, 30 gives Count 2, Sum
+                                ' 40, Avg 20, Max 30, Min 10.
                                 CdeV = Me.DataGridView1.Rows(i).Cells(y).Value
                                 Xvalue = 1
 
                             Catch ex As Exception
                                 CdeV = 0
                                 Xvalue = 0
+                                Continue For
                             End Try
 
                             x_TotalOfAmounts = x_TotalOfAmounts + CdeV
@@ -279,6 +280,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Catch ex As Exception
                                 CdeV = 0
                                 Xvalue = 0
+                                Continue For
                             End Try
 
                             x_TotalOfAmounts = x_TotalOfAmounts + CdeV
@@ -309,6 +311,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Catch ex As Exception
                                 CdeV = 0
                                 Xvalue = 0
+                                Continue For
                             End Try
 
                             x_TotalOfAmounts = x_TotalOfAmounts + CdeV
@@ -339,6 +342,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Catch ex As Exception
                                 CdeV = 0
                                 Xvalue = 0
+                                Continue For
                             End Try
 
                             x_TotalOfAmounts = x_TotalOfAmounts + CdeV
@@ -406,7 +410,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         If TabControl1.SelectedTab.Name = ("TabPage_Rule1") Then
                             ' Assigning the cell's text to a Date parses it with the current
                             ' culture. A DBNull cell gives "", which fails to parse and leaves
-                            ' Today as the seed.
+                            ' the latest possible date as the seed, which the first date replaces.
                             x_MaxOfRecords = Me.DataGridView1.Rows(0).Cells(y).Value.ToString
 
                         ElseIf TabControl1.SelectedTab.Name = ("TabPage_Rule2") Then
@@ -421,8 +425,8 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         End If
 
                     Catch ex As Exception
-                        ' With no rows the loop never runs, so both ends of the range show Today.
-                        x_MaxOfRecords = Today
+                        ' With no dates both ends of the range show Today (set after the loops).
+                        x_MaxOfRecords = Date.MaxValue
 
                     End Try
 
@@ -442,7 +446,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                         End If
 
                     Catch ex As Exception
-                        x_MinOfRecords = Today
+                        x_MinOfRecords = Date.MinValue
 
                     End Try
 
@@ -453,14 +457,14 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Dim dte As Date
                             Dim bbP As Double
                             Try
-                                ' A cell that does not convert to Date falls back to Today with
-                                ' bbP 0. It is left out of Count but is still counted in Today's
-                                ' month and in the earliest and latest tests.
+                                ' A cell that does not convert to Date is skipped: it is left out of
+                                ' Count, the months and the earliest and latest tests.
                                 dte = Me.DataGridView1.Rows(i).Cells(y).Value
                                 bbP = 1
                             Catch ex As Exception
                                 dte = Today
                                 bbP = 0
+                                Continue For
                             End Try
 
 
@@ -534,6 +538,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Catch ex As Exception
                                 dte = Today
                                 bbP = 0
+                                Continue For
                             End Try
 
 
@@ -600,6 +605,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Catch ex As Exception
                                 dte = Today
                                 bbP = 0
+                                Continue For
                             End Try
 
 
@@ -666,6 +672,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                             Catch ex As Exception
                                 dte = Today
                                 bbP = 0
+                                Continue For
                             End Try
 
 
@@ -723,6 +730,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     End If
 
 
+                    If x_NumberOfRecords = 0 Then x_MaxOfRecords = Today : x_MinOfRecords = Today
                     ' Months with no rows print blank under "#,#".
                     Me.lblStat.Text = ("     Count: " & x_NumberOfRecords.ToString("#,#") & "     Min: " & x_MaxOfRecords.ToString("dd MMMM yyyy") & "        Max: " & x_MinOfRecords.ToString("dd MMMM yyyy") & "    Populations in Jan: " & jan.ToString("#,#") & "    Feb: " & feb.ToString("#,#") & "    March: " & mar.ToString("#,#") & "    April: " & apr.ToString("#,#") & "    May: " & may.ToString("#,#") & "    June: " & jun.ToString("#,#") & "    July: " & jul.ToString("#,#") & "    August: " & aug.ToString("#,#") & "    September: " & sep.ToString("#,#") & "    October: " & oct.ToString("#,#") & "    November: " & nov.ToString("#,#") & "    December: " & dec.ToString("#,#"))
                     Me.lblStat.Visible = True
@@ -736,4 +744,12 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         End Select
 
     End Sub
+    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
+    Private Function SelectedGridRowCount() As Integer
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return Me.DataGridView2.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return Me.DataGridView3.RowCount
+        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return Me.DataGridView4.RowCount
+        Return Me.DataGridView1.RowCount
+    End Function
+
 End Class

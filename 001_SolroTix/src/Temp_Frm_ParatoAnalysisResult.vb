@@ -421,7 +421,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                     MinString = 0
                 End Try
 
-                For row As Integer = 0 To DataGridView1.RowCount - 1
+                For row As Integer = 0 To If(TabControl1.SelectedIndex = 0, DataGridView1, DataGridView2).RowCount - 1
                     Dim value As Object
                     Dim txtValue As Object
                     Try
@@ -441,13 +441,13 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         txtValue = 0
                     End Try
                     NoRecord += txtValue
-                    If Not IsNothing(value.ToString) Then
-                        If MaxString.ToString > value.ToString Then
+                    If txtValue = 1 Then
+                        If NoRecord > 1 AndAlso MaxString.ToString > value.ToString Then
                             MaxString = MaxString
                         Else
                             MaxString = value.ToString
                         End If
-                        If MinString.ToString < value.ToString Then
+                        If NoRecord > 1 AndAlso MinString.ToString < value.ToString Then
                             MinString = MinString
                         Else
                             MinString = value.ToString
@@ -483,7 +483,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         MaxValue = DataGridView2.Rows(0).Cells(ColName).Value
                     End If
                 Catch ex As Exception
-                    MaxValue = 0
+                    MaxValue = Double.MinValue
                 End Try
                 Dim MinValue As Double
                 Try
@@ -494,7 +494,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                     End If
 
                 Catch ex As Exception
-                    MinValue = 0
+                    MinValue = Double.MaxValue
                 End Try
 
                 If TabControl1.SelectedIndex = 0 Then
@@ -507,6 +507,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         Catch ex As Exception
                             value = 0
                             count1 = 0
+                            Continue For
                         End Try
                         SumValue += value
                         Count += count1
@@ -527,6 +528,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         Catch ex As Exception
                             value = 0
                             count1 = 0
+                            Continue For
                         End Try
                         SumValue += value
                         Count += count1
@@ -576,7 +578,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         StartDate = (DataGridView2.Rows(0).Cells(ColName).Value.ToString())
                     End If
                 Catch ex As Exception
-                    StartDate = Today
+                    StartDate = Date.MaxValue
                 End Try
 
                 Try
@@ -587,7 +589,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
 
                     End If
                 Catch ex As Exception
-                    EndDate = Today
+                    EndDate = Date.MinValue
                 End Try
 
                 If TabControl1.SelectedIndex = 0 Then
@@ -600,6 +602,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         Catch ex As Exception
                             value = Today
                             count1 = 0
+                            Continue For
                         End Try
                         If value.Month = 1 Then
                             JanCount += 1
@@ -651,6 +654,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                         Catch ex As Exception
                             value = Today
                             count1 = 0
+                            Continue For
                         End Try
                         If value.Month = 1 Then
                             JanCount += 1
@@ -693,6 +697,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
                     Next
                 End If
 
+                If Count = 0 Then StartDate = Today : EndDate = Today
                 lblStat.Text = "     Count: " & Count.ToString("#,#") & "     Min: " & StartDate.ToString("dd MMMM yyyy") & "        Max: " & EndDate.ToString("dd MMMM yyyy") & "    Populations in Jan: " & JanCount.ToString("#,#") & "    Feb: " & FebCount.ToString("#,#") & "    March: " & MarCount.ToString("#,#") & "    April: " & AprCount.ToString("#,#") & "    May: " & MayCount.ToString("#,#") & "    June: " & JuneCount.ToString("#,#") & "    July: " & JulyCount.ToString("#,#") & "    August: " & AugCount.ToString("#,#") & "    September: " & SepCount.ToString("#,#") & "    October: " & OctCount.ToString("#,#") & "    November: " & NovCount.ToString("#,#") & "    December: " & DecCount.ToString("#,#") & ""
                 lblStat.Visible = True
 

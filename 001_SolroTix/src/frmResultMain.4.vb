@@ -221,7 +221,8 @@ Partial Public Class FrmResultMain
                     Dim RMHmhName As Object
                     Dim RMHmlName As Object
                     Try
-                        ' Max and Min start from the first row; an empty grid starts them at 0.
+                        ' Max and Min start from the first row; an empty grid starts them at 0. The
+                        ' first non-null value read below replaces them.
                         RMHmhName = DataGridView1.Rows(0).Cells(RMColName).Value
                     Catch
                         RMHmhName = 0
@@ -253,18 +254,19 @@ Partial Public Class FrmResultMain
 
                         RMRecCount += RMX
 
-                        If IsNothing(RMtmp.ToString) = False Then
+                        If RMX = 1 Then
 
                             ' Option Compare Text makes this a case-insensitive text order, not a
                             ' numeric one, so "10" sorts before "9" and "abc" equals "ABC".
-                            If RMHmhName.ToString > RMtmp.ToString Then
+                            ' Null cells are skipped.
+                            If RMRecCount > 1 AndAlso RMHmhName.ToString > RMtmp.ToString Then
 
                             Else
                                 RMHmhName = RMtmp.ToString
                             End If
 
 
-                            If RMHmlName.ToString < RMtmp.ToString Then
+                            If RMRecCount > 1 AndAlso RMHmlName.ToString < RMtmp.ToString Then
                             Else
                                 RMHmlName = RMtmp.ToString
                             End If
@@ -294,13 +296,13 @@ Partial Public Class FrmResultMain
                     Try
                         RMHmh = DataGridView1.Rows(0).Cells(RMColName).Value
                     Catch
-                        RMHmh = 0
+                        RMHmh = Double.MinValue
                     End Try
 
                     Try
                         RMHml = DataGridView1.Rows(0).Cells(RMColName).Value
                     Catch
-                        RMHml = 0
+                        RMHml = Double.MaxValue
                     End Try
 
                     For RMLoopnum As Integer = 0 To DataGridView1.RowCount - 1
@@ -308,12 +310,13 @@ Partial Public Class FrmResultMain
                         Dim RMX As Double
                         Try
                             ' Converting DBNull to Double throws, so a null cell adds nothing to
-                            ' the sum or count, yet still takes part in Max and Min as 0.
+                            ' the sum or count and takes no part in Max and Min.
                             RMtmp = DataGridView1.Rows(RMLoopnum).Cells(RMColName).Value
                             RMX = 1
                         Catch ex As Exception
                             RMtmp = 0
                             RMX = 0
+                            Continue For
                         End Try
 
 
@@ -367,29 +370,31 @@ Partial Public Class FrmResultMain
                     Dim RMHmh As DateTime
                     Dim RMHml As DateTime
                     Try
-                        ' An empty grid or unreadable first cell starts both bounds at Today.
+                        ' An empty grid or unreadable first cell starts the bounds at the far ends of
+                        ' the date range, which the first date read below replaces.
                         RMHmh = DataGridView1.Rows(0).Cells(RMColName).Value.ToString
                     Catch
-                        RMHmh = Today
+                        RMHmh = Date.MaxValue
                     End Try
 
                     Try
                         RMHml = DataGridView1.Rows(0).Cells(RMColName).Value
                     Catch
-                        RMHml = Today
+                        RMHml = Date.MinValue
                     End Try
 
                     For RMLoopnum As Integer = 0 To DataGridView1.RowCount - 1
                         Dim RMtmp As DateTime
                         Dim RMX As Double
                         Try
-                            ' A null or unconvertible cell becomes Today, so it is added to the
-                            ' current month's count but not to Count.
+                            ' A null or unconvertible cell is skipped: it is added to no month's
+                            ' count, not to Count and not to Min or Max.
                             RMtmp = DataGridView1.Rows(RMLoopnum).Cells(RMColName).Value
                             RMX = 1
                         Catch ex As Exception
                             RMtmp = Today
                             RMX = 0
+                            Continue For
                         End Try
 
                         ' The month number is tested, so the counts fill under any culture.
@@ -435,6 +440,7 @@ Partial Public Class FrmResultMain
 
                     Next
 
+                    If RMRecCount = 0 Then RMHmh = Today : RMHml = Today
                     ' Date statistics go to lblRecords, replacing the record-count text set by
                     ' UpDateMyStatus.
                     lblRecords.Text = "     Count: " & RMRecCount.ToString("#,#") & "     Min: " & RMHmh.ToString("dd MMMM yyyy") & "        Max: " & RMHml.ToString("dd MMMM yyyy") & "    Populations in Jan: " & RMJanCount.ToString("#,#") & "    Feb: " & RMFebCount.ToString("#,#") & "    March: " & RMMarCount.ToString("#,#") & "    April: " & RMAprCount.ToString("#,#") & "    May: " & RMMayCount.ToString("#,#") & "    June: " & RMJunCount.ToString("#,#") & "    July: " & RMJulCount.ToString("#,#") & "    August: " & RMAugCount.ToString("#,#") & "    September: " & RMSepCount.ToString("#,#") & "    October: " & RMOctCount.ToString("#,#") & "    November: " & RMNovCount.ToString("#,#") & "    December: " & RMDecCount.ToString("#,#")
