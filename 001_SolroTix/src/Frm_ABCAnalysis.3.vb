@@ -180,7 +180,7 @@ Partial Public Class Frm_ABCAnalysis
                 Chk_Count_Occurrence.Visible = False
                 txt_TrendCondtion.Visible = False
                 GroupBox5.Visible = True
-                Chk_GrowthFactor.Visible = True
+                If Sampling_Status = False Then Chk_GrowthFactor.Visible = True
             End If
         Catch ex As Exception
         End Try

@@ -317,10 +317,9 @@ Partial Public Class Frm_ABCAnalysis
 
                         End If
                         Dim cnt As Integer = 0
-                        ' Non-numeric or empty text throws here even when Chk_Count_Occurrence is
-                        ' unchecked. The outer Catch then ends the progress bar and the form stays
-                        ' open.
-                        cnt = CInt(txt_TrendCondtion.Text)
+                        ' The count is read only when the occurrence filter uses it, so a blank box
+                        ' does not stop a run without that filter.
+                        If Chk_Count_Occurrence.Checked = True Then cnt = CInt(txt_TrendCondtion.Text)
                         EndPrb()
                         If cbo_TrendLineValue.SelectedItem.ToString() = "ABC - " & ss1(0) Then
                             processThread.Show("Extracting data...Please wait.")

@@ -13,9 +13,10 @@ Partial Public Class Frm_ABCAnalysis
 
     Private Sub AdditionalOptions()
         ' Alerts stay off so column deletions and replacements do not prompt. Both settings are
-        ' restored only at the end of this method.
+        ' restored at the end of this method, even when a step throws.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         Globals.ThisAddIn.Application.Rows("1:1").Select()
         ' The data moves down one row, so row 1 is free for headers and the data starts in row 2.
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=Microsoft.Office.Interop.Excel.XlDirection.xlDown, CopyOrigin:=Microsoft.Office.Interop.Excel.XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
@@ -138,7 +139,7 @@ Partial Public Class Frm_ABCAnalysis
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
                 ' Relative references keep each filled row pointing at its own row.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & rowcount & ""))
+                If rowcount > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & rowcount & ""))
                 Globals.ThisAddIn.Application.Range("B2:G" & rowcount & "").Select()
                 Try
                     ' This turns the formulas into fixed values before any column is deleted.
@@ -180,7 +181,7 @@ Partial Public Class Frm_ABCAnalysis
                 Globals.ThisAddIn.Application.Range("H2").Select()
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & rowcount & ""))
+                If rowcount > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & rowcount & ""))
                 Globals.ThisAddIn.Application.Range("C2:H" & rowcount & "").Select()
                 Try
                     Globals.ThisAddIn.Application.Selection.Copy()
@@ -292,8 +293,10 @@ Partial Public Class Frm_ABCAnalysis
         ' Autofit runs last, so the widths reflect the final headers and the zeroed values.
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
 

@@ -61,13 +61,14 @@ Partial Public Class Frm_Pattern
     Private Sub AdditionalOptions()
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' A new row 1 is inserted for the headers, so the data starts at row 2.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
 
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=XlDirection.xlDown, CopyOrigin:=XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
 
         Dim FldName As String = Nothing
-        ' An item must be selected in Lst_AnalysisFld, and this line runs outside any Try.
+        ' An item must be selected in Lst_AnalysisFld.
         FldName = Lst_AnalysisFld.SelectedItem.ToString()
         Try
             Globals.ThisAddIn.Application.Columns("B:B").Select()
@@ -150,7 +151,7 @@ Partial Public Class Frm_Pattern
             ' 10 gives 1.5. A zero minimum gives #DIV/0!, which is turned into 0 further down.
             Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
             Globals.ThisAddIn.Application.Range("B2:G2").Select()
-            Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & usedRange & ""))
+            If usedRange > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & usedRange & ""))
             Globals.ThisAddIn.Application.Range("B2:G" & usedRange & "").Select()
             Try
                 ' The formulas are pasted back as values before any statistic column is deleted.
@@ -227,8 +228,10 @@ Partial Public Class Frm_Pattern
         Globals.ThisAddIn.Application.Cells(1, 1).Select()
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
     ''' <summary>

@@ -14,6 +14,7 @@ Partial Public Class Frm_PatternAnalysis
         ' calls; both settings are set back at the end of the method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         Globals.ThisAddIn.Application.Rows("1:1").Select()
 
@@ -165,7 +166,7 @@ Partial Public Class Frm_PatternAnalysis
 
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
                 ' Relative R1C1 references make each filled row read its own data row.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lastrow & ""))
+                If lastrow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lastrow & ""))
 
                 Globals.ThisAddIn.Application.Range("B2:G" & lastrow & "").Select()
                 ' A failed copy or paste is ignored, leaving the formulas in place.
@@ -213,7 +214,7 @@ Partial Public Class Frm_PatternAnalysis
 
 
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & lastrow & ""))
+                If lastrow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & lastrow & ""))
 
                 Globals.ThisAddIn.Application.Range("C2:H" & lastrow & "").Select()
                 Try
@@ -333,8 +334,10 @@ Partial Public Class Frm_PatternAnalysis
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
 
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
 
     End Sub
 

@@ -31,6 +31,7 @@ Partial Public Class Frm_PatternAnalysis1
         '-----Formatting Table etc----------------------------------------------------------------------------
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         ' A new row 1 pushes the data down so the headers do not overwrite the first record.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
@@ -213,7 +214,7 @@ Partial Public Class Frm_PatternAnalysis1
                 'Range Selection for the following FillDown (APPLIES TO BOTH OPTIONS)
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
 
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=
+                If intrw > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=
                                                                  Globals.ThisAddIn.Application.Range("B2:G" & intrw & ""))
 
                 Globals.ThisAddIn.Application.Range("B2:G" & intrw & "").Select()
@@ -280,7 +281,7 @@ Partial Public Class Frm_PatternAnalysis1
                 'Range Selection for the following FillDown (APPLIES TO BOTH OPTIONS)
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
 
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=
+                If intrw > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=
                                                                  Globals.ThisAddIn.Application.Range("C2:H" & intrw & ""))
 
                 Globals.ThisAddIn.Application.Range("C2:H" & intrw & "").Select()
@@ -400,8 +401,10 @@ Partial Public Class Frm_PatternAnalysis1
         Globals.ThisAddIn.Application.Range("A1").Select()
         '---------------------------------------------------------------------------------------------------------
 
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
 
     End Sub
 

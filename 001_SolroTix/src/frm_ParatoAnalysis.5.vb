@@ -87,6 +87,7 @@ Partial Public Class Frm_ParatoAnalysis
     Private Sub CmdFX_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFX.Click
         Dim frmn As New FrmAnaliticalFilter
         frmn.ShowDialog()
+        frmn.Dispose()
         txtCondition.Text = gSoAPAnalyticalFilter
     End Sub
     Private Sub Chk_LstSelFldSelAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged
