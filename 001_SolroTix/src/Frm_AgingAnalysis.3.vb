@@ -355,7 +355,10 @@ Partial Public Class Frm_AgingAnalysis
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                 Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                            Case Else
+                                Exit Try
                         End Select
+                        Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                         ' The save path is WB_Location followed directly by WB_Name with nothing
                         ' between them, so the location must already end with a path separator.
                         ' xlOpenXMLWorkbook saves in the .xlsx format.
@@ -372,7 +375,7 @@ Partial Public Class Frm_AgingAnalysis
                             Globals.ThisAddIn.Application.DisplayAlerts = False
                             Globals.ThisAddIn.Application.Sheets(sheet_del).Delete()
                         Next
-                        Globals.ThisAddIn.Application.Workbooks(filename).Activate()
+                        NewWorkBook.Activate()
                     End If
                 Catch ex As Exception
 

@@ -390,7 +390,10 @@ Partial Public Class Frm_AgingAnalysis
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                                 Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                            Case Else
+                                                Exit Try
                                         End Select
+                                        Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                         ' The save path is the location and name joined with
                                         ' nothing between them, so the location must end with a
                                         ' separator. For example, "D:\Reports\" and "Aging" give
@@ -412,7 +415,7 @@ Partial Public Class Frm_AgingAnalysis
                                             ' activated.
                                             Globals.ThisAddIn.Application.Sheets(lobjString_WsName).Delete()
                                         Next
-                                        Globals.ThisAddIn.Application.Workbooks(lstring_WBName).Activate()
+                                        NewWorkBook.Activate()
                                     End If
                                 Catch ex As Exception
 

@@ -454,8 +454,8 @@ Partial Public Class Frm_Analysis_Pattern
                                     ' Sheets(array).Copy with no destination copies the named
                                     ' sheets into a new workbook, which becomes the active one.
                                     ' The SaveAs below relies on that. Only counts 1 to 15 are
-                                    ' handled. With 0 or more than 15 entries nothing is copied,
-                                    ' and SaveAs applies to whichever workbook is already active.
+                                    ' handled. With 0 or more than 15 entries nothing is copied
+                                    ' or saved.
                                     ' For example, 3 entries copy AryClassifyFld(0) to (2)
                                     ' together.
                                     Select Case TotalTabs
@@ -519,6 +519,8 @@ Partial Public Class Frm_Analysis_Pattern
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy
+                                        Case Else
+                                            Exit Try
                                     End Select
 
                                     ChDir(Cur_Path)

@@ -281,7 +281,9 @@ Partial Public Class Frm_CharAnalysis
 											Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
 											Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
 										Case Else
+											Exit Try
 									End Select
+									Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
 									ChDir(Location)
 
@@ -294,7 +296,7 @@ Partial Public Class Frm_CharAnalysis
 										Globals.ThisAddIn.Application.Sheets(Delsheetname).Delete()
 									Next
 
-									Globals.ThisAddIn.Application.Workbooks(WBName).Activate()
+									NewWorkBook.Activate()
 
 								End If
 							Catch ex As Exception

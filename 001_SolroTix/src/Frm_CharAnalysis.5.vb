@@ -379,7 +379,10 @@ Partial Public Class Frm_CharAnalysis
 
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                 ChDir(location)
                                 ' SaveAs joins location and name with nothing between them, so the
                                 ' location must end with a path separator. For example, "C:\Out\"
@@ -399,9 +402,9 @@ Partial Public Class Frm_CharAnalysis
                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                     Globals.ThisAddIn.Application.Sheets(delsht).Delete()
                                 Next
-                                ' Reactivating the new workbook by name makes the Save after
+                                ' Reactivating the new workbook makes the Save after
                                 ' LoopEnd apply to it.
-                                Globals.ThisAddIn.Application.Workbooks(Name).Activate()
+                                NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
                         End Try

@@ -915,8 +915,7 @@ Partial Public Class Frm_Cluster
                                         Dim iCount As Integer = 0
                                         iCount = AryClassifyFld.Count
                                         ' Handles 1 to 15 sheet names. With none or more than 15,
-                                        ' nothing is copied, and the SaveAs below applies to
-                                        ' whichever workbook is active at that point.
+                                        ' nothing is copied or saved.
                                         If iCount = 1 Then
                                             ' Copying all names as one array puts every sheet into
                                             ' a single new workbook; separate Copy calls would
@@ -980,7 +979,10 @@ Partial Public Class Frm_Cluster
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                        Else
+                                            Exit Try
                                         End If
+                                        Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                         ChDir(DirectoryPath)
                                         ' The location and name are joined with no separator
                                         ' added, so the location must end with one. A location
@@ -1000,7 +1002,7 @@ Partial Public Class Frm_Cluster
                                             Globals.ThisAddIn.Application.DisplayAlerts = False
                                             Globals.ThisAddIn.Application.Sheets(sStrName).Delete()
                                         Next
-                                        Globals.ThisAddIn.Application.Workbooks(Filename).Activate()
+                                        NewWorkBook.Activate()
                                     End If
                                 Catch ex As Exception
                                 End Try

@@ -1034,9 +1034,8 @@ Partial Public Class Frm_ClusterAnalysis
                                                 ' Sheets(array).Copy() with no destination puts the
                                                 ' named sheets into a new workbook and makes it
                                                 ' active, so the SaveAs below writes that new
-                                                ' workbook. With 0 or more than 15 names no case
-                                                ' matches and nothing is copied, so SaveAs acts on
-                                                ' whatever workbook is active at that point.
+                                                ' workbook. With 0 or more than 15 names nothing is
+                                                ' copied or saved.
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Copy()
                                             Case 2
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Select()
@@ -1100,6 +1099,8 @@ Partial Public Class Frm_ClusterAnalysis
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                                 Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                            Case Else
+                                                Exit Try
                                         End Select
 
                                         ' The process's current directory is set to the target

@@ -405,8 +405,7 @@ Partial Public Class Frm_ClusterAnalysis
                                         ' Sheets(array).Copy with no destination puts the named
                                         ' sheets into a new workbook, which becomes the active
                                         ' workbook. Only 1 to 15 names are handled. With 0 or more
-                                        ' than 15, nothing is copied and the SaveAs below acts on
-                                        ' whatever workbook is already active.
+                                        ' than 15, nothing is copied or saved.
                                         Select Case FileCount
                                             Case 1
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -468,6 +467,8 @@ Partial Public Class Frm_ClusterAnalysis
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                                 Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                            Case Else
+                                                Exit Try
                                         End Select
 
                                         ' SaveAs below is given the full path, so it does not

@@ -817,7 +817,10 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                     Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                Case Else
+                                    Exit Try
                             End Select
+                            Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                             ' The path and the file name are joined directly, so WB_Location must
                             ' end with a separator. For example, "D:\Reports\" and "Result" give
@@ -825,7 +828,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                             ChDir(sPath)
                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & sFile, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                             ' Returns to the source workbook to delete the sheets listed in
-                            ' AryClassifyDel, then activates the new workbook by its name.
+                            ' AryClassifyDel, then activates the new workbook again.
                             Globals.ThisAddIn.Application.Workbooks(sActive).Activate()
 
                             For D_Cnt = 0 To AryClassifyDel.Count - 1
@@ -837,7 +840,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.Sheets(dWsName).Delete()
                             Next
-                            Globals.ThisAddIn.Application.Workbooks(sFile).Activate()
+                            NewWorkBook.Activate()
                         End If
                     Catch ex As Exception
 

@@ -438,7 +438,10 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                             .Application.Sheets(AryClassifyFld(0)).Activate()
                                             .Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4),
                                                           AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                        Case Else
+                                            Exit Try
                                     End Select
+                                    Dim NewWorkBook As Excel._Workbook = CType(.Application.ActiveWorkbook, Excel._Workbook)
                                     ' The path is plain concatenation, so xLoc must end with a
                                     ' path separator. The file is saved in .xlsx format.
                                     ChDir(xLoc)
@@ -455,7 +458,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                         .Application.DisplayAlerts = False
                                         .Application.Sheets(DelName).Delete()
                                     Next
-                                    .Application.Workbooks(xWBName).Activate()
+                                    NewWorkBook.Activate()
                                 End With
                             End If
                         Catch ex As Exception

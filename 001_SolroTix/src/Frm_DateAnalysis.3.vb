@@ -309,8 +309,8 @@ Partial Public Class Frm_DateAnalysis
 
                             ' Copying several sheets by one name array puts them all into a single
                             ' new workbook, which then becomes the active workbook. Only counts 1
-                            ' to 15 are handled; with 0 or more than 15 names nothing is copied,
-                            ' and the SaveAs below acts on whichever workbook is still active.
+                            ' to 15 are handled; with 0 or more than 15 names nothing is copied
+                            ' or saved.
                             Select Case ClassifyFldCount
                                 Case 1
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -372,7 +372,10 @@ Partial Public Class Frm_DateAnalysis
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                     Globals.ThisAddIn.Application.Sheets((AryClassifyFld(0))).Activate()
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                Case Else
+                                    Exit Try
                             End Select
+                            Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                             ' The save path is plain concatenation, so the location must already
                             ' end with a path separator. For example, a folder ending in a
@@ -382,7 +385,7 @@ Partial Public Class Frm_DateAnalysis
                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(k_WB_Location & k_WB_Name, Excel.XlFileFormat.xlOpenXMLWorkbook)
 
                             ' Temporary sheets are removed from the source workbook, and then the
-                            ' new workbook is brought back to the front by name.
+                            ' new workbook is brought back to the front.
                             Globals.ThisAddIn.Application.Workbooks(currentworkbook_Name).Activate()
 
                             For ADF As Integer = 0 To AryClassifyDel.Count - 1
@@ -393,7 +396,7 @@ Partial Public Class Frm_DateAnalysis
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.Sheets(tempName).Delete()
                             Next
-                            Globals.ThisAddIn.Application.Workbooks(k_WB_Name).Activate()
+                            NewWorkBook.Activate()
                         End If
                     Catch ex As Exception
 

@@ -79,12 +79,12 @@ Partial Public Class Frm_DateAnalysis
                 rint = Me.dgIntervals.Rows.Add()
                 rr = rint
                 intCounter = intCounter + 1
-                ' The grid is cleared and nothing is kept once a tenth row is added. This cap also
-                ' ends the loop when a zero or negative step never moves the start past the
-                ' maximum.
+                ' The grid is cleared and nothing is kept once a tenth row is added: the result
+                ' form has nine strata tabs. This cap also ends the loop when a zero or negative
+                ' step never moves the start past the maximum.
                 If intCounter >= 10 Then
                     Me.dgIntervals.Rows.Clear()
-                    MessageBox.Show("Stratification cannot be set for more than 10 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Stratification cannot be set for more than 9 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
                 ' The start is advanced before the row's cells are set, so the advanced value

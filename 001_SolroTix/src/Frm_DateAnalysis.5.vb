@@ -337,8 +337,7 @@ Partial Public Class Frm_DateAnalysis
 
                                 Count = AryClassifyFld.Count
                                 ' Only counts 1 to 15 copy anything. For 0 or more than 15 names
-                                ' nothing is copied, and the SaveAs below saves whatever workbook
-                                ' is active under the new name.
+                                ' nothing is copied or saved.
                                 Select Case Count
                                     Case 1
                                         ' Select groups the named sheets and Activate makes the
@@ -404,7 +403,10 @@ Partial Public Class Frm_DateAnalysis
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                 ChDir(Location)
 
@@ -429,7 +431,7 @@ Partial Public Class Frm_DateAnalysis
                                 ' sheet's pass goes to it, and for any later sheet in the same
                                 ' pass ActiveWorkbook is this new workbook, not the one whose
                                 ' sheet names were read above.
-                                Globals.ThisAddIn.Application.Workbooks(Book_Name).Activate()
+                                NewWorkBook.Activate()
                             End If
 
                         Catch ex As Exception

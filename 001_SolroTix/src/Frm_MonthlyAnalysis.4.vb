@@ -373,8 +373,7 @@ Partial Public Class Frm_MonthlyAnalysis
                                     Name = WB_Name
 
                                     ' Only 1 to 15 result sheets are handled. With any other count
-                                    ' nothing is copied, and the SaveAs below acts on whichever
-                                    ' workbook is active.
+                                    ' nothing is copied or saved.
                                     Select Case AryClassifyFld.Count
 
                                         Case 1
@@ -382,8 +381,8 @@ Partial Public Class Frm_MonthlyAnalysis
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                             ' Copy with no Before or After puts the selected
                                             ' sheets into a new workbook, which becomes the active
-                                            ' workbook. The SaveAs and the later Activate(Name)
-                                            ' depend on that.
+                                            ' workbook. The SaveAs and the later Activate depend
+                                            ' on that.
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Copy()
                                         Case 2
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1)}).Select()
@@ -442,7 +441,10 @@ Partial Public Class Frm_MonthlyAnalysis
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
 
+                                        Case Else
+                                            Exit Try
                                     End Select
+                                    Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                     ChDir(Path)
                                     ' Path and Name are joined with no separator, so the location
@@ -464,9 +466,7 @@ Partial Public Class Frm_MonthlyAnalysis
 
                                     Next
 
-                                    ' Assumes the saved workbook is known by Name. If that fails,
-                                    ' the Catch reports the error.
-                                    Globals.ThisAddIn.Application.Workbooks(Name).Activate()
+                                    NewWorkBook.Activate()
 
                                 End If
                             Catch ex As Exception

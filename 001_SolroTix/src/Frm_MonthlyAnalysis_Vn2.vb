@@ -458,7 +458,10 @@ Partial Public Class Frm_MonthlyAnalysis
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12),
                                                                           AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                 ChDir(WB_Location)
                                 ' The path is built by plain concatenation, so WB_Location must
@@ -480,7 +483,7 @@ Partial Public Class Frm_MonthlyAnalysis
                                     Globals.ThisAddIn.Application.Sheets(iSheet_to_Del).Delete()
                                 Next
 
-                                Globals.ThisAddIn.Application.Workbooks(WB_Name).Activate()
+                                NewWorkBook.Activate()
 
                             End If
                         Catch ex As Exception

@@ -1008,8 +1008,7 @@ Partial Public Class Frm_Pattern
                                 ' Sheets(array).Copy with no position puts all named sheets into
                                 ' one new workbook and makes it active: two names give one
                                 ' workbook with both sheets. Only 1 to 15 names are handled. With
-                                ' any other count nothing is copied, and SaveAs applies to
-                                ' whichever workbook is active.
+                                ' any other count nothing is copied or saved.
                                 Select Case iCount
                                     Case 1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0)}).Select()
@@ -1071,7 +1070,10 @@ Partial Public Class Frm_Pattern
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0), GlobalVariable1.AryClassifyFld(1), GlobalVariable1.AryClassifyFld(2), GlobalVariable1.AryClassifyFld(3), GlobalVariable1.AryClassifyFld(4), GlobalVariable1.AryClassifyFld(5), GlobalVariable1.AryClassifyFld(6), GlobalVariable1.AryClassifyFld(7), GlobalVariable1.AryClassifyFld(8), GlobalVariable1.AryClassifyFld(9), GlobalVariable1.AryClassifyFld(10), GlobalVariable1.AryClassifyFld(11), GlobalVariable1.AryClassifyFld(12), GlobalVariable1.AryClassifyFld(13), GlobalVariable1.AryClassifyFld(14)}).Select()
                                         Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0), GlobalVariable1.AryClassifyFld(1), GlobalVariable1.AryClassifyFld(2), GlobalVariable1.AryClassifyFld(3), GlobalVariable1.AryClassifyFld(4), GlobalVariable1.AryClassifyFld(5), GlobalVariable1.AryClassifyFld(6), GlobalVariable1.AryClassifyFld(7), GlobalVariable1.AryClassifyFld(8), GlobalVariable1.AryClassifyFld(9), GlobalVariable1.AryClassifyFld(10), GlobalVariable1.AryClassifyFld(11), GlobalVariable1.AryClassifyFld(12), GlobalVariable1.AryClassifyFld(13), GlobalVariable1.AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                 ' SaveAs joins location and name with no separator, so the
                                 ' location must end with one: "Reports\" and "Run1" give
                                 ' "Reports\Run1". The file is saved in the .xlsx format.
@@ -1090,7 +1092,7 @@ Partial Public Class Frm_Pattern
                                     Globals.ThisAddIn.Application.Sheets(VarWorksheet).Delete()
                                 Next
                                 ' The saved workbook is left active when this path ends.
-                                Globals.ThisAddIn.Application.Workbooks(strWBName).Activate()
+                                NewWorkBook.Activate()
 
                             End If
 

@@ -397,8 +397,7 @@ Partial Public Class Frm_Pattern
                                     Dim fldcnt As Integer = 0
                                     fldcnt = AryClassifyFld.Count
                                     ' Handles 1 to 15 result sheets. With 0 or more than 15 names
-                                    ' no case matches, nothing is copied, and the SaveAs below
-                                    ' acts on whichever workbook is active.
+                                    ' nothing is copied or saved.
                                     Select Case fldcnt
                                         Case 1
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -463,7 +462,10 @@ Partial Public Class Frm_Pattern
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                        Case Else
+                                            Exit Try
                                     End Select
+                                    Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                     ChDir(WB_LPath)
                                     ' Location and name are joined with no separator, so
                                     ' WB_Location must end in a path separator. For example, a
@@ -485,7 +487,7 @@ Partial Public Class Frm_Pattern
                                     ' After this activation the new workbook is the active one, so
                                     ' the Save calls that follow save the new workbook, not the
                                     ' source.
-                                    Globals.ThisAddIn.Application.Workbooks(WB_neName).Activate()
+                                    NewWorkBook.Activate()
                                 End If
                             Catch ex As Exception
                                 MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)

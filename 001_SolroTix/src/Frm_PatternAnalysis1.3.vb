@@ -785,8 +785,7 @@ Partial Public Class Frm_PatternAnalysis1
                         ' For a new workbook, the exported sheets named in AryClassifyFld are
                         ' copied together. Calling Copy with no position creates a new workbook
                         ' and makes it active. Counts from 1 to 15 are handled. For any other
-                        ' count, no sheet is copied and the SaveAs below applies to whichever
-                        ' workbook is active.
+                        ' count, nothing is copied or saved.
                         If GlobalVariable1.WB_Status = "New" Then
                             Dim FldPath As String
                             Dim FillName As String
@@ -860,6 +859,8 @@ Partial Public Class Frm_PatternAnalysis1
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0), GlobalVariable1.AryClassifyFld(1), GlobalVariable1.AryClassifyFld(2), GlobalVariable1.AryClassifyFld(3), GlobalVariable1.AryClassifyFld(4), GlobalVariable1.AryClassifyFld(5), GlobalVariable1.AryClassifyFld(6), GlobalVariable1.AryClassifyFld(7), GlobalVariable1.AryClassifyFld(8), GlobalVariable1.AryClassifyFld(9), GlobalVariable1.AryClassifyFld(10), GlobalVariable1.AryClassifyFld(11), GlobalVariable1.AryClassifyFld(12), GlobalVariable1.AryClassifyFld(13), GlobalVariable1.AryClassifyFld(14)}).Select()
                                 Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {GlobalVariable1.AryClassifyFld(0), GlobalVariable1.AryClassifyFld(1), GlobalVariable1.AryClassifyFld(2), GlobalVariable1.AryClassifyFld(3), GlobalVariable1.AryClassifyFld(4), GlobalVariable1.AryClassifyFld(5), GlobalVariable1.AryClassifyFld(6), GlobalVariable1.AryClassifyFld(7), GlobalVariable1.AryClassifyFld(8), GlobalVariable1.AryClassifyFld(9), GlobalVariable1.AryClassifyFld(10), GlobalVariable1.AryClassifyFld(11), GlobalVariable1.AryClassifyFld(12), GlobalVariable1.AryClassifyFld(13), GlobalVariable1.AryClassifyFld(14)}).Copy()
+                            Else
+                                Exit Try
                             End If
                             ' The file path is built by plain concatenation, so the location must
                             ' end with a path separator. For example, "Reports\" and "Audit" give

@@ -335,8 +335,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                             rowno = AryClassifyFld.Count
                             ' Copying an array of sheet names puts all of them into one new
                             ' workbook, and that workbook becomes active. Only counts from 1 to 15
-                            ' are handled. Any other count copies nothing, and SaveAs then acts on
-                            ' whichever workbook is active.
+                            ' are handled. Any other count copies or saves nothing.
                             Select Case rowno
                                 Case 1
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -398,7 +397,10 @@ Partial Public Class Frm_QuarterlyAnalysis
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                     Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                Case Else
+                                    Exit Try
                             End Select
+                            Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                             ' The file path is the folder and the name joined with no separator,
                             ' so the folder must already end with one.
@@ -407,8 +409,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs((ddir & fname), XlFileFormat.xlOpenXMLWorkbook, , , , False, XlSaveAsAccessMode.xlNoChange)
 
                             ' Goes back to the source workbook to delete the sheets listed in
-                            ' AryClassifyDel, then activates the new workbook by the name it was
-                            ' given.
+                            ' AryClassifyDel, then activates the new workbook again.
                             Globals.ThisAddIn.Application.Workbooks(strWorkbook).Activate()
                             For i2 As Integer = 0 To AryClassifyDel.Count - 1 Step 1
                                 Dim Abc As String = Nothing
@@ -416,7 +417,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
                                 Globals.ThisAddIn.Application.Sheets(Abc).Delete()
                             Next
-                            Globals.ThisAddIn.Application.Workbooks(fname).Activate()
+                            NewWorkBook.Activate()
                         End If
                     Catch ex As Exception
 

@@ -413,7 +413,10 @@ Partial Public Class Frm_QuarterlyAnalysis
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                             Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                        Case Else
+                                            Exit Try
                                     End Select
+                                    Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                     ' The path is formed by plain concatenation, so the location
                                     ' must already end with a path separator.
                                     ChDir(TmpNewWB_Loc)
@@ -432,7 +435,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                                     Next
                                     ' The saved copy stays active, so the Save calls below write
                                     ' to it and not to the source workbook.
-                                    Globals.ThisAddIn.Application.Workbooks(TmpNewWB_Name).Activate()
+                                    NewWorkBook.Activate()
                                 End If
                             Catch ex As Exception
                             End Try

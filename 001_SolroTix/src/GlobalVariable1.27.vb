@@ -624,8 +624,7 @@ Partial Public Class GlobalVariable1
                                 Dim aryCnt As Integer = 0
                                 aryCnt = AryClassifyFld.Count
                                 ' Only 1 to 15 sheet names are handled. With zero names, or more
-                                ' than 15, nothing is copied, and the SaveAs below acts on
-                                ' whichever workbook is active.
+                                ' than 15, nothing is copied or saved.
                                 Select Case aryCnt
 
                                     Case 1
@@ -722,7 +721,10 @@ Partial Public Class GlobalVariable1
 
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
 
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                 ' Path and filename are joined with no separator, so WB_Location
                                 ' must end with one. ChDir also changes the current directory of
@@ -741,7 +743,7 @@ Partial Public Class GlobalVariable1
                                     Globals.ThisAddIn.Application.Sheets(SheetName).Delete()
                                 Next
                                 ' The saved workbook is left as the active one for the user.
-                                Globals.ThisAddIn.Application.Workbooks(filename).Activate()
+                                NewWorkBook.Activate()
                             Else
 
                             End If

@@ -514,8 +514,7 @@ Partial Public Class GlobalVariable1
                                 NoOfCollSel = AryClassifyFld.Count
 
                                 ' Between one and fifteen sheet names are handled. With none or
-                                ' more than fifteen, nothing is copied, and the SaveAs below
-                                ' applies to whichever workbook is active at that point.
+                                ' more than fifteen, nothing is copied or saved.
                                 Select Case NoOfCollSel
                                     Case 1
                                         ' Copy without a position places the sheets in a new
@@ -580,7 +579,10 @@ Partial Public Class GlobalVariable1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                 ' mPath and mFileName are joined with no separator added, so
                                 ' WB_Location must end with one, as in a folder path ending in
                                 ' "\".
@@ -601,9 +603,8 @@ Partial Public Class GlobalVariable1
                                     Globals.ThisAddIn.Application.Sheets(sheetnameDel).Delete()
                                 Next
 
-                                ' This leaves the user on the saved workbook. The lookup works
-                                ' only when WB_Name equals the saved workbook's name.
-                                Globals.ThisAddIn.Application.Workbooks(mFileName).Activate()
+                                ' This leaves the user on the saved workbook.
+                                NewWorkBook.Activate()
 
                             End If
                         Catch ex As Exception

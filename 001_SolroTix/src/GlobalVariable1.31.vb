@@ -749,8 +749,7 @@ Partial Public Class GlobalVariable1
 
                                 ' Copy on a list of sheet names makes one new workbook that holds
                                 ' all of them, and that workbook becomes active. Only counts 1 to
-                                ' 15 are handled. With any other count nothing is copied, and the
-                                ' SaveAs below acts on whichever workbook is active.
+                                ' 15 are handled. With any other count nothing is copied or saved.
                                 Select Case aryCount
                                     Case 1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -812,7 +811,10 @@ Partial Public Class GlobalVariable1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel1._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel1._Workbook)
 
                                 ChDir(sPath_InitialPath)
                                 ' Path and name are joined directly, so WB_Location must end with
@@ -829,8 +831,8 @@ Partial Public Class GlobalVariable1
                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                     Globals.ThisAddIn.Application.Sheets(Wb_StrName).Delete()
                                 Next
-                                ' Leaves the new workbook in front, looked up by WB_Name.
-                                Globals.ThisAddIn.Application.Workbooks(sNew_WbName).Activate()
+                                ' Leaves the new workbook in front.
+                                NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
 

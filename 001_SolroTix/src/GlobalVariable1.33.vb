@@ -707,8 +707,7 @@ Partial Public Class GlobalVariable1
                                 Dim PreWBPath As String = WB_Location
                                 Dim PreWBName As String = WB_Name
                                 ' Only 1 to 15 sheet names are handled. For any other count no
-                                ' sheet is copied, and the SaveAs below acts on whichever workbook
-                                ' is active at that point.
+                                ' sheet is copied or saved.
                                 Select Case AryClassifyFld.Count
                                     Case 1
                                         ' The sheets are selected and the first one is activated
@@ -775,7 +774,10 @@ Partial Public Class GlobalVariable1
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy
 
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                 ' The path and name are joined without a separator, so WB_Location
                                 ' must end with one. xlOpenXMLWorkbook saves in the .xlsx format.
@@ -795,7 +797,7 @@ Partial Public Class GlobalVariable1
                                 Next
                                 ' The newly saved workbook is made active again, so the user is
                                 ' left looking at the export.
-                                Globals.ThisAddIn.Application.Workbooks(PreWBName).Activate()
+                                NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
                         End Try

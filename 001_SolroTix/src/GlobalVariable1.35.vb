@@ -808,8 +808,8 @@ Partial Public Class GlobalVariable1
                                 aryCount = AryClassifyFld.Count
                                 ' Sheets(array).Copy() with no destination copies the named sheets
                                 ' into one new workbook, which becomes the active one. Only 1 to
-                                ' 15 names are handled. For any other count nothing is copied, and
-                                ' the SaveAs below acts on whichever workbook is active.
+                                ' 15 names are handled. For any other count nothing is copied or
+                                ' saved.
                                 Select Case aryCount
                                     Case 1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -886,7 +886,10 @@ Partial Public Class GlobalVariable1
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                         Globals.ThisAddIn.Application.ActiveWorkbook. _
                                 Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                 ' WB_Location is joined to WB_Name without a separator, so it must
                                 ' end with a path separator. The file is saved in
@@ -906,9 +909,7 @@ Partial Public Class GlobalVariable1
                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                     Globals.ThisAddIn.Application.Sheets(delClassifyfld).Delete()
                                 Next
-                                ' The saved workbook is looked up by WB_Name, which must therefore
-                                ' match the name Excel gives it after SaveAs.
-                                Globals.ThisAddIn.Application.Workbooks(filename).Activate()
+                                NewWorkBook.Activate()
                             End If
                         Catch ex As Exception
 

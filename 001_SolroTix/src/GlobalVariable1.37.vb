@@ -837,8 +837,7 @@ Partial Public Class GlobalVariable1
                                 ' Copying all listed sheets in one call puts them into a single
                                 ' new workbook, and that workbook becomes the active one that
                                 ' SaveAs writes. Only 1 to 15 sheet names are handled. With 0 or
-                                ' more than 15 names nothing is copied, and SaveAs applies to
-                                ' whichever workbook is active.
+                                ' more than 15 names nothing is copied or saved.
                                 Select Case AryClassify
                                     Case 1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select
@@ -900,7 +899,10 @@ Partial Public Class GlobalVariable1
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select
                                         Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate
                                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy
+                                    Case Else
+                                        Exit Try
                                 End Select
+                                Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
 
                                 ' ChDir only changes the current folder. SaveAs gets Path and
                                 ' Wb_Nm joined with no separator, so WB_Location must end with a
@@ -921,9 +923,7 @@ Partial Public Class GlobalVariable1
                                     Globals.ThisAddIn.Application.DisplayAlerts = False
                                     Globals.ThisAddIn.Application.Sheets(Sheetname).Delete
                                 Next
-                                ' Workbooks(Wb_Nm) finds the copy only if Wb_Nm matches the saved
-                                ' workbook's name as Excel reports it.
-                                Globals.ThisAddIn.Application.Workbooks(Wb_Nm).Activate()
+                                NewWorkBook.Activate()
                             End If
 
                         Catch ex As Exception

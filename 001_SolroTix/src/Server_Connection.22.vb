@@ -412,8 +412,7 @@ Partial Public Class Server_Connection
                             ExportfinalCntclfy = AryClassifyFld.Count
 
                             ' Only 1 to 15 sheet names are handled. With 0 or more than 15 names
-                            ' no sheets are copied, so the original workbook stays active and the
-                            ' SaveAs below applies to it.
+                            ' nothing is copied or saved.
                             Select Case ExportfinalCntclfy
                                 Case 1
                                     ' Copy on this multi-sheet selection puts all named sheets
@@ -478,6 +477,8 @@ Partial Public Class Server_Connection
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                     Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                Case Else
+                                    Exit Try
                             End Select
                             ChDir(ExleSheetLocTst)
                             ' The file format matches the .xlsx extension added above, and the

@@ -675,7 +675,7 @@ Partial Public Class Server_Connection
                             Dim ar_count As Integer = 0
                             ar_count = AryClassifyFld.Count
                             ' This handles one to fifteen sheet names. With none, or more than
-                            ' fifteen, no case matches and no sheets are copied before the SaveAs.
+                            ' fifteen, nothing is copied or saved.
                             Select Case ar_count
                                 Case 1
                                     ' Each case selects the named sheets as a group, activates the
@@ -757,6 +757,8 @@ Partial Public Class Server_Connection
 
                                     Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {CStr(AryClassifyFld(0)), CStr(AryClassifyFld(1)), CStr(AryClassifyFld(2)), CStr(AryClassifyFld(3)), CStr(AryClassifyFld(4)), CStr(AryClassifyFld(5)), CStr(AryClassifyFld(6)), CStr(AryClassifyFld(7)), CStr(AryClassifyFld(8)), CStr(AryClassifyFld(9)), CStr(AryClassifyFld(10)), CStr(AryClassifyFld(11)), CStr(AryClassifyFld(12)), CStr(AryClassifyFld(13)), CStr(AryClassifyFld(14))}).Copy()
+                                Case Else
+                                    Exit Try
                             End Select
 
                             ChDir(path)

@@ -440,8 +440,8 @@ Partial Public Class Server_Connection
                         Arycount = AryClassifyFld.Count
                         ' Sheets(array).Copy without a destination puts copies of the named sheets
                         ' into a new workbook and makes it active, so SaveAs below acts on that
-                        ' copy. Only 1 to 15 names are handled. With any other count no copy is
-                        ' made, and SaveAs acts on whichever workbook is active at that point.
+                        ' copy. Only 1 to 15 names are handled. With any other count nothing is
+                        ' copied or saved.
                         Select Case Arycount
                             Case 1
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()
@@ -503,6 +503,8 @@ Partial Public Class Server_Connection
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                 Globals.ThisAddIn.Application.Sheets(AryClassifyFld(0)).Activate()
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                            Case Else
+                                Exit Try
                         End Select
 
                         ChDir(XL_path1)
