@@ -21,7 +21,7 @@ Partial Public Class Frm_PANValidation
         If RBtn_Multiple.Checked = True Then
             ' KeyPress fires before the typed character is added. At length 1, "A" becomes "A,"
             ' and the key then completes "A,B", so single characters are kept comma-separated.
-            If Len(Txt_OthersValue.Text) = 1 Or Len(Txt_OthersValue.Text) = 3 Or Len(Txt_OthersValue.Text) = 5 Or Len(Txt_OthersValue.Text) = 7 Or Len(Txt_OthersValue.Text) = 9 Or Len(Txt_OthersValue.Text) = 11 Or Len(Txt_OthersValue.Text) = 13 Or Len(Txt_OthersValue.Text) = 15 Or Len(Txt_OthersValue.Text) = 17 Or Len(Txt_OthersValue.Text) = 19 Or Len(Txt_OthersValue.Text) = 21 Then
+            If Asc(e.KeyChar) <> 8 And (Len(Txt_OthersValue.Text) = 1 Or Len(Txt_OthersValue.Text) = 3 Or Len(Txt_OthersValue.Text) = 5 Or Len(Txt_OthersValue.Text) = 7 Or Len(Txt_OthersValue.Text) = 9 Or Len(Txt_OthersValue.Text) = 11 Or Len(Txt_OthersValue.Text) = 13 Or Len(Txt_OthersValue.Text) = 15 Or Len(Txt_OthersValue.Text) = 17 Or Len(Txt_OthersValue.Text) = 19 Or Len(Txt_OthersValue.Text) = 21) Then
                 Txt_OthersValue.Text = Txt_OthersValue.Text.Insert(Txt_OthersValue.TextLength, ",")
                 Txt_OthersValue.SelectionStart = Txt_OthersValue.TextLength
             ElseIf Len(Txt_OthersValue.Text) = 2 Or Len(Txt_OthersValue.Text) = 4 Or Len(Txt_OthersValue.Text) = 6 Or Len(Txt_OthersValue.Text) = 8 Or Len(Txt_OthersValue.Text) = 10 Or Len(Txt_OthersValue.Text) = 12 Or Len(Txt_OthersValue.Text) = 14 Or Len(Txt_OthersValue.Text) = 16 Or Len(Txt_OthersValue.Text) = 18 Or Len(Txt_OthersValue.Text) = 20 Or Len(Txt_OthersValue.Text) = 22 Then
@@ -68,11 +68,11 @@ Partial Public Class Frm_PANValidation
             For I = 0 To gCFOrderFields.Count - 1
                 If gCFOrderFields(I) = Cbo_OtherField.SelectedItem.ToString Then
                     ' The scan starts at row 2, below the header, and moves down past blank cells.
-                    ' If it reaches the last used row first, the sub exits and the current format
+                    ' If it passes the last used row first, the sub exits and the current format
                     ' is kept.
                     Do While Globals.ThisAddIn.Application.ActiveSheet.Cells(TRow, I + 1).Value Is DBNull.Value Or Globals.ThisAddIn.Application.ActiveSheet.Cells(TRow, I + 1).Value = ""
                         TRow = TRow + 1
-                        If TRow >= LastRow Then
+                        If TRow > LastRow Then
                             StrRows = Cbo_OtherField.SelectedItem.ToString
                             Exit Sub
                         End If
@@ -137,7 +137,7 @@ Partial Public Class Frm_PANValidation
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Temp = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString()
             Dim s() As String
-            s = Temp.Split("."c)
+            s = Regex.Split(Temp, "\.(?=[^.]*$)")
             ' "Book1.xlsx" becomes "Book1_undo.xlsx" in the same folder. Any older copy is deleted
             ' before the new one is saved.
             s(0) = s(0) & "_undo"
@@ -148,6 +148,8 @@ Partial Public Class Frm_PANValidation
             ' SaveCopyAs writes the copy while the active workbook keeps its own name and path.
             CType(Globals.ThisAddIn.Application.ActiveWorkbook, excel._Workbook).SaveCopyAs(UndoFileLocation)
         Catch ex As Exception
+            UndoFileLocation = Nothing
+            If MessageBox.Show("Undo Operations is not Possible. Do you want to continue?", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information) <> DialogResult.Yes Then Exit Sub
         End Try
 
         Globals.ThisAddIn.Application.ScreenUpdating = False
