@@ -54,6 +54,7 @@ Partial Public Class Ribbon1
                     ' checks are skipped on this run once the sheet is renamed.
                     GoTo NextLoops
                 ElseIf Response = System.Windows.Forms.DialogResult.No Then
+                    CloseForm = "True"
                     Exit Sub
                 End If
             End If
