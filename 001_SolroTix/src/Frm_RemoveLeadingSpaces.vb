@@ -125,7 +125,7 @@ Public Class Frm_RemoveLeadingSpaces
                 ' Splits at every dot and keeps only the first two parts, e.g. "Sales.xlsx" gives
                 ' "Sales_undo.xlsx". With no dot in the name, undo_Str(1) throws before
                 ' UndoFileLocation is set, so it stays Nothing.
-                undo_Str = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+                undo_Str = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
                 undo_Str(0) = undo_Str(0) & "_undo"
                 ' Deletes any earlier undo copy of this workbook before the new one is saved.
                 File.Delete(UndoFile_Name & "\" & undo_Str(0) & "." & undo_Str(1))

@@ -116,8 +116,8 @@ Public Class Frm_RemoveNonAlphabeticCharacter
                 ' Each Windows user gets a separate folder for undo files.
                 UndoPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
                 UndoFileName = Globals.ThisAddIn.Application().ActiveWorkbook.Name
-                ' The name is split on dots, so "Book.xlsx" becomes "Book_undo.xlsx".
-                Dim FileN() As String = Globals.ThisAddIn.Application().ActiveWorkbook.Name.ToString().Split(".")
+                ' The name is split at its last dot, so "Book.xlsx" becomes "Book_undo.xlsx".
+                Dim FileN() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application().ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
                 FileN(0) = FileN(0) & "_undo"
                 ' Any earlier undo file of the same name is deleted first, so the new copy takes
                 ' its place.

@@ -18,11 +18,11 @@ Public Partial Class GlobalFunctions
         Try
             Dim oSfile As String = Nothing
             oSfile = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
-            ' The workbook name is split at every dot and only the first two parts are used, so
+            ' The workbook name is split at its last dot, so
             ' "Audit.xlsx" gives "Audit_undo.xlsx" in the UndoFiles folder. A name with no dot,
             ' such as an unsaved workbook, has no i(1). The catch below then leaves
             ' UndoFileLocation as Nothing and no copy is made.
-            Dim i As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString.Split("."c)
+            Dim i As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString, "\.(?=[^.]*$)")
 
             i(0) = i(0) + "_undo"
             ' Any earlier undo copy for this workbook is removed first so SaveCopyAs writes a

@@ -159,9 +159,9 @@ Partial Public Class GlobalVariable1
             cn.Close()
             Dim msg As String = "Read Only Excel File ! You can not perform any eCAAT Functionality in this file. " + vbNewLine + " If you want to perform any eCAAT Functions on this file, " + vbNewLine + " Please create a Copy of the File. " + vbNewLine + " Click OK to Create a Copy of this file. "
             If MessageBox.Show(msg, "eCAAT", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = DialogResult.OK Then
-                ' The copy name keeps the text before the first dot, so C:\Audit\Ledger.xlsx gives
+                ' The copy name keeps the text before the last dot, so C:\Audit\Ledger.xlsx gives
                 ' C:\Audit\Ledger_Copy.XLSX.
-                Dim FilName() As String = s.Split(".")
+                Dim FilName() As String = System.Text.RegularExpressions.Regex.Split(s, "\.(?=[^.]*$)")
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(FilName(0) + "_Copy.XLSX")

@@ -295,14 +295,14 @@ Partial Public Class GlobalVariable1
 
                 Dim splitpath As String
                 splitpath = s
-                Dim Filename As String() = splitpath.Split(New [Char]() {"."c})
+                Dim Filename As String() = System.Text.RegularExpressions.Regex.Split(splitpath, "\.(?=[^.]*$)")
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 ' Alerts are off so SaveCopyAs and Save do not prompt. Both settings are restored
                 ' afterwards.
                 Globals.ThisAddIn.Application.DisplayAlerts = False
 
 
-                ' The path is cut at its first dot. For example, C:\Audit\Ledger.xlsx is saved as
+                ' The path is cut at its last dot. For example, C:\Audit\Ledger.xlsx is saved as
                 ' C:\Audit\Ledger_Copy.XLSX.
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(Filename(0) & "_Copy.XLSX")
 

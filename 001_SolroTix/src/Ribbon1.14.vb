@@ -299,7 +299,7 @@ Partial Public Class Ribbon1
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' A workbook named "Audit.xlsx" gives the undo copy "Audit_undo.xlsx" in the user's
             ' UndoFiles folder.
-            Dim WAnme() As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+            Dim WAnme() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             WAnme(0) = WAnme(0) + "_undo"
             ' If the name has no dot, WAnme(1) throws. The Catch then leaves UndoFileLocation as
             ' Nothing while UndoFileName keeps the workbook name.

@@ -98,9 +98,9 @@ Partial Public Class Ribbon1
         Try
             Dim UndoDirectoryPath As String = Nothing
             UndoDirectoryPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
-            ' Only the text before the first dot and the text between the first and second dot are
-            ' used. A name with no dot fails on FileNamePart(1), and no undo copy is made.
-            Dim FileNamePart As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+            ' The name is split at its last dot, into the name and the extension. A name with no
+            ' dot fails on FileNamePart(1), and no undo copy is made.
+            Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             ' Hour, minute and second are not zero-padded. Book1.xlsx saved at 14:05:09 becomes
             ' Book1_undo<date text>_14_5_9.xlsx.
             FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
@@ -171,7 +171,7 @@ Partial Public Class Ribbon1
             Dim UndoDirectoryPath As String = Nothing
             UndoDirectoryPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim FileNamePart As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+            Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
             System.IO.File.Delete(UndoDirectoryPath & "\" & FileNamePart(0) & "." & FileNamePart(1))
             UndoFileLocation = UndoDirectoryPath & "\" & FileNamePart(0) & "." & FileNamePart(1) & ""
@@ -243,7 +243,7 @@ Partial Public Class Ribbon1
                 ' overwriting.
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 Dim pathOfFile As String = Globals.ThisAddIn.Application.ActiveWorkbook.Path & "\"
-                Dim FileNamePart As String() = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+                Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
                 ' Concatenating the date and time serial with file name
 
                 FileNamePart(0) = FileNamePart(0) & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second & ".pdf"

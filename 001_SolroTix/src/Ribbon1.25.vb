@@ -163,7 +163,7 @@ Partial Public Class Ribbon1
             ' example, "Sales.xlsx" gives "...\UndoFiles\Sales_undo.xlsx", while "a.b.xlsx"
             ' gives "a_undo.b". A name without a dot throws, and the handler then runs with no
             ' undo copy.
-            fiSplit = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+            fiSplit = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             fiSplit(0) = fiSplit(0) + "_undo"
             ' Any earlier undo copy is removed first. If the UndoFiles folder does not exist,
             ' this throws and no undo copy is saved.
@@ -249,7 +249,7 @@ Partial Public Class Ribbon1
             FODYPATH = "C:\ProgramData\PRISAREX\eCAAT\" + Environment.UserName + "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim fiSplit() As String
-            fiSplit = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+            fiSplit = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             fiSplit(0) = fiSplit(0) + "_undo"
             System.IO.File.Delete(FODYPATH + "\" + fiSplit(0) + "." + fiSplit(1))
             UndoFileLocation = FODYPATH + "\" + fiSplit(0) + "." + fiSplit(1) + ""
