@@ -350,14 +350,14 @@ Public Class FrmQueryByValues
                     If gCFDate.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If RadioDateBig.Checked Then
                             Dim datet As Date = DateTimeBig.Value
-                            res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " > '" & datet.ToString("dd MMMM yyyy") & "' "
+                            res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " > '" & datet.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' "
                         ElseIf RadioDateSmall.Checked Then
                             Dim datet As Date = DateTimeSmall.Value
-                            res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " < '" & datet.ToString("dd MMMM yyyy") & "'"
+                            res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " < '" & datet.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "'"
                         ElseIf RadioDateBetw.Checked Then
                             Dim datet1 As Date = DateDiffStarting.Value
                             Dim datet2 As Date = DateDiffEnding.Value
-                            res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " >= '" & datet1.ToString("dd MMMM yyyy") & "' and " & SelField & " <= '" & datet2.ToString("dd MMMM yyyy") & "' "
+                            res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " >= '" & datet1.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' and " & SelField & " <= '" & datet2.ToString("yyyyMMdd", System.Globalization.CultureInfo.InvariantCulture) & "' "
                         ElseIf RadioBlankDate.Checked Then
                             res = " select * from [" & Svr_gReTblNo & "] where " & SelField & " is Null "
                         End If
