@@ -92,7 +92,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         StringMax = DataGridView8.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                         StringMax = DataGridView9.Rows(0).Cells(ColumnName).Value
-                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                         StringMax = DataGridView10.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "All" Then
                         StringMax = DataGridView11.Rows(0).Cells(ColumnName).Value
@@ -122,7 +122,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         StringMin = DataGridView8.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                         StringMin = DataGridView9.Rows(0).Cells(ColumnName).Value
-                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                         StringMin = DataGridView10.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "All" Then
                         StringMin = DataGridView11.Rows(0).Cells(ColumnName).Value
@@ -156,7 +156,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             StringValue = DataGridView8.Rows(I).Cells(ColumnName).Value
                         ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                             StringValue = DataGridView9.Rows(I).Cells(ColumnName).Value
-                        ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                        ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                             StringValue = DataGridView10.Rows(I).Cells(ColumnName).Value
                         ElseIf TabControl1.SelectedTab.Name = "All" Then
                             StringValue = DataGridView11.Rows(I).Cells(ColumnName).Value
@@ -227,7 +227,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     CountOfNullValues = DataGridView8.Rows.Count - CountOfNonNullValues.ToString
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                     CountOfNullValues = DataGridView9.Rows.Count - CountOfNonNullValues.ToString
-                ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                     CountOfNullValues = DataGridView10.Rows.Count - CountOfNonNullValues.ToString
                 ElseIf TabControl1.SelectedTab.Name = "All" Then
                     CountOfNullValues = DataGridView11.Rows.Count - CountOfNonNullValues.ToString
@@ -288,7 +288,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Max = DataGridView8.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                         Max = DataGridView9.Rows(0).Cells(ColumnName).Value
-                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                         Max = DataGridView10.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "All" Then
                         Max = DataGridView11.Rows(0).Cells(ColumnName).Value
@@ -318,7 +318,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Min = DataGridView8.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                         Min = DataGridView9.Rows(0).Cells(ColumnName).Value
-                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                         Min = DataGridView10.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "All" Then
                         Min = DataGridView11.Rows(0).Cells(ColumnName).Value
@@ -554,7 +554,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             Min = Value
                         End If
                     Next
-                ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                     For I = 0 To DataGridView10.RowCount - 1
                         Dim Value As Double
                         Dim IsOneValue As Double
@@ -680,7 +680,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         DateTimeMin = DataGridView8.Rows(0).Cells(ColumnName).Value.ToString
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                         DateTimeMin = DataGridView9.Rows(0).Cells(ColumnName).Value.ToString
-                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                         DateTimeMin = DataGridView10.Rows(0).Cells(ColumnName).Value.ToString
                     ElseIf TabControl1.SelectedTab.Name = "All" Then
                         DateTimeMin = DataGridView11.Rows(0).Cells(ColumnName).Value.ToString
@@ -708,7 +708,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         DateTimeMax = DataGridView8.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                         DateTimeMax = DataGridView9.Rows(0).Cells(ColumnName).Value
-                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                    ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                         DateTimeMax = DataGridView10.Rows(0).Cells(ColumnName).Value
                     ElseIf TabControl1.SelectedTab.Name = "All" Then
                         DateTimeMax = DataGridView11.Rows(0).Cells(ColumnName).Value
@@ -1159,7 +1159,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             DateTimeMax = Value
                         End If
                     Next
-                ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
+                ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                     For I = 0 To DataGridView10.RowCount - 1
                         Dim Value As Date
                         Dim IsOneValue As Double
@@ -1288,7 +1288,7 @@ Partial Public Class Frm_PercAnalysisResultData
         If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
         If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
         If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
+        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView9.RowCount
         If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount
         If TabControl1.SelectedTab.Name = "All" Then Return DataGridView11.RowCount
         Return DataGridView1.RowCount
