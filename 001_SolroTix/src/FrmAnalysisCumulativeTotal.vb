@@ -370,7 +370,9 @@ Public Class FrmAnalysisCumulativeTotal
 
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
                                         MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo Gotolabel
 
                                     End Try
                                     Try
@@ -510,8 +512,9 @@ Gotolabel:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objTIP As New Frm_TipOftheDay
-        objTIP.ShowDialog()
+        Using objTIP As New Frm_TipOftheDay
+            objTIP.ShowDialog()
+        End Using
     End Sub
 
 
@@ -990,7 +993,7 @@ Gotolabel:
                 Try
                     Globals.ThisAddIn.Application.Windows(CStr(eLambda_WorkbokName)).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim list_WorkbookSheetNames As New ArrayList
@@ -1094,6 +1097,10 @@ Gotolabel:
 
                                             End If
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Globals.ThisAddIn.Application.Windows(CStr(eLambda_WorkbokName)).Activate()
+                                            GoTo NextSheet
 
                                         End Try
                                         Try

@@ -277,7 +277,11 @@ Public Class FrmAnalysisTotal
                           Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Str_WbLocatin + NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                         End If
                       Catch ex As Exception
+                        EndProgressBar()
                         MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Exit Sub
                       End Try
                       Try
                         If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -389,8 +393,9 @@ Public Class FrmAnalysisTotal
   End Sub
 
   Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-    Dim Frm_TipOftheDay As New Frm_TipOftheDay
-    Frm_TipOftheDay.ShowDialog()
+    Using Frm_TipOftheDay As New Frm_TipOftheDay
+        Frm_TipOftheDay.ShowDialog()
+    End Using
   End Sub
   ''' <summary>
   ''' This builds the same query as the OK path, without the MVF column. It then runs the query for
@@ -507,13 +512,14 @@ Public Class FrmAnalysisTotal
       Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
       GFName = "Total"
       Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-      ' Each workbook is activated by its window name. If activation fails, the error is ignored
-      ' and work continues on the workbook that is active.
+      ' Each workbook is activated by its window name. If activation fails, that workbook is
+      ' skipped.
       For i = 0 To eLambda_WorkbookNames.Count - 1
         Dim exwb As String = eLambda_WorkbookNames(i).ToString
         Try
           Globals.ThisAddIn.Application.Windows(exwb & "").Activate()
         Catch ex As Exception
+          Continue For
         End Try
         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
@@ -584,6 +590,10 @@ Public Class FrmAnalysisTotal
                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Str_WbLocatin + NewFileName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
                           End If
                         Catch ex As Exception
+                          EndProgressBar()
+                          MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                          Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                          GoTo NextSheet
                         End Try
                         Try
                           If ExcelSheetLoc_NewWB = "New_WB" Then

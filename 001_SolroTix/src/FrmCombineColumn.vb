@@ -328,6 +328,11 @@ Public Class FrmCombineColumn
                                         Call Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewFolderPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    Exit Sub
                                 End Try
                                 Try
                                     If ExcelSheetLoc_NewWB = "New_WB" Then
@@ -421,8 +426,9 @@ Public Class FrmCombineColumn
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim frm_TipoftheDay As New Frm_TipOftheDay
-        frm_TipoftheDay.ShowDialog()
+        Using frm_TipoftheDay As New Frm_TipOftheDay
+            frm_TipoftheDay.ShowDialog()
+        End Using
     End Sub
 
 End Class

@@ -458,8 +458,9 @@ Public Class FrmDataIdentifyUniquesNew
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim SF As New Frm_TipOftheDay
-        SF.ShowDialog()
+        Using SF As New Frm_TipOftheDay
+            SF.ShowDialog()
+        End Using
     End Sub
     Private Sub Chk_3DReports_CheckedChanged(sender As Object, e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then
@@ -555,10 +556,14 @@ Public Class FrmDataIdentifyUniquesNew
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             Catch ex As Exception
-                ' A name clash makes the assignment throw, and the retry appends the current
-                ' second, as in "PT_3D_IdenUniq_42". A second clash is not caught here and ends
-                ' the report through the outer catch.
-                PSheetName = PSheetName & "_" & Now.Second
+                ' A name clash makes the assignment throw, and the retry appends a suffix that
+                ' starts at the current second and counts up until the name is unused, as in
+                ' "PT_3D_IdenUniq_42".
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True
@@ -640,7 +645,11 @@ Public Class FrmDataIdentifyUniquesNew
             ResultShtName = "3D_IdentifyUnique"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = "3D_IdentifyUnique_" & Now.Second
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_IdentifyUnique_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_IdentifyUnique_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 
@@ -888,11 +897,10 @@ Public Class FrmDataIdentifyUniquesNew
 
                 Dim RelFFN As String = eLambda_WorkbookNames(i1).ToString
                 Try
-                    ' A failed activation is ignored, and the workbook already active is processed
-                    ' instead.
+                    ' A failed activation skips this workbook.
                     Globals.ThisAddIn.Application.Windows(RelFFN & "").Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

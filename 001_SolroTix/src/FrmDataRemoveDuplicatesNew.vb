@@ -325,6 +325,9 @@ Public Class FrmDataRemoveDuplicatesNew
                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewWB & NewFileName, FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                             End If
                         Catch ex As Exception
+                            EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            GoTo RestoreExcel
                         End Try
                         'Delete Classification Sheets
                         Try
@@ -473,8 +476,9 @@ RestoreExcel:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim pForm As New Frm_TipOftheDay
-        pForm.ShowDialog()
+        Using pForm As New Frm_TipOftheDay
+            pForm.ShowDialog()
+        End Using
 
     End Sub
 
@@ -712,6 +716,10 @@ RestoreExcel:
                                             Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(NewWB & NewFileName, FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                        GoTo NextSheet
                                     End Try
                                     'Delete Classification Sheets
                                     Try

@@ -549,6 +549,9 @@ Public Class FrmDateDifference
 
                                         End If
                                     Catch ex As Exception
+                                        GlobalVariable1.EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        GoTo RestoreExcelSettings
                                     End Try
                                     'Delete Classifycodes from the sheet
                                     Try
@@ -652,8 +655,9 @@ RestoreExcelSettings:
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Btn_QuickTip.Click
-        Dim my_QuickTipForm As New Frm_TipOftheDay
-        my_QuickTipForm.ShowDialog()
+        Using my_QuickTipForm As New Frm_TipOftheDay
+            my_QuickTipForm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Chk_3DReports_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Chk_3DReports.CheckedChanged
@@ -1133,6 +1137,7 @@ RestoreExcelSettings:
                 Try
                     Globals.ThisAddIn.Application.Windows(ws & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 GlobalVariable1.s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -1215,6 +1220,10 @@ RestoreExcelSettings:
 
                                                 End If
                                             Catch ex As Exception
+                                                GlobalVariable1.EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                GoTo NextSheet
                                             End Try
                                             'Delete Classifycodes from the sheet
                                             Try

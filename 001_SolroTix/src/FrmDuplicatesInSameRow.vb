@@ -395,6 +395,9 @@ Public Class FrmDuplicatesInSameRow
 
                                 End If
                             Catch ex As Exception
+                                EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                GoTo L1
 
                             End Try
 
@@ -660,8 +663,9 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
 
     'Added for BI issue-478
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim QuickTip As New Frm_TipOftheDay
-        QuickTip.ShowDialog()
+        Using QuickTip As New Frm_TipOftheDay
+            QuickTip.ShowDialog()
+        End Using
     End Sub
     'Added for eLambda
     Private Sub eLambda_InSameRow_Function()
@@ -843,10 +847,10 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
         For xy As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wbname = eLambda_WorkbookNames(xy).ToString
             Try
-                ' If activation fails, the error is swallowed and the loop runs against whichever
-                ' workbook is already active.
+                ' If activation fails, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(wbname).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName 'Storing Activate Workbook Name which was opened
@@ -946,6 +950,10 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                    GoTo L2
 
                                 End Try
 

@@ -569,8 +569,9 @@ ylp:
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim FrmQTip As New Frm_TipOftheDay
-        FrmQTip.ShowDialog()
+        Using FrmQTip As New Frm_TipOftheDay
+            FrmQTip.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Repeats the OK validation, then runs the analysis for every workbook in
@@ -686,10 +687,10 @@ ylp:
             For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                 Dim sWSfld As String = eLambda_WorkbookNames(i).ToString
                 Try
-                    ' Activation is by window caption. If it fails, the previously active workbook
-                    ' is processed instead.
+                    ' Activation is by window caption. If it fails, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(sWSfld & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
 

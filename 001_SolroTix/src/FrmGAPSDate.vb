@@ -323,6 +323,9 @@ Public Class FrmGAPSDate
                                             XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo linkmethod
 
                                 End Try
 
@@ -498,8 +501,9 @@ linkmethod:
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim form As New Frm_TipOftheDay
-        form.ShowDialog()
+        Using form As New Frm_TipOftheDay
+            form.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -720,6 +724,10 @@ linkmethod:
 
                                             End If
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                            GoTo SkipSheets
 
                                         End Try
 

@@ -298,6 +298,9 @@ Public Class FrmGAPSNumeric
                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(SavePathLoc + NewFileName, FileFormat:=51, CreateBackup:=False)
                                 End If
                             Catch ex As Exception
+                                Call EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                GoTo NoResultsFound
 
                             End Try
                             Try
@@ -456,8 +459,9 @@ NoResultsFound:
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim TipForm As New Frm_TipOftheDay
-        TipForm.ShowDialog()
+        Using TipForm As New Frm_TipOftheDay
+            TipForm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -588,15 +592,14 @@ NoResultsFound:
 
 
             ' Every workbook in eLambda_WorkbookNames is visited in turn. If its window cannot be
-            ' activated, the error is swallowed and the sheets run against whichever workbook is
-            ' active.
+            ' activated, that workbook is skipped.
             For eLambda_WorkbookName_Records As Integer = 0 To eLambda_WorkbookNames.Count - 1
 
                 Dim Section As String = eLambda_WorkbookNames(eLambda_WorkbookName_Records).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(Section).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 ' s is reset for each workbook to the active workbook's full path.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -675,6 +678,10 @@ NoResultsFound:
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(SavePathLoc + NewFileName, FileFormat:=51, CreateBackup:=False)
                                                 End If
                                             Catch ex As Exception
+                                                Call EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                Continue For
 
                                             End Try
                                             Try

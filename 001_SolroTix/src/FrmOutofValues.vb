@@ -424,8 +424,9 @@ GoTolblEnd: 'GotoLabel to end program
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim qTip As New Frm_TipOftheDay
-        qTip.ShowDialog()
+        Using qTip As New Frm_TipOftheDay
+            qTip.ShowDialog()
+        End Using
     End Sub
     Private Sub Chk_3DReports_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Chk_3DReports.CheckedChanged
         If Chk_3DReports.Checked = True Then
@@ -495,7 +496,11 @@ GoTolblEnd: 'GotoLabel to end program
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
 
             Catch ex As Exception
-                PSheetName = PSheetName & "_" & Now.Second
+                Dim Suffix As Integer = Now.Second
+                Do While SheetExists(PSheetName & "_" & Suffix)
+                    Suffix += 1
+                Loop
+                PSheetName = PSheetName & "_" & Suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
             End Try
             Globals.ThisAddIn.Application.Application.DisplayAlerts = True
@@ -564,7 +569,11 @@ GoTolblEnd: 'GotoLabel to end program
             ResultShtName = "3D_ByBound"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ResultShtName = "3D_ByBound_" & Now.Second
+            Dim Suffix As Integer = Now.Second
+            Do While SheetExists("3D_ByBound_" & Suffix)
+                Suffix += 1
+            Loop
+            ResultShtName = "3D_ByBound_" & Suffix
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
         Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteAllUsingSourceTheme, Operation:=Excel.Constants.xlNone, SkipBlanks:=False, Transpose:=False)
@@ -748,7 +757,7 @@ Lblend:
                 Try
                     Globals.ThisAddIn.Application.Windows(WorkbookStrings).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name

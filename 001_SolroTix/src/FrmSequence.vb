@@ -573,8 +573,9 @@ Public Class FrmSequence
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim New_Frm As New Frm_TipOftheDay()
-        New_Frm.ShowDialog()
+        Using New_Frm As New Frm_TipOftheDay()
+            New_Frm.ShowDialog()
+        End Using
     End Sub
     ''' <summary>
     ''' Batch version of the OK run. The minimum is read once, from the file and sheet current
@@ -673,10 +674,10 @@ Public Class FrmSequence
 
                 Dim wkbook_sCount = eLambda_WorkbookNames(sCount).ToString
                 Try
-                    ' If the window cannot be activated, the failure is ignored and the workbook
-                    ' already active is used.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(wkbook_sCount & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
 
                 ' The connection path s follows the active workbook, so each query reads that

@@ -592,6 +592,11 @@ Public Class FrmSplitColumn
 
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Exit Sub
                             End Try
 
                             Try
@@ -1047,7 +1052,8 @@ Public Class FrmSplitColumn
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
 
 
-        Dim ofrmTipOftheDay As New Frm_TipOftheDay
-        ofrmTipOftheDay.ShowDialog()
+        Using ofrmTipOftheDay As New Frm_TipOftheDay
+            ofrmTipOftheDay.ShowDialog()
+        End Using
     End Sub
 End Class

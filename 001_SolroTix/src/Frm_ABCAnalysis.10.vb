@@ -131,8 +131,9 @@ Partial Public Class Frm_ABCAnalysis
     End Sub
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim oform = New Frm_TipOftheDay()
-        oform.ShowDialog()
+        Using oform = New Frm_TipOftheDay()
+            oform.ShowDialog()
+        End Using
     End Sub
 
 
@@ -432,10 +433,10 @@ Partial Public Class Frm_ABCAnalysis
                     For i As Integer = 0 To eLambda_WorkbookNames.Count - 1
                         Dim CurWorkBook As String = eLambda_WorkbookNames.Item(i).ToString
                         Try
-                            ' If activation fails, the error is swallowed and the run continues on
-                            ' whichever workbook is already active.
+                            ' If activation fails, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(CurWorkBook).Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         'add Name Of workSheets in selected Workbook to arraylist
@@ -478,6 +479,7 @@ Partial Public Class Frm_ABCAnalysis
                         Try
                             Globals.ThisAddIn.Application.Windows(CurWorkBook).Activate()
                         Catch ex As Exception
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         'add Name Of workSheets in selected Workbook to arraylist

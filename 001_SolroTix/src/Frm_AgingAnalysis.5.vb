@@ -258,10 +258,10 @@ Partial Public Class Frm_AgingAnalysis
                 For i As Integer = 0 To GlobalVariable1.eLambda_WorkbookNames.Count - 1
                     Dim lobj_WbName As String = eLambda_WorkbookNames(i).ToString()
                     Try
-                        ' If activation fails, the error is ignored and the run uses whichever
-                        ' workbook is already active. Its path and sheets are read below.
+                        ' If activation fails, this workbook is skipped.
                         Globals.ThisAddIn.Application.Windows(If(lobj_WbName, "")).Activate()
                     Catch ex As Exception
+                        Continue For
                     End Try
                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -390,7 +390,10 @@ Partial Public Class Frm_AgingAnalysis
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Select()
                                                 Globals.ThisAddIn.Application.Sheets(GlobalVariable1.AryClassifyFld(0)).Activate()
                                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0), AryClassifyFld(1), AryClassifyFld(2), AryClassifyFld(3), AryClassifyFld(4), AryClassifyFld(5), AryClassifyFld(6), AryClassifyFld(7), AryClassifyFld(8), AryClassifyFld(9), AryClassifyFld(10), AryClassifyFld(11), AryClassifyFld(12), AryClassifyFld(13), AryClassifyFld(14)}).Copy()
+                                            Case Else
+                                                Exit Try
                                         End Select
+                                        Dim NewWorkBook As Excel._Workbook = CType(Globals.ThisAddIn.Application.ActiveWorkbook, Excel._Workbook)
                                         ' The save path is the location and name joined with
                                         ' nothing between them, so the location must end with a
                                         ' separator. For example, "D:\Reports\" and "Aging" give
@@ -412,7 +415,7 @@ Partial Public Class Frm_AgingAnalysis
                                             ' activated.
                                             Globals.ThisAddIn.Application.Sheets(lobjString_WsName).Delete()
                                         Next
-                                        Globals.ThisAddIn.Application.Workbooks(lstring_WBName).Activate()
+                                        NewWorkBook.Activate()
                                     End If
                                 Catch ex As Exception
 

@@ -308,7 +308,9 @@ Public Class Frm_AnalyticalReview
 
                                     End If
                                 Catch ex As Exception
-
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo SkipDelete
                                 End Try
 
                                 Try
@@ -332,7 +334,7 @@ Public Class Frm_AnalyticalReview
                                 Catch ex As Exception
 
                                 End Try
-
+SkipDelete:
                                 Try
                                     ' The sparkline is added to whichever sheet is active at this
                                     ' point.
@@ -433,8 +435,9 @@ Public Class Frm_AnalyticalReview
 
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim tip As New Frm_TipOftheDay
-        tip.ShowDialog()
+        Using tip As New Frm_TipOftheDay
+            tip.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -618,7 +621,10 @@ Public Class Frm_AnalyticalReview
 
                                                 End If
                                             Catch ex As Exception
-
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                Continue For
                                             End Try
 
                                             Try

@@ -479,8 +479,9 @@ Public Class Frm_Arrange
         End If
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim openForm As New Frm_TipOftheDay
-        openForm.ShowDialog()
+        Using openForm As New Frm_TipOftheDay
+            openForm.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_SoundEx_Ignore_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_SoundEx_Ignore.CheckedChanged
@@ -518,10 +519,10 @@ Public Class Frm_Arrange
             For j = 0 To eLambda_WorkbookNames.Count - 1
                 Dim wbToActivate As String = eLambda_WorkbookNames(j).ToString
                 Try
-                    ' If the window cannot be activated, the steps run on whichever workbook is
-                    ' active.
+                    ' If the window cannot be activated, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(wbToActivate & "").Activate()
                 Catch ex As Exception
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

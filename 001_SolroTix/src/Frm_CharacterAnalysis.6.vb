@@ -142,11 +142,10 @@ Partial Public Class Frm_CharacterAnalysis
 
                         Try
 
-                            ' If activation fails, the error is ignored and the code below works
-                            ' on whichever workbook is already active.
+                            ' If activation fails, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(V).Activate()
                         Catch ex As Exception
-
+                            Continue For
                         End Try
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -247,6 +246,10 @@ Partial Public Class Frm_CharacterAnalysis
 
                                                             End If
                                                         Catch ex As Exception
+                                                            EndProgressBar()
+                                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                            Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
+                                                            Continue For
 
                                                         End Try
                                                         Try

@@ -449,11 +449,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
                         Dim LambdaWorkbookName As String = eLambda_WorkbookNames(a).ToString
                         Try
-                            ' If the window cannot be activated, the run continues with whichever
-                            ' workbook is active.
+                            ' If the window cannot be activated, this workbook is skipped.
                             Globals.ThisAddIn.Application.Windows(LambdaWorkbookName).Activate()
                         Catch ex As Exception
-
+                            Continue For
                         End Try
                         Dim selwb As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                         ' The full path of the active workbook becomes the OLE DB data source for
@@ -591,7 +590,10 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Location & NewFileName, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False)
                                                             End If
                                                         Catch ex As Exception
-
+                                                            EndProgressBar()
+                                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                            Globals.ThisAddIn.Application.Workbooks(WorkBookname).Activate()
+                                                            Continue For
                                                         End Try
                                                         Try
                                                             ' After the copy, the result sheets listed in

@@ -109,10 +109,11 @@ Partial Public Class Frm_CompareColumns
             Dim t As String = eLambda_WorkbookNames(aa).ToString
 
             Try
-                ' The window is found by its caption. If no window has that caption, the error is
-                ' ignored and the steps below act on the workbook that is already active.
+                ' The window is found by its caption. If no window has that caption, this workbook is
+                ' skipped.
                 Globals.ThisAddIn.Application.Windows(t).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             ' s receives the full path of the workbook now active.
@@ -371,12 +372,16 @@ Partial Public Class Frm_CompareColumns
                                                     ' xlOpenXMLWorkbook matches the ".xlsx" extension.
                                                     ' With alerts off, an existing file of the same name
                                                     ' is replaced without asking. Any failure in this
-                                                    ' block is swallowed and the delete step still runs.
+                                                    ' block is shown and skips the delete step.
                                                     Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(filename:=savVar & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook,
                                                                                                         CreateBackup:=False)
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -534,6 +539,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -681,6 +690,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -828,6 +841,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -975,6 +992,10 @@ Partial Public Class Frm_CompareColumns
                                                 End If
 
                                             Catch ex As Exception
+                                                EndProgressBar()
+                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                                Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                                                GoTo SkipTable
                                             End Try
 
                                             '============================================================================
@@ -1534,6 +1555,14 @@ Partial Public Class Frm_CompareColumns
                                                     CreateBackup:=False)
                         End If
                     Catch ex As Exception
+                        ' After a single-option pass the saved copy is active and lacks the source
+                        ' sheet, so this block fails with nothing to delete; that stays silent.
+                        If AryBenfordFldDel.Count > 0 Then
+                            EndProgressBar()
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Globals.ThisAddIn.Application.Workbooks(wb).Activate()
+                            GoTo SkipTable
+                        End If
                     End Try
 
                     Try

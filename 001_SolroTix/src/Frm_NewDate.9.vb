@@ -36,8 +36,9 @@ Partial Public Class Frm_NewDate
 
     Private Sub Btn_QuickTip_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
         ' The tips dialog is modal and blocks this form until it is closed.
-        Dim objTips As New Frm_TipOftheDay
-        objTips.ShowDialog()
+        Using objTips As New Frm_TipOftheDay
+            objTips.ShowDialog()
+        End Using
     End Sub
 
 #Region "Assign Parameters SQL"
@@ -226,11 +227,10 @@ Partial Public Class Frm_NewDate
                 Dim ValidationTable_SheetName As String = eLambda_WorkbookNames(IntWrkBk).ToString
 
                 Try
-                    ' If no window has this name, the error is swallowed and the workbook that was
-                    ' already active is processed.
+                    ' If no window has this name, this workbook is skipped.
                     Globals.ThisAddIn.Application.Windows(ValidationTable_SheetName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -294,7 +294,7 @@ Partial Public Class Frm_NewDate
                 Try
                     Globals.ThisAddIn.Application.Windows(ValidationTable_SheetName).Activate()
                 Catch ex As Exception
-
+                    Continue For
                 End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 

@@ -14,6 +14,7 @@ Partial Public Class Frm_PatternAnalysis
         ' calls; both settings are set back at the end of the method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
 
         Globals.ThisAddIn.Application.Rows("1:1").Select()
 
@@ -39,12 +40,11 @@ Partial Public Class Frm_PatternAnalysis
 
                 Globals.ThisAddIn.Application.Range("A1").Select()
                 If rb_ResultsSummary.Checked = True Then
-                    ' This throws when nothing is selected; the empty Catch then skips the
-                    ' remaining headers, and the formatting below applies to whatever is selected
-                    ' at that point.
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cb_SummaryCol.SelectedItem.ToString
+                    ' An empty header is written when nothing is selected, so the remaining
+                    ' headers and the formatting below still apply to the header range.
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(cb_SummaryCol.SelectedItem)
                 Else
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Cbo_AnalysisFld.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(Cbo_AnalysisFld.SelectedItem)
                 End If
 
                 Globals.ThisAddIn.Application.Range("B1").Select()
@@ -85,9 +85,9 @@ Partial Public Class Frm_PatternAnalysis
                 Globals.ThisAddIn.Application.Range("B1").Select()
 
                 If rb_ResultsSummary.Checked = True Then
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = cb_SummaryCol.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(cb_SummaryCol.SelectedItem)
                 Else
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Cbo_AnalysisFld.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = Convert.ToString(Cbo_AnalysisFld.SelectedItem)
                 End If
 
 
@@ -166,7 +166,7 @@ Partial Public Class Frm_PatternAnalysis
 
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
                 ' Relative R1C1 references make each filled row read its own data row.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lastrow & ""))
+                If lastrow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & lastrow & ""))
 
                 Globals.ThisAddIn.Application.Range("B2:G" & lastrow & "").Select()
                 ' A failed copy or paste is ignored, leaving the formulas in place.
@@ -214,7 +214,7 @@ Partial Public Class Frm_PatternAnalysis
 
 
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & lastrow & ""))
+                If lastrow > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & lastrow & ""))
 
                 Globals.ThisAddIn.Application.Range("C2:H" & lastrow & "").Select()
                 Try
@@ -334,8 +334,10 @@ Partial Public Class Frm_PatternAnalysis
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
 
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
 
     End Sub
 

@@ -125,7 +125,7 @@ Public Class Frm_RemoveLeadingSpaces
                 ' Splits at every dot and keeps only the first two parts, e.g. "Sales.xlsx" gives
                 ' "Sales_undo.xlsx". With no dot in the name, undo_Str(1) throws before
                 ' UndoFileLocation is set, so it stays Nothing.
-                undo_Str = Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString().Split(".")
+                undo_Str = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
                 undo_Str(0) = undo_Str(0) & "_undo"
                 ' Deletes any earlier undo copy of this workbook before the new one is saved.
                 File.Delete(UndoFile_Name & "\" & undo_Str(0) & "." & undo_Str(1))
@@ -392,8 +392,9 @@ Public Class Frm_RemoveLeadingSpaces
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim qTip As New Frm_TipOftheDay
-        qTip.ShowDialog()
+        Using qTip As New Frm_TipOftheDay
+            qTip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_ExistingColumn_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_ExistingColumn.CheckedChanged

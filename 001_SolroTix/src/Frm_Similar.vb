@@ -689,8 +689,9 @@ Public Class Frm_Similar
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim objBITip_Frm As Frm_TipOftheDay = New Frm_TipOftheDay()
-        objBITip_Frm.ShowDialog()
+        Using objBITip_Frm As Frm_TipOftheDay = New Frm_TipOftheDay()
+            objBITip_Frm.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -719,10 +720,10 @@ Public Class Frm_Similar
         For Ind As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim wbnames = eLambda_WorkbookNames(Ind).ToString
             Try
-                ' If the window cannot be activated, the loop carries on with whichever workbook
-                ' is active.
+                ' If the window cannot be activated, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(wbnames).Activate()
             Catch ex As Exception
+                Continue For
             End Try
 
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

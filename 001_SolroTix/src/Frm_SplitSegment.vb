@@ -372,8 +372,9 @@ Public Class Frm_SplitSegment
     End Sub
 
     Private Sub Btn_QuickTip_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_QuickTip.Click
-        Dim Showtip As New Frm_TipOftheDay()
-        Showtip.ShowDialog()
+        Using Showtip As New Frm_TipOftheDay()
+            Showtip.ShowDialog()
+        End Using
     End Sub
 
     Private Sub eLambda_SplitSheetBySegment_Function()
@@ -398,11 +399,11 @@ Public Class Frm_SplitSegment
             Dim asWorkbook As String
             asWorkbook = eLambda_WorkbookNames(EachWorkbook).ToString
             Try
-                ' Workbooks are activated by their window caption. If that fails, the error is
-                ' ignored and whichever workbook is active gets processed.
+                ' Workbooks are activated by their window caption. If that fails, the workbook is
+                ' skipped.
                 Globals.ThisAddIn.Application.Windows(asWorkbook & "").Activate()
             Catch ex As Exception
-
+                Continue For
             End Try
 
 

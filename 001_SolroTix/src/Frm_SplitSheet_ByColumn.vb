@@ -467,7 +467,9 @@ SaveWorkbook:
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            GoTo SkipDelete
         End Try
 
         Try
@@ -490,6 +492,7 @@ SaveWorkbook:
         Catch ex As Exception
 
         End Try
+SkipDelete:
         EndProgressBar()
         Me.Close()
         EndProgressBar()
@@ -1070,8 +1073,9 @@ SaveWorkbook:
         End With
     End Sub
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim f8 As New Frm_TipOftheDay()
-        f8.ShowDialog()
+        Using f8 As New Frm_TipOftheDay()
+            f8.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
@@ -1164,10 +1168,10 @@ SaveWorkbook:
         For NoSh As Integer = 0 To eLambda_WorkbookNames.Count - 1
             Dim WBname As String = eLambda_WorkbookNames(NoSh).ToString
             Try
-                ' If the window cannot be activated, the error is ignored and the workbook that
-                ' was already active is used.
+                ' If the window cannot be activated, this workbook is skipped.
                 Globals.ThisAddIn.Application.Windows(WBname).Activate()
             Catch ex As Exception
+                Continue For
             End Try
             ' s is the path the OLE DB connection in CboSplitBy_SelectedIndexChanged opens.
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -1342,7 +1346,10 @@ SaveWorkbook:
                         Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & NewFileName, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
                     End If
                 Catch ex As Exception
-
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.Workbooks(xWb).Activate()
+                    GoTo SkipEnd
                 End Try
                 Try
                     If Rb_NewWorkbook.Checked = True Then

@@ -411,6 +411,9 @@ Public Class FrmRandomSampling
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo L0
 
                                 End Try
 
@@ -490,6 +493,9 @@ Public Class FrmRandomSampling
 
                                     End If
                                 Catch ex As Exception
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    GoTo L0
 
                                 End Try
 
@@ -632,8 +638,9 @@ L0:
 
 
     Private Sub Btn_QuickTip_Click(sender As Object, e As EventArgs) Handles Btn_QuickTip.Click
-        Dim Tipoftheday As New Frm_TipOftheDay()
-        Tipoftheday.ShowDialog()
+        Using Tipoftheday As New Frm_TipOftheDay()
+            Tipoftheday.ShowDialog()
+        End Using
     End Sub
 
     Private Sub Rb_Random_CheckedChanged(sender As Object, e As EventArgs) Handles Rb_Random.CheckedChanged

@@ -87,6 +87,7 @@ Partial Public Class Frm_ParatoAnalysis
     Private Sub CmdFX_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdFX.Click
         Dim frmn As New FrmAnaliticalFilter
         frmn.ShowDialog()
+        frmn.Dispose()
         txtCondition.Text = gSoAPAnalyticalFilter
     End Sub
     Private Sub Chk_LstSelFldSelAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Chk_LstSelFldSelAll.CheckedChanged
@@ -212,7 +213,7 @@ Partial Public Class Frm_ParatoAnalysis
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 If Svr_sCAAT_Active = False Then
                     If gRePeriodType = "Summary" Then
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
@@ -224,7 +225,7 @@ Partial Public Class Frm_ParatoAnalysis
                             End If
                         End If
                     ElseIf gRePeriodType = "Details" Then
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & NumericLiteral(DataGridView1.Rows(row).Cells(1).Value) & "  " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
@@ -236,7 +237,7 @@ Partial Public Class Frm_ParatoAnalysis
                             End If
                         End If
                     Else
-                        If CelValue.ToString = Nothing Then
+                        If Convert.ToString(CelValue) = Nothing Then
                             Sql = "Select " & s & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null   " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             If gCFNum.Contains(gReFirstFld) Then
