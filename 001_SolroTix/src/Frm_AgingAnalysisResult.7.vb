@@ -88,7 +88,7 @@ Partial Public Class Frm_AgingAnalysisResult
           xMin = 0
         End Try
 
-        For n = 0 To CInt(SelectedGridRowCount() - 1)
+        For n = 0 To CInt(SelectedGridRowCount(Me.TabControl1) - 1)
           Dim xValue As Object = Nothing
           Dim xCount As Object = Nothing
           Try
@@ -1023,19 +1023,5 @@ Partial Public Class Frm_AgingAnalysisResult
     End If
 
   End Sub
-
-  ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
-  Private Function SelectedGridRowCount() As Integer
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return Me.DataGridView2.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return Me.DataGridView3.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return Me.DataGridView4.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return Me.DataGridView5.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return Me.DataGridView6.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return Me.DataGridView7.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return Me.DataGridView8.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return Me.DataGridView9.RowCount
-    If Me.TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return Me.DataGridView10.RowCount
-    Return Me.DataGridView1.RowCount
-  End Function
 
 End Class

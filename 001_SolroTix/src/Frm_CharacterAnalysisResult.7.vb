@@ -103,7 +103,7 @@ Partial Public Class Frm_CharacterAnalysisResult
                 Dim int_count As Double = 0
                 Dim int_count_null As Double = 0
 
-                For i As Integer = 0 To SelectedGridRowCount() - 1
+                For i As Integer = 0 To SelectedGridRowCount(Me.TabControl1) - 1
                     Dim val01 As Object = Nothing
                     Dim val02 As Object = Nothing
 
@@ -1587,19 +1587,5 @@ Partial Public Class Frm_CharacterAnalysisResult
         End If
 
     End Sub
-
-    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
-    Private Function SelectedGridRowCount() As Integer
-        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount
-        Return DataGridView1.RowCount
-    End Function
 
 End Class

@@ -116,7 +116,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
                         MinValue1 = 0
                     End Try
 
-                    For i As Integer = 0 To SelectedRuleRowCount() - 1
+                    For i As Integer = 0 To SelectedGridRowCount(Me.TabControl1) - 1
 
                         ' Both are declared inside the loop, so each row starts from Nothing and a
                         ' failure on one row carries no value into the next.
@@ -969,17 +969,6 @@ Partial Public Class Frm_Monthly_Analysis_Result
         End Select
 
     End Sub
-
-    Private Function SelectedRuleRowCount() As Integer
-        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
-        Return DataGridView1.RowCount
-    End Function
 
 
 End Class

@@ -116,7 +116,7 @@ Partial Public Class Frm_Pattern_Result
 
 
           ' The bound is the row count of the grid the selected tab reads.
-          For i As Integer = 0 To SelectedGridRowCount() - 1
+          For i As Integer = 0 To SelectedGridRowCount(Me.TabControl1) - 1
             Dim CellValue As Object
             Dim cspercent As Object
             Try
@@ -1204,20 +1204,6 @@ Partial Public Class Frm_Pattern_Result
     End Select
 
   End Sub
-
-  ' Row count of the grid the selected tab reads; any other tab reads DataGridView10, as the loops do.
-  Private Function SelectedGridRowCount() As Integer
-    If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then Return DataGridView1.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
-    If TabControl1.SelectedTab.Name = "TabPage_Rule9" Then Return DataGridView9.RowCount
-    Return DataGridView10.RowCount
-  End Function
 
 
 End Class

@@ -131,7 +131,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     StringMin = 0
                 End Try
 
-                For I = 0 To SelectedGridRowCount() - 1
+                For I = 0 To SelectedGridRowCount(Me.TabControl1) - 1
                     ' A Dim inside a Visual Basic loop keeps its value from the previous iteration
                     ' unless it has an initializer. The = Nothing resets both variables on every
                     ' row, so a row never inherits the previous row's value.
@@ -1278,20 +1278,5 @@ Partial Public Class Frm_PercAnalysisResultData
         End If
 
     End Sub
-
-    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
-    Private Function SelectedGridRowCount() As Integer
-        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule5" Then Return DataGridView5.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule6" Then Return DataGridView6.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule7" Then Return DataGridView7.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule8" Then Return DataGridView8.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView9.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule10" Then Return DataGridView10.RowCount
-        If TabControl1.SelectedTab.Name = "All" Then Return DataGridView11.RowCount
-        Return DataGridView1.RowCount
-    End Function
 
 End Class

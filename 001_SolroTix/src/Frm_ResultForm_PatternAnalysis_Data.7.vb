@@ -83,7 +83,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End Try
 
 
-                For i = 0 To SelectedGridRowCount() - 1 Step 1
+                For i = 0 To SelectedGridRowCount(Me.TabControl1) - 1 Step 1
 
                     Dim _FieldVal As Object = Nothing
                     Dim _InLine As Object = Nothing
@@ -749,14 +749,5 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             End If
 
     End Sub
-
-    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
-    Private Function SelectedGridRowCount() As Integer
-        If TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return DataGridView2.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return DataGridView3.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return DataGridView4.RowCount
-        If TabControl1.SelectedTab.Name = "TabPage1_Rule5" Then Return DataGridView5.RowCount
-        Return DataGridView1.RowCount
-    End Function
 
 End Class

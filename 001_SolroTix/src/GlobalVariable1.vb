@@ -98,4 +98,13 @@ Partial Public Class GlobalVariable1
         Return False
     End Function
 
+    ' Row count of the grid on a result form's selected tab: each rule tab holds its own grid, so a header
+    ' click's statistics scan that grid's rows, whichever tab it is.
+    Friend Shared Function SelectedGridRowCount(ByVal tabs As TabControl) As Integer
+        For Each grid As DataGridView In tabs.SelectedTab.Controls.OfType(Of DataGridView)()
+            Return grid.RowCount
+        Next
+        Return 0
+    End Function
+
 End Class

@@ -79,7 +79,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
                     End Try
 
 
-                    For i = 0 To SelectedGridRowCount() - 1 Step 1
+                    For i = 0 To SelectedGridRowCount(Me.TabControl1) - 1 Step 1
                         Dim pbxP As Object = Nothing
                         Dim Cntr As Object = Nothing
                         Try
@@ -744,12 +744,5 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         End Select
 
     End Sub
-    ' Row count of the grid on the selected result tab; any other tab uses DataGridView1.
-    Private Function SelectedGridRowCount() As Integer
-        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule2" Then Return Me.DataGridView2.RowCount
-        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule3" Then Return Me.DataGridView3.RowCount
-        If Me.TabControl1.SelectedTab.Name = "TabPage_Rule4" Then Return Me.DataGridView4.RowCount
-        Return Me.DataGridView1.RowCount
-    End Function
 
 End Class
