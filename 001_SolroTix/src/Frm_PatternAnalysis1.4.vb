@@ -54,13 +54,23 @@ Partial Public Class Frm_PatternAnalysis1
             UnSelectAll(Lst_SelInputFld)
         End If
     End Sub
+    Private m_PrevAnalysisField As String
+    Private m_PrevSummaryField As String
+
     Private Sub cboAnalysisField_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboAnalysisField.SelectedIndexChanged
         Dim strVal As String
         strVal = Nothing
         strVal = cboAnalysisField.SelectedItem.ToString()
 
         ' This keeps the analysed field out of the display list. A field removed by an earlier
-        ' choice is not put back.
+        ' choice is put back unless it is the current summary field. "None" is no field and is
+        ' never put in.
+        If gCFOrderFields.Contains(m_PrevAnalysisField) AndAlso m_PrevAnalysisField <> strVal AndAlso Not Chk_AddFieldsToDisplay.Items.Contains(m_PrevAnalysisField) Then
+            If Cbo_SummaryField.SelectedItem Is Nothing OrElse Cbo_SummaryField.SelectedItem.ToString() <> m_PrevAnalysisField Then
+                Chk_AddFieldsToDisplay.Items.Add(m_PrevAnalysisField)
+            End If
+        End If
+        m_PrevAnalysisField = strVal
         Chk_AddFieldsToDisplay.Items.Remove(strVal)
 
         Dim OutputStr As String
@@ -105,6 +115,12 @@ Partial Public Class Frm_PatternAnalysis1
         strVal = Nothing
         strVal = Cbo_SummaryField.SelectedItem.ToString()
 
+        If gCFOrderFields.Contains(m_PrevSummaryField) AndAlso m_PrevSummaryField <> strVal AndAlso Not Chk_AddFieldsToDisplay.Items.Contains(m_PrevSummaryField) Then
+            If cboAnalysisField.SelectedItem Is Nothing OrElse cboAnalysisField.SelectedItem.ToString() <> m_PrevSummaryField Then
+                Chk_AddFieldsToDisplay.Items.Add(m_PrevSummaryField)
+            End If
+        End If
+        m_PrevSummaryField = strVal
         Chk_AddFieldsToDisplay.Items.Remove(strVal)
 
         Dim OutputStr As String
