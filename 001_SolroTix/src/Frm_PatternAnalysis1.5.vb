@@ -308,8 +308,10 @@ Partial Public Class Frm_PatternAnalysis1
                 ' formatting step.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.UsedRange) = 0 And Globals.ThisAddIn.Application.ActiveSheet.Shapes.Count = 0 Then
                     Globals.ThisAddIn.Application.Worksheets(trlnSheet).Cells(1, 1).Value = "No Records available"
+                    GlobalVariable1.EndPrb()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Me.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
