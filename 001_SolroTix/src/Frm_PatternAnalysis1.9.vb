@@ -20,10 +20,6 @@ Partial Public Class Frm_PatternAnalysis1
     ''' </summary>
     Private Sub eLambda_Classifier_Quadrant_Function()
         Dim IntIndex As Integer
-        ' Screen updating and alerts stay off during the export and are switched back on at the
-        ' end of the method.
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-        Globals.ThisAddIn.Application.DisplayAlerts = False
 
         If Rb_ExcelSheet.Checked Then
             ' A new output workbook needs both a save location and a name. These are checked
@@ -96,14 +92,14 @@ Partial Public Class Frm_PatternAnalysis1
         End Try
         Try
             ' The fields are checked in this order: analysis, then primary, then secondary. An
-            ' empty string or "None" counts as no selection.
-            If Cbo_AnalysisFld.SelectedItem.ToString = "" Or Cbo_AnalysisFld.SelectedItem.ToString = "None" Then
+            ' empty string, "None" or no selected item counts as no selection.
+            If Convert.ToString(Cbo_AnalysisFld.SelectedItem) = "" Or Convert.ToString(Cbo_AnalysisFld.SelectedItem) = "None" Then
                 System.Windows.Forms.MessageBox.Show("Please select analysis field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            ElseIf cboAnalysisField.SelectedItem.ToString = "" Or cboAnalysisField.SelectedItem.ToString = "None" Then
+            ElseIf Convert.ToString(cboAnalysisField.SelectedItem) = "" Or Convert.ToString(cboAnalysisField.SelectedItem) = "None" Then
                 System.Windows.Forms.MessageBox.Show("Please select primary field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
-            ElseIf Cbo_SummaryField.SelectedItem.ToString = "" Or Cbo_SummaryField.SelectedItem.ToString = "None" Then
+            ElseIf Convert.ToString(Cbo_SummaryField.SelectedItem) = "" Or Convert.ToString(Cbo_SummaryField.SelectedItem) = "None" Then
                 System.Windows.Forms.MessageBox.Show("Please select seconadry field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
@@ -129,6 +125,11 @@ Partial Public Class Frm_PatternAnalysis1
         Catch ex As Exception
 
         End Try
+
+        ' Screen updating and alerts stay off during the export and are switched back on at the
+        ' end of the method.
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = False
 
         IntCount = 0
         sd8 = 0
@@ -264,6 +265,8 @@ Partial Public Class Frm_PatternAnalysis1
         ALgReCondtoDisp = gReCondtoDisp
         ALgReMaxVal = gReMaxVal
         ALgReMinVal = gReMinVal
+        ' The range holds the secondary maximum first and the minimum second, as in the OK
+        ' handler's own path: the result form reads them back in that order (Load_Result).
         ALgReRngFrom = gReMaxVal1
         ALgReRngTo = gReMinVal1
         Try
@@ -499,8 +502,13 @@ Partial Public Class Frm_PatternAnalysis1
                                     ' WB_Location must already end in a path separator. For
                                     ' example, "C:\Reports\" plus "Quadrant.xlsx" gives
                                     ' "C:\Reports\Quadrant.xlsx".
-                                    ChDir(Directory)
-                                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Filename:=Directory + NewFile, FileFormat:=XlFileFormat.xlOpenXMLWorkbook)
+                                    Try
+                                        ChDir(Directory)
+                                        Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Filename:=Directory + NewFile, FileFormat:=XlFileFormat.xlOpenXMLWorkbook)
+                                    Catch saveEx As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show("The workbook could not be saved. " & saveEx.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    End Try
                                     ' The source workbook is activated again by its stored name,
                                     ' because the copy made the new workbook active.
                                     ' Sheets(SheetName) resolves against the active workbook.
@@ -520,6 +528,7 @@ Partial Public Class Frm_PatternAnalysis1
                             Catch ex As Exception
                             End Try
                         End If
+                        Pressres.Dispose()
                     End If
                 End If
 
