@@ -18,6 +18,7 @@ Partial Public Class Frm_Pattern_Result
 
 
     Private Sub DataGridView4_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
 
         Try
         Catch ex As Exception
@@ -53,6 +54,7 @@ Partial Public Class Frm_Pattern_Result
             End Try
 
             Try
+                QryStr = ""
                 If Svr_sCAAT_Active = False Then
 
                     If gCFClusterOptions = "Summary_FreeInterval" Then
@@ -125,24 +127,24 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 4.1" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 4.2" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.3" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.4" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.5" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.6" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.7" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.8" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 4.9" Then
-                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]=" & "'" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
                         End If
@@ -171,32 +173,33 @@ Partial Public Class Frm_Pattern_Result
                         End If
                     Else
                         If CelValue = "C 4.1" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         ElseIf CelValue = "C 4.2" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.3" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.4" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.5" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.6" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.7" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.8" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 4.9" Then
-                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Val & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Val & ", " & "'C 4.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re7 & " And " & gReFirstFld & " <= " & P_Re8 & " and [" & gReMinVal1 & "] = '" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                         End If
                     End If
                 End If
             Catch ex As Exception
             End Try
-            DrillDownResult(QryStr)
+            If QryStr <> "" Then DrillDownResult(QryStr)
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
 
