@@ -8,6 +8,7 @@ Partial Public Class Frm_Pattern_Result
     Inherits Form
 
     Private Sub DataGridView5_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Try
         Catch ex As Exception
         End Try
@@ -41,6 +42,7 @@ Partial Public Class Frm_Pattern_Result
             Catch ex As Exception
             End Try
 
+            QryStr = Nothing
             Try
                 If Not Svr_sCAAT_Active Then
                     If gCFClusterOptions = "Summary_FreeInterval" Then
@@ -119,32 +121,32 @@ Partial Public Class Frm_Pattern_Result
                         Else
 
                             If CelValue = "C 5.1" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.2" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
 
                             ElseIf CelValue = "C 5.3" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.4" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.5" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.6" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.7" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.8" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 5.9" Then
-                                QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & S_ary & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & S_ary & ", 'C 5.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & S_Val1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
                         End If
@@ -212,10 +214,13 @@ Partial Public Class Frm_Pattern_Result
                 End If
 
             Catch ex As Exception
+                MsgBox(ex.Message)
+                Exit Sub
             End Try
 
-            DrillDownResult(QryStr)
+            If Not String.IsNullOrEmpty(QryStr) Then DrillDownResult(QryStr)
         Catch ee As Exception
+            MsgBox(ee.Message)
         End Try
     End Sub
 
