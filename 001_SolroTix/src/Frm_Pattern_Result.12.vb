@@ -10,6 +10,7 @@ Partial Public Class Frm_Pattern_Result
     Inherits Form
 
     Private Sub DataGridView6_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
         Catch ex As Exception
@@ -42,6 +43,7 @@ Partial Public Class Frm_Pattern_Result
 
             End Try
 
+            QryStr = ""
             Try
                 If Svr_sCAAT_Active = False Then
 
@@ -140,37 +142,37 @@ Partial Public Class Frm_Pattern_Result
                         Else
                             If CelValue = "C 6.1" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.2" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.3" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.4" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.5" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.6" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.7" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.8" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.9" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             End If
                         End If
                     Else
@@ -214,43 +216,47 @@ Partial Public Class Frm_Pattern_Result
                         Else
                             If CelValue = "C 6.1" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.2" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.3" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 6.4" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.5" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.6" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.7" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.8" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 6.9" Then
 
-                                QryStr = "Select " & SelectedFld & ", 'C 6.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Group By [" & gReMinVal1 & "]," & SelectedFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & SelectedFld & ", 'C 6.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re11 & " And " & gReFirstFld & " <= " & P_Re12 & " and [" & gReMinVal1 & "] = '" & SafeCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & "  Order By " & gReFirstFld & ""
                             End If
                         End If
                     End If
                 End If
             Catch ex As Exception
-
+                QryStr = ""
+                MsgBox(ex.Message)
             End Try
-            DrillDownResult(QryStr)
+            If QryStr <> "" Then
+                DrillDownResult(QryStr)
+            End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
 
     End Sub
