@@ -17,6 +17,7 @@ Partial Public Class Frm_Pattern_Result
 
 
     Private Sub DataGridView7_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
         Catch ex As Exception
@@ -50,6 +51,7 @@ Partial Public Class Frm_Pattern_Result
             Catch ex As Exception
 
             End Try
+            QryStr = ""
             Try
                 If Svr_sCAAT_Active = False Then
                     If gCFClusterOptions = "Summary_FreeInterval" Then
@@ -162,31 +164,31 @@ Partial Public Class Frm_Pattern_Result
 
                             If CelValue = "C 7.1" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.1' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.2" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.2' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.3" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.3' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.4" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.4' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.5" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.5' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.6" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.6' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.7" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.7' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.8" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.8' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.9" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.9' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
 
                             End If
@@ -231,31 +233,31 @@ Partial Public Class Frm_Pattern_Result
 
                             If CelValue = "C 7.1" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.1' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.2" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.2' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.3" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.3' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.4" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.4' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.5" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.5' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.6" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.6' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.7" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.7' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.8" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.8' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 7.9" Then
                                 QryStr = "Select " & strSelectedFields & "," & " 'C 7.9' As C_Identifier From [" & GlobalVariable1.tabname & "] where " & gReFirstFld & " >= " & P_Re13 & " And " & gReFirstFld & " <= " & P_Re14 & " and [" & gReMinVal1 & "] = '" & Replace(CelValue1 & "", "'", "''") & "' " _
-                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & strSelectedFields & " Order By " & gReFirstFld & ""
+                                         & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
 
                             End If
 
@@ -265,13 +267,16 @@ Partial Public Class Frm_Pattern_Result
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message)
+                QryStr = ""
             End Try
 
-            DrillDownResult(QryStr)
+            If QryStr <> "" Then
+                DrillDownResult(QryStr)
+            End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
 
