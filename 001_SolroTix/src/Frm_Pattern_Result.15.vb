@@ -14,6 +14,7 @@ Partial Public Class Frm_Pattern_Result
     Inherits System.Windows.Forms.Form
 
     Private Sub DataGridView9_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Try
         Catch ex As Exception
 
@@ -44,6 +45,7 @@ Partial Public Class Frm_Pattern_Result
             Catch ex As Exception
 
             End Try
+            QryStr = ""
             Try
                 If Svr_sCAAT_Active = False Then
                     If gCFClusterOptions = "Summary_FreeInterval" Then
@@ -96,23 +98,23 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 9.1" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.1' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.1' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.2" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.2' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.2' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.3" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.3' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.3' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.4" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.4' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.4' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.5" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.5' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.5' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.6" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.6' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.6' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.7" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.7' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.7' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.8" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.8' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.8' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.9" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.9' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.9' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & "" & " and " & " [" & gReMinVal1 & "]='" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             End If
                         End If
                     Else
@@ -138,23 +140,23 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 9.1" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.1' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.1' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.2" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.2' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.2' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.3" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.3' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.3' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.4" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.4' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.4' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.5" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.5' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.5' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.6" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.6' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.6' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.7" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.7' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.7' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.8" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.8' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.8' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 9.9" Then
-                                QryStr = "Select " & StrFld & ", 'C 9.9' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Group By " & "[" & gReMinVal1 & "]," & StrFld & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & StrFld & ", 'C 9.9' As C_Identifier" & " From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re17 & " And " & gReFirstFld & " <= " & P_Re18 & "" & " and [" & gReMinVal1 & "]= '" & CelValue1Sql & "" & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " Order By " & gReFirstFld & ""
                             End If
                         End If
                     End If
@@ -163,8 +165,9 @@ Partial Public Class Frm_Pattern_Result
             Catch ex As Exception
             End Try
 
-            DrillDownResult(QryStr)
+            If QryStr <> "" Then DrillDownResult(QryStr)
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 End Class
