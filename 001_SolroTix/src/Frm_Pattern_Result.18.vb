@@ -15,7 +15,7 @@ Partial Public Class Frm_Pattern_Result
     ''' tab has its own Try blocks that swallow errors, so a failing tab leaves a partly built sheet
     ''' and the next tab still runs. Lines outside those inner blocks, such as Worksheets.Add or
     ''' TabPages(n), fall to the outer Catch instead. That skips every remaining tab and leaves the
-    ''' form open.
+    ''' form open; the error is shown, except a TabPages(n) past the last page left by Load.
     ''' </summary>
     Public Sub Btn_Export1()
         Try
@@ -778,7 +778,10 @@ Partial Public Class Frm_Pattern_Result
             ' failed inside its own blocks still lets the form close, so a closed form does not
             ' mean every sheet was filled.
             Me.Close()
+        Catch ex As ArgumentOutOfRangeException
+            ' TabPages(n) past the last page: Load removed the pages of empty grids, so the export ends here.
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
