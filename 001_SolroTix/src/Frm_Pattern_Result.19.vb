@@ -31,8 +31,8 @@ Partial Public Class Frm_Pattern_Result
 
         Dim max, max1, max2, max3, max4, max5, max6, max7, max8, max9, max10 As Double
         Dim min, min1, min2, min3, min4, min5, min6, min7, min8, min9, min10 As Double
-        ' An exception not caught by an inner block ends the whole fill without a message, and the
-        ' summary keeps whatever rows were already written.
+        ' An exception not caught by an inner block ends the whole fill and shows its message, and
+        ' the summary keeps whatever rows were already written.
         Try
             Try
                 max = DataGridView1.Rows.Item(0).Cells(c4).Value
@@ -492,6 +492,7 @@ Partial Public Class Frm_Pattern_Result
             DataGridView11.Columns(3).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             DataGridView11.Columns(4).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -507,8 +508,8 @@ Partial Public Class Frm_Pattern_Result
             Chart1.Legends.Clear()
             Chart1.Series.Clear()
             ' The chart takes its data from the default view of the first table in Ds. If Ds holds
-            ' no table, this throws before the chart is placed on the form, and the catch leaves
-            ' no chart shown.
+            ' no table, this throws before the chart is placed on the form, and the catch shows
+            ' the error with no chart shown.
             Chart1.DataSource = Ds.Tables(0).DefaultView
 
             ' Setting Parent puts the chart on Panel2 before the area, series and title are added.
@@ -564,6 +565,7 @@ Partial Public Class Frm_Pattern_Result
             title1.ShadowOffset = 3
             Chart1.Titles.Add(title1)
         Catch ex1 As Exception
+            MessageBox.Show(ex1.Message)
         End Try
     End Sub
 #End Region
