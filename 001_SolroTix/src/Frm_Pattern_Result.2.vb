@@ -264,22 +264,26 @@ Partial Public Class Frm_Pattern_Result
                     End If
                 End If
                 oConnection60.Open()
-                Dim oCmd5 As New OleDbCommand()
-                oCmd5.Connection = oConnection60
-                oCmd5.CommandText = Sql3
-                Dim dataReader5 As OleDbDataReader
-                dataReader5 = oCmd5.ExecuteReader()
-                ' The adapter runs Sql3 again and fills Ds. The union comes back as a single
-                ' result set, so Tables(0) holds one row per identifier.
-                oDa15 = New OleDbDataAdapter(Sql3, oConnection60)
-                oDa15.Fill(Ds)
-                ' Only the summary grid is bound in this mode. The other nine grids keep whatever
-                ' they already hold.
-                DataGridView1.DataSource = Ds.Tables(0)
-                oCmd5.Cancel()
-                ' Closed explicitly, because Fill leaves open a connection that it found already
-                ' open.
-                oConnection60.Close()
+                Try
+                    Dim oCmd5 As New OleDbCommand()
+                    oCmd5.Connection = oConnection60
+                    oCmd5.CommandText = Sql3
+                    Dim dataReader5 As OleDbDataReader
+                    dataReader5 = oCmd5.ExecuteReader()
+                    dataReader5.Close()
+                    ' The adapter runs Sql3 again and fills Ds. The union comes back as a
+                    ' single result set, so Tables(0) holds one row per identifier.
+                    oDa15 = New OleDbDataAdapter(Sql3, oConnection60)
+                    oDa15.Fill(Ds)
+                    ' Only the summary grid is bound in this mode. The other nine grids keep
+                    ' whatever they already hold.
+                    DataGridView1.DataSource = Ds.Tables(0)
+                    oCmd5.Cancel()
+                Finally
+                    ' Closed explicitly, because Fill leaves open a connection that it found
+                    ' already open.
+                    oConnection60.Close()
+                End Try
             End If
 
             Try
@@ -466,16 +470,20 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         End If
                         oConnection60.Open()
-                        Dim oCmd5 As New OleDbCommand()
-                        oCmd5.Connection = oConnection60
-                        oCmd5.CommandText = Sql5
-                        Dim dataReader5 As OleDbDataReader
-                        dataReader5 = oCmd5.ExecuteReader()
-                        oDa15 = New OleDbDataAdapter(Sql5, oConnection60)
-                        oDa15.Fill(Ds)
+                        Try
+                            Dim oCmd5 As New OleDbCommand()
+                            oCmd5.Connection = oConnection60
+                            oCmd5.CommandText = Sql5
+                            Dim dataReader5 As OleDbDataReader
+                            dataReader5 = oCmd5.ExecuteReader()
+                            dataReader5.Close()
+                            oDa15 = New OleDbDataAdapter(Sql5, oConnection60)
+                            oDa15.Fill(Ds)
 
-                        oCmd5.Cancel()
-                        oConnection60.Close()
+                            oCmd5.Cancel()
+                        Finally
+                            oConnection60.Close()
+                        End Try
                     End If
 
                     ' The column names must match the Count_PS and Sum_Pri_Fld aliases in the
@@ -541,6 +549,10 @@ Partial Public Class Frm_Pattern_Result
                 Call AllSummary()
             End If
 
+            Dim StatsPage As TabPage = Nothing
+            If TabControl1.TabPages.Count > 10 Then
+                StatsPage = TabControl1.TabPages(10)
+            End If
             Try
                 ' This is the same descending removal as above, for the same reason: indexes of
                 ' pages still to be checked must not shift.
@@ -846,10 +858,12 @@ Partial Public Class Frm_Pattern_Result
                 DataGridView10.Cursor = Cursors.Hand
             End If
             Me.BringToFront()
-            ' Both flags are strings compared with "False", case-insensitively. This runs after
-            ' the empty pages are removed, so index 10 is a position counted after those removals.
+            ' Both flags are strings compared with "False", case-insensitively. The page removed
+            ' here is the one that stood at index 10 before the empty pages were removed.
             If PatternStatistics = "False" And D_PatternStatistics = "False" Then
-                TabControl1.TabPages.RemoveAt(10)
+                If StatsPage IsNot Nothing Then
+                    TabControl1.TabPages.Remove(StatsPage)
+                End If
             End If
         End If
 
