@@ -95,7 +95,7 @@ Partial Public Class Frm_Pattern_Result
 
 ' Settings carry over between calls, because nothing resets them. Bar and Cylinder never set
 ' Enable3D, so 3D stays as the previous choice left it. Custom properties already on Series1 also
-' remain unless a later assignment replaces them.
+' remain: each branch sets its own properties one by one and replaces none of the others.
 LBL_Bar:
 
             ' Both series change type, but only Series1 gets the data members and styling.
@@ -296,7 +296,7 @@ LBL_Area:
 
             Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
 
-            Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+            Chart1.Series("Series1")("ShowMarkerLines") = "true"
 
             title1.Text = "3D Area chart."
 
@@ -315,7 +315,7 @@ LBL_SplineArea:
 
             Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
             Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-            Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+            Chart1.Series("Series1")("ShowMarkerLines") = "true"
 
 
             title1.Text = "3D SplineArea chart."
@@ -356,7 +356,7 @@ LBL_Pie:
             Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
             Chart1.Series("Series1")("PieLabelStyle") = lstLabelStyle.SelectedItem.ToString
             Chart1.Series("Series1").IsValueShownAsLabel = True
-            Chart1.Legends.Add(New Legend("Legend2"))
+            If Chart1.Legends.FindByName("Legend2") Is Nothing Then Chart1.Legends.Add(New Legend("Legend2"))
             Chart1.Legends("Legend2").DockedToChartArea = "Default"
             Chart1.Series("Series1").Legend = "Legend2"
 
@@ -469,7 +469,7 @@ LBL_Range:
 
             Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
 
-            Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+            Chart1.Series("Series1")("ShowMarkerLines") = "true"
 
             Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
 
@@ -498,7 +498,7 @@ LBL_SplineRange:
 
             Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
 
-            Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+            Chart1.Series("Series1")("ShowMarkerLines") = "true"
 
             Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
 
