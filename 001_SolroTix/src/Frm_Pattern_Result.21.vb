@@ -492,8 +492,11 @@ Partial Public Class Frm_Pattern_Result
 
         End Select
 
-        ' Reattached for every type once the defaults above are set, including types whose case
-        ' did not detach them.
+        ' Reattached for every type once the defaults above are set. Each is detached first, so a
+        ' type whose case did not detach them keeps one subscription instead of adding another.
+        RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+        RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
+        RemoveHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
         AddHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
         AddHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
         AddHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
