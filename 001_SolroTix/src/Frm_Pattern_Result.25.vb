@@ -36,6 +36,9 @@ Partial Public Class Frm_Pattern_Result
 
             End Try
         End If
+        ' The page at index 10 now is the one removed at the end when both statistics flags are off.
+        Dim StatsPage As TabPage = Nothing
+        If TabControl1.TabPages.Count > 10 Then StatsPage = TabControl1.TabPages(10)
 
         If gCFClusterOptions = "Summary_FreeInterval" Then            '4245 - Pattern Analysis-Free Grouping Range
             Dim p As String = Nothing
@@ -185,7 +188,7 @@ Partial Public Class Frm_Pattern_Result
             Next
             Ary_Min1 = minValue1
             If Svr_sCAAT_Active = False Then
-                Ds_5 = "select 'Upperbound' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "              ' modified for CASEEWB-8025
+                Ds_5 = "select 'Upperbound' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] Where (" & gReFirstFld & " > " & maxValue & ") and (" & gReSecFld & " > " & maxValue1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "              ' modified for CASEEWB-8025
 
 
                 Ds_6 = "Select 'Lowerbound' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "
@@ -202,7 +205,7 @@ Partial Public Class Frm_Pattern_Result
                 End If
                 Ds_7 = Ds_7 + Ds_9
             Next
-            Ds_7 = Ds_7.TrimEnd(" ")
+            Ds_7 = (Ds_5 & Ds_6 & Ds_8 & Ds_7).TrimEnd(" ")
             Ds_7 = Ds_7.TrimEnd("l")
             Ds_7 = Ds_7.TrimEnd("l")
             Ds_7 = Ds_7.TrimEnd("A")
@@ -214,7 +217,7 @@ Partial Public Class Frm_Pattern_Result
             Ds_7 = Ds_7.TrimEnd("U")
             Ds_7 = Ds_7.TrimEnd(" ")
 
-            M = Ds_5 & Ds_6 & Ds_8 & Ds_7
+            M = Ds_7
 
             Ds = New DataSet
             If Svr_sCAAT_Active = False Then
@@ -234,6 +237,7 @@ Partial Public Class Frm_Pattern_Result
                 End If
 
                 con.Open()
+                Try
                 cmd = New OleDbCommand
                 cmd.Connection = con
                 cmd.CommandText = M
@@ -242,7 +246,9 @@ Partial Public Class Frm_Pattern_Result
                 adp.Fill(Ds)
                 DataGridView1.DataSource = Ds.Tables(0)
                 cmd.Cancel()
+                Finally
                 con.Close()
+                End Try
             End If
             Try
                 If DataGridView10.Rows.Count = 0 Then
@@ -399,6 +405,7 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         End If
                         con.Open()
+                        Try
                         cmd = New OleDbCommand
                         cmd.Connection = con
                         cmd.CommandText = M
@@ -406,7 +413,9 @@ Partial Public Class Frm_Pattern_Result
                         adp = New OleDbDataAdapter(M, con)
                         adp.Fill(Ds)
                         cmd.Cancel()
+                        Finally
                         con.Close()
+                        End Try
                     End If
 
                     Try
@@ -820,7 +829,7 @@ Partial Public Class Frm_Pattern_Result
             Me.BringToFront()
 
             If PatternStatistics = "False" And D_PatternStatistics = "False" Then
-                TabControl1.TabPages.RemoveAt(10)
+                If StatsPage IsNot Nothing Then TabControl1.TabPages.Remove(StatsPage)
 
             End If
 
