@@ -245,18 +245,23 @@ Partial Public Class Frm_Pattern_Result
 
             End If
 
-            cn.Open()
-            Dim oCommand As New OleDbCommand()
-            oCommand.Connection = cn
-            oCommand.CommandText = sSQL
-            Dim oDR As OleDbDataReader = oCommand.ExecuteReader
-            Dim sAdapter As OleDbDataAdapter
+            Dim oDR As OleDbDataReader = Nothing
+            Try
+                cn.Open()
+                Dim oCommand As New OleDbCommand()
+                oCommand.Connection = cn
+                oCommand.CommandText = sSQL
+                oDR = oCommand.ExecuteReader
+                Dim sAdapter As OleDbDataAdapter
 
-            sAdapter = New System.Data.OleDb.OleDbDataAdapter(sSQL, cn)
-            sAdapter.Fill(Ds)
+                sAdapter = New System.Data.OleDb.OleDbDataAdapter(sSQL, cn)
+                sAdapter.Fill(Ds)
 
-            oCommand.Cancel()
-            cn.Close()
+                oCommand.Cancel()
+            Finally
+                If oDR IsNot Nothing Then oDR.Close()
+                cn.Close()
+            End Try
         End If
 
 
