@@ -18,7 +18,7 @@ Partial Public Class Frm_Pattern_Result
     ''' <summary>
     ''' Builds a SELECT for the double-clicked pattern row using the user's chosen columns, the
     ''' row's band or cluster label, and the saved filter, then opens the matching records through
-    ''' DrillDownResult. Any exception ends the handler silently.
+    ''' DrillDownResult. Any exception ends the handler; one outside the query building shows its message.
     ''' </summary>
     Private Sub DataGridView2_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Try
@@ -28,7 +28,7 @@ Partial Public Class Frm_Pattern_Result
         Try
 
             ' With an empty gRESelFld_ToDis, strtempcnt stays Nothing, TrimEnd throws, and the
-            ' outer Catch ends the handler without a drill-down.
+            ' outer Catch shows the error and ends the handler without a drill-down.
             Dim strtempcnt As String = Nothing
             ' Each chosen column is wrapped in brackets so names with spaces stay valid. For
             ' example, columns A and B build "[A],[B]," before the trailing comma is trimmed.
@@ -38,10 +38,11 @@ Partial Public Class Frm_Pattern_Result
             Next
             strtempcnt = strtempcnt.TrimEnd(",")
 
-            ' The row is taken from CurrentCell, not from e.RowIndex. Cell 0 holds the band label
+            ' The row is taken from e.RowIndex, the row that was double-clicked. Cell 0 holds the band label
             ' matched below, and cell 1 holds the grouping value used in the Details branches.
-            CelValue = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(0).Value
-            CelValue1 = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value
+            If e.RowIndex < 0 Then Exit Sub
+            CelValue = DataGridView2.Rows(e.RowIndex).Cells(0).Value
+            CelValue1 = DataGridView2.Rows(e.RowIndex).Cells(1).Value
 
             Try
 
@@ -63,6 +64,7 @@ Partial Public Class Frm_Pattern_Result
                 End Try
             Catch ex As Exception
             End Try
+            QryStr = ""
             Try
                 ' Quotes are doubled so the cell text can sit inside a quoted SQL literal, e.g.
                 ' O'Neil becomes O''Neil. Appending "" turns a Nothing cell into an empty string.
@@ -135,28 +137,27 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 2.1" Then
-                                ' Every selected column is also in the GROUP BY, so rows that are
-                                ' identical across those columns come back as a single row. Only
+                                ' There is no GROUP BY, so repeated rows are all returned. Only
                                 ' rows whose gReMinVal1 column equals the clicked row's second
                                 ' cell are kept.
-                                QryStr = "Select " & strtempcnt & ", 'C 2.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
 
                             ElseIf CelValue = "C 2.2" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.3" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.4" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.5" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.6" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.7" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.8" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.9" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             End If
                         End If
 
@@ -186,38 +187,38 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 2.1" Then
-                                ' This is the same grouping rule as the Details branch: one row
-                                ' per distinct combination of gReMinVal1 and the selected columns,
-                                ' limited to the clicked row's second cell.
-                                QryStr = "Select " & strtempcnt & ", 'C 2.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                ' This is the same filter as the Details branch: every row whose
+                                ' gReMinVal1 column equals the clicked row's second cell.
+                                QryStr = "Select " & strtempcnt & ", 'C 2.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.2" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.3" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.4" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.5" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.6" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.7" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.8" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 2.9" Then
-                                QryStr = "Select " & strtempcnt & ", 'C 2.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Group By [" & gReMinVal1 & "]" & "," & strtempcnt & " Order By " & gReFirstFld & ""
+                                QryStr = "Select " & strtempcnt & ", 'C 2.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re3 & " And " & gReFirstFld & " <= " & P_Re4 & " and [" & gReMinVal1 & "] = '" & strCelValue1 & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  Order By " & gReFirstFld & ""
                             End If
                         End If
                     End If
                 End If
             Catch ex As Exception
-
+                Exit Sub
             End Try
-            ' When no branch matches, or when Svr_sCAAT_Active is True, QryStr is not assigned
-            ' here, so DrillDownResult receives whatever value QryStr already held.
-            DrillDownResult(QryStr)
+            ' When no branch matches, or when Svr_sCAAT_Active is True, QryStr stays empty and no
+            ' drill-down is run.
+            If QryStr <> "" Then DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
