@@ -24,6 +24,7 @@ Partial Public Class Frm_Pattern_Result
     Inherits Form
 
     Private Sub DataGridView3_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Try
 
         Catch ex As Exception
@@ -61,6 +62,7 @@ Partial Public Class Frm_Pattern_Result
             End Try
 
 
+            QryStr = ""
             Try
 
                 If Server_Connection.Svr_sCAAT_Active = False Then
@@ -207,47 +209,47 @@ Partial Public Class Frm_Pattern_Result
                             If GlobalVariable1.CelValue = "C 3.1" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.1' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.2" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.2' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.3" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.3' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.4" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.4' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.5" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.5' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.6" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.6' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.7" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.7' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.8" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.8' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " &
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.9" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.9' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re1 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re2 & " " & _
-                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                "and  [" + GlobalVariable1.gReMinVal1 + "]='" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             End If
 
@@ -309,47 +311,47 @@ Partial Public Class Frm_Pattern_Result
                             If GlobalVariable1.CelValue = "C 3.1" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.1' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.2" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.2' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.3" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.3' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.4" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.4' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.5" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.5' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.6" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.6' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.7" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.7' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.8" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.8' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             ElseIf GlobalVariable1.CelValue = "C 3.9" Then
 
                                 QryStr = "Select " + FDSSTR + ", 'C 3.9' As C_Identifier From [" + GlobalVariable1.tabname + "] where " & GlobalVariable1.gReFirstFld & " >= " & P_Re5 & " And " & GlobalVariable1.gReFirstFld & " <= " & P_Re6 & "" &
-                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Group By [" & GlobalVariable1.gReMinVal1 & "]," & FDSSTR & " Order By " & GlobalVariable1.gReFirstFld & ""
+                                                     "" & " and [" + GlobalVariable1.gReMinVal1 + "] = '" & Replace("" & GlobalVariable1.CelValue1, "'", "''") & "' " & Replace(GlobalVariable1.gReActualcond, "WHERE", " and ", 1, -1, CompareMethod.Text) & "  Order By " & GlobalVariable1.gReFirstFld & ""
 
                             End If
 
@@ -362,10 +364,11 @@ Partial Public Class Frm_Pattern_Result
             Catch ex As Exception
             End Try
 
-            DrillDownResult(QryStr)
+            If QryStr <> "" Then DrillDownResult(QryStr)
 
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
