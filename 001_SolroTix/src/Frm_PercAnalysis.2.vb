@@ -116,7 +116,7 @@ Partial Public Class Frm_PercAnalysis
 
         ' This block runs after the sampling block and overrides its radio-button state. In
         ' trend-line mode Summary is forced and Details hidden, and otherwise Details is shown and
-        ' checked again even in sampling mode.
+        ' checked again unless sampling mode is on.
         Try
             If TrendLineStatus = True Then
                 Grp_PriFieldSort.Visible = True
@@ -150,9 +150,11 @@ Partial Public Class Frm_PercAnalysis
 
                 Rb_IncPerc.Visible = True
                 Rb_FreeIntervals.Visible = True
-                Rb_Details.Visible = True
-                Rb_Details.Checked = True
-                Rb_UserSelection.Enabled = True
+                If Sampling_Status = False Then
+                    Rb_Details.Visible = True
+                    Rb_Details.Checked = True
+                    Rb_UserSelection.Enabled = True
+                End If
                 GroupBox5.Visible = True
             End If
         Catch ex As Exception
