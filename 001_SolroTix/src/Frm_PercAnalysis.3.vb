@@ -30,11 +30,11 @@ Partial Public Class Frm_PercAnalysis
         Catch ex As Exception
         End Try
 
-        ' Both settings are turned off before the checks below, and they are restored only when
-        ' the method reaches its last lines. An Exit Sub after this point leaves both off unless
-        ' it resets them itself, as the trendline branches do.
+        ' Both settings are turned off before the checks below, and the Finally at the end of the
+        ' method restores them on every exit after this point.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         Try
             If Rb_ExcelSheet.Checked Then
@@ -293,10 +293,13 @@ Partial Public Class Frm_PercAnalysis
                         ' The column name is built from the analysis field, so "Vendor" gives
                         ' "Count_Vendor".
                         Dim min_Val As String = "Count_" & cboAnalysisField.SelectedItem.ToString & ""
-                        ' The conversion happens whether or not Chk_Count_Occurrence is checked.
-                        ' Empty or non-numeric text throws here, and the run ends in the outer
+                        ' The conversion happens only when Chk_Count_Occurrence is checked.
+                        ' Empty or non-numeric text then throws here, and the run ends in the outer
                         ' Catch without a message.
-                        Dim con_Val As Integer = txt_TrendCondtion.Text
+                        Dim con_Val As Integer = 0
+                        If Chk_Count_Occurrence.Checked = True Then
+                            con_Val = txt_TrendCondtion.Text
+                        End If
                         ' Each Percentiles-N branch repeats the same steps on PN_cDs and
                         ' DataGridViewN; Percentiles-All uses cDs and DataGridView11. A change to
                         ' one branch has to be made in all eleven.
@@ -322,8 +325,7 @@ Partial Public Class Frm_PercAnalysis
                                 End If
                             Catch ex As Exception
                                 MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                ' Exit Sub skips the restore at the end of the method, so each
-                                ' early exit on this path resets both settings itself.
+                                ' Each early exit on this path also resets both settings itself.
                                 Globals.ThisAddIn.Application.ScreenUpdating = True
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
                                 Exit Sub
@@ -1090,8 +1092,8 @@ Partial Public Class Frm_PercAnalysis
                         IntervalTxt = Val(Txt_IncPerc.Text)
                         ' QuantileVal is held as a String and converted back to a Double by each
                         ' comparison below. A quotient of exactly 1.5, 2.5 and so on up to 9.5
-                        ' meets no branch; a step of 40 gives 2.5. In that case Perc_TotalTabs and
-                        ' ParatoRule are not assigned here.
+                        ' goes to the branch with the higher band count; a step of 40 gives 2.5
+                        ' and three bands.
                         QuantileVal = 100.0 / IntervalTxt
                         Dim lower_stratums As Double
                         Dim vRemain_Percentage As Double
@@ -1105,73 +1107,73 @@ Partial Public Class Frm_PercAnalysis
                             Perc_TotalTabs = "1"
                             ParatoRule = "100"
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 1.5 And QuantileVal < 2.5 Then
+                        ElseIf QuantileVal >= 1.5 And QuantileVal < 2.5 Then
                             Perc_TotalTabs = "2"
                             lower_stratums = IntervalTxt * 1
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 2.5 And QuantileVal < 3.5 Then
+                        ElseIf QuantileVal >= 2.5 And QuantileVal < 3.5 Then
                             Perc_TotalTabs = "3"
                             lower_stratums = IntervalTxt * 2
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 3.5 And QuantileVal < 4.5 Then
+                        ElseIf QuantileVal >= 3.5 And QuantileVal < 4.5 Then
                             Perc_TotalTabs = "4"
                             lower_stratums = IntervalTxt * 3
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
-                            Perc_IncPercentage = Txt_IncPerc.Text
+                            Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 4.5 And QuantileVal < 5.5 Then
+                        ElseIf QuantileVal >= 4.5 And QuantileVal < 5.5 Then
                             Perc_TotalTabs = "5"
                             lower_stratums = IntervalTxt * 4
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 5.5 And QuantileVal < 6.5 Then
+                        ElseIf QuantileVal >= 5.5 And QuantileVal < 6.5 Then
                             Perc_TotalTabs = "6"
                             lower_stratums = IntervalTxt * 5
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 6.5 And QuantileVal < 7.5 Then
+                        ElseIf QuantileVal >= 6.5 And QuantileVal < 7.5 Then
                             Perc_TotalTabs = "7"
                             lower_stratums = IntervalTxt * 6
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 7.5 And QuantileVal < 8.5 Then
+                        ElseIf QuantileVal >= 7.5 And QuantileVal < 8.5 Then
                             Perc_TotalTabs = "8"
                             lower_stratums = IntervalTxt * 7
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 8.5 And QuantileVal < 9.5 Then
+                        ElseIf QuantileVal >= 8.5 And QuantileVal < 9.5 Then
                             Perc_TotalTabs = "9"
                             lower_stratums = IntervalTxt * 8
                             vRemain_Percentage = 100 - lower_stratums
-                            ParatoRule = "" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & vRemain_Percentage & ""
+                            ParatoRule = "" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & IntervalTxt & "-" & vRemain_Percentage & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = vRemain_Percentage
                             gReIncrVal = ParatoRule
-                        ElseIf QuantileVal > 9.5 And QuantileVal <= 10 Then
+                        ElseIf QuantileVal >= 9.5 And QuantileVal <= 10 Then
                             ' Steps from 10 up to about 10.5 give a quotient above 9.5 and use the
                             ' fixed ten-band rule. Perc_IncPercentage and Perc_IncFinalVal are set
                             ' only in the 2- to 9-band branches.
@@ -1339,11 +1341,15 @@ Partial Public Class Frm_PercAnalysis
 
                 End If
             End If
+        Catch ex As NullReferenceException
+            MessageBox.Show("Please Select fields to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch
         End Try
-        ' Reached only when no Exit Sub was taken; this restores the settings turned off at the
+        Finally
+        ' Runs on every exit after the start; this restores the settings turned off at the
         ' start.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 End Class
