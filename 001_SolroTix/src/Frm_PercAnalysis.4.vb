@@ -167,6 +167,7 @@ Partial Public Class Frm_PercAnalysis
             Txt_No_Groups.Text = ""
             ErrorProvider1.SetError(Txt_No_Groups, "Please enter the value lesser then 10")
         Else
+            ErrorProvider1.SetError(Txt_No_Groups, "")
         End If
 
     End Sub
