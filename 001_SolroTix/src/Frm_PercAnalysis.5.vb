@@ -154,7 +154,9 @@ Partial Class Frm_PercAnalysis
                 ' Selecting A1 drops the whole-column selection made above.
                 Globals.ThisAddIn.Application.Worksheets(MySheet).Cells(1, 1).Select()
             Catch ex As Exception
-
+                EndPrb()
+                MsgBox(ex.Message)
+                Throw
             End Try
             Dim LastCbo As String = ""
             Dim LastCboArr As New List(Of Integer)
