@@ -171,7 +171,7 @@ Partial Public Class Frm_PercAnalysis
                 Globals.ThisAddIn.Application.Range("B2:G2").Select()
                 ' Because the references are relative, filling down keeps each row reading only
                 ' its own row.
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & last_row_index & ""))
+                If last_row_index > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("B2:G" & last_row_index & ""))
 
                 Globals.ThisAddIn.Application.Range("B2:G" & last_row_index & "").Select()
 
@@ -224,7 +224,7 @@ Partial Public Class Frm_PercAnalysis
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=(RC[-1]-RC[-2])/RC[-2]"
 
                 Globals.ThisAddIn.Application.Range("C2:H2").Select()
-                Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & last_row_index & ""))
+                If last_row_index > 2 Then Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range("C2:H" & last_row_index & ""))
 
                 Globals.ThisAddIn.Application.Range("C2:H" & last_row_index & "").Select()
 
