@@ -43,17 +43,17 @@ Partial Public Class Frm_PercAnalysisResult
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and " & SecondFieldCondition(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and " & SecondFieldCondition(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and " & SecondFieldCondition(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and " & SecondFieldCondition(Me.DataGridView5.Rows(Me.DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
@@ -83,7 +83,7 @@ Partial Public Class Frm_PercAnalysisResult
             Exit Sub
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
@@ -128,18 +128,18 @@ Partial Public Class Frm_PercAnalysisResult
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null and " & SecondFieldCondition(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
 
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & SqlLiteral(CelValue) & " and " & SecondFieldCondition(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CStr(CelValue), "'", "''") & "','dd/MM/yyyy') and " & SecondFieldCondition(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and [" & gReSecFld & "]=" & SqlLiteral(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & FldToDis & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CStr(CelValue), "'", "''") & "' and " & SecondFieldCondition(Me.DataGridView6.Rows(Me.DataGridView6.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
@@ -169,13 +169,13 @@ Partial Public Class Frm_PercAnalysisResult
             Exit Sub
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation)
         End Try
     End Sub
 
     Private Function SqlLiteral(value As Object) As String
         Dim text As String = Convert.ToString(value)
-        If IsNumeric(value) Then Return text
+        If IsNumeric(value) Then Return CDbl(value).ToString("R", Globalization.CultureInfo.InvariantCulture)
         Return "'" & Replace(text, "'", "''") & "'"
     End Function
 
