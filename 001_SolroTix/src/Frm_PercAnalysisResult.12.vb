@@ -17,7 +17,7 @@ Partial Public Class Frm_PercAnalysisResult
         Dim text As String = Convert.ToString(value)
         Dim number As Double
         If Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, number) Then
-            Return text
+            Return number.ToString("R", Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
     End Function
@@ -59,15 +59,15 @@ Partial Public Class Frm_PercAnalysisResult
                 ElseIf DisplayType = "Details" Then
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and " & SecondFieldCondition(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and " & SecondFieldCondition(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and " & SecondFieldCondition(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else 'Alpha-Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and " & SecondFieldCondition(DataGridView7.Rows(DataGridView7.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                         End If
                     End If
@@ -94,7 +94,7 @@ Partial Public Class Frm_PercAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -136,15 +136,15 @@ Partial Public Class Frm_PercAnalysisResult
                 ElseIf DisplayType = "Details" Then
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and " & SecondFieldCondition(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then 'Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumericLiteral(CelValue) & " and " & SecondFieldCondition(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then 'Date Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & celValueSql & "','dd/MM/yyyy') and " & SecondFieldCondition(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else 'Alpha-Numeric Field
-                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and [" & gReSecFld & "]=" & SqlNumericLiteral(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " & gReSelFldForQuery & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & celValueSql & "' and " & SecondFieldCondition(DataGridView8.Rows(DataGridView8.CurrentCell.RowIndex).Cells(1).Value) & " " + gDGVcurrentValueGroupBy + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
                     End If
 
@@ -169,7 +169,7 @@ Partial Public Class Frm_PercAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
