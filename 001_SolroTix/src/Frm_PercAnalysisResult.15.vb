@@ -336,10 +336,10 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView1.RowCount
                 ystr = DataGridView11.RowCount
-                ' Share of records, for example 25 rows out of 200 gives 12.5. Double division by
-                ' zero does not throw. An empty DataGridView11 gives NaN here (0 * 100 / 0), and
+                ' Share of records, for example 25 rows out of 200 gives 12.5. An empty
+                ' DataGridView11 gives a share of 0 here, and
                 ' the Catch is not reached.
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(0).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -347,11 +347,11 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr1, ystr1 As Double
                 ' Both sums are rounded to whole numbers before dividing. For example, 1234.6 and
                 ' 10000.4 become 1235 and 10000, giving 12.35. Math.Round defaults to rounding
-                ' half to even, so 2.5 becomes 2. A zero total amount gives Infinity for a nonzero
-                ' band and NaN for a zero band.
+                ' half to even, so 2.5 becomes 2. A zero rounded total amount gives a share of 0
+                ' for every band.
                 xstr1 = Math.Round(c1Sum)
                 ystr1 = Math.Round(c11Sum)
-                Dim srslt1 As Double = (xstr1 * 100) / ystr1
+                Dim srslt1 As Double = If(ystr1 = 0, 0, (xstr1 * 100) / ystr1)
                 DataGridView12.Rows(0).Cells(4).Value = Math.Round(srslt1, 2)
             Catch ex As Exception
             End Try
@@ -372,7 +372,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView2.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(1).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -380,7 +380,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr2, ystr2 As Double
                 xstr2 = Math.Round(c2Sum)
                 ystr2 = Math.Round(c11Sum)
-                Dim srslt2 As Double = (xstr2 * 100) / ystr2
+                Dim srslt2 As Double = If(ystr2 = 0, 0, (xstr2 * 100) / ystr2)
                 DataGridView12.Rows(1).Cells(4).Value = Math.Round(srslt2, 2)
             Catch ex As Exception
             End Try
@@ -399,7 +399,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView3.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(2).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -407,7 +407,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr3, ystr3 As Double
                 xstr3 = Math.Round(c3Sum)
                 ystr3 = Math.Round(c11Sum)
-                Dim srslt3 As Double = (xstr3 * 100) / ystr3
+                Dim srslt3 As Double = If(ystr3 = 0, 0, (xstr3 * 100) / ystr3)
                 DataGridView12.Rows(2).Cells(4).Value = Math.Round(srslt3, 2)
             Catch ex As Exception
             End Try
@@ -426,7 +426,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView4.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(3).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -434,7 +434,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr4, ystr4 As Double
                 xstr4 = Math.Round(c4Sum)
                 ystr4 = Math.Round(c11Sum)
-                Dim srslt4 As Double = (xstr4 * 100) / ystr4
+                Dim srslt4 As Double = If(ystr4 = 0, 0, (xstr4 * 100) / ystr4)
                 DataGridView12.Rows(3).Cells(4).Value = Math.Round(srslt4, 2)
             Catch ex As Exception
             End Try
@@ -453,7 +453,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView5.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(4).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -461,7 +461,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr5, ystr5 As Double
                 xstr5 = Math.Round(c5Sum)
                 ystr5 = Math.Round(c11Sum)
-                Dim srslt5 As Double = (xstr5 * 100) / ystr5
+                Dim srslt5 As Double = If(ystr5 = 0, 0, (xstr5 * 100) / ystr5)
                 DataGridView12.Rows(4).Cells(4).Value = Math.Round(srslt5, 2)
             Catch ex As Exception
             End Try
@@ -481,7 +481,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView6.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(5).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -489,7 +489,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr6, ystr6 As Double
                 xstr6 = Math.Round(c6Sum)
                 ystr6 = Math.Round(c11Sum)
-                Dim srslt6 As Double = (xstr6 * 100) / ystr6
+                Dim srslt6 As Double = If(ystr6 = 0, 0, (xstr6 * 100) / ystr6)
                 DataGridView12.Rows(5).Cells(4).Value = Math.Round(srslt6, 2)
             Catch ex As Exception
             End Try
@@ -508,7 +508,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView7.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(6).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -516,7 +516,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr7, ystr7 As Double
                 xstr7 = Math.Round(c7Sum)
                 ystr7 = Math.Round(c11Sum)
-                Dim srslt7 As Double = (xstr7 * 100) / ystr7
+                Dim srslt7 As Double = If(ystr7 = 0, 0, (xstr7 * 100) / ystr7)
                 DataGridView12.Rows(6).Cells(4).Value = Math.Round(srslt7, 2)
             Catch ex As Exception
             End Try
@@ -535,7 +535,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView8.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(7).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -543,7 +543,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr8, ystr8 As Double
                 xstr8 = Math.Round(c8Sum)
                 ystr8 = Math.Round(c11Sum)
-                Dim srslt8 As Double = (xstr8 * 100) / ystr8
+                Dim srslt8 As Double = If(ystr8 = 0, 0, (xstr8 * 100) / ystr8)
                 DataGridView12.Rows(7).Cells(4).Value = Math.Round(srslt8, 2)
             Catch ex As Exception
             End Try
@@ -562,7 +562,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView9.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(8).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -570,7 +570,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr9, ystr9 As Double
                 xstr9 = Math.Round(c9Sum)
                 ystr9 = Math.Round(c11Sum)
-                Dim srslt9 As Double = (xstr9 * 100) / ystr9
+                Dim srslt9 As Double = If(ystr9 = 0, 0, (xstr9 * 100) / ystr9)
                 DataGridView12.Rows(8).Cells(4).Value = Math.Round(srslt9, 2)
             Catch ex As Exception
             End Try
@@ -589,7 +589,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstr, ystr As Double
                 xstr = DataGridView10.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(9).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -597,7 +597,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstrA, ystrB As Double
                 xstrA = Math.Round(c10Sum)
                 ystrB = Math.Round(c11Sum)
-                Dim srsltB As Double = (xstrA * 100) / ystrB
+                Dim srsltB As Double = If(ystrB = 0, 0, (xstrA * 100) / ystrB)
                 DataGridView12.Rows(9).Cells(4).Value = Math.Round(srsltB, 2)
             Catch ex As Exception
             End Try
@@ -620,7 +620,7 @@ Partial Public Class Frm_PercAnalysisResult
                 ' DataGridView11 has rows and a nonzero rounded sum.
                 xstr = DataGridView11.RowCount
                 ystr = DataGridView11.RowCount
-                Dim srslt As Double = (xstr * 100) / ystr
+                Dim srslt As Double = If(ystr = 0, 0, (xstr * 100) / ystr)
                 DataGridView12.Rows(10).Cells(2).Value = Math.Round(srslt, 2)
             Catch ex As Exception
             End Try
@@ -628,7 +628,7 @@ Partial Public Class Frm_PercAnalysisResult
                 Dim xstrA, ystrB As Double
                 xstrA = Math.Round(c11Sum)
                 ystrB = Math.Round(c11Sum)
-                Dim srsltB As Double = (xstrA * 100) / ystrB
+                Dim srsltB As Double = If(ystrB = 0, 0, (xstrA * 100) / ystrB)
                 DataGridView12.Rows(10).Cells(4).Value = Math.Round(srsltB, 2)
             Catch ex As Exception
             End Try
@@ -668,8 +668,8 @@ Partial Public Class Frm_PercAnalysisResult
                 For Jmedia As Integer = 0 To DataGridView12.Rows.Count - 1 Step 1
                     ' And evaluates all four comparisons, not just until the first false one. A
                     ' row is hidden only when count, both shares and amount all compare equal to
-                    ' 0. A NaN share never equals 0, so when the totals are zero the affected rows
-                    ' stay visible.
+                    ' 0. A share is 0 when its total is zero, so empty bands are hidden then as
+                    ' well.
                     If DataGridView12.Rows(Jmedia).Cells(1).Value = 0 And DataGridView12.Rows(Jmedia).Cells(2).Value = 0.0 And DataGridView12.Rows(Jmedia).Cells(3).Value = 0.0 And DataGridView12.Rows(Jmedia).Cells(4).Value = 0.0 Then
                         DataGridView12.Rows(Jmedia).Visible = False
                     End If
