@@ -30,10 +30,10 @@ Partial Public Class Frm_PercAnalysisResult
         ' Branches are tested in order, so a tab title that equals a later literal is caught by
         ' the earlier branch first.
         If Cbo_LoadTab.SelectedItem.ToString = "Percentile-All" Then
-            ' "Percentile-All" has no tab-title alternative and always drives Chart1. The empty
-            ' Catch below swallows any failure in this block, such as no selection in CboXAxis or
-            ' CboYAxis, or no series named "Series1". The handler then goes on to start both
-            ' timers as if binding had worked.
+            ' "Percentile-All" has no tab-title alternative and always drives Chart1. The Catch
+            ' below reports any failure in this block, such as no selection in CboXAxis or
+            ' CboYAxis, or no series named "Series1", and leaves the handler without starting
+            ' either timer.
             Try
                 ' Same column on both axes: the user is told, and Exit Sub leaves the handler.
                 ' This also skips Timer1.Start and Timer2.Start at the end, and the chart keeps
@@ -115,13 +115,15 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart1.Series.Item("Series1").IsXValueIndexed = True
                 ' Only "Series1" is sorted, and by its first Y value.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 1-10" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(0).Text Then
             ' Reached for "Percentile: 1-10" or for the title of TabPages(0); both drive Chart2.
             ' Each following percentile branch tests the page at index n and drives Chart(n + 2).
             ' For example, the 41-50 branch tests TabPages(4) and drives Chart6. The same-axis
-            ' check, Exit Sub and silent Catch work as in the Chart1 block.
+            ' check, Exit Sub and Catch work as in the Chart1 block.
             Try
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -186,7 +188,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart2.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart2.Series.Item("Series1").IsXValueIndexed = True
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 11-20" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(1).Text Then
             ' Reached for "Percentile: 11-20" or the title of TabPages(1); drives Chart3.
@@ -254,7 +258,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart3.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart3.Series.Item("Series1").IsXValueIndexed = True
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 21-30" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(2).Text Then
             ' Reached for "Percentile: 21-30" or the title of TabPages(2); drives Chart4.
@@ -322,7 +328,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart4.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart4.Series.Item("Series1").IsXValueIndexed = True
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 31-40" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(3).Text Then
             ' Reached for "Percentile: 31-40" or the title of TabPages(3); drives Chart5.
@@ -390,7 +398,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart5.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart5.Series.Item("Series1").IsXValueIndexed = True
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 41-50" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(4).Text Then
             ' Reached for "Percentile: 41-50" or the title of TabPages(4); drives Chart6.
@@ -458,7 +468,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart6.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart6.Series.Item("Series1").IsXValueIndexed = True
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 51-60" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(5).Text Then
             ' Reached for "Percentile: 51-60" or the title of TabPages(5); drives Chart7.
@@ -526,7 +538,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart7.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart7.Series.Item("Series1").IsXValueIndexed = True
                 Chart7.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 61-70" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(6).Text Then
             ' Reached for "Percentile: 61-70" or the title of TabPages(6); drives Chart8.
@@ -594,7 +608,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart8.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart8.Series.Item("Series1").IsXValueIndexed = True
                 Chart8.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 71-80" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(7).Text Then
             ' Reached for "Percentile: 71-80" or the title of TabPages(7); drives Chart9.
@@ -662,7 +678,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart9.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart9.Series.Item("Series1").IsXValueIndexed = True
                 Chart9.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 81-90" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(8).Text Then
             ' Reached for "Percentile: 81-90" or the title of TabPages(8); drives Chart10.
@@ -730,7 +748,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart10.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart10.Series.Item("Series1").IsXValueIndexed = True
                 Chart10.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 91-100" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(9).Text Then
             ' Reached for "Percentile: 91-100" or the title of TabPages(9); drives Chart11.
@@ -798,7 +818,9 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart11.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart11.Series.Item("Series1").IsXValueIndexed = True
                 Chart11.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' "Statistics" matches only by this literal text, with no tab-title alternative, and
@@ -868,11 +890,13 @@ Partial Public Class Frm_PercAnalysisResult
                 Chart12.Series.Item("Series1").IsVisibleInLegend = "true"
                 Chart12.Series.Item("Series1").IsXValueIndexed = True
                 Chart12.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
-        ' Runs after any branch, after an exception swallowed by a Catch, and when no branch
-        ' matched the Cbo_LoadTab text. Only the same-axis Exit Sub skips both timer starts.
+        ' Runs after any branch that bound its chart, and when no branch matched the Cbo_LoadTab
+        ' text. The same-axis Exit Sub, or a failure reported by a Catch, skips both timer starts.
         Timer1.Start()
         Timer2.Start()
     End Sub
