@@ -13,7 +13,8 @@ Partial Public Class Frm_PercAnalysisResult
     ''' switched back off here. If the text matches no branch, nothing happens.
     ''' </summary>
     Private Sub CmdMagnify_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CmdMagnify.Click
-        ' If nothing is selected, SelectedItem is Nothing and calling ToString on it throws.
+        ' If nothing is selected, SelectedItem is Nothing and the click does nothing.
+        If Cbo_LoadTab.SelectedItem Is Nothing Then Exit Sub
         ' Option Compare Text makes each "=" here ignore case, so "percentile-all" also matches.
         If Cbo_LoadTab.SelectedItem.ToString = "Percentile-All" Then
             ' Cursor selection and zooming are meant for 2D chart areas, so 3D is switched off
@@ -217,23 +218,25 @@ Partial Public Class Frm_PercAnalysisResult
     Private Sub Btn_Excel_Chart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Excel_Chart.Click
         Try
             ' If this step throws, the outer Catch ends the whole sequence. The dialog is then not
-            ' shown and nothing is saved, and the user gets no message.
+            ' shown and nothing is saved, and the user is shown the error message.
             Load_to_Excel_Sheet()
             GlobalVariable1.LoadGlobalVariables()
             Dim _Chart As New Charts
             ' ShowDialog blocks until the user closes the Charts form, so changes made in that
             ' dialog are in the workbook before the save.
             Call _Chart.ShowDialog()
+            _Chart.Dispose()
             Try
                 ' ActiveWorkbook is Nothing when no workbook is open, which makes this line throw.
-                ' That error and any save error are caught here without a message, so the button
+                ' That error and any save error are caught here and shown in a message, so the button
                 ' still finishes normally after the dialog.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
 
             End Try
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
