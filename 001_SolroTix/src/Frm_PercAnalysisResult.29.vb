@@ -15,7 +15,7 @@ Partial Public Class Frm_PercAnalysisResult
     Private Shared Function ToSqlLiteral_29(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Double
-        If TypeOf value Is Boolean OrElse Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) Then
+        If TypeOf value Is Boolean OrElse (Not TypeOf value Is String AndAlso Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number)) Then
             Return text
         End If
         Return "'" & text.Replace("'", "''") & "'"
@@ -23,6 +23,7 @@ Partial Public Class Frm_PercAnalysisResult
 
     Private Sub DataGridView5_Details()
         Dim SummaryCol3 As String = Nothing
+        If DataGridView5.Rows.Count = 0 Then Exit Sub
         Try
             If DisplayType = "Summary" Then
                 For i As Integer = 0 To DataGridView5.Rows.Count - 1
@@ -83,12 +84,12 @@ Partial Public Class Frm_PercAnalysisResult
 
             SelFld_ToDisplay = SelFld_ToDisplay.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol3 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol3 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol3 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol3 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text)
             Me.ResumeLayout()
@@ -97,11 +98,13 @@ Partial Public Class Frm_PercAnalysisResult
             DataGridView5.DataSource = cDs.Tables(0)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
     Private Sub DataGridView6_Details()
         Dim SummaryCol4 As String = Nothing
+        If DataGridView6.Rows.Count = 0 Then Exit Sub
         Try
             If DisplayType = "Summary" Then
                 For i As Integer = 0 To DataGridView6.Rows.Count - 1
@@ -162,12 +165,12 @@ Partial Public Class Frm_PercAnalysisResult
 
             SelFld_ToDisplay = SelFld_ToDisplay.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol4 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol4 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol4 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol4 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text)
             Me.ResumeLayout()
@@ -176,11 +179,13 @@ Partial Public Class Frm_PercAnalysisResult
             DataGridView6.DataSource = cDs.Tables(0)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
     Private Sub DataGridView7_Details()
         Dim SummaryCol5 As String = Nothing
+        If DataGridView7.Rows.Count = 0 Then Exit Sub
         Try
             If DisplayType = "Summary" Then
                 For i As Integer = 0 To DataGridView7.Rows.Count - 1
@@ -241,12 +246,12 @@ Partial Public Class Frm_PercAnalysisResult
 
             SelFld_ToDisplay = SelFld_ToDisplay.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol5 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol5 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE " & SummaryCol5 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & SelFld_ToDisplay & " from [" & tabname & "] WHERE (" & SummaryCol5 & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text)
             Me.ResumeLayout()
@@ -255,6 +260,7 @@ Partial Public Class Frm_PercAnalysisResult
             DataGridView7.DataSource = cDs.Tables(0)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
