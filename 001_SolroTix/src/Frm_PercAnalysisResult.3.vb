@@ -23,8 +23,8 @@ Partial Public Class Frm_PercAnalysisResult
             ' "details" also matches.
             If gRePeriodType = "Details" Then
                 ' Only the grid on the selected tab is loaded here. If no tab is selected,
-                ' SelectedTab is Nothing and reading Name throws. The Catch below swallows that,
-                ' so no grid is loaded.
+                ' SelectedTab is Nothing and reading Name throws. The Catch below reports that,
+                ' and no grid is loaded.
                 If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                     DataGridView1_Details()
                     ShowStatistics()
@@ -70,14 +70,15 @@ Partial Public Class Frm_PercAnalysisResult
                     ShowStatistics()
                     UpDateMyStatus()
                 End If
-                ' Btn_Extract is hidden only if the detail load above did not throw. On any
-                ' exception, or in a mode other than "Details", the button keeps its designer
+                ' Btn_Extract is hidden in "Details" mode, also when the detail load above throws.
+                ' In a mode other than "Details", the button keeps its designer
                 ' visibility.
                 Btn_Extract.Visible = False
             End If
 
         Catch ex As Exception
-
+            Btn_Extract.Visible = False
+            MessageBox.Show(ex.Message)
         End Try
 
         If Sampling_Status = True Then
