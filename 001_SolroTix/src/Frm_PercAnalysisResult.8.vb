@@ -54,11 +54,11 @@ Partial Public Class Frm_PercAnalysisResult
             Count3 = Regex.Replace(Count3, "[^\d]", " ")
             Count3 = Count3.Trim()
 
-            Count5 = TabControl1.TabPages.Item(3).Text
-            Count5 = Regex.Replace(Count5, "[^\d]", " ")
-            Count5 = Count5.Trim()
+            Count4 = TabControl1.TabPages.Item(3).Text
+            Count4 = Regex.Replace(Count4, "[^\d]", " ")
+            Count4 = Count4.Trim()
 
-            Count5 = TabControl1.TabPages.Item(5).Text
+            Count5 = TabControl1.TabPages.Item(4).Text
             Count5 = Regex.Replace(Count5, "[^\d]", " ")
             Count5 = Count5.Trim()
             Count6 = TabControl1.TabPages.Item(5).Text
@@ -114,6 +114,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' closes.
             DrillQryString = DrilQuery
             DrillDain.ShowDialog()
+            DrillDain.Dispose()
         Else
             ' This is the same flag as above, so the message appears only when a query actually
             ' ran and returned nothing or failed.
