@@ -24,12 +24,14 @@ Partial Public Class Frm_PercAnalysisResultData
         If Cbo_LoadTab.SelectedItem.ToString = "Percentile-All" Then
             ' The Catch below is empty, so any error in this block is discarded and the chart
             ' keeps whatever state it reached. For example, a missing "Series1" or a failed sort
-            ' stops the rest of the block without any message.
+            ' stops the rest of the block without any message. It stays empty because
+            ' ModifyChartView selects CboXAxis while CboYAxis is still cleared, so the data bind
+            ' below can fail on every change of view before the Y column is set.
             Try
                 ' This test is also case-insensitive under Option Compare Text. Every listed chart
                 ' type binds the same two members. A type that is not listed, or an empty
-                ' lstChartType, skips the rebinding, but the legend, indexing and sort steps below
-                ' still run on the points already in the chart.
+                ' lstChartType, skips the member assignments, but the data bind, legend, indexing
+                ' and sort steps below still run with the members already set.
                 Select Case lstChartType.Text
                     Case "Bar"
                         ' SelectedItem is an Object. It is converted to a String on assignment. It
@@ -92,6 +94,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart1.DataBind()
                 ' The String "true" is converted to the Boolean True when assigned.
                 Chart1.Series("Series1").IsVisibleInLegend = "true"
                 ' Each point is placed at its position in the collection rather than at its X
@@ -169,6 +172,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart2.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart2.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart2.DataBind()
                 ' Turns on the legend entry for Chart2's series, whichever chart type is chosen.
                 Chart2.Series("Series1").IsVisibleInLegend = "true"
                 ' Position-based X values let the sort below set the order in which Chart2 is
@@ -242,6 +246,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart3.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart3.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart3.DataBind()
                 ' The String "true" is converted to True, the same as in the other blocks.
                 Chart3.Series("Series1").IsVisibleInLegend = "true"
                 ' X positions follow collection order, so the ascending sort below shows Chart3
@@ -314,6 +319,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart4.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart4.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart4.DataBind()
                 Chart4.Series("Series1").IsVisibleInLegend = "true"
                 ' Chart4's points are placed by index, so their drawn order is the order the sort
                 ' leaves them in.
@@ -384,6 +390,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart5.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart5.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart5.DataBind()
                 Chart5.Series("Series1").IsVisibleInLegend = "true"
                 ' Position-based X values for Chart5, so the sort order is the drawn order.
                 Chart5.Series("Series1").IsXValueIndexed = True
@@ -452,6 +459,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart6.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart6.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart6.DataBind()
                 Chart6.Series("Series1").IsVisibleInLegend = "true"
                 ' Chart6 is drawn in collection order once X values are indexed.
                 Chart6.Series("Series1").IsXValueIndexed = True
@@ -520,6 +528,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart7.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart7.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart7.DataBind()
                 Chart7.Series("Series1").IsVisibleInLegend = "true"
                 ' Chart7 is placed by index, so the sort below fixes its left-to-right order.
                 Chart7.Series("Series1").IsXValueIndexed = True
@@ -587,6 +596,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart8.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart8.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart8.DataBind()
                 Chart8.Series("Series1").IsVisibleInLegend = "true"
                 ' Index-based X values let the sorted order of Chart8 show as drawn.
                 Chart8.Series("Series1").IsXValueIndexed = True
@@ -654,6 +664,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart9.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart9.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart9.DataBind()
                 Chart9.Series("Series1").IsVisibleInLegend = "true"
                 ' Chart9 is drawn in collection order after this setting.
                 Chart9.Series("Series1").IsXValueIndexed = True
@@ -721,6 +732,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart10.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart10.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart10.DataBind()
                 Chart10.Series("Series1").IsVisibleInLegend = "true"
                 ' Index-based X values for Chart10.
                 Chart10.Series("Series1").IsXValueIndexed = True
@@ -789,6 +801,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart11.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart11.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart11.DataBind()
                 Chart11.Series("Series1").IsVisibleInLegend = "true"
                 ' Chart11 is drawn in the order the sort leaves.
                 Chart11.Series("Series1").IsXValueIndexed = True
@@ -858,6 +871,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         Chart12.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart12.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                 End Select
+                Chart12.DataBind()
                 Chart12.Series("Series1").IsVisibleInLegend = "true"
                 ' Chart12's points are placed by index, so the statistics appear in the order the
                 ' sort leaves them.
