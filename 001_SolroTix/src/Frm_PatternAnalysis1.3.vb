@@ -27,11 +27,6 @@ Partial Public Class Frm_PatternAnalysis1
         If GlobalVariable1.eLambda_Status = "True" Then
             eLambda_Classifier_Quadrant_Function()
         Else
-            ' Screen updating and alerts stay off for the rest of the run. They are switched back
-            ' on only on the exit paths that restore them explicitly.
-            Globals.ThisAddIn.Application.ScreenUpdating = False
-            Globals.ThisAddIn.Application.DisplayAlerts = False
-
             If (Rb_ExcelSheet.Checked = True) Then
                 ' Location and name are required only when the Excel-sheet output targets a new
                 ' workbook. For the existing workbook, nothing is checked.
@@ -108,15 +103,15 @@ Partial Public Class Frm_PatternAnalysis1
             End Try
             Try
                 ' Option Compare Text makes these comparisons case-insensitive, so "none" also
-                ' counts as no selection. A combo with no selected item throws on ToString. The
-                ' empty Catch swallows that, and execution continues past these checks.
-                If Cbo_AnalysisFld.SelectedItem.ToString = "" Or Cbo_AnalysisFld.SelectedItem.ToString = "None" Then
+                ' counts as no selection. A combo with no selected item also counts as no
+                ' selection.
+                If Convert.ToString(Cbo_AnalysisFld.SelectedItem) = "" Or Convert.ToString(Cbo_AnalysisFld.SelectedItem) = "None" Then
                     MessageBox.Show("Please select analysis field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
-                ElseIf cboAnalysisField.SelectedItem.ToString = "" Or cboAnalysisField.SelectedItem.ToString = "None" Then
+                ElseIf Convert.ToString(cboAnalysisField.SelectedItem) = "" Or Convert.ToString(cboAnalysisField.SelectedItem) = "None" Then
                     MessageBox.Show("Please select primary field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
-                ElseIf Cbo_SummaryField.SelectedItem.ToString = "" Or Cbo_SummaryField.SelectedItem.ToString = "None" Then
+                ElseIf Convert.ToString(Cbo_SummaryField.SelectedItem) = "" Or Convert.ToString(Cbo_SummaryField.SelectedItem) = "None" Then
                     MessageBox.Show("Please select seconadry field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
                 End If
@@ -155,6 +150,11 @@ Partial Public Class Frm_PatternAnalysis1
                 End If
             Catch ex As Exception
             End Try
+            ' Screen updating and alerts stay off for the rest of the run, once the input checks
+            ' above have passed. They are switched back on only on the exit paths that restore
+            ' them explicitly.
+            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = False
             Dim Fielddescn As Integer = 0
             Dim SummaryFieldDescn As Integer = 0
             Dim ColDescp As Integer = 0
@@ -441,9 +441,19 @@ Partial Public Class Frm_PatternAnalysis1
                 Dim FieldName As String
                 FieldName = "Count_PS"
 
-                ' The text box is converted to Integer here, so the row filter always compares
-                ' against a whole number. For example, "5" gives the filter "[Count_PS]  > 5".
-                Countoccur = txt_TrendCondtion.Text
+                ' When count occurrence is checked, the text box is converted to Integer here, so
+                ' the row filter always compares against a whole number. For example, "5" gives the
+                ' filter "[Count_PS]  > 5". Text that is not a whole number stops the run like an
+                ' invalid condition below.
+                Try
+                    If Chk_Count_Occurrence.Checked = True Then Countoccur = txt_TrendCondtion.Text
+                Catch ex As Exception
+                    GlobalVariable1.EndProgressBar()
+                    MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Exit Sub
+                End Try
 
                 If GlobalVariable1.Pub_Quadrant1 = "True" Then
                     frmPtn_ResultTl.DataGridView1.DataSource = Nothing
@@ -459,12 +469,14 @@ Partial Public Class Frm_PatternAnalysis1
                         If Chk_Count_Occurrence.Checked = True Then
                             ' CopyToDataTable throws when the filter matches no rows, and Select
                             ' throws on a malformed filter. Both cases end up in the Catch, which
-                            ' shows the condition message, restores Excel's settings and exits.
+                            ' closes the wait window, shows the condition message, restores
+                            ' Excel's settings and exits.
                             dtValue = MyTable.Select("[" & FieldName & "]  > " & Countoccur & "").CopyToDataTable
                         Else
                             dtValue = MyTable
                         End If
                     Catch ex As Exception
+                        GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -528,6 +540,7 @@ Partial Public Class Frm_PatternAnalysis1
                             dtValue = MyTable
                         End If
                     Catch ex As Exception
+                        GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -583,6 +596,7 @@ Partial Public Class Frm_PatternAnalysis1
                             dtValue = MyTable
                         End If
                     Catch ex As Exception
+                        GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -638,6 +652,7 @@ Partial Public Class Frm_PatternAnalysis1
                             dtValue = MyTable
                         End If
                     Catch ex As Exception
+                        GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -692,6 +707,7 @@ Partial Public Class Frm_PatternAnalysis1
                             dtValue = MyTable
                         End If
                     Catch ex As Exception
+                        GlobalVariable1.EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -762,6 +778,7 @@ Partial Public Class Frm_PatternAnalysis1
                     ' ShowDialog blocks until the result form is closed, then execution continues
                     ' to the audit log entry.
                     frm_a.ShowDialog()
+                    frm_a.Dispose()
                 ElseIf GlobalVariable1.Result_Form = "ExcelSheet" Then
                     GlobalVariable1.STartProgressBar()
                     Dim str As String
@@ -781,6 +798,7 @@ Partial Public Class Frm_PatternAnalysis1
                     Globals.ThisAddIn.Application.ScreenUpdating = False
 
                     frm_a.ExportToExcel()
+                    frm_a.Dispose()
                     Try
                         ' For a new workbook, the exported sheets named in AryClassifyFld are
                         ' copied together. Calling Copy with no position creates a new workbook
@@ -866,10 +884,15 @@ Partial Public Class Frm_PatternAnalysis1
                             ' end with a path separator. For example, "Reports\" and "Audit" give
                             ' "Reports\Audit.xlsx". ChDir also changes the process's current
                             ' directory.
-                            ChDir(FldPath)
-                            ' The xlOpenXMLWorkbook format matches the ".xlsx" extension added
-                            ' above. If one is changed, the other must change with it.
-                            Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(FldPath & FillName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            Try
+                                ChDir(FldPath)
+                                ' The xlOpenXMLWorkbook format matches the ".xlsx" extension added
+                                ' above. If one is changed, the other must change with it.
+                                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(FldPath & FillName, Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            Catch saveEx As Exception
+                                GlobalVariable1.EndProgressBar()
+                                MessageBox.Show("The workbook could not be saved. " & saveEx.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            End Try
                             ' The source workbook is reactivated first, so the sheets in
                             ' AryClassifyDel are deleted from it and not from the saved file.
                             Globals.ThisAddIn.Application.Workbooks.Item(str).Activate()
@@ -891,8 +914,8 @@ Partial Public Class Frm_PatternAnalysis1
                     Catch ex As Exception
 
                     End Try
-                    ' Any error in the new-workbook step is swallowed. The progress bar is still
-                    ' ended and Excel's settings are restored.
+                    ' Any error in the new-workbook step other than a failed save is swallowed. The
+                    ' progress bar is still ended and Excel's settings are restored.
                     GlobalVariable1.EndProgressBar()
 
                     Globals.ThisAddIn.Application.DisplayAlerts = True
