@@ -29,6 +29,7 @@ Partial Public Class Frm_PatternAnalysis1
             ' Modal: this handler waits until the location form closes. Its dialog result is not
             ' read here.
             frm.ShowDialog()
+            frm.Dispose()
 
 
         ElseIf Rb_ResultForm.Checked = True Then
@@ -50,15 +51,22 @@ Partial Public Class Frm_PatternAnalysis1
         End If
     End Sub
 
+    Private m_PrevAnalysisFld As String
+
     Private Sub Cbo_AnalysisFld_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Cbo_AnalysisFld.SelectedIndexChanged
         Dim FieldName As String = Nothing
 
         ' Expects an item to be selected. SelectedItem is Nothing when SelectedIndex is -1.
         FieldName = Me.Cbo_AnalysisFld.SelectedItem.ToString
 
-        ' Removes the first item equal to this name. If the name is absent, the list stays
-        ' unchanged.
-        Me.Chk_AddFieldsToDisplay.Items.Remove(FieldName)
+        ' The field this combo removed before is put back, then the first item equal to this
+        ' name is removed. If the name is absent ("None"), the list stays unchanged.
+        If m_PrevAnalysisFld IsNot Nothing Then Me.Chk_AddFieldsToDisplay.Items.Add(m_PrevAnalysisFld)
+        m_PrevAnalysisFld = Nothing
+        If Me.Chk_AddFieldsToDisplay.Items.Contains(FieldName) Then
+            Me.Chk_AddFieldsToDisplay.Items.Remove(FieldName)
+            m_PrevAnalysisFld = FieldName
+        End If
 
     End Sub
 
