@@ -8,7 +8,7 @@ Partial Public Class Frm_PatternAnalysis1
     ''' sampling when choosing the quick tip, and sampling is only considered outside the BI select
     ''' state.
     ''' </summary>
-    Private Sub Frm_PatternAnalysis1_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Frm_PatternAnalysis1_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         If GlobalVariable1.eCAAT_BI_SelectState = True Then
             If GlobalVariable1.TrendLineStatus = True Then
                 GlobalVariable1.QuickTip = "for Quadrant"
