@@ -781,6 +781,31 @@ Public Class ProfileTests
                       "Pattern-3: C 3.1|Bolt|1|90 C 3.1|Dyne|1|80 C 3.1|Acme|2|170"}, tabs)
     End Sub
 
+    ''' <summary>After a Pattern Analysis run (whose OK leaves its statistics flag "False": the box is hidden) the
+    ''' Pattern result still loads in full: there is no statistics page left to take off its pruned tabs.</summary>
+    <Fact>
+    Public Sub Mnu_Pattern_AfterPatternAnalysisLeftStatisticsOff_StillShowsTheResult()
+        Dim a = Book10()
+        SolroTix.GlobalVariable1.PatternStatistics = "False"
+        Dim tabs As String() = Nothing
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_Pattern_Result",
+                Sub(f)
+                    tabs = AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray()
+                    f.Close()
+                End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Pattern-1", "Pattern-2", "Pattern-3"}, tabs)
+    End Sub
+
     ''' <summary>Pattern and Cluster refuse to run before the intervals are filled, with their own message.</summary>
     <Fact>
     Public Sub IntervalJobs_NoIntervals_SayFillTheIntervals()
