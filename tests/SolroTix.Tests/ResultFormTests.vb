@@ -68,4 +68,41 @@ Public Class ResultFormTests
             Assert.Contains("Count: 2             Sum: 800             Max: 500            Min: 300            Avg: 400", stat)
         End Using
     End Sub
+
+    ''' <summary>Percentile result, Statistics tab, on a Summary run's bands (Acme 4 rows, Bolt 3, Cyan 2, Dyne 1 fall in
+    ''' 21-30, 41-50, 71-80 and 91-100): the summary field's name is no column of that result, so its amounts total 0; each
+    ''' share of that total is then 0, not NaN, and the bands with no records are hidden.</summary>
+    <Fact>
+    Public Sub FrmPercAnalysisResult_StatisticsOnAZeroTotalShowNoNaNAndHideTheEmptyBands()
+        SolroTix.GlobalVariable1.gReSecFld = "Amount"
+        SolroTix.GlobalVariable1.gRePeriodType = "Summary"
+        SolroTix.GlobalVariable1.Perc_Quadrant = "PercDefault"
+        SolroTix.GlobalVariable1.PercStatistics = "True"
+        SolroTix.GlobalVariable1.PercS_cDs = New Data.DataSet()
+        Using f As New SolroTix.Frm_PercAnalysisResult()
+            Dim all As New Data.DataTable
+            all.Columns.Add("Party", GetType(String))
+            all.Columns.Add("Count_Party", GetType(Integer))
+            all.Columns.Add("Percentage_Party", GetType(Double))
+            all.Columns.Add("Sum_Amount", GetType(Double))
+            all.Columns.Add("Percentage_Amount", GetType(Double))
+            all.Rows.Add("Acme", 4, 40, 400, 40)
+            all.Rows.Add("Bolt", 3, 30, 300, 30)
+            all.Rows.Add("Cyan", 2, 20, 200, 20)
+            all.Rows.Add("Dyne", 1, 10, 100, 10)
+            Dim band = {-1, -1, 0, -1, 1, -1, -1, 2, -1, 3} ' the row of all in each tenth
+            For i = 1 To 10
+                Dim t = all.Clone()
+                If band(i - 1) >= 0 Then t.ImportRow(all.Rows(band(i - 1)))
+                AddIn.Ctl(Of DataGridView)(f, "DataGridView" & i).DataSource = t
+            Next
+            AddIn.Ctl(Of DataGridView)(f, "DataGridView11").DataSource = all
+            AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").Items.Add("--None--")
+            f.Frm_PercAnalysisResult_Load(Nothing, Nothing)
+            Dim rows = AddIn.Ctl(Of DataGridView)(f, "DataGridView12").Rows.Cast(Of DataGridViewRow)()
+            Assert.Equal({"Percentile: 21-30|1|25", "Percentile: 41-50|1|25", "Percentile: 71-80|1|25", "Percentile: 91-100|1|25", "Percentile-All|4|100"},
+                         rows.Where(Function(r) r.Visible).Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value).ToArray())
+            Assert.DoesNotContain(rows, Function(r) Double.IsNaN(CDbl(r.Cells(4).Value)) OrElse Double.IsInfinity(CDbl(r.Cells(4).Value)))
+        End Using
+    End Sub
 End Class
