@@ -28,10 +28,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
         If eLambda_Status = "True" Then
             eLambda_ClassificationQuadrant_Function()
         Else
-            ' Screen updating and alerts stay off for the whole run. The normal end restores them,
-            ' and each trendline error exit restores them itself.
-            Globals.ThisAddIn.Application.ScreenUpdating = False
-            Globals.ThisAddIn.Application.DisplayAlerts = False
             Try
                 ' Chk_All counts as a selection, so any one of the five boxes is enough to
                 ' continue.
@@ -163,6 +159,11 @@ Partial Public Class Frm_Data_PatternAnalysis1
             Catch ex As Exception
 
             End Try
+            ' Screen updating and alerts stay off for the rest of the run, once the input checks
+            ' above have passed. The normal end restores them, and each trendline error exit
+            ' restores them itself.
+            Globals.ThisAddIn.Application.ScreenUpdating = False
+            Globals.ThisAddIn.Application.DisplayAlerts = False
             'Condition Currency and rounding
             Dim CFCurIndxPos As Integer = 0
             Dim gCFRoundindxPos As Integer = 0
@@ -382,9 +383,19 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 myFrm.Quadrant_TrendLine() ' Load event
                 StartPrB()
                 Dim Cntname As String = "Count_PS"
-                ' The text is converted to Integer implicitly. It is the threshold for the count
-                ' filter below.
-                Dim Cnt As Integer = txt_TrendCondtion.Text
+                ' When count occurrence is checked, the text is converted to Integer implicitly. It
+                ' is the threshold for the count filter below. Text that is not a whole number
+                ' stops the run like an invalid condition below.
+                Dim Cnt As Integer
+                Try
+                    If Chk_Count_Occurrence.Checked = True Then Cnt = txt_TrendCondtion.Text
+                Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Exit Sub
+                End Try
                 ' Only the first flag set to "True" is handled, and the code above sets at most
                 ' one. If the combo text matched none of the choices, no branch runs.
                 If Pub_Quadrant1 = "True" Then
@@ -410,8 +421,9 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
-                        ' This exit ends the handler, so Excel's screen updating and alerts are
-                        ' restored here.
+                        ' This exit ends the handler, so the wait window is closed and Excel's
+                        ' screen updating and alerts are restored here.
+                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -479,6 +491,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
+                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -540,6 +553,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
+                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -599,6 +613,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
+                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -659,6 +674,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
+                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -731,6 +747,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 Dim Frm1 As New Frm_ResultForm_PatternAnalysis_Data()
                 If (Result_Form = "ResultForm") Then
                     Frm1.ShowDialog()
+                    Frm1.Dispose()
                 ElseIf (Result_Form = "ExcelSheet") Then
                     STartProgressBar()
                     Frm1.Load_Event_Code()
@@ -744,6 +761,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ScreenUpdating = False
                     Frm1.ExportToExcel()
+                    Frm1.Dispose()
                     Try
                         If WB_Status = "New" Then
                             Dim sPath As String = WB_Location
@@ -825,8 +843,13 @@ Partial Public Class Frm_Data_PatternAnalysis1
                             ' The path and the file name are joined directly, so WB_Location must
                             ' end with a separator. For example, "D:\Reports\" and "Result" give
                             ' "D:\Reports\Result", saved in the .xlsx format.
-                            ChDir(sPath)
-                            Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & sFile, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            Try
+                                ChDir(sPath)
+                                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(sPath & sFile, FileFormat:=Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            Catch saveEx As Exception
+                                EndProgressBar()
+                                MessageBox.Show("The workbook could not be saved. " & saveEx.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            End Try
                             ' Returns to the source workbook to delete the sheets listed in
                             ' AryClassifyDel, then activates the new workbook again.
                             Globals.ThisAddIn.Application.Workbooks(sActive).Activate()

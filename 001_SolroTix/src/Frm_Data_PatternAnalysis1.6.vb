@@ -281,6 +281,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
             ' The location dialog opens each time this option becomes checked.
             Dim Frm As New Frm_ExcelSheet_Location
             Frm.ShowDialog()
+            Frm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If

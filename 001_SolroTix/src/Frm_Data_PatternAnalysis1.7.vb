@@ -19,10 +19,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
         Dim ipsec As Integer
         Dim i As Integer
         Dim ipStr As Integer
-        ' Screen updating and alerts stay off for the whole run and are turned back on only at the
-        ' end of the method.
-        Globals.ThisAddIn.Application.ScreenUpdating = False
-        Globals.ThisAddIn.Application.DisplayAlerts = False
         Try
             ' At least one quadrant or All must be ticked. This check runs before any global is
             ' changed, so leaving here keeps the previous settings.
@@ -124,6 +120,10 @@ Partial Public Class Frm_Data_PatternAnalysis1
             End If
         Catch ex As Exception
         End Try
+        ' Screen updating and alerts stay off for the rest of the run, once the checks above have
+        ' passed, and are turned back on only at the end of the method.
+        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = False
         Dim FirstIndex As Integer = 0
         Dim SecIndex As Integer = 0
         Dim ThirdIndex As Integer = 0
@@ -444,9 +444,14 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                     Dim NewWorkBook As Excel._Workbook = CType(.Application.ActiveWorkbook, Excel._Workbook)
                                     ' The path is plain concatenation, so xLoc must end with a
                                     ' path separator. The file is saved in .xlsx format.
-                                    ChDir(xLoc)
-                                    .Application.ActiveWorkbook.SaveAs(Filename:=xLoc + xWBName,
-                                                               FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
+                                    Try
+                                        ChDir(xLoc)
+                                        .Application.ActiveWorkbook.SaveAs(Filename:=xLoc + xWBName,
+                                                                   FileFormat:=XlFileFormat.xlOpenXMLWorkbook, CreateBackup:=False)
+                                    Catch saveEx As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show("The workbook could not be saved. " & saveEx.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    End Try
                                     ' Back in the source workbook, the sheets listed in
                                     ' AryClassifyDel are removed. Turning alerts off suppresses
                                     ' Excel's delete confirmation.
@@ -464,6 +469,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         Catch ex As Exception
                         End Try
                     End If
+                    ReForm.Dispose()
                 End If
                 ' This runs for every listed sheet, even one that was not found. Save targets
                 ' whichever workbook is active at this point, which after a new-workbook export is

@@ -146,7 +146,7 @@ Partial Class Frm_Data_PatternAnalysis1
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 100.0!))
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 80.0!))
         Me.TableLayoutPanel2.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Absolute, 80.0!))
-        Me.TableLayoutPanel2.Controls.Add(Me.Btn_QuickTip, 0, 0)
+        Me.TableLayoutPanel2.Controls.Add(Me.Btn_QuickTip, 1, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.Btn_Cancel, 4, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.Btn_Help, 0, 0)
         Me.TableLayoutPanel2.Controls.Add(Me.Btn_OK, 3, 0)
