@@ -283,8 +283,8 @@ Partial Public Class Frm_Pattern_Result
     End Sub
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
 
-        ' The stream is left open because a Bitmap created from a stream needs that stream for its
-        ' whole lifetime.
+        ' The stream is kept open until the Bitmap is disposed, because a Bitmap created from a
+        ' stream needs that stream for its whole lifetime.
         Dim ms As New System.IO.MemoryStream()
 
         ' Save chart to stream ImageType.
@@ -330,7 +330,8 @@ Partial Public Class Frm_Pattern_Result
     ''' The steps run in order: the data is written to the sheet, the global variables are loaded,
     ''' the Charts dialog is shown modally, and the active workbook is saved only after that dialog
     ''' closes. A failed save, such as when there is no active workbook, is ignored separately so
-    ''' that it does not surface as an error from the outer steps.
+    ''' that it does not surface as an error from the outer steps; a failure of those steps is
+    ''' shown in a message.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(sender As Object, e As EventArgs) Handles Btn_Excel_Chart.Click
         Try
@@ -344,6 +345,7 @@ Partial Public Class Frm_Pattern_Result
 
             End Try
         Catch ex As Exception
+            MessageBox.Show("The results could not be exported: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
