@@ -6,12 +6,13 @@ Partial Public Class Frm_Pattern_Result
 
     ''' <summary>
     ''' Writes the first table of Ds to a new worksheet after the active sheet, formats it, saves
-    ''' the workbook and closes this form. Screen updating and alerts are turned back on only at the
-    ''' end of the export path.
+    ''' the workbook and closes this form. Screen updating and alerts are turned back on however the
+    ''' method exits.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         ' With no rows the grid is not rebound, so the RowCount check below decides whether
         ' anything is exported.
         If Ds.Tables(0).Rows.Count <> 0 Then
@@ -166,6 +167,10 @@ Partial Public Class Frm_Pattern_Result
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
         End If
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
     End Sub
     ''' <summary>
     ''' Opens the sampling form with the records of the selected rule tab. When the dialog closes,
@@ -181,51 +186,61 @@ Partial Public Class Frm_Pattern_Result
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT1
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule2" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT2
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule3" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT3
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule4" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT4
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule5" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT5
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule6" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT6
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule7" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT7
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule8" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT8
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule9" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = DT9
                     frm.ShowDialog()
+                    frm.Dispose()
                 ElseIf TabControl1.SelectedTab.Name = "TabPage_Rule10" Then
                     Me.TopMost = False
                     Dim frm As New FrmExtractSamplingSize
                     frm.DataGridView1.DataSource = Ds.Tables(0)
                     frm.ShowDialog()
+                    frm.Dispose()
 
                 End If
             Catch ex As Exception
