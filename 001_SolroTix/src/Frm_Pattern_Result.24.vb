@@ -34,6 +34,9 @@ Partial Public Class Frm_Pattern_Result
 
             End Try
         End If
+        ' The page at index 10 now is the one removed at the end when both statistics flags are off.
+        Dim StatsPage As TabPage = Nothing
+        If TabControl1.TabPages.Count > 10 Then StatsPage = TabControl1.TabPages(10)
         If gCFClusterOptions = "Summary_FreeInterval" Then
             Dim FieldStr As String = Nothing
             Dim UsedFields As New DataSet
@@ -216,7 +219,7 @@ Partial Public Class Frm_Pattern_Result
             Ary_Min1 = Sort5
 
             If Svr_sCAAT_Active = False Then
-                query1 = "select 'Upperbound' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] Where (" & gReFirstFld & " > " & Ary_Min & ") and (" & gReSecFld & " > " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "
+                query1 = "select 'Upperbound' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] Where (" & gReFirstFld & " > " & Sort1 & ") and (" & gReSecFld & " > " & Sort4 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "
                 query2 = "Select 'Lowerbound' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] Where (" & gReFirstFld & " < " & Ary_Min & ") and (" & gReSecFld & " < " & Ary_Min1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "
                 query3 = "Select 'OutOfRange' as C_Identifier, Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,Sum (" & gReSecFld & ") As Sum_Sec_Fld from [" & tabname & "] WHERE (" & gReFirstFld & " not between " & P_Re1 & " AND " & P_Re2 & ") and (" & gReFirstFld & " not between " & P_Re3 & " AND " & P_Re4 & ") And (" & gReFirstFld & " not between " & P_Re5 & " AND " & P_Re6 & ") and (" & gReFirstFld & " not between " & P_Re7 & " AND " & P_Re8 & ") And (" & gReFirstFld & " not between " & P_Re9 & " AND " & P_Re10 & ") and (" & gReFirstFld & " not between " & P_Re11 & " AND " & P_Re12 & ") And (" & gReFirstFld & " not between " & P_Re13 & " AND " & P_Re14 & ") and (" & gReFirstFld & " not between " & P_Re15 & " AND " & P_Re16 & ") And (" & gReFirstFld & " not between " & P_Re17 & " AND " & P_Re18 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Union All "
             End If
@@ -230,7 +233,7 @@ Partial Public Class Frm_Pattern_Result
                 End If
                 query10 += query11
             Next
-            query10 = query10.TrimEnd(CType(" ", Char))
+            query10 = (query1 & query2 & query3 & query10).TrimEnd(CType(" ", Char))
             query10 = query10.TrimEnd(CType("l", Char))
             query10 = query10.TrimEnd(CType("l", Char))
             query10 = query10.TrimEnd(CType("A", Char))
@@ -241,7 +244,7 @@ Partial Public Class Frm_Pattern_Result
             query10 = query10.TrimEnd(CType("n", Char))
             query10 = query10.TrimEnd(CType("U", Char))
             query10 = query10.TrimEnd(CType(" ", Char))
-            Dim query8 As String = query1 & query2 & query3 & query10
+            Dim query8 As String = query10
             strFieldsQuery = query8
             Ds = New DataSet
             If Svr_sCAAT_Active = False Then
@@ -265,14 +268,19 @@ Partial Public Class Frm_Pattern_Result
                     End If
                 End If
                 localConnection.Open()
-                Dim localselect As OleDbCommand = New OleDbCommand()
-                localselect.Connection = localConnection
-                localselect.CommandText = strFieldsQuery
-                Dim dr3 As OleDbDataReader = localselect.ExecuteReader()
-                localDataAdapter = New OleDbDataAdapter(strFieldsQuery, localConnection)
-                localDataAdapter.Fill(Ds)
-                localselect.Cancel()
-                localConnection.Close()
+                Dim dr3 As OleDbDataReader = Nothing
+                Try
+                    Dim localselect As OleDbCommand = New OleDbCommand()
+                    localselect.Connection = localConnection
+                    localselect.CommandText = strFieldsQuery
+                    dr3 = localselect.ExecuteReader()
+                    localDataAdapter = New OleDbDataAdapter(strFieldsQuery, localConnection)
+                    localDataAdapter.Fill(Ds)
+                    localselect.Cancel()
+                Finally
+                    If dr3 IsNot Nothing Then dr3.Close()
+                    localConnection.Close()
+                End Try
             End If
             DataGridView1.DataSource = Ds.Tables(0)
             Try
@@ -452,16 +460,19 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         End If
                         localConnection.Open()
-                        Dim localselect As OleDbCommand = New OleDbCommand()
-                        localselect.Connection = localConnection
-                        localselect.CommandText = strFieldsQuery
-                        Dim dr3 As OleDbDataReader = localselect.ExecuteReader()
-                        localDataAdapter = New OleDbDataAdapter(strFieldsQuery, localConnection)
-                        localDataAdapter.Fill(Ds)
-                        localselect.Cancel()
-
-
-                        localConnection.Close()
+                        Dim dr3 As OleDbDataReader = Nothing
+                        Try
+                            Dim localselect As OleDbCommand = New OleDbCommand()
+                            localselect.Connection = localConnection
+                            localselect.CommandText = strFieldsQuery
+                            dr3 = localselect.ExecuteReader()
+                            localDataAdapter = New OleDbDataAdapter(strFieldsQuery, localConnection)
+                            localDataAdapter.Fill(Ds)
+                            localselect.Cancel()
+                        Finally
+                            If dr3 IsNot Nothing Then dr3.Close()
+                            localConnection.Close()
+                        End Try
 
                     End If
 
@@ -829,12 +840,9 @@ Partial Public Class Frm_Pattern_Result
                 Me.DataGridView10.Cursor = Cursors.Hand
             End If
             Me.BringToFront()
-            Try
-                If PatternStatistics = "False" And D_PatternStatistics = "False" Then
-                    TabControl1.TabPages.RemoveAt(10)
-                End If
-            Catch ex As Exception
-            End Try
+            If PatternStatistics = "False" And D_PatternStatistics = "False" Then
+                If StatsPage IsNot Nothing Then TabControl1.TabPages.Remove(StatsPage)
+            End If
         End If
 
 
