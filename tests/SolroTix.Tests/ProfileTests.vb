@@ -806,6 +806,40 @@ Public Class ProfileTests
         Assert.Equal({"Pattern-1", "Pattern-2", "Pattern-3"}, tabs)
     End Sub
 
+    ''' <summary>To an Excel sheet with pattern statistics off here and in Analysis Pattern (whose run left its flag
+    ''' off): one sheet per pattern that holds rows.</summary>
+    <Fact>
+    Public Sub Mnu_Pattern_StatisticsOffToExcel_WritesASheetPerPattern()
+        Dim a = Book10()
+        SolroTix.GlobalVariable1.PatternStatistics = "False" ' as a run of Analysis Pattern without statistics leaves it
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern", Sub(f)
+                                   f.BeginInvoke(Sub()
+                                                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                                     AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                                                     AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                     AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                                                     AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = False
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 End Sub)
+                               End Sub,
+                "Frm_ExcelSheet_Location", Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub))
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If ws.Name = "Sheet1" Then Continue For
+            sheets.Add(ws.Name & ": " & String.Join(" / ", Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(r, c).Value)))).Where(Function(r) r <> "|||")))
+        Next
+        ' As on the result form; each sheet goes in straight after Sheet1, so the last written comes first.
+        Assert.Equal({"Pattern-3: C_Identifier|Party|Count_PS|Sum_Pri_Fld / C 3.1|Bolt|1|90 / C 3.1|Dyne|1|80 / C 3.1|Acme|2|170",
+                      "Pattern-2: C_Identifier|Party|Count_PS|Sum_Pri_Fld / C 2.1|Bolt|1|50 / C 2.1|Cyan|2|100",
+                      "Pattern-1: C_Identifier|Party|Count_PS|Sum_Pri_Fld / C 1.1|Bolt|1|20 / C 1.1|Acme|2|40"}, sheets)
+        Assert.Empty(a.Messages)
+    End Sub
+
     ''' <summary>Pattern and Cluster refuse to run before the intervals are filled, with their own message.</summary>
     <Fact>
     Public Sub IntervalJobs_NoIntervals_SayFillTheIntervals()
