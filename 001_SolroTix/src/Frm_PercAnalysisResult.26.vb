@@ -20,10 +20,11 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
 
-        ' Screen updating and alerts are switched back on only at the end of the branch that
-        ' writes the sheet.
+        ' Screen updating and alerts are switched back on when this method exits.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+
+        Try
 
         ' An empty table leaves the grid's existing DataSource in place.
         If cDs.Tables(0).Rows.Count <> 0 Then
@@ -217,10 +218,13 @@ Partial Public Class Frm_PercAnalysisResult
             Me.Close()
 
             Me.Cursor = Cursors.Default
-            Globals.ThisAddIn.Application.ScreenUpdating = True
-            Globals.ThisAddIn.Application.DisplayAlerts = True
 
         End If
+
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
 
     End Sub
 
