@@ -305,6 +305,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub DataGridView1_Details()
         Dim strcond As String = Nothing
+        If DataGridView1.Rows.Count = 0 Then Exit Sub
         Try
             If DisplayType = "Summary" Then
                 For iLoop As Integer = 0 To (DataGridView1.Rows.Count - 1)
@@ -321,9 +322,7 @@ Partial Public Class Frm_PercAnalysisResult
                     End If
                 Next
                 ' These four trims strip the trailing " OR " one character class at a time,
-                ' working backwards, so they must run in this order. If the grid has no rows,
-                ' strcond is Nothing, the first trim throws, and the Catch leaves no key terms
-                ' after WHERE.
+                ' working backwards, so they must run in this order.
                 strcond = strcond.TrimEnd(" ")
                 strcond = strcond.TrimEnd("R")
                 strcond = strcond.TrimEnd("O")
@@ -376,13 +375,14 @@ Partial Public Class Frm_PercAnalysisResult
 
             If DisplayType = "Summary" Then
                 ' gReActualcond is expected to start with WHERE. Replacing it with " and " appends
-                ' the rule's own filter after the key terms. Only the first WHERE in it is
-                ' replaced, so a WHERE inside a text value stays. If gReActualcond is empty, nothing is appended.
-                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                ' the rule's own filter after the key terms, which are bracketed so that it applies
+                ' to every one of them. Only the first WHERE in it is replaced, so a WHERE inside a
+                ' text value stays. If gReActualcond is empty, nothing is appended.
+                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE (" & strcond & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE (" & strcond & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE " & strcond & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & iRESelFld_ToDis & " from [" & tabname & "] WHERE (" & strcond & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             ' This replaces cDs, the table Btn_Sampling_Click later slices by grid row counts.
@@ -391,12 +391,14 @@ Partial Public Class Frm_PercAnalysisResult
             ExtensionMethods.DoubleBuffered(DataGridView1, True)
             DataGridView1.DataSource = cDs.Tables(0)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
     ''' <summary>
-    ''' Returns a value ready to place after "=" in the query. Invariant-culture numbers such as
-    ''' "1.5" or "1e3", and "True"/"False", go in bare. Everything else is quoted.
+    ''' Returns a value ready to place after "=" in the query. A number or Boolean cell such as
+    ''' 1.5, 1e3 or True goes in bare. Text is quoted, also text that looks like a number (a
+    ''' code such as "007").
     ''' </summary>
     Private Function KeyLiteral(ByVal value As Object) As String
         ' Concatenating with "" turns Nothing into an empty string, which then comes out as ''.
@@ -406,7 +408,7 @@ Partial Public Class Frm_PercAnalysisResult
         ' "NaN" and "Infinity" parse as Double but are not numeric literals in the query, so they
         ' are quoted like text. NumberStyles.Float has no thousands separator, so "1,000" is
         ' quoted too.
-        If (Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number)) OrElse Boolean.TryParse(text, flag) Then
+        If Not TypeOf value Is String AndAlso ((Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number)) OrElse Boolean.TryParse(text, flag)) Then
             Return text
         End If
         ' An apostrophe is doubled inside the quotes, e.g. O'Brien becomes 'O''Brien'.
