@@ -22,6 +22,7 @@ Partial Public Class Frm_PercAnalysisResult
     Private Sub DataGridView2_Details()
 
         Dim MFldCond_VAL As String = Nothing
+        If DataGridView2.Rows.Count = 0 Then Exit Sub
 
         Try
 
@@ -43,8 +44,7 @@ Partial Public Class Frm_PercAnalysisResult
 
                 ' TrimEnd strips a whole run of one character, so these four calls in this order
                 ' remove exactly the trailing " OR " the loop leaves: the space, the R, the O,
-                ' then the space before it. With no rows the string is still Nothing, so TrimEnd
-                ' throws and the empty Catch leaves the condition empty.
+                ' then the space before it.
                 MFldCond_VAL = MFldCond_VAL.TrimEnd(" ")
                 MFldCond_VAL = MFldCond_VAL.TrimEnd("R")
                 MFldCond_VAL = MFldCond_VAL.TrimEnd("O")
@@ -97,21 +97,21 @@ Partial Public Class Frm_PercAnalysisResult
                 Flds = Flds & "[" & gRESelFld_ToDis(fld).ToString() & "],"
             Next
             ' This drops the comma after the last column. With no selected columns Flds stays
-            ' Nothing, TrimEnd throws, and the grid keeps its earlier data.
+            ' Nothing, TrimEnd throws, the Catch reports it and the grid keeps its earlier data.
             Flds = Flds.TrimEnd(",")
 
             If DisplayType = "Summary" Then
                 ' Replace changes the first WHERE in the stored extra condition, in any case, to " and
-                ' ". A condition saved as "WHERE x=1" therefore joins the key list as " and x=1".
-                ' All three branches build the same text.
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                ' ". A condition saved as "WHERE x=1" therefore joins the bracketed key list as
+                ' " and x=1", so it applies to every key. All three branches build the same text.
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
 
-            ' If the query fails, the Catch below swallows the error and the grid's previous
+            ' If the query fails, the Catch below reports the error and the grid's previous
             ' DataSource stays in place.
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
@@ -119,6 +119,7 @@ Partial Public Class Frm_PercAnalysisResult
             DataGridView2.DataSource = cDs.Tables(0)
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -132,6 +133,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub DataGridView3_Details()
         Dim MFldCond_VAL As String = Nothing
+        If DataGridView3.Rows.Count = 0 Then Exit Sub
 
         Try
             If DisplayType = "Summary" Then
@@ -187,17 +189,18 @@ Partial Public Class Frm_PercAnalysisResult
             Next
             Flds = Flds.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
             DataGridView3.DoubleBuffered(True)
             DataGridView3.DataSource = cDs.Tables(0)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -211,6 +214,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub DataGridView4_Details()
         Dim MFldCond_VAL As String = Nothing
+        If DataGridView4.Rows.Count = 0 Then Exit Sub
 
         Try
             If DisplayType = "Summary" Then
@@ -275,17 +279,18 @@ Partial Public Class Frm_PercAnalysisResult
             Next
             Flds = Flds.TrimEnd(",")
             If DisplayType = "Summary" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE " & MFldCond_VAL & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Flds & " from [" & tabname & "] WHERE (" & MFldCond_VAL & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
             DataGridView4.DoubleBuffered(True)
             DataGridView4.DataSource = cDs.Tables(0)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -299,16 +304,15 @@ Partial Public Class Frm_PercAnalysisResult
     End Function
 
     ''' <summary>
-    ''' Turns a cell value into a SQL literal, keeping numeric text as it is and quoting anything
-    ''' else.
+    ''' Turns a cell value into a SQL literal, keeping a number cell as it is and quoting anything
+    ''' else, also text that looks like a number (a code such as "007").
     ''' </summary>
     Private Shared Function SqlLiteral_28(ByVal value As Object) As String
         Dim text As String = Convert.ToString(value)
         Dim number As Double
-        ' Numeric text that parses in the invariant culture goes in unquoted, so "12.5" and "-3e2"
-        ' stay as written. "1,000" and "12,5" fail the parse and are quoted. Leading or trailing
-        ' spaces still pass the parse.
-        If Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, number) Then
+        ' A number cell whose text parses in the invariant culture goes in unquoted, so 12.5 and
+        ' -3e2 stay as written. "1,000" and "12,5" fail the parse and are quoted.
+        If Not TypeOf value Is String AndAlso Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, number) Then
             Return text
         End If
         ' Doubling each quote keeps the value a single literal, so O'Brien becomes 'O''Brien'. A
