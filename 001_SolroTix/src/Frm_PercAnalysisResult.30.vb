@@ -12,15 +12,15 @@ Partial Public Class Frm_PercAnalysisResult
     End Function
 
     ''' <summary>
-    ''' Writes a value as a literal for the query text. Booleans become True or False. Text that
-    ''' parses as a number under the current culture is written in invariant form, so "1,5" in a
-    ''' comma-decimal culture becomes 1.5. Anything else is quoted as text.
+    ''' Writes a value as a literal for the query text. Booleans become True or False. A number
+    ''' cell is written in invariant form, so 1.5 shown as "1,5" in a comma-decimal culture becomes
+    ''' 1.5. Text is quoted, also text that looks like a number (a code such as "007").
     ''' </summary>
     Private Shared Function ValueLiteral(value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return QuoteText(value)
         If TypeOf value Is Boolean Then Return If(CBool(value), "True", "False")
         Dim number As Decimal
-        If Decimal.TryParse(Convert.ToString(value), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then
+        If Not TypeOf value Is String AndAlso Decimal.TryParse(Convert.ToString(value), System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then
             Return number.ToString(System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return QuoteText(value)
@@ -33,6 +33,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub DataGridView8_Details()
         Dim Condstr As String = Nothing
+        If DataGridView8.Rows.Count = 0 Then Exit Sub
 
         Try
             ' Under Option Compare Text this comparison ignores case, so "summary" also takes this
@@ -50,9 +51,7 @@ Partial Public Class Frm_PercAnalysisResult
                     End If
                 Next
                 ' The order matters. Trimming space, then R, then O, then space again strips the
-                ' trailing " OR ", so "[A]=1 OR [A]=2 OR " becomes "[A]=1 OR [A]=2". With no grid
-                ' rows Condstr is still Nothing, this call throws, and the empty Catch leaves
-                ' Condstr as Nothing.
+                ' trailing " OR ", so "[A]=1 OR [A]=2 OR " becomes "[A]=1 OR [A]=2".
                 Condstr = Condstr.TrimEnd(" ")
                 Condstr = Condstr.TrimEnd("R")
                 Condstr = Condstr.TrimEnd("O")
@@ -108,16 +107,16 @@ Partial Public Class Frm_PercAnalysisResult
 
             If DisplayType = "Summary" Then
                 ' The leading WHERE of the current condition is replaced with " and ", so that
-                ' condition joins the grid filter in one WHERE clause. For example, "WHERE [X]>5"
-                ' becomes " and  [X]>5".
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                ' condition joins the bracketed grid filter in one WHERE clause and applies to every
+                ' grid value. For example, "WHERE [X]>5" becomes " and  [X]>5".
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
-            ' cDs is replaced on every call. If the query or binding throws, the empty Catch
-            ' leaves the grid showing its previous rows.
+            ' cDs is replaced on every call. If the query or binding throws, the Catch reports
+            ' the error and the grid keeps its previous rows.
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
 
@@ -126,7 +125,7 @@ Partial Public Class Frm_PercAnalysisResult
             ExtensionMethods.ExtensionMethods.DoubleBuffered(DataGridView8, True)
             DataGridView8.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
@@ -137,6 +136,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub DataGridView9_Details()
         Dim Condstr As String = Nothing
+        If DataGridView9.Rows.Count = 0 Then Exit Sub
 
         Try
             If DisplayType = "Summary" Then
@@ -196,11 +196,11 @@ Partial Public Class Frm_PercAnalysisResult
             selFlds = selFlds.TrimEnd(",")
 
             If DisplayType = "Summary" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
@@ -208,7 +208,7 @@ Partial Public Class Frm_PercAnalysisResult
             ExtensionMethods.ExtensionMethods.DoubleBuffered(DataGridView9, True)
             DataGridView9.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
@@ -219,6 +219,7 @@ Partial Public Class Frm_PercAnalysisResult
     ''' </summary>
     Private Sub DataGridView10_Details()
         Dim Condstr As String = Nothing
+        If DataGridView10.Rows.Count = 0 Then Exit Sub
 
         Try
             If DisplayType = "Summary" Then
@@ -278,11 +279,11 @@ Partial Public Class Frm_PercAnalysisResult
             selFlds = selFlds.TrimEnd(",")
 
             If DisplayType = "Summary" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE " & Condstr & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selFlds & " from [" & tabname & "] WHERE (" & Condstr & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
@@ -290,7 +291,7 @@ Partial Public Class Frm_PercAnalysisResult
             ExtensionMethods.ExtensionMethods.DoubleBuffered(DataGridView10, True)
             DataGridView10.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
