@@ -105,4 +105,50 @@ Public Class ResultFormTests
             Assert.DoesNotContain(rows, Function(r) Double.IsNaN(CDbl(r.Cells(4).Value)) OrElse Double.IsInfinity(CDbl(r.Cells(4).Value)))
         End Using
     End Sub
+
+    ''' <summary>Percentile result (Frm_PercAnalysis, Details), a band's records: the band's codes are text ("007", "012")
+    ''' and the run's condition [Region] = 'North' holds for the records of every band row, not only of the last.</summary>
+    <Fact>
+    Public Sub FrmPercAnalysisResult_BandRecordsMatchTextCodesUnderTheRunsCondition()
+        Dim a As New AddIn({"Code", "Amount", "Region"}, {"'007", 500, "North"}, {"'007", 500, "South"}, {"'012", 600, "North"},
+                           {"'012", 600, "South"}, {"'099", 700, "North"})
+        SolroTix.GlobalVariable1.s = a.Excel.ActiveWorkbook.FullName
+        SolroTix.GlobalVariable1.tabname = "Sheet1$"
+        SolroTix.GlobalVariable1.gReFirstFld = "Code"
+        SolroTix.GlobalVariable1.gReSecFld = "Amount"
+        SolroTix.GlobalVariable1.gRESelFld_ToDis = New ArrayList From {"Code", "Amount", "Region"}
+        SolroTix.GlobalVariable1.gReActualcond = " WHERE [Region] = 'North'"
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of Form)().Where(Function(m) m.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(m) m.Close())
+        closer.Start()
+        Using f As New SolroTix.Frm_PercAnalysisResult()
+            f.DisplayType = "Details"
+            Dim band As New Data.DataTable
+            band.Columns.Add("Code", GetType(String))
+            band.Columns.Add("Amount", GetType(Double))
+            band.Rows.Add("007", 500) : band.Rows.Add("012", 600)
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView5")
+            g.DataSource = band
+            f.GetType().GetMethod("DataGridView5_Details", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+            Assert.Equal({"007|500|North", "012|600|North"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) r.Cells(0).Value & "|" & r.Cells(1).Value & "|" & r.Cells(2).Value))
+        End Using
+        closer.Stop()
+    End Sub
+
+    ''' <summary>Percentile result, Excel chart with no records on the tab: Excel gets its screen updating and alerts
+    ''' back.</summary>
+    <Fact>
+    Public Sub FrmPercAnalysisResult_ExcelChartWithNoRecordsGivesExcelBackItsScreen()
+        Dim a As New AddIn({"Code", "Amount"}, {"A", 10})
+        SolroTix.GlobalVariable1.cDs = New Data.DataSet
+        SolroTix.GlobalVariable1.cDs.Tables.Add(New Data.DataTable)
+        Dim closer As New Timer With {.Interval = 200}
+        AddHandler closer.Tick, Sub() Application.OpenForms.OfType(Of Form)().Where(Function(m) m.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(m) m.Close())
+        closer.Start()
+        Using f As New SolroTix.Frm_PercAnalysisResult()
+            f.GetType().GetMethod("Load_to_Excel_Sheet", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing)
+        End Using
+        closer.Stop()
+        Assert.True(a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts)
+    End Sub
 End Class
