@@ -17,10 +17,11 @@ Partial Public Class Frm_PercAnalysis
 
     Private Sub eLambda_ClassifierPercentiles_Function()
 
-        ' Alerts are switched off so that Save and Close run without prompting. They are restored
-        ' at the end of the method.
+        ' Alerts are switched off so that Save and Close run without prompting. The Finally at the
+        ' end of the method restores them on every exit.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
         Try
             If Rb_ExcelSheet.Checked = True Then
                 ' Both location and name must be non-blank before anything else is prepared.
@@ -506,79 +507,79 @@ Partial Public Class Frm_PercAnalysis
                             Perc_TotalTabs = "1"
                             ParatoRule = "100"
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "1.5" And CountTab < "2.5" Then
+                        ElseIf CountTab >= "1.5" And CountTab < "2.5" Then
                             Perc_TotalTabs = "2"
                             ' lastInc is the remainder after the full increments, so the rule
                             ' always sums to 100. For example, 45 gives "45-55".
                             Dim tempinc1 As Double = Totaltabs * 1
                             Dim lastInc As Double = 100 - tempinc1
-                            ParatoRule = Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "2.5" And CountTab < "3.5" Then
+                        ElseIf CountTab >= "2.5" And CountTab < "3.5" Then
                             Perc_TotalTabs = "3"
                             Dim tempinc As Double = Totaltabs * 2
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "3.5" And CountTab < "4.5" Then
+                        ElseIf CountTab >= "3.5" And CountTab < "4.5" Then
                             Perc_TotalTabs = "4"
                             Dim tempinc As Double = Totaltabs * 3
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
 
-                            Perc_IncPercentage = Txt_IncPerc.Text
+                            Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
 
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "4.5" And CountTab < "5.5" Then
+                        ElseIf CountTab >= "4.5" And CountTab < "5.5" Then
                             Perc_TotalTabs = "5"
                             Dim tempinc As Double = Totaltabs * 4
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "5.5" And CountTab < "6.5" Then
+                        ElseIf CountTab >= "5.5" And CountTab < "6.5" Then
                             Perc_TotalTabs = "6"
                             Dim tempinc As Double = Totaltabs * 5
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "6.5" And CountTab < "7.5" Then
+                        ElseIf CountTab >= "6.5" And CountTab < "7.5" Then
                             Perc_TotalTabs = "7"
                             Dim tempinc As Double = Totaltabs * 6
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "7.5" And CountTab < "8.5" Then
+                        ElseIf CountTab >= "7.5" And CountTab < "8.5" Then
                             Perc_TotalTabs = "8"
                             Dim tempinc As Double = Totaltabs * 7
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text _
-                                & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs _
+                                & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "8.5" And CountTab < "9.5" Then
+                        ElseIf CountTab >= "8.5" And CountTab < "9.5" Then
                             Perc_TotalTabs = "9"
                             Dim tempinc As Double = Totaltabs * 8
                             Dim lastInc As Double = 100 - tempinc
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text _
-                                & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & lastInc & ""
+                            ParatoRule = Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs _
+                                & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & Totaltabs & "-" & lastInc & ""
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = lastInc
                             gReIncrVal = ParatoRule
-                        ElseIf CountTab > "9.5" And CountTab <= "10" Then
+                        ElseIf CountTab >= "9.5" And CountTab <= "10" Then
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule
@@ -805,15 +806,19 @@ Partial Public Class Frm_PercAnalysis
 
             End If
 
+        Catch ex As NullReferenceException
+            MessageBox.Show("Please Select fields to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
 
         End Try
-        ' This cleanup only runs when the method reaches its end. It closes the form, ends the
-        ' progress bar, and restores Excel alerts and screen updating.
+        ' Closing the form and ending the progress bar only run when the method reaches its end.
+        ' Excel alerts and screen updating are restored on every exit.
         Me.Close()
         EndProgressBar()
+        Finally
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
 End Class
