@@ -37,7 +37,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) Then
                             QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
@@ -49,7 +49,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 Else
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & " is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "]" & " is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                     Else
 
@@ -78,7 +78,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         Else
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         End If
                     End If
@@ -89,6 +89,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
