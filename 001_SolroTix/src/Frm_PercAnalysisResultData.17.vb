@@ -25,7 +25,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null  " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
