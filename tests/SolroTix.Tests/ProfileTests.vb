@@ -755,6 +755,69 @@ Public Class ProfileTests
         Assert.Equal({"Please Select Analysis and Summary field"}, a.Messages)
     End Sub
 
+    ''' <summary>Another X column picked for the chart of all percentiles (summary): the chart shows the rows by that column,
+    ''' sorted by the Y column (the share of rows).</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_ChartXAxisChanged_PlotsTheRowsByThatColumnSortedByY()
+        Dim a = Book10()
+        Dim points As String = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").SelectedItem = "Percentile-All"
+                    ' X is Party and Y Percentage_Party; X becomes the count.
+                    AddIn.Ctl(Of ComboBox)(f, "CboXAxis").SelectedItem = "Count_Party"
+                    Dim chart As Object = AddIn.Ctl(Of SplitContainer)(f, "SplitContainer1").Panel2.Controls.Cast(Of Control)().Single(Function(c) c.GetType().Name = "Chart")
+                    points = String.Join(" ", CType(chart.Series("Series1").Points, IEnumerable).Cast(Of Object)().Select(Function(p) p.XValue & ":" & p.YValues(0)))
+                    f.Close()
+                End Sub))
+        ' Dyne 1 row (10 per cent), Cyan 2, Bolt 3, Acme 4.
+        Assert.Equal("1:10 2:20 3:30 4:40", points)
+    End Sub
+
+    ''' <summary>Under a locale whose decimal separator is a comma, a double-click on a row of a percentile whose analysis
+    ''' field is numeric drills down to that value's records.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_DoubleClickOnADecimalValueUnderACommaLocale_DrillsDownToItsRecords()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1.5}, {"Bolt", 2.5}, {"Cyan", 3.5}, {"Dyne", 4.5}, {"Eton", 5.5},
+                           {"Fern", 6.5}, {"Gale", 7.5}, {"Hart", 8.5}, {"Iris", 9.5}, {"Jade", 10.5})
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Percentile", Answers(
+                    "Frm_PercentileAnalysisData",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    "Frm_PercAnalysisResultData",
+                    Sub(f)
+                        ' The fifth tenth holds one amount, 5.5.
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView5")
+                        g.CurrentCell = g.Rows(0).Cells(0)
+                        g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                        f.Close()
+                    End Sub,
+                    "FrmDrillDownResult",
+                    Sub(f)
+                        drilled = Grid(f, "DataGridView1")
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Eton|5,5"}, drilled)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Pattern_CountsAndSumsEachIntervalPerGroup()
         Dim a = Book10()
