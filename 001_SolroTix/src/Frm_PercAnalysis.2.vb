@@ -10,7 +10,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 Partial Public Class Frm_PercAnalysis
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_PercAnalysis_Load(sender As System.Object, e As System.EventArgs)
+    Private Sub Frm_PercAnalysis_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         SamplingLoadFields.Clear()
         ' This requires an active workbook. The call is outside any Try, so a missing workbook
