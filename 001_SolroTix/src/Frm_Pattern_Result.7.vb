@@ -8,9 +8,11 @@ Partial Public Class Frm_Pattern_Result
     Inherits System.Windows.Forms.Form
     ''' <summary>
     ''' Handles a double-click on the summary grid by building one drill-down query from the clicked
-    ''' row's label and sending it to DrillDownResult. The row comes from CurrentCell, not from e.
+    ''' row's label and sending it to DrillDownResult. The row comes from CurrentCell; a header
+    ''' double-click (e.RowIndex -1) runs no drill-down.
     ''' </summary>
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
+        If e.RowIndex < 0 Then Exit Sub
         Try
         Catch ex As Exception
 
@@ -58,6 +60,7 @@ Partial Public Class Frm_Pattern_Result
         ' The user's filter is appended in every branch through Replace. Each WHERE becomes " and
         ' ", so the filter can follow the band condition. For example, "WHERE [Amt] > 5" becomes "
         ' and  [Amt] > 5".
+        QryStr = Nothing
         Try
             ' When Svr_sCAAT_Active is False, gCFClusterOptions picks between band queries and
             ' detail queries. Otherwise only the detail-style queries below the Else are built.
@@ -140,26 +143,25 @@ Partial Public Class Frm_Pattern_Result
                         End If
                     Else
                         If CelValue = "C 1.1" Then
-                            ' There is no aggregate, so every selected column must also appear in
-                            ' the GROUP BY. Grouping by the key column plus all of Timp collapses
-                            ' fully identical rows into one.
-                            QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            ' There is no aggregate and no GROUP BY, so repeated rows are all
+                            ' returned.
+                            QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.2" Then
-                            QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.2' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.3" Then
-                            QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.3' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.4" Then
-                            QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.4' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.5" Then
-                            QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.5' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.6" Then
-                            QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.6' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.7" Then
-                            QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.7' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.8" Then
-                            QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.8' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         ElseIf CelValue = "C 1.9" Then
-                            QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
+                            QryStr = "Select " & Timp & ", 'C 1.9' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
                         End If
                     End If
                 End If
@@ -188,7 +190,7 @@ Partial Public Class Frm_Pattern_Result
                     End If
                 Else
                     If CelValue = "C 1.1" Then
-                        ' This matches the local grouped form above. The grouping column is
+                        ' Unlike the local filtered form above, this adds a GROUP BY. The grouping column is
                         ' compared to the escaped cell text and repeated in the GROUP BY together
                         ' with all of Timp.
                         QryStr = "Select " & Timp & ", 'C 1.1' As C_Identifier From [" & tabname & "] where " & gReFirstFld & " >= " & P_Re1 & " And " & gReFirstFld & " <= " & P_Re2 & " and [" & gReMinVal1 & "] = '" & CelText & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Timp & " Order By " & gReFirstFld & ""
@@ -214,9 +216,9 @@ Partial Public Class Frm_Pattern_Result
         Catch ex As Exception
 
         End Try
-        ' QryStr is not cleared in this handler. When no branch matches the label, the query
-        ' already held in QryStr is passed on. This call sits outside any Try, so its exceptions
+        ' QryStr is cleared before the branches. When no branch matches the label, no drill-down
+        ' is run. This call sits outside any Try, so its exceptions
         ' reach the caller.
-        DrillDownResult(QryStr)
+        If Not String.IsNullOrEmpty(QryStr) Then DrillDownResult(QryStr)
     End Sub
 End Class
