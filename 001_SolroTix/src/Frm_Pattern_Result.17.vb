@@ -171,7 +171,7 @@ Partial Public Class Frm_Pattern_Result
                 End If
             End If
         Catch ex As Exception
-
+            If TabControl1.SelectedTab IsNot Nothing Then MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
