@@ -34,6 +34,7 @@ Partial Public Class Frm_PercAnalysisResult
 
     Private Sub DataGridView11_Details()
         Dim StrWhere As String = Nothing
+        If DataGridView11.Rows.Count = 0 Then Exit Sub
         Try
             If DisplayType = "Summary" Then
                 For i = 0 To DataGridView11.Rows.Count - 1
@@ -48,8 +49,7 @@ Partial Public Class Frm_PercAnalysisResult
 
                 Next
                 ' These four trims strip the trailing " OR " left by the loop. They stop at the
-                ' last clause's closing quote, bracket or digit. With no rows StrWhere stays
-                ' Nothing, the trim throws, and the empty Catch swallows it.
+                ' last clause's closing quote, bracket or digit.
                 StrWhere = StrWhere.TrimEnd(" ")
                 StrWhere = StrWhere.TrimEnd("R")
                 StrWhere = StrWhere.TrimEnd("O")
@@ -97,23 +97,23 @@ Partial Public Class Frm_PercAnalysisResult
                 fldStr = fldStr & "[" & gRESelFld_ToDis(i).ToString() & "],"
             Next
             ' If there are no display fields, fldStr is Nothing here and the exception skips the
-            ' query, leaving the grid as it was.
+            ' query, leaving the grid as it was; the Catch reports it.
             fldStr = fldStr.TrimEnd(",")
             If DisplayType = "Summary" Then
                 ' The stored condition starts with WHERE, so replacing it with " and " appends it
-                ' to the row filter.
-                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                ' to the row filter, which is bracketed so that it applies to every row's term.
+                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE (" & StrWhere & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             ElseIf DisplayType = "Details" Then
-                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE (" & StrWhere & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             Else
-                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE " & StrWhere & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                QryStr = "Select " + fldStr + " from [" & tabname & "] " & "WHERE (" & StrWhere & ")" & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
             DataGridView11.DoubleBuffered(True)
             DataGridView11.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -196,16 +196,13 @@ Partial Public Class Frm_PercAnalysisResult
     End Function
 
     ''' <summary>
-    ''' A string that parses with the invariant culture is emitted unquoted: "12.5" gives 12.5. Any
-    ''' other string is quoted: "abc" gives 'abc'. Non-strings are emitted as their text form.
+    ''' A string is quoted, also one that looks like a number (a code such as "007"): "abc" gives
+    ''' 'abc'. Non-strings are emitted as their text form.
     ''' </summary>
     Private Shared Function NumericLiteral_31(value As Object) As String
         If TypeOf value Is String Then
             Dim text As String = DirectCast(value, String)
-            Dim number As Double
-            If Not Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, number) Then
-                Return "'" & text.Replace("'", "''") & "'"
-            End If
+            Return "'" & text.Replace("'", "''") & "'"
         End If
         Return "" & value
     End Function

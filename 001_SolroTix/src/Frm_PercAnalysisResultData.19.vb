@@ -299,10 +299,9 @@ Partial Public Class Frm_PercAnalysisResultData
                 Dim TotalRows As Double = DataGridView1.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
                 ' Row share is the group's row count as a percentage of the population row count,
-                ' e.g. 25 of 200 rows gives 25 * 100 / 200 = 12.5. This is Double division, so an
-                ' empty population gives NaN or Infinity instead of an exception, and the Catch
-                ' does not fire.
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                ' e.g. 25 of 200 rows gives 25 * 100 / 200 = 12.5. An empty population gives a
+                ' share of 0.
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(0).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -311,10 +310,10 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 ' The sum share divides the rounded group sum by the rounded population sum, not
                 ' the raw totals. For example, sums of 10.4 and 100.6 become 10 and 101, giving 10
-                ' * 100 / 101 = 9.90.
+                ' * 100 / 101 = 9.90. A rounded population sum of 0 gives a share of 0.
                 Dim TotalSum As Double = Math.Round(Ln1)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(0).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -339,7 +338,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView2.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(1).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -348,7 +347,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln2)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(1).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -372,7 +371,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView3.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(2).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -381,7 +380,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln3)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(2).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -405,7 +404,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView4.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(3).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -414,7 +413,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln4)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(3).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -437,7 +436,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView5.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(4).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -446,7 +445,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln5)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(4).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -469,7 +468,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView6.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(5).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -478,7 +477,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln6)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(5).Cells(4).Value = Math.Round(Perces, 2)
 
             Catch ex As Exception
@@ -504,7 +503,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView7.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(6).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -513,7 +512,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln7)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(6).Cells(4).Value = Math.Round(Perces, 2)
 
             Catch ex As Exception
@@ -538,7 +537,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView8.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(7).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -547,7 +546,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln8)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(7).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -570,7 +569,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView9.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(8).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -579,7 +578,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln9)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(8).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -602,7 +601,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalRows As Double = DataGridView10.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(9).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -611,7 +610,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(Ln10)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(9).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -641,8 +640,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Dim TotalRows As Double = DataGridView11.RowCount
                 Dim TotRowAll As Double = DataGridView11.RowCount
                 ' In the total row the group is also the population, so both shares come out as
-                ' 100. The exception is an empty population, where 0 * 100 / 0 gives NaN.
-                Dim Perces As Double = (TotalRows * 100) / TotRowAll
+                ' 100. The exception is a zero total, where the share is 0.
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalRows * 100) / TotRowAll)
                 DataGridView12.Rows(10).Cells(2).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -651,7 +650,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim TotalSum As Double = Math.Round(LNA)
                 Dim TotRowAll As Double = Math.Round(LNA)
-                Dim Perces As Double = (TotalSum * 100) / TotRowAll
+                Dim Perces As Double = If(TotRowAll = 0, 0, (TotalSum * 100) / TotRowAll)
                 DataGridView12.Rows(10).Cells(4).Value = Math.Round(Perces, 2)
             Catch ex As Exception
 
@@ -703,9 +702,9 @@ Partial Public Class Frm_PercAnalysisResultData
                 For iRow As Integer = 0 To DataGridView12.Rows.Count - 1
                     ' A row is hidden only when count, row share, sum and sum share all compare
                     ' equal to 0. The cells hold Object values, so the comparison is late-bound,
-                    ' and And evaluates all four tests. A share of NaN never equals 0, so a row
-                    ' with one stays visible. Hiding happens after the table is stored, so hidden
-                    ' rows are still included in PercS_cDs.
+                    ' and And evaluates all four tests. A share is 0 when its total is zero, so
+                    ' empty groups are hidden then as well. Hiding happens after the table is
+                    ' stored, so hidden rows are still included in PercS_cDs.
                     If DataGridView12.Rows(iRow).Cells(1).Value = 0 And DataGridView12.Rows(iRow).Cells(2).Value = 0.0 And DataGridView12.Rows(iRow).Cells(3).Value = 0.0 And DataGridView12.Rows(iRow).Cells(4).Value = 0.0 Then
                         DataGridView12.Rows(iRow).Visible = False
                     End If

@@ -17,7 +17,7 @@ Partial Public Class Frm_PercAnalysisResultData
         ' also selects Chart1. This label is tested first and has no tab page alternative.
         If Cbo_LoadTab.SelectedItem.ToString = "Percentile-All" Then
             ' Everything from the axis check to the sort runs inside this Try. Any exception is
-            ' discarded by the empty Catch and execution continues to the timer starts at the end;
+            ' reported by the Catch, which leaves the handler without starting the timers;
             ' examples are a Nothing axis selection, a chart without a series named "Series1", or
             ' an axis item that cannot convert to String. A failure partway through can leave X
             ' rebound while Y still holds the previous member.
@@ -29,9 +29,9 @@ Partial Public Class Frm_PercAnalysisResultData
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ' Exit Sub returns before Timer1 and Timer2 are started at the end of the
-                    ' handler, and the chart keeps its previous X and Y members. Every other
-                    ' outcome of this branch, including a swallowed exception, reaches the timer
-                    ' starts.
+                    ' handler, and the chart keeps its previous X and Y members. So does a
+                    ' failure reported by the Catch; every other outcome of this branch reaches
+                    ' the timer starts.
                     Exit Sub
                 End If
                 Dim ChartPadrao As String
@@ -48,7 +48,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         ' SelectedItem is an Object that is converted implicitly to String for
                         ' this property. The combo items must therefore be strings, or values
                         ' convertible to String, that hold the column name in the data source. Any
-                        ' other item type throws here, and the Catch below absorbs the exception.
+                        ' other item type throws here, and the Catch below reports the exception.
                         Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         ' YValueMembers is read as a comma-separated list of column names, so a
                         ' single name gives each point one Y value. A column name that itself
@@ -123,7 +123,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 1-10" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(0).Text Then
 
@@ -202,13 +203,15 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart2.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 11-20" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(1).Text Then
 
             ' Reached for "Percentile: 11-20" or when the label equals the text of TabPages(1);
             ' this branch drives Chart3. The steps are the same as in the Chart1 branch: failures
-            ' are swallowed by the Try, and a matching X and Y pair exits before the timers start.
+            ' are reported by the Catch, and they and a matching X and Y pair exit before the
+            ' timers start.
             Try
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -277,7 +280,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart3.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 21-30" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(2).Text Then
 
@@ -352,7 +356,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart4.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 31-40" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(3).Text Then
 
@@ -426,7 +431,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart5.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 41-50" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(4).Text Then
 
@@ -500,7 +506,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart6.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 51-60" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(5).Text Then
 
@@ -574,7 +581,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart7.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 61-70" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(6).Text Then
 
@@ -648,7 +656,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart8.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 71-80" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(7).Text Then
 
@@ -722,7 +731,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart9.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 81-90" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(8).Text Then
 
@@ -796,7 +806,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart10.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Percentile: 91-100" Or Cbo_LoadTab.SelectedItem.ToString = TabControl1.TabPages(9).Text Then
 
@@ -872,7 +883,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart11.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
 
@@ -948,12 +960,13 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart12.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
         End If
-        ' Reached after any branch finishes or swallows an exception, and also when the
-        ' Cbo_LoadTab label matches none of the tests. Only the same-axis Exit Sub and an
-        ' exception raised from a branch test skip both timer starts.
+        ' Reached after any branch that bound its chart, and also when the Cbo_LoadTab label
+        ' matches none of the tests. The same-axis Exit Sub, a failure reported by a Catch and
+        ' an exception raised from a branch test skip both timer starts.
         Timer1.Start()
         Timer2.Start()
     End Sub

@@ -232,7 +232,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
 
         ' Any exception from the export, the global load or the Charts form is caught here and
-        ' discarded. The user sees no message when the export fails.
+        ' shown in a message.
         Try
             Call Load_to_Excel_Sheet()
 
@@ -243,16 +243,19 @@ Partial Public Class Frm_PercAnalysisResultData
             ' the user has finished with it.
             Me.Hide()
             WF.ShowDialog()
+            WF.Dispose()
             ' ActiveWorkbook is read after the dialog closes, so the save goes to whichever
             ' workbook is active at that moment. If no workbook is open or the save fails, the
-            ' error is ignored and the click ends normally.
+            ' error is shown in a message and the click ends normally.
             Try
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show(ex.Message)
 
             End Try
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -16,8 +16,11 @@ Partial Public Class Frm_PercAnalysisResultData
 
     Private Sub Load_to_Excel_Sheet()
 
+        ' Screen updating and alerts are switched back on when this method exits.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
+
+        Try
 
         ' The grid is rebound only when the table has rows. With an empty table it keeps any
         ' earlier source, so the row check below sees the grid, not cDs.
@@ -201,8 +204,11 @@ Partial Public Class Frm_PercAnalysisResultData
         Me.Close()
 
         Me.Cursor = Windows.Forms.Cursors.Default
-        Globals.ThisAddIn.Application.ScreenUpdating = True
-        Globals.ThisAddIn.Application.DisplayAlerts = True
+
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+        End Try
 
     End Sub
 

@@ -20,11 +20,13 @@ Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Checks that a cell value is a finite number in invariant culture, then returns the trimmed
-    ''' text unchanged so it can go straight into the SQL. Nothing, blanks, NaN or infinity raise
+    ''' Quotes a text value (a text analysis field's key). Otherwise checks that the value is a finite
+    ''' number in invariant culture, then returns the trimmed text unchanged so it can go straight
+    ''' into the SQL. Nothing, blanks, NaN or infinity raise
     ''' FormatException, which ends the current condition build in the caller's Catch.
     ''' </summary>
     Private Shared Function SqlNumber_32(ByVal value As Object) As String
+        If TypeOf value Is String Then Return "'" & Replace(CStr(value), "'", "''") & "'"
         Dim text As String = Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture).Trim()
         Dim number As Double
         If Not Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, number) OrElse Double.IsNaN(number) OrElse Double.IsInfinity(number) Then
@@ -50,6 +52,7 @@ Partial Public Class Frm_PercAnalysisResultData
             End If
         Catch ex As Exception
         End Try
+        If DataGridView1.Rows.Count = 0 Then Exit Sub
         Try
             ' With no second key field, each row gives one term on column 0. Otherwise each row
             ' gives an AND pair of terms.
@@ -67,9 +70,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Next r
                 ' These trims strip the trailing " OR " in this order. For example, "[A] = 5 OR "
-                ' becomes "[A] = 5 OR", then "[A] = 5 O", then "[A] = 5 ", then "[A] = 5". If the
-                ' grid has no rows, Fld_cond is still Nothing here and TrimEnd throws, so no
-                ' condition is stored.
+                ' becomes "[A] = 5 OR", then "[A] = 5 O", then "[A] = 5 ", then "[A] = 5".
                 Fld_cond = Fld_cond.TrimEnd(" ")
                 Fld_cond = Fld_cond.TrimEnd("R")
                 Fld_cond = Fld_cond.TrimEnd("O")
@@ -127,18 +128,18 @@ Aft:
             For r As Integer = 0 To gRESelFld_ToDis.Count - 1
                 ' Each selected display column is bracketed and followed by a comma, and the last
                 ' comma is trimmed below. If the list is empty, Fld stays Nothing, TrimEnd throws,
-                ' and the Catch leaves the grid as it was.
+                ' and the Catch reports it and leaves the grid as it was.
                 Fld = Fld & "[" & gRESelFld_ToDis.Item(r).ToString & "],"
 
             Next
             Fld = Fld.TrimEnd(",")
             If gReMinVal1 = Nothing Then
                 ' The first "WHERE" in gReActualcond, matched without regard to case, becomes " and ",
-                ' so the analysis filter is added after the key condition. For example, "WHERE
-                ' [Amt] > 100" becomes " and  [Amt] > 100".
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                ' so the analysis filter is added after the bracketed key condition and applies to
+                ' every key. For example, "WHERE [Amt] > 100" becomes " and  [Amt] > 100".
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE (" & Fld_cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
             Else
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE (" & Fld_cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             End If
             cDs = FillDataset(QryStr, Data.CommandType.Text, Nothing)
@@ -148,6 +149,7 @@ Aft:
             ' the stored condition.
             DataGridView1.DataSource = cDs.Tables(0)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
 
@@ -166,6 +168,7 @@ Aft:
             End If
         Catch ex As Exception
         End Try
+        If DataGridView2.Rows.Count = 0 Then Exit Sub
         Try
             If gReMinVal1 = Nothing Then
                 For r As Integer = 0 To DataGridView2.Rows.Count - 1
@@ -234,10 +237,10 @@ Aft:
             Next
             Fld = Fld.TrimEnd(",")
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE (" & Fld_cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             Else
-                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE " & Fld_cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                QryStr = "Select " & Fld & " from [" & tabname & "] WHERE (" & Fld_cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
             End If
             cDs = FillDataset(QryStr, Data.CommandType.Text, Nothing)
@@ -245,6 +248,7 @@ Aft:
             DataGridView2.DoubleBuffered(True)
             DataGridView2.DataSource = cDs.Tables(0)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
 

@@ -27,6 +27,7 @@ Partial Public Class Frm_PercAnalysisResultData
         Catch ex As Exception
 
         End Try
+        If DataGridView3.Rows.Count = 0 Then Exit Sub
 
         Try
             If gReMinVal1 = vbNullString Then
@@ -36,7 +37,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     If gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "] = " & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "] = " & NumLiteral_36(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -84,9 +85,9 @@ Line1:
             Next
             QryFld = QryFld.TrimEnd(",")
             If gReMinVal1 = vbNullString Then
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE (" & ConStr & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE (" & ConStr & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
@@ -94,7 +95,7 @@ Line1:
             DataGridView3.DoubleBuffered(True)
             DataGridView3.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub DataGridView4_Details()
@@ -109,6 +110,7 @@ Line1:
         Catch ex As Exception
 
         End Try
+        If DataGridView4.Rows.Count = 0 Then Exit Sub
 
         Try
             If gReMinVal1 = vbNullString Then
@@ -118,7 +120,7 @@ Line1:
                     If gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "] = " & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "] = " & NumLiteral_36(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -166,9 +168,9 @@ Line1:
             Next
             QryFld = QryFld.TrimEnd(",")
             If gReMinVal1 = vbNullString Then
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE (" & ConStr & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE " & ConStr & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & QryFld & " from [" & tabname & "] WHERE (" & ConStr & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
@@ -176,7 +178,7 @@ Line1:
             DataGridView4.DoubleBuffered(True)
             DataGridView4.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 

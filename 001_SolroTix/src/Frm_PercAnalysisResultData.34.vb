@@ -16,6 +16,7 @@ Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
     Private Function SqlNumber_34(ByVal value As Object) As String
+        If TypeOf value Is String Then Return "'" & Replace(CStr(value), "'", "''") & "'"
         Dim text As String = (Convert.ToString(value, CultureInfo.InvariantCulture) & "").Trim()
         Dim number As Double
         If Not Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) OrElse Double.IsNaN(number) OrElse Double.IsInfinity(number) Then
@@ -40,6 +41,7 @@ Partial Public Class Frm_PercAnalysisResultData
         Catch ex As Exception
 
         End Try
+        If DataGridView5.Rows.Count = 0 Then Exit Sub
 
         '----Should not run this if condition for every percentage reading...need perform only first time.
         Try
@@ -120,9 +122,9 @@ pass:
             gRESelFldstr = gRESelFldstr.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE (" & Cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE (" & Cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
             End If
 
@@ -133,7 +135,7 @@ pass:
             DataGridView5.DoubleBuffered(True)
             DataGridView5.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -152,6 +154,7 @@ pass:
         Catch ex As Exception
 
         End Try
+        If DataGridView6.Rows.Count = 0 Then Exit Sub
 
         '----Should not run this if condition for every percentage reading...need perform only first time.
         Try
@@ -233,9 +236,9 @@ pass:
             gRESelFldstr = gRESelFldstr.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE (" & Cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE " & Cond & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & gRESelFldstr & " from [" & tabname & "] WHERE (" & Cond & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
             End If
 
@@ -245,7 +248,7 @@ pass:
             DataGridView6.DoubleBuffered(True)
             DataGridView6.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub

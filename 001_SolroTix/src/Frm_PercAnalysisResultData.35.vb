@@ -7,11 +7,13 @@ Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Lets through only text that parses as a finite invariant-culture number, or as True/False,
-    ''' and returns it unchanged. Anything else throws, so a bare value is never spliced into the
-    ''' query. Nothing becomes "" and also throws.
+    ''' Quotes a text value (a text analysis field's key). Otherwise lets through only a value that
+    ''' parses as a finite invariant-culture number, or as True/False, and returns it unchanged.
+    ''' Anything else throws, so a bare value is never spliced into the query. Nothing becomes ""
+    ''' and also throws.
     ''' </summary>
     Private Shared Function SqlNumber_35(value As Object) As String
+        If TypeOf value Is String Then Return "'" & Replace(CStr(value), "'", "''") & "'"
         Dim text As String = value & ""
         Dim number As Double
         Dim flag As Boolean
@@ -31,6 +33,7 @@ Partial Public Class Frm_PercAnalysisResultData
             If Org_Cond7 <> Nothing Then Smp_Cond1 = Org_Cond7 : GoTo SkipLoop
         Catch ex As Exception
         End Try
+        If DataGridView7.Rows.Count = 0 Then Exit Sub
         Try
             ' With no second field, each row gives one term on gReFirstFld taken from cell 0.
             ' Dates compare as dd/MM/yyyy text on both sides, so the time of day is ignored.
@@ -45,8 +48,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 Next
                 ' These four trims strip the final " OR ", for example "[A] = 1 OR " becomes "[A]
                 ' = 1". Each term ends in a digit, quote, bracket or letter e, so the R and O
-                ' trims stop there. With no rows, Smp_Cond1 is still Nothing, TrimEnd throws, and
-                ' nothing is cached.
+                ' trims stop there.
                 Smp_Cond1 = Smp_Cond1.TrimEnd(" ")
                 Smp_Cond1 = Smp_Cond1.TrimEnd("R")
                 Smp_Cond1 = Smp_Cond1.TrimEnd("O")
@@ -104,18 +106,18 @@ SkipLoop:
                 sByJoinRe1 = sByJoinRe1 & "[" & gRESelFld_ToDis(k).ToString & "],"
             Next
 
-            ' If gRESelFld_ToDis is empty, this is Nothing.TrimEnd and throws, so the grid keeps
-            ' its current data.
+            ' If gRESelFld_ToDis is empty, this is Nothing.TrimEnd and throws, so the Catch
+            ' reports it and the grid keeps its current data.
             sByJoinRe1 = sByJoinRe1.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
                 ' Replace uses binary compare by default. Only the uppercase WHERE in
                 ' gReActualcond becomes " and ", so it can be appended to this WHERE.
-                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE (" &
+                         Smp_Cond1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE (" &
+                         Smp_Cond1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
@@ -127,7 +129,7 @@ SkipLoop:
             DataGridView7.DataSource = cDs.Tables(0)
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
     '**************30/11/2020
@@ -139,6 +141,7 @@ SkipLoop:
             If Org_Cond8 <> Nothing Then Smp_Cond1 = Org_Cond8 : GoTo SkipLoop
         Catch ex As Exception
         End Try
+        If DataGridView8.Rows.Count = 0 Then Exit Sub
         Try
             If gReMinVal1 = Nothing Then
                 For cn = 0 To DataGridView8.Rows.Count - 1
@@ -181,8 +184,7 @@ SkipLoop:
                         End If
                     End If
                 Next
-                ' Removes the trailing " OR ". An empty grid leaves Nothing here, so the method
-                ' throws and Org_Cond8 stays unset.
+                ' Removes the trailing " OR ".
                 Smp_Cond1 = Smp_Cond1.TrimEnd(" ")
                 Smp_Cond1 = Smp_Cond1.TrimEnd("R")
                 Smp_Cond1 = Smp_Cond1.TrimEnd("O")
@@ -207,11 +209,11 @@ SkipLoop:
 
             If gReMinVal1 = Nothing Then
                 ' Only an uppercase WHERE in gReActualcond is turned into " and ".
-                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE (" &
+                         Smp_Cond1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE " &
-                         Smp_Cond1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & sByJoinRe1 & " from [" & tabname & "] WHERE (" &
+                         Smp_Cond1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
 
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
@@ -223,7 +225,7 @@ SkipLoop:
             DataGridView8.DataSource = cDs.Tables(0)
 
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class

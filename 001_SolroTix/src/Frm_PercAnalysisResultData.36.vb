@@ -25,8 +25,6 @@ Partial Public Class Frm_PercAnalysisResultData
     Private Shared Function NumLiteral_36(ByVal value As Object) As String
         If TypeOf value Is String Then
             Dim s As String = CStr(value)
-            Dim d As Double
-            If Double.TryParse(s, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, d) Then Return s.Trim()
             Return "'" & s & "'"
         End If
         Return Convert.ToString(value)
@@ -43,6 +41,7 @@ Partial Public Class Frm_PercAnalysisResultData
             End If
         Catch ex As Exception
         End Try
+        If DataGridView9.Rows.Count = 0 Then Exit Sub
 
         Try
 
@@ -141,9 +140,9 @@ Nxt:
             str1 = str1.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE (" + Str + ") " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             Else
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE (" + Str + ") " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             End If
 
 
@@ -154,7 +153,7 @@ Nxt:
 
             Me.DataGridView9.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
 
@@ -171,6 +170,7 @@ Nxt:
             End If
         Catch ex As Exception
         End Try
+        If DataGridView10.Rows.Count = 0 Then Exit Sub
 
         Try
 
@@ -269,9 +269,9 @@ Nxt:
             str1 = str1.TrimEnd(",")
 
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE (" + Str + ") " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             Else
-                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE " + Str + " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                QryStr = "Select " + str1 + " from [" + tabname + "]" + " WHERE (" + Str + ") " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
             End If
 
 
@@ -282,7 +282,7 @@ Nxt:
 
             Me.DataGridView10.DataSource = cDs.Tables(0)
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
 

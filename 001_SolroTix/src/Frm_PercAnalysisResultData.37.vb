@@ -9,6 +9,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
     Private Shared Function SqlNumberText_37(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
+        If TypeOf value Is String Then Return "'" & Replace(CStr(value), "'", "''") & "'"
         If TypeOf value Is Double OrElse TypeOf value Is Single Then
             Return Convert.ToDouble(value, System.Globalization.CultureInfo.CurrentCulture).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         End If
@@ -23,6 +24,7 @@ Partial Public Class Frm_PercAnalysisResultData
             End If
         Catch ex1 As Exception
         End Try
+        If DataGridView11.Rows.Count = 0 Then Exit Sub
         Try
             If gReMinVal1 = Nothing Then
 
@@ -85,15 +87,16 @@ Partial Public Class Frm_PercAnalysisResultData
             Next
             selcst = selcst.TrimEnd(New Char() {","c})
             If gReMinVal1 = Nothing Then
-                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE " & objWhere & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE (" & objWhere & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             Else
-                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE " & objWhere & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                QryStr = "Select " & selcst & " from [" & tabname & "] WHERE (" & objWhere & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
             End If
             cDs = FillDataset(QryStr, CommandType.Text, Nothing)
             Me.ResumeLayout()
             DataGridView11.DoubleBuffered(True)
             DataGridView11.DataSource = cDs.Tables(0)
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
