@@ -748,6 +748,28 @@ Public Class ProfileTests
                       "Percentile: 81-90: ", "Percentile: 91-100: Dyne|1|10", "All: Acme|4|40 Bolt|3|30 Cyan|2|20 Dyne|1|10"}, bands)
     End Sub
 
+    ''' <summary>Details (the default) on a text analysis field: opening a band's tab shows that band's records.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_DetailsOnATextField_ShowsTheRecordsOfTheOpenedBand()
+        Dim a = Book10()
+        Dim rows As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    Dim tabs = AddIn.Ctl(Of TabControl)(f, "TabControl1")
+                    tabs.SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage_Rule3")
+                    rows = Grid(f, "DataGridView3")
+                    f.Close()
+                End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Acme|10", "Acme|30", "Acme|70", "Acme|100"}, rows.Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
+    End Sub
+
     <Fact>
     Public Sub Mnu_Percentile_NoFieldChosen_SaysSelectAnalysisAndSummaryField()
         Dim a = Book10()
