@@ -212,6 +212,102 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ''' <summary>Runs the function of that name from Search and Run: each form the job opens (not the wait window) is
+    ''' given to the answer once, on its own turn, so that the forms its clicks open are answered too; message boxes
+    ''' are read into the list and closed.</summary>
+    Private Shared Function RunFromSearch(a As AddIn, name As String, answer As Action(Of Form)) As List(Of String)
+        Settle(8000)
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        AddIn.Ctl(Of TextBox)(s, "Txt_FunctionName").Text = "Classifier"
+        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
+        Dim messages As New List(Of String)
+        Dim answered As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x IsNot s).ToList()
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
+                        f.Close()
+                    ElseIf f.Name <> "" AndAlso answered.Add(f) Then
+                        f.BeginInvoke(New Action(Sub() answer(f)))
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
+        Finally
+            timer.Stop()
+            s.Close()
+        End Try
+        Return messages
+    End Function
+
+    ''' <summary>The rows of the named grid as "cell|cell|..." lines, joined by spaces.</summary>
+    Private Shared Function GridText(f As Form, name As String) As String
+        Return String.Join(" ", AddIn.Ctl(Of DataGridView)(f, name).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+            Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
+    End Function
+
+    ''' <summary>Search and Run's "Classifier: Quadrant" (Frm_PatternAnalysis1, in sampling mode: summary by the
+    ''' character field) splits the rows at the mid-range of each numeric field: Amount 10..90 at 50, Qty 1..9 at 5.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantSumsEachPartyInTheQuadrantOfItsValues()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"A", 30, 4}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9})
+        Dim q As New List(Of String)
+        Dim messages = RunFromSearch(a, "Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close() ' a refused input leaves the dialog open
+                Else
+                    q.AddRange(Enumerable.Range(1, 5).Select(Function(i) GridText(f, "DataGridView" & i)))
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(q.Count = 5, "no result form; messages: " & String.Join(" / ", messages))
+        ' Type|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld, a grid a quadrant; All is the four in turn.
+        Assert.Equal({"Quadrant-1|A|2|2|40|5", "Quadrant-2|C|1|1|80|2", "Quadrant-3|B|1|1|20|8", "Quadrant-4|D|1|1|90|9",
+                      "Quadrant-1|A|2|2|40|5 Quadrant-2|C|1|1|80|2 Quadrant-3|B|1|1|20|8 Quadrant-4|D|1|1|90|9"}, q)
+    End Sub
+
+    ''' <summary>Search and Run's "Classifier: Percentile" (Frm_PercAnalysis, in sampling mode: summary) groups the rows
+    ''' by the character and the analysis field, orders the groups by their sum of the summary field and puts each in
+    ''' the tenth of its rank (group number * 100 / number of groups).</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierPercentilePutsEachGroupInTheTenthOfItsRankBySum()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 30}, {"Acme", 10, 10}, {"Bolt", 10, 30}, {"Cyan", 30, 20}, {"Dyne", 40, 10})
+        Dim bands As New List(Of String)
+        Dim messages = RunFromSearch(a, "Classifier: Percentile",
+            Sub(f)
+                If f.Name = "Frm_PercAnalysis" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close() ' a refused input leaves the dialog open
+                Else
+                    For i = 1 To 11
+                        Dim rows = GridText(f, "DataGridView" & i)
+                        If rows <> "" Then bands.Add(AddIn.Ctl(Of TabPage)(f, If(i = 11, "TabPage_RuleAll", "TabPage_Rule" & i)).Text & ": " & rows)
+                    Next
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(bands.Count > 0, "no result form; messages: " & String.Join(" / ", messages))
+        ' Amount|Count_Amount|Percentage_Amount|Sum_Qty|Percentage_Qty of 5 rows and Qty 100 in all: (Acme, 10) 2 rows
+        ' and Qty 40, (Bolt, 10) 30, (Cyan, 30) 20, (Dyne, 40) 10; their ranks 25, 50, 75 and 100 per cent.
+        Assert.Equal({"Percentile: 21-30: 10|2|40|40|40", "Percentile: 41-50: 10|1|20|30|30", "Percentile: 71-80: 30|1|20|20|20",
+                      "Percentile: 91-100: 40|1|20|10|10", "All: 10|2|40|40|40 10|1|20|30|30 30|1|20|20|20 40|1|20|10|10"}, bands)
+    End Sub
+
     <Fact>
     Public Sub Mnu_OneClick_RunsTheChosenAIFeatureOnTheSheet()
         Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {Nothing, Nothing, Nothing}, {"Bolt", "South", 250})
