@@ -1042,11 +1042,11 @@ Partial Public Class Frm_PercAnalysisResult
             Catch ex As Exception
             End Try
 
-            ' Reached only if nothing escaped to the outer Catch. That Catch shows no message, so
+            ' Reached only if nothing escaped to the outer Catch. That Catch shows the error, and
             ' a failure leaves the form open with whatever sheets were already made.
             Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
