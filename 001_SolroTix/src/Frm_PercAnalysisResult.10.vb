@@ -51,14 +51,14 @@ Partial Public Class Frm_PercAnalysisResult
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and " & SecondFieldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and " & SecondFieldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and " & SecondFieldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and " & SecondFieldCondition(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
@@ -78,6 +78,7 @@ Partial Public Class Frm_PercAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -112,14 +113,14 @@ Partial Public Class Frm_PercAnalysisResult
                     End If
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "] is Null" & " and " & SecondFieldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE [" & gReFirstFld & "]=" & NumericLiteral(CelValue) & " and " & SecondFieldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & ColList & " from [" & tabname & "]" & " WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and " & SecondFieldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & ColList & " from " & "[" & tabname & "]" & " WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and " & SecondFieldCondition(DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
@@ -139,6 +140,7 @@ Partial Public Class Frm_PercAnalysisResult
 
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 
