@@ -5,7 +5,7 @@ Partial Public Class Frm_PercAnalysisResult
 
     ''' <summary>
     ''' Builds a query for the numeric records behind the double-clicked row of DataGridView11 and
-    ''' passes it to DrillDownResult. Any exception ends the handler silently, with no query run.
+    ''' passes it to DrillDownResult. Any exception is shown and ends the handler, with no query run.
     ''' </summary>
     Private Sub DataGridView11_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Try
@@ -22,7 +22,7 @@ Partial Public Class Frm_PercAnalysisResult
                 SelectedNumericFields = SelectedNumericFields & "[" & gRESelFld_ToDis(i).ToString & "],"
             Next
             ' With no selected fields the string stays Nothing, this call throws, and the Catch
-            ' ends the drill-down.
+            ' shows the error and ends the drill-down.
             SelectedNumericFields = SelectedNumericFields.TrimEnd(",")
             ' Column 0 holds the gReFirstFld value. Column 1 holds the gReSecFld value used in
             ' Details mode.
@@ -62,15 +62,16 @@ Partial Public Class Frm_PercAnalysisResult
                 ElseIf DisplayType = "Details" Then
                     If CelValue.ToString = Nothing Then
                         ' In Details mode the row's column 1 value also pins gReSecFld, so the
-                        ' drill-down narrows to one pair of values.
-                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        ' drill-down narrows to one pair of values. SecondFieldCondition tests an
+                        ' empty value with is Null and quotes it unless gReSecFld is numeric.
+                        QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and " & SecondFieldCondition(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & ToSqlLiteral(CelValue) & " and " & SecondFieldCondition(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue.ToString, "'", "''") & "','dd/MM/yyyy') and " & SecondFieldCondition(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and [" & gReSecFld & "]=" & ToSqlLiteral(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & SelectedNumericFields & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(CelValue.ToString, "'", "''") & "' and " & SecondFieldCondition(DataGridView11.Rows(DataGridView11.CurrentCell.RowIndex).Cells(1).Value) & " " & gDGVcurrentValueGroupBy & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If
@@ -93,14 +94,15 @@ Partial Public Class Frm_PercAnalysisResult
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
 
     ''' <summary>
-    ''' Nothing and DBNull become '' rather than NULL. Numeric text is returned unquoted, for
-    ''' example "12.5" gives 12.5. Any other text is quoted with doubled apostrophes, for example
-    ''' O'Brien gives 'O''Brien'.
+    ''' Nothing and DBNull become '' rather than NULL. Numeric text is returned unquoted in
+    ''' invariant form, for example "12,5" under a comma-decimal culture gives 12.5. Any other text
+    ''' is quoted with doubled apostrophes, for example O'Brien gives 'O''Brien'.
     ''' </summary>
     Private Shared Function ToSqlLiteral(ByVal value As Object) As String
         Dim text As String = ""
@@ -108,9 +110,19 @@ Partial Public Class Frm_PercAnalysisResult
             text = CStr(value)
         End If
         If IsNumeric(text) Then
-            Return text
+            Return CDbl(text).ToString("R", Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
+    End Function
+
+    Private Function SecondFieldCondition(ByVal value As Object) As String
+        If value Is Nothing OrElse IsDBNull(value) OrElse value.ToString = "" Then
+            Return "[" & gReSecFld & "] is Null"
+        End If
+        If gCFNum.Contains(gReSecFld) Then
+            Return "[" & gReSecFld & "]=" & ToSqlLiteral(value)
+        End If
+        Return "[" & gReSecFld & "]='" & Replace(value.ToString, "'", "''") & "'"
     End Function
 
     Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
