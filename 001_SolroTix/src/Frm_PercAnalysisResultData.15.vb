@@ -57,7 +57,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) Then
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
                             ' Both sides are formatted as dd/MM/yyyy, so rows match on the day and
                             ' any time of day is ignored.

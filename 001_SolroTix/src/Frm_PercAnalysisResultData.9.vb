@@ -37,7 +37,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Else
                         If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) Then
 
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & SqlNumberText(GlobalVariable1.CelValue) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]=" & Convert.ToString(GlobalVariable1.CelValue, CultureInfo.InvariantCulture) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
 
 
                         ElseIf GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld) Then

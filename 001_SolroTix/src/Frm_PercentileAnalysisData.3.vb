@@ -1660,95 +1660,95 @@ Partial Public Class Frm_PercentileAnalysisData
 
                                 ParatoRule = "100"
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "1.5" And BGVal < "2.5" Then
+                            ElseIf BGVal >= "1.5" And BGVal < "2.5" Then
                                 Perc_TotalTabs = "2"
                                 Dim calp As Double = RoundVal * 1
                                 Dim calFinalVal As Double = 100 - calp
-                                ' The full steps are written exactly as typed in the box, and only
+                                ' The full steps are written as the number read from the box, and
                                 ' the remainder is the computed Double. A step of 45 gives 100 /
                                 ' 45 = 2.22, so two groups: 100 - 45 = 55 and the rule reads
                                 ' "45-55".
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & calFinalVal & ""
+                                ParatoRule = RoundVal & "-" & calFinalVal & ""
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "2.5" And BGVal < "3.5" Then
+                            ElseIf BGVal >= "2.5" And BGVal < "3.5" Then
                                 Perc_TotalTabs = "3"
                                 ' Two full steps plus the remainder. A step of 30 gives 100 / 30 =
                                 ' 3.33, then 100 - 60 = 40, and the rule reads "30-30-40".
                                 Dim calp As Double = RoundVal * 2
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal & ""
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & calFinalVal & ""
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "3.5" And BGVal < "4.5" Then
+                            ElseIf BGVal >= "3.5" And BGVal < "4.5" Then
                                 Perc_TotalTabs = "4"
                                 ' Three full steps plus the remainder. A step of 25 gives 4 and
                                 ' 100 - 75 = 25, so "25-25-25-25". A step of 27 gives 3.70 and 100
                                 ' - 81 = 19, so "27-27-27-19".
                                 Dim calp As Double = RoundVal * 3
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & calFinalVal
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
-                                Perc_IncPercentage = Me.Txt_IncPerc.Text
+                                Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "4.5" And BGVal < "5.5" Then
+                            ElseIf BGVal >= "4.5" And BGVal < "5.5" Then
                                 Perc_TotalTabs = "5"
                                 ' Four full steps plus the remainder. A step of 20 gives 5 and 100
                                 ' - 80 = 20. A step of 19 gives 5.26 and 100 - 76 = 24.
                                 Dim calp As Double = RoundVal * 4
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & calFinalVal
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "5.5" And BGVal < "6.5" Then
+                            ElseIf BGVal >= "5.5" And BGVal < "6.5" Then
                                 Perc_TotalTabs = "6"
                                 ' Five full steps plus the remainder. A step of 17 gives 5.88 and
                                 ' 100 - 85 = 15, so "17-17-17-17-17-15".
                                 Dim calp As Double = RoundVal * 5
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & calFinalVal
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "6.5" And BGVal < "7.5" Then
+                            ElseIf BGVal >= "6.5" And BGVal < "7.5" Then
                                 Perc_TotalTabs = "7"
                                 ' Six full steps plus the remainder. A step of 15 gives 6.67 and
                                 ' 100 - 90 = 10. A step of 14 gives 7.14 and 100 - 84 = 16.
                                 Dim calp As Double = RoundVal * 6
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & calFinalVal
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "7.5" And BGVal < "8.5" Then
+                            ElseIf BGVal >= "7.5" And BGVal < "8.5" Then
                                 Perc_TotalTabs = "8"
                                 ' Seven full steps plus the remainder. A step of 13 gives 7.69 and
                                 ' 100 - 91 = 9. A step of 12 gives 8.33 and 100 - 84 = 16. A step
                                 ' of 12.5 gives 8 and 100 - 87.5 = 12.5.
                                 Dim calp As Double = RoundVal * 7
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & calFinalVal
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "8.5" And BGVal < "9.5" Then
+                            ElseIf BGVal >= "8.5" And BGVal < "9.5" Then
                                 Perc_TotalTabs = "9"
                                 ' Eight full steps plus the remainder. A step of 11 gives 9.09 and
                                 ' 100 - 88 = 12. A step of 11.5 gives 8.70 and 100 - 92 = 8.
                                 Dim calp As Double = RoundVal * 8
                                 Dim calFinalVal As Double = 100 - calp
-                                ParatoRule = Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & Me.Txt_IncPerc.Text & "-" & calFinalVal
+                                ParatoRule = RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & RoundVal & "-" & calFinalVal
                                 Perc_IncPercentage = Val(Me.Txt_IncPerc.Text)
                                 Perc_IncFinalVal = calFinalVal
                                 gReIncrVal = ParatoRule
-                            ElseIf BGVal > "9.5" And BGVal <= "10" Then
+                            ElseIf BGVal >= "9.5" And BGVal <= "10" Then
                                 Perc_TotalTabs = "10"
-                                ' A quotient above 9.5 and up to 10 comes from steps between 10
+                                ' A quotient from 9.5 up to 10 comes from steps between 10
                                 ' and about 10.5. All of them fall back to the fixed tenths
                                 ' instead of repeating the typed step. This branch does not set
                                 ' Perc_IncPercentage or Perc_IncFinalVal.

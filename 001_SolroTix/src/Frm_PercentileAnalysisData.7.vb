@@ -630,7 +630,7 @@ Partial Public Class Frm_PercentileAnalysisData
                             ParatoRule = "100"
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 1.5 And Remaby < 2.5 Then
+                        ElseIf Remaby >= 1.5 And Remaby < 2.5 Then
                             Perc_TotalTabs = "2"
 
                             ' The entered step repeats for every band but the last, and the last
@@ -638,66 +638,66 @@ Partial Public Class Frm_PercentileAnalysisData
                             ' gives a Remaby of 2.22, which means 2 bands and the rule "45-55".
                             Dim multi1 As Double = TotalPerc * 1
                             Dim Add1 As Double = 100 - multi1
-                            ParatoRule = Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 2.5 And Remaby < 3.5 Then
+                        ElseIf Remaby >= 2.5 And Remaby < 3.5 Then
                             Perc_TotalTabs = "3"
 
                             ' For example, 30 gives a Remaby of 3.33, so three bands, with Add1 =
                             ' 100 - 60 = 40 and the rule "30-30-40".
                             Dim multi1 As Double = TotalPerc * 2
                             Dim Add1 As Double = 100 - multi1
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 3.5 And Remaby < 4.5 Then
+                        ElseIf Remaby >= 3.5 And Remaby < 4.5 Then
                             Perc_TotalTabs = "4"
                             Dim multi1 As Double = TotalPerc * 3
                             Dim Add1 As Double = 100 - multi1
 
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
-                            ' This replaces the Val result with a whole number. For example,
-                            ' "22.5" gives a Remaby of 4.44 and four bands, and the rule is
-                            ' "22.5-22.5-22.5-32.5". CInt rounds half to even, so
+                            ' Perc_IncPercentage holds a whole number. For example, "22.5"
+                            ' gives a Remaby of 4.44 and four bands, and the rule is
+                            ' "22.5-22.5-22.5-32.5". The value rounds half to even, so
                             ' Perc_IncPercentage becomes 22.
-                            Perc_IncPercentage = CInt(Txt_IncPerc.Text)
+                            Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
 
-                        ElseIf Remaby > 4.5 And Remaby < 5.5 Then
+                        ElseIf Remaby >= 4.5 And Remaby < 5.5 Then
                             Perc_TotalTabs = "5"
                             Dim multi1 As Double = TotalPerc * 4
                             Dim Add1 As Double = 100 - multi1
 
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 5.5 And Remaby < 6.5 Then
+                        ElseIf Remaby >= 5.5 And Remaby < 6.5 Then
                             Perc_TotalTabs = "6"
 
                             Dim multi1 As Double = TotalPerc * 5
                             Dim Add1 As Double = 100 - multi1
 
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
@@ -705,46 +705,46 @@ Partial Public Class Frm_PercentileAnalysisData
                             gReIncrVal = ParatoRule
 
 
-                        ElseIf Remaby > 6.5 And Remaby < 7.5 Then
+                        ElseIf Remaby >= 6.5 And Remaby < 7.5 Then
                             Perc_TotalTabs = "7"
 
                             Dim multi1 As Double = TotalPerc * 6
                             Dim Add1 As Double = 100 - multi1
 
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 7.5 And Remaby < 8.5 Then
+                        ElseIf Remaby >= 7.5 And Remaby < 8.5 Then
                             Perc_TotalTabs = "8"
 
                             Dim multi1 As Double = TotalPerc * 7
                             Dim Add1 As Double = 100 - multi1
 
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 8.5 And Remaby < 9.5 Then
+                        ElseIf Remaby >= 8.5 And Remaby < 9.5 Then
                             Perc_TotalTabs = "9"
 
                             Dim multi1 As Double = TotalPerc * 8
                             Dim Add1 As Double = 100 - multi1
 
-                            ParatoRule = Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Txt_IncPerc.Text & "-" & Add1 & ""
+                            ParatoRule = TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & TotalPerc & "-" & Add1 & ""
 
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Add1
 
                             gReIncrVal = ParatoRule
 
-                        ElseIf Remaby > 9.5 And Remaby <= 10 Then
+                        ElseIf Remaby >= 9.5 And Remaby <= 10 Then
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule

@@ -159,8 +159,8 @@ Friend Module ResultFormShared
     ''' <summary>
     ''' Applies the chart type picked in lstChartType to Chart: both series take the type, Series1
     ''' is bound to the X and Y columns and gets the settings the type reads from the option lists
-    ''' (LabelStyle, Radius, DrawingStyle) and the funnel gap. The legend, indexing, ascending sort
-    ''' by Y and the scroll bars are then set for every type. Settings are only added or
+    ''' (LabelStyle, Radius, DrawingStyle) and the funnel gap. The chart is bound to its data again,
+    ''' and the legend, indexing, ascending sort by Y and the scroll bars are then set for every type. Settings are only added or
     ''' overwritten, never reset. Any error (no selection, text the chart rejects) ends the steps
     ''' silently, as in the forms' other chart handlers.
     ''' </summary>
@@ -250,6 +250,7 @@ Friend Module ResultFormShared
                     Area.Area3DStyle.Perspective = 10
                     Area.Area3DStyle.IsRightAngleAxes = False
             End Select
+            Chart.DataBind()
             Series1.IsVisibleInLegend = True
             Series1.IsXValueIndexed = True
             Chart.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
