@@ -748,6 +748,31 @@ Public Class ProfileTests
                       "Percentile: 81-90: ", "Percentile: 91-100: Dyne|1|10", "All: Acme|4|40 Bolt|3|30 Cyan|2|20 Dyne|1|10"}, bands)
     End Sub
 
+    ''' <summary>A step of 40 per cent gives three bands, 40, 40 and the remaining 20.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_StepOf40_SplitsIntoThreeBands()
+        Dim a = Book10()
+        Dim bands As New List(Of String)
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_UserSelection").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_IncPerc").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_IncPerc").Text = "40"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    For i = 1 To 3
+                        bands.Add(AddIn.Ctl(Of TabPage)(f, "TabPage_Rule" & i).Text & ": " & String.Join(" ", Grid(f, "DataGridView" & i).Select(Function(r) String.Join("|", r.Split("|"c).Take(2)))))
+                    Next
+                    f.Close()
+                End Sub))
+        ' Ranks 25, 50, 75 and 100 per cent (counts 4, 3, 2, 1); the first band, on the open tab, shows Acme's records.
+        Assert.Equal({"Percentile: 1-40: Acme|10 Acme|30 Acme|70 Acme|100", "Percentile: 41-80: Bolt|3 Cyan|2", "Percentile: 81-100: Dyne|1"}, bands)
+    End Sub
+
     ''' <summary>Details (the default) on a text analysis field: opening a band's tab shows that band's records.</summary>
     <Fact>
     Public Sub Mnu_Percentile_DetailsOnATextField_ShowsTheRecordsOfTheOpenedBand()
