@@ -865,6 +865,34 @@ Public Class ProfileTests
         Assert.Equal({"Eton|5,5"}, drilled)
     End Sub
 
+    ''' <summary>To an Excel sheet of the open workbook: a sheet for each band and one for All, named "Temp_" and the tab's
+    ''' text less the colon, which Excel refuses in a sheet name, each with its rows.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_ToAnExcelSheet_WritesASheetPerBandNamedByItsTab()
+        ' Parties P1 to P10 with 1 to 10 rows: one party in each tenth.
+        Dim a As New AddIn({New Object() {"Party", "Amount"}}.Concat(Enumerable.Range(1, 10).SelectMany(Function(k) Enumerable.Repeat(New Object() {"P" & k, k}, k))).ToArray())
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData", Sub(f) f.BeginInvoke(Sub()
+                                                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                                                                      AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                                                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                  End Sub),
+                "Frm_ExcelSheet_Location", Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub))
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If ws.Name <> "Sheet1" Then sheets.Add(ws.Name & ": " & String.Join(" ", Enumerable.Range(2, 10).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value).Where(Function(r) r <> "|")))
+        Next
+        ' Each sheet goes in straight after Sheet1, so the last written (All) comes first.
+        Assert.Equal({"Temp_All: P10|10 P9|9 P8|8 P7|7 P6|6 P5|5 P4|4 P3|3 P2|2 P1|1", "Temp_Percentile 91-100: P1|1", "Temp_Percentile 81-90: P2|2",
+                      "Temp_Percentile 71-80: P3|3", "Temp_Percentile 61-70: P4|4", "Temp_Percentile 51-60: P5|5", "Temp_Percentile 41-50: P6|6",
+                      "Temp_Percentile 31-40: P7|7", "Temp_Percentile 21-30: P8|8", "Temp_Percentile 11-20: P9|9", "Temp_Percentile 1-10: P10|10"}, sheets)
+        Assert.Empty(a.Messages)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Pattern_CountsAndSumsEachIntervalPerGroup()
         Dim a = Book10()
