@@ -30,7 +30,8 @@ Partial Public Class Frm_PercAnalysisResult
             ' Tab page 0 pairs with DataGridView1, and each later block pairs tab page n with
             ' DataGridView n+1 by position alone. Reordering the tabs or the grids changes which
             ' title goes on which data.
-            Temp_sheetname2 = "Temp_" & TabControl1.TabPages(0).Text
+            ' Excel refuses ':' in a sheet name, so a band tab's colon is dropped here.
+            Temp_sheetname2 = "Temp_" & TabControl1.TabPages(0).Text.Replace(":", "")
             Try
                 ' If the lookup or the rename throws, the sheet keeps Excel's default name and is
                 ' not added to temp_sheetnames, because the Add runs only after a successful
@@ -185,7 +186,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' it sits ahead of the first sheet. The steps match the first block.
             Dim Addsheet4 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname4 As String = Nothing
-            Temp_sheetname4 = "Temp_" & TabControl1.TabPages(1).Text
+            Temp_sheetname4 = "Temp_" & TabControl1.TabPages(1).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname4)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -274,7 +275,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' it.
             Dim Addsheet6 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname6 As String = Nothing
-            Temp_sheetname6 = "Temp_" & TabControl1.TabPages(2).Text
+            Temp_sheetname6 = "Temp_" & TabControl1.TabPages(2).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname6)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -360,7 +361,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Fourth sheet: tab page 3 with DataGridView4.
             Dim Addsheet8 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname8 As String = Nothing
-            Temp_sheetname8 = "Temp_" & TabControl1.TabPages(3).Text
+            Temp_sheetname8 = "Temp_" & TabControl1.TabPages(3).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname8)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -447,7 +448,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Fifth sheet: tab page 4 with DataGridView5.
             Dim Addsheet10 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname10 As String = Nothing
-            Temp_sheetname10 = "Temp_" & TabControl1.TabPages(4).Text
+            Temp_sheetname10 = "Temp_" & TabControl1.TabPages(4).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname10)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -532,7 +533,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Sixth sheet: tab page 5 with DataGridView6.
             Dim Addsheet12 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname12 As String = Nothing
-            Temp_sheetname12 = "Temp_" & TabControl1.TabPages(5).Text
+            Temp_sheetname12 = "Temp_" & TabControl1.TabPages(5).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname12)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -618,7 +619,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Seventh sheet: tab page 6 with DataGridView7.
             Dim Addsheet14 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname14 As String = Nothing
-            Temp_sheetname14 = "Temp_" & TabControl1.TabPages(6).Text
+            Temp_sheetname14 = "Temp_" & TabControl1.TabPages(6).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname14)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -704,7 +705,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Eighth sheet: tab page 7 with DataGridView8.
             Dim Addsheet16 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname16 As String = Nothing
-            Temp_sheetname16 = "Temp_" & TabControl1.TabPages(7).Text
+            Temp_sheetname16 = "Temp_" & TabControl1.TabPages(7).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname16)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -786,7 +787,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Ninth sheet: tab page 8 with DataGridView9.
             Dim Addsheet18 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname18 As String = Nothing
-            Temp_sheetname18 = "Temp_" & TabControl1.TabPages(8).Text
+            Temp_sheetname18 = "Temp_" & TabControl1.TabPages(8).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname18)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw
@@ -872,7 +873,7 @@ Partial Public Class Frm_PercAnalysisResult
             ' Tenth sheet: tab page 9 with DataGridView10.
             Dim Addsheet20 = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
             Dim Temp_sheetname20 As String = Nothing
-            Temp_sheetname20 = "Temp_" & TabControl1.TabPages(9).Text
+            Temp_sheetname20 = "Temp_" & TabControl1.TabPages(9).Text.Replace(":", "")
             Try
                 Dim nmw = GlobalVariable1.ListOfSheetNames(Temp_sheetname20)
                 Globals.ThisAddIn.Application.ActiveSheet.Name = nmw

@@ -13,7 +13,7 @@ Partial Class Frm_PercAnalysisResultData
         Try
             ' Only the grid on the selected tab gets its details loaded, and the other grids keep
             ' what they already hold. Any exception here, including one from a Nothing
-            ' SelectedTab, is swallowed and Load goes on.
+            ' SelectedTab, is shown and Load goes on.
             If gRePeriodType = "Details" Then
                 If TabControl1.SelectedTab.Name = "TabPage_Rule1" Then
                     Call DataGridView1_Details()
@@ -75,6 +75,7 @@ Partial Class Frm_PercAnalysisResultData
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         ' This runs whether the details load above succeeded, threw, or matched no tab, so on a
         ' matched tab the status is updated twice.

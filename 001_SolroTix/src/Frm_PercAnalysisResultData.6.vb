@@ -25,7 +25,8 @@ Partial Public Class Frm_PercAnalysisResultData
                 Dim CloneToExcel As String = Nothing
                 ' Pages 0 to 10 are read by index, so the tab control needs at least eleven pages.
                 ' A missing page throws here, outside the inner Try, and ends the whole export.
-                CloneToExcel = "Temp_" & TabControl1.TabPages(0).Text
+                ' Excel refuses ':' in a sheet name, so a band tab's colon is dropped here.
+                CloneToExcel = "Temp_" & TabControl1.TabPages(0).Text.Replace(":", "")
                 Try
                     ' If building or assigning the name throws, the sheet keeps Excel's default
                     ' name and is not recorded in temp_sheetnames. Excel rejects duplicate names
@@ -168,7 +169,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 ' DataGridView11. They skip the type-based column alignment and the Comma style.
                 Dim oSheet2 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel1 As String = Nothing
-                CloneToExcel1 = "Temp_" & TabControl1.TabPages(1).Text
+                CloneToExcel1 = "Temp_" & TabControl1.TabPages(1).Text.Replace(":", "")
                 Try
                     ' Same naming rule as the first sheet: on any error the sheet keeps its
                     ' default name and stays out of temp_sheetnames.
@@ -225,7 +226,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet3 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel2 As String = Nothing
-                CloneToExcel2 = "Temp_" & TabControl1.TabPages(2).Text
+                CloneToExcel2 = "Temp_" & TabControl1.TabPages(2).Text.Replace(":", "")
                 Try
                     Dim NewSheetName3 As String = ListOfSheetNames(CloneToExcel2)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName3
@@ -272,7 +273,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet4 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel3 As String = Nothing
-                CloneToExcel3 = "Temp_" & TabControl1.TabPages(3).Text
+                CloneToExcel3 = "Temp_" & TabControl1.TabPages(3).Text.Replace(":", "")
                 Try
                     Dim NewSheetName4 As String = ListOfSheetNames(CloneToExcel3)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName4
@@ -318,7 +319,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet5 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel4 As String = Nothing
-                CloneToExcel4 = "Temp_" & TabControl1.TabPages(4).Text
+                CloneToExcel4 = "Temp_" & TabControl1.TabPages(4).Text.Replace(":", "")
                 Try
                     Dim NewSheetName5 As String = ListOfSheetNames(CloneToExcel4)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName5
@@ -364,7 +365,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet6 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel5 As String = Nothing
-                CloneToExcel5 = "Temp_" & TabControl1.TabPages(5).Text
+                CloneToExcel5 = "Temp_" & TabControl1.TabPages(5).Text.Replace(":", "")
                 Try
                     Dim NewSheetName6 As String = ListOfSheetNames(CloneToExcel5)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName6
@@ -410,7 +411,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet7 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel6 As String = Nothing
-                CloneToExcel6 = "Temp_" & TabControl1.TabPages(6).Text
+                CloneToExcel6 = "Temp_" & TabControl1.TabPages(6).Text.Replace(":", "")
                 Try
                     Dim NewSheetName7 As String = ListOfSheetNames(CloneToExcel6)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName7
@@ -456,7 +457,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet8 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel7 As String = Nothing
-                CloneToExcel7 = "Temp_" & TabControl1.TabPages(7).Text
+                CloneToExcel7 = "Temp_" & TabControl1.TabPages(7).Text.Replace(":", "")
                 Try
                     Dim NewSheetName8 As String = ListOfSheetNames(CloneToExcel7)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName8
@@ -502,7 +503,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet9 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel8 As String = Nothing
-                CloneToExcel8 = "Temp_" & TabControl1.TabPages(8).Text
+                CloneToExcel8 = "Temp_" & TabControl1.TabPages(8).Text.Replace(":", "")
                 Try
                     Dim NewSheetName9 As String = ListOfSheetNames(CloneToExcel8)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName9
@@ -548,7 +549,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Dim oSheet10 = objExcel.ActiveWorkbook.Worksheets.Add(after:=objWorkBook.Sheets(AVSheet))
                 Dim CloneToExcel9 As String = Nothing
-                CloneToExcel9 = "Temp_" & TabControl1.TabPages(9).Text
+                CloneToExcel9 = "Temp_" & TabControl1.TabPages(9).Text.Replace(":", "")
                 Try
                     Dim NewSheetName10 As String = ListOfSheetNames(CloneToExcel9)
                     Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName10
@@ -645,6 +646,7 @@ Partial Public Class Frm_PercAnalysisResultData
             ' its header or no data.
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

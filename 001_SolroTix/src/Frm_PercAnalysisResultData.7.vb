@@ -66,11 +66,11 @@ Partial Public Class Frm_PercAnalysisResultData
             Count3 = System.Text.RegularExpressions.Regex.Replace(Count3, "[^\d]", " ")
             Count3 = Count3.Trim()
 
-            Count5 = TabControl1.TabPages.Item(3).Text
-            Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
-            Count5 = Count5.Trim()
+            Count4 = TabControl1.TabPages.Item(3).Text
+            Count4 = System.Text.RegularExpressions.Regex.Replace(Count4, "[^\d]", " ")
+            Count4 = Count4.Trim()
 
-            Count5 = TabControl1.TabPages.Item(5).Text
+            Count5 = TabControl1.TabPages.Item(4).Text
             Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
             Count5 = Count5.Trim()
 
@@ -127,6 +127,7 @@ Partial Public Class Frm_PercAnalysisResultData
             ' Assigned just before ShowDialog, which blocks until the detail form closes.
             DrillQryString = DrilQuery
             f.ShowDialog()
+            f.Dispose()
         Else
             MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
