@@ -34,7 +34,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = vbNullString Then
-                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "] is Null and [" + gReMinVal1 + "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReMinVal1 + "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText_17(CelValue1) & "'")) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
@@ -53,14 +53,14 @@ Partial Public Class Frm_PercAnalysisResultData
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         End If
                     End If
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
