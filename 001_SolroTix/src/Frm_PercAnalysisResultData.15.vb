@@ -10,7 +10,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' <summary>
     ''' Returns the text exactly as given when it is empty or parses as a Double in the current
     ''' culture; it is not reformatted. Any other text throws FormatException, which the
-    ''' double-click handler's Catch swallows, so no drill-down opens.
+    ''' double-click handler's Catch shows, so no drill-down opens.
     ''' </summary>
     Private Shared Function SqlNumber_15(value As Object) As String
         Dim text As String = Convert.ToString(value)
@@ -70,7 +70,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                        QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & SqlNumber_15(CelValue1), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(Convert.ToString(CelValue1), "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_15(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
@@ -91,9 +91,9 @@ Partial Public Class Frm_PercAnalysisResultData
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & Replace(Convert.ToString(CelValue), "'", "''") & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         Else
-                            ' Any type pairing not matched above ends here: the first value is
-                            ' quoted as text and the second is passed through SqlNumber_15.
-                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_15(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            ' Any type pairing not matched above ends here: both values are
+                            ' quoted as text.
+                            QryStr = "Select " & selstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                         End If
                     End If
                 End If
@@ -103,6 +103,7 @@ Partial Public Class Frm_PercAnalysisResultData
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

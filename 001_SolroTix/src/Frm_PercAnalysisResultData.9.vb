@@ -56,7 +56,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     If GlobalVariable1.CelValue.ToString = Nothing Then
 
 
-                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "] is Null and [" + GlobalVariable1.gReMinVal1 + "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                        QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReMinVal1 + "] is Null and " & If(GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld), "[" & GlobalVariable1.gReFirstFld & "]=" & SqlNumberText(GlobalVariable1.CelValue1), If(GlobalVariable1.gCFDate.Contains(GlobalVariable1.gReFirstFld), "format([" & GlobalVariable1.gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlDateText(GlobalVariable1.CelValue1) & "','dd/MM/yyyy')", "[" & GlobalVariable1.gReFirstFld & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "'")) & " " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
                     Else
 
                         If GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReFirstFld) And GlobalVariable1.gCFNum.Contains(GlobalVariable1.gReMinVal1) Then
@@ -88,7 +88,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
                             QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and format([" & GlobalVariable1.gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlDateText(GlobalVariable1.CelValue) & "','dd/MM/yyyy') " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
                         Else
-                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]=" & SqlNumberText(GlobalVariable1.CelValue) & "" + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
+                            QryStr = "Select " + ColumnNameString + " from [" + GlobalVariable1.tabname + "] WHERE [" + GlobalVariable1.gReFirstFld + "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue1), "'", "''") & "' and [" & GlobalVariable1.gReMinVal1 & "]='" & Replace(Convert.ToString(GlobalVariable1.CelValue), "'", "''") & "' " + Replace(GlobalVariable1.gReActualcond, "WHERE", " and ") + " "
                         End If
 
                     End If
@@ -97,7 +97,7 @@ Partial Public Class Frm_PercAnalysisResultData
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
