@@ -865,6 +865,38 @@ Public Class ProfileTests
         Assert.Equal({"Eton|5,5"}, drilled)
     End Sub
 
+    ''' <summary>Grouped by the text field Region, a double-click on a band's row drills down to that party's records in that region.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_GroupedByATextField_DoubleClick_DrillsDownToTheRowsOfThatGroup()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 10}, {"Bolt", "South", 20}, {"Acme", "North", 30}, {"Cyan", "East", 40},
+                           {"Bolt", "South", 50}, {"Cyan", "East", 60}, {"Acme", "North", 70}, {"Dyne", "West", 80}, {"Bolt", "South", 90}, {"Acme", "North", 100})
+        Dim drilled As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    ' Counts 4, 3, 2, 1: the 41-50 tenth holds South|Bolt|3|30 (Region in column 0, Party in column 1).
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView5")
+                    g.CurrentCell = g.Rows(0).Cells(0)
+                    g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                    f.Close()
+                End Sub,
+                "FrmDrillDownResult",
+                Sub(f)
+                    drilled = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Bolt|South|20", "Bolt|South|50", "Bolt|South|90"}, drilled)
+        Assert.Empty(a.Messages)
+    End Sub
+
     ''' <summary>To an Excel sheet of the open workbook: a sheet for each band and one for All, named "Temp_" and the tab's
     ''' text less the colon, which Excel refuses in a sheet name, each with its rows.</summary>
     <Fact>
