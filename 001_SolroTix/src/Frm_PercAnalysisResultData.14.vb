@@ -40,7 +40,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & CelValue1, If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
@@ -59,7 +59,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlLiteralText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         End If
                     End If
@@ -69,7 +69,7 @@ Partial Public Class Frm_PercAnalysisResultData
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
