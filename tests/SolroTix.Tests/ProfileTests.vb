@@ -748,11 +748,181 @@ Public Class ProfileTests
                       "Percentile: 81-90: ", "Percentile: 91-100: Dyne|1|10", "All: Acme|4|40 Bolt|3|30 Cyan|2|20 Dyne|1|10"}, bands)
     End Sub
 
+    ''' <summary>A step of 40 per cent gives three bands, 40, 40 and the remaining 20.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_StepOf40_SplitsIntoThreeBands()
+        Dim a = Book10()
+        Dim bands As New List(Of String)
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_UserSelection").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_IncPerc").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_IncPerc").Text = "40"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    For i = 1 To 3
+                        bands.Add(AddIn.Ctl(Of TabPage)(f, "TabPage_Rule" & i).Text & ": " & String.Join(" ", Grid(f, "DataGridView" & i).Select(Function(r) String.Join("|", r.Split("|"c).Take(2)))))
+                    Next
+                    f.Close()
+                End Sub))
+        ' Ranks 25, 50, 75 and 100 per cent (counts 4, 3, 2, 1); the first band, on the open tab, shows Acme's records.
+        Assert.Equal({"Percentile: 1-40: Acme|10 Acme|30 Acme|70 Acme|100", "Percentile: 41-80: Bolt|3 Cyan|2", "Percentile: 81-100: Dyne|1"}, bands)
+    End Sub
+
+    ''' <summary>Details (the default) on a text analysis field: opening a band's tab shows that band's records.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_DetailsOnATextField_ShowsTheRecordsOfTheOpenedBand()
+        Dim a = Book10()
+        Dim rows As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    Dim tabs = AddIn.Ctl(Of TabControl)(f, "TabControl1")
+                    tabs.SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage_Rule3")
+                    rows = Grid(f, "DataGridView3")
+                    f.Close()
+                End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Acme|10", "Acme|30", "Acme|70", "Acme|100"}, rows.Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
+    End Sub
+
     <Fact>
     Public Sub Mnu_Percentile_NoFieldChosen_SaysSelectAnalysisAndSummaryField()
         Dim a = Book10()
         a.Press("Mnu_Percentile", Answers("Frm_PercentileAnalysisData", Sub(f) Click(f, "Btn_OK")))
         Assert.Equal({"Please Select Analysis and Summary field"}, a.Messages)
+    End Sub
+
+    ''' <summary>Another X column picked for the chart of all percentiles (summary): the chart shows the rows by that column,
+    ''' sorted by the Y column (the share of rows).</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_ChartXAxisChanged_PlotsTheRowsByThatColumnSortedByY()
+        Dim a = Book10()
+        Dim points As String = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").SelectedItem = "Percentile-All"
+                    ' X is Party and Y Percentage_Party; X becomes the count.
+                    AddIn.Ctl(Of ComboBox)(f, "CboXAxis").SelectedItem = "Count_Party"
+                    Dim chart As Object = AddIn.Ctl(Of SplitContainer)(f, "SplitContainer1").Panel2.Controls.Cast(Of Control)().Single(Function(c) c.GetType().Name = "Chart")
+                    points = String.Join(" ", CType(chart.Series("Series1").Points, IEnumerable).Cast(Of Object)().Select(Function(p) p.XValue & ":" & p.YValues(0)))
+                    f.Close()
+                End Sub))
+        ' Dyne 1 row (10 per cent), Cyan 2, Bolt 3, Acme 4.
+        Assert.Equal("1:10 2:20 3:30 4:40", points)
+    End Sub
+
+    ''' <summary>Under a locale whose decimal separator is a comma, a double-click on a row of a percentile whose analysis
+    ''' field is numeric drills down to that value's records.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_DoubleClickOnADecimalValueUnderACommaLocale_DrillsDownToItsRecords()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 1.5}, {"Bolt", 2.5}, {"Cyan", 3.5}, {"Dyne", 4.5}, {"Eton", 5.5},
+                           {"Fern", 6.5}, {"Gale", 7.5}, {"Hart", 8.5}, {"Iris", 9.5}, {"Jade", 10.5})
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Percentile", Answers(
+                    "Frm_PercentileAnalysisData",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    "Frm_PercAnalysisResultData",
+                    Sub(f)
+                        ' The fifth tenth holds one amount, 5.5.
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView5")
+                        g.CurrentCell = g.Rows(0).Cells(0)
+                        g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                        f.Close()
+                    End Sub,
+                    "FrmDrillDownResult",
+                    Sub(f)
+                        drilled = Grid(f, "DataGridView1")
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Eton|5,5"}, drilled)
+    End Sub
+
+    ''' <summary>Grouped by the text field Region, a double-click on a band's row drills down to that party's records in that region.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_GroupedByATextField_DoubleClick_DrillsDownToTheRowsOfThatGroup()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 10}, {"Bolt", "South", 20}, {"Acme", "North", 30}, {"Cyan", "East", 40},
+                           {"Bolt", "South", 50}, {"Cyan", "East", 60}, {"Acme", "North", 70}, {"Dyne", "West", 80}, {"Bolt", "South", 90}, {"Acme", "North", 100})
+        Dim drilled As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    ' Counts 4, 3, 2, 1: the 41-50 tenth holds South|Bolt|3|30 (Region in column 0, Party in column 1).
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView5")
+                    g.CurrentCell = g.Rows(0).Cells(0)
+                    g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                    f.Close()
+                End Sub,
+                "FrmDrillDownResult",
+                Sub(f)
+                    drilled = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Bolt|South|20", "Bolt|South|50", "Bolt|South|90"}, drilled)
+        Assert.Empty(a.Messages)
+    End Sub
+
+    ''' <summary>To an Excel sheet of the open workbook: a sheet for each band and one for All, named "Temp_" and the tab's
+    ''' text less the colon, which Excel refuses in a sheet name, each with its rows.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_ToAnExcelSheet_WritesASheetPerBandNamedByItsTab()
+        ' Parties P1 to P10 with 1 to 10 rows: one party in each tenth.
+        Dim a As New AddIn({New Object() {"Party", "Amount"}}.Concat(Enumerable.Range(1, 10).SelectMany(Function(k) Enumerable.Repeat(New Object() {"P" & k, k}, k))).ToArray())
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData", Sub(f) f.BeginInvoke(Sub()
+                                                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                                                                      AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                                                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                  End Sub),
+                "Frm_ExcelSheet_Location", Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub))
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If ws.Name <> "Sheet1" Then sheets.Add(ws.Name & ": " & String.Join(" ", Enumerable.Range(2, 10).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 2).Value).Where(Function(r) r <> "|")))
+        Next
+        ' Each sheet goes in straight after Sheet1, so the last written (All) comes first.
+        Assert.Equal({"Temp_All: P10|10 P9|9 P8|8 P7|7 P6|6 P5|5 P4|4 P3|3 P2|2 P1|1", "Temp_Percentile 91-100: P1|1", "Temp_Percentile 81-90: P2|2",
+                      "Temp_Percentile 71-80: P3|3", "Temp_Percentile 61-70: P4|4", "Temp_Percentile 51-60: P5|5", "Temp_Percentile 41-50: P6|6",
+                      "Temp_Percentile 31-40: P7|7", "Temp_Percentile 21-30: P8|8", "Temp_Percentile 11-20: P9|9", "Temp_Percentile 1-10: P10|10"}, sheets)
+        Assert.Empty(a.Messages)
     End Sub
 
     <Fact>
@@ -779,6 +949,65 @@ Public Class ProfileTests
         Assert.Equal({"Pattern-1: C 1.1|Bolt|1|20 C 1.1|Acme|2|40",
                       "Pattern-2: C 2.1|Bolt|1|50 C 2.1|Cyan|2|100",
                       "Pattern-3: C 3.1|Bolt|1|90 C 3.1|Dyne|1|80 C 3.1|Acme|2|170"}, tabs)
+    End Sub
+
+    ''' <summary>After a Pattern Analysis run (whose OK leaves its statistics flag "False": the box is hidden) the
+    ''' Pattern result still loads in full: there is no statistics page left to take off its pruned tabs.</summary>
+    <Fact>
+    Public Sub Mnu_Pattern_AfterPatternAnalysisLeftStatisticsOff_StillShowsTheResult()
+        Dim a = Book10()
+        SolroTix.GlobalVariable1.PatternStatistics = "False"
+        Dim tabs As String() = Nothing
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_Pattern_Result",
+                Sub(f)
+                    tabs = AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray()
+                    f.Close()
+                End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Pattern-1", "Pattern-2", "Pattern-3"}, tabs)
+    End Sub
+
+    ''' <summary>To an Excel sheet with pattern statistics off here and in Analysis Pattern (whose run left its flag
+    ''' off): one sheet per pattern that holds rows.</summary>
+    <Fact>
+    Public Sub Mnu_Pattern_StatisticsOffToExcel_WritesASheetPerPattern()
+        Dim a = Book10()
+        SolroTix.GlobalVariable1.PatternStatistics = "False" ' as a run of Analysis Pattern without statistics leaves it
+        a.Press("Mnu_Pattern", Answers(
+                "Frm_Pattern", Sub(f)
+                                   f.BeginInvoke(Sub()
+                                                     AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                                     AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "3"
+                                                     AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                                     AddIn.Ctl(Of ListBox)(f, "Lst_AnalysisFld").SelectedItem = "Party"
+                                                     AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = False
+                                                     AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 End Sub)
+                               End Sub,
+                "Frm_ExcelSheet_Location", Sub(f)
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           End Sub))
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If ws.Name = "Sheet1" Then Continue For
+            sheets.Add(ws.Name & ": " & String.Join(" / ", Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(r, c).Value)))).Where(Function(r) r <> "|||")))
+        Next
+        ' As on the result form; each sheet goes in straight after Sheet1, so the last written comes first.
+        Assert.Equal({"Pattern-3: C_Identifier|Party|Count_PS|Sum_Pri_Fld / C 3.1|Bolt|1|90 / C 3.1|Dyne|1|80 / C 3.1|Acme|2|170",
+                      "Pattern-2: C_Identifier|Party|Count_PS|Sum_Pri_Fld / C 2.1|Bolt|1|50 / C 2.1|Cyan|2|100",
+                      "Pattern-1: C_Identifier|Party|Count_PS|Sum_Pri_Fld / C 1.1|Bolt|1|20 / C 1.1|Acme|2|40"}, sheets)
+        Assert.Empty(a.Messages)
     End Sub
 
     ''' <summary>Pattern and Cluster refuse to run before the intervals are filled, with their own message.</summary>
