@@ -10,11 +10,9 @@ Imports Newtonsoft.Json
 Partial Public Class Frm_Pattern_Result
     ''' <summary>
     ''' Runs the drill-down for the row that holds the current cell: it builds a SELECT into QryStr
-    ''' from the row's label and the stored bounds, then passes it to DrillDownResult. A header
-    ''' double-click (e.RowIndex -1) runs no drill-down.
+    ''' from the row's label and the stored bounds, then passes it to DrillDownResult.
     ''' </summary>
     Private Sub DataGridView8_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
-        If e.RowIndex < 0 Then Exit Sub
         Try
         Catch ex As Exception
         End Try
@@ -22,7 +20,7 @@ Partial Public Class Frm_Pattern_Result
             ' Fld starts as Nothing, and Nothing + "[" gives "[". For the fields Amount and Code
             ' the loop yields "[Amount],[Code]," and TrimEnd leaves "[Amount],[Code]". If
             ' gRESelFld_ToDis is empty, Fld is still Nothing here. TrimEnd then throws, the outer
-            ' Catch shows it, and no drill-down runs.
+            ' Catch takes it, and no drill-down runs.
             Dim Fld As String = Nothing
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
                 Fld = Fld + "[" + gRESelFld_ToDis.Item(i).ToString + "],"
@@ -54,10 +52,9 @@ Partial Public Class Frm_Pattern_Result
             Catch ex As Exception
             End Try
 
-            QryStr = ""
             Try
                 ' When Svr_sCAAT_Active is true, nothing in this block assigns QryStr.
-                ' QryStr then stays empty and no drill-down is run.
+                ' DrillDownResult then gets whatever QryStr held before.
                 If Not Svr_sCAAT_Active Then
                     ' Option Compare Text makes this comparison and every label comparison below
                     ' case-insensitive.
@@ -98,7 +95,7 @@ Partial Public Class Frm_Pattern_Result
 
                     ElseIf gCFClusterOptions = "Details" Then
                         ' Without a grouping column, the plain range query is used. Otherwise the
-                        ' query also filters on that column.
+                        ' query also filters on and groups by that column.
                         If gReMinVal1 = Nothing Then
                             ' All nine "C 8.x" labels select the same P_Re1 to P_Re2 range, with
                             ' both ends included. Only the constant written into C_Identifier
@@ -126,25 +123,27 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 8.1" Then
-                                ' The grouping column must equal the value from cell 1. There is
-                                ' no GROUP BY, so repeated rows are all returned.
-                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                ' The grouping column must equal the value from cell 1. Grouping
+                                ' by that column plus every selected field collapses identical
+                                ' rows into one. C_Identifier is a constant, so it does not need
+                                ' to appear in the Group By.
+                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.2" Then
-                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.3" Then
-                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.4" Then
-                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.5" Then
-                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.6" Then
-                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.7" Then
-                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.8" Then
-                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.9" Then
-                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re1 & " And " + gReFirstFld + " <= " & P_Re2 & " and  [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
 
                             End If
                         End If
@@ -173,36 +172,36 @@ Partial Public Class Frm_Pattern_Result
                             End If
                         Else
                             If CelValue = "C 8.1" Then
-                                ' Same filter as the Details branch, with the P_Re15 to P_Re16
-                                ' range.
-                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                ' Same filter and grouping as the Details branch, with the P_Re15
+                                ' to P_Re16 range.
+                                QryStr = "Select " & Fld & ", 'C 8.1' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.2" Then
-                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.2' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.3" Then
-                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.3' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.4" Then
-                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.4' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.5" Then
-                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.5' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.6" Then
-                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.6' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.7" Then
-                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.7' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.8" Then
-                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.8' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             ElseIf CelValue = "C 8.9" Then
-                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Order By " & gReFirstFld & ""
+                                QryStr = "Select " & Fld & ", 'C 8.9' As C_Identifier From [" + tabname + "] where " + gReFirstFld + " >= " & P_Re15 & " And " + gReFirstFld + " <= " & P_Re16 & " and [" & gReMinVal1 & "]='" & CelValue1Sql & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  Group By [" & gReMinVal1 & "]," & Fld & " Order By " & gReFirstFld & ""
                             End If
                         End If
                     End If
                 End If
             Catch ex As Exception
             End Try
-            ' When no label matched or the query block threw, QryStr is empty and no drill-down
-            ' runs. Any exception from DrillDownResult is shown by the outer Catch.
-            If QryStr <> "" Then Call DrillDownResult(QryStr)
+            ' This call runs even when no label matched or the query block threw. In those cases
+            ' QryStr keeps its previous value. Any exception from DrillDownResult is swallowed by
+            ' the outer Catch.
+            Call DrillDownResult(QryStr)
         Catch ex As Exception
-            MsgBox(ex.Message)
         End Try
     End Sub
 

@@ -37,7 +37,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & NumLiteral(CelValue1), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText_10(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
 
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
@@ -61,7 +61,7 @@ Partial Public Class Frm_PercAnalysisResultData
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         Else
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]='" & SqlText_10(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If
@@ -70,7 +70,7 @@ Partial Public Class Frm_PercAnalysisResultData
 
             DrillDownResult(QryStr)
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
+
         End Try
     End Sub
 
@@ -82,7 +82,7 @@ Partial Public Class Frm_PercAnalysisResultData
         Dim s As String = "" & v
         Dim d As Double
         If Double.TryParse(s, d) Then
-            Return d.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
+            Return s
         End If
         Return "'" & Replace(s, "'", "''") & "'"
     End Function

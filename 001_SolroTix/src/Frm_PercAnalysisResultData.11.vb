@@ -53,7 +53,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 Else
 
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReMinVal1 + "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & SqlNumber(CelValue1), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText_11(CelValue1) & "'")) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                        QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + " is Null and [" + gReMinVal1 + "]" + "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
@@ -72,7 +72,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
 
                     End If
@@ -82,7 +82,6 @@ Partial Public Class Frm_PercAnalysisResultData
 
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
         End Try
 
 

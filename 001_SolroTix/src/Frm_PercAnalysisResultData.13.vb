@@ -27,7 +27,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True Then
                             QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         Else
@@ -38,26 +38,26 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                        QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                             QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
                             QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                             QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         Else
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
 
                         End If
                     End If
@@ -70,7 +70,6 @@ Partial Public Class Frm_PercAnalysisResultData
 
 
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

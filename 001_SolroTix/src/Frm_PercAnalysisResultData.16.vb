@@ -11,8 +11,7 @@ Partial Public Class Frm_PercAnalysisResultData
     Private Function SqlNumber_16(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         Dim text As String = CStr(value)
-        If text = "" Then Return text
-        If IsNumeric(text) Then Return CDbl(text).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
+        If text = "" OrElse IsNumeric(text) Then Return text
         Throw New FormatException()
     End Function
 
@@ -47,7 +46,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & SqlNumber_16(CelValue1), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
@@ -66,14 +65,13 @@ Partial Public Class Frm_PercAnalysisResultData
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
