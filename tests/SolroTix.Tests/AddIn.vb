@@ -75,6 +75,43 @@ Public Class AddIn
         End Try
     End Sub
 
+    ''' <summary>Runs the function of that name from Search and Run (once the add-in's start-up work has rebuilt the
+    ''' function list): each form the job opens (not the wait window) is given to the answer once, on its own turn, so
+    ''' that the forms its clicks open are answered too; message boxes are read into the list and closed.</summary>
+    Public Function RunFromSearch(name As String, answer As Action(Of Form)) As List(Of String)
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 8000
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Dim g = Ctl(Of DataGridView)(s, "DGVResults1")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
+        Dim found As New List(Of String)
+        Dim answered As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x IsNot s).ToList()
+                    If f.GetType().Name = "MessageBoxForm" Then
+                        found.Add(MessageText(f))
+                        f.Close()
+                    ElseIf f.Name <> "" AndAlso answered.Add(f) Then
+                        f.BeginInvoke(New Action(Sub() answer(f)))
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            Ctl(Of Button)(s, "Btn_Run").PerformClick()
+        Finally
+            timer.Stop()
+            s.Close()
+        End Try
+        Return found
+    End Function
+
     Private Shared Function MessageText(f As Form) As String
         Dim field = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
         Return If(field IsNot Nothing, CStr(field.GetValue(f)), f.Text)

@@ -136,40 +136,6 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|100|1.5", "Beta|200|2", "Acme|50|1.5"}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "|" & ws.Cells(r, 3).Value & "|" & ws.Cells(r, 5).Value).ToArray())
     End Sub
 
-    ''' <summary>Runs Search and Run's "Stratify Numeric", which opens the numeric stratum (Frm_NumericAnalysis): each
-    ''' dialog it opens is given to the answer once (on its own turn, so that its modal steps are answered too); message
-    ''' boxes and wait windows are closed.</summary>
-    Private Shared Sub StratifyNumeric(a As AddIn, answer As Action(Of Form))
-        Dim sw = Diagnostics.Stopwatch.StartNew()
-        While sw.ElapsedMilliseconds < 8000 ' the add-in's start-up work rebuilds the function list
-            Application.DoEvents() : Threading.Thread.Sleep(50)
-        End While
-        a.Press("Mnu_SearchAndRun")
-        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
-        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
-        g.ClearSelection()
-        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = "Stratify Numeric").Selected = True
-        Dim answered As New HashSet(Of Form)
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick,
-            Sub()
-                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x IsNot s).ToList()
-                    If f.Name = "" OrElse f.GetType().Name = "MessageBoxForm" Then
-                        If f.GetType().Name = "MessageBoxForm" Then f.Close()
-                    ElseIf answered.Add(f) Then
-                        f.BeginInvoke(New Action(Sub() answer(f)))
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        Try
-            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
-        Finally
-            timer.Stop()
-            s.Close()
-        End Try
-    End Sub
-
     ''' <summary>The numeric stratum on quantities 1 to 4: the increment offered is one tenth of the range but at least 1,
     ''' so Fill lays one stratum a quantity.</summary>
     <Fact>
@@ -177,7 +143,7 @@ Public Class Investigate2Tests
         Dim a As New AddIn({"Party", "Qty"}, {"Acme", 1}, {"Beta", 4}, {"Gamma", 2}, {"Delta", 3})
         Dim increment As String = Nothing
         Dim strata As New List(Of String)
-        StratifyNumeric(a, Sub(f)
+        a.RunFromSearch("Stratify Numeric", Sub(f)
                                Pick(AddIn.Ctl(Of ComboBox)(f, "cboFieldToStratify"), "Qty")
                                increment = AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text
                                AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
@@ -197,7 +163,7 @@ Public Class Investigate2Tests
         Dim a As New AddIn({"Party", "Qty"}, {"Acme", 1}, {"Beta", 4}, {"Gamma", 2}, {"Delta", 3})
         Dim source = CStr(a.Excel.ActiveWorkbook.FullName)
         Dim name = "Strata_" & Guid.NewGuid().ToString("N")
-        StratifyNumeric(a, Sub(f)
+        a.RunFromSearch("Stratify Numeric", Sub(f)
                                If f.Name = "Frm_ExcelSheet_Location" Then
                                    AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
                                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = IO.Path.GetTempPath().TrimEnd("/"c)

@@ -212,41 +212,6 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
-    ''' <summary>Runs the function of that name from Search and Run: each form the job opens (not the wait window) is
-    ''' given to the answer once, on its own turn, so that the forms its clicks open are answered too; message boxes
-    ''' are read into the list and closed.</summary>
-    Private Shared Function RunFromSearch(a As AddIn, name As String, answer As Action(Of Form)) As List(Of String)
-        Settle(8000)
-        a.Press("Mnu_SearchAndRun")
-        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
-        AddIn.Ctl(Of TextBox)(s, "Txt_FunctionName").Text = "Classifier"
-        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
-        g.ClearSelection()
-        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
-        Dim messages As New List(Of String)
-        Dim answered As New HashSet(Of Form)
-        Dim timer As New Timer With {.Interval = 200}
-        AddHandler timer.Tick,
-            Sub()
-                For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x IsNot s).ToList()
-                    If f.GetType().Name = "MessageBoxForm" Then
-                        messages.Add(CStr(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)))
-                        f.Close()
-                    ElseIf f.Name <> "" AndAlso answered.Add(f) Then
-                        f.BeginInvoke(New Action(Sub() answer(f)))
-                    End If
-                Next
-            End Sub
-        timer.Start()
-        Try
-            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
-        Finally
-            timer.Stop()
-            s.Close()
-        End Try
-        Return messages
-    End Function
-
     ''' <summary>The rows of the named grid as "cell|cell|..." lines, joined by spaces.</summary>
     Private Shared Function GridText(f As Form, name As String) As String
         Return String.Join(" ", AddIn.Ctl(Of DataGridView)(f, name).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
@@ -259,7 +224,7 @@ Public Class UtilitiesTests
     Public Sub Mnu_SearchAndRun_ClassifierQuadrantSumsEachPartyInTheQuadrantOfItsValues()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"A", 30, 4}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9})
         Dim q As New List(Of String)
-        Dim messages = RunFromSearch(a, "Classifier: Quadrant",
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
             Sub(f)
                 If f.Name = "Frm_PatternAnalysis1" Then
                     AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
@@ -285,7 +250,7 @@ Public Class UtilitiesTests
     Public Sub Mnu_SearchAndRun_ClassifierPercentilePutsEachGroupInTheTenthOfItsRankBySum()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 30}, {"Acme", 10, 10}, {"Bolt", 10, 30}, {"Cyan", 30, 20}, {"Dyne", 40, 10})
         Dim bands As New List(Of String)
-        Dim messages = RunFromSearch(a, "Classifier: Percentile",
+        Dim messages = a.RunFromSearch("Classifier: Percentile",
             Sub(f)
                 If f.Name = "Frm_PercAnalysis" Then
                     AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
