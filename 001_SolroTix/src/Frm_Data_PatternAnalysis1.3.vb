@@ -383,19 +383,9 @@ Partial Public Class Frm_Data_PatternAnalysis1
                 myFrm.Quadrant_TrendLine() ' Load event
                 StartPrB()
                 Dim Cntname As String = "Count_PS"
-                ' When count occurrence is checked, the text is converted to Integer implicitly. It
-                ' is the threshold for the count filter below. Text that is not a whole number
-                ' stops the run like an invalid condition below.
-                Dim Cnt As Integer
-                Try
-                    If Chk_Count_Occurrence.Checked = True Then Cnt = txt_TrendCondtion.Text
-                Catch ex As Exception
-                    EndProgressBar()
-                    MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Globals.ThisAddIn.Application.ScreenUpdating = True
-                    Globals.ThisAddIn.Application.DisplayAlerts = True
-                    Exit Sub
-                End Try
+                ' The text is converted to Integer implicitly. It is the threshold for the count
+                ' filter below.
+                Dim Cnt As Integer = txt_TrendCondtion.Text
                 ' Only the first flag set to "True" is handled, and the code above sets at most
                 ' one. If the combo text matched none of the choices, no branch runs.
                 If Pub_Quadrant1 = "True" Then
@@ -421,9 +411,8 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
-                        ' This exit ends the handler, so the wait window is closed and Excel's
-                        ' screen updating and alerts are restored here.
-                        EndProgressBar()
+                        ' This exit ends the handler, so Excel's screen updating and alerts are
+                        ' restored here.
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -491,7 +480,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
-                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -553,7 +541,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
-                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -613,7 +600,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
-                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -674,7 +660,6 @@ Partial Public Class Frm_Data_PatternAnalysis1
                         End If
 
                     Catch ex As Exception
-                        EndProgressBar()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
