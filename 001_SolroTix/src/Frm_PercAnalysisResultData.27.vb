@@ -184,7 +184,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' chosen file name, not from the filter the user selected.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Button1.Click
-        Dim sfd As SaveFileDialog = New SaveFileDialog()
+        Using sfd As SaveFileDialog = New SaveFileDialog()
         sfd.Filter = "Bitmap (*.bmp)|*.bmp|JPEG (*.jpg)|*.jpg|PNG (*.png)|*.png|EMF (*.emf)|*.emf|GIF (*.gif)|*.gif|TIFF (*.tif)|*.tif|All files (*.*)|*.*"
         ' FilterIndex is one-based, so 2 preselects the JPEG entry, not BMP.
         sfd.FilterIndex = 2
@@ -241,6 +241,7 @@ Partial Public Class Frm_PercAnalysisResultData
                 Chart12.SaveImage(sfd.FileName, format)
             End If
         End If
+        End Using
     End Sub
 
 End Class
