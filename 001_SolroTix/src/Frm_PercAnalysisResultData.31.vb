@@ -37,6 +37,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' ShowDialog blocks, so the Close at the end waits until the sampling window
                     ' is dismissed.
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -57,6 +58,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -80,6 +82,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -104,6 +107,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -128,6 +132,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -154,6 +159,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -182,6 +188,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -212,6 +219,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -244,6 +252,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -280,6 +289,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
@@ -294,6 +304,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     Dim FrmExtract As New FrmExtractSamplingSize
                     FrmExtract.DataGridView1.DataSource = GlobalVariable1.Ds_Export
                     FrmExtract.ShowDialog()
+                    FrmExtract.Dispose()
                 Catch ex As Exception
 
                 End Try
