@@ -37,6 +37,8 @@ Public Class Frm_Percentile
             If cboAnalysisField.SelectedItem.ToString = "none" Then
                 If Rb_Summary.Checked Then
                     MessageBox.Show("Please Select Analysis and Summary field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -205,6 +207,10 @@ Public Class Frm_Percentile
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule
+                        Else
+                            EndPrb()
+                            ErrorProvider1.SetError(Txt_No_Groups, "Please enter the number of groups")
+                            Exit Sub
                         End If
                     Catch ex As Exception
                     End Try
@@ -298,7 +304,7 @@ Public Class Frm_Percentile
                             Perc_TotalTabs = "1"
                             ParatoRule = "100"
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "1.5" And Tmp_TotalTabs < "2.5" Then
+                        ElseIf Tmp_TotalTabs >= "1.5" And Tmp_TotalTabs < "2.5" Then
                             Perc_TotalTabs = "2"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 1
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -306,7 +312,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "2.5" And Tmp_TotalTabs < "3.5" Then
+                        ElseIf Tmp_TotalTabs >= "2.5" And Tmp_TotalTabs < "3.5" Then
                             Perc_TotalTabs = "3"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 2
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -314,7 +320,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "3.5" And Tmp_TotalTabs < "4.5" Then
+                        ElseIf Tmp_TotalTabs >= "3.5" And Tmp_TotalTabs < "4.5" Then
                             Perc_TotalTabs = "4"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 3
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -324,7 +330,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Txt_IncPerc.Text
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "4.5" And Tmp_TotalTabs < "5.5" Then
+                        ElseIf Tmp_TotalTabs >= "4.5" And Tmp_TotalTabs < "5.5" Then
                             Perc_TotalTabs = "5"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 4
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -332,7 +338,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "5.5" And Tmp_TotalTabs < "6.5" Then
+                        ElseIf Tmp_TotalTabs >= "5.5" And Tmp_TotalTabs < "6.5" Then
                             Perc_TotalTabs = "6"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 5
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -340,7 +346,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "6.5" And Tmp_TotalTabs < "7.5" Then
+                        ElseIf Tmp_TotalTabs >= "6.5" And Tmp_TotalTabs < "7.5" Then
                             Perc_TotalTabs = "7"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 6
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -348,7 +354,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "7.5" And Tmp_TotalTabs < "8.5" Then
+                        ElseIf Tmp_TotalTabs >= "7.5" And Tmp_TotalTabs < "8.5" Then
                             Perc_TotalTabs = "8"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 7
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -356,7 +362,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "8.5" And Tmp_TotalTabs < "9.5" Then
+                        ElseIf Tmp_TotalTabs >= "8.5" And Tmp_TotalTabs < "9.5" Then
                             Perc_TotalTabs = "9"
                             Dim Tmp_Row1Val As Double = Tmp_IncPerc * 8
                             Dim Tmp_Row2Val As Double = 100 - Tmp_Row1Val
@@ -364,7 +370,7 @@ Public Class Frm_Percentile
                             Perc_IncPercentage = Val(Txt_IncPerc.Text)
                             Perc_IncFinalVal = Tmp_Row2Val
                             gReIncrVal = ParatoRule
-                        ElseIf Tmp_TotalTabs > "9.5" And Tmp_TotalTabs <= "10" Then
+                        ElseIf Tmp_TotalTabs >= "9.5" And Tmp_TotalTabs <= "10" Then
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule
@@ -455,6 +461,7 @@ Public Class Frm_Percentile
                                 If IsNumeric(.Rows(i).Cells(0).Value) Then
                                     Perc_Ary_StartVal.Add(.Rows(i).Cells(0).Value)
                                 Else
+                                    EndPrb()
                                     MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                                     Me.DialogResult = DialogResult.None
@@ -463,6 +470,7 @@ Public Class Frm_Percentile
                                 If IsNumeric(.Rows(i).Cells(1).Value) Then
                                     Perc_Ary_EndVal.Add(.Rows(i).Cells(1).Value)
                                 Else
+                                    EndPrb()
                                     MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                                     Me.DialogResult = DialogResult.None
@@ -524,10 +532,11 @@ Public Class Frm_Percentile
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
-
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
 
     End Sub
 
