@@ -61,9 +61,9 @@ Partial Public Class Frm_PercentileAnalysisData
         Globals.ThisAddIn.Application.Rows("1:1").Select()
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=XlDirection.xlDown, CopyOrigin:=XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
         Dim str As String = Nothing
-        ' Requires a selected item in lstGrpSelFlds. SelectedItem is Nothing otherwise, and this
-        ' line runs outside any Try, after row 1 has already been inserted.
-        str = lstGrpSelFlds.SelectedItem.ToString()
+        ' Uses the selected item in lstGrpSelFlds as the header. With no selection, the header
+        ' is left empty.
+        str = Convert.ToString(lstGrpSelFlds.SelectedItem)
 
         Try
             ' Six inserts at B create B:G for the six statistics. The former column B, the first
@@ -212,10 +212,16 @@ Partial Public Class Frm_PercentileAnalysisData
         Try
 
 
-            Globals.ThisAddIn.Application.Columns("B:H").Select()
-            Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", LookAt:=XlLookAt.xlPart, SearchOrder:= _
+            Dim kept As Integer = 0
+            For Each isKept As Boolean In New Boolean() {Chk_Count.Checked, Chk_Sum.Checked, Chk_Average.Checked, Chk_Minimum.Checked, Chk_Maximum.Checked, Chk_MVF.Checked}
+                If isKept Then kept += 1
+            Next
+            If kept > 0 Then
+                Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Columns(2), Globals.ThisAddIn.Application.Columns(1 + kept)).Select()
+                Globals.ThisAddIn.Application.Selection.Replace(What:="#DIV/0!", Replacement:="0", LookAt:=XlLookAt.xlPart, SearchOrder:= _
        XlSearchOrder.xlByRows, MatchCase:=False, SearchFormat:=False, _
        ReplaceFormat:=False)
+            End If
         Catch ex As Exception
 
         End Try
