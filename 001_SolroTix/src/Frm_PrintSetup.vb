@@ -119,30 +119,34 @@ Public Class Frm_PrintSetup
             If SheetOptions = 0 Then
                 For item As Integer = 0 To lstAvlFlds.Items.Count - 1
                     If lstAvlFlds.GetItemChecked(item) Then
-                        ' This Try is inside the loop, so a sheet that fails is skipped and the
-                        ' remaining sheets are still processed.
+                        ' This Try is inside the loop, so a sheet that fails is reported and
+                        ' skipped, and the remaining sheets are still processed.
                         Try
                             If Rb_EntireSheet.Checked = True Then
-                                ' Every checked sheet gets the address of the active sheet's used
-                                ' range, not its own used range.
-                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).PageSetup.PrintArea = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Address
+                                ' Every checked sheet gets the address of its own used range.
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).PageSetup.PrintArea = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).UsedRange.Address
                             ElseIf Rb_SelectedRange.Checked = True Then
                                 ' Selection always belongs to the active sheet, so each checked
                                 ' sheet receives that same address.
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).PageSetup.PrintArea = Globals.ThisAddIn.Application.Selection.Address
                             End If
                         Catch ex As Exception
+                            MessageBox.Show(lstAvlFlds.Items(item).ToString & ": " & ex.Message)
                         End Try
                     End If
                 Next
             ElseIf SheetOptions = 1 Then
-                ' In modes 1 and 2 the Try wraps the whole loop, so the first failing sheet stops
-                ' all sheets after it. The workbook is not saved in that case.
+                ' In modes 1 and 2 each sheet has its own Try, so a failing sheet is reported and
+                ' the sheets after it are still processed.
                 Try
                     For item As Integer = 0 To lstAvlFlds.Items.Count - 1
                         If lstAvlFlds.GetItemChecked(item) Then
-                            ' Assigning False to PrintArea clears the print area of that sheet.
-                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).PageSetup.PrintArea = False
+                            Try
+                                ' Assigning False to PrintArea clears the print area of that sheet.
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).PageSetup.PrintArea = False
+                            Catch ex As Exception
+                                MessageBox.Show(lstAvlFlds.Items(item).ToString & ": " & ex.Message)
+                            End Try
                         End If
                     Next
                 Catch ex As Exception
@@ -151,19 +155,24 @@ Public Class Frm_PrintSetup
                 Try
                     For item As Integer = 0 To lstAvlFlds.Items.Count - 1
                         If lstAvlFlds.GetItemChecked(item) Then
-                            ' ResetAllPageBreaks removes the manual breaks. Turning
-                            ' DisplayPageBreaks off hides the automatic break lines.
-                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).ResetAllPageBreaks()
-                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).Rows.PageBreak = Excel.XlPageBreak.xlPageBreakNone
-                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).Rows.PageBreak = Excel.XlPageBreak.xlPageBreakNone
-                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).DisplayPageBreaks = False
+                            Try
+                                ' ResetAllPageBreaks removes the manual breaks. Turning
+                                ' DisplayPageBreaks off hides the automatic break lines.
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).ResetAllPageBreaks()
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).Rows.PageBreak = Excel.XlPageBreak.xlPageBreakNone
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).Rows.PageBreak = Excel.XlPageBreak.xlPageBreakNone
+                                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(lstAvlFlds.Items(item).ToString).DisplayPageBreaks = False
+                            Catch ex As Exception
+                                MessageBox.Show(lstAvlFlds.Items(item).ToString & ": " & ex.Message)
+                            End Try
                         End If
                     Next
                 Catch ex As Exception
                 End Try
             ElseIf SheetOptions = 3 Then
                 ' If no sheet is checked, SheetNames stays Nothing and the Split call throws. The
-                ' outer Catch then skips both printing and saving, and the form still closes.
+                ' outer Catch then shows the error, printing and saving are skipped, and the form
+                ' still closes.
                 Dim SheetNames As String = Nothing
                 Dim PrintSheet As String()
                 Dim SheetValue(1) As String
@@ -186,6 +195,7 @@ Public Class Frm_PrintSetup
             ' The save runs for every mode, but only if nothing escaped to the outer Catch.
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
         Me.Close()
     End Sub
