@@ -78,7 +78,7 @@ Public Class Frm_ProtectUnProtectWorksheets
                 End If
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Me.Close()
