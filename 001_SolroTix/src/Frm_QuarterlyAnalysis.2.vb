@@ -20,7 +20,7 @@ Partial Public Class Frm_QuarterlyAnalysis
         Else
             QuickTip = "Quarterly Analysis"
         End If
-        ' Any failure in this block is swallowed, and loading continues with the input-field list.
+        ' Any failure in this block is reported, and loading continues with the input-field list.
         Try
             Stylize(Me)
             ' A date field is required for the period choice. Exit Sub after Close also skips the
@@ -66,6 +66,7 @@ Partial Public Class Frm_QuarterlyAnalysis
             ''Add all cfnu and cfmoney check Group Pre Tab
             GlobalSubs.AddGroupByFieldsPre(lstGrpSelFlds)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ''populate all the fields in Lst_SelInputFld Control
