@@ -44,17 +44,23 @@ Partial Public Class Frm_QuarterlyAnalysis
                     cnlocal = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 cnlocal.Open()
-                Dim mycommand As New OleDb.OleDbCommand(CStr(v), cnlocal)
-                mycommand.CommandType = CommandType.Text
-                Dim dr As OleDbDataReader = mycommand.ExecuteReader
-                ' MIN and MAX return a single row, so the loop reads at most once.
-                While dr.Read
-                    minRange = dr.Item(CInt(0))
-                    maxrange = dr.Item(CInt(1))
-                End While
-                dr.Close()
-                mycommand.Cancel()
-                cnlocal.Close()
+                Try
+                    Dim mycommand As New OleDb.OleDbCommand(CStr(v), cnlocal)
+                    mycommand.CommandType = CommandType.Text
+                    Dim dr As OleDbDataReader = mycommand.ExecuteReader
+                    Try
+                        ' MIN and MAX return a single row, so the loop reads at most once.
+                        While dr.Read
+                            minRange = dr.Item(CInt(0))
+                            maxrange = dr.Item(CInt(1))
+                        End While
+                    Finally
+                        dr.Close()
+                    End Try
+                    mycommand.Cancel()
+                Finally
+                    cnlocal.Close()
+                End Try
             End If
         Catch ex As Exception
 
