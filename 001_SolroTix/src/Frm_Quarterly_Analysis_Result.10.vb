@@ -279,9 +279,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 QtroneOf = DataGridView1.RowCount
                 QtrtwoOf = DataGridView5.RowCount
                 ' For example, 25 of 200 records gives 12.5. With no records in DataGridView5
-                ' this is 0*100/0, which yields NaN in Double arithmetic instead of throwing.
-                ' The Catch does not see that case.
-                OfoneQtr = QtroneOf * 100 / QtrtwoOf
+                ' the share is 0.
+                OfoneQtr = If(QtrtwoOf = 0, 0, QtroneOf * 100 / QtrtwoOf)
                 DataGridView7.Rows(0).Cells(2).Value = Math.Round(OfoneQtr, 2)
 
             Catch ex As Exception
@@ -293,10 +292,10 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OfoneQtrAmt As Double
                 ' The share is taken between the already rounded totals, not the raw sums. For
                 ' example, 1234.6 of 5000.4 becomes 1235*100/5000 = 24.7. A zero total gives
-                ' NaN or Infinity rather than an exception.
+                ' a share of 0.
                 QtroneOfAmt = Math.Round(Qtr1TotalSalesAmt)
                 QtrtwoOfAmt = Math.Round(TotalSalesAmt)
-                OfoneQtrAmt = QtroneOfAmt * 100 / QtrtwoOfAmt
+                OfoneQtrAmt = If(QtrtwoOfAmt = 0, 0, QtroneOfAmt * 100 / QtrtwoOfAmt)
                 DataGridView7.Rows(0).Cells(4).Value = Math.Round(OfoneQtrAmt, 2)
 
             Catch ex As Exception
@@ -316,7 +315,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OftwoQtr As Double
                 QtrtwoOf = DataGridView2.RowCount
                 QtrthreeOf = DataGridView5.RowCount
-                OftwoQtr = QtrtwoOf * 100 / QtrthreeOf
+                OftwoQtr = If(QtrthreeOf = 0, 0, QtrtwoOf * 100 / QtrthreeOf)
                 DataGridView7.Rows(1).Cells(2).Value = Math.Round(OftwoQtr, 2)
 
             Catch ex As Exception
@@ -328,7 +327,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OfoneQtrAmt As Double
                 QtroneOfAmt = Math.Round(Qtr2TotalSalesAmt)
                 QtrtwoOfAmt = Math.Round(TotalSalesAmt)
-                OfoneQtrAmt = QtroneOfAmt * 100 / QtrtwoOfAmt
+                OfoneQtrAmt = If(QtrtwoOfAmt = 0, 0, QtroneOfAmt * 100 / QtrtwoOfAmt)
                 DataGridView7.Rows(1).Cells(4).Value = Math.Round(OfoneQtrAmt, 2)
 
             Catch ex As Exception
@@ -347,7 +346,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OfthreeQtr As Double
                 QtrthreeOf = DataGridView3.RowCount
                 QtrfourOf = DataGridView5.RowCount
-                OfthreeQtr = QtrthreeOf * 100 / QtrfourOf
+                OfthreeQtr = If(QtrfourOf = 0, 0, QtrthreeOf * 100 / QtrfourOf)
                 DataGridView7.Rows(2).Cells(2).Value = Math.Round(OfthreeQtr, 2)
 
             Catch ex As Exception
@@ -359,7 +358,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OfoneQtrAmt As Double
                 QtroneOfAmt = Math.Round(Qtr3TotalSalesAmt)
                 QtrtwoOfAmt = Math.Round(TotalSalesAmt)
-                OfoneQtrAmt = QtroneOfAmt * 100 / QtrtwoOfAmt
+                OfoneQtrAmt = If(QtrtwoOfAmt = 0, 0, QtroneOfAmt * 100 / QtrtwoOfAmt)
                 DataGridView7.Rows(2).Cells(4).Value = Math.Round(OfoneQtrAmt, 2)
 
             Catch ex As Exception
@@ -377,7 +376,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OffourQtr As Double
                 QtrfourOf = DataGridView4.RowCount
                 QtroneOf = DataGridView5.RowCount
-                OffourQtr = QtrfourOf * 100 / QtroneOf
+                OffourQtr = If(QtroneOf = 0, 0, QtrfourOf * 100 / QtroneOf)
                 DataGridView7.Rows(3).Cells(2).Value = Math.Round(OffourQtr, 2)
 
             Catch ex As Exception
@@ -389,7 +388,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OfoneQtrAmt As Double
                 QtroneOfAmt = Math.Round(Qtr4TotalSalesAmt)
                 QtrtwoOfAmt = Math.Round(TotalSalesAmt)
-                OfoneQtrAmt = QtroneOfAmt * 100 / QtrtwoOfAmt
+                OfoneQtrAmt = If(QtrtwoOfAmt = 0, 0, QtroneOfAmt * 100 / QtrtwoOfAmt)
                 DataGridView7.Rows(3).Cells(4).Value = Math.Round(OfoneQtrAmt, 2)
 
             Catch ex As Exception
@@ -412,7 +411,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OftwoQtr As Double
                 QtroneOf = DataGridView5.RowCount
                 QtrfourOf = DataGridView5.RowCount
-                OftwoQtr = QtroneOf * 100 / QtrfourOf
+                OftwoQtr = If(QtrfourOf = 0, 0, QtroneOf * 100 / QtrfourOf)
                 DataGridView7.Rows(4).Cells(2).Value = Math.Round(OftwoQtr, 2)
 
             Catch ex As Exception
@@ -424,7 +423,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Dim OfoneQtrAmt As Double
                 QtroneOfAmt = Math.Round(TotalSalesAmt)
                 QtrtwoOfAmt = Math.Round(TotalSalesAmt)
-                OfoneQtrAmt = QtroneOfAmt * 100 / QtrtwoOfAmt
+                OfoneQtrAmt = If(QtrtwoOfAmt = 0, 0, QtroneOfAmt * 100 / QtrtwoOfAmt)
                 DataGridView7.Rows(4).Cells(4).Value = Math.Round(OfoneQtrAmt, 2)
 
             Catch ex As Exception
