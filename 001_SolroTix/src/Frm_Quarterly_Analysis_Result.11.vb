@@ -15,7 +15,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         ' case-insensitive, so "all" or "QUARTER-1" also match. Text that matches none of the six
         ' labels builds no chart.
         If Cbo_LoadTab.SelectedItem.ToString() = "All" Then
-            ' An empty Catch swallows any exception in this branch without a message. Steps
+            ' The Catch shows the message of any exception in this branch in a message box. Steps
             ' already done stay in effect, so a chart can be left half built, for example attached
             ' to the panel with no series or title.
             Try
@@ -67,7 +67,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Chart1.Legends.Add(Legend1)
                 ' FromArgb with four values takes alpha, red, green, blue, each 0 to 255. The
                 ' inner CType to Byte raises OverflowException for anything outside that range.
-                ' Inside this Try, that exception would vanish silently. Alpha 180 gives a border
+                ' Inside this Try, that exception would end the branch with a message. Alpha 180 gives a border
                 ' about 71% opaque (180 / 255).
                 Series1.BorderColor = System.Drawing.Color.FromArgb(CType(CType(180, Byte), Integer), CType(CType(26, Byte), Integer), CType(CType(59, Byte), Integer), CType(CType(105, Byte), Integer))
                 ' This name must match ChartArea1.Name exactly, and Legend = "Default" must match
@@ -101,7 +101,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart1.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-1" Then
             ' Same build as the All branch, but bound to Qty1_cDs and stored in Chart2.
@@ -151,7 +152,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-2" Then
             ' Same build as the All branch, but bound to Qty2_cDs and stored in Chart3.
@@ -201,7 +203,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-3" Then
             ' Same build as the All branch, but bound to Qty3_cDs and stored in Chart4.
@@ -251,7 +254,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-4" Then
             ' Same build as the All branch, but bound to Qty4_cDs and stored in Chart5.
@@ -301,7 +305,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
             ' Same build as the All branch, but bound to QtyS_cDs and stored in Chart6.
@@ -351,7 +356,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
