@@ -21,8 +21,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
     ''' from CboXAxis, CboYAxis, lstLabelStyle, LstDoughNutRadius, lstDrawingStyle and Funnel1. The
     ''' six branches match line for line apart from the chart they touch, so a change made in one
     ''' branch has to be copied to the other five, or the tabs will draw the same selection
-    ''' differently. Branches only set properties and never clear them, so whatever an earlier chart
-    ''' type wrote to a chart stays on it after the user picks another type.
+    ''' differently. Apart from Bar and Column resetting DrawingStyle, branches only set properties
+    ''' and never clear them, so whatever an earlier chart type wrote to a chart stays on it after
+    ''' the user picks another type.
     ''' </summary>
     Private Sub ChartTypeCases()
         ' This test and the ElseIf tests below run outside every Try, so Cbo_LoadTab must have a
@@ -51,6 +52,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         ' alone.
                         Me.Chart1.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
                         Me.Chart1.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
+                        Me.Chart1.Series("Series1")("DrawingStyle") = "Default"
                         ' CboXAxis and CboYAxis must each hold the name of a column in the data
                         ' Chart1 is bound to. The selected item is stored as that member name, not
                         ' as a value.
@@ -82,8 +84,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.title1.Text = "3D Cylinder chart."
                         Me.Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart1.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
-                        ' Bar does not clear DrawingStyle, so switching straight from Cylinder to
-                        ' Bar keeps the cylinder look on Series1.
+                        ' Bar resets DrawingStyle, so switching straight from Cylinder to
+                        ' Bar drops the cylinder look on Series1.
                         Me.Chart1.Series("Series1")("DrawingStyle") = "Cylinder"
 
                     Case "Point"
@@ -221,7 +223,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart1.Series("Series1")("LineTension") = "0.6"
                         Me.Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Me.Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Me.Chart1.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         Me.title1.Text = "3D SplineArea chart."
 
                     Case "Doughnut"
@@ -264,7 +266,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart1.Series("Series1").IsValueShownAsLabel = True
                         ' The legend is added before Series1.Legend names it, so the name
                         ' "Legend2" can be found when the series refers to it.
-                        Me.Chart1.Legends.Add(New Legend("Legend2"))
+                        If Me.Chart1.Legends.IndexOf("Legend2") < 0 Then Me.Chart1.Legends.Add(New Legend("Legend2"))
                         ' Docking to "Default" draws the legend inside that chart area, which must
                         ' exist on Chart1 under that exact name.
                         Me.Chart1.Legends("Legend2").DockedToChartArea = "Default"
@@ -420,7 +422,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         ' SplineRange shares Range's tension of "0.5".
                         Me.Chart1.Series("Series1")("LineTension") = "0.5"
                         Me.Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Me.Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Me.Chart1.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Me.Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Me.Chart1.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                         Me.Chart1.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -454,6 +456,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Column"
                         Me.Chart1.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
                         Me.Chart1.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
+                        Me.Chart1.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart1.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart1.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         ' Column shows value labels and keeps the X margin on, unlike Bar, which
@@ -508,6 +511,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Bar"
                         Me.Chart2.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
                         Me.Chart2.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
+                        Me.Chart2.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart2.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart2.Series("Series1").IsXValueIndexed = True
                         Me.Chart2.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
@@ -633,7 +637,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart2.Series("Series1")("LineTension") = "0.6"
                         Me.Chart2.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart2.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Me.Chart2.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Me.Chart2.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         Me.title1.Text = "3D SplineArea chart."
 
                     Case "Doughnut"
@@ -666,7 +670,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart2.Series("Series1")("PieLabelStyle") = PieLabel
                         Me.Chart2.Series("Series1").IsValueShownAsLabel = True
                         ' Chart2 gets its own "Legend2", added before Series1 names it.
-                        Me.Chart2.Legends.Add(New Legend("Legend2"))
+                        If Me.Chart2.Legends.IndexOf("Legend2") < 0 Then Me.Chart2.Legends.Add(New Legend("Legend2"))
                         Me.Chart2.Legends("Legend2").DockedToChartArea = "Default"
                         Me.Chart2.Series("Series1").Legend = "Legend2"
                         Me.Chart2.Series("Series1").IsVisibleInLegend = True
@@ -782,7 +786,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart2.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart2.Series("Series1")("LineTension") = "0.5"
                         Me.Chart2.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Me.Chart2.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Me.Chart2.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Me.Chart2.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Me.Chart2.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                         Me.Chart2.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -812,6 +816,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Column"
                         Me.Chart2.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
                         Me.Chart2.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
+                        Me.Chart2.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart2.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart2.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart2.Series("Series1").IsValueShownAsLabel = True
@@ -853,6 +858,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Bar"
                         Me.Chart3.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
                         Me.Chart3.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
+                        Me.Chart3.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart3.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart3.Series("Series1").IsXValueIndexed = True
                         Me.Chart3.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
@@ -870,7 +876,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.title1.Text = "3D Cylinder chart."
                         Me.Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart3.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
-                        ' Bar chosen later on Chart3 does not clear this cylinder DrawingStyle.
+                        ' Bar chosen later on Chart3 resets this cylinder DrawingStyle.
                         Me.Chart3.Series("Series1")("DrawingStyle") = "Cylinder"
 
                     Case "Point"
@@ -976,7 +982,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart3.Series("Series1")("LineTension") = "0.6"
                         Me.Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart3.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Me.Chart3.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Me.Chart3.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         Me.title1.Text = "3D SplineArea chart."
 
                     Case "Doughnut"
@@ -1010,7 +1016,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart3.Series("Series1").IsValueShownAsLabel = True
                         ' The legend is added to Chart3 before Series1 refers to "Legend2" by
                         ' name.
-                        Me.Chart3.Legends.Add(New Legend("Legend2"))
+                        If Me.Chart3.Legends.IndexOf("Legend2") < 0 Then Me.Chart3.Legends.Add(New Legend("Legend2"))
                         Me.Chart3.Legends("Legend2").DockedToChartArea = "Default"
                         Me.Chart3.Series("Series1").Legend = "Legend2"
                         Me.Chart3.Series("Series1").IsVisibleInLegend = True
@@ -1126,7 +1132,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart3.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart3.Series("Series1")("LineTension") = "0.5"
                         Me.Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Me.Chart3.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Me.Chart3.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Me.Chart3.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Me.Chart3.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                         Me.Chart3.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1156,6 +1162,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Column"
                         Me.Chart3.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
                         Me.Chart3.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
+                        Me.Chart3.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart3.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart3.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart3.Series("Series1").IsValueShownAsLabel = True
@@ -1196,6 +1203,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Bar"
                         Me.Chart4.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
                         Me.Chart4.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
+                        Me.Chart4.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart4.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart4.Series("Series1").IsXValueIndexed = True
                         Me.Chart4.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
@@ -1213,7 +1221,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.title1.Text = "3D Cylinder chart."
                         Me.Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart4.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
-                        ' Chart4 keeps this cylinder style if the user moves straight on to Bar.
+                        ' Chart4 drops this cylinder style if the user moves straight on to Bar.
                         Me.Chart4.Series("Series1")("DrawingStyle") = "Cylinder"
 
                     Case "Point"
@@ -1319,7 +1327,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart4.Series("Series1")("LineTension") = "0.6"
                         Me.Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart4.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Me.Chart4.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Me.Chart4.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         Me.title1.Text = "3D SplineArea chart."
 
                     Case "Doughnut"
@@ -1352,7 +1360,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart4.Series("Series1")("PieLabelStyle") = PieLabel
                         Me.Chart4.Series("Series1").IsValueShownAsLabel = True
                         ' Chart4 adds "Legend2" here before Series1 names it.
-                        Me.Chart4.Legends.Add(New Legend("Legend2"))
+                        If Me.Chart4.Legends.IndexOf("Legend2") < 0 Then Me.Chart4.Legends.Add(New Legend("Legend2"))
                         Me.Chart4.Legends("Legend2").DockedToChartArea = "Default"
                         Me.Chart4.Series("Series1").Legend = "Legend2"
                         Me.Chart4.Series("Series1").IsVisibleInLegend = True
@@ -1468,7 +1476,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart4.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart4.Series("Series1")("LineTension") = "0.5"
                         Me.Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Me.Chart4.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Me.Chart4.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Me.Chart4.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Me.Chart4.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                         Me.Chart4.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1498,6 +1506,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Column"
                         Me.Chart4.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
                         Me.Chart4.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
+                        Me.Chart4.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart4.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart4.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart4.Series("Series1").IsValueShownAsLabel = True
@@ -1536,6 +1545,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Bar"
                         Me.Chart5.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
                         Me.Chart5.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
+                        Me.Chart5.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart5.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart5.Series("Series1").IsXValueIndexed = True
                         Me.Chart5.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
@@ -1553,7 +1563,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.title1.Text = "3D Cylinder chart."
                         Me.Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart5.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
-                        ' The cylinder DrawingStyle on Chart5 survives a direct switch back to
+                        ' The cylinder DrawingStyle on Chart5 is reset by a direct switch back to
                         ' Bar.
                         Me.Chart5.Series("Series1")("DrawingStyle") = "Cylinder"
 
@@ -1660,7 +1670,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart5.Series("Series1")("LineTension") = "0.6"
                         Me.Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart5.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Me.Chart5.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Me.Chart5.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         Me.title1.Text = "3D SplineArea chart."
 
                     Case "Doughnut"
@@ -1693,7 +1703,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart5.Series("Series1")("PieLabelStyle") = PieLabel
                         Me.Chart5.Series("Series1").IsValueShownAsLabel = True
                         ' "Legend2" is added to Chart5 before Series1 refers to it.
-                        Me.Chart5.Legends.Add(New Legend("Legend2"))
+                        If Me.Chart5.Legends.IndexOf("Legend2") < 0 Then Me.Chart5.Legends.Add(New Legend("Legend2"))
                         Me.Chart5.Legends("Legend2").DockedToChartArea = "Default"
                         Me.Chart5.Series("Series1").Legend = "Legend2"
                         Me.Chart5.Series("Series1").IsVisibleInLegend = True
@@ -1807,7 +1817,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart5.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart5.Series("Series1")("LineTension") = "0.5"
                         Me.Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Me.Chart5.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Me.Chart5.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Me.Chart5.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Me.Chart5.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                         Me.Chart5.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1837,6 +1847,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Column"
                         Me.Chart5.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
                         Me.Chart5.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
+                        Me.Chart5.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart5.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart5.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart5.Series("Series1").IsValueShownAsLabel = True
@@ -1875,6 +1886,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Bar"
                         Me.Chart6.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
                         Me.Chart6.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Bar
+                        Me.Chart6.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart6.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart6.Series("Series1").IsXValueIndexed = True
                         Me.Chart6.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
@@ -1892,7 +1904,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.title1.Text = "3D Cylinder chart."
                         Me.Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart6.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
-                        ' Chart6 keeps this cylinder style if the user then picks Bar.
+                        ' Chart6 drops this cylinder style if the user then picks Bar.
                         Me.Chart6.Series("Series1")("DrawingStyle") = "Cylinder"
 
                     Case "Point"
@@ -1998,7 +2010,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart6.Series("Series1")("LineTension") = "0.6"
                         Me.Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Me.Chart6.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Me.Chart6.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Me.Chart6.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         Me.title1.Text = "3D SplineArea chart."
 
                     Case "Doughnut"
@@ -2030,7 +2042,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart6.Series("Series1")("PieLabelStyle") = PieLabel
                         Me.Chart6.Series("Series1").IsValueShownAsLabel = True
                         ' Chart6's "Legend2" is added before Series1 is pointed at it.
-                        Me.Chart6.Legends.Add(New Legend("Legend2"))
+                        If Me.Chart6.Legends.IndexOf("Legend2") < 0 Then Me.Chart6.Legends.Add(New Legend("Legend2"))
                         Me.Chart6.Legends("Legend2").DockedToChartArea = "Default"
                         Me.Chart6.Series("Series1").Legend = "Legend2"
                         Me.Chart6.Series("Series1").IsVisibleInLegend = True
@@ -2145,7 +2157,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         Me.Chart6.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart6.Series("Series1")("LineTension") = "0.5"
                         Me.Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Me.Chart6.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Me.Chart6.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Me.Chart6.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Me.Chart6.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                         Me.Chart6.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -2175,6 +2187,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Case "Column"
                         Me.Chart6.Series("Series1").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
                         Me.Chart6.Series("Series2").ChartType = System.Windows.Forms.DataVisualization.Charting.SeriesChartType.Column
+                        Me.Chart6.Series("Series1")("DrawingStyle") = "Default"
                         Me.Chart6.Series("Series1").XValueMember = Me.CboXAxis.SelectedItem
                         Me.Chart6.Series("Series1").YValueMembers = Me.CboYAxis.SelectedItem
                         Me.Chart6.Series("Series1").IsValueShownAsLabel = True
