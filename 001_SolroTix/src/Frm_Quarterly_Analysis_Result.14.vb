@@ -23,7 +23,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         ' changes nothing.
         If Cbo_LoadTab.SelectedItem.ToString() = "All" Then
 
-            ' Any exception below is caught here and nothing is reported. One example is a chart
+            ' Any exception below is caught here and its message is shown. One example is a chart
             ' without a series named "Series1". The steps after the failing line are skipped, and
             ' assignments made before it stay in place.
             Try
@@ -142,7 +142,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' collection order, so the sort fixes the drawing order.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-1" Then
@@ -253,7 +254,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' Chart2.
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-2" Then
@@ -364,7 +366,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' Chart3.
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-3" Then
@@ -474,7 +477,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' Chart4.
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-4" Then
@@ -584,7 +588,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' Chart5.
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
@@ -695,7 +700,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' Chart6.
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
 
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
 
