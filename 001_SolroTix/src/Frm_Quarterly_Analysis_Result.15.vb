@@ -16,7 +16,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         ' selects Chart1. The test sits outside the Try, so a Nothing SelectedItem on Cbo_LoadTab
         ' raises out of the handler before either timer starts.
         If Cbo_LoadTab.SelectedItem.ToString() = "All" Then
-            ' Any exception below ends this branch without a message. Examples are a Nothing axis
+            ' Any exception below ends this branch with its message. Examples are a Nothing axis
             ' selection or a chart with no series named "Series1". Bindings already assigned
             ' before the failure stay in place, and the timers still start afterwards.
             Try
@@ -108,6 +108,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' its point.
                 Chart1.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-1" Then
@@ -187,6 +188,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' above.
                 Chart2.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-2" Then
@@ -266,6 +268,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' above.
                 Chart3.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-3" Then
@@ -345,6 +348,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' above.
                 Chart4.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Quarter-4" Then
@@ -424,6 +428,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' above.
                 Chart5.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString() = "Statistics" Then
@@ -503,10 +508,11 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 ' above.
                 Chart6.DataManipulator.Sort(DataVisualization.Charting.PointSortOrder.Ascending, "Y", "Series1")
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If
-        ' This line is reached after a branch finishes or after its exception is swallowed. It is
+        ' This line is reached after a branch finishes or after its exception is shown. It is
         ' also reached when the tab text matches none of the six names. The equal-axes Exit Sub in
         ' each branch returns before this point, so on that path Timer1 and Timer2 are not
         ' started.
