@@ -152,14 +152,15 @@ Partial Public Class Frm_Quarterly_Analysis_Result
     ''' Fills the sheet first, then loads the global variables, then opens the dialog.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(sender As Object, e As EventArgs) Handles Btn_Excel_Chart.Click
-        ' An exception in any step ends the handler without a message. The remaining steps do not
-        ' run.
+        ' An exception in any step ends the handler and shows its message. The remaining steps do
+        ' not run.
         Try
             Load_to_Excel_Sheet()
             GlobalVariable1.LoadGlobalVariables()
-            Dim CD As New Charts
-            ' ShowDialog is modal, so the workbook is saved only after this dialog closes.
-            CD.ShowDialog()
+            Using CD As New Charts
+                ' ShowDialog is modal, so the workbook is saved only after this dialog closes.
+                CD.ShowDialog()
+            End Using
 
             ' The save has its own Try. A failed save, including when no workbook is active, is
             ' ignored and the earlier steps are kept.
@@ -168,6 +169,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Catch ex1 As Exception
             End Try
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class
