@@ -20,18 +20,21 @@ Partial Public Class Frm_PercentileAnalysisData
         Else
 
             Try
-                ' This runs before any check below, so every click adds the analysis field again,
-                ' even when the click then stops at a validation message. An empty selection
+                ' This runs before any check below, so a field already in the list is not added
+                ' again when an earlier click stopped at a validation message. An empty selection
                 ' throws and is skipped.
-                SamplingLoadFields.Add(Me.cboAnalysisField.SelectedItem.ToString())
+                If Not SamplingLoadFields.Contains(Me.cboAnalysisField.SelectedItem.ToString()) Then
+                    SamplingLoadFields.Add(Me.cboAnalysisField.SelectedItem.ToString())
+                End If
             Catch ex As Exception
 
             End Try
 
-            ' Both settings are turned back on at the end of the method and in the trendline error
-            ' exits. The other early exits return with them still off.
+            ' Both settings are turned back on by the Finally at the end of the method, on every
+            ' exit after this point.
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
+            Try
 
             ' Fresh sets on each click keep groups from an earlier run out of this one. The
             ' trendline steps read Tables(0) from these sets.
@@ -1103,10 +1106,9 @@ Partial Public Class Frm_PercentileAnalysisData
 
                         StartPrB()
                         Try
-                            ' Only the exact texts "1" to "10" match. Texts such as " 5", "05" or
-                            ' "11" match no branch, and ParatoRule and Perc_TotalTabs are then not
-                            ' set in this block. Every preset sums to 100, with any leftover
-                            ' placed in the last group.
+                            ' Only the exact texts "1" to "10" match. Any other text, such as an
+                            ' empty box, marks the box and stops the run. Every preset sums to
+                            ' 100, with any leftover placed in the last group.
                             If Me.Txt_No_Groups.Text = "1" Then
                                 Perc_TotalTabs = "1"
 
@@ -1156,6 +1158,10 @@ Partial Public Class Frm_PercentileAnalysisData
                                 Perc_TotalTabs = "10"
                                 ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                                 gReIncrVal = ParatoRule
+                            Else
+                                EndPrb()
+                                Me.ErrorProvider1.SetError(Me.Txt_No_Groups, "Please enter the number of groups")
+                                Exit Sub
                             End If
                         Catch ex As Exception
 
@@ -2342,10 +2348,12 @@ Partial Public Class Frm_PercentileAnalysisData
 
             End Try
 
-            ' Reached after every mode that completes and after any exception caught by the outer
-            ' handler.
+            Finally
+            ' Reached on every exit after the settings were turned off: every mode that completes,
+            ' any exception caught by the outer handler and every early Exit Sub.
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            End Try
         End If
     End Sub
 
