@@ -12,12 +12,13 @@ Partial Public Class Frm_PercentileAnalysisData
 #Region "Percentile classification function manual/With respect to specified percentage"
     Private Sub eLambda_ClassificationPercentiles_Function()
 
-        ' Screen updating and alerts are switched back on only at the end of this method. Every
-        ' Exit Sub in between returns with both still off.
+        ' Screen updating and alerts are switched back on by the Finally at the end of this
+        ' method, also when an Exit Sub in between returns early.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         ' With alerts off, the Save and Close calls in the loops run without Excel prompting the
         ' user.
         Globals.ThisAddIn.Application.DisplayAlerts = False
+        Try
 
         ' Each run replaces these data sets with new empty ones.
         P1_cDs = New DataSet()
@@ -398,8 +399,8 @@ Partial Public Class Frm_PercentileAnalysisData
                     StartPrB()
 
                     Try
-                        ' Only the exact texts "1" to "10" match. Any other text sets neither
-                        ' Perc_TotalTabs nor ParatoRule here, and the run still goes on.
+                        ' Only the exact texts "1" to "10" match. Any other text, such as an
+                        ' empty box, marks the box and stops the run.
                         If Txt_No_Groups.Text = "1" Then
                             Perc_TotalTabs = "1"
                             ParatoRule = "100"
@@ -452,6 +453,10 @@ Partial Public Class Frm_PercentileAnalysisData
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule
+                        Else
+                            EndPrb()
+                            ErrorProvider1.SetError(Txt_No_Groups, "Please enter the number of groups")
+                            Exit Sub
                         End If
                     Catch ex As Exception
 
@@ -1057,10 +1062,12 @@ Partial Public Class Frm_PercentileAnalysisData
         Catch ex As Exception
         End Try
 
-        ' Alerts and screen updating come back on only on this path.
+        Finally
+        ' Alerts and screen updating come back on for every path out of this method.
         Globals.ThisAddIn.Application.DisplayAlerts = True
 
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
 #End Region
