@@ -551,4 +551,64 @@ Public Class SamplingTests
         a.Press("Mnu_Sampl_SatNumericB", OnlyTo("frmsatisfiedRandomNumeric", Sub(f) Click(f, "buttonOk", True)))
         Assert.Equal({"Select at least one option", "Please select at least one transaction type.", "Please enter values to find", "Please fill the Intervals"}, a.Messages)
     End Sub
+    ''' <summary>Percentiles from Search and Run (no ribbon code turns Excel's settings back on after the dialog), on the
+    ''' ribbon's run and on eLambda's: a refused input leaves Excel's screen updating and alerts on.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_Percentiles_RefusedInput_LeavesExcelScreenAndAlertsOn()
+        Dim a = Book()
+        Dim got As New List(Of String)
+        For Each viaELambda In {False, True}
+            Try
+                Dim messages = a.RunFromSearch("Percentiles", Sub(f)
+                                                                   SolroTix.GlobalVariable1.eLambda_Status = viaELambda.ToString()
+                                                                   AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                   If f.Visible Then f.Close()
+                                                               End Sub)
+                got.Add(String.Join("|", messages) & ": " & a.Excel.ScreenUpdating & " " & a.Excel.DisplayAlerts)
+            Finally
+                SolroTix.GlobalVariable1.eLambda_Status = "False"
+            End Try
+        Next
+        Assert.Equal({"Please Select Analysis and Summary field: True True", "Please Select Analysis and Summary field: True True"}, got)
+    End Sub
+
+    ''' <summary>A number of groups left empty is refused on the box and the dialog stays open, also on eLambda's run (the run
+    ''' found no bands: no result, no word, and the dialog closed).</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_NumberOfGroupsLeftEmpty_IsMarkedOnTheBoxAndTheDialogStaysOpen()
+        Dim a = Book()
+        Dim got As New List(Of String)
+        For Each run In {"4", "", "E"}
+            Dim result = "no result"
+            Dim ans As Action(Of Form) = Sub(f)
+                                             If f.GetType().Name = "Frm_PercAnalysisResultData" Then
+                                                 result = "result"
+                                                 f.BeginInvoke(New Action(AddressOf f.Close))
+                                             ElseIf f.GetType().Name = "Frm_PercentileAnalysisData" Then
+                                                 If run = "E" Then
+                                                     SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                     SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                                                     SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                                                 End If
+                                                 AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Region"
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_UserSelection").Checked = True
+                                                 AddIn.Ctl(Of RadioButton)(f, "Rb_NoofGroup").Checked = True
+                                                 AddIn.Ctl(Of TextBox)(f, "Txt_No_Groups").Text = If(run = "4", run, "")
+                                                 f.BeginInvoke(New Action(Sub()
+                                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                                              Dim ep = CType(f.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ErrorProvider)
+                                                                              result &= If(f.Visible, " open ", " closed ") & ep.GetError(AddIn.Ctl(Of TextBox)(f, "Txt_No_Groups"))
+                                                                              If f.Visible Then f.Close()
+                                                                          End Sub))
+                                             End If
+                                         End Sub
+            Try
+                a.Press("Mnu_Percentile", Enumerable.Repeat(ans, 8).ToArray())
+            Finally
+                SolroTix.GlobalVariable1.eLambda_Status = "False"
+            End Try
+            got.Add(run & ": " & result.Trim())
+        Next
+        Assert.Equal({"4: result closed", ": no result open Please enter the number of groups", "E: no result open Please enter the number of groups"}, got)
+    End Sub
 End Class
