@@ -37,7 +37,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     If gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "] = " & NumLiteral_36(CelValue) & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -49,23 +49,23 @@ Partial Public Class Frm_PercAnalysisResultData
                     CelValue = DataGridView3.Rows(I).Cells.Item(0).Value
                     CelValue1 = DataGridView3.Rows(I).Cells.Item(1).Value
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         ConStr = ConStr & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -120,7 +120,7 @@ Line1:
                     If gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "] = " & NumLiteral_36(CelValue) & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -132,23 +132,23 @@ Line1:
                     CelValue = DataGridView4.Rows(I).Cells.Item(0).Value
                     CelValue1 = DataGridView4.Rows(I).Cells.Item(1).Value
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         ConStr = ConStr & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
