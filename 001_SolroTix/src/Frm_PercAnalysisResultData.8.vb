@@ -39,7 +39,13 @@ Partial Public Class Frm_PercAnalysisResultData
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & GroupByFld & " from [" & tabname & "] WHERE [" & gReFirstFld & "] is Null and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        If gCFNum.Contains(gReFirstFld) Then
+                            QryStr = "Select " & GroupByFld & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and [" & gReFirstFld & "]=" & CelValue1 & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        ElseIf gCFDate.Contains(gReFirstFld) Then
+                            QryStr = "Select " & GroupByFld & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        Else
+                            QryStr = "Select " & GroupByFld & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        End If
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " & GroupByFld & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
@@ -66,6 +72,7 @@ Partial Public Class Frm_PercAnalysisResultData
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
     End Sub
 End Class
