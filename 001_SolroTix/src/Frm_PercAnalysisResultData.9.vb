@@ -114,7 +114,7 @@ Partial Public Class Frm_PercAnalysisResultData
     Private Shared Function SqlNumberText(ByVal value As Object) As String
         Dim text As String = SqlValueText(value)
         Dim number As Double
-        If Double.TryParse(text, NumberStyles.Float, CultureInfo.CurrentCulture, number) Then Return text
+        If Double.TryParse(text, NumberStyles.Float, CultureInfo.CurrentCulture, number) Then Return number.ToString("R", CultureInfo.InvariantCulture)
         Return "'" & Replace(text, "'", "''") & "'"
     End Function
 End Class
