@@ -897,6 +897,75 @@ Public Class ProfileTests
         Assert.Empty(a.Messages)
     End Sub
 
+    ''' <summary>Grouped by a field with decimals, under a locale whose decimal separator is a comma: a double-click on the
+    ''' 11-20 band's row drills down to that group's records.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_GroupedByADecimalFieldUnderACommaLocale_DoubleClick_DrillsDown()
+        ' Five parties with 5 to 1 rows; Eco's five (rate 5.5) rank 20 per cent, in the 11-20 tenth.
+        Dim a As New AddIn({New Object() {"Party", "Rate"}}.Concat({5, 4, 3, 2, 1}.SelectMany(Function(k) Enumerable.Repeat(New Object() {ChrW(64 + k) & "co", k + 0.5}, k))).ToArray())
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Percentile", Answers(
+                    "Frm_PercentileAnalysisData",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Rate")
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    "Frm_PercAnalysisResultData",
+                    Sub(f)
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView2")
+                        g.CurrentCell = g.Rows(0).Cells(0)
+                        g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                        f.Close()
+                    End Sub,
+                    "FrmDrillDownResult",
+                    Sub(f)
+                        drilled = Grid(f, "DataGridView1")
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal(Enumerable.Repeat("Eco|5,5", 5), drilled)
+    End Sub
+
+    ''' <summary>Details: opening the 21-30 band's tab shows the records of the band's key, a text key with an apostrophe, or,
+    ''' grouped by a field with decimals under a locale whose decimal separator is a comma, a number.</summary>
+    <Theory>
+    <InlineData("O'Neil", Nothing, "en-US", "O'Neil|4.5")>
+    <InlineData("Dco", "Rate", "de-DE", "Dco|4,5")>
+    Public Sub Mnu_Percentile_DetailsOnAnApostropheKeyOrADecimalGroup_ShowsTheBandsRecords(key As String, group As String, culture As String, row As String)
+        ' Four parties with 4 to 1 rows: the one of 4 rows ranks 25 per cent, in the 21-30 tenth.
+        Dim a As New AddIn({New Object() {"Party", "Rate"}}.Concat({4, 3, 2, 1}.SelectMany(Function(k) Enumerable.Repeat(New Object() {If(k = 4, key, ChrW(64 + k) & "co"), k + 0.5}, k))).ToArray())
+        Dim rows As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Try
+            a.Press("Mnu_Percentile", Answers(
+                    "Frm_PercentileAnalysisData",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                        If group IsNot Nothing Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), group)
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    "Frm_PercAnalysisResultData",
+                    Sub(f)
+                        AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, "TabPage_Rule3")
+                        rows = Grid(f, "DataGridView3")
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.Empty(a.Messages)
+        Assert.Equal(Enumerable.Repeat(row, 4), rows.Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))
+    End Sub
+
     ''' <summary>To an Excel sheet of the open workbook: a sheet for each band and one for All, named "Temp_" and the tab's
     ''' text less the colon, which Excel refuses in a sheet name, each with its rows.</summary>
     <Fact>
