@@ -28,10 +28,14 @@ Partial Public Class Frm_QuarterlyAnalysis
                 ' run before the progress bar starts.
                 If ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
                 If ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -45,6 +49,9 @@ Partial Public Class Frm_QuarterlyAnalysis
                 MessageBox.Show("Please select fields to Perform Numeric Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Show()
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -83,6 +90,9 @@ Partial Public Class Frm_QuarterlyAnalysis
                 ' Resetting DialogResult keeps a modal dialog open so the user can pick a field.
                 Me.DialogResult = DialogResult.None
                 Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -188,6 +198,9 @@ Partial Public Class Frm_QuarterlyAnalysis
                         If cboMISDate.SelectedItem.ToString = lstGrpSelFlds.Items.Item(i) Then
                             MessageBox.Show("Cannot Group By Field " & cboMISDate.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+                            EndProgressBar()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
                     End If
@@ -438,6 +451,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                                     NewWorkBook.Activate()
                                 End If
                             Catch ex As Exception
+                                MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
                         End If
 ' Also reached for skipped sheets, so the active workbook is saved even when no sheet was
@@ -456,6 +470,8 @@ Jump_To_NextSheet:
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End Try
 
