@@ -36,9 +36,13 @@ Partial Public Class Frm_QuarterlyAnalysis
             If ExcelSheetLoc_NewWB = "New_WB" Then
                 If ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 ElseIf ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
@@ -52,6 +56,9 @@ Partial Public Class Frm_QuarterlyAnalysis
                 MessageBox.Show("Please select fields to Perform Numeric Analysis.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Show()
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -86,6 +93,9 @@ Partial Public Class Frm_QuarterlyAnalysis
                 MessageBox.Show("Please select a field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.DialogResult = Windows.Forms.DialogResult.None
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
             gReFirstFld = "[" & cboMISDate.SelectedItem & "]"
@@ -193,6 +203,9 @@ Partial Public Class Frm_QuarterlyAnalysis
                         If cboMISDate.SelectedItem.ToString = lstGrpSelFlds.Items(ic) Then
                             MessageBox.Show("Cannot Group By Field " & cboMISDate.SelectedItem & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                            EndProgressBar()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
                         End If
                     End If
@@ -420,7 +433,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                             NewWorkBook.Activate()
                         End If
                     Catch ex As Exception
-
+                        MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
 
                     Call GlobalVariable1.EndProgressBar()
@@ -445,6 +458,8 @@ Partial Public Class Frm_QuarterlyAnalysis
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Exit Sub
