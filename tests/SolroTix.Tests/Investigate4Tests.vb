@@ -77,4 +77,75 @@ Public Class Investigate4Tests
                       "Range| Count_Party| Count_Amount| Sum_Amount| Count_Party| Count_Amount| Sum_Amount| Count_Party| Count_Amount| Sum_Amount||",
                       "Grand Total|2|2|290|1|1|100|2|2|1060|5|"}, {1, 2, 5}.Select(Function(r) Row(ws, r, 12)).ToArray())
     End Sub
+
+    ''' <summary>Five rows of 2024, two in the first quarter and one in each other.</summary>
+    Private Shared Function Quarters() As AddIn
+        Return New AddIn({"Party", "Amount", "InvDate"}, {"Acme", 100, New Date(2024, 1, 5)}, {"Bolt", 250, New Date(2024, 2, 10)},
+                         {"Acme", 40, New Date(2024, 5, 20)}, {"Core", 1000, New Date(2024, 8, 1)}, {"Bolt", 60, New Date(2024, 11, 15)})
+    End Function
+
+    ''' <summary>Runs Quarterly as the program can only start it (Search and Run: eLambda on Sheet1, then Analysis -
+    ''' Quarterly, its result written to sheets of the workbook): quarter answers the Quarterly dialog.</summary>
+    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form))
+        a.Messages.AddRange(a.RunFromSearch("eLambda",
+            Sub(f)
+                Select Case f.Name
+                    Case "Frm_SampleFunction"
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                        Click(f, "Btn_OK")
+                    Case "Frm_eLambda_FunctionsList"
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+                        g.ClearSelection()
+                        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Menu").Value) = "Analysis" AndAlso CStr(r.Cells("Function").Value) = "Quarterly").Selected = True
+                        Click(f, "Btn_Run")
+                    Case "Frm_ExcelSheet_Location"
+                        Click(f, "cmdOK")
+                    Case "Frm_QuarterlyAnalysis" ' shown while its Load waits for the location dialog: answered once the lists are filled
+                        Dim t As New Timer With {.Interval = 200}
+                        AddHandler t.Tick, Sub()
+                                               If AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds").Items.Count = 0 Then Return
+                                               t.Stop()
+                                               quarter(f)
+                                           End Sub
+                        t.Start()
+                    Case Else
+                        f.Close()
+                End Select
+            End Sub))
+    End Sub
+
+    ''' <summary>Quarterly on Amount by InvDate with statistics, as eLambda writes it to sheets: the rows of the
+    ''' input fields (All) and the count and sum of all rows (Statistics), with no message on the way.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_WritesTheRowsAndTheirStatisticsToSheets()
+        Dim a = Quarters()
+        Quarterly(a, Sub(f)
+                         Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                         AddIn.Tick(l, "Amount")
+                         l.SelectedIndex = -1 ' the grid of statistics follows the ticked fields
+                         AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                         Click(f, "buttonOK")
+                     End Sub)
+        Assert.Empty(a.Messages)
+        Dim wb = a.Excel.ActiveWorkbook
+        Assert.Equal({"Party|Amount|InvDate", "Acme|100|2024-01-05", "Bolt|250|2024-02-10", "Acme|40|2024-05-20", "Core|1000|2024-08-01",
+                      "Bolt|60|2024-11-15"}, Enumerable.Range(1, 6).Select(Function(r) Row(wb.Worksheets("All"), r, 3)).ToArray())
+        Assert.Equal({"Rule|Count|Perc_Count|Sum_PrimaryFld|Perc_PrimaryFld", "All|5|100|1450|100"}, {1, 6}.Select(Function(r) Row(wb.Worksheets("Statistics"), r, 5)).ToArray())
+    End Sub
+
+    ''' <summary>OK with no field ticked is refused and the dialog stays open: Excel's alerts and screen updating are on
+    ''' again and the wait window is closed while the user picks a field.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_WithNoFieldTicked_LeavesExcelAsItWasWhileTheDialogStaysOpen()
+        Dim a = Quarters()
+        Dim state As String = Nothing
+        Quarterly(a, Sub(f)
+                         AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                         state = String.Join(" ", f.Visible, a.Excel.DisplayAlerts, a.Excel.ScreenUpdating,
+                                             Application.OpenForms.Cast(Of Form)().Any(Function(x) x.GetType() Is GetType(Form)))
+                         f.Close()
+                     End Sub)
+        Assert.Equal({"Please select a field"}, a.Messages)
+        Assert.Equal("True True True False", state)
+    End Sub
 End Class
