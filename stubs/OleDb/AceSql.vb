@@ -291,6 +291,9 @@ Namespace Global.System.Data.OleDb
             ' Access compares text without regard to case; SQLite does so for the NOCASE text columns, but not for what
             ' UCase/LCase return (e.g. LCASE(Party)='Acme' of the drill-downs).
             st.Sql = Text.RegularExpressions.Regex.Replace(st.Sql, "acc_[lu]case\((?:[^()']|'[^']*')*\)", "$0 COLLATE NOCASE")
+            ' Access compares what DatePart/Year/Month... return with a text operand as numbers (DatePart('yyyy',d)='2024');
+            ' SQLite does so only for an operand with numeric affinity, which a function's result lacks and a CAST gives.
+            st.Sql = Text.RegularExpressions.Regex.Replace(st.Sql, "acc_(?:datepart|part)\((?:[^()']|'[^']*'|\((?:[^()']|'[^']*'|\((?:[^()']|'[^']*')*\))*\))*\)", "CAST($0 AS INTEGER)")
             Return st
         End Function
 
