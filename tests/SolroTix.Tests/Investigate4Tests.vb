@@ -114,8 +114,8 @@ Public Class Investigate4Tests
             End Sub))
     End Sub
 
-    ''' <summary>Quarterly on Amount by InvDate with statistics, as eLambda writes it to sheets: the rows of the
-    ''' input fields (All) and the count and sum of all rows (Statistics), with no message on the way.</summary>
+    ''' <summary>Quarterly on Amount by InvDate with statistics, as eLambda writes it to sheets: each quarter's rows, and
+    ''' the count and sum of each quarter and of all rows (Statistics), with no message on the way.</summary>
     <Fact>
     Public Sub Mnu_eLambda_Quarterly_WritesTheRowsAndTheirStatisticsToSheets()
         Dim a = Quarters()
@@ -128,9 +128,10 @@ Public Class Investigate4Tests
                      End Sub)
         Assert.Empty(a.Messages)
         Dim wb = a.Excel.ActiveWorkbook
-        Assert.Equal({"Party|Amount|InvDate", "Acme|100|2024-01-05", "Bolt|250|2024-02-10", "Acme|40|2024-05-20", "Core|1000|2024-08-01",
-                      "Bolt|60|2024-11-15"}, Enumerable.Range(1, 6).Select(Function(r) Row(wb.Worksheets("All"), r, 3)).ToArray())
-        Assert.Equal({"Rule|Count|Perc_Count|Sum_PrimaryFld|Perc_PrimaryFld", "All|5|100|1450|100"}, {1, 6}.Select(Function(r) Row(wb.Worksheets("Statistics"), r, 5)).ToArray())
+        Assert.Equal({"Party|Amount|InvDate", "Acme|100|2024-01-05", "Bolt|250|2024-02-10", "||"}, Enumerable.Range(1, 4).Select(Function(r) Row(wb.Worksheets("Quarter1"), r, 3)).ToArray())
+        Assert.Equal({"Party|Amount|InvDate", "Core|1000|2024-08-01", "||"}, Enumerable.Range(1, 3).Select(Function(r) Row(wb.Worksheets("Quarter3"), r, 3)).ToArray())
+        Assert.Equal({"Rule|Count|Perc_Count|Sum_PrimaryFld|Perc_PrimaryFld", "Quarter1|2|40|350|24.14", "Quarter2|1|20|40|2.76",
+                      "Quarter3|1|20|1000|68.97", "Quarter4|1|20|60|4.14", "All|5|100|1450|100"}, Enumerable.Range(1, 6).Select(Function(r) Row(wb.Worksheets("Statistics"), r, 5)).ToArray())
     End Sub
 
     ''' <summary>OK with no field ticked is refused and the dialog stays open: Excel's alerts and screen updating are on
