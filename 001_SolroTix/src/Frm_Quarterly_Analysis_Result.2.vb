@@ -133,11 +133,12 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 oscon.Close()
             End If
 
-            ' This is a text sort on Quarter, not on MonthOffset. Rows with no date carry an empty
-            ' Quarter, which sorts before "Q1" and so becomes row 0.
-            Ds.Tables(0).DefaultView.Sort = "Quarter Asc"
+            ' A text sort on Quarter, then on Year. Each quarter block below takes the first row with
+            ' its own label (QuarterRow), so the earliest year; a row with no date has an empty label
+            ' and is never taken.
+            Ds.Tables(0).DefaultView.Sort = "Quarter Asc, Year Asc"
 
-            ' The quarter blocks below read rows 0 to 3 of this grid through its sorted view.
+            ' The quarter blocks below read the rows of this grid through its sorted view.
             ' Binding must therefore happen before those blocks run.
             DataGridView6.DataSource = Ds.Tables(0)
 
@@ -151,11 +152,10 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             ExceptionSql1 = Nothing
             ExceptionSql2 = Nothing
             Dim ExceptionSqlParam As OleDbParameter() = Nothing
-            ' Quarter-1 takes its quarter and year from row 0 of the sorted summary, not from a
-            ' row labelled "Q1". With fewer than four summary rows, the higher Rows(n) calls
-            ' throw. That block is then skipped, and its grid stays empty.
-            CelValue = DataGridView6.Rows(0).Cells(0).Value
-            Dim celvalue1 As Object = DataGridView6.Rows(0).Cells(1).Value
+            ' Quarter-1 takes its quarter and year from the first summary row labelled "Q1". With
+            ' no such row the read throws. That block is then skipped, and its grid stays empty.
+            CelValue = QuarterRow("Q1").Cells(0).Value
+            Dim celvalue1 As Object = QuarterRow("Q1").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     ' The two ? placeholders are positional, quarter text first and then year. The
@@ -234,9 +234,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             ExceptionSql1 = Nothing
             ExceptionSql2 = Nothing
             Dim ExceptionSqlParam As OleDbParameter() = Nothing
-            ' Same steps as Quarter-1, using summary row 1 and Ds2.
-            CelValue = DataGridView6.Rows(1).Cells(0).Value
-            Dim celvalue1 As Object = DataGridView6.Rows(1).Cells(1).Value
+            ' Same steps as Quarter-1, using the row labelled "Q2" and Ds2.
+            CelValue = QuarterRow("Q2").Cells(0).Value
+            Dim celvalue1 As Object = QuarterRow("Q2").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
@@ -300,8 +300,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             ExceptionSql1 = Nothing
             ExceptionSql2 = Nothing
             Dim ExceptionSqlParam As OleDbParameter() = Nothing
-            CelValue = DataGridView6.Rows(2).Cells(0).Value
-            Dim celvalue1 As Object = DataGridView6.Rows(2).Cells(1).Value
+            CelValue = QuarterRow("Q3").Cells(0).Value
+            Dim celvalue1 As Object = QuarterRow("Q3").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
@@ -366,8 +366,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             ExceptionSql1 = Nothing
             ExceptionSql2 = Nothing
             Dim ExceptionSqlParam As OleDbParameter() = Nothing
-            CelValue = DataGridView6.Rows(3).Cells(0).Value
-            Dim celvalue1 As Object = DataGridView6.Rows(3).Cells(1).Value
+            CelValue = QuarterRow("Q4").Cells(0).Value
+            Dim celvalue1 As Object = QuarterRow("Q4").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     ExceptionSql1 = "Select " & myselect & " from [" & tabname & "] WHERE " _
@@ -439,7 +439,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 If gReGroupBy = Nothing Then
                     ' The All query has no quarter filter, so no quarter parameters are added to
                     ' it.
-                    ExceptionSql1 = "Select " & myselect & " From [" & tabname & "]" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                    ExceptionSql1 = "Select " & myselect & " From [" & tabname & "] " & gReActualcond & " "
                 Else
                     ' Same grouped shape as the quarter queries, without the quarter test. Quarter
                     ' is still returned as a column so each row shows its quarter.
@@ -447,7 +447,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                           & ",Count(" & gReSecFld & ") as [Count_" & gReSecFld.Replace("[", "").Replace("]", "") & "],Sum(" & gReSecFld _
                           & ") as [Sum_" & gReSecFld.Replace("[", "").Replace("]", "") & "],('Q'+format(dateadd('q', 0," & gReFirstFld _
                           & "),'q')) as [Quarter] " _
-                          & "From [" & tabname & "]" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " _
+                          & "From [" & tabname & "] " & gReActualcond & " " _
                           & "Group by " & gReGroupBy & " ," & gReFirstFld & " "
                 End If
             End If
