@@ -106,10 +106,10 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Cmd.Cancel()
                 Cn.Close()
             End If
-            ' The sort is on the text label only, not the year. Because the summary grid is bound
-            ' through this view, Rows(0) to Rows(3) below are the first four rows in label order.
-            ' A row with a null date has an empty label, and that sorts ahead of "Q1".
-            Ds.Tables(0).DefaultView.Sort = "Quarter Asc"
+            ' The sort is on the text label, then the year. The summary grid is bound through this
+            ' view, and each quarter block below takes the first row with its own label, so the
+            ' earliest year is used. A row with a null date has an empty label and is never taken.
+            Ds.Tables(0).DefaultView.Sort = "Quarter Asc, Year Asc"
             DataGridView6.DataSource = Ds.Tables(0)
         Catch ex As Exception
         End Try
@@ -120,11 +120,11 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             SqlStr = Nothing
             SqlStr7 = Nothing
             selectcommand22 = Nothing
-            ' Reads the quarter label and year from the summary grid's first row. If the summary
-            ' has fewer rows than this index, Rows(n) throws. The catch then skips the whole
+            ' Reads the quarter label and year from the first summary row labelled Q1. If no row
+            ' has that label, the lookup gives Nothing and the read throws. The catch then skips the whole
             ' quarter: its grid stays unbound and its combo entry is never added.
-            CelValue = DataGridView6.Rows(0).Cells(0).Value
-            Dim YearValue As Object = DataGridView6.Rows(0).Cells(1).Value
+            CelValue = QuarterRow("Q1").Cells(0).Value
+            Dim YearValue As Object = QuarterRow("Q1").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     ' Selects the detail rows whose quarter label and year match the summary row.
@@ -190,8 +190,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             sqlstr2 = Nothing
             Sqlstr21 = Nothing
             selectcommand33 = Nothing
-            CelValue = DataGridView6.Rows(1).Cells(0).Value
-            Dim YearValue As Object = DataGridView6.Rows(1).Cells(1).Value
+            CelValue = QuarterRow("Q2").Cells(0).Value
+            Dim YearValue As Object = QuarterRow("Q2").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     sqlstr2 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
@@ -244,8 +244,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             sqlstr3 = Nothing
             sqlstr31 = Nothing
             selectcommand44 = Nothing
-            CelValue = DataGridView6.Rows(2).Cells(0).Value
-            Dim YearValue As Object = DataGridView6.Rows(2).Cells(1).Value
+            CelValue = QuarterRow("Q3").Cells(0).Value
+            Dim YearValue As Object = QuarterRow("Q3").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     sqlstr3 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
@@ -297,8 +297,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             sqlstr4 = Nothing
             sqlstr41 = Nothing
             selectcommand55 = Nothing
-            CelValue = DataGridView6.Rows(3).Cells(0).Value
-            Dim YearValue As Object = DataGridView6.Rows(3).Cells(1).Value
+            CelValue = QuarterRow("Q4").Cells(0).Value
+            Dim YearValue As Object = QuarterRow("Q4").Cells(1).Value
             If Server_Connection.Svr_sCAAT_Active = False Then
                 If gReGroupBy = Nothing Then
                     sqlstr4 = "Select " & sqlstr1 & " from [" & tabname & "] WHERE ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & CelValue & "'  and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & YearValue & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
@@ -490,7 +490,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         Cbo_LoadTab.SelectedIndex = 0
 
         'DataGridView1
-        For Each col As DataGridViewTextBoxColumn In DataGridView1.Columns
+        For Each col As DataGridViewColumn In DataGridView1.Columns
             ' The tag records the column's kind as "S", "c" or "D", and alignment follows it: text
             ' to the left, numbers and dates to the right. Option Compare Text makes these name
             ' comparisons case-insensitive.
@@ -515,7 +515,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
         Next
         'DataGridView2
-        For Each col As DataGridViewTextBoxColumn In DataGridView2.Columns
+        For Each col As DataGridViewColumn In DataGridView2.Columns
             Dim T As String = col.ValueType.FullName
             If T = "S" Or T = "System.String" Or T = "System.Boolean" Or T = "System.Byte" Or T = "System.Char" Then
                 col.tag = "S"
@@ -538,7 +538,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
         Next
         'DataGridView3
-        For Each col As DataGridViewTextBoxColumn In DataGridView3.Columns
+        For Each col As DataGridViewColumn In DataGridView3.Columns
             Dim T As String = col.ValueType.FullName
             If T = "S" Or T = "System.String" Or T = "System.Boolean" Or T = "System.Byte" Or T = "System.Char" Then
                 col.tag = "S"
@@ -560,7 +560,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
         Next
         'DataGridView4
-        For Each col As DataGridViewTextBoxColumn In DataGridView4.Columns
+        For Each col As DataGridViewColumn In DataGridView4.Columns
             Dim T As String = col.ValueType.FullName
             If T = "S" Or T = "System.String" Or T = "System.Boolean" Or T = "System.Byte" Or T = "System.Char" Then
                 col.tag = "S"
@@ -582,7 +582,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
         Next
         'DataGridView5
-        For Each col As DataGridViewTextBoxColumn In DataGridView5.Columns
+        For Each col As DataGridViewColumn In DataGridView5.Columns
             Dim T As String = col.ValueType.FullName
             If T = "S" Or T = "System.String" Or T = "System.Boolean" Or T = "System.Byte" Or T = "System.Char" Then
                 col.tag = "S"
@@ -647,4 +647,14 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         ' Brought forward after loading so the results window sits above the form that opened it.
         Me.BringToFront()
     End Sub
+
+    ''' <summary>
+    ''' Returns the first summary row whose quarter label matches, or Nothing if none does.
+    ''' </summary>
+    Private Function QuarterRow(ByVal Label As String) As DataGridViewRow
+        For Each r As DataGridViewRow In DataGridView6.Rows
+            If Convert.ToString(r.Cells(0).Value) = Label Then Return r
+        Next
+        Return Nothing
+    End Function
 End Class
