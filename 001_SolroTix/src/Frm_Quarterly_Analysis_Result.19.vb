@@ -159,6 +159,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                 'Text-to-column for alignment in excel
+                If Not String.IsNullOrEmpty(strColIndex) Then
                 Try
                     ' Requires strColIndex from the header loop. The selection runs from row 2 of
                     ' that column down to the last filled cell before a blank. Text-to-columns
@@ -183,6 +184,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 End Try
+                End If
                 'End Of Text-To-Column
                 Try
                     ' Grid column indexes start at 0 and sheet columns at 1, hence the + 1.
@@ -324,6 +326,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                 'Text-to-column for alignment in excel
+                If Not String.IsNullOrEmpty(strColIndex) Then
                 Try
                     Globals.ThisAddIn.Application.ActiveSheet.Range(strColIndex & "2").Select()
                     ' Then convert activesheet column(Text to column)
@@ -342,6 +345,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 End Try
+                End If
                 'End Of Text-To-Column
                 Try
                     For iCnt As Integer = 0 To ary_Numberindex.Count - 1
@@ -470,6 +474,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                 'Text-to-column for alignment in excel
+                If Not String.IsNullOrEmpty(strColIndex) Then
                 Try
                     Globals.ThisAddIn.Application.ActiveSheet.Range(strColIndex & "2").Select()
                     ' Then convert activesheet column(Text to column)
@@ -488,6 +493,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 End Try
+                End If
                 'End Of Text-To-Column
                 Try
                     For iCnt As Integer = 0 To ary_Numberindex.Count - 1
@@ -618,6 +624,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                 'Text-to-column for alignment in excel
+                If Not String.IsNullOrEmpty(strColIndex) Then
                 Try
                     Globals.ThisAddIn.Application.ActiveSheet.Range(strColIndex & "2").Select()
                     ' Then convert activesheet column(Text to column)
@@ -636,6 +643,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 End Try
+                End If
                 'End Of Text-To-Column
                 Try
                     For iCnt As Integer = 0 To ary_Numberindex.Count - 1
@@ -766,6 +774,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).EntireRow.font.bold = True
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                 'Text-to-column for alignment in excel
+                If Not String.IsNullOrEmpty(strColIndex) Then
                 Try
                     Globals.ThisAddIn.Application.ActiveSheet.Range(strColIndex & "2").Select()
                     ' Then convert activesheet column(Text to column)
@@ -784,6 +793,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 End Try
+                End If
                 'End Of Text-To-Column
                 Try
                     For iCnt As Integer = 0 To ary_Numberindex.Count - 1
@@ -844,9 +854,10 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     AryClassifyFld.Add(newsname)
                     AryClassifyDel.Add(newsname)
                 Catch
-                    Globals.ThisAddIn.Application.ActiveSheet.Name = newsname & "_" & Now.Second
-                    AryClassifyFld.Add(newsname & "_" & Now.Second)
-                    AryClassifyDel.Add(newsname & "_" & Now.Second)
+                    newsname = newsname & "_" & Now.Second
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = newsname
+                    AryClassifyFld.Add(newsname)
+                    AryClassifyDel.Add(newsname)
 
                 End Try
 
