@@ -23,6 +23,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Try
                     Dim ColStr As String = Nothing
                     Dim ColRng As String = Nothing
+                    Dim DateCols As New ArrayList()
                     If DataGridView5.RowCount = 0 Then
                     Else
                         Try
@@ -59,12 +60,12 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, x + 1).Select()
                                 ColRng = Globals.ThisAddIn.Application.Selection.Address
                                 ColRng = REMOVEALPHA(ColRng)
+                                DateCols.Add(ColRng)
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns("" & ColRng & "").Select()
                                 ' The Text format is set before any value is written, so the date
                                 ' strings written below stay as typed text instead of being turned
-                                ' into Excel dates. Every Date column gets this format, but ColRng
-                                ' keeps only the last one, and only that column goes through
-                                ' TextToColumns further down.
+                                ' into Excel dates. Every Date column gets this format, is kept in
+                                ' DateCols, and each one goes through TextToColumns further down.
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = "@"
                             End If
                         Next
@@ -163,8 +164,9 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                         ' Columns are fitted again because the header row was just made bold and
                         ' centered, which can change the widths needed.
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
+                        For Each ColRng In DateCols
                         Try
-                            ' Converts the last Date column in place from row 2 down, with tab as
+                            ' Converts each Date column in place from row 2 down, with tab as
                             ' the only delimiter. End(xlDown) stops before the first empty cell,
                             ' so values below a gap are not converted; with a single data row it
                             ' runs to the last row of the sheet.
@@ -177,9 +179,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         Catch ex As Exception
                             ' The retry uses the whole column as destination. When no header
-                            ' contains "Date", ColRng is Nothing, both attempts raise, and control
-                            ' leaves this tab's Try, so the right alignment and Comma style below
-                            ' are not applied.
+                            ' contains "Date", DateCols is empty and neither attempt runs, so
+                            ' the right alignment and Comma style below are still applied.
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                             Globals.ThisAddIn.Application.Selection.TextToColumns(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & ":" & ColRng & ""), DataType:=XlTextParsingType.xlDelimited, _
@@ -188,6 +189,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         End Try
+                        Next
                         '-----------Setting content in Number format-------------
                         Try
                             For p As Integer = 0 To dgList.Count - 1
@@ -249,6 +251,7 @@ Nxt_Val1:
                     ' must match DataGridView4.
                     Dim ColStr As String = Nothing
                     Dim ColRng As String = Nothing
+                    Dim DateCols As New ArrayList()
                     If DataGridView4.RowCount = 0 Then
                     Else
                         Try
@@ -270,6 +273,7 @@ Nxt_Val1:
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, x + 1).Select()
                                 ColRng = Globals.ThisAddIn.Application.Selection.Address
                                 ColRng = REMOVEALPHA(ColRng)
+                                DateCols.Add(ColRng)
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns("" & ColRng & "").Select()
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = "@"
                             End If
@@ -333,6 +337,7 @@ Nxt_Val1:
                             .cells(1, 1).EntireRow.font.bold = True
                         End With
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
+                        For Each ColRng In DateCols
                         Try
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
@@ -342,8 +347,8 @@ Nxt_Val1:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         Catch ex As Exception
-                            ' As in the TabPage_Rule5 block, a missing Date header leaves ColRng
-                            ' as Nothing and ends this block here.
+                            ' As in the TabPage_Rule5 block, a missing Date header leaves DateCols
+                            ' empty, and neither attempt runs.
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                             Globals.ThisAddIn.Application.Selection.TextToColumns(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & ":" & ColRng & ""), DataType:=XlTextParsingType.xlDelimited, _
@@ -352,6 +357,7 @@ Nxt_Val1:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         End Try
+                        Next
                         '-----------Setting content in Number format-------------
                         Try
                             For p As Integer = 0 To dgList.Count - 1
@@ -399,6 +405,7 @@ Nxt_Val2:
                     ' must match DataGridView3.
                     Dim ColStr As String = Nothing
                     Dim ColRng As String = Nothing
+                    Dim DateCols As New ArrayList()
                     If DataGridView3.RowCount = 0 Then
                     Else
                         Try
@@ -420,6 +427,7 @@ Nxt_Val2:
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, x + 1).Select()
                                 ColRng = Globals.ThisAddIn.Application.Selection.Address
                                 ColRng = REMOVEALPHA(ColRng)
+                                DateCols.Add(ColRng)
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns("" & ColRng & "").Select()
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = "@"
                             End If
@@ -483,6 +491,7 @@ Nxt_Val2:
                             .cells(1, 1).EntireRow.font.bold = True
                         End With
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
+                        For Each ColRng In DateCols
                         Try
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
@@ -492,8 +501,8 @@ Nxt_Val2:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         Catch ex As Exception
-                            ' As in the TabPage_Rule5 block, a missing Date header leaves ColRng
-                            ' as Nothing and ends this block here.
+                            ' As in the TabPage_Rule5 block, a missing Date header leaves DateCols
+                            ' empty, and neither attempt runs.
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                             Globals.ThisAddIn.Application.Selection.TextToColumns(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & ":" & ColRng & ""), DataType:=XlTextParsingType.xlDelimited, _
@@ -502,6 +511,7 @@ Nxt_Val2:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         End Try
+                        Next
                         '-----------Setting content in Number format-------------
                         Try
                             For p As Integer = 0 To dgList.Count - 1
@@ -549,6 +559,7 @@ Nxt_Val3:
                     ' must match DataGridView2.
                     Dim ColStr As String = Nothing
                     Dim ColRng As String = Nothing
+                    Dim DateCols As New ArrayList()
                     If DataGridView2.RowCount = 0 Then
                     Else
                         Try
@@ -570,6 +581,7 @@ Nxt_Val3:
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, x + 1).Select()
                                 ColRng = Globals.ThisAddIn.Application.Selection.Address
                                 ColRng = REMOVEALPHA(ColRng)
+                                DateCols.Add(ColRng)
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns("" & ColRng & "").Select()
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = "@"
                             End If
@@ -633,6 +645,7 @@ Nxt_Val3:
                             .cells(1, 1).EntireRow.font.bold = True
                         End With
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
+                        For Each ColRng In DateCols
                         Try
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
@@ -642,8 +655,8 @@ Nxt_Val3:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         Catch ex As Exception
-                            ' As in the TabPage_Rule5 block, a missing Date header leaves ColRng
-                            ' as Nothing and ends this block here.
+                            ' As in the TabPage_Rule5 block, a missing Date header leaves DateCols
+                            ' empty, and neither attempt runs.
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                             Globals.ThisAddIn.Application.Selection.TextToColumns(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & ":" & ColRng & ""), DataType:=XlTextParsingType.xlDelimited, _
@@ -652,6 +665,7 @@ Nxt_Val3:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         End Try
+                        Next
                         '-----------Setting content in Number format-------------
                         Try
                             For p As Integer = 0 To dgList.Count - 1
@@ -700,6 +714,7 @@ Nxt_Val4:
                     ' must match DataGridView1.
                     Dim ColStr As String = Nothing
                     Dim ColRng As String = Nothing
+                    Dim DateCols As New ArrayList()
                     If DataGridView1.RowCount = 0 Then
                     Else
                         Try
@@ -721,6 +736,7 @@ Nxt_Val4:
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, x + 1).Select()
                                 ColRng = Globals.ThisAddIn.Application.Selection.Address
                                 ColRng = REMOVEALPHA(ColRng)
+                                DateCols.Add(ColRng)
                                 Globals.ThisAddIn.Application.ActiveSheet.Columns("" & ColRng & "").Select()
                                 Globals.ThisAddIn.Application.Selection.NumberFormat = "@"
                             End If
@@ -784,6 +800,7 @@ Nxt_Val4:
                             .cells(1, 1).EntireRow.font.bold = True
                         End With
                         Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
+                        For Each ColRng In DateCols
                         Try
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
@@ -793,8 +810,8 @@ Nxt_Val4:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         Catch ex As Exception
-                            ' As in the TabPage_Rule5 block, a missing Date header leaves ColRng
-                            ' as Nothing and ends this block here.
+                            ' As in the TabPage_Rule5 block, a missing Date header leaves DateCols
+                            ' empty, and neither attempt runs.
                             Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & "2").Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(XlDirection.xlDown)).Select()
                             Globals.ThisAddIn.Application.Selection.TextToColumns(Destination:=Globals.ThisAddIn.Application.ActiveSheet.Range(ColRng & ":" & ColRng & ""), DataType:=XlTextParsingType.xlDelimited, _
@@ -803,6 +820,7 @@ Nxt_Val4:
                               FieldInfo:=New Integer() {3, 4}, TrailingMinusNumbers:=True)
                             Globals.ThisAddIn.Application.Cells(1, 1).Select()
                         End Try
+                        Next
                         '-----------Setting content in Number format-------------
                         Try
                             For p As Integer = 0 To dgList.Count - 1
@@ -861,9 +879,11 @@ Nxt_Val5:
                         Catch AS_AlreadyTakenName As Exception
                             ' On a name clash the current second is appended, e.g. "Statistics_37"
                             ' at 37 seconds past the minute. If that name is taken too, the
-                            ' exception leaves this tab's Try, and the added sheet keeps the name
-                            ' Excel gave it with nothing written to it.
-                            Globals.ThisAddIn.Application.ActiveSheet.Name = sheetNameChng & "_" & Now.Second
+                            ' added sheet keeps the name Excel gave it and the export carries on.
+                            Try
+                                Globals.ThisAddIn.Application.ActiveSheet.Name = sheetNameChng & "_" & Now.Second
+                            Catch AS_SecondNameTaken As Exception
+                            End Try
                         End Try
                         ' Header order comes from cDs.Tables(0) and must match the column order of
                         ' DataGridView7.
