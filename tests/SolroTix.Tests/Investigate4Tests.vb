@@ -85,8 +85,9 @@ Public Class Investigate4Tests
     End Function
 
     ''' <summary>Runs Quarterly as the program can only start it (Search and Run: eLambda on Sheet1, then Analysis -
-    ''' Quarterly, its result written to sheets of the workbook): quarter answers the Quarterly dialog.</summary>
-    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form))
+    ''' Quarterly, its result written to sheets of the workbook unless the dialog's answer picks the result form):
+    ''' quarter answers the Quarterly dialog, result the result form.</summary>
+    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form), Optional result As Action(Of Form) = Nothing)
         a.Messages.AddRange(a.RunFromSearch("eLambda",
             Sub(f)
                 Select Case f.Name
@@ -108,6 +109,9 @@ Public Class Investigate4Tests
                                                quarter(f)
                                            End Sub
                         t.Start()
+                    Case "Frm_Quarterly_Analysis_Result"
+                        If result IsNot Nothing Then result(f)
+                        f.Close()
                     Case Else
                         f.Close()
                 End Select
@@ -148,5 +152,83 @@ Public Class Investigate4Tests
                      End Sub)
         Assert.Equal({"Please select a field"}, a.Messages)
         Assert.Equal("True True True False", state)
+    End Sub
+
+    ''' <summary>Quarterly to sheets on data with a TRUE/FALSE column (a check-box column in the result's grids): the
+    ''' rows are written to the All sheet, with no "Task cannot be completed".</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_WithATrueFalseColumn_WritesTheAllSheet()
+        Dim a As New AddIn({"Party", "Amount", "InvDate", "Paid"}, {"Acme", 100, New Date(2024, 1, 5), True}, {"Bolt", 250, New Date(2024, 5, 10), False})
+        Quarterly(a, Sub(f)
+                         Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                         AddIn.Tick(l, "Amount")
+                         l.SelectedIndex = -1
+                         Click(f, "buttonOK")
+                     End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Acme|100", "Bolt|250"}, {2, 3}.Select(Function(r) Row(a.Excel.ActiveWorkbook.Worksheets("All"), r, 2)).ToArray())
+    End Sub
+
+    ''' <summary>The result form's tabs as "caption: cell|cell;cell|cell" (the shown rows of each tab's grid).</summary>
+    Private Shared Function Tabs(f As Form) As List(Of String)
+        Return AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages.Cast(Of TabPage)().Select(
+            Function(t) t.Text & ": " & String.Join(";", t.Controls.OfType(Of DataGridView)().SelectMany(
+                Function(g) g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso r.Visible).Select(
+                    Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value))))))).ToList()
+    End Function
+
+    ''' <summary>Quarterly in its result form on a ledger of 2024 whose amounts net to zero: with a condition the All tab
+    ''' lists the rows that meet it; grouped by party with statistics, each quarter's share of the zero total is 0.</summary>
+    <Theory>
+    <InlineData(False, "All: Acme|10;Cyan|30;Dyne|5")>
+    <InlineData(True, "Statistics: Quarter1|2|40|6|0;Quarter2|1|20|30|0;Quarter3|1|20|5|0;Quarter4|1|20|-41|0;All|5|100|0|0")>
+    Public Sub Mnu_eLambda_Quarterly_ToTheResultForm_ShowsTheConditionsRowsAndZeroShares(grouped As Boolean, tab As String)
+        Dim a As New AddIn({"Party", "Amount", "Booked"}, {"Acme", 10, #2024-01-05#}, {"Bolt", -4, #2024-02-05#},
+                           {"Cyan", 30, #2024-04-10#}, {"Dyne", 5, #2024-07-01#}, {"Erin", -41, #2024-10-01#})
+        Dim shown As List(Of String) = Nothing
+        Quarterly(a, Sub(f)
+                         Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                         AddIn.Tick(l, "Amount")
+                         l.SelectedIndex = -1 ' the grid of statistics follows the ticked fields
+                         AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                         If grouped Then
+                             AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                         Else
+                             AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Amount] > 0"
+                         End If
+                         Click(f, "buttonOK")
+                     End Sub, Sub(f) shown = Tabs(f))
+        Assert.True(shown IsNot Nothing, String.Join(" / ", a.Messages))
+        Dim got = shown.First(Function(t) t.StartsWith(tab.Split(":"c)(0) & ": "))
+        Assert.Equal(tab, If(grouped, got, String.Join(";", got.Split(";"c).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))))
+    End Sub
+
+    ''' <summary>The result form's chart of all quarters (grouped by party, so the form keeps its Chart tab): each chart
+    ''' type picked drops the drawing style the type before it set (Bar and Column after Cylinder draw plain bars), the
+    ''' spline types keep their line tension, Pie adds its legend once, and no step shows a message.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_EachChartTypeKeepsItsOwnStyle()
+        Dim a = Quarters()
+        Dim seen As New List(Of String)
+        Quarterly(a, Sub(f)
+                         Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                         AddIn.Tick(l, "Amount")
+                         l.SelectedIndex = -1
+                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                         AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                         Click(f, "buttonOK")
+                     End Sub,
+                     Sub(f)
+                         Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab"), "All")
+                         Dim chart = CType(f.GetType().GetField("Chart1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), DataVisualization.Charting.Chart)
+                         For Each type In {"Point", "Cylinder", "Bar", "Cylinder", "Column", "SplineArea", "SplineRange", "Pie"}
+                             Pick(AddIn.Ctl(Of ComboBox)(f, "lstChartType"), type)
+                             Dim s = chart.Series("Series1")
+                             seen.Add(type & "=" & If(type = "Pie", chart.Legends.Where(Function(x) x.Name = "Legend2").Count().ToString(), If(type.StartsWith("Spline"), s("LineTension"), s("DrawingStyle"))))
+                         Next
+                     End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal({"Point=Default", "Cylinder=Cylinder", "Bar=Default", "Cylinder=Cylinder", "Column=Default", "SplineArea=0.6", "SplineRange=0.5", "Pie=1"}, seen)
     End Sub
 End Class
