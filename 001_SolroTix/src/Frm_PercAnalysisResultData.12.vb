@@ -54,22 +54,22 @@ Partial Public Class Frm_PercAnalysisResultData
                     Else
 
                         If (gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]" & "=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
                             QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') " & "=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & CelValue1 & " and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                            QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]" & "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" & "=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
 
                         ElseIf (gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
                             QryStr = "Select " & SelQStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')" & "=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" & "='" & SqlTextValue(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "

@@ -8,15 +8,15 @@ Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Returns the text exactly as given when it is empty or parses as a Double in the current
-    ''' culture; it is not reformatted. Any other text throws FormatException, which the
+    ''' Returns the text as given when it is empty, or the number in the invariant culture when it
+    ''' parses as a Double in the current culture. Any other text throws FormatException, which the
     ''' double-click handler's Catch shows, so no drill-down opens.
     ''' </summary>
     Private Shared Function SqlNumber_15(value As Object) As String
         Dim text As String = Convert.ToString(value)
         Dim number As Double
         If text = "" OrElse Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then
-            Return text
+            Return If(text = "", text, number.ToString("R", System.Globalization.CultureInfo.InvariantCulture))
         End If
         Throw New FormatException("Value is not numeric.")
     End Function

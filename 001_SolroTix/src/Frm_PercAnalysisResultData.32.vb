@@ -59,7 +59,9 @@ Partial Public Class Frm_PercAnalysisResultData
             If gReMinVal1 = Nothing Then
                 For r As Integer = 0 To DataGridView1.Rows.Count - 1
                     CelValue = DataGridView1.Rows(r).Cells(0).Value
-                    If gCFDate.Contains(gReFirstFld) = True Then
+                    If CelValue.ToString = Nothing Then
+                        Fld_cond = Fld_cond & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) = True Then
                         ' Both sides go through format(...,'dd/MM/yyyy'), so dates match by
                         ' calendar day and any time part is ignored. Doubling single quotes keeps
                         ' a quote inside the value from ending the literal.
@@ -81,7 +83,9 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' Cell 1 pairs with gReFirstFld and cell 0 pairs with gReMinVal1 in every
                     ' branch below.
                     CelValue1 = DataGridView1.Rows(r).Cells(1).Value
-                    If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
+                    If CelValue.ToString = Nothing Then
+                        Fld_cond = Fld_cond & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
                         Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and " & "[" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                         Fld_cond = Fld_cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
@@ -173,7 +177,9 @@ Aft:
             If gReMinVal1 = Nothing Then
                 For r As Integer = 0 To DataGridView2.Rows.Count - 1
                     CelValue = DataGridView2.Rows(r).Cells(0).Value
-                    If gCFDate.Contains(gReFirstFld) = True Then
+                    If CelValue.ToString = Nothing Then
+                        Fld_cond = Fld_cond & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) = True Then
                         Fld_cond = Fld_cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') " & "OR "
 
                     Else
@@ -188,7 +194,9 @@ Aft:
                 For r As Integer = 0 To DataGridView2.RowCount - 1
                     CelValue = DataGridView2.Rows(r).Cells(0).Value
                     CelValue1 = DataGridView2.Rows(r).Cells(1).Value
-                    If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
+                    If CelValue.ToString = Nothing Then
+                        Fld_cond = Fld_cond & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
                         Fld_cond = Fld_cond & "[" & gReFirstFld & "]=" & SqlNumber_32(CelValue1) & " and " & "[" & gReMinVal1 & "]=" & SqlNumber_32(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
                         Fld_cond = Fld_cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "

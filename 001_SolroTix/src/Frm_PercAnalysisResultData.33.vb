@@ -34,7 +34,9 @@ Partial Public Class Frm_PercAnalysisResultData
                 For I As Integer = 0 To DataGridView3.Rows.Count - 1
                     CelValue = DataGridView3.Rows(I).Cells.Item(0).Value
 
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
                         ConStr = ConStr & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
@@ -48,7 +50,9 @@ Partial Public Class Frm_PercAnalysisResultData
                 For I As Integer = 0 To DataGridView3.RowCount - 1
                     CelValue = DataGridView3.Rows(I).Cells.Item(0).Value
                     CelValue1 = DataGridView3.Rows(I).Cells.Item(1).Value
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         ConStr = ConStr & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & CelValue & "','dd/MM/yyyy') OR "
@@ -117,7 +121,9 @@ Line1:
                 For I As Integer = 0 To DataGridView4.Rows.Count - 1
                     CelValue = DataGridView4.Rows(I).Cells.Item(0).Value
 
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
                         ConStr = ConStr & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
@@ -131,7 +137,9 @@ Line1:
                 For I As Integer = 0 To DataGridView4.RowCount - 1
                     CelValue = DataGridView4.Rows(I).Cells.Item(0).Value
                     CelValue1 = DataGridView4.Rows(I).Cells.Item(1).Value
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         ConStr = ConStr & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & CelValue & "','dd/MM/yyyy') OR "

@@ -51,7 +51,9 @@ Partial Public Class Frm_PercAnalysisResultData
                 For j As Integer = 0 To DataGridView5.Rows.Count - 1
                     CelValue = DataGridView5.Rows(j).Cells(0).Value
 
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        Cond = Cond & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                     Else
@@ -72,7 +74,9 @@ Partial Public Class Frm_PercAnalysisResultData
                     CelValue = DataGridView5.Rows(i).Cells(0).Value
                     CelValue1 = DataGridView5.Rows(i).Cells(1).Value
 
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        Cond = Cond & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Cond = Cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=" & "Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =" & "Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
@@ -164,7 +168,9 @@ pass:
                 For j As Integer = 0 To DataGridView6.Rows.Count - 1
                     CelValue = DataGridView6.Rows(j).Cells(0).Value
 
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        Cond = Cond & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         Cond = Cond & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
 
                     Else
@@ -186,7 +192,9 @@ pass:
                     CelValue1 = DataGridView6.Rows(i).Cells(1).Value
 
 
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        Cond = Cond & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Cond = Cond & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Cond = Cond & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=" & "Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =" & "Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "

@@ -14,7 +14,7 @@ Partial Public Class Frm_PercAnalysisResultData
     ''' </summary>
     Private Shared Function SqlNumber_35(value As Object) As String
         If TypeOf value Is String Then Return "'" & Replace(CStr(value), "'", "''") & "'"
-        Dim text As String = value & ""
+        Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Double
         Dim flag As Boolean
         If Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) AndAlso
@@ -40,7 +40,9 @@ Partial Public Class Frm_PercAnalysisResultData
             If gReMinVal1 = Nothing Then
                 For cn = 0 To DataGridView7.Rows.Count - 1
                     CelValue = DataGridView7.Rows(cn).Cells(0).Value
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] = " & SqlNumber_35(CelValue) & " OR "
@@ -59,7 +61,9 @@ Partial Public Class Frm_PercAnalysisResultData
                     ' Cell 1 pairs with gReFirstFld and cell 0 pairs with gReMinVal1, so CelValue1
                     ' always goes with the first field.
                     CelValue1 = DataGridView7.Rows(cn).Cells(1).Value
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Smp_Cond1 = Smp_Cond1 & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
@@ -146,7 +150,9 @@ SkipLoop:
             If gReMinVal1 = Nothing Then
                 For cn = 0 To DataGridView8.Rows.Count - 1
                     CelValue = DataGridView8.Rows(cn).Cells(0).Value
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         Smp_Cond1 = Smp_Cond1 & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "
                     Else
                         Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "] = " & SqlNumber_35(CelValue) & " OR "
@@ -162,7 +168,9 @@ SkipLoop:
                     ' Same pairing as DataGridView7: cell 1 holds the gReFirstFld value and cell 0
                     ' holds the gReMinVal1 value.
                     CelValue1 = DataGridView8.Rows(cn).Cells(1).Value
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        Smp_Cond1 = Smp_Cond1 & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Smp_Cond1 = Smp_Cond1 & "[" & gReFirstFld & "]=" & SqlNumber_35(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_35(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         Smp_Cond1 = Smp_Cond1 & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy') OR "

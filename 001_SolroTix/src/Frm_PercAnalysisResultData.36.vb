@@ -22,14 +22,6 @@ Imports System.Deployment.Application
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function NumLiteral_36(ByVal value As Object) As String
-        If TypeOf value Is String Then
-            Dim s As String = CStr(value)
-            Return "'" & s & "'"
-        End If
-        Return Convert.ToString(value)
-    End Function
-
     Private Sub DataGridView9_Details()
 
         Dim Str As String = Nothing
@@ -49,13 +41,14 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 For i = 0 To Me.DataGridView9.Rows.Count() - 1
                     CelValue = Me.DataGridView9.Rows(i).Cells(0).Value
-                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        Str = Str & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         Str = Str + "format(" + "[" + gReFirstFld + "]"
-                        Str = Str & ",'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                        Str = Str & ",'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
                     Else
                         Str = Str + "[" + gReFirstFld + "]" + " = "
-                        Str = Str & NumLiteral_36(CelValue) & " OR "
+                        Str = Str & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
 
@@ -67,52 +60,52 @@ Partial Public Class Frm_PercAnalysisResultData
                 For i = 0 To Me.DataGridView9.RowCount - 1
                     CelValue = Me.DataGridView9.Rows(i).Cells(0).Value
                     CelValue1 = Me.DataGridView9.Rows(i).Cells(1).Value
-                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
-                    If TypeOf CelValue1 Is String Then CelValue1 = CStr(CelValue1).Replace("'", "''")
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        Str = Str & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Str = Str + "[" + gReFirstFld + "]"
-                        Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "["
+                        Str = Str & "=" & SqlNumber_34(CelValue1) & " and " & "["
                         Str = Str + gReMinVal1 + "]"
                         Str = Str + "="
-                        Str = Str & NumLiteral_36(CelValue) & " OR "
+                        Str = Str & SqlNumber_34(CelValue) & " OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "Format(" + "[" + gReFirstFld + "]"
-                            Str = Str & ",'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy')"
+                            Str = Str & ",'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')"
                             Str = Str + " and " + "Format(" + "[" + gReMinVal1 + "]"
-                            Str = Str & ",'dd/MM/yyyy')" & " =" & "Format(" & "'" & CelValue & "','dd/MM/yyyy')" & " OR "
+                            Str = Str & ",'dd/MM/yyyy')" & " =" & "Format(" & "'" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
-                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
-                            Str = Str & NumLiteral_36(CelValue) & " OR "
+                            Str = Str & ",'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
+                            Str = Str & SqlNumber_34(CelValue) & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]"
-                            Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
-                            Str = Str & ",'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                            Str = Str & "=" & SqlNumber_34(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "="
-                            Str = Str & NumLiteral_36(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+                            Str = Str & SqlNumber_34(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & Replace(CelValue & "", "'", "''") & "'" & " OR "
 
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
+                            Str = Str & Replace(CelValue1 & "", "'", "''") & "' and " & "[" & gReMinVal1 & "]" & "=" & SqlNumber_34(CelValue) & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
-                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')"
-                            Str = Str & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+                            Str = Str & ",'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')"
+                            Str = Str & " and " & "[" & gReMinVal1 & "]" & "='" & Replace(CelValue & "", "'", "''") & "'" & " OR "
 
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "format(" & "[" & gReMinVal1 & "]"
-                            Str = Str & ",'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                            Str = Str & Replace(CelValue1 & "", "'", "''") & "' and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') =format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
 
                         Else
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
+                            Str = Str & Replace(CelValue1 & "", "'", "''") & "' and " & "[" & gReMinVal1 & "]" & "=" & SqlNumber_34(CelValue) & " OR "
                         End If
 
                     End If
@@ -178,13 +171,14 @@ Nxt:
 
                 For i = 0 To Me.DataGridView10.Rows.Count() - 1
                     CelValue = Me.DataGridView10.Rows(i).Cells(0).Value
-                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        Str = Str & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         Str = Str + "format(" + "[" + gReFirstFld + "]"
-                        Str = Str & ",'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                        Str = Str & ",'dd/MM/yyyy')=format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
                     Else
                         Str = Str + "[" + gReFirstFld + "]" + " = "
-                        Str = Str & NumLiteral_36(CelValue) & " OR "
+                        Str = Str & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
 
@@ -196,52 +190,52 @@ Nxt:
                 For i = 0 To Me.DataGridView10.RowCount - 1
                     CelValue = Me.DataGridView10.Rows(i).Cells(0).Value
                     CelValue1 = Me.DataGridView10.Rows(i).Cells(1).Value
-                    If TypeOf CelValue Is String Then CelValue = CStr(CelValue).Replace("'", "''")
-                    If TypeOf CelValue1 Is String Then CelValue1 = CStr(CelValue1).Replace("'", "''")
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        Str = Str & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         Str = Str + "[" + gReFirstFld + "]"
-                        Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "["
+                        Str = Str & "=" & SqlNumber_34(CelValue1) & " and " & "["
                         Str = Str + gReMinVal1 + "]"
                         Str = Str + "="
-                        Str = Str & NumLiteral_36(CelValue) & " OR "
+                        Str = Str & SqlNumber_34(CelValue) & " OR "
                     Else
                         If gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "Format(" + "[" + gReFirstFld + "]"
-                            Str = Str & ",'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy')"
+                            Str = Str & ",'dd/MM/yyyy')=Format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')"
                             Str = Str + " and " + "Format(" + "[" + gReMinVal1 + "]"
-                            Str = Str & ",'dd/MM/yyyy')" & " =" & "Format(" & "'" & CelValue & "','dd/MM/yyyy')" & " OR "
+                            Str = Str & ",'dd/MM/yyyy')" & " =" & "Format(" & "'" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
-                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
-                            Str = Str & NumLiteral_36(CelValue) & " OR "
+                            Str = Str & ",'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')" & " and " & "[" & gReMinVal1 & "]" & "="
+                            Str = Str & SqlNumber_34(CelValue) & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]"
-                            Str = Str & "=" & NumLiteral_36(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
-                            Str = Str & ",'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                            Str = Str & "=" & SqlNumber_34(CelValue1) & " and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') = format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "="
-                            Str = Str & NumLiteral_36(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+                            Str = Str & SqlNumber_34(CelValue1) & " and " & "[" & gReMinVal1 & "]" & "='" & Replace(CelValue & "", "'", "''") & "'" & " OR "
 
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
+                            Str = Str & Replace(CelValue1 & "", "'", "''") & "' and " & "[" & gReMinVal1 & "]" & "=" & SqlNumber_34(CelValue) & " OR "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             Str = Str + "format(" + "[" + gReFirstFld + "]"
-                            Str = Str & ",'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')"
-                            Str = Str & " and " & "[" & gReMinVal1 & "]" & "='" & CelValue & "'" & " OR "
+                            Str = Str & ",'dd/MM/yyyy')=format('" & Replace(CelValue1 & "", "'", "''") & "','dd/MM/yyyy')"
+                            Str = Str & " and " & "[" & gReMinVal1 & "]" & "='" & Replace(CelValue & "", "'", "''") & "'" & " OR "
 
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "format(" & "[" & gReMinVal1 & "]"
-                            Str = Str & ",'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy')" & " OR "
+                            Str = Str & Replace(CelValue1 & "", "'", "''") & "' and " & "format(" & "[" & gReMinVal1 & "]"
+                            Str = Str & ",'dd/MM/yyyy') =format('" & Replace(CelValue & "", "'", "''") & "','dd/MM/yyyy')" & " OR "
 
                         Else
                             Str = Str + "[" + gReFirstFld + "]" + "='"
-                            Str = Str & CelValue1 & "' and " & "[" & gReMinVal1 & "]" & "=" & NumLiteral_36(CelValue) & " OR "
+                            Str = Str & Replace(CelValue1 & "", "'", "''") & "' and " & "[" & gReMinVal1 & "]" & "=" & SqlNumber_34(CelValue) & " OR "
                         End If
 
                     End If

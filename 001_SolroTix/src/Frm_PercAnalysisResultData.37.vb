@@ -30,7 +30,9 @@ Partial Public Class Frm_PercAnalysisResultData
 
                 For i = 0 To DataGridView11.Rows.Count - 1
                     CelValue = DataGridView11.Rows(i).Cells(0).Value
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = Nothing Then
+                        objWhere = objWhere & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
                     Else
                         objWhere = objWhere & "[" & gReFirstFld & "] = " & SqlNumberText_37(CelValue) & " OR "
@@ -46,7 +48,9 @@ Partial Public Class Frm_PercAnalysisResultData
                     CelValue = DataGridView11.Rows(i).Cells(0).Value
                     CelValue1 = DataGridView11.Rows(i).Cells(1).Value
 
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                    If CelValue.ToString = Nothing Then
+                        objWhere = objWhere & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then

@@ -367,4 +367,84 @@ Public Class Profile2Tests
         ' The second comma-separated part; "US" has none, so its cell stays blank.
         Assert.Equal({"Split Segment", "MH", "KA", ""}, Column(a, 3))
     End Sub
+    ''' <summary>Ten parties, Jco of 10 rows down to Aco of 1 (Rate the count plus 0.5, Amt numbering the rows): the party at
+    ''' place p of the count ranks p tenths, in band p. The party at place "at" is named name (Nothing: an empty cell), or,
+    ''' with noRate, keeps its name and has an empty rate.</summary>
+    Private Shared Function Parties(at As Integer, name As String, Optional noRate As Boolean = False) As AddIn
+        Return New AddIn({New Object() {"Party", "Rate", "Amt"}}.Concat(Enumerable.Range(1, 10).SelectMany(Function(p) Enumerable.Range(1, 11 - p).Select(
+            Function(j) New Object() {If(p = at AndAlso Not noRate, name, ChrW(75 - p) & "co"), If(p = at AndAlso noRate, Nothing, CObj(11.5 - p)), j}))).ToArray())
+    End Function
+
+    ''' <summary>Runs Percentile on Party (grouped by group, if given) under the culture and returns the records shown for the
+    ''' band (11: All): on opening its tab (Details), or, with drill, on a double-click on its first row (Summary).</summary>
+    Private Shared Function PercentileRecords(a As AddIn, group As String, culture As String, band As Integer, drill As Boolean) As List(Of String)
+        Dim shown As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo(culture)
+        Dim answer As Action(Of Form) =
+            Sub(f)
+                Select Case f.GetType().Name
+                    Case "Frm_PercentileAnalysisData"
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = drill
+                        If group IsNot Nothing Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), group)
+                        Click(f, "Btn_OK")
+                    Case "Frm_PercAnalysisResultData"
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView" & band)
+                        If drill Then
+                            g.CurrentCell = g.Rows(0).Cells(0)
+                            g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                        Else
+                            AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = AddIn.Ctl(Of TabPage)(f, If(band = 11, "All", "TabPage_Rule" & band))
+                            shown = g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))).ToList()
+                        End If
+                        f.Close()
+                    Case "FrmDrillDownResult"
+                        shown = GridRows(f).Skip(1).ToList()
+                        f.Close()
+                    Case "Form" ' the wait window
+                    Case Else
+                        f.Close()
+                End Select
+            End Sub
+        Try
+            a.Press("Mnu_Percentile", Enumerable.Repeat(answer, 12).ToArray())
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Return shown
+    End Function
+
+    ''' <summary>Details: a band's tab shows the band's records when its key is an empty cell, the party's name (Party
+    ''' analysed alone; band 11 is the All tab) or, grouped by Rate, its rate.</summary>
+    <Theory>
+    <InlineData(2, Nothing)>
+    <InlineData(4, Nothing)>
+    <InlineData(6, Nothing)>
+    <InlineData(8, Nothing)>
+    <InlineData(10, Nothing)>
+    <InlineData(11, Nothing)>
+    <InlineData(9, "Rate")>
+    Public Sub Mnu_Percentile_DetailsOnAnEmptyKey_ShowsTheBandsRecords(band As Integer, group As String)
+        Dim at = If(band = 11, 3, band)
+        Dim a = Parties(at, Nothing, group IsNot Nothing)
+        Dim rows = PercentileRecords(a, group, "en-US", band, False)
+        Assert.Empty(a.Messages)
+        Assert.Equal(11 - at, rows.Where(Function(r) r.Split("|"c)(If(group Is Nothing, 0, 1)) = "").Count())
+    End Sub
+
+    ''' <summary>Grouped by Rate, a field with decimals, under a locale whose decimal separator is a comma: a band's tab
+    ''' (Details) or a double-click on its row (Summary) shows the records of the band's party.</summary>
+    <Theory>
+    <InlineData(7, False)>
+    <InlineData(9, False)>
+    <InlineData(5, True)>
+    <InlineData(8, True)>
+    <InlineData(10, True)>
+    Public Sub Mnu_Percentile_GroupedByADecimalFieldUnderACommaLocale_ShowsTheBandsRecords(band As Integer, drill As Boolean)
+        Dim a = Parties(band, "Xco")
+        Dim rows = PercentileRecords(a, "Rate", "de-DE", band, drill)
+        Assert.Empty(a.Messages)
+        Assert.Equal(Enumerable.Range(1, 11 - band).Select(Function(j) $"Xco|{11 - band},5|{j}"), rows)
+    End Sub
 End Class
