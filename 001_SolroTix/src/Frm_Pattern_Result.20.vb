@@ -101,6 +101,7 @@ LBL_Bar:
             ' Both series change type, but only Series1 gets the data members and styling.
             Chart1.Series("Series1").ChartType = SeriesChartType.Bar
             Chart1.Series("Series2").ChartType = SeriesChartType.Bar
+            Chart1.Series("Series1")("DrawingStyle") = "Default"
 
             Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
             Chart1.Series("Series1").IsXValueIndexed = True
@@ -552,6 +553,7 @@ LBL_FastLine:
 LBL_Column:
             Chart1.Series("Series1").ChartType = SeriesChartType.Column
             Chart1.Series("Series2").ChartType = SeriesChartType.Column
+            Chart1.Series("Series1")("DrawingStyle") = "Default"
             Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
             Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
             Chart1.Series("Series1").IsValueShownAsLabel = True

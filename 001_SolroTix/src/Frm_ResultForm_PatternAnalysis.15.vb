@@ -39,6 +39,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' Series1 receives column bindings and styling.
                         Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart1.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart1.Series("Series1").Item("DrawingStyle") = "Default"
                         ' XValueMember and YValueMembers name data-source columns and are read
                         ' when the chart is bound, not here. Bar reads the items through ToString,
                         ' so with no selection it throws and ends the branch. The other cases use
@@ -195,7 +196,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                         ' This replaces all custom properties on Series1 with this one entry, the
                         ' same rule as for Area.
-                        Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart1.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case ("Doughnut")
                         Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -385,7 +386,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                         ' This replaces all custom properties on Series1, so only ShowMarkerLines
                         ' is certain to remain.
-                        Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart1.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Chart1.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
                         Chart1.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -416,6 +417,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Case ("Column")
                         Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart1.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart1.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart1.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem, String)
                         Chart1.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart1.Series("Series1").IsValueShownAsLabel = True
@@ -468,6 +470,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' one chart area.
                         Chart2.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart2.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart2.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart2.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem.ToString, String)
                         Chart2.Series("Series1").IsXValueIndexed = True
                         Chart2.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem.ToString, String)
@@ -576,7 +579,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart2.Series("Series1").Item("LineTension") = "0.6"
                         Chart2.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart2.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart2.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart2.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case ("Doughnut")
                         Chart2.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -718,7 +721,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart2.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart2.Series("Series1").Item("LineTension") = "0.5"
                         Chart2.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart2.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart2.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart2.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Chart2.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
                         Chart2.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -745,6 +748,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Case ("Column")
                         Chart2.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart2.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart2.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart2.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem, String)
                         Chart2.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart2.Series("Series1").IsValueShownAsLabel = True
@@ -783,6 +787,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' Series2 of Chart3 follows Series1's type so the two stay combinable.
                         Chart3.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart3.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart3.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart3.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem.ToString, String)
                         Chart3.Series("Series1").IsXValueIndexed = True
                         Chart3.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem.ToString, String)
@@ -887,7 +892,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart3.Series("Series1").Item("LineTension") = "0.6"
                         Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart3.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart3.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart3.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case ("Doughnut")
                         Chart3.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1028,7 +1033,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart3.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart3.Series("Series1").Item("LineTension") = "0.5"
                         Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart3.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart3.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart3.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Chart3.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
                         Chart3.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1055,6 +1060,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Case ("Column")
                         Chart3.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart3.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart3.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart3.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem, String)
                         Chart3.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart3.Series("Series1").IsValueShownAsLabel = True
@@ -1091,6 +1097,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' Series2 of Chart4 follows Series1's type so the two stay combinable.
                         Chart4.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart4.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart4.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart4.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem.ToString, String)
                         Chart4.Series("Series1").IsXValueIndexed = True
                         Chart4.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem.ToString, String)
@@ -1195,7 +1202,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart4.Series("Series1").Item("LineTension") = "0.6"
                         Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart4.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart4.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart4.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case ("Doughnut")
                         Chart4.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1336,7 +1343,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart4.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart4.Series("Series1").Item("LineTension") = "0.5"
                         Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart4.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart4.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart4.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Chart4.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
                         Chart4.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1363,6 +1370,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Case ("Column")
                         Chart4.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart4.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart4.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart4.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem, String)
                         Chart4.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart4.Series("Series1").IsValueShownAsLabel = True
@@ -1399,6 +1407,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' Series2 of Chart5 follows Series1's type so the two stay combinable.
                         Chart5.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart5.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart5.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart5.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem.ToString, String)
                         Chart5.Series("Series1").IsXValueIndexed = True
                         Chart5.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem.ToString, String)
@@ -1503,7 +1512,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart5.Series("Series1").Item("LineTension") = "0.6"
                         Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart5.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart5.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart5.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case ("Doughnut")
                         Chart5.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1644,7 +1653,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart5.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart5.Series("Series1").Item("LineTension") = "0.5"
                         Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart5.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart5.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart5.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Chart5.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
                         Chart5.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1671,6 +1680,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Case ("Column")
                         Chart5.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart5.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart5.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart5.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem, String)
                         Chart5.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart5.Series("Series1").IsValueShownAsLabel = True
@@ -1707,6 +1717,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         ' Series2 of Chart6 follows Series1's type so the two stay combinable.
                         Chart6.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart6.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart6.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart6.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem.ToString, String)
                         Chart6.Series("Series1").IsXValueIndexed = True
                         Chart6.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem.ToString, String)
@@ -1811,7 +1822,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart6.Series("Series1").Item("LineTension") = "0.6"
                         Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart6.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart6.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart6.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case ("Doughnut")
                         Chart6.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1952,7 +1963,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart6.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart6.Series("Series1").Item("LineTension") = "0.5"
                         Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart6.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart6.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart6.ChartAreas("Default").Area3DStyle.Enable3D = True
                         Chart6.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
                         Chart6.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -1979,6 +1990,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Case ("Column")
                         Chart6.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart6.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart6.Series("Series1").Item("DrawingStyle") = "Default"
                         Chart6.Series("Series1").XValueMember = CType(CboXAxis.SelectedItem, String)
                         Chart6.Series("Series1").YValueMembers = CType(CboYAxis.SelectedItem, String)
                         Chart6.Series("Series1").IsValueShownAsLabel = True

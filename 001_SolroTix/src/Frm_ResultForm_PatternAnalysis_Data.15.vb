@@ -46,6 +46,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         ' is bound to the chosen columns.
                         Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart1.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart1.Series("Series1")("DrawingStyle") = "Default"
                         ' Here SelectedItem goes through ToString, so a missing selection throws
                         ' NullReferenceException and ends the block. The other cases pass
                         ' SelectedItem as an Object, which Option Strict Off converts to String at
@@ -200,7 +201,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart1.Series("Series1")("LineTension") = "0.6"
                         Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart1.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case "Doughnut"
                         Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -233,13 +234,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Dim PLS1 As String = lstLabelStyle.SelectedItem.ToString
                         Chart1.Series("Series1")("PieLabelStyle") = PLS1
                         Chart1.Series("Series1").IsValueShownAsLabel = True
-                        ' A legend named "Legend2" is added every time Pie is chosen. If Chart1
-                        ' already has a legend with that name, for example from an earlier Pie
-                        ' choice, Add throws an ArgumentException and the Catch ends the block. In
-                        ' that case the Pie type, label style and value labels are already set.
-                        ' The legend link, Enable3D, the title, the sort and the scroll-bar setup
-                        ' are skipped.
-                        Chart1.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                        ' A legend named "Legend2" is added the first time Pie is chosen; a later Pie
+                        ' choice keeps it.
+                        If Chart1.Legends.IndexOf("Legend2") < 0 Then Chart1.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                         ' This ties the legend's position to the chart area named "Default".
                         Chart1.Legends("Legend2").DockedToChartArea = "Default"
                         ' Series1 stays assigned to Legend2 after a later switch to another type,
@@ -374,7 +371,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart1.Series("Series1")("LineTension") = "0.5"
                         Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart1.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                         Chart1.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
@@ -402,6 +399,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Column"
                         Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart1.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart1.Series("Series1")("DrawingStyle") = "Default"
                         Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart1.Series("Series1").IsValueShownAsLabel = True
@@ -447,6 +445,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Bar"
                         Chart2.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart2.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart2.Series("Series1")("DrawingStyle") = "Default"
                         Chart2.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
                         Chart2.Series("Series1").IsXValueIndexed = True
                         Chart2.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
@@ -558,7 +557,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart2.Series("Series1")("LineTension") = "0.6"
                         Chart2.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart2.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart2.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart2.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case "Doughnut"
                         Chart2.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -582,9 +581,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Dim PLS1 As String = lstLabelStyle.SelectedItem.ToString
                         Chart2.Series("Series1")("PieLabelStyle") = PLS1
                         Chart2.Series("Series1").IsValueShownAsLabel = True
-                        ' This throws if Chart2 already has a legend named Legend2, as after an
-                        ' earlier Pie choice. The Catch then skips the rest of the block.
-                        Chart2.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                        ' A legend named "Legend2" is added the first time Pie is chosen; a later Pie
+                        ' choice keeps it.
+                        If Chart2.Legends.IndexOf("Legend2") < 0 Then Chart2.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                         Chart2.Legends("Legend2").DockedToChartArea = "Default"
                         Chart2.Series("Series1").Legend = "Legend2"
                         Chart2.Series("Series1").IsVisibleInLegend = True
@@ -687,7 +686,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart2.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart2.Series("Series1")("LineTension") = "0.5"
                         Chart2.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart2.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart2.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart2.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                         Chart2.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
@@ -715,6 +714,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Column"
                         Chart2.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart2.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart2.Series("Series1")("DrawingStyle") = "Default"
                         Chart2.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart2.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart2.Series("Series1").IsValueShownAsLabel = True
@@ -750,6 +750,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Bar"
                         Chart3.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart3.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart3.Series("Series1")("DrawingStyle") = "Default"
                         Chart3.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
                         Chart3.Series("Series1").IsXValueIndexed = True
                         Chart3.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
@@ -860,7 +861,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart3.Series("Series1")("LineTension") = "0.6"
                         Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart3.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart3.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart3.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case "Doughnut"
                         Chart3.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -884,9 +885,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Dim PLS1 As String = lstLabelStyle.SelectedItem.ToString
                         Chart3.Series("Series1")("PieLabelStyle") = PLS1
                         Chart3.Series("Series1").IsValueShownAsLabel = True
-                        ' This throws when Chart3 already holds a legend named Legend2, which ends
-                        ' the block before the sort.
-                        Chart3.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                        ' A legend named "Legend2" is added the first time Pie is chosen; a later Pie
+                        ' choice keeps it.
+                        If Chart3.Legends.IndexOf("Legend2") < 0 Then Chart3.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                         Chart3.Legends("Legend2").DockedToChartArea = "Default"
                         Chart3.Series("Series1").Legend = "Legend2"
                         Chart3.Series("Series1").IsVisibleInLegend = True
@@ -989,7 +990,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart3.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart3.Series("Series1")("LineTension") = "0.5"
                         Chart3.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart3.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart3.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart3.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                         Chart3.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
@@ -1017,6 +1018,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Column"
                         Chart3.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart3.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart3.Series("Series1")("DrawingStyle") = "Default"
                         Chart3.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart3.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart3.Series("Series1").IsValueShownAsLabel = True
@@ -1051,6 +1053,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Bar"
                         Chart4.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart4.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart4.Series("Series1")("DrawingStyle") = "Default"
                         Chart4.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
                         Chart4.Series("Series1").IsXValueIndexed = True
                         Chart4.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
@@ -1161,7 +1164,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart4.Series("Series1")("LineTension") = "0.6"
                         Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart4.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart4.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart4.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case "Doughnut"
                         Chart4.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1185,9 +1188,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Dim PLS1 As String = lstLabelStyle.SelectedItem.ToString
                         Chart4.Series("Series1")("PieLabelStyle") = PLS1
                         Chart4.Series("Series1").IsValueShownAsLabel = True
-                        ' This throws if Chart4 already has a Legend2. The rest of the block,
-                        ' including the sort, is then skipped.
-                        Chart4.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                        ' A legend named "Legend2" is added the first time Pie is chosen; a later Pie
+                        ' choice keeps it.
+                        If Chart4.Legends.IndexOf("Legend2") < 0 Then Chart4.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                         Chart4.Legends("Legend2").DockedToChartArea = "Default"
                         Chart4.Series("Series1").Legend = "Legend2"
                         Chart4.Series("Series1").IsVisibleInLegend = True
@@ -1290,7 +1293,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart4.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart4.Series("Series1")("LineTension") = "0.5"
                         Chart4.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart4.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart4.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart4.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                         Chart4.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
@@ -1318,6 +1321,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Column"
                         Chart4.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart4.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart4.Series("Series1")("DrawingStyle") = "Default"
                         Chart4.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart4.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart4.Series("Series1").IsValueShownAsLabel = True
@@ -1351,6 +1355,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Bar"
                         Chart5.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart5.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart5.Series("Series1")("DrawingStyle") = "Default"
                         Chart5.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
                         Chart5.Series("Series1").IsXValueIndexed = True
                         Chart5.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
@@ -1461,7 +1466,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart5.Series("Series1")("LineTension") = "0.6"
                         Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart5.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart5.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart5.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case "Doughnut"
                         Chart5.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1485,9 +1490,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Dim PLS1 As String = lstLabelStyle.SelectedItem.ToString
                         Chart5.Series("Series1")("PieLabelStyle") = PLS1
                         Chart5.Series("Series1").IsValueShownAsLabel = True
-                        ' This throws when Chart5 already has a legend named Legend2, which skips
-                        ' the rest of the block.
-                        Chart5.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                        ' A legend named "Legend2" is added the first time Pie is chosen; a later Pie
+                        ' choice keeps it.
+                        If Chart5.Legends.IndexOf("Legend2") < 0 Then Chart5.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                         Chart5.Legends("Legend2").DockedToChartArea = "Default"
                         Chart5.Series("Series1").Legend = "Legend2"
                         Chart5.Series("Series1").IsVisibleInLegend = True
@@ -1590,7 +1595,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart5.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart5.Series("Series1")("LineTension") = "0.5"
                         Chart5.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart5.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart5.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart5.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                         Chart5.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
@@ -1618,6 +1623,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Column"
                         Chart5.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart5.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart5.Series("Series1")("DrawingStyle") = "Default"
                         Chart5.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart5.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart5.Series("Series1").IsValueShownAsLabel = True
@@ -1649,6 +1655,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Bar"
                         Chart6.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Bar
                         Chart6.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Bar
+                        Chart6.Series("Series1")("DrawingStyle") = "Default"
                         Chart6.Series("Series1").XValueMember = CboXAxis.SelectedItem.ToString
                         Chart6.Series("Series1").IsXValueIndexed = True
                         Chart6.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
@@ -1759,7 +1766,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart6.Series("Series1")("LineTension") = "0.6"
                         Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart6.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        Chart6.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                        Chart6.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
                     Case "Doughnut"
                         Chart6.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -1783,9 +1790,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Dim PLS1 As String = lstLabelStyle.SelectedItem.ToString
                         Chart6.Series("Series1")("PieLabelStyle") = PLS1
                         Chart6.Series("Series1").IsValueShownAsLabel = True
-                        ' This throws if Chart6 already has a legend named Legend2, which skips
-                        ' the rest of the block.
-                        Chart6.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                        ' A legend named "Legend2" is added the first time Pie is chosen; a later Pie
+                        ' choice keeps it.
+                        If Chart6.Legends.IndexOf("Legend2") < 0 Then Chart6.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                         Chart6.Legends("Legend2").DockedToChartArea = "Default"
                         Chart6.Series("Series1").Legend = "Legend2"
                         Chart6.Series("Series1").IsVisibleInLegend = True
@@ -1888,7 +1895,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                         Chart6.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart6.Series("Series1")("LineTension") = "0.5"
                         Chart6.ChartAreas("Default").AxisX.IsMarginVisible = False
-                        Chart6.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                        Chart6.Series("Series1").CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                         Chart6.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                         Chart6.ChartAreas("Default").Area3DStyle.LightStyle = DataVisualization.Charting.LightStyle.Simplistic
@@ -1916,6 +1923,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Case "Column"
                         Chart6.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Column
                         Chart6.Series("Series2").ChartType = DataVisualization.Charting.SeriesChartType.Column
+                        Chart6.Series("Series1")("DrawingStyle") = "Default"
                         Chart6.Series("Series1").XValueMember = CboXAxis.SelectedItem
                         Chart6.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                         Chart6.Series("Series1").IsValueShownAsLabel = True

@@ -187,7 +187,7 @@ Friend Module ResultFormShared
                 Case "Bar", "Cylinder"
                     Area.AxisX.IsMarginVisible = False
                     Area.Area3DStyle.IsRightAngleAxes = True
-                    If ChartType = "Cylinder" Then Series1("DrawingStyle") = "Cylinder"
+                    Series1("DrawingStyle") = If(ChartType = "Cylinder", "Cylinder", "Default")
                 Case "Point", "Bubble"
                     ' The marker texts are "MarkerStyle.<name>"; any other text leaves no marker.
                     Dim Marker As MarkerStyle = MarkerStyle.None
@@ -205,13 +205,14 @@ Friend Module ResultFormShared
                     Area.Area3DStyle.Enable3D = True
                 Case "Line", "Spline", "StepLine", "FastLine", "Column"
                     Series1.IsValueShownAsLabel = True
+                    If ChartType = "Column" Then Series1("DrawingStyle") = "Default"
                     Area.AxisX.IsMarginVisible = True
                     Area.Area3DStyle.Enable3D = True
                 Case "Area", "SplineArea"
                     Series1("LineTension") = "0.6"
                     Area.AxisX.IsMarginVisible = False
                     Area.Area3DStyle.Enable3D = True
-                    Series1.CustomProperties = "ShowMarkerLines=true"
+                    Series1.CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                 Case "Doughnut"
                     Series1("PieLabelStyle") = LabelStyle.ToString
                     Series1("DoughnutRadius") = Radius.ToString
@@ -244,7 +245,7 @@ Friend Module ResultFormShared
                 Case "Range", "SplineRange"
                     Series1("LineTension") = "0.5"
                     Area.AxisX.IsMarginVisible = False
-                    Series1.CustomProperties = "ShowMarkerLines = true"
+                    Series1.CustomProperties = "LineTension=0.5,ShowMarkerLines = true"
                     Area.Area3DStyle.Enable3D = True
                     Area.Area3DStyle.LightStyle = LightStyle.Simplistic
                     Area.Area3DStyle.Perspective = 10

@@ -151,4 +151,42 @@ Public Class ResultFormTests
         closer.Stop()
         Assert.True(a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts)
     End Sub
+
+    ''' <summary>Percentile result (a Summary run by Party), the chart of all percentiles, drawn by the shared chart code:
+    ''' after Cylinder, Bar and Column draw plain bars again, and the spline types keep their line tension.</summary>
+    <Theory>
+    <InlineData("Bar", "DrawingStyle", "Default")>
+    <InlineData("Column", "DrawingStyle", "Default")>
+    <InlineData("SplineArea", "LineTension", "0.6")>
+    <InlineData("SplineRange", "LineTension", "0.5")>
+    Public Sub FrmPercAnalysisResultData_ChartTypeAfterCylinderKeepsItsOwnStyle(type As String, prop As String, expected As String)
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 10}, {"Bolt", 20}, {"Acme", 30}, {"Cyan", 40}, {"Bolt", 50}, {"Dyne", 60})
+        Dim seen As String = Nothing
+        Dim answer As Action(Of Form) =
+            Sub(f)
+                Select Case f.GetType().Name
+                    Case "Frm_PercentileAnalysisData"
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                        f.BeginInvoke(New Action(Sub()
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If f.Visible Then f.Close()
+                                                 End Sub))
+                    Case "Frm_PercAnalysisResultData"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").SelectedItem = "Percentile-All"
+                        Dim types = AddIn.Ctl(Of ComboBox)(f, "lstChartType")
+                        types.SelectedItem = "Cylinder"
+                        types.SelectedItem = type
+                        Dim chart = CType(f.GetType().GetMethod("CurrentChart", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, Nothing), DataVisualization.Charting.Chart)
+                        seen = chart.Series("Series1")(prop)
+                        f.Close()
+                    Case "Form" ' the wait window
+                    Case Else
+                        f.Close()
+                End Select
+            End Sub
+        a.Press("Mnu_Percentile", Enumerable.Repeat(answer, 12).ToArray())
+        Assert.Empty(a.Messages)
+        Assert.Equal(expected, seen)
+    End Sub
 End Class
