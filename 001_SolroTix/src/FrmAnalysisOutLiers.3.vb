@@ -30,7 +30,9 @@ Partial Public Class FrmAnalysisOutLiers
             End Try
 
             Try
-                SamplingLoadFields.Add(cboAnalysisOutliers.SelectedItem.ToString)
+                If Not SamplingLoadFields.Contains(cboAnalysisOutliers.SelectedItem.ToString) Then
+                    SamplingLoadFields.Add(cboAnalysisOutliers.SelectedItem.ToString)
+                End If
             Catch ex As Exception
             End Try
 

@@ -15,7 +15,9 @@ Partial Public Class Frm_MVF
 
         Else
             Try
-                SamplingLoadFields.Add(Cbo_NumericField.SelectedItem.ToString)
+                If Not SamplingLoadFields.Contains(Cbo_NumericField.SelectedItem.ToString) Then
+                    SamplingLoadFields.Add(Cbo_NumericField.SelectedItem.ToString)
+                End If
             Catch ex As Exception
 
             End Try

@@ -25,8 +25,10 @@ Partial Public Class Frm_RSF
             Try
                 ' If no numeric field is selected, SelectedItem is Nothing and ToString throws.
                 ' The empty Catch then skips the add, and the check below reports the missing
-                ' field.
-                GlobalVariable1.SamplingLoadFields.Add(Cbo_NumericField.SelectedItem.ToString())
+                ' field. A field already added by an earlier refused click is not added again.
+                If Not GlobalVariable1.SamplingLoadFields.Contains(Cbo_NumericField.SelectedItem.ToString()) Then
+                    GlobalVariable1.SamplingLoadFields.Add(Cbo_NumericField.SelectedItem.ToString())
+                End If
             Catch ex As Exception
             End Try
             Try
