@@ -24,9 +24,14 @@ Partial Public Class Frm_PercAnalysis
         End If
         Try
             ' If either combo has no selection, the exception is swallowed. A failure on the first
-            ' Add also skips the second. Each click appends both names.
-            SamplingLoadFields.Add(cboAnalysisField.SelectedItem.ToString)
-            SamplingLoadFields.Add(Cbo_SummaryField.SelectedItem.ToString)
+            ' Add also skips the second. A name already in the list, from an earlier click that
+            ' stopped at a check, is not added again.
+            If Not SamplingLoadFields.Contains(cboAnalysisField.SelectedItem.ToString) Then
+                SamplingLoadFields.Add(cboAnalysisField.SelectedItem.ToString)
+            End If
+            If Not SamplingLoadFields.Contains(Cbo_SummaryField.SelectedItem.ToString) Then
+                SamplingLoadFields.Add(Cbo_SummaryField.SelectedItem.ToString)
+            End If
         Catch ex As Exception
         End Try
 
@@ -946,8 +951,7 @@ Partial Public Class Frm_PercAnalysis
                         ' Each rule sums to 100, and the rounding remainder goes on the last band.
                         ' Three groups are 33+33+34, six are 16*5+20, seven are 14*6+16, eight are
                         ' 12*7+16 and nine are 11*8+12. The text must be exactly "1" to "10".
-                        ' Anything else, such as "11" or " 3", assigns neither Perc_TotalTabs nor
-                        ' ParatoRule here.
+                        ' Any other text, such as an empty box, marks the box and stops the run.
                         If Txt_No_Groups.Text = "1" Then
                             Perc_TotalTabs = "1"
                             ParatoRule = "100"
@@ -988,6 +992,10 @@ Partial Public Class Frm_PercAnalysis
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule
+                        Else
+                            EndPrb()
+                            ErrorProvider1.SetError(Txt_No_Groups, "Please enter the number of groups")
+                            Exit Sub
                         End If
                     Catch ex As Exception
                     End Try

@@ -329,7 +329,7 @@ Partial Public Class Frm_PercAnalysis
                     Try
                         ' Each rule sums to 100, with the last group absorbing the rounding
                         ' remainder. For example, 6 groups are 5×16=80 plus a final 20. Text other
-                        ' than "1" to "10" leaves Perc_TotalTabs and ParatoRule unchanged.
+                        ' than "1" to "10", such as an empty box, marks the box and stops the run.
                         If Txt_No_Groups.Text = "1" Then
                             Perc_TotalTabs = "1"
                             ParatoRule = "100"
@@ -370,6 +370,10 @@ Partial Public Class Frm_PercAnalysis
                             Perc_TotalTabs = "10"
                             ParatoRule = "10-10-10-10-10-10-10-10-10-10"
                             gReIncrVal = ParatoRule
+                        Else
+                            EndPrb()
+                            ErrorProvider1.SetError(Txt_No_Groups, "Please enter the number of groups")
+                            Exit Sub
                         End If
                     Catch ex As Exception
                     End Try
