@@ -423,4 +423,42 @@ Public Class Sampling2Tests
         Assert.Equal({"Please fill the intervals to Perform Cluster Analysis.", "Please fill the intervals to Perform Cluster Analysis.",
                       "Please select fields to Perform Cluster Analysis.", "Please Select Analysis and Summary field"}, a.Messages)
     End Sub
+
+    ''' <summary>Search and Run's "Classifier: Percentile" with the number of groups left empty: the box is marked and
+    ''' the dialog stays open, also on eLambda's run (the run found no bands: no result, no word, and the dialog closed).</summary>
+    <Theory>
+    <InlineData(False)>
+    <InlineData(True)>
+    Public Sub SearchAndRun_ClassifierPercentile_NumberOfGroupsLeftEmpty_IsMarkedOnTheBox(viaELambda As Boolean)
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 30}, {"Bolt", 10, 30}, {"Cyan", 30, 20}, {"Dyne", 40, 10})
+        Dim got = ""
+        Try
+            a.RunFromSearch("Classifier: Percentile",
+                Sub(f)
+                    If f.GetType().Name = "Frm_PercAnalysisResult" Then
+                        got &= "result "
+                        f.BeginInvoke(New Action(AddressOf f.Close))
+                    ElseIf f.GetType().Name = "Frm_PercAnalysis" Then
+                        If viaELambda Then
+                            SolroTix.GlobalVariable1.eLambda_Status = "True"
+                            SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                            SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                        End If
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_UserSelection").Checked = True
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_NoofGroup").Checked = True
+                        AddIn.Ctl(Of TextBox)(f, "Txt_No_Groups").Text = ""
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                        Dim ep = CType(f.GetType().GetProperty("ErrorProvider1", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f), ErrorProvider)
+                        got &= If(f.Visible, "open ", "closed ") & ep.GetError(AddIn.Ctl(Of TextBox)(f, "Txt_No_Groups"))
+                        If f.Visible Then f.Close()
+                    End If
+                End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal("open Please enter the number of groups", got)
+    End Sub
 End Class
