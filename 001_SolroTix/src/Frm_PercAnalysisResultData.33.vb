@@ -34,10 +34,12 @@ Partial Public Class Frm_PercAnalysisResultData
                 For I As Integer = 0 To DataGridView3.Rows.Count - 1
                     CelValue = DataGridView3.Rows(I).Cells.Item(0).Value
 
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "] = " & NumLiteral_36(CelValue) & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -48,24 +50,26 @@ Partial Public Class Frm_PercAnalysisResultData
                 For I As Integer = 0 To DataGridView3.RowCount - 1
                     CelValue = DataGridView3.Rows(I).Cells.Item(0).Value
                     CelValue1 = DataGridView3.Rows(I).Cells.Item(1).Value
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         ConStr = ConStr & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -117,10 +121,12 @@ Line1:
                 For I As Integer = 0 To DataGridView4.Rows.Count - 1
                     CelValue = DataGridView4.Rows(I).Cells.Item(0).Value
 
-                    If gCFDate.Contains(gReFirstFld) Then
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReFirstFld & "] is Null OR "
+                    ElseIf gCFDate.Contains(gReFirstFld) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "] = " & NumLiteral_36(CelValue) & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "] = " & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
@@ -131,24 +137,26 @@ Line1:
                 For I As Integer = 0 To DataGridView4.RowCount - 1
                     CelValue = DataGridView4.Rows(I).Cells.Item(0).Value
                     CelValue1 = DataGridView4.Rows(I).Cells.Item(1).Value
-                    If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                    If CelValue.ToString = vbNullString Then
+                        ConStr = ConStr & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1)) & " OR "
+                    ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
                         ConStr = ConStr & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & CelValue1 & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & CelValue & "','dd/MM/yyyy') OR "
                     ElseIf (gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]=" & SqlNumber_34(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1)) Then
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     ElseIf (gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & CelValue1 & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' OR "
                     ElseIf (gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1)) Then
                         ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & CelValue & "','dd/MM/yyyy') OR "
                     Else
-                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & CelValue & " OR "
+                        ConStr = ConStr & "[" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & SqlNumber_34(CelValue) & " OR "
                     End If
                 Next
                 ConStr = ConStr.TrimEnd(" ")
