@@ -7,7 +7,7 @@ Imports ExcelApp = Microsoft.Office.Interop.Excel.Workbook
 Partial Public Class Frm_Analysis_Pattern
     Inherits System.Windows.Forms.Form
 
-    Private Sub Frm_Analysis_Pattern_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Frm_Analysis_Pattern_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' This sits outside any Try, so a workbook must be open or Load throws.
         Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
         ' Option Compare Text makes this comparison case-insensitive, so "true" also matches.
