@@ -400,7 +400,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Try
                         If Pattern_Result = "Ascending" Then
                             If Pattern_Result_Sort = "Count" Then
-                                Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                                Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                             ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                                 Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                             ElseIf Pattern_Result_Sort = "Sum - Secondary" Then
@@ -410,7 +410,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                             End If
                         ElseIf Pattern_Result = "Descending" Then
                             If Pattern_Result_Sort = "Count" Then
-                                Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                                Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                             ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                                 Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                             ElseIf Pattern_Result_Sort = "Sum - Secondary" Then
