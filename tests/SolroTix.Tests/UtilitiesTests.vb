@@ -273,6 +273,35 @@ Public Class UtilitiesTests
                       "Percentile: 91-100: 40|1|20|10|10", "All: 10|2|40|40|40 10|1|20|30|30 30|1|20|20|20 40|1|20|10|10"}, bands)
     End Sub
 
+    ''' <summary>Search and Run's "Classifier: Pattern" (Frm_Analysis_Pattern, in sampling mode: details) bands each
+    ''' numeric field by the count asked (2: Amount 10-49, 50-90; Qty 1-4, 5-9), a tab a band of Amount, and counts and
+    ''' sums each party in each pair of bands, in the order asked (by Count, ascending).</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierPatternCountsEachPartyInEachPairOfBandsInOrderOfCount()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"A", 30, 4}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9}, {"D", 60, 7})
+        Dim tabs As New List(Of String)
+        Dim messages = a.RunFromSearch("Classifier: Pattern",
+            Sub(f)
+                If f.Name = "Frm_Analysis_Pattern" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "2"
+                    AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close() ' a refused input leaves the dialog open
+                Else
+                    For Each t As TabPage In AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages
+                        tabs.Add(t.Text & ": " & GridText(f, t.Controls.OfType(Of DataGridView)().Single().Name))
+                    Next
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(tabs.Count > 0, "no result form; messages: " & String.Join(" / ", messages))
+        ' C_Identifier (C band of Amount.band of Qty)|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld|Product_Pri_Sec_Fld.
+        Assert.Equal({"Pattern-1: C 1.2|B|1|1|20|8|160 C 1.1|A|2|2|40|5|130", "Pattern-2: C 2.1|C|1|1|80|2|160 C 2.2|D|2|2|150|16|1230"}, tabs)
+    End Sub
+
     <Fact>
     Public Sub Mnu_OneClick_RunsTheChosenAIFeatureOnTheSheet()
         Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 100}, {Nothing, Nothing, Nothing}, {"Bolt", "South", 250})
