@@ -30,7 +30,7 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
@@ -44,11 +44,11 @@ Partial Public Class Frm_PercAnalysisResultData
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & NumLiteral(CelValue1) & " and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
@@ -56,9 +56,9 @@ Partial Public Class Frm_PercAnalysisResultData
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_10(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & Replace(Convert.ToString(CelValue), "'", "''") & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_10(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         Else
                             QryStr = "Select " & MyColStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & Replace(Convert.ToString(CelValue1), "'", "''") & "' and [" & gReMinVal1 & "]=" & NumLiteral(CelValue) & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
@@ -73,10 +73,6 @@ Partial Public Class Frm_PercAnalysisResultData
 
         End Try
     End Sub
-
-    Private Function SqlText_10(ByVal v As Object) As String
-        Return Replace("" & v, "'", "''")
-    End Function
 
     Private Function NumLiteral(ByVal v As Object) As String
         Dim s As String = "" & v

@@ -8,10 +8,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText_11(ByVal value As Object) As String
-        Return CStr(value & "").Replace("'", "''")
-    End Function
-
     Private Function SqlNumber(ByVal value As Object) As String
         If TypeOf value Is Double OrElse TypeOf value Is Single Then
             Return Convert.ToDouble(value).ToString("R", System.Globalization.CultureInfo.InvariantCulture)
@@ -45,9 +41,9 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlTextValue(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
                     End If
                 Else
@@ -58,21 +54,21 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "=" & SqlNumber(CelValue1) & " and [" & gReMinVal1 & "]" + "='" & SqlTextValue(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlText_11(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "='" & SqlText_11(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE format([" + gReFirstFld + "]" + ",'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]" + "='" & SqlTextValue(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlText_11(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "]" + ",'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         Else
-                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlText_11(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                            QryStr = "Select " + fldname + " from [" + tabname + "]" + " WHERE [" + gReFirstFld + "]" + "='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]" + "=" & SqlNumber(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
                         End If
 
                     End If

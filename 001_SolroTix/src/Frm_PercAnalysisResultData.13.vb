@@ -29,9 +29,9 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) = True Then
                             QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         Else
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         End If
                     End If
 
@@ -43,21 +43,21 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
                             QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFNum.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) = True And gCFStr.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_13(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_13(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) = True And gCFDate.Contains(gReMinVal1) = True Then
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_13(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                         Else
-                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_13(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+                            QryStr = "Select " & drillDownStr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
 
                         End If
                     End If
@@ -73,10 +73,5 @@ Partial Public Class Frm_PercAnalysisResultData
         End Try
 
     End Sub
-
-    Private Shared Function SqlText_13(value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return CStr(value).Replace("'", "''")
-    End Function
 
 End Class

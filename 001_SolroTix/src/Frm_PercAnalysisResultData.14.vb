@@ -33,33 +33,33 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = Nothing Then
-                        QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & CelValue1, If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReMinVal1 & "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & CelValue1, If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText(CelValue1) & "'")) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlLiteralText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlLiteralText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlLiteralText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlLiteralText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlLiteralText(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlLiteralText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & Fcondstr & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
 
                         End If
                     End If
@@ -73,7 +73,4 @@ Partial Public Class Frm_PercAnalysisResultData
         End Try
     End Sub
 
-    Private Shared Function SqlLiteralText(ByVal value As Object) As String
-        Return Convert.ToString(value).Replace("'", "''")
-    End Function
 End Class

@@ -3,11 +3,6 @@ Option Compare Text
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Function SqlText_16(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return Replace(CStr(value), "'", "''")
-    End Function
-
     Private Function SqlNumber_16(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         Dim text As String = CStr(value)
@@ -39,9 +34,9 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue) & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 Else
@@ -51,21 +46,21 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]=" & SqlNumber_16(CelValue1) & " and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_16(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_16(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_16(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         Else
-                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlText_16(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            QryStr = "Select " & QrySelCol & " from [" & tabname & "] WHERE [" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]=" & SqlNumber_16(CelValue) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                         End If
                     End If
                 End If

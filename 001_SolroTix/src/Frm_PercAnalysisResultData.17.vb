@@ -27,33 +27,33 @@ Partial Public Class Frm_PercAnalysisResultData
                         If gCFNum.Contains(gReFirstFld) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlTextValue(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         End If
                     End If
                 Else
                     If CelValue.ToString = vbNullString Then
-                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReMinVal1 + "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlText_17(CelValue1) & "'")) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReMinVal1 + "] is Null and " & If(gCFNum.Contains(gReFirstFld), "[" & gReFirstFld & "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture), If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]='" & SqlTextValue(CelValue1) & "'")) & " " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
                         If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                             QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy')" + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]=" & Convert.ToString(CelValue1, System.Globalization.CultureInfo.InvariantCulture) & " and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]=" & Convert.ToString(CelValue, System.Globalization.CultureInfo.InvariantCulture) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlText_17(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "'" + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlText_17(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlTextValue(CelValue1) & "' and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         Else
-                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlText_17(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlText_17(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                            QryStr = "Select " + C_lst + " from [" + tabname + "] WHERE [" + gReFirstFld + "]='" & SqlTextValue(CelValue1) & "' and [" & gReMinVal1 & "]='" & SqlTextValue(CelValue) & "' " + Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                         End If
                     End If
                 End If
@@ -63,10 +63,5 @@ Partial Public Class Frm_PercAnalysisResultData
             MessageBox.Show(ex.Message)
         End Try
     End Sub
-
-    Private Shared Function SqlText_17(value As Object) As String
-        Dim text As String = "" & value
-        Return Replace(text, "'", "''")
-    End Function
 
 End Class

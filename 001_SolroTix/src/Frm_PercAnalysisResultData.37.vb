@@ -2,11 +2,6 @@ Option Compare Text
 Partial Public Class Frm_PercAnalysisResultData
     Inherits System.Windows.Forms.Form
 
-    Private Shared Function EscapeSqlText(ByVal value As Object) As String
-        If value Is Nothing OrElse IsDBNull(value) Then Return ""
-        Return Replace(CStr(value), "'", "''")
-    End Function
-
     Private Shared Function SqlNumberText_37(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return ""
         If TypeOf value Is String Then Return "'" & Replace(CStr(value), "'", "''") & "'"
@@ -33,7 +28,7 @@ Partial Public Class Frm_PercAnalysisResultData
                     If CelValue.ToString = Nothing Then
                         objWhere = objWhere & "[" & gReFirstFld & "] is Null OR "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
-                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
+                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') OR "
                     Else
                         objWhere = objWhere & "[" & gReFirstFld & "] = " & SqlNumberText_37(CelValue) & " OR "
                     End If
@@ -49,28 +44,28 @@ Partial Public Class Frm_PercAnalysisResultData
                     CelValue1 = DataGridView11.Rows(i).Cells(1).Value
 
                     If CelValue.ToString = Nothing Then
-                        objWhere = objWhere & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1)) & " OR "
+                        objWhere = objWhere & "[" & gReMinVal1 & "] is Null and " & If(gCFDate.Contains(gReFirstFld), "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy')", "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1)) & " OR "
                     ElseIf gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
                         objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
+                        objWhere = objWhere & "Format([" & gReFirstFld & "],'dd/MM/yyyy')=Format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and Format([" & gReMinVal1 & "],'dd/MM/yyyy') =Format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') OR "
 
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
+                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     ElseIf gCFNum.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') = format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') OR "
                     ElseIf gCFNum.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & EscapeSqlText(CelValue) & "'" & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & SqlNumberText_37(CelValue1) & " and [" & gReMinVal1 & "]=" & "'" & SqlTextValue(CelValue) & "'" & " OR "
                     ElseIf gCFStr.Contains(gReFirstFld) And gCFNum.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & SqlTextValue(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
                     ElseIf gCFDate.Contains(gReFirstFld) And gCFStr.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & EscapeSqlText(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & "'" & EscapeSqlText(CelValue) & "'" & " OR "
+                        objWhere = objWhere & "format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextValue(CelValue1) & "','dd/MM/yyyy') and [" & gReMinVal1 & "]=" & "'" & SqlTextValue(CelValue) & "'" & " OR "
                     ElseIf gCFStr.Contains(gReFirstFld) And gCFDate.Contains(gReMinVal1) Then
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & EscapeSqlText(CelValue) & "','dd/MM/yyyy') OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & SqlTextValue(CelValue1) & "'" & " and format([" & gReMinVal1 & "],'dd/MM/yyyy') =format('" & SqlTextValue(CelValue) & "','dd/MM/yyyy') OR "
                     Else
-                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & EscapeSqlText(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
+                        objWhere = objWhere & "[" & gReFirstFld & "]=" & "'" & SqlTextValue(CelValue1) & "'" & " and [" & gReMinVal1 & "]=" & SqlNumberText_37(CelValue) & " OR "
 
                     End If
                 Next
