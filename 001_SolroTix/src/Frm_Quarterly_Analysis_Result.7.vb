@@ -42,11 +42,11 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Count3 = System.Text.RegularExpressions.Regex.Replace(Count3, "[^\d]", " ")
             Count3 = Count3.Trim()
 
-            Count5 = TabControl1.TabPages(3).Text
-            Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
-            Count5 = Count5.Trim()
+            Count4 = TabControl1.TabPages(3).Text
+            Count4 = System.Text.RegularExpressions.Regex.Replace(Count4, "[^\d]", " ")
+            Count4 = Count4.Trim()
 
-            Count5 = TabControl1.TabPages(5).Text
+            Count5 = TabControl1.TabPages(4).Text
             Count5 = System.Text.RegularExpressions.Regex.Replace(Count5, "[^\d]", " ")
             Count5 = Count5.Trim()
 
@@ -74,7 +74,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
     End Sub
 
     ''' <summary>
-    ''' Returns the value bare only when it parses as a finite Double under the current culture.
+    ''' Returns the number bare, written in the invariant culture, only when the value parses as a
+    ''' finite Double under the current culture.
     ''' Anything else is wrapped in single quotes with embedded quotes doubled. For example, 12.5
     ''' gives 12.5, O'Neil gives 'O''Neil', and Nothing gives ''.
     ''' </summary>
@@ -84,14 +85,14 @@ Partial Public Class Frm_Quarterly_Analysis_Result
         ' NaN and Infinity symbols parse successfully, so they are excluded here and get quoted
         ' rather than emitted as bare words.
         If Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) AndAlso Not Double.IsNaN(number) AndAlso Not Double.IsInfinity(number) Then
-            Return text
+            Return number.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
     End Function
 
     ''' <summary>
-    ''' The shared DrillDataSet is cleared first, so a failed or skipped fill leaves it empty, and
-    ''' count stays 0 after any exception.
+    ''' The shared DrillDataSet is cleared first, so a failed or skipped fill leaves it empty. An
+    ''' exception, such as a fill that returned no table, is shown and ends the drill-down.
     ''' </summary>
     Private Sub DrillDownResult(ByVal DrilQuery As String)
         DrillDataSet.Clear()
@@ -102,6 +103,10 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
             count = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            If Svr_sCAAT_Active = False Then
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End If
+            Exit Sub
         End Try
         ResultFormName = "Pattern Analysis"
         If count >= 1 Then
@@ -207,7 +212,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
             Dim strtosplt As String = Nothing
             ' Builds "[A],[B]" from the display fields. If the list is empty, strtosplt stays
-            ' Nothing and TrimEnd throws, and the Catch below ends the handler silently.
+            ' Nothing and TrimEnd throws, and the Catch below reports the error and ends the handler.
             For i As Integer = 0 To gRESelFld_ToDis.Count - 1
 
                 strtosplt = strtosplt & "[" + gRESelFld_ToDis(i).ToString + "]" + ","
@@ -257,7 +262,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -303,7 +308,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
