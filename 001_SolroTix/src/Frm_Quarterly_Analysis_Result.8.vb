@@ -31,8 +31,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 sql += "[" & gRESelFld_ToDis(i).ToString & "]" & ","
             Next i
 
-            ' With no display fields, sql stays Nothing and TrimEnd throws, so the empty Catch
-            ' ends the handler without opening anything.
+            ' With no display fields, sql stays Nothing and TrimEnd throws, so the Catch shows
+            ' the error and ends the handler without opening anything.
             sql = sql.TrimEnd(",")
 
             ' Now we got the coloumn and group by and condition same as in initial rezoning 
@@ -81,10 +81,11 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 End If
             End If
 
-            ' Any error while building or running the query is swallowed silently.
+            ' Any error while building or running the query is shown to the user.
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
@@ -144,6 +145,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             End If
             DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
