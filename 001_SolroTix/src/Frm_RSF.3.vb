@@ -160,6 +160,7 @@ Partial Public Class Frm_RSF
         ' The filter is read back from gSoAPAnalyticalFilter, whatever way FrmAnaliticalFilter was
         ' closed.
         txtCondition.Text = gSoAPAnalyticalFilter
+        FAna.Dispose()
 
     End Sub
 
@@ -184,7 +185,7 @@ Partial Public Class Frm_RSF
                     Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "RSFTrendline.html")
                 Else
                     If Sampling_Status Then
-                        Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "RelativeSizeFactor.html")
+                        Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "RSFResults.html")
                     Else
                         Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "RelativeSizeFactor.html")
                     End If
