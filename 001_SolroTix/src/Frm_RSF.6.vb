@@ -9,8 +9,8 @@ Partial Public Class Frm_RSF
     ''' <summary>
     ''' Groups the active sheet's rows by the field in cbo_MVFField and writes each group's
     ''' Cbo_NumericField values as one row on a new sheet. Sparklines or a line chart are then
-    ''' added. Every error ends in the outer Catch, which restores the application settings and
-    ''' closes the form without a message.
+    ''' added. Every error ends in the outer Catch, which restores the application settings,
+    ''' shows the error message and closes the form.
     ''' </summary>
     Protected Sub AddTrendLine()
         Try
@@ -139,7 +139,7 @@ Partial Public Class Frm_RSF
                     ' then relies on equal keys already sitting in adjacent rows.
                     Globals.ThisAddIn.Application.Worksheets(sheetname).Cells(1, 1).Select()
                 Catch ex As Exception
-
+                    Throw
                 End Try
             End With
 
@@ -372,6 +372,7 @@ Partial Public Class Frm_RSF
             EndPrb()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             Me.Close()
         End Try
     End Sub
