@@ -93,6 +93,8 @@ Public Class Frm_ReadAloudWorksheet
                     End If
                 End If
             Catch ex As Exception
+                MessageBox.Show("Please enter a valid cell reference", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
             StartRedAloud()
             If Rb_Workbook.Checked = True Then 'Whole Workbook operations
@@ -135,9 +137,9 @@ Public Class Frm_ReadAloudWorksheet
                     ' on, on both the normal and the error path.
                     Globals.ThisAddIn.Application.ScreenUpdating = False
                     Try
-                        ' CountA counts the non-blank cells in the current Excel selection. Zero
+                        ' CountA counts the non-blank cells in the typed range. Zero
                         ' means there is nothing to speak.
-                        If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Selection) = 0.0R Then
+                        If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.Range((Txt_RangeFrom.Text & ":" & Txt_RangeTo.Text), Type.Missing)) = 0.0R Then
                             EndProgressBar()
                             MessageBox.Show("Please select the range to read aloud.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Else
