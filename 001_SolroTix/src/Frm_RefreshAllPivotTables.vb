@@ -31,10 +31,10 @@ Public Class Frm_RefreshAllPivotTables
         End If
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Dim strActiveWorksheet As String = ""
         Try
-            Dim strActiveWorksheet As String = ""
             ' This is captured before the loop because each Select changes the active sheet. If
-            ' the loop throws, the outer Catch skips the restore below.
+            ' the loop throws, the outer Catch restores it and reports the error.
             strActiveWorksheet = Globals.ThisAddIn.Application.ActiveSheet.Name
             For N As Integer = 0 To Chlb_SelectWorksheet.CheckedItems.Count - 1
                 Dim strSheetName As String = ""
@@ -42,7 +42,9 @@ Public Class Frm_RefreshAllPivotTables
                 Globals.ThisAddIn.Application.Sheets(strSheetName).Select()
                 Try
                     ' This acts on ActiveSheet, so the Select above must come first.
-                    Globals.ThisAddIn.Application.ActiveSheet.PivotTables.RefreshTable()
+                    For Each pt As Object In Globals.ThisAddIn.Application.ActiveSheet.PivotTables
+                        pt.RefreshTable()
+                    Next
                 Catch ex As Exception
                     ' If this sheet's refresh throws, the whole workbook is refreshed, once for
                     ' each sheet that fails.
@@ -51,7 +53,13 @@ Public Class Frm_RefreshAllPivotTables
             Next
             Globals.ThisAddIn.Application.Sheets(strActiveWorksheet).Select()
         Catch ex As Exception
-
+            If strActiveWorksheet <> "" Then
+                Try
+                    Globals.ThisAddIn.Application.Sheets(strActiveWorksheet).Select()
+                Catch
+                End Try
+            End If
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Me.Close()
         EndProgressBar()
