@@ -66,8 +66,10 @@ Public Class Frm_RemoveAllMacro
             Cp1 = Cp1.Replace(".xlsx", "")
             Cp1 = Cp1.Replace(".xlsm", "")
             Chlb_SelectWB.Items.Add(Cp1)
-            ' Checking Select All checks the single entry, so OK sees one checked item.
+            ' The single entry is checked here too: Select All may already be ticked, and then
+            ' setting it raises no CheckedChanged. OK sees one checked item.
             Chk_SelectAll.Checked = True
+            GlobalVariable1.SelectAll(Chlb_SelectWB)
         End If
     End Sub
     ''' <summary>
@@ -121,6 +123,7 @@ Public Class Frm_RemoveAllMacro
                     Exit Sub
                 End If
             Catch EX As Exception
+                MessageBox.Show(EX.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         End If
     End Sub
@@ -171,18 +174,22 @@ Public Class Frm_RemoveAllMacro
 
         If (Chlb_SelectWB.CheckedItems.Count = 0) Then
             MessageBox.Show("Please select atleast one to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         Else
 
             If (Rb_NewWB.Checked = True) Then
                 If (Txt_ExistingLocation.Text = "") Then
                     MessageBox.Show("Please select/enter save location", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
                     Exit Sub
                 End If
             End If
 
-            ' The progress bar starts only after both checks pass. EndProgressBar runs only when
-            ' the whole loop completes.
+            ' The progress bar starts only after both checks pass. EndProgressBar runs when the
+            ' whole loop completes or a rename fails.
             Call STartProgressBar()
 
             If (Rb_NewWB.Checked = True) Then
@@ -275,7 +282,15 @@ Public Class Frm_RemoveAllMacro
                         ' The rename target is a bare file name, not a path. Here
                         ' Book1_WithoutMacro.xlsx becomes Book1.xlsx in the same folder. The copy
                         ' has to be closed first, because Excel holds its file open.
-                        My.Computer.FileSystem.RenameFile(GetPath & "\" & CopyFileName & "_WithoutMacro" & ".xlsx" & "", CopyFileName & ".xlsx" & "")
+                        Try
+                            My.Computer.FileSystem.RenameFile(GetPath & "\" & CopyFileName & "_WithoutMacro" & ".xlsx" & "", CopyFileName & ".xlsx" & "")
+                        Catch ex As Exception
+                            EndProgressBar()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
+                        End Try
                         Globals.ThisAddIn.Application.Workbooks.Open(GetPath & "\" & CopyFileName & ".xlsx", System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                          System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                         System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
@@ -314,7 +329,15 @@ Public Class Frm_RemoveAllMacro
                             System.IO.File.Delete(Org_ExcelFile)
                         End If
 
-                        My.Computer.FileSystem.RenameFile(GetPath & "\" & CopyFileName & "_WithoutMacro" & ".xlsx" & "", CopyFileName & ".xlsx" & "")
+                        Try
+                            My.Computer.FileSystem.RenameFile(GetPath & "\" & CopyFileName & "_WithoutMacro" & ".xlsx" & "", CopyFileName & ".xlsx" & "")
+                        Catch ex As Exception
+                            EndProgressBar()
+                            Globals.ThisAddIn.Application.DisplayAlerts = True
+                            Globals.ThisAddIn.Application.ScreenUpdating = True
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Exit Sub
+                        End Try
                         Globals.ThisAddIn.Application.Workbooks.Open(GetPath & CopyFileName & ".xlsx", System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                          System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
                         System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value, _
