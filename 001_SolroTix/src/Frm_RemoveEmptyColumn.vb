@@ -56,7 +56,7 @@ Public Class Frm_RemoveEmptyColumn
                 Dim lastcolumn As Long
                 Dim i As Long
                 Try
-                    lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                    lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                     Dim objRes As Object
                     objRes = MessageBox.Show("In this worksheet, you have " + CStr(lastcolumn) + " columns. Do you want to check and delete the empty columns. " + Chr(13) + Chr(10) + " Click ""Yes"" to delete columns." + Chr(13) + Chr(10) + " Click ""No"" to exit function.", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk)
                     ' Yes falls through to the deletion. No closes the form and restores the
@@ -89,7 +89,9 @@ Public Class Frm_RemoveEmptyColumn
                     Globals.ThisAddIn.Application.DisplayAlerts = True
 
                 Catch ex As Exception
-
+                    GlobalVariable1.EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    MessageBox.Show("The operation could not be completed: " + ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
             ElseIf Rb_Workbook.Checked = True Then
@@ -110,7 +112,7 @@ Public Class Frm_RemoveEmptyColumn
                         ' Every call below goes through ActiveSheet, so the target sheet must be
                         ' active first. Each list entry's text is used as the Sheets key.
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetNo).Activate()
-                        lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                        lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
                         Dim objRes As Object
 
@@ -143,7 +145,9 @@ Public Class Frm_RemoveEmptyColumn
                         ' Any failure here skips the rest of this block but still ends the
                         ' progress bar and continues with the next sheet.
                         Try
-                            Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData
+                            If Globals.ThisAddIn.Application.ActiveSheet.AutoFilterMode Then
+                                Globals.ThisAddIn.Application.ActiveSheet.AutoFilter.ShowAllData
+                            End If
                             Globals.ThisAddIn.Application.ActiveSheet.columns.autofit
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).select
                             ' The workbook is saved after each sheet. Answering No on a later
@@ -156,7 +160,8 @@ Public Class Frm_RemoveEmptyColumn
                     Next
 
                 Catch ex As Exception
-
+                    GlobalVariable1.EndProgressBar()
+                    MessageBox.Show("The operation could not be completed: " + ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         End If
@@ -171,7 +176,7 @@ Public Class Frm_RemoveEmptyColumn
                 Dim lastcolumn As Long
                 Dim i As Long
                 Try
-                    lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                    lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                     Dim objRes As Object
                     objRes = MessageBox.Show("In this worksheet, you have " + CStr(lastcolumn) + " columns. Do you want to check and delete the empty columns. " + Chr(13) + Chr(10) + " Click ""Yes"" to delete columns." + Chr(13) + Chr(10) + " Click ""No"" to exit function.", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Asterisk)
                     If objRes = DialogResult.Yes Then
@@ -201,7 +206,9 @@ Public Class Frm_RemoveEmptyColumn
                     Globals.ThisAddIn.Application.DisplayAlerts = True
 
                 Catch ex As Exception
-
+                    GlobalVariable1.EndProgressBar()
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    MessageBox.Show("The operation could not be completed: " + ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
             ElseIf Rb_Workbook.Checked = True Then
@@ -218,7 +225,7 @@ Public Class Frm_RemoveEmptyColumn
 
                         Dim SheetNo As String = ArrayListWorkSheet(cnt).ToString
                         Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetNo).Activate()
-                        lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                        lastcolumn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
                         Dim objRes As Object
 
@@ -255,8 +262,10 @@ Public Class Frm_RemoveEmptyColumn
                 Catch ex As Exception
                     ' An error leaves the remaining sheets unprocessed. The settings are still
                     ' restored here.
+                    GlobalVariable1.EndProgressBar()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    MessageBox.Show("The operation could not be completed: " + ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
         End If
