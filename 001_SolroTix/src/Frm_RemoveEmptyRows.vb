@@ -90,6 +90,8 @@ Public Class Frm_RemoveEmptyRows
                         ' prompt have already been saved.
                         If btn = DialogResult.Yes Then
                         ElseIf btn = DialogResult.No Then
+                            Call EndPrb()
+                            Call EndProgressBar()
                             Me.Close()
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                             Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -145,6 +147,7 @@ Public Class Frm_RemoveEmptyRows
                 Catch ex As Exception
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             ElseIf Rb_Worksheet.Checked = True Then
                 Try
@@ -153,6 +156,7 @@ Public Class Frm_RemoveEmptyRows
                     Dim btn As DialogResult = MessageBox.Show("In this worksheet, you have " & recordcount & " rows. Do you want to check and delete the empty rows. " & vbCrLf & " Click ""Yes"" to delete rows." & vbCrLf & " Click ""No"" to exit function.", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information)
                     If btn = DialogResult.Yes Then
                     ElseIf btn = DialogResult.No Then
+                        Call EndProgressBar()
                         Me.Close()
                         Globals.ThisAddIn.Application.DisplayAlerts = True
                         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -182,7 +186,9 @@ Public Class Frm_RemoveEmptyRows
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Call EndPrb()
                 Catch ex As Exception
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Call EndPrb()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
             Call EndPrb()
@@ -191,6 +197,8 @@ Public Class Frm_RemoveEmptyRows
             ' rejected before any sheet is touched.
             If NudTo.Value < NupFrom.Value Then
                 ErrorProvider1.SetError(NudTo, "To Value must be greaterthan or equal to From value")
+                Call EndProgressBar()
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
             If Rb_Workbook.Checked = True Then
@@ -232,6 +240,7 @@ Public Class Frm_RemoveEmptyRows
                 Catch ex As Exception
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             ElseIf Rb_Worksheet.Checked = True Then
                 Try
@@ -260,7 +269,9 @@ Public Class Frm_RemoveEmptyRows
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Call EndPrb()
                 Catch ex As Exception
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
                     Call EndPrb()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
             Call EndPrb()
