@@ -151,12 +151,16 @@ Public Class Frm_RemoveLeadingSpaces
                     last_Column_Address = Nothing
                     LastCol_FldName_Add = Chk_SelectFlds.CheckedItems(Counter).ToString
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    ' Case-insensitive, whole-cell match against row 1. If the field name is
-                    ' absent, Find returns Nothing and .Select throws. The outer Catch then skips
-                    ' all remaining fields.
-                    Globals.ThisAddIn.Application.Selection.Find(What:=LastCol_FldName_Add & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:= _
+                    ' Case-insensitive, whole-cell match against row 1. A field name that is
+                    ' absent is reported and skipped, and the remaining fields still run.
+                    Dim FoundCell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=LastCol_FldName_Add & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:= _
                                 XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase _
-                                        :=False, SearchFormat:=False).Select()
+                                        :=False, SearchFormat:=False)
+                    If FoundCell Is Nothing Then
+                        MessageBox.Show("Field " & LastCol_FldName_Add & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Continue For
+                    End If
+                    FoundCell.Select()
                     last_Column_Address = Globals.ThisAddIn.Application.Selection.Address()
                     ' The result is used as the column part of the A1 addresses built below.
                     last_Column_Address = REMOVEALPHA(last_Column_Address)
@@ -191,9 +195,9 @@ Public Class Frm_RemoveLeadingSpaces
                                 With Globals.ThisAddIn.Application.ActiveSheet
                                     cellValueouterrowNo = .Cells(1, i).Value
                                 End With
-                                ' The last matching header wins. LastCol_Column is one right of
-                                ' it, e.g. a header in column C gives 4.
-                                If cellValueouterrowNo = LastCol_FldName_Add Then
+                                ' Only the header found above counts. LastCol_Column is one right
+                                ' of it, e.g. a header in column C gives 4.
+                                If cellValueouterrowNo = LastCol_FldName_Add And i = Globals.ThisAddIn.Application.ActiveCell.Column Then
                                     LastCol_Column = i + 1
                                 End If
                             Next
@@ -348,6 +352,7 @@ Public Class Frm_RemoveLeadingSpaces
                         rowcounter = rowcounter + 1
                         cellrangevalue = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)
                         cellValueResult = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)
+                        If cellValueResult.HasFormula OrElse Not TypeOf cellValueResult.Value Is String Then Continue For
                         roundoffrangevalue = cellValueResult.Value
                         ' Empty cells read as Nothing, which equals "" here, so they are skipped
                         ' and left untouched.
@@ -356,15 +361,16 @@ Public Class Frm_RemoveLeadingSpaces
                         ' The first call removes plain spaces. This call also removes tabs and
                         ' other white space.
                         roundoffrangevalue = roundoffrangevalue.TrimStart()
-                        Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter).Value = roundoffrangevalue
+                        If roundoffrangevalue <> cellValueResult.Value Then Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter).Value = roundoffrangevalue
                     Else
                         cellrangevalue = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)
                         cellValueResult = Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter)
+                        If cellValueResult.HasFormula OrElse Not TypeOf cellValueResult.Value Is String Then Continue For
                         roundoffrangevalue = cellValueResult.Value
                         If roundoffrangevalue = Nothing Then Continue For
                         roundoffrangevalue = roundoffrangevalue.TrimStart(" ")
                         roundoffrangevalue = roundoffrangevalue.TrimStart()
-                        Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter).Value = roundoffrangevalue
+                        If roundoffrangevalue <> cellValueResult.Value Then Globals.ThisAddIn.Application.Selection.Cells(rowcounter, columnCounter).Value = roundoffrangevalue
                     End If
 
                 Next
