@@ -144,9 +144,14 @@ Public Class Frm_RemoveLeadingTrailingSpaces
                     tmp_add = Nothing
                     fldname = Chk_SelectFlds.CheckedItems(fields).ToString
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    ' If the header is absent, Find returns Nothing and Select throws. The outer
-                    ' Catch then ends the loop, so the remaining fields are not processed.
-                    Globals.ThisAddIn.Application.Selection.Find(What:=fldname & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    ' A header that is absent is reported and skipped, and the remaining fields
+                    ' are still processed.
+                    Dim foundcell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=fldname & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                    If foundcell Is Nothing Then
+                        MessageBox.Show("Field " & fldname & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Continue For
+                    End If
+                    foundcell.Select()
                     tmp_add = Globals.ThisAddIn.Application.Selection.Address()
                     tmp_add = REMOVEALPHA(tmp_add)
                     If Rb_ExistingColumn.Checked = True Then
@@ -156,9 +161,9 @@ Public Class Frm_RemoveLeadingTrailingSpaces
                             Dim num As Integer
                             For iji As Integer = 1 To fldname_tmp
                                 ' Option Compare Text makes this comparison case-insensitive,
-                                ' matching Find with MatchCase False. If a header repeats, the
-                                ' last match wins.
-                                If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, iji).Value = fldname Then
+                                ' matching Find with MatchCase False. If a header repeats, only
+                                ' the match found above counts.
+                                If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, iji).Value = fldname And iji = Globals.ThisAddIn.Application.ActiveCell.Column Then
                                     num = iji + 1
                                 End If
                             Next
@@ -234,33 +239,35 @@ Public Class Frm_RemoveLeadingTrailingSpaces
             For a As Integer = 1 To row
                 For b As Integer = 1 To column
                     ' Raising a inside the inner loop skips row 1 of the selection when the active
-                    ' cell is on row 1. Row 2 is then handled here for column 1 and by the Else
-                    ' branch for the other columns, and the outer loop resumes at row 3.
-                    If a = 1 And cellcheck = 1 Then
+                    ' cell is on row 1 and more than one row is selected. Row 2 is then handled
+                    ' here for column 1 and by the Else branch for the other columns, and the
+                    ' outer loop resumes at row 3.
+                    If a = 1 And cellcheck = 1 And row > 1 Then
                         a = a + 1
                         Dim cell As Object = Globals.ThisAddIn.Application.Selection.Cells(a, b)
                         cellvalue = Globals.ThisAddIn.Application.Selection.Cells(a, b).Value
                         ' A VB string comparison treats Nothing and "" alike, so both blank cells
-                        ' and empty strings are skipped and left untouched.
-                        If cellvalue = Nothing Then
+                        ' and empty strings are skipped and left untouched, as are formulas and
+                        ' values that are not text.
+                        If cellvalue = Nothing OrElse cell.HasFormula OrElse Not TypeOf cell.Value Is String Then
                         Else
                             cellvalue = cellvalue.TrimStart(" ") ' CHARACTER FROM STARTING
                             cellvalue = cellvalue.TrimEnd(" ") '   CHARACTER FROM ENDING
                             ' Trim() also removes tabs and other Unicode white space, not only the
                             ' space character.
                             cellvalue = cellvalue.Trim() ' BOTH TRIM STARTING AND ENDING BLANC
-                            Globals.ThisAddIn.Application.Selection.Cells(a, b).Value = cellvalue
+                            If cellvalue <> cell.Value Then Globals.ThisAddIn.Application.Selection.Cells(a, b).Value = cellvalue
                         End If
                         cell = Nothing
                     Else
                         Dim cell As Object = Globals.ThisAddIn.Application.Selection.Cells(a, b)
                         cellvalue = Globals.ThisAddIn.Application.Selection.Cells(a, b).Value
-                        If cellvalue = Nothing Then
+                        If cellvalue = Nothing OrElse cell.HasFormula OrElse Not TypeOf cell.Value Is String Then
                         Else
                             cellvalue = cellvalue.TrimStart(" ") ' CHARACTER FROM STARTING
                             cellvalue = cellvalue.TrimEnd(" ") '   CHARACTER FROM ENDING
                             cellvalue = cellvalue.Trim() ' BOTH TRIM STARTING AND ENDING BLANC
-                            Globals.ThisAddIn.Application.Selection.Cells(a, b).Value = cellvalue
+                            If cellvalue <> cell.Value Then Globals.ThisAddIn.Application.Selection.Cells(a, b).Value = cellvalue
                         End If
                         cell = Nothing
                     End If
