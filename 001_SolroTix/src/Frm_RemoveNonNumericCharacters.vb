@@ -163,7 +163,7 @@ Public Class Frm_RemoveNonNumericCharacters
                             'ADD NEW COLUMN NEXT TO SELECTED FIELD
                             'GET THE SELECTED FIELD NAME COLUMN NO
                             For i As Integer = 1 To iColCount1
-                                If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value = strAddress Then
+                                If i = Globals.ThisAddIn.Application.Selection.Column Then
                                     iColCount = i + 1
                                 End If
                             Next
@@ -233,7 +233,7 @@ Public Class Frm_RemoveNonNumericCharacters
                 RemoveNonNumricCharacter()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Runs even after an exception caught above, leaving the columns autofit with A1 selected.
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
@@ -280,7 +280,8 @@ Public Class Frm_RemoveNonNumericCharacters
                                 ' The leading apostrophe makes Excel store the result as text
                                 ' rather than turning it into a number.
                                 Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value = "'" & REMOVENUMERIC_Retain(Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value)
-                                Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value)
+                                Dim Cleaned As String = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value)
+                                Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value = If(Cleaned = "", Nothing, "'" & Cleaned)
                             Catch ex As Exception
                             End Try
                         End With
@@ -297,7 +298,8 @@ Public Class Frm_RemoveNonNumericCharacters
                         With Globals.ThisAddIn.Application.Selection.Cells(parto, parti)
                             Try
                                 Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value = "'" & REMOVENUMERIC(Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value)
-                                Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value)
+                                Dim Cleaned As String = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value)
+                                Globals.ThisAddIn.Application.Selection.Cells(parto, parti).value = If(Cleaned = "", Nothing, "'" & Cleaned)
                             Catch ex As Exception
                             End Try
                         End With
