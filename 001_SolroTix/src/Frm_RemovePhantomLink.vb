@@ -1,5 +1,6 @@
 Option Compare Text
 Imports Excel = Microsoft.Office.Interop.Excel
+Imports System.Text.RegularExpressions
 Public Class Frm_RemovePhantomLink
 
     Private Sub Frm_RemovePhantomLink_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -73,8 +74,11 @@ Public Class Frm_RemovePhantomLink
             If IsNothing(x) = False Then
                 A = UBound(x, 1)
                 For i = 1 To A
-
-                    Globals.ThisAddIn.Application.ActiveWorkbook.BreakLink("" & x(i) & "", Excel.XlLinkType.xlLinkTypeExcelLinks)
+                    Try
+                        Globals.ThisAddIn.Application.ActiveWorkbook.BreakLink("" & x(i) & "", Excel.XlLinkType.xlLinkTypeExcelLinks)
+                    Catch ex As Exception
+                        MessageBox.Show("Unable to break the link to " & x(i) & "." & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    End Try
                 Next i
             End If
         Catch ex As Exception
@@ -82,6 +86,7 @@ Public Class Frm_RemovePhantomLink
         End Try
         Try
             Dim Activesheet_Name As String = ""
+            Dim Failed_Sheets As String = ""
             ' The loop changes the active sheet, so its name is kept to select it again
             ' afterwards.
             Activesheet_Name = Globals.ThisAddIn.Application.ActiveSheet.Name
@@ -91,18 +96,26 @@ Public Class Frm_RemovePhantomLink
                     ws_Name = Chlb_SelectWorksheet.CheckedItems(i).ToString
                     ' Selecting is needed because ExternalLinkDelete and the hyperlink removal
                     ' below both act on ActiveSheet.
-                    Globals.ThisAddIn.Application.Sheets(ws_Name).Select()
-                    ' A failure on one sheet's formulas is ignored so that its hyperlinks are
-                    ' still removed.
                     Try
-                        ExternalLinkDelete()
-                    Catch ex As Exception
+                        Globals.ThisAddIn.Application.Sheets(ws_Name).Select()
+                        ' A failure on one sheet's formulas is ignored so that its hyperlinks are
+                        ' still removed.
+                        Try
+                            ExternalLinkDelete()
+                        Catch ex As Exception
 
+                        End Try
+                        Globals.ThisAddIn.Application.ActiveSheet.Hyperlinks.Delete()
+                    Catch ex As Exception
+                        ' Items listed while the list is locked are link sources, not sheets.
+                        If Chlb_SelectWorksheet.Enabled Then Failed_Sheets = Failed_Sheets & vbCrLf & ws_Name
                     End Try
-                    Globals.ThisAddIn.Application.ActiveSheet.Hyperlinks.Delete()
                 Next
             End With
             Globals.ThisAddIn.Application.Sheets(Activesheet_Name).Select()
+            If Failed_Sheets <> "" Then
+                MessageBox.Show("The following worksheets could not be processed:" & Failed_Sheets, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End If
         Catch ex As Exception
 
         End Try
@@ -155,9 +168,9 @@ Public Class Frm_RemovePhantomLink
         Dim objCell As Excel.Range
         ' Every cell in the used range is visited, so large sheets take time.
         For Each objCell In Globals.ThisAddIn.Application.ActiveSheet.UsedRange
-            ' A formula starting with "=" that also contains "[" refers to another workbook, as in
-            ' "=[Book1.xlsx]Sheet1!A1", where "[" is at position 2.
-            If (Strings.Left(objCell.Formula, 1) = "=") And (InStr(objCell.Formula, "[") > 1) Then
+            ' A formula starting with "=" that has "]" followed by a sheet name and "!" refers to
+            ' another workbook, as in "=[Book1.xlsx]Sheet1!A1".
+            If (Strings.Left(objCell.Formula, 1) = "=") And Regex.IsMatch(CStr(objCell.Formula), "\][\w.]*!|\][^\[\]']+'!") Then
                 ' Writing the value back over itself replaces the formula with its last computed
                 ' result.
                 objCell.Value = objCell.Value
