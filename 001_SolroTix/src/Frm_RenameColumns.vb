@@ -54,6 +54,7 @@ Public Class Frm_RenameColumns
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
+            cb_SelectWorksheet.Items.Clear()
             For Each wksheet In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
                 cb_SelectWorksheet.Items.Add(wksheet.Name)
             Next
@@ -109,7 +110,7 @@ Public Class Frm_RenameColumns
             Globals.ThisAddIn.Application.ScreenUpdating = False
             ' Opening makes this workbook the active one, and the Application.Worksheets calls
             ' below resolve against the active workbook.
-            Globals.ThisAddIn.Application.Workbooks.Open(wbAddress)
+            Dim refWb As Microsoft.Office.Interop.Excel.Workbook = Globals.ThisAddIn.Application.Workbooks.Open(wbAddress)
 
             Try
                 Dim ColumnCount As Object
@@ -128,6 +129,7 @@ Public Class Frm_RenameColumns
             Catch ex As Exception
 
             End Try
+            refWb.Close()
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -140,7 +142,7 @@ Public Class Frm_RenameColumns
     End Sub
 
     Private Sub cb_WorksheetsCB_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cb_WorksheetsCB.SelectedIndexChanged
-        dgv_UIrenamedFields.Rows.Clear()
+        dgv_ChangedFields.Rows.Clear()
         lb_SelectedWBFields.Items.Clear()
         Dim wbAddress As String = ""
         Dim ColumnArray As New List(Of String)
@@ -343,9 +345,9 @@ Public Class Frm_RenameColumns
                     ' "Ledger.v2".
                     wbToRename = System.IO.Path.GetFileNameWithoutExtension(wbAddress)
                     Try
-                        ' Builds the name Workbooks.Item looks up. "C:\Audit\Ledger.xlsx" with
-                        ' GetFormat "xlsx" gives "Ledger.xlsx".
-                        wbToRename = wbToRename & "." & GetFormat
+                        ' Builds the name Workbooks.Item looks up from the full path.
+                        ' "C:\Audit\Ledger.xlsx" gives "Ledger.xlsx".
+                        wbToRename = System.IO.Path.GetFileName(wbAddress)
                     Catch ex As Exception
 
                     End Try
@@ -364,12 +366,12 @@ Public Class Frm_RenameColumns
 
                     If rb_RenameInNewWb.Checked = True Then
                         Try
-                            ' The copy is written and the source closed before any header is
-                            ' changed, so the renaming happens only in the copy. With
+                            ' The workbook is saved as a new xlsx file and closed before any header
+                            ' is changed, so the renaming happens only in the new file. With
                             ' DisplayAlerts off, Close does not prompt about unsaved changes. The
                             ' source is closed even when it is the active workbook.
-                            Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).SaveCopyAs(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx")
-                            Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).Close()
+                            Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).SaveAs(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx", Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            newworkbook.Close()
                             newworkbook = Globals.ThisAddIn.Application.Workbooks.Open(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx")
                             wbToRename = System.IO.Path.GetFileNameWithoutExtension(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx")
                             wbToRename = wbToRename + ".xlsx"
@@ -405,7 +407,7 @@ Public Class Frm_RenameColumns
                                 ' a header repeated further right keeps its old name. Rows apply
                                 ' in grid order, so a later row can match a header written by an
                                 ' earlier one.
-                                If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ii).Value = dgv_UIrenamedFields.Rows(jj).Cells("DisplayedFieldsUI").Value Then
+                                If CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ii).Value & "").Replace(".", "#") = CStr(dgv_UIrenamedFields.Rows(jj).Cells("DisplayedFieldsUI").Value) Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ii).Value = dgv_UIrenamedFields.Rows(jj).Cells("RenamedFieldsUI").Value
                                     Exit For
                                 End If
@@ -423,7 +425,8 @@ Public Class Frm_RenameColumns
                     Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).Saved = True
                     GlobalVariable1.EndPrb()
                 Catch ex As Exception
-
+                    GlobalVariable1.EndPrb()
+                    MessageBox.Show("The columns could not be renamed." & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             ElseIf TabControl1.SelectedTab.Name = "SelectedWorksheet" Then
                 Dim k As Integer
@@ -481,7 +484,7 @@ Public Class Frm_RenameColumns
                     wbToRename = System.IO.Path.GetFileNameWithoutExtension(wbAddress)
 
                     Try
-                        wbToRename = wbToRename & "." & GetFormat
+                        wbToRename = System.IO.Path.GetFileName(wbAddress)
                     Catch ex As Exception
 
                     End Try
@@ -501,8 +504,8 @@ Public Class Frm_RenameColumns
 
 
                         If rb_RenameInNewWb.Checked = True Then
-                            Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).SaveCopyAs(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx")
-                            Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).Close()
+                            Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).SaveAs(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx", Microsoft.Office.Interop.Excel.XlFileFormat.xlOpenXMLWorkbook)
+                            newworkbook.Close()
                             newworkbook = Globals.ThisAddIn.Application.Workbooks.Open(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx")
                             wbToRename = System.IO.Path.GetFileNameWithoutExtension(txt_FolderPath.Text & "\" & txt_WorkbookName.Text & ".xlsx")
                             wbToRename = wbToRename + ".xlsx"
@@ -531,7 +534,7 @@ Public Class Frm_RenameColumns
                         For jj = 0 To dgv_ChangedFields.Rows.Count - 1 Step 1
                             Dim ii As Integer
                             For ii = 1 To usedcolm Step 1
-                                If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ii).Value = dgv_ChangedFields.Rows(jj).Cells("DisplayedFields").Value Then
+                                If CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ii).Value & "").Replace(".", "#") = CStr(dgv_ChangedFields.Rows(jj).Cells("DisplayedFields").Value) Then
                                     Globals.ThisAddIn.Application.ActiveSheet.Cells(1, ii).Value = dgv_ChangedFields.Rows(jj).Cells("RenamedFields").Value
                                     Exit For
                                 End If
@@ -547,7 +550,8 @@ Public Class Frm_RenameColumns
                     Globals.ThisAddIn.Application.Workbooks.Item(wbToRename).Saved = True
                     GlobalVariable1.EndPrb()
                 Catch ex As Exception
-
+                    GlobalVariable1.EndPrb()
+                    MessageBox.Show("The columns could not be renamed." & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             End If
             ' The header-reading handlers switch both settings off. Only these lines and
@@ -561,9 +565,10 @@ Public Class Frm_RenameColumns
     End Sub
 
     Protected Function BookOpen(strBookName As String) As Boolean
-        Dim wb As Microsoft.Office.Tools.Excel.Workbook = Globals.ThisAddIn.Application.Workbooks.Item(strBookName)
+        Dim wb As Microsoft.Office.Interop.Excel.Workbook = Nothing
 
         Try
+            wb = Globals.ThisAddIn.Application.Workbooks.Item(strBookName)
 
 
             If wb Is Nothing Then
@@ -611,6 +616,7 @@ Public Class Frm_RenameColumns
         dgv_UIrenamedFields.Rows.Clear()
         lb_UISelectColumnsToRename.Items.Clear()
         dgv_UIrenamedFields.Rows.Clear()
+        selFields.Clear()
         Dim wbAddress As String = ""
         Dim ColumnArray As New List(Of String)
 
@@ -644,13 +650,14 @@ Public Class Frm_RenameColumns
                 End If
 
             Next
+
+        Catch ex As Exception
+
+        Finally
             If rb_CurrentWBToRename.Checked Then
             Else
                 Globals.ThisAddIn.Application.ActiveWorkbook.Close()
             End If
-
-        Catch ex As Exception
-
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
@@ -754,6 +761,8 @@ Public Class Frm_RenameColumns
 
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
+            cb_WorksheetsCB.Items.Clear()
+            cb_UIRenameWorksheet.Items.Clear()
             For Each wksheet In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
                 cb_WorksheetsCB.Items.Add(wksheet.Name)
                 cb_UIRenameWorksheet.Items.Add(wksheet.Name)
