@@ -22,13 +22,6 @@ Public Class Frm_ReplaceBlankWithZero
 
             ' Load disposes the form when no fields exist. Exit Sub stops the list from being
             ' filled on a disposed form.
-            If gCFStr.Count = 0 Then
-                MessageBox.Show("No Character fields are available to perform this task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                Me.Dispose()
-                Application.DoEvents()
-                Exit Sub
-            End If
-
             If gCFNum.Count = 0 And gCFMoney.Count = 0 Then
                 MessageBox.Show("No Numeric fields are available to perform this task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Application.DoEvents()
@@ -69,6 +62,8 @@ Public Class Frm_ReplaceBlankWithZero
         Try
             If Chkl_NumericCols.CheckedItems.Count = 0 Then
                 MessageBox.Show("Select the columns to perform the task", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
 
@@ -170,6 +165,7 @@ Public Class Frm_ReplaceBlankWithZero
         Catch ex As Exception
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
