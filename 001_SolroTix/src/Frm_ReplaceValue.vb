@@ -123,7 +123,10 @@ Public Class Frm_ReplaceValue
                 btn_Delete.Enabled = False
             ElseIf btn_Edit.Text.Contains("Update") Then
                 Try
-                    If tb_Find.Text.Length = 1 AndAlso tb_Replace.Text.Length = 1 Then
+                    If Len(tb_Find.Text) = 0 Then
+                        ErrorProvider1.SetError(tb_Find, "Cannot find Null Values")
+                        Exit Sub
+                    ElseIf tb_Find.Text.Length = 1 AndAlso tb_Replace.Text.Length = 1 Then
                         If tb_Find.Text.ToString = tb_Replace.Text.ToString Then
                             ErrorProvider1.SetError(tb_Find, "Both Find Value and Replace value are same")
                             Exit Sub
@@ -244,7 +247,7 @@ Public Class Frm_ReplaceValue
                     GlobalVariable1.EndProgressBar()
                     MessageBox.Show(sMsg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
             ElseIf chk_EntireSheet.Checked = True Then
@@ -262,9 +265,9 @@ Public Class Frm_ReplaceValue
                             ' Application.Cells is every cell of the active sheet. The arguments
                             ' are the find value, the replacement, LookAt, SearchOrder, MatchCase
                             ' False, MatchByte omitted, and SearchFormat and ReplaceFormat False.
-                            Globals.ThisAddIn.Application.Cells.Replace(sfind, srepl, Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, False, System.Reflection.Missing.Value, False, False)
+                            Globals.ThisAddIn.Application.Cells.Replace(EscapeWildcards(sfind), srepl, Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, False, System.Reflection.Missing.Value, False, False)
                         ElseIf Rb_Contains.Checked = True Then
-                            Globals.ThisAddIn.Application.Cells.Replace(sfind, srepl, Microsoft.Office.Interop.Excel.XlLookAt.xlPart, Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, False, System.Reflection.Missing.Value, False, False)
+                            Globals.ThisAddIn.Application.Cells.Replace(EscapeWildcards(sfind), srepl, Microsoft.Office.Interop.Excel.XlLookAt.xlPart, Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, False, System.Reflection.Missing.Value, False, False)
                         End If
                         sMsg = sMsg & sfind & "-->" & srepl & " : " & count & " Value(s) replaced" & vbNewLine
                     Catch ex As Exception
@@ -282,7 +285,7 @@ Public Class Frm_ReplaceValue
                         FindAllValues(sfind)
                         ' FindAllValues sets no count in Selected Cells mode, so this CountIf over
                         ' the selection, taken before Replace, is the figure reported.
-                        Dim Count As Integer = Globals.ThisAddIn.Application.WorksheetFunction.CountIf(Ranges, sfind)
+                        Dim Count As Integer = Globals.ThisAddIn.Application.WorksheetFunction.CountIf(Ranges, If(Rb_Contains.Checked, "*" & sfind & "*", sfind))
                         If Rb_EntireContents.Checked = True Then
                             Globals.ThisAddIn.Application.Selection.Replace(sfind, srepl, Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, False, False, False)
                         ElseIf Rb_Contains.Checked = True Then
@@ -294,6 +297,7 @@ Public Class Frm_ReplaceValue
                     GlobalVariable1.EndProgressBar()
                     MessageBox.Show(sMsg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
             GlobalVariable1.EndProgressBar()
@@ -304,6 +308,7 @@ Public Class Frm_ReplaceValue
         Catch ex As Exception
             Me.Close()
             GlobalVariable1.EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             ' On an error outside the inner handlers, the form closes and the shared
             ' WINCER_Err_Msg text is shown.
             MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -311,6 +316,10 @@ Public Class Frm_ReplaceValue
         GlobalVariable1.EndPrb()
         Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
     End Sub
+
+    Private Function EscapeWildcards(ByVal value As String) As String
+        Return value.Replace("~", "~~").Replace("?", "~?").Replace("*", "~*")
+    End Function
 
     Private Sub btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Cancel.Click
         Me.Close()
@@ -340,12 +349,12 @@ Public Class Frm_ReplaceValue
 
             Dim val As Object = findval
             If chk_EntireSheet.Checked = True Then
-                noOfColumns = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                noOfRows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                noOfColumns = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                noOfRows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim row As Integer
                 Dim column As Long
-                ' Scanning starts at row 2, so matches in row 1 are never counted.
-                For row = 2 To noOfRows
+                ' Scanning starts at row 1.
+                For row = 1 To noOfRows
                     For column = 1 To noOfColumns
                         Try
                             Try
@@ -386,7 +395,7 @@ Public Class Frm_ReplaceValue
                 noOfColumns = Globals.ThisAddIn.Application.ActiveCell.Column
                 noOfRows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
                 Dim row As Integer
-                For row = 2 To noOfRows
+                For row = 1 To noOfRows
                     Try
                         Try
                             Dim Grab As Object = Globals.ThisAddIn.Application.ActiveSheet.Cells(row, noOfColumns)
