@@ -43,9 +43,6 @@ Public Class Frm_ReplaceZeroWithBlanks
     End Sub
 
     Private Sub Btn_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Btn_OK.Click
-        ' These are turned back on only at the end of this handler and in Btn_Cancel_Click.
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
         If Chk_SelectFlds.CheckedItems.Count = 0 Then
             MessageBox.Show("Please select atleast one field to perform this function", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -62,6 +59,9 @@ Public Class Frm_ReplaceZeroWithBlanks
                 Exit Sub
             End If
         End If
+        ' These are turned back on only at the end of this handler and in Btn_Cancel_Click.
+        Globals.ThisAddIn.Application.DisplayAlerts = False
+        Globals.ThisAddIn.Application.ScreenUpdating = False
         STartProgressBar()
         Try
             ' CheckedItems follows list order, so columns are processed in the order the fields
@@ -69,15 +69,19 @@ Public Class Frm_ReplaceZeroWithBlanks
             For A = 0 To Chk_SelectFlds.CheckedItems.Count - 1
                 Dim lvSelectFld As String = Nothing, FAddress As String = Nothing
                 lvSelectFld = Chk_SelectFlds.CheckedItems.Item(A).ToString()
-                ' Row 1 is selected so that Find searches the header row only. xlPart matches a
-                ' header that merely contains the field name, so the first such header after the
-                ' active cell wins.
+                ' Row 1 is selected so that Find searches the header row only. xlWhole matches
+                ' only a header equal to the field name.
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                ' If no header matches, Find returns Nothing and calling Select on it throws. The
-                ' Catch below then ends the loop, so later checked fields are not processed.
-                Globals.ThisAddIn.Application.Selection.Find(What:=lvSelectFld, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt _
-                    :=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, _
-                    SearchFormat:=False).Select
+                ' If no header matches, Find returns Nothing: the user is told and that field is
+                ' skipped, so later checked fields are still processed.
+                Dim FoundCell As Excel.Range = Globals.ThisAddIn.Application.Selection.Find(What:=lvSelectFld, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt _
+                    :=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, _
+                    SearchFormat:=False)
+                If FoundCell Is Nothing Then
+                    MessageBox.Show("Field " & lvSelectFld & " is not found in row 1 and is skipped", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Continue For
+                End If
+                FoundCell.Select()
                 FAddress = Globals.ThisAddIn.Application.Selection.Address
                 FAddress = REMOVEALPHA(FAddress)
                 ' The selection becomes the whole column, so every row of it, header included, is
