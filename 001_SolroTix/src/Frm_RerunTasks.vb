@@ -64,7 +64,7 @@ Public Class Frm_RerunTasks
                                 & "[gUpperBound] FROM [ReRunMst] where [ResultType]<>'0'  Order By TaskDate desc"
         Dim sSql As String
         Dim cmd As New OleDbCommand
-        Dim dataReader As OleDbDataReader
+        Dim dataReader As OleDbDataReader = Nothing
         ' The task list always comes from a fixed local Access database file.
         Dim OleDbConn As New OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Try
@@ -72,10 +72,10 @@ Public Class Frm_RerunTasks
             sSql = SqlStr
             cmd = New OleDbCommand(sSql, OleDbConn)
             dataReader = cmd.ExecuteReader()
-            Dim row As String() ' use for multiple columns
+            Dim row As Object() ' use for multiple columns
             While (dataReader.Read())
-                ' Each field is converted to String as the array is built.
-                row = New String() {dataReader.Item(0),
+                ' Each field keeps its stored value, so a null field stays DBNull.Value in its cell.
+                row = New Object() {dataReader.Item(0),
                                     dataReader.Item(1),
                                     dataReader.Item(2),
                                     dataReader.Item(3),
@@ -99,11 +99,13 @@ Public Class Frm_RerunTasks
                                     dataReader.Item(21)}
                 Me.DGVResults.Rows.Add(row)
             End While
-            ' The reader and connection are closed only when the loop finishes without an error.
+            ' The reader and connection are closed here when the loop finishes, and in the catch after an error.
             dataReader.Close()
             cmd.Cancel()
             OleDbConn.Close()
         Catch ex As Exception
+            If dataReader IsNot Nothing Then dataReader.Close()
+            OleDbConn.Close()
             Console.WriteLine(ex.Message)
         End Try
     End Sub
@@ -122,7 +124,7 @@ Public Class Frm_RerunTasks
             Dim selectedRow As Single = e.RowIndex
             Dim selectedCol As Single = e.ColumnIndex
             ' A header double-click gives RowIndex -1, which has no cells to read.
-            If selectedRow = (-1) Then Exit Sub
+            If selectedRow = (-1) Then EndProgressBar() : Exit Sub
             ' The function name in Cells(1) decides which result is opened below. Comparisons use
             ' Option Compare Text, so a different letter case still matches.
             GFName = DGVResults.Rows(selectedRow).Cells(1).Value.ToString()
@@ -266,7 +268,7 @@ Public Class Frm_RerunTasks
                 Dim ReRun_path_temp As String = gReRunTaskFilePath
                 ' HDR=YES makes ACE read the sheet's first row as column names. Failing to open
                 ' means the file is missing or cannot be read.
-                Dim ReRun_conString_temp As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & ReRun_path_temp & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using ReRun_conString_temp As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & ReRun_path_temp & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
                 Try
                     ReRun_conString_temp.Open()
                 Catch ex As Exception
@@ -285,6 +287,7 @@ Public Class Frm_RerunTasks
                 End While
 
                 rdr_temp.Close() : ReRun_conString_temp.Close()
+                End Using
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -312,6 +315,7 @@ Public Class Frm_RerunTasks
                     OleDbConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" &
                                                               "Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
+                Using OleDbConn
                 OleDbConn.Open()
                 Dim Sql As String = Nothing
                 ' This rewrites the global itself, so gRePeriodType stays bracketed for the rest
@@ -321,7 +325,7 @@ Public Class Frm_RerunTasks
                 Sql = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
                 Dim Cmd13 As New OleDbCommand(Sql, OleDbConn)
                 Cmd13.CommandType = CommandType.Text
-                Dim drr13 As OleDbDataReader = Cmd13.ExecuteReader()
+                Using drr13 As OleDbDataReader = Cmd13.ExecuteReader()
                 ' "None" is always the first choice, ahead of the distinct values.
                 frm.CBOKeyField.Items.Add("None")
                 While drr13.Read()
@@ -343,7 +347,9 @@ Public Class Frm_RerunTasks
                         frm.CBOKeyField.Items.Add(drr13(0).ToString())
                     End If
                 End While
+                End Using
                 OleDbConn.Close()
+                End Using
                 frm.LoadStrataResults()
                 frm.DataGridView1.DoubleBuffered(True)
                 frm.ShowDialog()
@@ -485,6 +491,8 @@ Public Class Frm_RerunTasks
                     If cDs.Tables(0).Rows.Count = 0 Then
                         EndProgressBar()
                         MessageBox.Show("No Records available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+                        gReReRunStatus = False
+                        s = CurrentFilePath
                         Exit Sub
                     End If
                 Else
@@ -709,7 +717,7 @@ Public Class Frm_RerunTasks
                 Dim ReRun_OleDbdataAdapter_temp As OleDbDataAdapter = Nothing
                 Dim ReRun_Ds_Temp As New DataSet
                 Dim ReRun_path_temp As String = gReRunTaskFilePath
-                Dim ReRun_conString_temp As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & ReRun_path_temp & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using ReRun_conString_temp As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & ReRun_path_temp & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
                 Try
                     ReRun_conString_temp.Open()
                 Catch ex As Exception
@@ -726,6 +734,7 @@ Public Class Frm_RerunTasks
                 End While
 
                 rdr_temp.Close() : ReRun_conString_temp.Close()
+                End Using
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
@@ -749,6 +758,7 @@ Public Class Frm_RerunTasks
                     OleDbConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" &
                                                               "Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
+                Using OleDbConn
                 OleDbConn.Open()
                 Dim Sql As String = Nothing
                 ' The global is bracketed in place, and the date test below checks the bracketed
@@ -757,7 +767,7 @@ Public Class Frm_RerunTasks
                 Sql = "SELECT distinct " & gRePeriodType & " from [" & tabname & "] order by " & gRePeriodType & " ASC"
                 Dim Cmd13 As New OleDbCommand(Sql, OleDbConn)
                 Cmd13.CommandType = CommandType.Text
-                Dim drr13 As OleDbDataReader = Cmd13.ExecuteReader()
+                Using drr13 As OleDbDataReader = Cmd13.ExecuteReader()
                 frm.CBOKeyField.Items.Add("None")
                 While drr13.Read()
                     If gCFDate.Contains(gRePeriodType) Then
@@ -774,7 +784,9 @@ Public Class Frm_RerunTasks
                         frm.CBOKeyField.Items.Add(drr13(0).ToString())
                     End If
                 End While
+                End Using
                 OleDbConn.Close()
+                End Using
                 frm.LoadStrataResults()
                 frm.DataGridView1.DoubleBuffered(True)
                 frm.ShowDialog()
