@@ -44,8 +44,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, , CompareMethod.Text)
 
 
-            ' When no branch assigns QryStr, it keeps the query from the previous double-click,
-            ' and DrillDownResult receives that.
+            ' QryStr is cleared first, so when no branch assigns it, DrillDownResult is not
+            ' called.
+            QryStr = Nothing
             If Svr_sCAAT_Active = False Then
                 If gCFPatternOptions = "Details" Then
                     ' gCFNum lists the numeric fields. Numeric fields get bare literals and all
@@ -87,9 +88,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
 
             End If
-            DrillDownResult(QryStr)
+            If Not String.IsNullOrEmpty(QryStr) Then DrillDownResult(QryStr)
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 
@@ -105,7 +106,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
     ''' literal.
     ''' </summary>
     Private Shared Function SqlNumberLiteral(ByVal value As Object) As String
-        If IsNumeric(value) Then Return Convert.ToString(value)
+        If IsNumeric(value) Then Return Convert.ToDecimal(value).ToString(System.Globalization.CultureInfo.InvariantCulture)
         Return SqlTextLiteral(value)
     End Function
 #End Region
