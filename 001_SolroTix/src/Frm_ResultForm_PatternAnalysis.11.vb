@@ -25,6 +25,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ") '' 2.4.5 Blank Rows Issue 
+            QryStr = Nothing
             If Svr_sCAAT_Active = False Then
                 If gCFPatternOptions = "Details" Then
                     If gCFNum.Contains(gReFirstFld) And gCFNum.Contains(gReIncrVal) Then
@@ -49,10 +50,12 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     End If
                 End If
             End If
-            DrillDownResult(QryStr)
+            If Not String.IsNullOrEmpty(QryStr) Then
+                DrillDownResult(QryStr)
+            End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
 
     End Sub
