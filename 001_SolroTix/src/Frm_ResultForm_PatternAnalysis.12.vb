@@ -125,6 +125,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             DrillDownResult(QryStr)
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 
