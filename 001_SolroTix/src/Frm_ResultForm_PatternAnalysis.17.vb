@@ -104,8 +104,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
-                ' No RemoveHandler precedes these two assignments. Whatever is attached to
-                ' SelectedIndexChanged on these lists runs for each one.
+                ' Handlers are detached before these two assignments, so the defaults do not
+                ' run them. The AddHandler calls after End Select reattach them.
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -130,6 +132,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -376,10 +380,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Funnel1.Value = 0
                 CmdMagnify.Visible = False
         End Select
-        ' These three AddHandler calls run for every chart type, including cases that removed
-        ' nothing. Each call adds one subscription, and RemoveHandler on a delegate that is not
-        ' attached does nothing. Any case that must set defaults without the handlers firing has
-        ' to detach them first, as the Doughnut to Pyramid cases do.
+        ' These run for every chart type, including cases that removed nothing. Each AddHandler
+        ' adds one subscription, so each is preceded by a RemoveHandler, which does nothing on a
+        ' delegate that is not attached; each list keeps one subscription however many types are
+        ' picked. Any case that must set defaults without the handlers firing has to detach them
+        ' first, as the Point, Bubble and Doughnut to Pyramid cases do.
+        RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+        RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
+        RemoveHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
         AddHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
         AddHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
         AddHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
