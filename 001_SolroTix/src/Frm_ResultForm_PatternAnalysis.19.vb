@@ -22,9 +22,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         ' neither timer starts. Under Option Compare Text the tab names match regardless of letter
         ' case.
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
-            ' Any exception in this block is caught and dropped without a message, for example
-            ' when either axis box has no selection or there is no series named "Series1". Control
-            ' then falls through to start the timers.
+            ' Any exception in this block is caught and shown in a message, for example when
+            ' either axis box has no selection or there is no series named "Series1". The handler
+            ' then returns without starting the timers.
             Try
                 ' Option Compare Text makes this comparison case-insensitive, so two columns whose
                 ' names differ only in letter case count as the same axis.
@@ -107,12 +107,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' moves with its point. For example, Y values 30, 10, 20 under labels A, B, C are
                 ' drawn as B 10, C 20, A 30.
                 Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-1" Then
             ' Same steps as the Quadrant-All branch, applied to Chart2. An exception here is
-            ' likewise swallowed and the timers still start.
+            ' likewise shown and the timers are not started.
             Try
 
                 ' A case-insensitive match of the two column names ends the handler here, before
@@ -184,11 +186,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' line before. With numeric X values and no indexing, points would stay at their X
                 ' positions.
                 Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-2" Then
-            ' Same steps applied to Chart3. Failures are swallowed and the timers still start.
+            ' Same steps applied to Chart3. Failures are shown and the timers are not started.
             Try
 
                 ' Matching axes return here, so the timers are not started for this tab either.
@@ -259,12 +263,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Runs after indexing is switched on, so the ascending Y order becomes the drawn
                 ' order.
                 Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-3" Then
 
-            ' Same steps applied to Chart4. Failures are swallowed and the timers still start.
+            ' Same steps applied to Chart4. Failures are shown and the timers are not started.
             Try
 
                 ' Matching axes return here without starting the timers.
@@ -334,12 +340,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Orders Chart4's existing points by ascending first Y value. Their X labels
                 ' travel with them.
                 Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-4" Then
 
-            ' Same steps applied to Chart5. Failures are swallowed and the timers still start.
+            ' Same steps applied to Chart5. Failures are shown and the timers are not started.
             Try
 
                 ' Matching axes return here without starting the timers.
@@ -409,12 +417,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Orders Chart5's existing points by ascending first Y value. Their X labels
                 ' travel with them.
                 Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
-            ' Same steps applied to Chart6 on the Statistics tab. Failures are swallowed and the
-            ' timers still start.
+            ' Same steps applied to Chart6 on the Statistics tab. Failures are shown and the
+            ' timers are not started.
             Try
 
                 ' Matching axes return here without starting the timers.
@@ -484,12 +494,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' Orders Chart6's existing points by ascending first Y value. Their X labels
                 ' travel with them.
                 Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
             End Try
 
         End If
-        ' Reached after every branch, after any swallowed exception and when the tab name matches
-        ' no branch. It is skipped only by the same-axis exits and by a failure in the tab test
+        ' Reached after every branch that succeeds and when the tab name matches no branch. It is
+        ' skipped by the same-axis exits, by a failure in a branch and by a failure in the tab test
         ' above.
         Timer1.Start()
         ' Started in exactly the same cases as Timer1.
