@@ -91,7 +91,7 @@ Partial Public Class Frm_RSF
                 RE_Query = Nothing
                 If Svr_sCAAT_Active = False Then
                     If CelValue.ToString = "" Then
-                        RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        RE_Query = "Select " & RE_Select_frm_CD & " from [RSFTemp] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     Else
                         Dim NumCelValue As Double
                         If gCFNum.Contains(gReFirstFld) = True AndAlso Double.TryParse(CelValue.ToString, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, NumCelValue) Then
@@ -180,6 +180,7 @@ Partial Public Class Frm_RSF
             Next
             Extract_Result_from_CDs.Tables.Add(SamplingDataAdapter)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         Return Extract_Result_from_CDs
