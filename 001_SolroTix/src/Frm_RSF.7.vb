@@ -34,6 +34,7 @@ Partial Public Class Frm_RSF
     Private Sub AdditionalOptions()
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Try
         ' The new top row holds the headers written below.
         Globals.ThisAddIn.Application.Rows("1:1").Select()
         Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlDirection.xlDown, CopyOrigin:=Excel.XlInsertFormatOrigin.xlFormatFromLeftOrAbove)
@@ -178,9 +179,11 @@ Partial Public Class Frm_RSF
         Globals.ThisAddIn.Application.Cells(1, 1).Select()
         Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
-        ' Alerts and screen updating are turned back on only when this point is reached.
+        Finally
+        ' Alerts and screen updating are turned back on even when a step above fails.
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
     End Sub
 
     Private Sub AddGroupByClauseForDrillDown(ByVal Grp_DataGridView1 As Windows.Forms.DataGridView, ByVal selRowNum As Integer)
