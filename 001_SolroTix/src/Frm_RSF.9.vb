@@ -18,6 +18,8 @@ Partial Public Class Frm_RSF
     ''' the view is sorted, and the result can be copied to a new workbook.
     ''' </summary>
     Private Sub eLambda_RSF_Function()
+        Dim dbconn As System.Data.OleDb.OleDbConnection = Nothing
+        Dim dbconn1 As System.Data.OleDb.OleDbConnection = Nothing
         Try
 
             '****************************************************ERROR PROVIDER******************************************************************
@@ -219,7 +221,7 @@ Partial Public Class Frm_RSF
 
                     ' The three work tables are recreated on every sheet. Each DROP ignores its
                     ' own failure, so a table that is missing on the first run does no harm.
-                    Dim dbconn1 As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
+                    dbconn1 = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                     Try
                         dbconn1.Open()
                         Dim cmd11 As System.Data.OleDb.OleDbCommand
@@ -236,13 +238,14 @@ Partial Public Class Frm_RSF
                     ' HDR=YES makes the first row of the sheet supply the field names. The group
                     ' and numeric field names chosen on the form must match those headers, because
                     ' they are placed inside brackets in every query below.
-                    Dim dbconn As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
+                    dbconn = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
 
                     Dim RSFstr As String = Nothing
-                    ' SELECT INTO with a [;database=...] prefix copies the whole sheet from the
-                    ' Excel connection straight into a table of the Access file. The table must
-                    ' not exist beforehand, which is why RSFTemp is dropped first.
-                    RSFstr = "SELECT * into " & "[;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[RSFTemp]" & " From [" & GlobalVariable1.tabname & "]"
+                    ' SELECT INTO with a [;database=...] prefix copies the sheet rows that meet
+                    ' the condition (gReActualcond, empty for none) from the Excel connection
+                    ' straight into a table of the Access file. The table must not exist
+                    ' beforehand, which is why RSFTemp is dropped first.
+                    RSFstr = "SELECT * into " & "[;database=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb].[RSFTemp]" & " From [" & GlobalVariable1.tabname & "]" & GlobalVariable1.gReActualcond
 
                     dbconn.Open()
                     Dim cmd As OleDb.OleDbCommand = Nothing
@@ -374,6 +377,7 @@ Partial Public Class Frm_RSF
                                     ' workbook is active at that point.
                                     Counter = GlobalVariable1.AryClassifyFld.Count
 
+                                    Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                                     Select Case Counter
                                         Case 1
                                             ' Copy with no destination puts the selected sheets
@@ -407,10 +411,8 @@ Partial Public Class Frm_RSF
                             '*****************************************NEW WORKBOOK DELETE SELECT SHEET************************************************************************
                             Try
                                 If GlobalVariable1.ExcelSheetLoc_NewWB = "New_WB" Then
-                                    ' Cp is set at the end of each sheet's pass. Here it names the
-                                    ' workbook that was active when the previous sheet finished.
-                                    ' On the first pass it holds whatever value it had before this
-                                    ' method ran.
+                                    ' Cp is set just before the copy. Here it names the workbook
+                                    ' that held the classified sheets when they were copied.
                                     Globals.ThisAddIn.Application.Workbooks(Cp).Activate()
 
                                     ' After the copy, the sheets listed in AryClassifyDel are
@@ -913,8 +915,7 @@ SkipDelete:
                     ff = Nothing
                     dbconn1.Close()
 
-                    ' This workbook name is kept for the next pass, where the delete step
-                    ' activates it again.
+                    ' This workbook name is kept in Cp after the pass.
                     Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                     Me.Close()
                     Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
@@ -935,6 +936,8 @@ NextSheet:
         Catch ex As Exception
             ' Any error in the run ends it at once. The cursor and progress bar are reset, and the
             ' stored general message is shown instead of the error's own text.
+            If dbconn IsNot Nothing Then dbconn.Close()
+            If dbconn1 IsNot Nothing Then dbconn1.Close()
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
             GlobalVariable1.EndProgressBar()
             Me.Close()
