@@ -163,11 +163,11 @@ Public Class Frm_RemoveAllFromXCharacters
                         Globals.ThisAddIn.Application.Range(ColName & "2" & ":" & ColName & TotalRows).Select()
                     ElseIf Rb_NewColumn.Checked = True Then
                         If Rb_NextToSelectedColumn.Checked = True Then
-                            ' Option Compare Text makes this match case-insensitive. If several
-                            ' headers match, the last one wins.
+                            ' The header found above is still selected, so a repeated header name
+                            ' does not move the column past a later match.
                             For i As Integer = 1 To TotalColumns
                                 NewFldName = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value
-                                If NewFldName = FieldName Then
+                                If i = Globals.ThisAddIn.Application.Selection.Column Then
                                     ColNumber = i + 1
                                 End If
                             Next
@@ -264,7 +264,7 @@ Public Class Frm_RemoveAllFromXCharacters
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         '9. Finally, reset the active cell to A1 for all the below operation.
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
