@@ -170,7 +170,7 @@ Public Class Frm_Remove_LeadingXCharacters
 
 
                             For C = 1 To WhichCol
-                                If CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, C).Value) = FoundStr Then
+                                If C = Globals.ThisAddIn.Application.Selection.Column Then
                                     InsertColIn = C + 1
                                 End If
                             Next
@@ -276,6 +276,7 @@ Public Class Frm_Remove_LeadingXCharacters
                 Next Ct1
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' These run even when the work above failed, so the sheet is refitted and left at A1.
