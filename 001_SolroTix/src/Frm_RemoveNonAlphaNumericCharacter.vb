@@ -160,10 +160,10 @@ Public Class Frm_RemoveNonAlphaNumericCharacter
                     ElseIf (Rb_NewColumn.Checked = True) Then
                         If (Rb_NextToSelectedColumn.Checked = True) Then
                             Dim addin_r As Integer
-                            ' With Option Compare Text this comparison ignores case. If a header
-                            ' repeats, the last match wins.
+                            ' The header found above is still selected, so a repeated header name
+                            ' does not move the column past a later match.
                             For c = 1 To LastColItems
-                                If (CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).Value) = nputValue) Then
+                                If (c = Globals.ThisAddIn.Application.Selection.Column) Then
                                     addin_r = c + 1
                                 End If
                             Next
@@ -221,7 +221,7 @@ Public Class Frm_RemoveNonAlphaNumericCharacter
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
@@ -257,6 +257,7 @@ Public Class Frm_RemoveNonAlphaNumericCharacter
                     ' so the header is never changed.
                     If i = 1 And startRow = 1 Then
                         i = i + 1
+                        If i > noOfRows Then Exit For
                         Dim vle = Globals.ThisAddIn.Application.Selection.Cells(i, j)
 
                         Try
