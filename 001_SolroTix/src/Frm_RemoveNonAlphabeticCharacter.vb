@@ -160,10 +160,10 @@ Public Class Frm_RemoveNonAlphabeticCharacter
                     ElseIf Rb_NewColumn.Checked = True Then
                         If Rb_NextToSelectedColumn.Checked = True Then
                             Dim Flder As Integer
-                            ' Flder ends as one past the last header that equals the field name.
+                            ' Flder ends as one past the column of the header found above.
                             ' For example, a match in column 3 gives 4.
                             For j As Integer = 1 To eCol Step 1
-                                If CStr(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, j).Value) = SelectedFieldValue Then
+                                If j = Globals.ThisAddIn.Application.Selection.Column Then
                                     Flder = j + 1
                                 End If
                             Next
@@ -212,7 +212,7 @@ Public Class Frm_RemoveNonAlphabeticCharacter
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
         Globals.ThisAddIn.Application.Range("A1").Select()
@@ -243,6 +243,7 @@ Public Class Frm_RemoveNonAlphabeticCharacter
                     ' and into the outer loop.
                     If r = 1 And row = 1 Then
                         r = r + 1
+                        If r > rowC Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(r, c)
                             ' A failure on one cell is ignored so that the remaining cells are
                             ' still processed.
