@@ -147,10 +147,16 @@ Public Class Frm_RemoveAllSpaces
                     KK = Chk_SelectFlds.CheckedItems(L).ToString
                     ' The header is matched against the whole cell in row 1, ignoring case. The
                     ' resulting address is used as a column reference in the range strings below.
+                    ' A header that is absent is reported and skipped.
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:=KK & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole _
+                    Dim FoundCell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=KK & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole _
                      , SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False _
-                     , SearchFormat:=False).Select()
+                     , SearchFormat:=False)
+                    If FoundCell Is Nothing Then
+                        MessageBox.Show("Field " & KK & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Continue For
+                    End If
+                    FoundCell.Select()
                     Alpha = Globals.ThisAddIn.Application.Selection.Address
                     Alpha = REMOVEALPHA(Alpha)
 
@@ -159,10 +165,11 @@ Public Class Frm_RemoveAllSpaces
                     ElseIf Rb_NewColumn.Checked = True Then
                         If Rb_NextToSelectedColumn.Checked = True Then
                             ' Option Compare Text makes this comparison case-insensitive, like the
-                            ' Find above. If a header occurs twice, the last match sets dr.
+                            ' Find above. If a header occurs twice, only the match found above sets
+                            ' dr.
                             For I As Integer = 1 To totalcolSelected
                                 Dim StName As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, I).Value
-                                If StName = KK Then
+                                If StName = KK And I = Globals.ThisAddIn.Application.ActiveCell.Column Then
                                     dr = I + 1
                                 End If
                             Next
@@ -249,9 +256,12 @@ Public Class Frm_RemoveAllSpaces
                         i = i + 1
                         Dim OC = Globals.ThisAddIn.Application.Selection.Cells(i, J)
                         ' Each cell has its own Try, so a cell that fails to convert is left
-                        ' unchanged and the remaining cells are still processed.
+                        ' unchanged and the remaining cells are still processed. Only text
+                        ' that holds a space is written; formulas and other values are kept.
                         Try
-                            Globals.ThisAddIn.Application.Selection.Cells(i, J).value = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(i, J).value)
+                            If Not OC.HasFormula AndAlso TypeOf OC.Value Is String AndAlso OC.Value.Contains(" ") Then
+                                Globals.ThisAddIn.Application.Selection.Cells(i, J).value = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(i, J).value)
+                            End If
                         Catch ex As Exception
 
                         End Try
@@ -260,7 +270,9 @@ Public Class Frm_RemoveAllSpaces
                     Else
                         Dim OC = Globals.ThisAddIn.Application.Selection.Cells(i, J)
                         Try
-                            Globals.ThisAddIn.Application.Selection.Cells(i, J).value = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(i, J).value)
+                            If Not OC.HasFormula AndAlso TypeOf OC.Value Is String AndAlso OC.Value.Contains(" ") Then
+                                Globals.ThisAddIn.Application.Selection.Cells(i, J).value = REMOVESpace(Globals.ThisAddIn.Application.Selection.Cells(i, J).value)
+                            End If
                         Catch ex As Exception
 
                         End Try
