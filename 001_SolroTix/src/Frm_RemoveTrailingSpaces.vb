@@ -140,9 +140,14 @@ Public Class Frm_RemoveTrailingSpaces
                     Globals.ThisAddIn.Application.Rows("1:1").Select
                     ' Rows 1:1 is selected first so Find only looks in the header row. The whole
                     ' cell must match, ignoring case. If no header matches, Find returns Nothing,
-                    ' the Select call throws, and the remaining checked fields are skipped.
-                    Globals.ThisAddIn.Application.Selection.Find(What:=selectedfieldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, _
-                    SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    ' and that field is reported and skipped.
+                    Dim foundcell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=selectedfieldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, _
+                    SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                    If foundcell Is Nothing Then
+                        MessageBox.Show("Field " & selectedfieldName & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Continue For
+                    End If
+                    foundcell.Select()
                     foundcolumnName = Globals.ThisAddIn.Application.Selection.Address
                     foundcolumnName = REMOVEALPHA(foundcolumnName)
                     If Rb_ExistingColumn.Checked Then
@@ -158,9 +163,9 @@ Public Class Frm_RemoveTrailingSpaces
                             For col As Integer = 1 To countcolumns
                                 Dim headervalue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, col).Value
                                 ' Option Compare Text makes this match case-insensitive, like the
-                                ' Find above; if the header occurs more than once, the last match
-                                ' sets newrow.
-                                If headervalue = selectedfieldName Then
+                                ' Find above; if the header occurs more than once, only the match
+                                ' found above sets newrow.
+                                If headervalue = selectedfieldName And col = Globals.ThisAddIn.Application.ActiveCell.Column Then
                                     newrow = col + 1
                                 End If
                             Next col
@@ -234,9 +239,9 @@ Public Class Frm_RemoveTrailingSpaces
             countrows = Globals.ThisAddIn.Application.Selection.Rows.Count
             countcolumns = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' A whole-column selection reports all 1,048,576 worksheet rows, so the loop is cut to
-            ' the used range row count to skip the empty rows below the data.
+            ' the last used row to skip the empty rows below the data.
             If countrows = 1048576 Then
-                countrows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                countrows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
 
             For foundrow = 1 To countrows
@@ -246,23 +251,24 @@ Public Class Frm_RemoveTrailingSpaces
                         With Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns)
                             TargetValue = Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns).Value
                             ' In Visual Basic an empty string equals Nothing, so empty cells are
-                            ' skipped and never written back.
-                            If TargetValue <> Nothing Then
+                            ' skipped and never written back, as are formulas and values that
+                            ' are not text.
+                            If TargetValue <> Nothing AndAlso TypeOf .Value Is String AndAlso Not .HasFormula Then
                                 TargetValue = TargetValue.TrimEnd(" ")
                                 ' TrimEnd() with no argument also strips tabs, line breaks and
                                 ' other Unicode white space, not only the space character; leading
                                 ' spaces are kept.
                                 TargetValue = TargetValue.TrimEnd()
-                                Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns).Value = TargetValue
+                                If TargetValue <> .Value Then Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns).Value = TargetValue
                             End If
                         End With
                     Else
                         With Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns)
                             TargetValue = Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns).Value
-                            If TargetValue <> Nothing Then
+                            If TargetValue <> Nothing AndAlso TypeOf .Value Is String AndAlso Not .HasFormula Then
                                 TargetValue = TargetValue.TrimEnd(" ")
                                 TargetValue = TargetValue.TrimEnd()
-                                Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns).Value = TargetValue
+                                If TargetValue <> .Value Then Globals.ThisAddIn.Application.Selection.Cells(foundrow, foundcolumns).Value = TargetValue
                             End If
                         End With
                     End If
