@@ -137,11 +137,16 @@ Public Class Frm_RemoveMultipleSpaces
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
                     ' Row 1 is searched for a whole-cell, case-insensitive match on the header.
                     ' The found cell is selected, and its address yields X, which is used as a
-                    ' column reference below.
-                    Globals.ThisAddIn.Application.Selection.Find(What:=FieldName & "", After:=Globals.ThisAddIn.Application.ActiveCell, _
+                    ' column reference below. A header that is absent is reported and skipped.
+                    Dim FoundCell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=FieldName & "", After:=Globals.ThisAddIn.Application.ActiveCell, _
                         LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, SearchOrder:= _
                         XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase _
-                        :=False, SearchFormat:=False).Select()
+                        :=False, SearchFormat:=False)
+                    If FoundCell Is Nothing Then
+                        MessageBox.Show("Field " & FieldName & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Continue For
+                    End If
+                    FoundCell.Select()
                     X = Globals.ThisAddIn.Application.Selection.Address
                     X = REMOVEALPHA(X)
                     If Rb_ExistingColumn.Checked = True Then
@@ -153,10 +158,10 @@ Public Class Frm_RemoveMultipleSpaces
                         If Rb_NextToSelectedColumn.Checked = True Then
                             Dim DupColumn As Object
                             ' Option Compare Text makes this "=" case-insensitive. If the header
-                            ' appears more than once, the last match wins.
+                            ' appears more than once, only the match found above is taken.
                             For cell As Integer = 1 To FLDNUM
                                 Dim CellValue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, cell).Value
-                                If CellValue = FieldName Then
+                                If CellValue = FieldName And cell = Globals.ThisAddIn.Application.ActiveCell.Column Then
                                     nextcolumn = cell + 1
                                 End If
                             Next
@@ -237,9 +242,9 @@ Public Class Frm_RemoveMultipleSpaces
             RowToSelect = Globals.ThisAddIn.Application.ActiveCell.Row
             For row = 1 To RowNo
                 For column = 1 To ColumnNo
-                    ' When the selection starts on row 1, the loop index is moved past the first
-                    ' row before the cell is read.
-                    If row = 1 And RowToSelect = 1 Then
+                    ' When a selection of more than one row starts on row 1, the loop index is
+                    ' moved past the first row before the cell is read.
+                    If row = 1 And RowToSelect = 1 And RowNo > 1 Then
                         row = row + 1
                         Dim DupV As Object = Globals.ThisAddIn.Application.Selection.Cells(row, column)
                         Try
@@ -260,7 +265,9 @@ Public Class Frm_RemoveMultipleSpaces
                                 End If
                             Next
                             InputChar = Nothing
-                            Globals.ThisAddIn.Application.Selection.Cells(row, column).value = result
+                            If Not Globals.ThisAddIn.Application.Selection.Cells(row, column).HasFormula And result <> CStr(Globals.ThisAddIn.Application.Selection.Cells(row, column).value) Then
+                                Globals.ThisAddIn.Application.Selection.Cells(row, column).value = result
+                            End If
                         Catch ex As Exception
                         End Try
                         DupV = Nothing
@@ -282,7 +289,9 @@ Public Class Frm_RemoveMultipleSpaces
                                 End If
                             Next
                             InputChar = Nothing
-                            Globals.ThisAddIn.Application.Selection.Cells(row, column).value = result
+                            If Not Globals.ThisAddIn.Application.Selection.Cells(row, column).HasFormula And result <> CStr(Globals.ThisAddIn.Application.Selection.Cells(row, column).value) Then
+                                Globals.ThisAddIn.Application.Selection.Cells(row, column).value = result
+                            End If
                         Catch ex As Exception
                         End Try
                         DupV = Nothing
