@@ -38,10 +38,11 @@ Public Class Frm_RemoveMenuFunctions
                 ' wins. LookAt xlWhole with MatchCase False needs the whole cell text to match,
                 ' ignoring case. xlFormulas compares against the formula text, not the displayed
                 ' result.
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
-                ' When no header matches, Find returns Nothing and the Select call above throws.
-                ' The empty Catch then ends the loop, so later fields are not processed, but the
-                ' AutoFit below still runs.
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                ' When no header matches, Find returns Nothing and that field is skipped, so the
+                ' loop goes on with the next field.
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -80,7 +81,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -111,7 +114,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -142,7 +147,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -173,7 +180,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -205,7 +214,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -238,7 +249,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -270,7 +283,9 @@ Public Class Frm_RemoveMenuFunctions
                 Dim colm As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 Dim strAddress As String = Nothing
                 Globals.ThisAddIn.Application.Rows("1:1").Select()
-                Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Dim foundHeader As Object = Globals.ThisAddIn.Application.Selection.Find(What:=If(FoundNonBlankFieldValue Is Nothing, "", FoundNonBlankFieldValue), After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Microsoft.Office.Interop.Excel.XlFindLookIn.xlFormulas, LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                If foundHeader Is Nothing Then Continue For
+                foundHeader.Select()
                 strAddress = Globals.ThisAddIn.Application.Selection.Address
                 strAddress = REMOVEALPHA(strAddress)
 
@@ -768,10 +783,10 @@ Public Class Frm_RemoveMenuFunctions
         Try
 
             StartPrB()
-            ' Both counts come from UsedRange. When the used range does not start at A1, the rows
-            ' or columns past the count are never checked.
-            Dim RowCount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
-            Dim ColumnCount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            ' Both counts come from UsedRange and give the last used row and column, so the whole
+            ' used range is checked even when it does not start at A1.
+            Dim RowCount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
+            Dim ColumnCount As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
             Dim i As Long, col As Long
             Dim Data As String
             Dim R As Object = MessageBox.Show("In this worksheet, you have " & RowCount & " rows. Do you want to check and delete the empty rows. " & vbCrLf & _
