@@ -194,7 +194,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                         Chart1.Series("Series1").Item("LineTension") = "0.6"
                         Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                         Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                        ' This replaces all custom properties on Series1 with this one entry, the
+                        ' This replaces all custom properties on Series1 with these entries, the
                         ' same rule as for Area.
                         Chart1.Series("Series1").CustomProperties = "LineTension=0.6,ShowMarkerLines=true"
                         title1.Text = "3D SplineArea chart."
