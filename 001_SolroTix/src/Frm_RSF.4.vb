@@ -202,9 +202,10 @@ Partial Public Class Frm_RSF
                 Dim Con4 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";" & "Extended Properties=""" & "Excel 12.0;HDR=YES;" & """")
                 Dim Qrystr4 As String = Nothing
                 ' The [;database=...] prefix makes the Excel connection write straight into the
-                ' Access file, so the engine copies the whole sheet in one statement. This step
-                ' has no Try of its own, so any failure here goes to the outer Catch.
-                Qrystr4 = "SELECT * into [;database=" + "C:\ProgramData\PRISAREX\eCAAT" + "\Prisarex.mdb].[RSFTemp] From [" & GlobalVariable1.tabname & "]"
+                ' Access file, so the engine copies the sheet rows that meet the condition
+                ' (gReActualcond, empty for none) in one statement. This step has no Try of its
+                ' own, so any failure here goes to the outer Catch.
+                Qrystr4 = "SELECT * into [;database=" + "C:\ProgramData\PRISAREX\eCAAT" + "\Prisarex.mdb].[RSFTemp] From [" & GlobalVariable1.tabname & "]" & GlobalVariable1.gReActualcond
                 Con4.Open()
                 Dim Cmd4 As OleDbCommand = Nothing
                 Dim Dap As OleDbDataAdapter = Nothing
