@@ -5,6 +5,8 @@ Public Class ThisAddIn
         CreateDatabase("C:\ProgramData\PRISAREX\eCAAT\eCAAT_Tip_Of_The_Day.prk", "eCAAT_Tip_Of_The_Day.sql")
         ' The per-user folder for temporary files (Worksheet to Image, Split Sheet's default location, HTML to Table).
         IO.Directory.CreateDirectory("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\")
+        ' The per-user folder of the undo copies that the cleaning commands save before they change a sheet.
+        IO.Directory.CreateDirectory("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles\")
         Call New Frm_Start_up_Events().Start_Up_Process_with_Initial_Step()
     End Sub
 
