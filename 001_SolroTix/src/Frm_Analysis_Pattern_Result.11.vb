@@ -146,14 +146,16 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 Label3.Visible = True
                 Label3.Text = "Marker Size"
                 LstDoughNutRadius.Visible = True
-                ' This case has no RemoveHandler, so the SelectedIndex assignments below raise
-                ' SelectedIndexChanged on both lists whenever their handlers are attached. Clear
-                ' leaves each index at -1, so setting 0 is always a change.
+                ' Clear leaves each index at -1, so setting 0 below is always a change. The handlers
+                ' are detached just before, so the defaults do not run them; they are attached again
+                ' after the Select.
                 LstDoughNutRadius.Items.Clear()
                 LstDoughNutRadius.Items.Add("5")
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -177,6 +179,8 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -408,8 +412,11 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 CmdMagnify.Visible = False
         End Select
         ' These lines run for every chart type, whether or not its case detached a handler. Each
-        ' AddHandler attaches one more delegate and each RemoveHandler detaches one. Removing a
-        ' handler that is not attached does nothing.
+        ' AddHandler attaches one more delegate, so each is preceded by a RemoveHandler, which does
+        ' nothing on a handler that is not attached; each list keeps one subscription.
+        RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+        RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
+        RemoveHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
         AddHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
         AddHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
         AddHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged

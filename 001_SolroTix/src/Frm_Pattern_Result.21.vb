@@ -201,6 +201,8 @@ Partial Public Class Frm_Pattern_Result
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -226,6 +228,8 @@ Partial Public Class Frm_Pattern_Result
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True

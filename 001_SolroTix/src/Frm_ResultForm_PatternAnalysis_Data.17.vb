@@ -125,8 +125,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
-                ' This case removes no handler, so setting SelectedIndex here raises
-                ' SelectedIndexChanged with the handlers still attached.
+                ' Handlers are detached before these two assignments, so the defaults do not
+                ' run them. The AddHandler calls after End Select reattach them.
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
 
                 lstLabelStyle.SelectedIndex = 0
@@ -156,6 +158,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
 
                 lstLabelStyle.SelectedIndex = 0
@@ -470,7 +474,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 CmdMagnify.Visible = False
         End Select
 
-        'Reattach Handlers
+        'Reattach Handlers. Each is detached first, so a type whose case did not detach them keeps
+        ' one subscription instead of adding another.
+        RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+        RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
+        RemoveHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
         AddHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
         AddHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
         AddHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged

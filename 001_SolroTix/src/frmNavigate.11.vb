@@ -168,8 +168,10 @@ Partial Public Class FrmNavigate
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
-                ' Unlike the Doughnut case and the cases after it, the handlers stay attached
-                ' here, so these defaults reach the option handlers.
+                ' As in the Doughnut case and the cases after it, the handlers come off first, so
+                ' these defaults do not reach the option handlers.
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -196,6 +198,8 @@ Partial Public Class FrmNavigate
                 LstDoughNutRadius.Items.Add("10")
                 LstDoughNutRadius.Items.Add("15")
                 LstDoughNutRadius.Items.Add("20")
+                RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+                RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
                 LstDoughNutRadius.SelectedIndex = 0
                 lstLabelStyle.SelectedIndex = 0
                 CmdMagnify.Visible = True
@@ -442,7 +446,11 @@ Partial Public Class FrmNavigate
                 CmdMagnify.Visible = False
         End Select
         ' The three option handlers are attached again here for every chart type, after the
-        ' defaults are in place, so later picks by the user reach them.
+        ' defaults are in place, so later picks by the user reach them. Each is detached first, so
+        ' a type whose case did not detach them keeps one subscription instead of adding another.
+        RemoveHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
+        RemoveHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
+        RemoveHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
         AddHandler LstDoughNutRadius.SelectedIndexChanged, AddressOf LstDoughNutRadius_SelectedIndexChanged
         AddHandler lstLabelStyle.SelectedIndexChanged, AddressOf lstLabelStyle_SelectedIndexChanged
         AddHandler lstDrawingStyle.SelectedIndexChanged, AddressOf lstDrawingStyle_SelectedIndexChanged
