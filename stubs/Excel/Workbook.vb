@@ -296,12 +296,13 @@ Namespace Microsoft.Office.Interop.Excel
         Public Sub RefreshAll()
             XL.RecalculateAllFormulas()
         End Sub
-        ''' <summary>Links to other workbooks: the files that formulas of this workbook name ("[Book.xlsx]" references).</summary>
+        ''' <summary>Links to other workbooks: the files that formulas of this workbook name ("[Book.xlsx]Sheet1!" and
+        ''' "'C:\Dir\[Book.xlsx]Sheet 1'!" references; a bracket in a text or a table's column is none).</summary>
         Public Function LinkSources(Optional Type As Object = Nothing) As Object
             Dim found As New List(Of String)
             For Each ws In XL.Worksheets
                 For Each c In ws.CellsUsed(XLCellsUsedOptions.Contents).Where(Function(x) x.HasFormula)
-                    For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(c.FormulaA1, "'?([^'\[]*)\[([^\]]+)\]")
+                    For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(c.FormulaA1, "'?([^'\[]*)\[([^\]]+)\](?:[^'!\[\]""()]*'|[\w.]*)!")
                         Dim f = m.Groups(1).Value & m.Groups(2).Value
                         If Not found.Contains(f) Then found.Add(f)
                     Next
