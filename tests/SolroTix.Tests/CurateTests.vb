@@ -78,9 +78,36 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_RemoveNACharacter_NextToRepeatedHeader_CleansTheChosenColumn()
+        Dim a As New AddIn({"Id", "Name", "Code", "NAME"}, {1, "Ab1 c-d", "X 12", "Zz9-q"})
+        Press(a, "Mnu_RemoveNACharacter", Sub(f)
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                              AddIn.Ctl(Of RadioButton)(f, "Rb_NewColumn").Checked = True
+                                              AddIn.Ctl(Of RadioButton)(f, "Rb_NextToSelectedColumn").Checked = True
+                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                              If Not f.IsDisposed Then f.Close()
+                                          End Sub)
+        ' The copy goes in at column B, so Name moves to C and is the one renamed and cleaned; NAME (now E) is left as it was.
+        Assert.Equal({"Name", "Ab1 c-d"}, {CStr(a.Sheet.Cells(1, 2).Value), CStr(a.Sheet.Cells(2, 2).Value)})
+        Assert.Equal({"Name_Dup", "Ab cd"}, {CStr(a.Sheet.Cells(1, 3).Value), CStr(a.Sheet.Cells(2, 3).Value)})
+        Assert.Equal({"NAME", "Zz9-q"}, {CStr(a.Sheet.Cells(1, 5).Value), CStr(a.Sheet.Cells(2, 5).Value)})
+    End Sub
+
+    <Fact>
     Public Sub Mnu_RemoveNNCharacter_KeepsDigitsSignAndPoint()
         Dim a = Clean("Mnu_RemoveNNCharacter", "Code")
         Assert.Equal({"12", "-34", Nothing, "5"}, Col(a, 2))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveNNCharacter_KeepsLeadingZeros()
+        Dim a As New AddIn({"Name", "Code"}, {"Acme", "AC 0042"})
+        Press(a, "Mnu_RemoveNNCharacter", Sub(f)
+                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Code")
+                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                              If Not f.IsDisposed Then f.Close()
+                                          End Sub)
+        Assert.Equal("0042", CStr(a.Sheet.Cells(2, 2).Value))
     End Sub
 
     <Fact>
@@ -114,9 +141,35 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_RemoveTrailigSpaces_KeepsFormulasAndTextCodes()
+        Dim a = New AddIn({"Name", "Code"}, {"a ", "'007"}, {"=A2&"" """, "'0042"})
+        Press(a, "Mnu_RemoveTrailigSpaces", Sub(f)
+                                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name", "Code")
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub)
+        Assert.Equal("a", CStr(a.Sheet.Cells(2, 1).Value))
+        Assert.True(CBool(a.Sheet.Cells(3, 1).HasFormula))
+        Assert.Equal({"007", "0042"}, {a.Sheet.Cells(2, 2).Value, a.Sheet.Cells(3, 2).Value})
+    End Sub
+
+    <Fact>
     Public Sub Mnu_LeadingTrailingSpaces_TrimsBothEnds()
         Dim a = Clean("Mnu_LeadingTrailingSpaces", "Name")
         Assert.Equal("Ee  f", Col(a, 1)(1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_LeadingTrailingSpaces_FieldNotInHeader_CleansTheOthers()
+        Dim a = New AddIn({"Ref.", "Name"}, {"r1", " a "}, {"r2", " b "})
+        Press(a, "Mnu_LeadingTrailingSpaces", Sub(f)
+                                                  AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds").SetItemChecked(0, True)
+                                                  AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds").SetItemChecked(1, True)
+                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                  If Not f.IsDisposed Then f.Close()
+                                              End Sub)
+        Assert.Equal({"a", "b"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
+        Assert.Contains("Field Ref# was not found in the header row", a.Messages)
     End Sub
 
     <Fact>
@@ -135,6 +188,20 @@ Public Class CurateTests
     Public Sub Mnu_RemoveAllFromXCharacters_KeepsFirstX()
         Dim a = Clean("Mnu_RemoveAllFromXCharacters", "Name", "3")
         Assert.Equal({"Ab1", "  E", "G#h", "Ij"}, Col(a, 1))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RemoveAllFromXCharacters_FieldNotFound_SaysSo()
+        ' The field list shows the dot of "Amt.Total" as "#", so the header search finds no such header and the run stops there.
+        Dim a As New AddIn({"Name", "Amt.Total", "Code"}, {"Ab1 c-d", "x5", "AC 0042"})
+        Press(a, "Mnu_RemoveAllFromXCharacters", Sub(f)
+                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Amt#Total", "Code")
+                                                     AddIn.Ctl(Of TextBox)(f, "Txt_CharToDelete").Text = "3"
+                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                     If Not f.IsDisposed Then f.Close()
+                                                 End Sub)
+        ' The confirmation, then the error: the form does not close as if every field had been done.
+        Assert.Equal(2, a.Messages.Count)
     End Sub
 
     <Fact>
@@ -195,6 +262,19 @@ Public Class CurateTests
         Assert.Equal({"X1", "0", "Z2"}, Col(a, 2).Take(3))
     End Sub
 
+    ''' <summary>The provider lists the heading "Ref. No" as "Ref# No", which row 1 does not hold: the run stops and says so.</summary>
+    <Fact>
+    Public Sub Mnu_ReplaceBlankWithZero_HeadingNotInRow1_SaysTheRunStopped()
+        Dim a As New AddIn({"Name", "Ref. No"}, {"Acme", 1}, {"Beta", Nothing}, {"Gamma", 3})
+        Press(a, "Mnu_ReplaceBlankWithZero", Sub(f)
+                                                 AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chkl_NumericCols"), "Ref# No")
+                                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                 If Not f.IsDisposed Then f.Close()
+                                             End Sub)
+        Assert.Equal(1, a.Messages.Count)
+        Assert.Null(a.Sheet.Cells(3, 2).Value)
+    End Sub
+
     <Fact>
     Public Sub Mnu_HighlightNegativeNos_ColoursNegativeCells()
         Dim a = Book()
@@ -249,6 +329,38 @@ Public Class CurateTests
         Assert.Equal(2.0, CDbl(a.Sheet.Cells(3, 2).Value))
     End Sub
 
+    ''' <summary>Data from column C: the empty column between its fields is deleted too (the last column is the used
+    ''' range's first column plus its count, not its count).</summary>
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Column_DataFromColumnC_DeletesEmptyColumnBetweenFields()
+        Dim a As New AddIn({Nothing, Nothing, "Name", Nothing, "Amount"}, {Nothing, Nothing, "Acme", Nothing, 1}, {Nothing, Nothing, "Beta", Nothing, 2})
+        Press(a, "Mnu_Remove_Empty_Column", Sub(f)
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub)
+        Assert.True("Name|Amount" = CStr(a.Sheet.Cells(1, 1).Value) & "|" & CStr(a.Sheet.Cells(1, 2).Value), Dump(a))
+        Assert.DoesNotContain(a.Messages, Function(m) m.StartsWith("The operation could not be completed"))
+    End Sub
+
+    ''' <summary>Workbook mode on a sheet with no filter saves its deletions (showing all data is asked for only when
+    ''' the sheet has an AutoFilter; the call on a sheet without one threw and skipped the save).</summary>
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Column_Workbook_SavesTheDeletions()
+        Dim a As New AddIn({"Name", Nothing, "Amount"}, {"Acme", Nothing, 1}, {"Beta", Nothing, 2})
+        Press(a, "Mnu_Remove_Empty_Column", Sub(f)
+                                                AddIn.Ctl(Of CheckBox)(f, "Chk_RemoveBlankColumns").Checked = False
+                                                AddIn.Ctl(Of RadioButton)(f, "Rb_Workbook").PerformClick()
+                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                If Not f.IsDisposed Then f.Close()
+                                            End Sub, Sub(s)
+                                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(s, "Clb_listofSheets"), "Sheet1")
+                                                         AddIn.Ctl(Of Button)(s, "Btn_Ok").PerformClick()
+                                                     End Sub)
+        Using wb As New ClosedXML.Excel.XLWorkbook(CStr(a.Excel.ActiveWorkbook.FullName))
+            Assert.True("Amount" = wb.Worksheet("Sheet1").Cell(1, 2).GetString(), Dump(a))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Mnu_Remove_Empty_Row_DeletesEmptyRow()
         Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {Nothing, Nothing}, {"Beta", 2})
@@ -259,6 +371,26 @@ Public Class CurateTests
                                              If Not f.IsDisposed Then f.Close()
                                          End Sub)
         Assert.Equal("Beta", CStr(a.Sheet.Cells(3, 1).Value))
+    End Sub
+
+    ''' <summary>A row range whose To is above its From is refused on the box; the dialog stays open with Excel's screen
+    ''' updating back on (it was left off, with the wait window up, until the dialog closed).</summary>
+    <Fact>
+    Public Sub Mnu_Remove_Empty_Row_ToAboveFrom_RefusedWithScreenUpdatingOn()
+        Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {Nothing, Nothing}, {"Beta", 2})
+        Dim open As Boolean, updating As Boolean
+        Press(a, "Mnu_Remove_Empty_Row", Sub(f)
+                                             AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedRange").Checked = True
+                                             AddIn.Ctl(Of NumericUpDown)(f, "NupFrom").Value = 3
+                                             AddIn.Ctl(Of NumericUpDown)(f, "NudTo").Value = 2
+                                             AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                             open = Not f.IsDisposed AndAlso f.Visible
+                                             updating = CBool(a.Excel.ScreenUpdating)
+                                             If Not f.IsDisposed Then f.Close()
+                                         End Sub)
+        Assert.True(open, "dialog open")
+        Assert.True(updating, "screen updating")
+        Assert.Equal("Beta", CStr(a.Sheet.Cells(4, 1).Value))
     End Sub
 
     <Fact>
@@ -481,6 +613,21 @@ Public Class CurateTests
                                                If Not f.IsDisposed Then f.Close()
                                            End Sub)
         Assert.Equal({"Ab1 c-d", "  Ee  f ", "G#h9", "Ij"}, Col(a, 1))
+        Assert.Empty(a.Messages)
+    End Sub
+
+    ''' <summary>A formula with a bracket in its text refers to no other workbook: it is kept, not replaced by its
+    ''' value.</summary>
+    <Fact>
+    Public Sub Mnu_RemovePhantomLinks_KeepsFormulaWithBracketInText()
+        Dim a = Book()
+        a.Sheet.Range("E2").Formula = "=A2&"" [draft]"""
+        Press(a, "Mnu_RemovePhantomLinks", Sub(f)
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SelectWorksheet"), "Sheet1")
+                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                               If Not f.IsDisposed Then f.Close()
+                                           End Sub)
+        Assert.True("=A2&"" [draft]""" = CStr(a.Sheet.Range("E2").Formula), Dump(a))
         Assert.Empty(a.Messages)
     End Sub
 

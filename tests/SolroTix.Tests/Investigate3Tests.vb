@@ -139,6 +139,21 @@ Public Class Investigate3Tests
                       "Acme|2|100|40|60|2.5|150.0"}, grid)
     End Sub
 
+    ''' <summary>With the condition Amount &lt; 200 only the records meeting it are compared: Bolt keeps only 60 and is left out.</summary>
+    <Fact>
+    Public Sub Mnu_RSF_Condition_ComparesOnlyTheRecordsMeetingIt()
+        Dim grid As New List(Of String)
+        Dim a = Run(Parties, "Mnu_RSF",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount < 200"
+                        Click(f, "cmdOK")
+                    End Sub, ReadGrid(grid))
+        Assert.Equal({"Party|CountOf_Party|1stMax_Amount|2ndMax_Amount|Relative Variance|Relative Size Factor|%RSF",
+                      "Acme|2|100|40|60|2.5|150.0"}, grid)
+    End Sub
+
     ''' <summary>The rows of each grid of a result form with several grids (one per category), as "Party:Sum" lists.</summary>
     Private Shared Function ReadCategories(cats As List(Of String), ParamArray grids As String()) As Action(Of Form)
         Return Sub(f)
@@ -643,6 +658,78 @@ Public Class Investigate3Tests
                     End Sub, ReadGrid(grid))
         Assert.Equal("Party|CountOf_Party|1stMin_Amount|2ndMin_Amount|Relative Variance|Relative Size Factor|%RSF", grid(0))
         Assert.Equal({"Acme|2|40|100|-60|0.4|-60.0", "Bolt|2|60|250|-190|0.24|-76.00"}, grid.Skip(1).OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ''' <summary>As eLambda runs it, to an Excel sheet, with the condition Amount &lt; 200: only the records meeting it are
+    ''' compared. Acme 100 over 40; Bolt keeps only 60 (no second value: left out); Core 10 alone: left out.</summary>
+    <Fact>
+    Public Sub Mnu_RSF_ViaELambda_ComparesOnlyTheRecordsMeetingTheCondition()
+        Dim a As AddIn
+        Try
+            a = Run(Parties, "Mnu_RSF",
+                    Sub(f)
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(IO.Path.GetFileName(SolroTix.GlobalVariable1.s))
+                        SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                        AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "Amount < 200"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' its location dialog closed: this workbook
+                        Click(f, "cmdOK")
+                    End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim ws = SheetNamed(a, "ExtractedData_RSF")
+        Dim rows = Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray()
+        Assert.Equal({"Party|CountOf_Party|1stMax_Amount|2ndMax_Amount", "Acme|2|100|40", "|||", "|||"}, rows)
+    End Sub
+
+    ''' <summary>As eLambda runs it, to a new workbook, with another workbook active when the dialog opens: the result
+    ''' sheet moves out of the listed workbook, and the other workbook's own sheet of that name is left alone.</summary>
+    <Fact>
+    Public Sub Mnu_RSF_ViaELambda_ToANewWorkbookDeletesTheResultSheetFromTheListedWorkbook()
+        Dim a As New AddIn(Parties)
+        Dim listed = a.Excel.ActiveWorkbook
+        Dim other = a.Excel.Workbooks.Add()
+        For r = 0 To Parties.Length - 1
+            For c = 0 To 1
+                other.ActiveSheet.Cells(r + 1, c + 1).Value = Parties(r)(c)
+            Next
+        Next
+        other.Worksheets.Add(After:=other.ActiveSheet).Name = "ExtractedData_RSF" ' an earlier result kept by the user
+        other.Worksheets("Sheet1").Activate()
+        other.SaveAs(IO.Path.Combine(IO.Path.GetTempPath(), "other_" & Guid.NewGuid().ToString("N") & ".xlsx"))
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "rsf_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        Dim answers As New Queue(Of Action(Of Form))({
+            Sub(f As Form)
+                SolroTix.GlobalVariable1.eLambda_Status = "True"
+                SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(listed.Name)
+                SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                Pick(AddIn.Ctl(Of ComboBox)(f, "cbo_MVFField"), "Party")
+                Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_NumericField"), "Amount")
+                AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                Click(f, "cmdOK")
+            End Sub,
+            Sub(f As Form)
+                AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "RSFOut"
+                AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+            End Sub})
+        Dim dispatch As Action(Of Form) = Sub(f)
+                                              If f.Name = "" Then Return
+                                              If answers.Count > 0 Then answers.Dequeue()(f) Else f.Close()
+                                          End Sub
+        Try
+            a.Press("Mnu_RSF", Enumerable.Repeat(dispatch, 8).ToArray())
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim names = Function(wb As Object) String.Join("|", CType(wb.Worksheets, IEnumerable).Cast(Of Object)().Select(Function(w) CStr(w.Name)))
+        Assert.Equal(0, answers.Count)
+        Assert.Equal({"Sheet1", "Sheet1|ExtractedData_RSF"}, {names(listed), names(other)})
     End Sub
 
     ''' <summary>OK with the form as it opens (no field chosen): the form's own message.</summary>

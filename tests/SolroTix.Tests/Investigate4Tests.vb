@@ -86,8 +86,8 @@ Public Class Investigate4Tests
 
     ''' <summary>Runs Quarterly as the program can only start it (Search and Run: eLambda on Sheet1, then Analysis -
     ''' Quarterly, its result written to sheets of the workbook unless the dialog's answer picks the result form):
-    ''' quarter answers the Quarterly dialog, result the result form.</summary>
-    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form), Optional result As Action(Of Form) = Nothing)
+    ''' quarter answers the Quarterly dialog, result the result form, drill a drill-down the result form opens.</summary>
+    Private Shared Sub Quarterly(a As AddIn, quarter As Action(Of Form), Optional result As Action(Of Form) = Nothing, Optional drill As Action(Of Form) = Nothing)
         a.Messages.AddRange(a.RunFromSearch("eLambda",
             Sub(f)
                 Select Case f.Name
@@ -111,6 +111,9 @@ Public Class Investigate4Tests
                         t.Start()
                     Case "Frm_Quarterly_Analysis_Result"
                         If result IsNot Nothing Then result(f)
+                        f.Close()
+                    Case "FrmDrillDownResult"
+                        If drill IsNot Nothing Then drill(f)
                         f.Close()
                     Case Else
                         f.Close()
@@ -172,9 +175,7 @@ Public Class Investigate4Tests
     ''' <summary>The result form's tabs as "caption: cell|cell;cell|cell" (the shown rows of each tab's grid).</summary>
     Private Shared Function Tabs(f As Form) As List(Of String)
         Return AddIn.Ctl(Of TabControl)(f, "TabControl1").TabPages.Cast(Of TabPage)().Select(
-            Function(t) t.Text & ": " & String.Join(";", t.Controls.OfType(Of DataGridView)().SelectMany(
-                Function(g) g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso r.Visible).Select(
-                    Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value))))))).ToList()
+            Function(t) t.Text & ": " & String.Join(";", t.Controls.OfType(Of DataGridView)().SelectMany(AddressOf Cells))).ToList()
     End Function
 
     ''' <summary>Quarterly in its result form on a ledger of 2024 whose amounts net to zero: with a condition the All tab
@@ -202,6 +203,106 @@ Public Class Investigate4Tests
         Assert.True(shown IsNot Nothing, String.Join(" / ", a.Messages))
         Dim got = shown.First(Function(t) t.StartsWith(tab.Split(":"c)(0) & ": "))
         Assert.Equal(tab, If(grouped, got, String.Join(";", got.Split(";"c).Select(Function(r) String.Join("|", r.Split("|"c).Take(2))))))
+    End Sub
+
+    ''' <summary>The shown rows of a result grid as "cell|cell" (cells in the invariant culture).</summary>
+    Private Shared Function Cells(g As DataGridView) As List(Of String)
+        Return g.Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow AndAlso r.Visible).Select(
+            Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value, Globalization.CultureInfo.InvariantCulture)))).ToList()
+    End Function
+
+    ''' <summary>Quarterly grouped by Rate, a field with decimals, in its result form under a locale whose decimal separator
+    ''' is a comma: a double-click on Acme's row (rate 5.5) of the Quarter1 tab or of the All tab drills down to Acme's
+    ''' record, with no message.</summary>
+    <Theory>
+    <InlineData("DataGridView1")>
+    <InlineData("DataGridView5")>
+    Public Sub Mnu_eLambda_Quarterly_GroupedByADecimalFieldUnderACommaLocale_DoubleClick_DrillsDown(grid As String)
+        Dim a As New AddIn({"Party", "Rate", "Amount", "InvDate"}, {"Acme", 5.5, 100, #2024-01-05#}, {"Bolt", 2.5, 250, #2024-02-10#},
+                           {"Core", 2.5, 60, #2024-11-15#})
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Quarterly(a, Sub(f)
+                             Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                             AddIn.Tick(l, "Amount")
+                             l.SelectedIndex = -1
+                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Rate")
+                             AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                             Click(f, "buttonOK")
+                         End Sub,
+                         Sub(f)
+                             Dim g = AddIn.Ctl(Of DataGridView)(f, grid)
+                             AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = CType(g.Parent, TabPage)
+                             Dim r = g.Rows.Cast(Of DataGridViewRow)().First(Function(x) CDbl(x.Cells(0).Value) = 5.5)
+                             g.CurrentCell = r.Cells(0)
+                             g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, r.Index)})
+                         End Sub,
+                         Sub(f) drilled = Cells(AddIn.Ctl(Of DataGridView)(f, "DataGridView1")))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Acme|5.5|100|01/05/2024 00:00:00"}, drilled)
+        Assert.Empty(a.Messages)
+    End Sub
+
+    ''' <summary>Quarterly grouped by Party in its result form: a double-click on the All tab's row of a record with no date
+    ''' (so no quarter), after one on a dated row, opens no drill-down of the earlier row and tells that there is none.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_DoubleClickOnARowWithNoQuarter_DrillsDownToNothing()
+        Dim a As New AddIn({"Party", "Amount", "InvDate"}, {"Acme", 100, #2024-01-05#}, {"Bolt", 250, Nothing})
+        Dim drilled As New List(Of String)
+        Quarterly(a, Sub(f)
+                         Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                         AddIn.Tick(l, "Amount")
+                         l.SelectedIndex = -1
+                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                         AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                         Click(f, "buttonOK")
+                     End Sub,
+                     Sub(f)
+                         Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView5")
+                         AddIn.Ctl(Of TabControl)(f, "TabControl1").SelectedTab = CType(g.Parent, TabPage)
+                         For Each party In {"Acme", "Bolt"}
+                             Dim r = g.Rows.Cast(Of DataGridViewRow)().First(Function(x) CStr(x.Cells(0).Value) = party)
+                             g.CurrentCell = r.Cells(0)
+                             g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, r.Index)})
+                         Next
+                     End Sub,
+                     Sub(f) drilled.AddRange(Cells(AddIn.Ctl(Of DataGridView)(f, "DataGridView1"))))
+        Assert.Equal({"Acme|100|01/05/2024 00:00:00"}, drilled)
+        Assert.Equal({"No records available to drill down"}, a.Messages)
+    End Sub
+
+    ''' <summary>Quarterly grouped by Party in its result form under a German locale: a click on the InvDate header of the
+    ''' Quarter1 tab counts its two dates in January and February (the locale's month names are no English ones).</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_Quarterly_UnderAGermanLocale_DateHeaderClick_CountsEachMonth()
+        Dim a = Quarters()
+        Dim stat As String = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Quarterly(a, Sub(f)
+                             Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                             AddIn.Tick(l, "Amount")
+                             l.SelectedIndex = -1
+                             AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Party")
+                             AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                             Click(f, "buttonOK")
+                         End Sub,
+                         Sub(f)
+                             Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView1")
+                             Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+                             g.GetType().GetMethod("OnColumnHeaderMouseClick", flags).Invoke(g, {New DataGridViewCellMouseEventArgs(1, -1, 0, 0, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))})
+                             stat = CType(f.GetType().GetProperty("lblStat", flags).GetValue(f), ToolStripStatusLabel).Text
+                         End Sub)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.Contains("Count: 2     Min: 05 Januar 2024        Max: 10 Februar 2024    Populations in Jan: 1    Feb: 1    March: ", stat)
     End Sub
 
     ''' <summary>The result form's chart of all quarters (grouped by party, so the form keeps its Chart tab): each chart

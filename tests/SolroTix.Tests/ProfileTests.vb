@@ -626,6 +626,33 @@ Public Class ProfileTests
         Assert.Equal("alerts on: True", ended)
     End Sub
 
+    ''' <summary>The Quadrants result chart: after a few chart types are tried, a change of one of the chart's options
+    ''' redraws the chart once (the wait cursor shows once), and no step shows a message.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_ChartOptionRedrawsOnceAfterOtherChartTypes()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
+        Dim redraws As Integer = -1
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").SelectedItem = "Quadrant-All"
+                    For Each type In {"Bar", "Line", "Point"}
+                        AddIn.Ctl(Of ComboBox)(f, "lstChartType").SelectedItem = type
+                    Next
+                    Dim waits = 0
+                    AddHandler f.CursorChanged, Sub() If f.Cursor Is Cursors.WaitCursor Then waits += 1
+                    AddIn.Ctl(Of ComboBox)(f, "lstLabelStyle").SelectedItem = "MarkerStyle.Circle"
+                    redraws = waits
+                    f.Close()
+                End Sub))
+        Assert.Empty(a.Messages)
+        Assert.Equal(1, redraws)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Data_Quadrants_NoPrimaryField_SaysSelectPrimaryField()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9})

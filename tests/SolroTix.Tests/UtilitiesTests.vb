@@ -243,6 +243,38 @@ Public Class UtilitiesTests
                       "Quadrant-1|A|2|2|40|5 Quadrant-2|C|1|1|80|2 Quadrant-3|B|1|1|20|8 Quadrant-4|D|1|1|90|9"}, q)
     End Sub
 
+    ''' <summary>The Quadrant classifier's result chart: after a few chart types are tried, a change of one of the
+    ''' chart's options redraws the chart once (the wait cursor shows once), and no step shows a message.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrant_ChartOptionRedrawsOnceAfterOtherChartTypes()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"A", 30, 4}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9})
+        Dim redraws As Integer = -1
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close()
+                Else
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_LoadTab").SelectedItem = "Quadrant-All"
+                    For Each type In {"Bar", "Line", "Point"}
+                        AddIn.Ctl(Of ComboBox)(f, "lstChartType").SelectedItem = type
+                    Next
+                    Dim y = AddIn.Ctl(Of ComboBox)(f, "CboYAxis")
+                    y.SelectedIndex = y.Items.Count - 1
+                    Dim waits = 0
+                    AddHandler f.CursorChanged, Sub() If f.Cursor Is Cursors.WaitCursor Then waits += 1
+                    AddIn.Ctl(Of ComboBox)(f, "lstLabelStyle").SelectedItem = "MarkerStyle.Circle"
+                    redraws = waits
+                    f.Close()
+                End If
+            End Sub)
+        Assert.Empty(messages)
+        Assert.Equal(1, redraws)
+    End Sub
+
     ''' <summary>Search and Run's "Classifier: Percentile" (Frm_PercAnalysis, in sampling mode: summary) groups the rows
     ''' by the character and the analysis field, orders the groups by their sum of the summary field and puts each in
     ''' the tenth of its rank (group number * 100 / number of groups).</summary>
@@ -320,6 +352,28 @@ Public Class UtilitiesTests
         Assert.Equal("Acme", CStr(a.Sheet.Cells(2, 1).Value))
         Assert.Equal("Bolt", CStr(a.Sheet.Cells(3, 1).Value))
         Assert.Equal(250.0, CDbl(a.Sheet.Cells(3, 3).Value))
+    End Sub
+
+    ''' <summary>A header the cleanup's search of row 1 does not find (one given by a formula) is passed over, and the
+    ''' columns after it are still cleaned.</summary>
+    <Fact>
+    Public Sub Mnu_OneClick_NonAlphabeticCleansTheColumnsAfterAHeaderItDoesNotFind()
+        Dim a As New AddIn({"Party", "=""Note""", "Code"}, {"Acme1", "ok", "AB-12"}, {"Bolt2", "ok", "CD-34"})
+        Settle()
+        a.Press("Mnu_OneClick")
+        Dim f = Application.OpenForms.OfType(Of SolroTix.Frm_OneClickFunctions)().Single()
+        Try
+            Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+            Dim row = g.Rows.Cast(Of DataGridViewRow).Single(Function(r) CStr(r.Cells("Function").Value) = "Non-Alphabetic Characters")
+            g.ClearSelection()
+            row.Selected = True
+            WithMessageAnswer("Yes", Sub() AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick())
+        Finally
+            f.Close()
+        End Try
+        Assert.Equal("Acme", CStr(a.Sheet.Cells(2, 1).Value))
+        Assert.Equal("AB", CStr(a.Sheet.Cells(2, 3).Value))
+        Assert.Equal("CD", CStr(a.Sheet.Cells(3, 3).Value))
     End Sub
 
     ''' <summary>No ("exit") to removing the special characters of the sheet's name closes the window and keeps the name.</summary>
