@@ -1,6 +1,7 @@
 Option Compare Text
 
 Imports System.Management
+Imports System.Globalization
 Partial Public Class Frm_Quarterly_Analysis_Result
     Inherits Form
 
@@ -246,33 +247,32 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _flage = 0
                                 Continue For
                             End Try
-                            ' The month test looks for English month names, but "MMMM" writes the
-                            ' current culture's names. Under another UI language no branch matches
-                            ' and every counter stays 0. String.Contains is ordinal and
+                            ' The month test looks for English month names, so "MMMM" is written
+                            ' with the invariant culture's names. String.Contains is ordinal and
                             ' case-sensitive, and Option Compare Text does not affect it.
-                            If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
+                            If (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("January")) Then
                                 _Month1 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("February")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("February")) Then
                                 _Month2 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("March")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("March")) Then
                                 _Month3 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("April")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("April")) Then
                                 _Month4 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("May")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("May")) Then
                                 _Month5 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("June")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("June")) Then
                                 _Month6 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("July")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("July")) Then
                                 _Month7 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("August")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("August")) Then
                                 _Month8 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("September")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("September")) Then
                                 _Month9 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("October")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("October")) Then
                                 _Month10 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("November")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("November")) Then
                                 _Month11 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("December")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("December")) Then
                                 _Month12 += 1
                             End If
 
@@ -301,29 +301,29 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _flage = 0
                                 Continue For
                             End Try
-                            If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
+                            If (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("January")) Then
                                 _Month1 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("February")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("February")) Then
                                 _Month2 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("March")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("March")) Then
                                 _Month3 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("April")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("April")) Then
                                 _Month4 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("May")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("May")) Then
                                 _Month5 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("June")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("June")) Then
                                 _Month6 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("July")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("July")) Then
                                 _Month7 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("August")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("August")) Then
                                 _Month8 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("September")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("September")) Then
                                 _Month9 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("October")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("October")) Then
                                 _Month10 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("November")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("November")) Then
                                 _Month11 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("December")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("December")) Then
                                 _Month12 += 1
                             End If
                             _num3 += _flage
@@ -346,29 +346,29 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _flage = 0
                                 Continue For
                             End Try
-                            If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
+                            If (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("January")) Then
                                 _Month1 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("February")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("February")) Then
                                 _Month2 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("March")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("March")) Then
                                 _Month3 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("April")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("April")) Then
                                 _Month4 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("May")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("May")) Then
                                 _Month5 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("June")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("June")) Then
                                 _Month6 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("July")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("July")) Then
                                 _Month7 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("August")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("August")) Then
                                 _Month8 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("September")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("September")) Then
                                 _Month9 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("October")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("October")) Then
                                 _Month10 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("November")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("November")) Then
                                 _Month11 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("December")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("December")) Then
                                 _Month12 += 1
                             End If
                             _num3 += _flage
@@ -391,29 +391,29 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                                 _flage = 0
                                 Continue For
                             End Try
-                            If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
+                            If (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("January")) Then
                                 _Month1 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("February")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("February")) Then
                                 _Month2 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("March")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("March")) Then
                                 _Month3 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("April")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("April")) Then
                                 _Month4 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("May")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("May")) Then
                                 _Month5 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("June")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("June")) Then
                                 _Month6 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("July")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("July")) Then
                                 _Month7 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("August")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("August")) Then
                                 _Month8 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("September")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("September")) Then
                                 _Month9 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("October")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("October")) Then
                                 _Month10 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("November")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("November")) Then
                                 _Month11 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("December")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("December")) Then
                                 _Month12 += 1
                             End If
                             _num3 += _flage
@@ -438,29 +438,29 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                             End Try
 
 
-                            If (_Date3.ToString("dd MMMM yyyy")).Contains(("January")) Then
+                            If (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("January")) Then
                                 _Month1 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("February")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("February")) Then
                                 _Month2 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("March")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("March")) Then
                                 _Month3 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("April")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("April")) Then
                                 _Month4 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("May")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("May")) Then
                                 _Month5 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("June")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("June")) Then
                                 _Month6 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("July")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("July")) Then
                                 _Month7 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("August")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("August")) Then
                                 _Month8 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("September")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("September")) Then
                                 _Month9 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("October")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("October")) Then
                                 _Month10 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("November")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("November")) Then
                                 _Month11 += 1
-                            ElseIf (_Date3.ToString("dd MMMM yyyy")).Contains(("December")) Then
+                            ElseIf (_Date3.ToString("dd MMMM yyyy", CultureInfo.InvariantCulture)).Contains(("December")) Then
                                 _Month12 += 1
                             End If
 
