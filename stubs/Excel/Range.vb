@@ -562,13 +562,13 @@ Namespace Microsoft.Office.Interop.Excel
                 If right Then XLRange(t).InsertColumnsBefore(t.Cols) Else XLRange(t).InsertRowsAbove(t.Rows)
             End If
             If clip IsNot Nothing Then
-                If app.ClipCut AndAlso clip.Sheet Is Sheet Then
-                    ' the cut cells moved if they lay below/right of the insertion point
+                If clip.Sheet Is Sheet Then
+                    ' the cut or copied cells moved if they lay below/right of the insertion point (Excel's copy follows them)
                     Dim s = clip.A
                     If Not right AndAlso s.R1 >= t.R1 Then s = New Area(s.R1 + t.Rows, s.C1, s.R2 + t.Rows, s.C2)
                     If right AndAlso s.C1 >= t.C1 Then s = New Area(s.R1, s.C1 + t.Cols, s.R2, s.C2 + t.Cols)
                     app.Clip = New Range(Sheet, s, clip.Mode)
-                    moved = If(s.FullCols OrElse s.FullRows, app.Clip, Nothing)
+                    moved = If(app.ClipCut AndAlso (s.FullCols OrElse s.FullRows), app.Clip, Nothing)
                 End If
                 app.PasteClip(target, XlPasteType.xlPasteAll, False, False)
                 ' As in Excel, inserting cut whole columns/rows moves them: their old place closes up.
