@@ -61,14 +61,19 @@ Public Class CurateTests
     ''' <summary>Runs a cleaning job of the Select Fields kind on one field, in its existing column.</summary>
     Private Shared Function Clean(job As String, field As String, Optional x As String = Nothing) As AddIn
         Dim a = Book()
+        Clean(a, job, x, field)
+        Return a
+    End Function
+
+    ''' <summary>Runs a cleaning job of the Select Fields kind on the given fields of a's sheet, in their existing columns.</summary>
+    Private Shared Sub Clean(a As AddIn, job As String, x As String, ParamArray fields As String())
         Press(a, job, Sub(f)
-                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), field)
+                          AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), fields)
                           If x IsNot Nothing Then AddIn.Ctl(Of TextBox)(f, "Txt_CharToDelete").Text = x
                           AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
                           If Not f.IsDisposed Then f.Close()
                       End Sub)
-        Return a
-    End Function
+    End Sub
 
     <Fact>
     Public Sub Mnu_RemoveNACharacter_KeepsOnlyLetters()
@@ -102,11 +107,7 @@ Public Class CurateTests
     <Fact>
     Public Sub Mnu_RemoveNNCharacter_KeepsLeadingZeros()
         Dim a As New AddIn({"Name", "Code"}, {"Acme", "AC 0042"})
-        Press(a, "Mnu_RemoveNNCharacter", Sub(f)
-                                              AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Code")
-                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                              If Not f.IsDisposed Then f.Close()
-                                          End Sub)
+        Clean(a, "Mnu_RemoveNNCharacter", Nothing, "Code")
         Assert.Equal("0042", CStr(a.Sheet.Cells(2, 2).Value))
     End Sub
 
@@ -143,11 +144,7 @@ Public Class CurateTests
     <Fact>
     Public Sub Mnu_RemoveTrailigSpaces_KeepsFormulasAndTextCodes()
         Dim a = New AddIn({"Name", "Code"}, {"a ", "'007"}, {"=A2&"" """, "'0042"})
-        Press(a, "Mnu_RemoveTrailigSpaces", Sub(f)
-                                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name", "Code")
-                                                AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                                If Not f.IsDisposed Then f.Close()
-                                            End Sub)
+        Clean(a, "Mnu_RemoveTrailigSpaces", Nothing, "Name", "Code")
         Assert.Equal("a", CStr(a.Sheet.Cells(2, 1).Value))
         Assert.True(CBool(a.Sheet.Cells(3, 1).HasFormula))
         Assert.Equal({"007", "0042"}, {a.Sheet.Cells(2, 2).Value, a.Sheet.Cells(3, 2).Value})
@@ -162,12 +159,7 @@ Public Class CurateTests
     <Fact>
     Public Sub Mnu_LeadingTrailingSpaces_FieldNotInHeader_CleansTheOthers()
         Dim a = New AddIn({"Ref.", "Name"}, {"r1", " a "}, {"r2", " b "})
-        Press(a, "Mnu_LeadingTrailingSpaces", Sub(f)
-                                                  AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds").SetItemChecked(0, True)
-                                                  AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds").SetItemChecked(1, True)
-                                                  AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                                  If Not f.IsDisposed Then f.Close()
-                                              End Sub)
+        Clean(a, "Mnu_LeadingTrailingSpaces", Nothing, "Ref#", "Name")
         Assert.Equal({"a", "b"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
         Assert.Contains("Field Ref# was not found in the header row", a.Messages)
     End Sub
@@ -194,12 +186,7 @@ Public Class CurateTests
     Public Sub Mnu_RemoveAllFromXCharacters_FieldNotFound_SaysSo()
         ' The field list shows the dot of "Amt.Total" as "#", so the header search finds no such header and the run stops there.
         Dim a As New AddIn({"Name", "Amt.Total", "Code"}, {"Ab1 c-d", "x5", "AC 0042"})
-        Press(a, "Mnu_RemoveAllFromXCharacters", Sub(f)
-                                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Amt#Total", "Code")
-                                                     AddIn.Ctl(Of TextBox)(f, "Txt_CharToDelete").Text = "3"
-                                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
-                                                     If Not f.IsDisposed Then f.Close()
-                                                 End Sub)
+        Clean(a, "Mnu_RemoveAllFromXCharacters", "3", "Amt#Total", "Code")
         ' The confirmation, then the error: the form does not close as if every field had been done.
         Assert.Equal(2, a.Messages.Count)
     End Sub
