@@ -59,11 +59,12 @@ export -f on_own_data
 # A test that fails is run once more: Mono's Windows Forms may shut a process down uncleanly, and the add-in's wait
 # window (its own thread) may take a dialog's answer; a fault of the job fails both runs. A run whose test passed
 # and whose Mono then timed out finalizing the test domain (GDI+ gone at exit) counts as passed. A Mono that crashed
-# natively ("double free") hangs with SIGTERM blocked: 10 s after the 300 s timeout it is killed.
+# natively ("double free") hangs with SIGTERM blocked: 10 s after the 300 s timeout it is killed. A log that a crashing Mono
+# filled with binary bytes is still read as text (grep -a).
 passed_in() {
   local n
-  n=$(grep -Eo 'Total: [0-9]+, Errors: 0, Failed: 0' "$1" | grep -Eo '[0-9]+' | head -1)
-  if [ -z "$n" ] && grep -q '^  Finished: ' "$1" && ! grep -q '\[FAIL\]' "$1" && grep -q '^Finalization of domain .* timed out' "$1"; then n=1; fi
+  n=$(grep -aEo 'Total: [0-9]+, Errors: 0, Failed: 0' "$1" | grep -Eo '[0-9]+' | head -1)
+  if [ -z "$n" ] && grep -aq '^  Finished: ' "$1" && ! grep -aq '\[FAIL\]' "$1" && grep -aq '^Finalization of domain .* timed out' "$1"; then n=1; fi
   echo "$n"
 }
 export -f passed_in
