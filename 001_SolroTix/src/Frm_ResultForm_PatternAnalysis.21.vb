@@ -129,16 +129,19 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             ' ShowDialog is modal, so the save below runs only after the user closes the Charts
             ' dialog.
             MyTicker.ShowDialog()
+            MyTicker.Dispose()
 
             ' The inner Try keeps a failed save, for example with no active workbook, from
             ' reaching the outer handler. By this point the dialog has already been shown.
             Try
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
+                System.Windows.Forms.MessageBox.Show("The workbook could not be saved: " & ex.Message)
 
             End Try
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show("The chart export could not be completed: " & ex.Message)
 
         End Try
     End Sub
