@@ -54,6 +54,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Try
                     temp = Grp_DataGridView1.Rows(selRowNum).Cells(strRArr.GetValue(i).ToString()).Value
                 Catch ex As System.Exception
+                    Throw
                 End Try
 
                 If GlobalVariable1.IsCharacterField(strArr.GetValue(i).ToString()) Then  'for character field
@@ -78,7 +79,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If IsDBNull(temp) Then
                         fldName_1 = fldName_1 & strArr.GetValue(i).ToString & " IS NULL"
                     Else
-                        fldName_1 = fldName_1 & strArr.GetValue(i).ToString & "=" & temp & ","
+                        fldName_1 = fldName_1 & strArr.GetValue(i).ToString & "=" & Convert.ToString(temp, System.Globalization.CultureInfo.InvariantCulture) & ","
 
                     End If
                 End If
