@@ -19,7 +19,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
     ''' </summary>
     Sub Btn_Export1_Click()
 
-        ' Errors outside the inner Try blocks land in this Catch and are ignored. That includes a
+        ' Errors outside the inner Try blocks land in this Catch and are shown to the user. That includes a
         ' failing Worksheets.Add. The remaining tabs are skipped and Me.Close is never reached.
         Try
             ' Only DataGridView1 is checked here. The other four grids are still exported when
@@ -182,7 +182,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 ' set by the first autofit.
                 Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
 
@@ -650,7 +650,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             ' errors are caught inside each sheet's own Try.
             Me.Close()
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
