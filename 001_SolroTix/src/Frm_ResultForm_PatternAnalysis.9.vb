@@ -69,7 +69,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             DrillDownResult(QryStr)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
