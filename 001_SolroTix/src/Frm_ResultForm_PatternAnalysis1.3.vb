@@ -136,7 +136,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
             'Quadrant 2
             Try
                 ' Same steps as Quadrant 1, with tab page 1 naming the sheet. The paste range here
-                ' ends at row RowCount.
+                ' ends at row RowCount + 1.
                 If Me.DataGridView2.RowCount = 0 Then
                     MessageBox.Show("Quadrant 2 : No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Else
@@ -165,7 +165,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     'Combine All Selected Cells of Datagridview2 into a string
                     Clipboard.SetText(DGridDataInClipBoard1, TextDataFormat.UnicodeText)
                     'Copy the combined string into Clipboard  using UnicodeText
-                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView2.ColumnCount) & Me.DataGridView2.RowCount, name)
+                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView2.ColumnCount) & Me.DataGridView2.RowCount + 1, name)
                     'Select the destinaltion range in Exccel
                     extract_to1.Select()
                     myobject.Paste()
@@ -234,7 +234,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     'Combine All Selected Cells of Datagridview3 into a string
                     Clipboard.SetText(DGridDataInClipBoard1, TextDataFormat.UnicodeText)
                     'Copy the combined string into Clipboard  using UnicodeText
-                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView3.ColumnCount) & Me.DataGridView3.RowCount, name)
+                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView3.ColumnCount) & Me.DataGridView3.RowCount + 1, name)
                     'Select the destinaltion range in Exccel
                     extract_to1.Select()
                     myobject.Paste()
@@ -303,7 +303,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     'Combine All Selected Cells of Datagridview4 into a string
                     Clipboard.SetText(DGridDataInClipBoard1, TextDataFormat.UnicodeText)
                     'Copy the combined string into Clipboard  using UnicodeText
-                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView4.ColumnCount) & Me.DataGridView4.RowCount, name)
+                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView4.ColumnCount) & Me.DataGridView4.RowCount + 1, name)
                     'Select the destinaltion range in Exccel
                     extract_to1.Select()
                     myobject.Paste()
@@ -373,7 +373,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     'Combine All Selected Cells of Datagridview5 into a string
                     Clipboard.SetText(DGridDataInClipBoard1, TextDataFormat.UnicodeText)
                     'Copy the combined string into Clipboard  using UnicodeText
-                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView5.ColumnCount) & Me.DataGridView5.RowCount, name)
+                    Dim extract_to1 As Object = myobject.Range("A2:" & ConvertToLetter(Me.DataGridView5.ColumnCount) & Me.DataGridView5.RowCount + 1, name)
                     'Select the destinaltion range in Exccel
                     extract_to1.Select()
                     myobject.Paste()
