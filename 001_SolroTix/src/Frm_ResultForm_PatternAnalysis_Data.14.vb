@@ -33,7 +33,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
         ' Add Chart
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
-            ' The bare Catch swallows every exception in this branch. Steps that ran before the
+            ' The Catch shows every exception in this branch in a message box. Steps that ran before the
             ' failure stay in effect, so what the user sees depends on where it stopped (see the
             ' DataSource and Parent lines).
             Try
@@ -118,7 +118,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart1.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-1" Then
             ' Same build as the Quadrant-All branch, bound to Q1_cDs and held in Chart2. A styling
@@ -171,7 +172,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart2.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-2" Then
             ' Same build as the Quadrant-All branch, bound to Q2_cDs and held in Chart3.
@@ -223,7 +225,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart3.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-3" Then
             ' Same build as the Quadrant-All branch, bound to Q3_cDs and held in Chart4.
@@ -275,7 +278,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart4.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-4" Then
             ' Same build as the Quadrant-All branch, bound to Q4_cDs and held in Chart5.
@@ -327,7 +331,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart5.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
             ' Same build as the Quadrant-All branch, bound to QS_cDs and held in Chart6.
@@ -379,7 +384,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 title1.ShadowColor = System.Drawing.Color.FromArgb(CType(CType(32, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer), CType(CType(0, Byte), Integer))
                 title1.ShadowOffset = 3
                 Chart6.Titles.Add(title1)
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
             End Try
         End If
     End Sub
