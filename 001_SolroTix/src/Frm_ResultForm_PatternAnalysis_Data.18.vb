@@ -19,10 +19,11 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
         ' Option Compare Text makes this comparison and the chart-type Select Case
         ' case-insensitive, so "quadrant-all" also matches. SelectedItem is read outside every
-        ' Try. With no tab selected, ToString on Nothing throws out of this handler instead of
-        ' being swallowed. Each tab maps to the chart one number higher: Quadrant-All to Chart1,
+        ' Try. With no tab selected, the handler returns before reading it and changes no
+        ' chart. Each tab maps to the chart one number higher: Quadrant-All to Chart1,
         ' Quadrant-1 to Chart2, and so on up to Statistics to Chart6. Any other tab text leaves
         ' every chart untouched.
+        If Cbo_LoadTab.SelectedItem Is Nothing Then Exit Sub
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
             ' The empty Catch swallows any failure without a message, for example a chart with no
             ' series named "Series1" or a binding error. Steps finished before the throw stay
