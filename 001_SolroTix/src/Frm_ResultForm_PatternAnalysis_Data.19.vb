@@ -20,15 +20,15 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
         ' outside every Try, so Nothing here raises out of the handler. A tab name that matches
         ' none of the six branches changes no chart, but both timers are still started.
         If Cbo_LoadTab.SelectedItem.ToString = "Quadrant-All" Then
-            ' The empty Catch below absorbs any failure in this block, such as an axis box with no
-            ' selection or a chart with no series named "Series1". The chart keeps the binding it
-            ' already had, and the timers are still started afterwards.
+            ' The Catch below reports any failure in this block, such as an axis box with no
+            ' selection or a chart with no series named "Series1", and leaves the handler. The chart
+            ' keeps the binding it already had, and the timers are not started.
             Try
                 ' Because of Option Compare Text, "Amount" and "AMOUNT" count as the same column
                 ' and the pair is refused.
                 If CboXAxis.SelectedItem.ToString = CboYAxis.SelectedItem.ToString Then
                     MessageBox.Show("Both X & Y axis is Same", Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    ' Returning here skips starting Timer1 and Timer2. A caught error or an
+                    ' Returning here skips starting Timer1 and Timer2, as a caught error does. An
                     ' unmatched tab still reaches them.
                     Exit Sub
                 Else
@@ -112,7 +112,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     ' its own X label.
                     Chart1.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
 
 
@@ -186,7 +188,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Chart2.Series("Series1").IsXValueIndexed = True
                     Chart2.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-2" Then
@@ -259,7 +263,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Chart3.Series("Series1").IsXValueIndexed = True
                     Chart3.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-3" Then
@@ -332,7 +338,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Chart4.Series("Series1").IsXValueIndexed = True
                     Chart4.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Quadrant-4" Then
@@ -405,7 +413,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Chart5.Series("Series1").IsXValueIndexed = True
                     Chart5.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
 
         ElseIf Cbo_LoadTab.SelectedItem.ToString = "Statistics" Then
@@ -478,13 +488,15 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Chart6.Series("Series1").IsXValueIndexed = True
                     Chart6.DataManipulator.Sort(PointSortOrder.Ascending, "Y", "Series1")
                 End If
-            Catch
+            Catch ex As Exception
+                MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Exit Sub
             End Try
 
         End If
 
-        ' Reached after every branch, including a caught error or a tab name with no match. It is
-        ' not reached after the same-axis refusal or when the tab test itself raises.
+        ' Reached after every branch that completes, including a tab name with no match. It is
+        ' not reached after the same-axis refusal, a caught error, or when the tab test itself raises.
         Timer1.Start()
         Timer2.Start()
     End Sub
