@@ -12,8 +12,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
     ''' </summary>
     Private Sub CmdMagnify_Click(sender As Object, e As EventArgs) Handles CmdMagnify.Click
         ' Option Compare Text makes these matches case-insensitive, so "quadrant-all" also selects
-        ' Chart1. With nothing chosen, SelectedItem is Nothing and ToString raises a
-        ' NullReferenceException out of this handler.
+        ' Chart1. With nothing chosen, SelectedItem is Nothing and the handler returns without
+        ' changing any chart.
+        If Cbo_LoadTab.SelectedItem Is Nothing Then Exit Sub
         If Cbo_LoadTab.SelectedItem.ToString() = "Quadrant-All" Then
             ' The indexer raises an exception if the chart has no area named "Default". 3D is
             ' turned off first because cursor selection and zoom only act on a 2D chart area.
@@ -134,7 +135,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
     ''' <summary>
     ''' Writes the results to the sheet, opens the chart dialog, and then saves the workbook, in
     ''' that order. If any step raises an exception, the steps after it are skipped and the user
-    ''' sees no message.
+    ''' is shown the error message.
     ''' </summary>
     Private Sub Btn_Excel_Chart_Click(sender As Object, e As EventArgs) Handles Btn_Excel_Chart.Click
 
@@ -145,18 +146,19 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
             ' ShowDialog blocks until the Charts form closes, so the save below runs only after
             ' the dialog is dismissed.
-            Dim fm As New Charts()
-            fm.ShowDialog()
+            Using fm As New Charts()
+                fm.ShowDialog()
+            End Using
 
-            ' A failed save, including a Nothing ActiveWorkbook, is absorbed here. The dialog has
+            ' A failed save, including a Nothing ActiveWorkbook, is reported here. The dialog has
             ' already been shown by this point.
             Try
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception
-
+                System.Windows.Forms.MessageBox.Show("The workbook could not be saved: " & ex.Message)
             End Try
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
 
     End Sub
