@@ -32,6 +32,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
             Pri_Q2_Value = Pri_Q1_Value + D1_Q1
             Pri_Q3_Value = Pri_Q2_Value + D1_Q1
             Pri_Q4_Value = Pri_Q3_Value + D1_Q1
+            If Pri_Q4_Value <= gReMaxVal Then Pri_Q4_Value = gReMaxVal + 1
 
             gReMaxVal1 = ALgReRngFrom
             gReMinVal1 = ALgReRngTo
@@ -78,43 +79,47 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End If
             End If
             connection.Open()
-            Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
-            command1.Connection = connection
-            command1.CommandText = Pub_ActualCondADODB
-            Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
-            dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
-            dataAdapter.Fill(Ds)
-
             Try
-                dataAdapter.Fill(Ds1)
-            Catch ex As Exception
-            End Try
+                Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                command1.Connection = connection
+                command1.CommandText = Pub_ActualCondADODB
+                Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
+                reader1.Close()
+                dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
+                dataAdapter.Fill(Ds)
 
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Try
+                    dataAdapter.Fill(Ds1)
+                Catch ex As Exception
+                End Try
+
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+
+                DataGridView1.DataSource = Ds.Tables(0)
+
+                command1.Cancel()
+            Finally
+                connection.Close()
             End Try
-
-            DataGridView1.DataSource = Ds.Tables(0)
-
-            command1.Cancel()
-            connection.Close()
             Cond_Quadrant1 = "And " & gReSecFld & " < " & gReMinVal & ""
             TabControl1.TabPages(0).Text = "Quadrant-1"
             TabControl1.TabPages(1).Text = "Quadrant-2"
@@ -156,41 +161,45 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End If
             End If
             connection.Open()
-            Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
-            command1.Connection = connection
-            command1.CommandText = Pub_ActualCondADODB
-            Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
-            dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
-            dataAdapter.Fill(Ds)
-
             Try
-                dataAdapter.Fill(Ds2)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                    End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
-            End Try
-            DataGridView2.DataSource = Ds.Tables(0)
+                Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                command1.Connection = connection
+                command1.CommandText = Pub_ActualCondADODB
+                Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
+                reader1.Close()
+                dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
+                dataAdapter.Fill(Ds)
 
-            command1.Cancel()
-            connection.Close()
+                Try
+                    dataAdapter.Fill(Ds2)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
+                    End If
+                Catch ex As Exception
+                End Try
+                DataGridView2.DataSource = Ds.Tables(0)
+
+                command1.Cancel()
+            Finally
+                connection.Close()
+            End Try
             Cond_Quadrant2 = "And " & gReSecFld & " < " & gReMinVal & ""
         End If
 
@@ -226,40 +235,44 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End If
             End If
             connection.Open()
-            Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
-            command1.Connection = connection
-            command1.CommandText = Pub_ActualCondADODB
-            Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
-            dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
-            dataAdapter.Fill(Ds)
             Try
-                dataAdapter.Fill(Ds3)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                command1.Connection = connection
+                command1.CommandText = Pub_ActualCondADODB
+                Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
+                reader1.Close()
+                dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
+                dataAdapter.Fill(Ds)
+                Try
+                    dataAdapter.Fill(Ds3)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
-            End Try
-            DataGridView3.DataSource = Ds.Tables(0)
+                Catch ex As Exception
+                End Try
+                DataGridView3.DataSource = Ds.Tables(0)
 
-            command1.Cancel()
-            connection.Close()
+                command1.Cancel()
+            Finally
+                connection.Close()
+            End Try
             Cond_Quadrant3 = "And " & gReSecFld & " > " & gReMinVal & ""
         End If
 
@@ -294,41 +307,45 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End If
             End If
             connection.Open()
-            Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
-            command1.Connection = connection
-            command1.CommandText = Pub_ActualCondADODB
-            Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
-            dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
-            dataAdapter.Fill(Ds)
             Try
-                dataAdapter.Fill(Ds4)
-            Catch ex As Exception
-            End Try
+                Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                command1.Connection = connection
+                command1.CommandText = Pub_ActualCondADODB
+                Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
+                reader1.Close()
+                dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
+                dataAdapter.Fill(Ds)
+                Try
+                    dataAdapter.Fill(Ds4)
+                Catch ex As Exception
+                End Try
 
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
-            End Try
-            DataGridView4.DataSource = Ds.Tables(0)
+                Catch ex As Exception
+                End Try
+                DataGridView4.DataSource = Ds.Tables(0)
 
-            command1.Cancel()
-            connection.Close()
+                command1.Cancel()
+            Finally
+                connection.Close()
+            End Try
             Cond_Quadrant4 = "And " & gReSecFld & " > " & gReMinVal & ""
         End If
 
@@ -390,34 +407,38 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End If
             End If
             connection.Open()
-            Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
-            command1.Connection = connection
-            command1.CommandText = Pub_ActualCondADODB
-            Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
-            dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
-            dataAdapter.Fill(Ds)
-
             Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim command1 As OleDb.OleDbCommand = New OleDb.OleDbCommand
+                command1.Connection = connection
+                command1.CommandText = Pub_ActualCondADODB
+                Dim reader1 As OleDb.OleDbDataReader = command1.ExecuteReader()
+                reader1.Close()
+                dataAdapter = New OleDb.OleDbDataAdapter(Pub_ActualCondADODB, connection)
+                dataAdapter.Fill(Ds)
+
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+
+                DataGridView5.DataSource = Ds.Tables(0)
+
+                command1.Cancel()
+            Finally
+                connection.Close()
             End Try
-
-            DataGridView5.DataSource = Ds.Tables(0)
-
-            command1.Cancel()
-            connection.Close()
         End If
 
         UpDateMyStatus()
@@ -425,7 +446,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
 
         Try
             For Each col As Object In DataGridView1.Columns
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String",
                          "System.Boolean",
                          "System.Byte",
@@ -447,7 +468,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End Select
             Next
             For Each col As Object In DataGridView2.Columns
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String",
                          "System.Boolean",
                          "System.Byte",
@@ -469,7 +490,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End Select
             Next
             For Each col As Object In DataGridView3.Columns
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String",
                          "System.Boolean",
                          "System.Byte",
@@ -491,7 +512,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End Select
             Next
             For Each col As Object In DataGridView4.Columns
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String",
                          "System.Boolean",
                          "System.Byte",
@@ -513,7 +534,7 @@ Partial Class Frm_ResultForm_PatternAnalysis_Data
                 End Select
             Next
             For Each col As Object In DataGridView5.Columns
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String",
                          "System.Boolean",
                          "System.Byte",
