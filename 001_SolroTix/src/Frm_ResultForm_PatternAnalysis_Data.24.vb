@@ -7,7 +7,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
         Try
 
             ' Option Compare Text makes this match case-insensitive. A null SelectedItem throws
-            ' here, and the empty Catch ends the handler with nothing changed.
+            ' here, and the Catch shows the error message to the user.
             If Cbo_LoadTab.SelectedItem.ToString = "--None--" Then
                 DisableCtrls()
 
@@ -27,6 +27,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             End If
 
         Catch ex As Exception
+            System.Windows.Forms.MessageBox.Show(ex.Message, Me.Text, System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
 
         End Try
     End Sub
