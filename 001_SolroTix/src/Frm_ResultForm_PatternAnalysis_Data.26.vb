@@ -1009,6 +1009,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     End Try
 
+                    ' The headers from Ds.Tables(0) are replaced by the five fixed ones before the
+                    ' Perc scan below, so Perc_Count and Perc_PrimaryFld decide the Comma style.
+                    Globals.ThisAddIn.Application.ActiveSheet.Rows(1).ClearContents()
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Value = "Rule"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 2).Value = "Count"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 3).Value = "Perc_Count"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 4).Value = "Sum_PrimaryFld"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 5).Value = "Perc_PrimaryFld"
                     Try
 
                         Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
@@ -1039,8 +1047,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     End Try
 
-                    ' The five fixed headers overwrite A1 to E1, which were filled from
-                    ' Ds.Tables(0) above. Any header to the right of E1 keeps its earlier text.
+                    ' The five fixed headers, already written before the Perc scan, are set
+                    ' again in A1 to E1. No header from Ds.Tables(0) remains to the right of E1.
                     Globals.ThisAddIn.Application.Range("A1").Select()
                     Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "Rule"
                     Globals.ThisAddIn.Application.Range("B1").Select()

@@ -653,6 +653,30 @@ Public Class ProfileTests
         Assert.Equal(1, redraws)
     End Sub
 
+    ''' <summary>Quadrants to a sheet of this workbook, with statistics: the Statistics sheet's header row holds its own five
+    ''' names and no header of the quadrant data.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_StatisticsToSheet_HasOnlyItsOwnHeaders()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    f.BeginInvoke(Sub()
+                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                                      AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                  End Sub)
+                End Sub, "Frm_ExcelSheet_Location",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Statistics")
+        Assert.Equal({"Rule", "Count", "Perc_Count", "Sum_PrimaryFld", "Perc_PrimaryFld", Nothing, Nothing},
+                     Enumerable.Range(1, 7).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Data_Quadrants_NoPrimaryField_SaysSelectPrimaryField()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9})
