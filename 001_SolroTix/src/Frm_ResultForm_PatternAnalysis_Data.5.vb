@@ -245,7 +245,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim pasteString = TryCast(DataGridView2.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(pasteString, TextDataFormat.UnicodeText)
 
-                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount, missing1).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView2.ColumnCount) & DataGridView2.RowCount + 1, missing1).Select()
                     .Paste()
                     Clipboard.Clear()
                 End With
@@ -355,7 +355,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim pasteString = TryCast(DataGridView3.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(pasteString, TextDataFormat.UnicodeText)
 
-                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount, missing1).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView3.ColumnCount) & DataGridView3.RowCount + 1, missing1).Select()
                     .Paste()
                     Clipboard.Clear()
                 End With
@@ -464,7 +464,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim pasteString = TryCast(DataGridView4.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(pasteString, TextDataFormat.UnicodeText)
 
-                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount, missing1).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView4.ColumnCount) & DataGridView4.RowCount + 1, missing1).Select()
                     .Paste()
                     Clipboard.Clear()
                 End With
@@ -572,7 +572,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Dim pasteString = TryCast(DataGridView5.GetClipboardContent().GetData(DataFormats.UnicodeText), String)
                     Clipboard.SetText(pasteString, TextDataFormat.UnicodeText)
 
-                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount, missing1).Select()
+                    .Range("A2:" & ConvertToLetter(DataGridView5.ColumnCount) & DataGridView5.RowCount + 1, missing1).Select()
                     .Paste()
                     Clipboard.Clear()
                 End With
