@@ -54,7 +54,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
         Dim text As String = CStr(value & "")
         Dim number As Double
         If Double.TryParse(text, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, number) Then
-            Return text
+            Return number.ToString("R", Globalization.CultureInfo.InvariantCulture)
         End If
         Return "'" & Replace(text, "'", "''") & "'"
     End Function

@@ -684,6 +684,44 @@ Public Class ProfileTests
         Assert.Equal({"Please select primary field"}, a.Messages)
     End Sub
 
+    ''' <summary>Under a locale whose decimal separator is a comma, a double-click on a row of Quadrant 4 whose amount has
+    ''' decimals drills down to that party's records of that amount.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_DoubleClickOnADecimalValueUnderACommaLocale_DrillsDownToItsRecords()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 70.5, 7}, {"Cyan", 50, 5})
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Data_Quadrants", Answers(
+                    "Frm_Data_PatternAnalysis1",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_AnalysisFld"), "Party")
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    End Sub,
+                    "Frm_ResultForm_PatternAnalysis_Data",
+                    Sub(f)
+                        ' Amount 10..90 splits at 50, Qty 1..9 at 5: Bolt's 70.5 lies in Quadrant 4.
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView4")
+                        Dim row = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(0).Value) = "Bolt" AndAlso Convert.ToDouble(r.Cells(1).Value) = 70.5)
+                        g.CurrentCell = row.Cells(0)
+                        g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, row.Index)})
+                        f.Close()
+                    End Sub,
+                    "FrmDrillDownResult",
+                    Sub(f)
+                        drilled = Grid(f, "DataGridView1")
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Bolt|70,5|7|Q 4.1 to Q 4.4"}, drilled)
+    End Sub
+
     ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>
     <Fact>
     Public Sub NumericJobs_NoNumericColumn_SayNoNumericFieldAvailable()
