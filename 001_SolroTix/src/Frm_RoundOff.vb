@@ -87,9 +87,9 @@ Public Class Frm_RoundOff
                     Dim lastrow As Integer = 0
                     Dim FormatCells As Microsoft.Office.Interop.Excel.Range
                     Globals.ThisAddIn.Application.DisplayAlerts = False
-                    ' Columns.Count is the width of the used range, so lastcol is the first empty
-                    ' column only when the used range starts in column A.
-                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                    ' The used range's first column plus its width gives the last used column, so
+                    ' lastcol is the first empty column after it.
+                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                     ' Holds the used range's row count; formulas are filled from row 2 down to
                     ' this row.
                     Dim LastColn As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
@@ -159,11 +159,11 @@ Public Class Frm_RoundOff
                     FormatCells.Select()
                     ' Finds the header just written, so its address can give the column letter for
                     ' the A1-style ranges below. Find searches after the active cell and wraps,
-                    ' and xlPart matches ColName anywhere in a cell.
+                    ' and xlWhole matches ColName only as the whole cell.
                     Globals.ThisAddIn.Application.Cells.Find(What:=ColName, _
                                                                 After:=Globals.ThisAddIn.Application.ActiveCell, _
                                                                 LookIn:=XlFindLookIn.xlFormulas, _
-                                                                LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, _
+                                                                LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, _
                                                                 SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, _
                                                                 SearchFormat:=False).Select()
                     Dim h_name = Globals.ThisAddIn.Application.Selection.Address
@@ -204,7 +204,7 @@ Public Class Frm_RoundOff
                 Dim FormatCells As Microsoft.Office.Interop.Excel.Range
                 Try
                     Globals.ThisAddIn.Application.DisplayAlerts = False
-                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                    Dim LastColumn As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
                     LastColn = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
                     lastcol = LastColumn + 1
                     If Rb_Round.Checked = True Then
@@ -235,7 +235,6 @@ Public Class Frm_RoundOff
                                 lastrow = currentcol - colorder
                             End If
                         Next
-                        lastrow = lastrow - i
                     Catch ex As Exception
                     End Try
 
@@ -258,7 +257,7 @@ Public Class Frm_RoundOff
                     Globals.ThisAddIn.Application.Cells.Find(What:=ColName, _
                                                                 After:=Globals.ThisAddIn.Application.ActiveCell, _
                                                                 LookIn:=XlFindLookIn.xlFormulas, _
-                                                                LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlPart, SearchOrder:=XlSearchOrder.xlByRows, _
+                                                                LookAt:=Microsoft.Office.Interop.Excel.XlLookAt.xlWhole, SearchOrder:=XlSearchOrder.xlByRows, _
                                                                 SearchDirection:=Microsoft.Office.Interop.Excel.XlSearchDirection.xlNext, MatchCase:=False, _
                                                                 SearchFormat:=False).Select()
                     Dim h_name = Globals.ThisAddIn.Application.Selection.Address
@@ -290,20 +289,22 @@ Public Class Frm_RoundOff
                     Try
                         ' First field  
                         Globals.ThisAddIn.Application.ActiveSheet.Rows("1:1").Select()
-                        ' Locates the source column by its cleaned name in row 1. If no header
-                        ' matches, the exception is swallowed and FirstColColmn stays Nothing.
-                        Globals.ThisAddIn.Application.Selection.Find(What:=FName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart, _
+                        ' Locates the source column by its field name in row 1. If no header
+                        ' matches, the field is reported and the Catch below removes the helper.
+                        Globals.ThisAddIn.Application.Selection.Find(What:=Cbo_NumericFld.CheckedItems(i).ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, _
                                                                SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, _
                                                                SearchFormat:=False).Select()
                         FirstColColmn = Globals.ThisAddIn.Application.Selection.Address
                         FirstColColmn = REMOVEALPHA(FirstColColmn)
                     Catch ex As Exception
+                        MessageBox.Show("Field " & Cbo_NumericFld.CheckedItems(i).ToString & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Throw
                     End Try
 
                     ' secound field
                     Globals.ThisAddIn.Application.ActiveSheet.Range("A1").Select()
                     Globals.ThisAddIn.Application.ActiveSheet.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:=ColName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart, _
+                    Globals.ThisAddIn.Application.Selection.Find(What:=ColName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, _
                                                                SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, _
                                                                SearchFormat:=False).Select()
                     SecondColColmn = Globals.ThisAddIn.Application.Selection.Address
@@ -324,6 +325,12 @@ Public Class Frm_RoundOff
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("" & SecondColColmn & ":" & SecondColColmn & "").Delete()
                     Globals.ThisAddIn.Application.ActiveSheet.Range("A1").Select()
                 Catch ex As Exception
+                    Try
+                        Globals.ThisAddIn.Application.CutCopyMode = False
+                        Dim HelperCell As Microsoft.Office.Interop.Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.Rows(1).Find(What:=ColName, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole)
+                        If HelperCell IsNot Nothing Then HelperCell.EntireColumn.Delete()
+                    Catch ex2 As Exception
+                    End Try
                 End Try
             End If
             ' The workbook is saved after every field, so fields done before a later failure stay
@@ -362,18 +369,20 @@ Public Class Frm_RoundOff
                         Try
                             ' First field  
                             Globals.ThisAddIn.Application.ActiveSheet.Rows("1:1").Select()
-                            ' If the source header is not found, mLetterTo stays Nothing.
-                            Globals.ThisAddIn.Application.Selection.Find(What:=FName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart, _
+                            ' If the source header is not found, the field is reported and skipped.
+                            Globals.ThisAddIn.Application.Selection.Find(What:=Cbo_NumericFld.CheckedItems(i).ToString, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, _
                                                                    SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, _
                                                                    SearchFormat:=False).Select()
                             mLetterTo = Globals.ThisAddIn.Application.Selection.Address
                             mLetterTo = REMOVEALPHA(mLetterTo)
                         Catch ex As Exception
+                            MessageBox.Show("Field " & Cbo_NumericFld.CheckedItems(i).ToString & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            Continue For
                         End Try
 
                         Globals.ThisAddIn.Application.ActiveSheet.Range("A1").Select()
                         Globals.ThisAddIn.Application.ActiveSheet.Rows("1:1").Select()
-                        Globals.ThisAddIn.Application.Selection.Find(What:=ColName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlPart, _
+                        Globals.ThisAddIn.Application.Selection.Find(What:=ColName, After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, _
                                                                                    SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, _
                                                                                    SearchFormat:=False).Select()
                         LetterTo = Globals.ThisAddIn.Application.Selection.Address
@@ -386,8 +395,8 @@ Public Class Frm_RoundOff
 
                         Try
                             ' Maps the source letter to the next one. Example: a source in C gives
-                            ' D, so the cut column is inserted at D. Only A through AZ are
-                            ' covered; any other letter is left as it is.
+                            ' D, so the cut column is inserted at D. Letters past AZ are taken
+                            ' from the address of the next cell in row 1.
                             If mLetterTo = "A" Then
                                 mLetterTo = "B"
                             ElseIf mLetterTo = "B" Then
@@ -492,6 +501,8 @@ Public Class Frm_RoundOff
                                 mLetterTo = "AZ"
                             ElseIf mLetterTo = "AZ" Then
                                 mLetterTo = "BA"
+                            Else
+                                mLetterTo = REMOVEALPHA(Globals.ThisAddIn.Application.ActiveSheet.Range(mLetterTo & "1").Offset(0, 1).Address)
                             End If
                         Catch ex As Exception
                         End Try
@@ -599,7 +610,7 @@ Public Class Frm_RoundOff
             i = .VBComponents.Count
             Do While i >= 1
                 On Error Resume Next
-                .VBComponents.Remove .VBComponents(i)
+                .VBComponents.Remove(.VBComponents(i))
                 i = i - 1
                 On Error GoTo 0
             Loop

@@ -238,6 +238,47 @@ Public Class CurateTests
         Assert.Equal(70.5, CDbl(a.Sheet.Cells(4, 3).Value))
     End Sub
 
+    ''' <summary>Rounds the given fields of a's sheet to one decimal place, placed as the radio button of that name says.</summary>
+    Private Shared Sub RoundOff(a As AddIn, placement As String, ParamArray fields As String())
+        Press(a, "Mnu_RoundOff", Sub(f)
+                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_NumericFld"), fields)
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_DecimalPlace").Text = "1"
+                                     AddIn.Ctl(Of RadioButton)(f, placement).Checked = True
+                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_OverwriteTwoFields_RoundsEachInPlace()
+        Dim a As New AddIn({"Name", "Amount", "Tax"}, {"a", 1.26, 2.31}, {"b", 3.44, 4.58})
+        RoundOff(a, "Rb_ExistingColumn", "Amount", "Tax")
+        Assert.Equal({1.3, 3.4, 2.3, 4.6}, {CDbl(a.Sheet.Cells(2, 2).Value), CDbl(a.Sheet.Cells(3, 2).Value), CDbl(a.Sheet.Cells(2, 3).Value), CDbl(a.Sheet.Cells(3, 3).Value)})
+        Assert.Null(a.Sheet.Cells(1, 4).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_OverwriteHeaderWithSpaceOrDot_RoundsItOrSaysSo()
+        Dim a As New AddIn({"Name", "Ref. No", "Net Amount"}, {"a", 7, 1.26}, {"b", 8, 3.44})
+        RoundOff(a, "Rb_ExistingColumn", "Ref# No", "Net Amount")
+        Assert.Equal({"a", "7", "1.3", "b", "8", "3.4", Nothing}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(2, 3).Value), CStr(a.Sheet.Cells(3, 1).Value), CStr(a.Sheet.Cells(3, 2).Value), CStr(a.Sheet.Cells(3, 3).Value), CStr(a.Sheet.Cells(1, 4).Value)})
+        Assert.Contains("Field Ref# No was not found in the header row", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_DataFromColumnB_AddsTheColumnAfterIt()
+        Dim a As New AddIn({Nothing, "Name", "Amount"}, {Nothing, "a", 1.26}, {Nothing, "b", 3.44})
+        RoundOff(a, "Rb_LastColumn", "Amount")
+        Assert.Equal({"Amount", "1.26", "Round_Amount", "1.3"}, {CStr(a.Sheet.Cells(1, 3).Value), CStr(a.Sheet.Cells(2, 3).Value), CStr(a.Sheet.Cells(1, 4).Value), CStr(a.Sheet.Cells(2, 4).Value)})
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_FieldNamePartOfAnother_FillsEveryRow()
+        Dim a As New AddIn({"Amount Paid", "Amount"}, {1.26, 2.31}, {3.44, 4.58})
+        RoundOff(a, "Rb_LastColumn", "Amount Paid", "Amount")
+        Assert.Equal({"Round_Amount", "2.3", "4.6"}, {CStr(a.Sheet.Cells(1, 4).Value), CStr(a.Sheet.Cells(2, 4).Value), CStr(a.Sheet.Cells(3, 4).Value)})
+    End Sub
+
     <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_FillsEmptyCells()
         Dim a As New AddIn({"Name", "Code", "Amount"}, {"Acme", "X1", 1}, {"Beta", Nothing, 2}, {"Gamma", "Z2", 3})
