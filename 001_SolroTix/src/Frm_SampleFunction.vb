@@ -10,6 +10,7 @@ Public Class Frm_SampleFunction
     Dim SheetName As String = Nothing
     Dim Cp As String = Nothing
     Dim xDirect, xFname
+    Dim WorkbookSheets As New Dictionary(Of String, ArrayList)
     ''' <summary>
     ''' Runs once when the dialog opens. Both lists start from the active workbook, so OK can pass
     ''' its checks without the user touching the workbook list.
@@ -34,6 +35,7 @@ Public Class Frm_SampleFunction
         For Each ws In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
             Chk_SelectWorksheets.Items.Add(ws.Name)
         Next
+        WorkbookSheets(ActiveWorkbookName) = New ArrayList(Chk_SelectWorksheets.Items)
         ' Checks the single active workbook entry so that the workbook count test in OK passes in
         ' active mode.
         SelectAll(Chk_SelectWorkbook)
@@ -65,6 +67,8 @@ Public Class Frm_SampleFunction
             For Each ws In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
                 Chk_SelectWorksheets.Items.Add(ws.Name)
             Next
+            WorkbookSheets.Clear()
+            WorkbookSheets(ActiveWorkbookName) = New ArrayList(Chk_SelectWorksheets.Items)
             SelectAll(Chk_SelectWorkbook)
         End If
 
@@ -104,11 +108,11 @@ Public Class Frm_SampleFunction
             xDirect = Txt_SelectedPath.Text & "\"
             ' vbNormal returns plain files only, with no folders and no hidden or system entries.
             xFname = Dir(xDirect, vbNormal)
-            ' Under Option Compare Text this "=" ignores case, but String.Contains below is
-            ' case-sensitive. A name ending in ".XLS" is therefore skipped.
+            ' Under Option Compare Text this "=" ignores case, and the name is lowered before
+            ' String.Contains below, so a name ending in ".XLS" is listed too.
             If Cp = xFname Then
 
-            ElseIf CStr(xFname).Contains(".xls") = True Then
+            ElseIf CStr(xFname).ToLower().Contains(".xls") = True Then
                 Chk_SelectWorkbook.Items.Add(xFname)
             End If
             While xFname <> ""
@@ -124,7 +128,7 @@ Public Class Frm_SampleFunction
                 End Try
                 ' A name containing ".xls" also matches ".xlsx" and ".xlsm", so the first test
                 ' alone decides this condition.
-                If xFnamestr.Contains(".xls") = True _
+                If xFnamestr.ToLower().Contains(".xls") = True _
                     Or xFnamestr.Contains(".xlsx") = True _
                     Or xFnamestr.Contains(".xlsm") = True Then
                     If Cp = xFname Then
@@ -146,8 +150,8 @@ Public Class Frm_SampleFunction
 
     ''' <summary>
     ''' With CheckOnClick, this fires on every click in the list, including one that unchecks an
-    ''' item. Each time it opens the chosen file and appends its sheets, so sheets from several
-    ''' workbooks accumulate and can repeat.
+    ''' item. A newly checked workbook has its sheets appended once, and an unchecked one has its
+    ''' sheets removed, so sheets from several checked workbooks accumulate.
     ''' </summary>
     Private Sub Chk_SelectWorkbook_SelectedIndexChanged(sender As Object, e As EventArgs) Handles Chk_SelectWorkbook.SelectedIndexChanged
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -161,22 +165,41 @@ Public Class Frm_SampleFunction
             Try
 
                 ActiveSheetName = Chk_SelectWorkbook.SelectedItem.ToString
+                If Chk_SelectWorkbook.GetItemChecked(Chk_SelectWorkbook.SelectedIndex) = WorkbookSheets.ContainsKey(ActiveSheetName) Then
+                    Exit Try
+                End If
+                If WorkbookSheets.ContainsKey(ActiveSheetName) Then
+                    For Each OldSheet As Object In WorkbookSheets(ActiveSheetName)
+                        Chk_SelectWorksheets.Items.Remove(OldSheet)
+                    Next
+                    WorkbookSheets.Remove(ActiveSheetName)
+                    Exit Try
+                End If
 
-                ' Opening a workbook makes it the ActiveWorkbook, so the sheet loop below reads
-                ' from the file just opened.
-                Globals.ThisAddIn.Application.Workbooks.Open(xDirect & ActiveSheetName)
+                ' The sheet loop below reads from the chosen workbook, which stays open for the
+                ' functions run next; they activate each checked workbook by name.
+                Dim wb As Object
+                If ActiveSheetName = Org_ActiveWorkBook Then
+                    wb = Globals.ThisAddIn.Application.Workbooks(Org_ActiveWorkBook)
+                Else
+                    wb = Globals.ThisAddIn.Application.Workbooks.Open(xDirect & ActiveSheetName)
+                End If
+                Dim AddedSheets As New ArrayList
                 Globals.ThisAddIn.Application.ScreenUpdating = False
-                Dim sheetcount As Integer = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count
+                Dim sheetcount As Integer = wb.Sheets.Count
                 ' The Sheets collection is 1-based.
                 For i As Integer = 1 To sheetcount
 
-                    SheetName = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(i).Name
+                    SheetName = wb.Sheets(i).Name
                     If SheetName = AVSheet Then
                         Continue For
                     End If
 
                     Chk_SelectWorksheets.Items.Add(SheetName)
+                    AddedSheets.Add(SheetName)
                 Next
+                WorkbookSheets(ActiveSheetName) = AddedSheets
+                Globals.ThisAddIn.Application.Workbooks(Org_ActiveWorkBook).Activate()
                 Try
                     ' If the saved sheet name is missing from the workbook that is now active,
                     ' this throws. The error is ignored.
@@ -245,12 +268,12 @@ Public Class Frm_SampleFunction
 
         End Try
 
-        ' A backslash is always appended, and then any doubled one is collapsed. For example,
+        ' A backslash is always appended, and then a doubled trailing one is collapsed. For example,
         ' "C:\Data\" becomes "C:\Data\\" and then "C:\Data\". In active mode the box is empty, so
         ' the result is "\".
         eLambda_Filepath = Trim(Txt_SelectedPath.Text) & "\"
         Try
-            eLambda_Filepath = eLambda_Filepath.Replace("\\", "\")
+            If eLambda_Filepath.EndsWith("\\") Then eLambda_Filepath = eLambda_Filepath.Substring(0, eLambda_Filepath.Length - 1)
 
         Catch ex As Exception
 

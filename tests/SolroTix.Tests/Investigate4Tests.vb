@@ -332,4 +332,42 @@ Public Class Investigate4Tests
         Assert.Empty(a.Messages)
         Assert.Equal({"Point=Default", "Cylinder=Cylinder", "Bar=Default", "Cylinder=Cylinder", "Column=Default", "SplineArea=0.6", "SplineRange=0.5", "Pie=1"}, seen)
     End Sub
+
+    ''' <summary>eLambda's dialog in multiple-workbook mode with a folder's workbooks Cash and Bank listed (one sheet each,
+    ''' named as the book; the folder and list set as Select Files leaves them, since Mono's Dir lists no "folder\"):
+    ''' Cash ticked, Bank ticked, Cash unticked. The sheet list then holds the job's sheet and Bank's, once each, and the
+    ''' ticked Bank stays open for the function that runs next.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_MultipleWorkbooks_UntickingAWorkbook_TakesItsSheetsOut()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100})
+        Dim job = a.Excel.ActiveWorkbook
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "books_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        For Each book In {"Cash", "Bank"}
+            Dim wb = a.Excel.Workbooks.Add()
+            wb.ActiveSheet.Name = book
+            wb.SaveAs(IO.Path.Combine(folder, book & ".xlsx"))
+            wb.Close(False)
+        Next
+        job.Activate()
+        Dim sheets As String = Nothing, open As String = Nothing
+        a.Messages.AddRange(a.RunFromSearch("eLambda",
+            Sub(f)
+                If f.Name <> "Frm_SampleFunction" Then f.Close() : Return
+                AddIn.Ctl(Of RadioButton)(f, "Rb_MultipleWorkbook").Checked = True
+                f.GetType().GetField("xDirect", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(f, folder & IO.Path.DirectorySeparatorChar)
+                Dim books = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorkbook")
+                books.Items.AddRange({"Cash.xlsx", "Bank.xlsx"})
+                For Each name In {"Cash.xlsx", "Bank.xlsx", "Cash.xlsx"} ' a click: the check toggled, then the item selected
+                    Dim i = books.Items.IndexOf(name)
+                    books.SetItemChecked(i, Not books.GetItemChecked(i))
+                    books.SelectedIndex = i
+                Next
+                sheets = String.Join(",", AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets").Items.Cast(Of Object)())
+                open = String.Join(",", a.Excel.Workbooks.Cast(Of Object)().Select(Function(w) CStr(w.Name)))
+                AddIn.Ctl(Of Button)(f, "Btn_Cancel").PerformClick()
+            End Sub))
+        Assert.Equal("Sheet1,Bank", sheets)
+        Assert.Contains("Bank.xlsx", open.Split(","c))
+    End Sub
 End Class
