@@ -32,9 +32,9 @@ Public Class Frm_Schedule3Mapping
             ' the grid empty.
             For Each commentCell As Range In aSheet.Cells.SpecialCells(XlCellType.xlCellTypeFormulas)
                 Try
-                    ' This is a substring test on the absolute address (e.g. "$C$12"), not an
-                    ' exact column compare.
-                    If commentCell.Address.Contains(If(CtrlAlpha, "")) Then
+                    ' The column part of the absolute address (e.g. "$C$12") must match
+                    ' exactly.
+                    If commentCell.Address.Contains("$" & CtrlAlpha & "$") Then
                         Me.DGV_ErrorCells.Rows.Add()
                         Me.DGV_ErrorCells.Rows(Me.DGV_ErrorCells.RowCount - 1).Cells(0).Value = commentCell.Address
                         Me.DGV_ErrorCells.Rows(Me.DGV_ErrorCells.RowCount - 1).Cells(1).Value = commentCell.FormulaR1C1
@@ -54,6 +54,10 @@ Public Class Frm_Schedule3Mapping
     Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
         If Trim(Me.Txt_CellAddress.Text) = "" Then
             MessageBox.Show("Please select/enter cell address", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        If LevelSheetsExist() Then
+            MessageBox.Show("Level1, Level2 or Level3 sheet already exists", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
         Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -100,11 +104,10 @@ Public Class Frm_Schedule3Mapping
                 FormulaLnk = FormulaLnk.Replace(shtName + " as at """ + ",", "")
                 FormulaLnk = FormulaLnk.TrimEnd(")")
             ElseIf FormulaLnk.Contains("ROUND") Then
-                FormulaLnk = FormulaLnk.Replace("ROUND(", "")
+                FormulaLnk = FormulaLnk.Replace("ROUNDUP(", "").Replace("ROUNDDOWN(", "").Replace("ROUND(", "")
                 ' Drops the digits argument. For example, "=ROUND(Sheet2!R5C3,0)" becomes
-                ' "=Sheet2!R5C3,0)", and cutting 3 characters gives "=Sheet2!R5C3". This only
-                ' holds for a one-digit argument.
-                FormulaLnk = FormulaLnk.Substring(0, FormulaLnk.Length - 3)
+                ' "=Sheet2!R5C3,0)", and cutting from the last comma gives "=Sheet2!R5C3".
+                FormulaLnk = FormulaLnk.Substring(0, FormulaLnk.LastIndexOf(","))
             ElseIf FormulaLnk.Contains("SUM") Then
             ElseIf FormulaLnk.Contains("'") Then
             Else
@@ -126,6 +129,7 @@ Public Class Frm_Schedule3Mapping
             Globals.ThisAddIn.Application.CutCopyMode = False
             Globals.ThisAddIn.Application.Range(If(ColLink, "")).Select()
             Dim FRmulaAddr As String = ""
+            Try
             If FormulaLnk.Contains("SUM") Then
                 ' Because of the space prefix, Value returns the formula text, not the computed
                 ' sum.
@@ -141,6 +145,9 @@ Public Class Frm_Schedule3Mapping
                 FRmulaAddr = Globals.ThisAddIn.Application.Selection.Address
                 Globals.ThisAddIn.Application.Range(If(FRmulaAddr, "")).EntireRow.Select()
             End If
+            Catch ex As Exception
+                GoTo NextRow
+            End Try
             Globals.ThisAddIn.Application.Selection.Copy()
             Globals.ThisAddIn.Application.Sheets("Level2").Select()
             Globals.ThisAddIn.Application.Range("A" & (i + 1)).Select()
@@ -238,6 +245,13 @@ NextRow:
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
+    Private Function LevelSheetsExist() As Boolean
+        For Each sht As Object In Globals.ThisAddIn.Application.Sheets
+            If sht.Name = "Level1" OrElse sht.Name = "Level2" OrElse sht.Name = "Level3" Then Return True
+        Next
+        Return False
+    End Function
+
     Private Sub Btn_Cancel_Click(sender As Object, e As EventArgs) Handles Btn_Cancel.Click
         Me.Close()
         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -255,7 +269,7 @@ NextRow:
             aSheet = Globals.ThisAddIn.Application.ActiveSheet
             For Each commentCell As Range In aSheet.Cells.SpecialCells(XlCellType.xlCellTypeFormulas)
                 Try
-                    If commentCell.Address.Contains(If(CtrlAlpha, "")) Then
+                    If commentCell.Address.Contains("$" & CtrlAlpha & "$") Then
                         Me.DGV_ErrorCells.Rows.Add()
                         Me.DGV_ErrorCells.Rows(Me.DGV_ErrorCells.RowCount - 1).Cells(0).Value = commentCell.Address
                         Me.DGV_ErrorCells.Rows(Me.DGV_ErrorCells.RowCount - 1).Cells(1).Value = commentCell.FormulaR1C1
