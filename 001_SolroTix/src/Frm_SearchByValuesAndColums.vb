@@ -314,7 +314,7 @@ Public Class Frm_SearchByValuesAndColums
                 ' The sampling branch exports without showing the results window and without
                 ' calling AddToAuditLog.
                 If Sampling = True Then
-                    Dim frmRsview As FrmNavigate = New FrmNavigate
+                    Using frmRsview As FrmNavigate = New FrmNavigate
                     STartProgressBar()
                     With frmRsview
                         If Svr_sCAAT_Active = False Then
@@ -336,6 +336,7 @@ Public Class Frm_SearchByValuesAndColums
                         End If
                         EndProgressBar()
                     End With
+                    End Using
                 Else
                     Dim frmRsview As FrmNavigate = New FrmNavigate
                     STartProgressBar()
@@ -345,11 +346,13 @@ Public Class Frm_SearchByValuesAndColums
                                 If cDs.Tables(0).Rows.Count = 0 Then
                                     EndProgressBar()
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                    Call .Dispose()
                                     Exit Sub
                                 End If
                             Else
                                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
+                                Call .Dispose()
                                 Exit Sub
                             End If
 
@@ -458,7 +461,7 @@ Public Class Frm_SearchByValuesAndColums
                     ALgReintFld = gReintFld
 
                     If Sampling = True Then
-                        Dim frmRsview As FrmNavigate = New FrmNavigate
+                        Using frmRsview As FrmNavigate = New FrmNavigate
                         STartProgressBar()
                         With frmRsview
                             If Svr_sCAAT_Active = False Then
@@ -478,6 +481,7 @@ Public Class Frm_SearchByValuesAndColums
                             End If
                             EndProgressBar()
                         End With
+                        End Using
                     Else
                         Dim frmRsview As FrmNavigate = New FrmNavigate
                         STartProgressBar()
@@ -487,11 +491,13 @@ Public Class Frm_SearchByValuesAndColums
                                     If cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Call .Dispose()
                                         Exit Sub
                                     End If
                                 Else
                                     MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
+                                    Call .Dispose()
                                     Exit Sub
                                 End If
 
@@ -600,7 +606,7 @@ Public Class Frm_SearchByValuesAndColums
                     ALgReintFld = gReintFld
 
                     If Sampling = True Then
-                        Dim frmRsview As FrmNavigate = New FrmNavigate
+                        Using frmRsview As FrmNavigate = New FrmNavigate
                         STartProgressBar()
                         With frmRsview
                             If Svr_sCAAT_Active = False Then
@@ -620,6 +626,7 @@ Public Class Frm_SearchByValuesAndColums
                             End If
                             EndProgressBar()
                         End With
+                        End Using
                     Else
 
                         Dim frmRsview As FrmNavigate = New FrmNavigate
@@ -630,11 +637,13 @@ Public Class Frm_SearchByValuesAndColums
                                     If cDs.Tables(0).Rows.Count = 0 Then
                                         EndProgressBar()
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Call .Dispose()
                                         Exit Sub
                                     End If
                                 Else
                                     MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
+                                    Call .Dispose()
                                     Exit Sub
                                 End If
 
@@ -720,6 +729,7 @@ Public Class Frm_SearchByValuesAndColums
     Private Sub rb_WorksheetORSameRow_CheckedChanged(sender As Object, e As EventArgs) Handles rb_WorksheetORSameRow.CheckedChanged
         If rb_WorksheetORSameRow.Checked = True Then
             Chk_SelectAll.Checked = True
+            SelectAll(clb_Column)
             grp2.Enabled = False
         End If
     End Sub

@@ -284,6 +284,23 @@ Public Class SamplingTests
         Assert.Equal({"Party|Region|Amount|Posted", "P7|South|700|01/07/2024"}, SheetRows(a, "FindAllFromFields_Sampling"))
     End Sub
 
+    ''' <summary>Party unticked while Select All stays ticked, then Worksheet picked: every column is ticked again, so the
+    ''' search covers Party too.</summary>
+    <Fact>
+    Public Sub Mnu_Samp_Search_WorksheetPickedAfterUntickingAColumn_SearchesEveryColumn()
+        Dim a = Book()
+        a.Press("Mnu_Samp_Search", OnlyTo("Frm_SearchByValuesAndColums",
+                Sub(f)
+                    Dim columns = AddIn.Ctl(Of CheckedListBox)(f, "clb_Column")
+                    columns.SetItemChecked(columns.Items.IndexOf("Party"), False)
+                    AddIn.Ctl(Of RadioButton)(f, "rb_WorksheetORSameRow").Checked = True
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_EntireContents").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "tb_FindValue").Text = "p7"
+                    Click(f, "btn_Export")
+                End Sub))
+        Assert.Equal({"Party|Region|Amount|Posted", "P7|South|700|01/07/2024"}, SheetRows(a, "FindAllFromFields_Sampling"))
+    End Sub
+
     <Fact>
     Public Sub Mnu_Sampl_QueryByValues_WritesRowsMeetingTheConditionToASheet()
         Dim a = Book()
