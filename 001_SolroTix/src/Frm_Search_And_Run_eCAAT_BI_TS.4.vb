@@ -124,7 +124,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Mnu_CumulativeTotal_Click_new()
         ElseIf Form_Name = "Classification - Quadrants" Then
             Mnu_EC_Classification_Quadrants()
-        ElseIf Form_Name = "Quadrants" Then
+        ElseIf Form_Name = "Quadrants" And Menu_Name <> "Profile" Then
             Mnu_EC_Classification_Quadrants()
         ElseIf Form_Name = "Classification - Clusters" Or Form_Name = "Clusters" Then
             Mnu_Data_Cluster_Click_new()
@@ -140,7 +140,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Profile_Data_GroupBy_Btn_Click()
         ElseIf Form_Name = "Add Remarks4Condition" Or Form_Name = "Remarks4Conditions" Then
             Mnu_EC_AddRemarks4Condition()
-        ElseIf Form_Name = "Aging" Then
+        ElseIf Form_Name = "Aging" And Menu_Name <> "Analysis" Then
             Mnu_Aging_Click_new()
         ElseIf Form_Name = "Top / Last X" Then
             Mnu_TopToLastXRecords_Click_new()
@@ -182,18 +182,12 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Mnu_SameSameSimilarity_Click_New()
         ElseIf Form_Name = "In Same Row" Then
             Mnu_IdentifyDuplicatesRows_Click_New()
-        ElseIf Form_Name = "Numeric" Or Form_Name = "Gaps (Numeric)" Then
-            If Menu_Name = "Identify" Then
-                Mnu_GapsNumericB_Click_New()
-            End If
-        ElseIf Form_Name = "Date" Or Form_Name = "Gaps (Date)" Then
-            If Menu_Name = "Identify" Then
-                Mnu_GapsDateB_Click_New()
-            End If
-        ElseIf Form_Name = "Character" Or Form_Name = "Gaps (Character)" Then
-            If Menu_Name = "Identify" Then
-                Mnu_GapsCharacterB_Click_New()
-            End If
+        ElseIf (Form_Name = "Numeric" And Menu_Name = "Identify") Or Form_Name = "Gaps (Numeric)" Then
+            Mnu_GapsNumericB_Click_New()
+        ElseIf (Form_Name = "Date" And Menu_Name = "Identify") Or Form_Name = "Gaps (Date)" Then
+            Mnu_GapsDateB_Click_New()
+        ElseIf (Form_Name = "Character" And Menu_Name = "Identify") Or Form_Name = "Gaps (Character)" Then
+            Mnu_GapsCharacterB_Click_New()
         ElseIf Form_Name = "By Mask" Then
             Mnu_OutMask_Click_New()
         ElseIf Form_Name = "By Bounds" Then
@@ -220,9 +214,9 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Mnu_Random_Click_New()
         ElseIf Form_Name = "By Selection - TotCount" Or Form_Name = "TotCount" Then
             Mnu_Sampl_TotCount()
-        ElseIf Form_Name = "By Criteria - Analysis - Numeric " Or Form_Name = "Analysis: Numeric" Then
+        ElseIf Form_Name = "By Criteria - Analysis - Numeric" Or Form_Name = "Analysis: Numeric" Then
             Mnu_Sampl_Analysis_Numeric()
-        ElseIf Form_Name = "Numeric " And Menu_Name = "Criteria" Then
+        ElseIf Form_Name = "Numeric" And Menu_Name = "Criteria" Then
             Mnu_Sampl_Analysis_Numeric()
         ElseIf Form_Name = "By Criteria - Analysis - Character" Or Form_Name = "Analysis: Character" Then
             Mnu_Sampl_Analysis_Character()
@@ -242,7 +236,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Mnu_Sampl_Criteria_Query()
         ElseIf Form_Name = "By Criteria - List of Values" Or Form_Name = "List of Values" Then
             Mnu_Sampl_Criteria_ListOfValues()
-        ElseIf Form_Name = "By Criteria - Duplicates" Or Form_Name = "Duplicates" Then
+        ElseIf Form_Name = "By Criteria - Duplicates" Or (Form_Name = "Duplicates" And Menu_Name <> "Relate") Then
             Mnu_Sampl_Criteria_Duplicates()
         ElseIf Form_Name = "By Profile - Stratified - Numeric" Or Form_Name = "Stratified: Numeric" Then
             Mnu_Sampl_Profile_Numeric()
@@ -296,7 +290,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Mnu_Sampl_Profile_RSFResults()
         ElseIf Form_Name = "By Analysis - MVF Results" Or Form_Name = "MVF Results" Then
             Mnu_Sampl_Profile_MVFResults()
-        ElseIf Form_Name = "By Analysis - Benford's Law" Or Form_Name = "Benford's Law" Then
+        ElseIf Form_Name = "By Analysis - Benford's Law" Or (Form_Name = "Benford's Law" And Menu_Name = "Profile") Then
             Mnu_Sampl_Analysis_Benford()
         ElseIf Form_Name = "Arrange" Or Form_Name = "Fuzzy Match Arrange" Then
             Mnu_Arrange_Click_New()
@@ -324,7 +318,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             Mnu_EC_ByDateTime()
         ElseIf Form_Name = "By Columns" Then
             Mnu_EC_ByColumns()
-        ElseIf Form_Name = "Stratify Numeric" Then
+        ElseIf Form_Name = "Stratify Numeric" And Menu_Name <> "Analysis" Then
             Mnu_NumericAnalysis_Click_New()
         ElseIf Form_Name = "Numeric" And Menu_Name = "Analysis" Then
             Mnu_NumericAnalysis_Click_New()

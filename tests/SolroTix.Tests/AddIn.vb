@@ -75,10 +75,10 @@ Public Class AddIn
         End Try
     End Sub
 
-    ''' <summary>Runs the function of that name from Search and Run (once the add-in's start-up work has rebuilt the
+    ''' <summary>Runs the function of that name (in that menu, when one is given) from Search and Run (once the add-in's start-up work has rebuilt the
     ''' function list): each form the job opens (not the wait window) is given to the answer once, on its own turn, so
     ''' that the forms its clicks open are answered too; message boxes are read into the list and closed.</summary>
-    Public Function RunFromSearch(name As String, answer As Action(Of Form)) As List(Of String)
+    Public Function RunFromSearch(name As String, answer As Action(Of Form), Optional menu As String = Nothing) As List(Of String)
         Dim sw = Diagnostics.Stopwatch.StartNew()
         While sw.ElapsedMilliseconds < 8000
             Application.DoEvents() : Threading.Thread.Sleep(50)
@@ -87,7 +87,7 @@ Public Class AddIn
         Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
         Dim g = Ctl(Of DataGridView)(s, "DGVResults1")
         g.ClearSelection()
-        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name AndAlso (menu Is Nothing OrElse CStr(r.Cells("Menu").Value) = menu)).Selected = True
         Dim found As New List(Of String)
         Dim answered As New HashSet(Of Form)
         Dim timer As New Timer With {.Interval = 200}

@@ -212,6 +212,42 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ''' <summary>The dialog a Search and Run entry starts, by its type name, with " (sampling)" when it opened for a sample.</summary>
+    Private Shared Function ToolOfEntry(menu As String, name As String) As String
+        Dim a As New AddIn({"Party", "When", "Amount"}, {"Acme", New Date(2024, 1, 5), 100}, {"Bolt", New Date(2024, 2, 6), 250}, {"Cask", New Date(2024, 3, 7), 75})
+        Dim opened As New List(Of String)
+        Dim messages = a.RunFromSearch(name, Sub(f)
+                                                 opened.Add(f.GetType().Name & If(SolroTix.GlobalVariable1.Sampling_Status, " (sampling)", ""))
+                                                 f.Close()
+                                             End Sub, menu)
+        Return If(opened.FirstOrDefault(), "none; messages: " & String.Join(" / ", messages))
+    End Function
+
+    ''' <summary>Search and Run lists one name under several menus (the Menu column of the add-in's function list); an
+    ''' entry that the run dispatcher's Gaps test took (it runs only under Identify, a menu the list has not) starts the
+    ''' tool of its own menu, as that menu's ribbon button does.</summary>
+    <Theory>
+    <InlineData("Profile", "Numeric", "frmsatisfiedRandomNumeric")>
+    <InlineData("Profile", "Date", "FrmStratifiedRandomDate")>
+    <InlineData("Analysis", "Character", "Frm_CharAnalysis")>
+    <InlineData("Criteria", "Numeric ", "Frm_NumberAnalysis (sampling)")>
+    <InlineData("Data", "Gaps (Numeric)", "FrmGAPSNumeric")>
+    Public Sub Mnu_SearchAndRun_EntryTheGapsTestTookStartsTheToolOfItsMenu(menu As String, name As String, tool As String)
+        Assert.Equal(tool, ToolOfEntry(menu, name))
+    End Sub
+
+    ''' <summary>An entry whose name an earlier, plain test of the run dispatcher takes for another menu's tool starts the
+    ''' tool of its own menu.</summary>
+    <Theory>
+    <InlineData("Profile", "Quadrants", "Frm_Data_PatternAnalysis1 (sampling)")>
+    <InlineData("Analysis", "Aging", "Frm_AgingAnalysis")>
+    <InlineData("Query", "Benford's Law", "FrmBenfordsLaw")>
+    <InlineData("Relate", "Duplicates", "Frm_Validate_Duplicates")>
+    <InlineData("Analysis", "Stratify Numeric", "FrmStatifyNumeric")>
+    Public Sub Mnu_SearchAndRun_EntryOfANameAnotherMenuHasStartsTheToolOfItsMenu(menu As String, name As String, tool As String)
+        Assert.Equal(tool, ToolOfEntry(menu, name))
+    End Sub
+
     ''' <summary>The rows of the named grid as "cell|cell|..." lines, joined by spaces.</summary>
     Private Shared Function GridText(f As Form, name As String) As String
         Return String.Join(" ", AddIn.Ctl(Of DataGridView)(f, name).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
