@@ -79,6 +79,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
         Catch ex As Exception
             System.IO.File.Delete(pfFolderPath & "\PRISAREX\eCAAT\WinCAAT_Menu_List.xlsx")
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -173,14 +174,16 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Try
                     Me.DGVResults1.Columns.Add(Me.DGVResults1.Columns.Count, "No of Times")
 
-                    For i = 0 To FreNoOfTimes_AryList.Count - 1
-                        ' Counts are placed by row position. Row i gets the i-th count in
-                        ' FrequentlyUsedFunctions order.
-                        Me.DGVResults1.Rows(i).Cells(Me.DGVResults1.Columns.Count - 1).Value = FreNoOfTimes_AryList(i).ToString()
+                    For i = 0 To Me.DGVResults1.Rows.Count - 1
+                        ' Counts are placed by function name. Each row gets the count of the
+                        ' matching FrequentlyUsedFunctions entry.
+                        Dim idx As Integer = Fre_AryList.IndexOf(Convert.ToString(Me.DGVResults1.Rows(i).Cells("Function").Value))
+                        If idx >= 0 Then Me.DGVResults1.Rows(i).Cells(Me.DGVResults1.Columns.Count - 1).Value = FreNoOfTimes_AryList(idx).ToString()
                     Next
                 Catch ex As Exception
-                    For i = 0 To FreNoOfTimes_AryList.Count - 1
-                        Me.DGVResults1.Rows(i).Cells(Me.DGVResults1.Columns.Count).Value = FreNoOfTimes_AryList(i).ToString()
+                    For i = 0 To Me.DGVResults1.Rows.Count - 1
+                        Dim idx As Integer = Fre_AryList.IndexOf(Convert.ToString(Me.DGVResults1.Rows(i).Cells("Function").Value))
+                        If idx >= 0 Then Me.DGVResults1.Rows(i).Cells(Me.DGVResults1.Columns.Count - 1).Value = FreNoOfTimes_AryList(idx).ToString()
                     Next
                 End Try
 
@@ -205,6 +208,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Conn.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+                Conn.Close()
             End Try
             Btn_AddToFavourite.Enabled = False
             Grp_Favourite.Enabled = False
@@ -313,6 +317,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Conn.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+                Conn.Close()
             End Try
             Btn_AddToFavourite.Enabled = False
             Grp_Favourite.Enabled = False
