@@ -87,6 +87,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 End Try
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                oleDbcon.Close()
             End Try
 
         Catch ex As Exception
@@ -137,6 +139,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 End Try
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                oleDbcon.Close()
             End Try
 
 
@@ -180,6 +184,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             oleDbcon.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+        Finally
+            oleDbcon.Close()
         End Try
 
     End Sub
@@ -227,6 +233,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         ' Comparing a String to Nothing also treats an empty string as no selection.
         If ModuleName = Nothing Then
             MessageBox.Show("Please select a function to Run", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            EndProgressBar()
         Else
             ' TrimEnd drops trailing spaces that would otherwise break the function-name match.
             Open_Form_Based_on_Function_Name(ModuleName.TrimEnd, FunctionName)
@@ -257,6 +264,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         If ModuleName = Nothing Then
 
             MessageBox.Show("Please select a function to Run", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            EndProgressBar()
         Else
             Open_Form_Based_on_Function_Name(ModuleName.TrimEnd, FunctionName)
             EndProgressBar()
