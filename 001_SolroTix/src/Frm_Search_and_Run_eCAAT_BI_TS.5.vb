@@ -16,6 +16,12 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar
 Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
     Inherits System.Windows.Forms.Form
 
+    Private lastRightClickToolTip As ToolTip
+
+    Private Sub DisposeRightClickToolTip(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If lastRightClickToolTip IsNot Nothing Then lastRightClickToolTip.Dispose()
+    End Sub
+
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
         Me.Close()
     End Sub
@@ -80,7 +86,9 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
         Try
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 If e.RowIndex <> -1 And e.ColumnIndex = 2 Then
+                    If lastRightClickToolTip IsNot Nothing Then lastRightClickToolTip.Dispose()
                     Dim mytooltip = New ToolTip()
+                    lastRightClickToolTip = mytooltip
                     Dim msg As String = ""
                     mytooltip.SetToolTip(Panel1, msg)
                     mytooltip.UseFading = True
@@ -164,6 +172,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     Try
                         ' The filter and the binding both act on ds.Tables(0), the first table in
                         ' ds.
+                        ds.Tables.Clear()
                         ds.Tables.Add(DTResult.Copy)
                         ' LIKE in a RowFilter ignores case unless the table's CaseSensitive is
                         ' set. The view keeps the ORDER BY ID order because no Sort is set.
@@ -189,6 +198,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     ' An error while opening or filling leaves the grid empty, since its source
                     ' was cleared above.
                     Console.WriteLine(ex.Message)
+                Finally
+                    con.Dispose()
                 End Try
 
             ElseIf TCAATPro_SearchBtn = "True" Then
@@ -285,6 +296,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     Dim da = New OleDb.OleDbDataAdapter(strSql, con)
                     da.Fill(DTResult)
                     Try
+                        ds.Tables.Clear()
                         ds.Tables.Add(DTResult.Copy)
                         ' An empty Txt_PanelName gives '%%', which lists every row of the plan
                         ' that has a Panel value.
@@ -324,6 +336,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     con.Close()
                 Catch ex As Exception
                     Console.WriteLine(ex.Message)
+                Finally
+                    con.Dispose()
                 End Try
             End If
 
@@ -473,6 +487,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Dim da = New OleDb.OleDbDataAdapter(strSql, con)
                 da.Fill(DTResult)
                 Try
+                    ds.Tables.Clear()
                     ds.Tables.Add(DTResult.Copy)
                     ' An empty Txt_MenuName gives '%%', which lists every row of the plan that has
                     ' a Menu value.
@@ -506,6 +521,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
 
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
         End If
 
