@@ -45,10 +45,23 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     ' Doubling each quote keeps the typed text inside one string literal. For
                     ' example, O'Neil becomes 'O''Neil'. The % on both sides makes this a contains
                     ' match, so "sum" finds "Checksum Total".
-                    ds.Tables(0).DefaultView.RowFilter = "Function like '%" + Txt_FunctionName.Text.Replace("'", "''") + "%'"
+                    ds.Tables(0).DefaultView.RowFilter = "Function like '%" + EscapeFilterValue(Txt_FunctionName.Text) + "%'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
 
+                End Try
+
+                Try
+                    ' The tick column is added only in add mode and only after binding, so it
+                    ' stays last, where the save button looks for it.
+                    If Rb_AddFavourite.Checked = True Then
+                        Dim checkCol As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn()
+                        checkCol.FlatStyle = FlatStyle.Standard
+                        checkCol.ReadOnly = False
+                        DGVResults1.Columns.Insert(DGVResults1.Columns.Count, checkCol)
+                        DGVResults1.Columns(DGVResults1.Columns.Count - 1).ReadOnly = False
+                    End If
+                Catch ex As Exception
                 End Try
 
                 Try
@@ -66,6 +79,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
         ElseIf TCAATPro_SearchBtn = "True" Then
             DataGridFilterExtender1.DataGridView = Nothing
@@ -103,6 +118,17 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
 
+                End Try
+
+                Try
+                    If Rb_AddFavourite.Checked = True Then
+                        Dim checkCol As DataGridViewCheckBoxColumn = New DataGridViewCheckBoxColumn()
+                        checkCol.FlatStyle = FlatStyle.Standard
+                        checkCol.ReadOnly = False
+                        DGVResults1.Columns.Insert(DGVResults1.Columns.Count, checkCol)
+                        DGVResults1.Columns(DGVResults1.Columns.Count - 1).ReadOnly = False
+                    End If
+                Catch ex As Exception
                 End Try
 
                 Try
@@ -161,8 +187,9 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 Dim dat = New OleDb.OleDbDataAdapter(sqlQ, con)
                 dat.Fill(dtTCAAT)
                 Try
+                    ds.Tables.Clear()
                     ds.Tables.Add(dtTCAAT.Copy)
-                    ds.Tables(0).DefaultView.RowFilter = "Function like '%" + Txt_FunctionName.Text.Replace("'", "''") + "%'"
+                    ds.Tables(0).DefaultView.RowFilter = "Function like '%" + EscapeFilterValue(Txt_FunctionName.Text) + "%'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
 
@@ -192,6 +219,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 con.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                con.Dispose()
             End Try
 
         End If
@@ -242,10 +271,12 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
             cmd.ExecuteNonQuery()
             conn.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
 
         Try
-            Dim conn As New OleDb.OleDbConnection
+            Using conn As New OleDb.OleDbConnection
             conn.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
             conn.Open()
             For Row = 0 To funcName.Count - 1
@@ -287,8 +318,10 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
                 End Using
             Next
             conn.Close()
+            End Using
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
         ' Setting Checked raises that radio button's CheckedChanged, so the window moves to the
         ' view after saving.
