@@ -130,6 +130,8 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
 
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                dConnection.Close()
             End Try
 
             Btn_AddToFavourite.Enabled = False
@@ -185,7 +187,7 @@ Partial Public Class Frm_Search_and_Run_eCAAT_BI_TS
     End Sub
 
     Private Sub DGVResults1_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVResults1.CellClick
-        If DGVResults1.CurrentCell.ColumnIndex = DGVResults1.Columns.Count - 1 Then
+        If DGVResults1.CurrentCell.ColumnIndex = DGVResults1.Columns.Count - 1 AndAlso TypeOf DGVResults1.CurrentCell Is DataGridViewCheckBoxCell Then
             ' An unset cell is not equal to True, so the first click sets it checked.
             If Me.DGVResults1.Rows(DGVResults1.CurrentCell.RowIndex).Cells(DGVResults1.CurrentCell.ColumnIndex).Value = True Then
                 Me.DGVResults1.Rows(DGVResults1.CurrentCell.RowIndex).Cells(DGVResults1.CurrentCell.ColumnIndex).Value = False

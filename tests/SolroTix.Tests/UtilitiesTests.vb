@@ -248,6 +248,32 @@ Public Class UtilitiesTests
         Assert.Equal(tool, ToolOfEntry(menu, name))
     End Sub
 
+    ''' <summary>In the recently used list the last column is the function's name, not the favourites' tick box: a click
+    ''' on a name (there, as in the favourites view) leaves it as it is.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_RecentListTakesAClickOnAFunctionName()
+        Dim a = Book()
+        Settle(8000)
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    f.BeginInvoke(New MethodInvoker(AddressOf AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick))
+                End Sub,
+                Sub(f) f.Close())
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Try
+            AddIn.Ctl(Of RadioButton)(s, "Rb_Recently").Checked = True
+            Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+            g.CurrentCell = g.Rows(0).Cells(g.Columns.Count - 1)
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(g.Columns.Count - 1, 0)})
+            Assert.Equal({"Classify"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Function").Value)).ToArray())
+        Finally
+            s.Close()
+        End Try
+    End Sub
+
     ''' <summary>The rows of the named grid as "cell|cell|..." lines, joined by spaces.</summary>
     Private Shared Function GridText(f As Form, name As String) As String
         Return String.Join(" ", AddIn.Ctl(Of DataGridView)(f, name).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
