@@ -300,10 +300,57 @@ Public Class UtilitiesTests
                 End If
             End Sub)
         Assert.True(q.Count = 5, "no result form; messages: " & String.Join(" / ", messages))
-        ' Type|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld, a grid a quadrant; All is the four in turn.
+        ' Type|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld, a grid a quadrant; All is the four, sorted as the
+        ' dialog's default asks (Count, Ascending).
         Assert.Equal({"Quadrant-1|A|2|2|40|5", "Quadrant-2|C|1|1|80|2", "Quadrant-3|B|1|1|20|8", "Quadrant-4|D|1|1|90|9",
-                      "Quadrant-1|A|2|2|40|5 Quadrant-2|C|1|1|80|2 Quadrant-3|B|1|1|20|8 Quadrant-4|D|1|1|90|9"}, q)
+                      "Quadrant-2|C|1|1|80|2 Quadrant-3|B|1|1|20|8 Quadrant-4|D|1|1|90|9 Quadrant-1|A|2|2|40|5"}, q)
     End Sub
+
+    ''' <summary>A row at the least value of one field and past the mid-range of the other lands in its quadrant:
+    ''' Amount 70 with the least Qty 1 in Quadrant-2, the least Amount 10 with Qty 7 in Quadrant-3.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantPutsARowAtAFieldsLeastValueInItsQuadrant()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 70, 1}, {"D", 10, 7}, {"E", 90, 9})
+        Assert.Equal({"Quadrant-1|A|1|1|10|1", "Quadrant-2|C|1|1|70|1", "Quadrant-3|B|1|1|20|8 Quadrant-3|D|1|1|10|7",
+                      "Quadrant-4|E|1|1|90|9"}, ClassifierQuadrantGrids(a, False).Take(4))
+    End Sub
+
+    ''' <summary>By values, a field's range is cut in four equal parts even when a part is less than 1: Amount and Qty
+    ''' 1..3 in parts of 0.5, so 2|2 is in Quadrant-2 (1.5..2) and 3|3 in Quadrant-4 (2.5..3); under a comma locale too,
+    ''' the bounds going into the queries as numbers.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantByValuesCutsASmallRangeInFourParts()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 1, 1}, {"B", 2, 2}, {"C", 3, 3})
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal({"Quadrant-1|A|1|1|1|1", "Quadrant-2|B|1|1|2|2", "", "Quadrant-4|C|1|1|3|3"}, ClassifierQuadrantGrids(a, True).Take(4))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+    End Sub
+
+    ''' <summary>The rows of the five result grids of Search and Run's "Classifier: Quadrant" on Party, Amount and Qty,
+    ''' split at the mid-range of each field (or, by values, in four equal parts of its range).</summary>
+    Private Shared Function ClassifierQuadrantGrids(a As AddIn, byValues As Boolean) As List(Of String)
+        Dim q As New List(Of String)
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Values").Checked = byValues
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close()
+                Else
+                    q.AddRange(Enumerable.Range(1, 5).Select(Function(i) GridText(f, "DataGridView" & i)))
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(q.Count = 5, "no result form; messages: " & String.Join(" / ", messages))
+        Return q
+    End Function
 
     ''' <summary>The Quadrant classifier's result chart: after a few chart types are tried, a change of one of the
     ''' chart's options redraws the chart once (the wait cursor shows once), and no step shows a message.</summary>
