@@ -40,7 +40,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 Sec_MidRangeValue = Sec_MidRangeValue + Val(gReMinVal1)
             ElseIf QuadrantAnalysis_Status = "BasedOnValues" Then
                 'for_first
-                Dim Price_Interval As Integer
+                Dim Price_Interval As Double
                 Price_Interval = 0
                 Price_Interval = (gReMaxVal - gReMinVal) / 4
                 Pri_Q1_Value = gReMinVal + Price_Interval
@@ -53,7 +53,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Pri_Q4_Value = gReMaxVal  'if anything missing, then set last Maxvalue
                 End If
                 ' for_Second
-                Dim Qun_Interval As Integer
+                Dim Qun_Interval As Double
                 Qun_Interval = 0
                 Qun_Interval = (gReMaxVal1 - gReMinVal1) / 4
                 Sec_Q1_Value = gReMinVal1 + Qun_Interval
@@ -106,18 +106,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & "  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & "  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         End If
 
                     End If
@@ -140,34 +140,37 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
 
                 oleDbConn.Open()
-                Dim cmdRE As New OleDb.OleDbCommand
-                cmdRE.Connection = oleDbConn
-                cmdRE.CommandText = Qry_Amt
-                Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
-                Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
-                oleDB_Dset.Fill(Ds)
-                'for_Pattern
                 Try
-                    oleDB_Dset.Fill(Ds1)
-                Catch ex As Exception
+                    Dim cmdRE As New OleDb.OleDbCommand
+                    cmdRE.Connection = oleDbConn
+                    cmdRE.CommandText = Qry_Amt
+                    Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
+                    Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
+                    oleDB_Dset.Fill(Ds)
+                    'for_Pattern
+                    Try
+                        oleDB_Dset.Fill(Ds1)
+                    Catch ex As Exception
 
+                    End Try
+                    cmdRE.Cancel()
+                Finally
+                    oleDbConn.Close()
                 End Try
-                cmdRE.Cancel()
-                oleDbConn.Close()
             End If
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -210,36 +213,36 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         End If
                     End If
                 ElseIf QuadrantAnalysis_Status = "BasedOnValues" Then
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         End If
                     End If
                 End If
@@ -261,34 +264,37 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
 
                 oleDbConn.Open()
-                Dim cmdRE As New OleDb.OleDbCommand
-                cmdRE.Connection = oleDbConn
-                cmdRE.CommandText = Qry_Amt
-                Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
-                Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
-                oleDB_Dset.Fill(Ds)
-                'for_Pattern
                 Try
-                    oleDB_Dset.Fill(Ds2)
-                Catch ex As Exception
+                    Dim cmdRE As New OleDb.OleDbCommand
+                    cmdRE.Connection = oleDbConn
+                    cmdRE.CommandText = Qry_Amt
+                    Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
+                    Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
+                    oleDB_Dset.Fill(Ds)
+                    'for_Pattern
+                    Try
+                        oleDB_Dset.Fill(Ds2)
+                    Catch ex As Exception
 
+                    End Try
+                    cmdRE.Cancel()
+                Finally
+                    oleDbConn.Close()
                 End Try
-                cmdRE.Cancel()
-                oleDbConn.Close()
             End If
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -327,18 +333,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         End If
 
                     End If
@@ -346,18 +352,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         End If
 
                     End If
@@ -380,35 +386,38 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
 
                 oleDbConn.Open()
-                Dim cmdRE As New OleDb.OleDbCommand
-                cmdRE.Connection = oleDbConn
-                cmdRE.CommandText = Qry_Amt
-                Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
-                Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
-
-                oleDB_Dset.Fill(Ds)
-                'for_Pattern
                 Try
-                    oleDB_Dset.Fill(Ds3)
-                Catch ex As Exception
+                    Dim cmdRE As New OleDb.OleDbCommand
+                    cmdRE.Connection = oleDbConn
+                    cmdRE.CommandText = Qry_Amt
+                    Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
+                    Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
 
+                    oleDB_Dset.Fill(Ds)
+                    'for_Pattern
+                    Try
+                        oleDB_Dset.Fill(Ds3)
+                    Catch ex As Exception
+
+                    End Try
+                    cmdRE.Cancel()
+                Finally
+                    oleDbConn.Close()
                 End Try
-                cmdRE.Cancel()
-                oleDbConn.Close()
             End If
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -467,18 +476,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy & " "
+                            Qry_Amt = " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy & " "
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " "
+                            Qry_Amt = " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " "
                         End If
                     End If
                 End If
@@ -500,34 +509,37 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
 
                 oleDbConn.Open()
-                Dim cmdRE As New OleDb.OleDbCommand
-                cmdRE.Connection = oleDbConn
-                cmdRE.CommandText = Qry_Amt
-                Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
-                Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
-                oleDB_Dset.Fill(Ds)
-                'for_Pattern
                 Try
-                    oleDB_Dset.Fill(Ds4)
-                Catch ex As Exception
+                    Dim cmdRE As New OleDb.OleDbCommand
+                    cmdRE.Connection = oleDbConn
+                    cmdRE.CommandText = Qry_Amt
+                    Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
+                    Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
+                    oleDB_Dset.Fill(Ds)
+                    'for_Pattern
+                    Try
+                        oleDB_Dset.Fill(Ds4)
+                    Catch ex As Exception
 
+                    End Try
+                    cmdRE.Cancel()
+                Finally
+                    oleDbConn.Close()
                 End Try
-                cmdRE.Cancel()
-                oleDbConn.Close()
             End If
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -567,18 +579,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             'details
                             Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
                                 & " Union All " _
                                 & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy     'details
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
                             Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & "  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
                                 & " Union All " _
                                 & " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
@@ -587,18 +599,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                             'details
                             Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
                                 & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy     'details
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
                             Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_MidRangeValue & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_MidRangeValue & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
                                 & " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_MidRangeValue & " and " & gReFirstFld & " <= " & gReMaxVal & ") And (" & gReSecFld & " > " & Sec_MidRangeValue & " and " & gReSecFld & " <= " & gReMaxVal1 & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & ""
                         End If
@@ -608,42 +620,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     If gReGroupBy = Nothing Then
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
+                            Qry_Amt = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy     'details
+                                & " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & SelectFlds2GroupBy     'details
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & "  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
+                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & "  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
+                                & " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & " " & SelectFlds2GroupBy
                         End If
                     Else
                         If gCFPatternOptions = "Details" Then
                             'details
-                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                            Qry_Amt = " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-1' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-2' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-3' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy     'details
+                                & " SELECT " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & ",Round(" & gReSecFld & ",2)" & " As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld" & ",'Quadrant-4' As Type " & SelectFlds2Display & " FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy     'details
                         ElseIf gCFPatternOptions = "Summary" Then
                             'summary
-                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                            Qry_Amt = " SELECT " & "'Quadrant-1' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-2' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
+                                & " SELECT " & "'Quadrant-3' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy _
                                 & " Union All " _
-                                & " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " "
+                                & " SELECT " & "'Quadrant-4' As Type, " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & ",Count(" & gReFirstFld & ") As Count_PriFld" & ",Count(" & gReSecFld & ") As Count_SecFld" & ",Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld" & ",Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld " & SelectFlds2Display & " FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & " GROUP BY " & gReIncrVal & "," & gReGroupBy.TrimEnd(",") & " " & SelectFlds2GroupBy & " "
                         End If
                     End If
                 End If
@@ -665,25 +677,28 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
 
                 oleDbConn.Open()
-                Dim cmdRE As New OleDb.OleDbCommand
-                cmdRE.Connection = oleDbConn
-                cmdRE.CommandText = Qry_Amt
-                Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
-                Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
-                oleDB_Dset.Fill(Ds)
-                cmdRE.Cancel()
-                oleDbConn.Close()
+                Try
+                    Dim cmdRE As New OleDb.OleDbCommand
+                    cmdRE.Connection = oleDbConn
+                    cmdRE.CommandText = Qry_Amt
+                    Dim odr As OleDb.OleDbDataReader = cmdRE.ExecuteReader
+                    Dim oleDB_Dset As New OleDb.OleDbDataAdapter(Qry_Amt, oleDbConn)
+                    oleDB_Dset.Fill(Ds)
+                    cmdRE.Cancel()
+                Finally
+                    oleDbConn.Close()
+                End Try
             End If
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                     End If
@@ -714,7 +729,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         Cbo_LoadTab.SelectedIndex = 0
         Try
             For Each column_pri As Object In DataGridView1.Columns
-                Dim objType As String = CType(column_pri, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim objType As String = CType(column_pri, DataGridViewColumn).ValueType.FullName
                 If objType = "S" Or objType = "System.String" _
                     Or objType = "System.Boolean" Or objType = "System.Byte" _
                     Or objType = "System.Char" Then
@@ -736,7 +751,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             Next
             For Each column_sec As Object In DataGridView2.Columns
-                Dim objType As String = CType(column_sec, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim objType As String = CType(column_sec, DataGridViewColumn).ValueType.FullName
                 If objType = "S" Or objType = "System.String" _
                     Or objType = "System.Boolean" Or objType = "System.Byte" _
                     Or objType = "System.Char" Then
@@ -758,7 +773,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             Next
             For Each column_trd As Object In DataGridView3.Columns
-                Dim objType As String = CType(column_trd, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim objType As String = CType(column_trd, DataGridViewColumn).ValueType.FullName
                 If objType = "S" Or objType = "System.String" _
                     Or objType = "System.Boolean" Or objType = "System.Byte" _
                     Or objType = "System.Char" Then
@@ -780,7 +795,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             Next
             For Each column_fur As Object In DataGridView4.Columns
-                Dim objType As String = CType(column_fur, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim objType As String = CType(column_fur, DataGridViewColumn).ValueType.FullName
                 If objType = "S" Or objType = "System.String" _
                     Or objType = "System.Boolean" Or objType = "System.Byte" _
                     Or objType = "System.Char" Then
@@ -803,7 +818,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
             Next
             For Each column_qa As Object In DataGridView5.Columns
-                Dim objType As String = CType(column_qa, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim objType As String = CType(column_qa, DataGridViewColumn).ValueType.FullName
                 If objType = "S" Or objType = "System.String" _
                     Or objType = "System.Boolean" Or objType = "System.Byte" _
                     Or objType = "System.Char" Then

@@ -315,6 +315,35 @@ Public Class UtilitiesTests
                       "Quadrant-4|E|1|1|90|9"}, ClassifierQuadrantGrids(a, False).Take(4))
     End Sub
 
+    ''' <summary>To an Excel sheet: the same quadrants, a sheet each, with the rows at a field's least value.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantToExcel_PutsARowAtAFieldsLeastValueInItsQuadrant()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 70, 1}, {"D", 10, 7}, {"E", 90, 9})
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close()
+                ElseIf f.Name = "Frm_ExcelSheet_Location" Then
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                Else
+                    f.Close()
+                End If
+            End Sub)
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If ws.Name <> "Quadrant2" AndAlso ws.Name <> "Quadrant3" Then Continue For
+            sheets.Add(ws.Name & ": " & String.Join(" / ", Enumerable.Range(2, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(r, c).Value)))).Where(Function(r) r <> "|||||")))
+        Next
+        Assert.True(sheets.Count = 2, "messages: " & String.Join(" / ", messages))
+        Assert.Equal({"Quadrant3: Quadrant-3|B|1|1|20|8 / Quadrant-3|D|1|1|10|7", "Quadrant2: Quadrant-2|C|1|1|70|1"}, sheets)
+    End Sub
+
     ''' <summary>By values, a field's range is cut in four equal parts even when a part is less than 1: Amount and Qty
     ''' 1..3 in parts of 0.5, so 2|2 is in Quadrant-2 (1.5..2) and 3|3 in Quadrant-4 (2.5..3); under a comma locale too,
     ''' the bounds going into the queries as numbers.</summary>
