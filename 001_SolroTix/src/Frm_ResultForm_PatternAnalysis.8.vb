@@ -39,7 +39,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
         If Not Double.TryParse(text, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.CurrentCulture, number) Then
             Throw New FormatException("Value is not numeric.")
         End If
-        Return text
+        Return number.ToString("R", System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs)
@@ -55,6 +55,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
+            QryStr = ""
             If (Svr_sCAAT_Active = False) Then
                 If gCFPatternOptions = "Details" Then
                     If gCFNum.Contains(gReFirstFld) = True And gCFNum.Contains(gReIncrVal) = True Then
@@ -79,7 +80,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     End If
                 End If
             End If
-            DrillDownResult(QryStr)
+            If Not String.IsNullOrEmpty(QryStr) Then DrillDownResult(QryStr)
         Catch ex As Exception
         End Try
     End Sub
