@@ -1076,7 +1076,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
                 ' Same steps as the quadrant blocks, with two differences. No cell-by-cell loop
                 ' runs, so values reach the sheet only through the paste. The first five header
-                ' cells are also replaced by fixed names after the Perc scan.
+                ' cells are also replaced by fixed names before the Perc scan.
                 If DataGridView6.RowCount = 0 Then
                     MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -1115,6 +1115,12 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     Catch ex As Exception
 
                     End Try
+                    Globals.ThisAddIn.Application.ActiveSheet.Rows(1).ClearContents()
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Value = "Rule"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 2).Value = "Count"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 3).Value = "Perc_Count"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 4).Value = "Sum_PrimaryFld"
+                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 5).Value = "Perc_PrimaryFld"
                     '********added for format columns in right alignment
 
                     Dim columnsToRight As New ArrayList()
@@ -1235,10 +1241,10 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                     End Try
 
 
-                    ' These five fixed names replace A1 to E1 after the Perc scan has already run.
-                    ' So "Perc_Count" and "Perc_PrimaryFld" play no part in which columns got the
-                    ' Comma style; the Ds.Tables(0) header names decided that. Columns past E keep
-                    ' their Ds.Tables(0) names.
+                    ' These five fixed names were already written to A1 to E1, in a cleared header
+                    ' row, before the Perc scan and are written again here. So "Perc_Count" and
+                    ' "Perc_PrimaryFld" decide which of these columns got the Comma style, and no
+                    ' Ds.Tables(0) name is left past E.
                     Globals.ThisAddIn.Application.Range("A1").Select()
 
                     ' FormulaR1C1 given plain text stores it as a constant, the same as setting

@@ -280,6 +280,33 @@ Public Class UtilitiesTests
             Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
     End Function
 
+    ''' <summary>"Classifier: Quadrant" with statistics to an Excel sheet: the Statistics sheet is headed by its own five
+    ''' columns, with no header of the quadrant table (six columns) left over its empty sixth column.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrant_StatisticsToExcel_HeadsTheSheetWithItsOwnColumnsOnly()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"A", 30, 4}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9})
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    f.BeginInvoke(Sub()
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                                      AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                      If f.Visible Then f.Close()
+                                  End Sub)
+                ElseIf f.Name = "Frm_ExcelSheet_Location" Then
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End If
+            End Sub)
+        Assert.Empty(messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Statistics")
+        Assert.Equal("Rule|Count|Perc_Count|Sum_PrimaryFld|Perc_PrimaryFld|", String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+    End Sub
+
     ''' <summary>Search and Run's "Classifier: Quadrant" (Frm_PatternAnalysis1, in sampling mode: summary by the
     ''' character field) splits the rows at the mid-range of each numeric field: Amount 10..90 at 50, Qty 1..9 at 5.</summary>
     <Fact>
