@@ -837,7 +837,7 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             Try
                 ' Statistics export from DataGridView7. Unlike the quarter sheets it has no
                 ' cell-by-cell write and no text-to-columns step. The data arrives only by paste,
-                ' and fixed header names replace the start of row 1 at the end.
+                ' and fixed header names replace the start of row 1 before the Perc scan.
                 If DataGridView7.RowCount = 0 Then Exit Try
                 Try
                     objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
@@ -873,6 +873,11 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 Catch ex As Exception
 
                 End Try
+                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Value = "Rule"
+                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 2).Value = "Count"
+                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 3).Value = "Perc_Count"
+                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 4).Value = "Sum_PrimaryFld"
+                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 5).Value = "Perc_PrimaryFld"
                 Dim ary_Numberindex As New ArrayList
                 Try
                     For Each Col As DataGridViewColumn In DataGridView7.Columns
@@ -931,8 +936,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                     Globals.ThisAddIn.Application.ScreenUpdating = False
 
                     Dim Headername As String = Nothing
-                    ' This runs before the fixed headers are written, so Perc styling follows the
-                    ' cDs header names, not "Perc_Count" and "Perc_PrimaryFld".
+                    ' This runs after the fixed headers are written, so Perc styling follows
+                    ' "Perc_Count" and "Perc_PrimaryFld", not the cDs header names.
                     For row As Integer = 50 To 1 Step -1
                         Headername = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, row).Value
 
@@ -964,8 +969,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
                 With Globals.ThisAddIn.Application
                     .Range("A1").Select()
 
-                    ' Fixed names replace only the first five cells of row 1. Any cDs headers from
-                    ' column F on stay in place.
+                    ' The fixed names were already written before the Perc scan and are written
+                    ' again here. Any cDs headers from column F on stay in place.
                     .ActiveCell.FormulaR1C1 = "Rule"
                     .Range("B1").Select()
                     .ActiveCell.FormulaR1C1 = "Count"
