@@ -126,6 +126,8 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
             DrillDataSet = FillDataset(DrilQuery, CommandType.Text, Nothing)
             drilCnt = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         ResultFormName = "Pattern Analysis"
 
@@ -167,7 +169,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
                         QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
@@ -176,14 +178,14 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                 End If
             ElseIf DisplayType = "Details" Then
                 If CelValue1.ToString = Nothing Then
-                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                    QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null and [" + gReSecFld + "] is Null " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' and [" + gReSecFld + "]=" & DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]='" & QuoteLiteral(CelValue1) & "' and [" + gReSecFld + "]=" & NumericLiteral(DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     End If
                 End If
             Else
@@ -191,7 +193,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                     QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "] is Null " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                 Else
                     If gCFNum.Contains(gReFirstFld) = True Then
-                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & CelValue1 & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
+                        QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE [" + gReFirstFld + "]=" & NumericLiteral(CelValue1) & " " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     ElseIf gCFDate.Contains(gReFirstFld) = True Then
                         QryStr = "Select " & Fld_Seq & " from [" & tabname & "] WHERE format([" + gReFirstFld + "],'dd/MM/yyyy')=format('" & QuoteLiteral(CelValue1) & "','dd/MM/yyyy') " & Cond_Quadrant1 & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) + " "
                     Else
