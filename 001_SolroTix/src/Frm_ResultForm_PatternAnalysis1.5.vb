@@ -74,7 +74,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "]=" & NumericLiteral(DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "] is Null " & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
 
@@ -165,7 +165,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
                 If CelValue1.ToString = Nothing Then
 
-                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "]=" & NumericLiteral(DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
+                    QryStr = "Select " + FldSelect + " from [" + tabname + "] WHERE " + "[" + gReFirstFld + "] is Null and " + "[" + gReSecFld + "] is Null " & Replace(gReActualcond, "WHERE", " and ", 1, 1) + " "
 
                 Else
 
@@ -206,17 +206,17 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
     End Sub
 
     ''' <summary>
-    ''' Returns null and DBNull as an empty string. Text that parses as a number under the current
+    ''' Returns null and DBNull as an empty string. Text that parses as a number under the invariant
     ''' culture is returned unchanged, so "12.5" stays 12.5. Any other text is quoted with its
     ''' apostrophes doubled, so N/A becomes 'N/A'.
     ''' </summary>
     Private Shared Function NumericLiteral(ByVal value As Object) As String
         If value Is Nothing OrElse IsDBNull(value) Then Return String.Empty
-        Dim text As String = CStr(value)
+        Dim text As String = Convert.ToString(value, CultureInfo.InvariantCulture)
         Dim number As Double
-        ' Parsing uses the current culture, so the accepted decimal separator follows the user's
-        ' regional settings.
-        If Double.TryParse(text, NumberStyles.Float, CultureInfo.CurrentCulture, number) Then Return text
+        ' Text and parsing use the invariant culture, so the decimal separator is always a point,
+        ' whatever the user's regional settings.
+        If Double.TryParse(text, NumberStyles.Float, CultureInfo.InvariantCulture, number) Then Return text
         Return "'" & Replace(text, "'", "''") & "'"
     End Function
 
