@@ -90,20 +90,20 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
                 If CelValue1.ToString = Nothing Then
                     QryStr = "Select " & FldStr & " " _
                         & "from [" & tabname & "] " _
-                        & "WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "]=" & DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        & "WHERE [" & gReFirstFld & "] is Null and [" & gReSecFld & "] is Null " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                 Else
                     If gCFNum.Contains(gReFirstFld) Then
                         QryStr = "Select " & FldStr & " " _
                             & "from [" & tabname & "] " _
-                            & "WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReSecFld & "]=" & DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                            & "WHERE [" & gReFirstFld & "]=" & CelValue1 & " and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     ElseIf gCFDate.Contains(gReFirstFld) Then
                         QryStr = "Select " & FldStr & " " _
                         & "from [" & tabname & "] " _
-                        & "WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextLiteral(CelValue1) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                        & "WHERE format([" & gReFirstFld & "],'dd/MM/yyyy')=format('" & SqlTextLiteral(CelValue1) & "','dd/MM/yyyy') and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     Else
                         QryStr = "Select " & FldStr & " " _
                              & "from [" & tabname & "] " _
-                             & "WHERE [" & gReFirstFld & "]='" & SqlTextLiteral(CelValue1) & "' and [" & gReSecFld & "]=" & DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
+                             & "WHERE [" & gReFirstFld & "]='" & SqlTextLiteral(CelValue1) & "' and [" & gReSecFld & "]=" & NumericLiteral(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(1).Value) & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " "
                     End If
                 End If
             Else
@@ -173,6 +173,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis1
 
             Me.DrillDownResult(QryStr)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
