@@ -109,7 +109,7 @@ Partial Public Class Frm_MonthlyAnalysis
                 MessageBox.Show("Please select a field", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ' Setting DialogResult back to None keeps the dialog open so a field can be
                 ' chosen.
-                Me.DialogResult = Windows.Forms.DialogResult.None
+                Me.DialogResult = System.Windows.Forms.DialogResult.None
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                 EndProgressBar()
                 Globals.ThisAddIn.Application.DisplayAlerts = True

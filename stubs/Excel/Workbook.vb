@@ -228,6 +228,12 @@ Namespace Microsoft.Office.Interop.Excel
                 Return _names
             End Get
         End Property
+        ''' <summary>The workbook's windows: the stand-in gives each workbook one.</summary>
+        Public ReadOnly Property Windows As WindowList
+            Get
+                Return New WindowList(_app, DirectCast(Me, Workbook))
+            End Get
+        End Property
         Friend ReadOnly Property Window As Window
             Get
                 If _window Is Nothing Then _window = New Window(DirectCast(Me, Workbook))
@@ -406,21 +412,24 @@ Namespace Microsoft.Office.Interop.Excel
     ''' (Not named Windows as in Excel: that type name would hide the System.Windows namespace from the add-in's files.)</summary>
     Public Class WindowList
         Implements IEnumerable
-        Private ReadOnly _app As Application
-        Friend Sub New(app As Application)
-            _app = app
+        Private ReadOnly _app As Application, _wb As Workbook
+        Friend Sub New(app As Application, Optional wb As Workbook = Nothing)
+            _app = app : _wb = wb
         End Sub
         Public ReadOnly Property Count As Integer
             Get
-                Return _app.Workbooks.Count
+                Return If(_wb Is Nothing, _app.Workbooks.Count, 1)
             End Get
         End Property
         Default Public ReadOnly Property Item(Index As Object) As Window
             Get
+                If _wb IsNot Nothing AndAlso CInt(Index) = 1 Then Return _wb.Window
+                If _wb IsNot Nothing Then Throw New System.Runtime.InteropServices.COMException("Subscript out of range", -2147352565)
                 Return _app.Workbooks(Index).Window
             End Get
         End Property
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
+            If _wb IsNot Nothing Then Return New List(Of Window) From {_wb.Window}.GetEnumerator()
             Return _app.Workbooks.List.Select(Function(w) w.Window).ToList().GetEnumerator()
         End Function
     End Class
