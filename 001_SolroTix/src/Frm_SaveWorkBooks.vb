@@ -42,13 +42,15 @@ Public Class Frm_SaveWorkBooks
                     Call EndProgressBar()
                     MessageBox.Show("Workbook copy saved successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Catch ex As Exception
+                    Call EndProgressBar()
+                    MessageBox.Show("The workbook copy could not be saved." & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             ElseIf Rb_Save_Continue.Checked = True Then
                 Try
                     For Each oWb As Microsoft.Office.Interop.Excel.Workbook In Globals.ThisAddIn.Application.Workbooks
-                        ' The window is looked up by workbook name, so read-only and hidden
+                        ' The workbook's first window is checked, so read-only and hidden
                         ' workbooks are not saved.
-                        If oWb.ReadOnly = False And Globals.ThisAddIn.Application.Windows().Item(oWb.Name).Visible = True Then
+                        If oWb.ReadOnly = False And oWb.Windows.Item(1).Visible = True Then
                             oWb.Save()
                         End If
                     Next
@@ -136,5 +138,6 @@ Public Class Frm_SaveWorkBooks
         objTipOftheDay = New Frm_TipOftheDay
         ' Blocks until the tip window is closed.
         objTipOftheDay.ShowDialog()
+        objTipOftheDay.Dispose()
     End Sub
 End Class
