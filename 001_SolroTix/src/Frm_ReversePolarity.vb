@@ -161,11 +161,15 @@ Public Class Frm_ReversePolarity
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
 
                     ' Find searches only the selected header row, matching the whole cell text
-                    ' without case. If the header is missing, Find returns Nothing and Select
-                    ' throws, so the outer Catch ends all remaining fields.
-                    Globals.ThisAddIn.Application.Selection.Find(What:=SelectedField & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn _
+                    ' without case. If the header is missing, the field is reported and skipped.
+                    Dim FoundCell As Object = Globals.ThisAddIn.Application.Selection.Find(What:=SelectedField & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn _
                      :=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Microsoft.Office.Interop.Excel.XlSearchOrder.xlByRows, SearchDirection:= _
-                         Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                         Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False)
+                    If FoundCell Is Nothing Then
+                        MessageBox.Show("Field " & SelectedField & " was not found in the header row", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Continue For
+                    End If
+                    FoundCell.Select()
 
                     FieldAddr = Globals.ThisAddIn.Application.Selection.Address
 
@@ -223,9 +227,10 @@ Public Class Frm_ReversePolarity
                         ValObj = Globals.ThisAddIn.Application.Selection.Cells(i, j)
                         Try
                             ' Text cells throw here and are skipped, so the loop goes on. Blank
-                            ' cells come back as Nothing, which late-bound arithmetic treats as
-                            ' zero, so they are written as 0.
-                            Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Globals.ThisAddIn.Application.Selection.Cells(i, j).value
+                            ' cells come back as Nothing and are left as they are.
+                            If ValObj.Value IsNot Nothing Then
+                                Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Globals.ThisAddIn.Application.Selection.Cells(i, j).value
+                            End If
                         Catch Exp As Exception
 
                         End Try
@@ -241,7 +246,9 @@ Public Class Frm_ReversePolarity
                         Dim m As Object
                         m = Globals.ThisAddIn.Application.Selection.Cells(i, j)
                         Try
-                            Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Globals.ThisAddIn.Application.Selection.Cells(i, j).value
+                            If m.Value IsNot Nothing Then
+                                Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Globals.ThisAddIn.Application.Selection.Cells(i, j).value
+                            End If
                         Catch Exp As Exception
 
                         End Try

@@ -225,6 +225,21 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_ReversePolarity_KeepsBlankCells()
+        Dim a As New AddIn({"Name", "Amount"}, {"a", 100}, {"b", Nothing}, {"c", -5})
+        Clean(a, "Mnu_ReversePolarity", Nothing, "Amount")
+        Assert.Equal(New Object() {-100.0, Nothing, 5.0}, New Object() {a.Sheet.Cells(2, 2).Value, a.Sheet.Cells(3, 2).Value, a.Sheet.Cells(4, 2).Value})
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReversePolarity_FieldNotInHeader_FlipsTheOthers()
+        Dim a As New AddIn({"Ref. No", "Amount"}, {1, 100}, {2, -5})
+        Clean(a, "Mnu_ReversePolarity", Nothing, "Ref# No", "Amount")
+        Assert.Equal({-100.0, 5.0}, {CDbl(a.Sheet.Cells(2, 2).Value), CDbl(a.Sheet.Cells(3, 2).Value)})
+        Assert.Contains("Field Ref# No was not found in the header row", a.Messages)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_RoundOff_RoundsToDecimalPlaces()
         Dim a = Book()
         Press(a, "Mnu_RoundOff", Sub(f)
