@@ -301,6 +301,7 @@ Partial Public Class GlobalFunctions
             Obj_Frm_RoundOff.ShowDialog()
         Catch ex As Exception
         End Try
+        ExcelDisplayAndScreenupdationTrueStatus()
     End Sub
 
     Public Shared Sub Format_AddText()

@@ -297,6 +297,7 @@ Partial Public Class GlobalFunctions
         Catch ex As Exception
         End Try
         GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Reverse Polarity") 'tab,mosfunctions
+        Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
 
     End Sub

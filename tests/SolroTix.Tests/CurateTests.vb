@@ -294,6 +294,20 @@ Public Class CurateTests
         Assert.Equal({"Round_Amount", "2.3", "4.6"}, {CStr(a.Sheet.Cells(1, 4).Value), CStr(a.Sheet.Cells(2, 4).Value), CStr(a.Sheet.Cells(3, 4).Value)})
     End Sub
 
+    ''' <summary>From Search and Run: OK with nothing ticked, then the dialog closed by its window button.</summary>
+    <Fact>
+    Public Sub SearchAndRun_RoundOffAndReversePolarity_ClosedAfterPleaseSelect_TurnAlertsBackOn()
+        Dim a = Book()
+        For Each job In {"Round Off", "Reverse Polarity"}
+            a.RunFromSearch(job, Sub(f)
+                                     If f.GetType().Name.StartsWith("Frm_Search") Then Return
+                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     f.Close()
+                                 End Sub)
+            Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating, job)
+        Next
+    End Sub
+
     <Fact>
     Public Sub Mnu_ReplaceBlankWithZero_FillsEmptyCells()
         Dim a As New AddIn({"Name", "Code", "Amount"}, {"Acme", "X1", 1}, {"Beta", Nothing, 2}, {"Gamma", "Z2", 3})
