@@ -74,6 +74,7 @@ Partial Public Class FrmNavigate
             ' The form is hidden so the modal chart dialog is the only window.
             Me.Hide()
             Ch.ShowDialog()
+            Ch.Dispose()
             ' A failed save after charting is ignored.
             Try
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()

@@ -314,6 +314,7 @@ Partial Public Class Frm_AgingAnalysisResult
             ' ShowDialog blocks until the picker is closed, so the save below runs only after
             ' that.
             Charts.ShowDialog()
+            Charts.Dispose()
 
             ' The save has its own handler, so a failed save is ignored without affecting the
             ' steps already done. With no active workbook, ActiveWorkbook is Nothing and the call

@@ -337,6 +337,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
             GlobalVariable1.LoadGlobalVariables()
             Dim fm As New Charts
             fm.ShowDialog()
+            fm.Dispose()
 
             Try
                 ' A failed save is ignored. Any earlier failure skips the dialog and the save,

@@ -275,6 +275,7 @@ Partial Public Class Frm_CharacterAnalysisResult
             ' ShowDialog blocks until the chart form closes, so the save below runs only
             ' afterwards and includes any change that form made to the workbook.
             Frm_Charts.ShowDialog()
+            Frm_Charts.Dispose()
             ' A failed save, for example when no workbook is active, is dropped here on its own,
             ' so it never reaches the outer handler.
             Try

@@ -219,6 +219,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             GlobalVariable1.LoadGlobalVariables()
             Dim chartForm As New Charts
             chartForm.ShowDialog()
+            chartForm.Dispose()
             Try
                 ' This saves whatever workbook is active in the add-in's Excel instance at the
                 ' time the dialog closes. If no workbook is open, or the save fails, the inner

@@ -379,6 +379,7 @@ Partial Public Class Frm_Monthly_Analysis_Result
             ' ShowDialog is modal, so the workbook is saved only after the user closes the Charts
             ' form, not while it is open.
             oForm_Charts1.ShowDialog()
+            oForm_Charts1.Dispose()
             Try
                 ' This saves whichever workbook is active in the host Excel application when the
                 ' dialog closes. The inner Try keeps a save failure, such as having no active

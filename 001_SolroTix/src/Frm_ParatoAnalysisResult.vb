@@ -60,6 +60,7 @@ Public Class Frm_ParatoAnalysisResult
             LoadGlobalVariables()
             Dim objCharts As New Charts
             objCharts.ShowDialog()
+            objCharts.Dispose()
         Catch ex As Exception
         End Try
     End Sub

@@ -339,6 +339,7 @@ Partial Public Class Frm_Pattern_Result
             Call GlobalVariable1.LoadGlobalVariables() 'Load Global Variables
             Dim openForm3 As New Charts
             openForm3.ShowDialog()
+            openForm3.Dispose()
             Try
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Catch ex As Exception

@@ -311,6 +311,7 @@ Partial Public Class GlobalFunctions
                 End If
                 Dim chart As New Charts
                 chart.ShowDialog()
+                chart.Dispose()
             End If
             GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Charts")
             Catch ex As Exception
