@@ -177,7 +177,7 @@ Partial Public Class Frm_AppendFiles
                         Try
                             ' Any name containing ".xls" passes, which also covers ".xlsx" and
                             ' ".xlsm".
-                            If (xFname.Contains(".xls") Or xFname.Contains(".xlsx") Or xFname.Contains(".xlsm")) Then
+                            If (xFname.ToLower().Contains(".xls") Or xFname.Contains(".xlsx") Or xFname.Contains(".xlsm")) Then
                             Else
                                 ' Continue Do re-tests the loop condition, so the final "" from
                                 ' Dir ends the loop without being added.

@@ -175,10 +175,10 @@ Partial Public Class Frm_AuthenticationCheck
                     While xFname <> ""
                         xFname = Dir()
                         Try
-                            ' String.Contains ignores Option Compare Text, so this check is
-                            ' case-sensitive. ".xls" also matches ".xlsx", ".xlsm" and ".xlsb",
+                            ' String.Contains ignores Option Compare Text, so the name is
+                            ' lowered first. ".xls" also matches ".xlsx", ".xlsm" and ".xlsb",
                             ' which makes the second test redundant.
-                            If xFname.Contains(".xls") Or xFname.Contains(".xlsx") Then
+                            If xFname.ToLower().Contains(".xls") Or xFname.Contains(".xlsx") Then
                             Else
                                 ' Continue While goes back to the loop test. The final "" from Dir
                                 ' fails the extension check, and the loop then ends.

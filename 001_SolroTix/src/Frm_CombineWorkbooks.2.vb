@@ -99,9 +99,9 @@ Partial Public Class Frm_CombineWorkbooks
                         ' is skipped even if its name differs only in case.
                         If Cp = xFname Then
                         Else
-                            ' String.Contains is case-sensitive, and ".xls" also matches ".xlsx"
+                            ' The name is lowered for String.Contains, and ".xls" also matches ".xlsx"
                             ' and ".xlsm", so the first two tests add nothing.
-                            If CStr(xFname).Contains(".xlsx") Or CStr(xFname).Contains(".xlsm") Or CStr(xFname).Contains(".xls") Then
+                            If CStr(xFname).Contains(".xlsx") Or CStr(xFname).Contains(".xlsm") Or CStr(xFname).ToLower().Contains(".xls") Then
                                 Chk_SelectWorkbook.Items.Add(xFname)
                             End If
                         End If
@@ -116,7 +116,7 @@ Partial Public Class Frm_CombineWorkbooks
                             Catch ex As Exception
                                 str = xFname.ToString
                             End Try
-                            If (str.Contains(".xlsx") Or str.Contains(".xlsm") Or str.Contains(".xls")) Then
+                            If (str.Contains(".xlsx") Or str.Contains(".xlsm") Or str.ToLower().Contains(".xls")) Then
                                 If Cp = xFname Then
                                 Else
                                     Chk_SelectWorkbook.Items.Add(xFname)

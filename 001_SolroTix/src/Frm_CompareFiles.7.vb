@@ -203,7 +203,7 @@ Partial Public Class Frm_CompareFiles
                     Do While xFname <> ""
                         xFname = Dir()
                         Try
-                            If xFname.Contains(".xls") Or xFname.Contains(".xlsx") Then
+                            If xFname.ToLower().Contains(".xls") Or xFname.Contains(".xlsx") Then
                             Else
                                 Continue Do
                             End If

@@ -62,7 +62,7 @@ Partial Public Class Frm_Consolidate
                     Do Until xFname = ""
                         xFname = Dir()
                         Try
-                            If xFname.Contains(".xls") Or xFname.Contains(".xlsx") Then
+                            If xFname.ToLower().Contains(".xls") Or xFname.Contains(".xlsx") Then
                             Else
                                 ' Continue Do jumps to the Until test, so the empty name that ends
                                 ' the Dir listing is never added.

@@ -142,10 +142,10 @@ Public Class Frm_TrimAndClean
                 Catch ex As Exception
                     xt = xFname.ToString
                 End Try
-                ' String.Contains is case-sensitive regardless of Option Compare, and ".xls"
+                ' The name is lowered, as String.Contains ignores Option Compare, and ".xls"
                 ' already matches ".xlsx" and ".xlsm" names. The closing "" fails this check and
                 ' is not added.
-                If xt.Contains(".xls") Or xt.Contains(".xlsx") Or xt.Contains(".xlsm") Then
+                If xt.ToLower().Contains(".xls") Or xt.Contains(".xlsx") Or xt.Contains(".xlsm") Then
 
                     If Cp = xFname Then
                         '''''''''''''if xFname and ActiveWorkbook are Same Then it will not be add in list
