@@ -77,7 +77,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             End If
             Return "'" & EscapeSqlText(value) & "'"
         End If
-        Return CStr(value)
+        Return NumericLiteral(value)
     End Function
 
     Private Sub DataGridView1_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView1.CellDoubleClick
