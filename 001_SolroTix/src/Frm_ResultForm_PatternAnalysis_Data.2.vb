@@ -154,16 +154,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -272,16 +272,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -382,16 +382,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -495,16 +495,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -637,13 +637,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                     End If

@@ -162,16 +162,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -289,16 +289,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -408,16 +408,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -531,16 +531,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -642,13 +642,13 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                     End If

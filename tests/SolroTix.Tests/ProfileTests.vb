@@ -722,6 +722,26 @@ Public Class ProfileTests
         Assert.Equal({"Bolt|70,5|7|Q 4.1 to Q 4.4"}, drilled)
     End Sub
 
+    ''' <summary>The dialog's default sort (Count, Ascending) puts a quadrant's pairs in order of their count: in
+    ''' Quadrant 1 the twice-seen pair (10, 1) comes after the pairs seen once.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_SortsEachQuadrantByCountAsTheDialogsDefaultAsks()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Acme", 10, 1}, {"Bolt", 20, 2}, {"Bolt", 90, 9}, {"Cyan", 50, 5})
+        Dim q1 As List(Of String) = Nothing
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    q1 = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(q1 IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"20|2|1|1|20|2|Quadrants-1", "50|5|1|1|50|5|Quadrants-1", "10|1|2|2|20|2|Quadrants-1"}, q1)
+    End Sub
+
     ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>
     <Fact>
     Public Sub NumericJobs_NoNumericColumn_SayNoNumericFieldAvailable()
