@@ -73,39 +73,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds1)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds1)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView1.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView1.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant1 = "And " & gReSecFld & " < " & gReMinVal & ""
             TabControl1.TabPages(0).Text = "Quadrant-1"
             TabControl1.TabPages(1).Text = "Quadrant-2"
@@ -139,39 +142,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds2)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds2)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView2.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView2.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant2 = "And " & gReSecFld & " < " & gReMinVal & ""
         End If
         If ALgLowerBound.Contains("Pub_QuadrantT3") Then
@@ -201,39 +207,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds3)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds3)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView3.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView3.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant3 = "And " & gReSecFld & " > " & gReMinVal & ""
         End If
         If ALgLowerBound.Contains("Pub_QuadrantT4") Then
@@ -263,39 +272,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds4)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds4)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView4.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView4.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant4 = "And " & gReSecFld & " > " & gReMinVal & ""
         End If
         If ALgLowerBound.Contains("Pub_QuadrantT5") Then
@@ -324,31 +336,34 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView5.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView5.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
         End If
         UpDateMyStatus()
         NumericSettings(2, False)

@@ -136,20 +136,23 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds1)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds1)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    conne.Close()
                 End Try
-                cmd.Cancel()
-                conne.Close()
             End If
             Try
                 If Pattern_Result = "Ascending" = True Then
@@ -251,21 +254,24 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne1.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne1
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne1)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds2)
-                Catch ex As Exception
-                End Try
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne1
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne1)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds2)
+                    Catch ex As Exception
+                    End Try
 
-                cmd.Cancel()
-                conne1.Close()
+                    cmd.Cancel()
+                Finally
+                    conne1.Close()
+                End Try
             End If
 
             '*** Sorting
@@ -362,20 +368,23 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne2.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne2
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne2)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds3)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne2
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne2)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds3)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    conne2.Close()
                 End Try
-                cmd.Cancel()
-                conne2.Close()
             End If
 
             '*** Sorting
@@ -475,20 +484,23 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne3.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne3
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne3)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds4)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne3
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne3)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds4)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    conne3.Close()
                 End Try
-                cmd.Cancel()
-                conne3.Close()
             End If
 
             '*** Sorting
@@ -622,16 +634,19 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne5.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne5
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne5)
-                da.Fill(Ds)
-                cmd.Cancel()
-                conne5.Close()
+                Try
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne5
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne5)
+                    da.Fill(Ds)
+                    cmd.Cancel()
+                Finally
+                    conne5.Close()
+                End Try
             End If
             '*** Sorting
             Try

@@ -107,22 +107,25 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 strpath.Open()
-                Dim sqlCommand As New OleDbCommand 'commandObject
-                sqlCommand.Connection = strpath
-                sqlCommand.CommandText = sSQL
-                Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
-                'OleDb SQL query to display
-                Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
-
-                sql.Fill(Ds)
-
                 Try
-                    sql.Fill(Ds1)
-                Catch ex As Exception
+                    Dim sqlCommand As New OleDbCommand 'commandObject
+                    sqlCommand.Connection = strpath
+                    sqlCommand.CommandText = sSQL
+                    Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
+                    'OleDb SQL query to display
+                    Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
 
+                    sql.Fill(Ds)
+
+                    Try
+                        sql.Fill(Ds1)
+                    Catch ex As Exception
+
+                    End Try
+                    sqlCommand.Cancel()
+                Finally
+                    strpath.Close()
                 End Try
-                sqlCommand.Cancel()
-                strpath.Close()
             End If
 
             Try
@@ -210,21 +213,24 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 strpath.Open()
-                Dim sqlCommand As New OleDbCommand 'commandObject
-                sqlCommand.Connection = strpath
-                sqlCommand.CommandText = sSQL
-                Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
-                'OleDb SQL query to display
-                Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
-
-                sql.Fill(Ds)
                 Try
-                    sql.Fill(Ds2)
-                Catch ex As Exception
+                    Dim sqlCommand As New OleDbCommand 'commandObject
+                    sqlCommand.Connection = strpath
+                    sqlCommand.CommandText = sSQL
+                    Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
+                    'OleDb SQL query to display
+                    Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
 
+                    sql.Fill(Ds)
+                    Try
+                        sql.Fill(Ds2)
+                    Catch ex As Exception
+
+                    End Try
+                    sqlCommand.Cancel()
+                Finally
+                    strpath.Close()
                 End Try
-                sqlCommand.Cancel()
-                strpath.Close()
             End If
 
             Try
@@ -307,21 +313,24 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 strpath.Open()
-                Dim sqlCommand As New OleDbCommand 'commandObject
-                sqlCommand.Connection = strpath
-                sqlCommand.CommandText = sSQL
-                Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
-                'OleDb SQL query to display
-                Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
-
-                sql.Fill(Ds)
                 Try
-                    sql.Fill(Ds3)
-                Catch ex As Exception
+                    Dim sqlCommand As New OleDbCommand 'commandObject
+                    sqlCommand.Connection = strpath
+                    sqlCommand.CommandText = sSQL
+                    Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
+                    'OleDb SQL query to display
+                    Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
 
+                    sql.Fill(Ds)
+                    Try
+                        sql.Fill(Ds3)
+                    Catch ex As Exception
+
+                    End Try
+                    sqlCommand.Cancel()
+                Finally
+                    strpath.Close()
                 End Try
-                sqlCommand.Cancel()
-                strpath.Close()
             End If
 
             Try
@@ -403,22 +412,25 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 strpath.Open()
-                Dim sqlCommand As New OleDbCommand 'commandObject
-                sqlCommand.Connection = strpath
-                sqlCommand.CommandText = sSQL
-                Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
-
-                'OleDb SQL query to display
-                Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
-
-                sql.Fill(Ds)
                 Try
-                    sql.Fill(Ds4)
-                Catch ex As Exception
+                    Dim sqlCommand As New OleDbCommand 'commandObject
+                    sqlCommand.Connection = strpath
+                    sqlCommand.CommandText = sSQL
+                    Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
 
+                    'OleDb SQL query to display
+                    Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
+
+                    sql.Fill(Ds)
+                    Try
+                        sql.Fill(Ds4)
+                    Catch ex As Exception
+
+                    End Try
+                    sqlCommand.Cancel()
+                Finally
+                    strpath.Close()
                 End Try
-                sqlCommand.Cancel()
-                strpath.Close()
             End If
 
             Try
@@ -502,17 +514,20 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 strpath.Open()
-                Dim sqlCommand As New OleDbCommand 'commandObject
-                sqlCommand.Connection = strpath
-                sqlCommand.CommandText = sSQL
-                Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
-                'OleDb SQL query to display
-                Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
+                Try
+                    Dim sqlCommand As New OleDbCommand 'commandObject
+                    sqlCommand.Connection = strpath
+                    sqlCommand.CommandText = sSQL
+                    Dim drErr As OleDbDataReader = sqlCommand.ExecuteReader
+                    'OleDb SQL query to display
+                    Dim sql As OleDbDataAdapter = New OleDbDataAdapter(sSQL, strpath)
 
-                sql.Fill(Ds)
+                    sql.Fill(Ds)
 
-                sqlCommand.Cancel()
-                strpath.Close()
+                    sqlCommand.Cancel()
+                Finally
+                    strpath.Close()
+                End Try
             End If
 
             Try

@@ -141,21 +141,24 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 connection.Open()
-                Dim cmd As New OleDbCommand
-                cmd.Connection = connection
-                cmd.CommandText = SQLQuery
-                Dim rdr As OleDbDataReader
-                rdr = cmd.ExecuteReader
-                Dim adp As New OleDbDataAdapter(SQLQuery, connection)
-                adp.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp.Fill(Ds1)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    cmd.Connection = connection
+                    cmd.CommandText = SQLQuery
+                    Dim rdr As OleDbDataReader
+                    rdr = cmd.ExecuteReader
+                    Dim adp As New OleDbDataAdapter(SQLQuery, connection)
+                    adp.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp.Fill(Ds1)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    connection.Close()
                 End Try
-                cmd.Cancel()
-                connection.Close()
 
             End If
 
@@ -268,22 +271,25 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection1.Open()
-                Dim cmd1 As New OleDbCommand
-                cmd1.Connection = connection1
-                cmd1.CommandText = SQLQuery
-                Dim rdr1 As OleDbDataReader
-
-                rdr1 = cmd1.ExecuteReader
-                Dim adp1 As New OleDbDataAdapter(SQLQuery, connection1)
-                adp1.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp1.Fill(Ds2)
-                Catch ex As Exception
+                    Dim cmd1 As New OleDbCommand
+                    cmd1.Connection = connection1
+                    cmd1.CommandText = SQLQuery
+                    Dim rdr1 As OleDbDataReader
+
+                    rdr1 = cmd1.ExecuteReader
+                    Dim adp1 As New OleDbDataAdapter(SQLQuery, connection1)
+                    adp1.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp1.Fill(Ds2)
+                    Catch ex As Exception
+                    End Try
+                    cmd1.Cancel()
+                Finally
+                    connection1.Close()
                 End Try
-                cmd1.Cancel()
-                connection1.Close()
             End If
 
             Try
@@ -387,22 +393,25 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection2.Open()
-                Dim cmd2 As New OleDbCommand
-                cmd2.Connection = connection2
-                cmd2.CommandText = SQLQuery
-                Dim rdr2 As OleDbDataReader
-
-                rdr2 = cmd2.ExecuteReader
-                Dim adp2 As New OleDbDataAdapter(SQLQuery, connection2)
-                adp2.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp2.Fill(Ds3)
-                Catch ex As Exception
+                    Dim cmd2 As New OleDbCommand
+                    cmd2.Connection = connection2
+                    cmd2.CommandText = SQLQuery
+                    Dim rdr2 As OleDbDataReader
+
+                    rdr2 = cmd2.ExecuteReader
+                    Dim adp2 As New OleDbDataAdapter(SQLQuery, connection2)
+                    adp2.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp2.Fill(Ds3)
+                    Catch ex As Exception
+                    End Try
+                    cmd2.Cancel()
+                Finally
+                    connection2.Close()
                 End Try
-                cmd2.Cancel()
-                connection2.Close()
             End If
 
             Try
@@ -508,24 +517,27 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection3.Open()
-                Dim cmd3 As New OleDbCommand
-                cmd3.Connection = connection3
-                cmd3.CommandText = SQLQuery
-                Dim rdr3 As OleDbDataReader
-
-                rdr3 = cmd3.ExecuteReader
-                Dim adp3 As New OleDbDataAdapter(SQLQuery, connection3)
-
-
-                adp3.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp3.Fill(Ds4)
-                Catch ex As Exception
+                    Dim cmd3 As New OleDbCommand
+                    cmd3.Connection = connection3
+                    cmd3.CommandText = SQLQuery
+                    Dim rdr3 As OleDbDataReader
+
+                    rdr3 = cmd3.ExecuteReader
+                    Dim adp3 As New OleDbDataAdapter(SQLQuery, connection3)
+
+
+                    adp3.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp3.Fill(Ds4)
+                    Catch ex As Exception
+                    End Try
+                    cmd3.Cancel()
+                Finally
+                    connection3.Close()
                 End Try
-                cmd3.Cancel()
-                connection3.Close()
             End If
 
             Try
@@ -626,17 +638,20 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection4.Open()
-                Dim cmd4 As New OleDbCommand
-                cmd4.Connection = connection4
-                cmd4.CommandText = SQLQuery
-                Dim rdr4 As OleDbDataReader
+                Try
+                    Dim cmd4 As New OleDbCommand
+                    cmd4.Connection = connection4
+                    cmd4.CommandText = SQLQuery
+                    Dim rdr4 As OleDbDataReader
 
-                rdr4 = cmd4.ExecuteReader
-                Dim adp4 As New OleDbDataAdapter(SQLQuery, connection4)
-                adp4.Fill(Ds)
+                    rdr4 = cmd4.ExecuteReader
+                    Dim adp4 As New OleDbDataAdapter(SQLQuery, connection4)
+                    adp4.Fill(Ds)
 
-                cmd4.Cancel()
-                connection4.Close()
+                    cmd4.Cancel()
+                Finally
+                    connection4.Close()
+                End Try
             End If
 
             Try
