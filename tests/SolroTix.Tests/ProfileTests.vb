@@ -742,6 +742,36 @@ Public Class ProfileTests
         Assert.Equal({"20|2|1|1|20|2|Quadrants-1", "50|5|1|1|50|5|Quadrants-1", "10|1|2|2|20|2|Quadrants-1"}, q1)
     End Sub
 
+    ''' <summary>By values, a field's range is cut in four equal parts even when a part is less than 1: Amount and Qty
+    ''' 1..3 in parts of 0.5, so 2|2 is in Quadrant 2 (1.5..2) and 3|3 in Quadrant 4 (2.5..3).</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_ByValuesCutsASmallRangeInFourParts()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 1, 1}, {"Bolt", 2, 2}, {"Cyan", 3, 3})
+        Dim q As New List(Of String)
+        ' Under a comma locale the quarter bounds (1.5, 2, 2.5) still go into the queries as numbers.
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Data_Quadrants", Then_(
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Values").Checked = True
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                    Sub(f)
+                        For i = 1 To 4
+                            q.Add(String.Join(" ", Grid(f, "DataGridView" & i)))
+                        Next
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(q.Count = 4, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"1|1|1|1|1|1|Quadrants-1", "2|2|1|1|2|2|Quadrants-2", "", "3|3|1|1|3|3|Quadrants-4"}, q)
+    End Sub
+
     ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>
     <Fact>
     Public Sub NumericJobs_NoNumericColumn_SayNoNumericFieldAvailable()
