@@ -30,15 +30,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
         End Try
         Try
-            Dim Interval As Integer = 0
+            Dim Interval As Double = 0
             Interval = (gReMaxVal - gReMinVal) / 4
             Pri_Q1_Value = gReMinVal + Interval
             Pri_Q2_Value = Pri_Q1_Value + Interval
             Pri_Q3_Value = Pri_Q2_Value + Interval
             Pri_Q4_Value = Pri_Q3_Value + Interval
+            If Pri_Q4_Value <= gReMaxVal Then Pri_Q4_Value = gReMaxVal + 1
             gReMaxVal1 = ALgReRngFrom
             gReMinVal1 = ALgReRngTo
-            Dim Interval1 As Integer = 0
+            Dim Interval1 As Double = 0
             Interval1 = (gReMaxVal1 - gReMinVal1) / 4
             Sec_Q1_Value = gReMinVal1 + Interval1
             Sec_Q2_Value = Sec_Q1_Value + Interval1
@@ -50,9 +51,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Dim SQLstring3 As String = Nothing
             Dim cmd As OleDbParameter() = Nothing
             If gCFPatternOptions = "Details" Then
-                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " "
+                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " "
             ElseIf gCFPatternOptions = "Summary" Then
-                SQLstring = " SELECT 'Q 1.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  Union All  SELECT 'Q 1.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  Union All  SELECT 'Q 1.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  Union All  SELECT 'Q 1.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " "
+                SQLstring = " SELECT 'Q 1.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  Union All  SELECT 'Q 1.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  Union All  SELECT 'Q 1.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  Union All  SELECT 'Q 1.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & " "
             End If
             Dim myCommand3 As OleDbCommand = Nothing
             Dim myAdapter3 As OleDbDataAdapter = Nothing
@@ -73,39 +74,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds1)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds1)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView1.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView1.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant1 = "And " & gReSecFld & " < " & gReMinVal & ""
             TabControl1.TabPages(0).Text = "Quadrant-1"
             TabControl1.TabPages(1).Text = "Quadrant-2"
@@ -116,9 +120,9 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             Dim SQLstring3 As String = Nothing
             Dim cmd As OleDbParameter() = Nothing
             If gCFPatternOptions = "Details" Then
-                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
+                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
             ElseIf gCFPatternOptions = "Summary" Then
-                SQLstring = " SELECT 'Q 2.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 2.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 2.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 2.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  "
+                SQLstring = " SELECT 'Q 2.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 2.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 2.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 2.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  "
             End If
             Dim myCommand3 As OleDbCommand = Nothing
             Dim myAdapter3 As OleDbDataAdapter = Nothing
@@ -139,48 +143,51 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds2)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds2)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView2.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView2.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant2 = "And " & gReSecFld & " < " & gReMinVal & ""
         End If
         If ALgLowerBound.Contains("Pub_QuadrantT3") Then
             Dim SQLstring3 As String = Nothing
             Dim cmd As OleDbParameter() = Nothing
             If gCFPatternOptions = "Details" Then
-                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
+                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
             ElseIf gCFPatternOptions = "Summary" Then
-                SQLstring = " SELECT 'Q 3.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 3.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 3.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 3.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  "
+                SQLstring = " SELECT 'Q 3.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 3.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 3.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 3.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  "
             End If
             Dim myCommand3 As OleDbCommand = Nothing
             Dim myAdapter3 As OleDbDataAdapter = Nothing
@@ -201,48 +208,51 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds3)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds3)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView3.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView3.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant3 = "And " & gReSecFld & " > " & gReMinVal & ""
         End If
         If ALgLowerBound.Contains("Pub_QuadrantT4") Then
             Dim SQLstring3 As String = Nothing
             Dim cmd As OleDbParameter() = Nothing
             If gCFPatternOptions = "Details" Then
-                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
+                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.2' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.3' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
             ElseIf gCFPatternOptions = "Summary" Then
-                SQLstring = " SELECT 'Q 4.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 4.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 4.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 4.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  "
+                SQLstring = " SELECT 'Q 4.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 4.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 4.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  " & " Union All  SELECT 'Q 4.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  GROUP BY " & gReIncrVal & "  "
             End If
             Dim myCommand3 As OleDbCommand = Nothing
             Dim myAdapter3 As OleDbDataAdapter = Nothing
@@ -263,48 +273,51 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                Adp.Fill(Ds4)
-            Catch ex As Exception
-            End Try
-            Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    Adp.Fill(Ds4)
+                Catch ex As Exception
+                End Try
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                            Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                            Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                            Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                            Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView4.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView4.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
             Cond_Quadrant4 = "And " & gReSecFld & " > " & gReMinVal & ""
         End If
         If ALgLowerBound.Contains("Pub_QuadrantT5") Then
             Dim SQLstring3 As String = Nothing
             Dim cmd As OleDbParameter() = Nothing
             If gCFPatternOptions = "Details" Then
-                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
+                SQLstring = " SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 1.1 to Q 1.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & "  Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 2.1 to Q 2.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 3.1 to Q 3.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & " Union All  SELECT " & gReIncrVal & "," & gReFirstFld & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld,'Q 4.1 to Q 4.4' As Type FROM [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "," & gReFirstFld & ""
             ElseIf gCFPatternOptions = "Summary" Then
-                SQLstring = " SELECT 'Q 1.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 1.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 1.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 1.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q1_Value & " and " & gReFirstFld & " < " & Pri_Q2_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q2_Value & " and " & gReFirstFld & " < " & Pri_Q3_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q1_Value & " and " & gReSecFld & " < " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q2_Value & " and " & gReSecFld & " < " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & Pri_Q3_Value & " and " & gReFirstFld & " < " & Pri_Q4_Value & ") And (" & gReSecFld & " >= " & Sec_Q3_Value & " and " & gReSecFld & " < " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  "
+                SQLstring = " SELECT 'Q 1.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 1.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 1.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 1.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 2.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 3.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.1' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.2' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.3' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "   Union All  SELECT 'Q 4.4' As Type, " & gReIncrVal & ", Count (" & gReFirstFld & ") As Count_PS, Sum (" & gReFirstFld & ") As Sum_Pri_Fld  FROM  [" & tabname & "]" & " Where (" & gReFirstFld & " >= " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " < " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " >= " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " < " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " GROUP BY " & gReIncrVal & "  "
             End If
             Dim myCommand3 As OleDbCommand = Nothing
             Dim myAdapter3 As OleDbDataAdapter = Nothing
@@ -324,31 +337,34 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End If
             End If
             mycon.Open()
-            Dim myCommand As New OleDbCommand()
-            myCommand.Connection = mycon
-            myCommand.CommandText = SQLstring
-            Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
-            Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
-            Adp.Fill(Ds)
             Try
-                If Pattern_Result = "Ascending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                Dim myCommand As New OleDbCommand()
+                myCommand.Connection = mycon
+                myCommand.CommandText = SQLstring
+                Dim myReader As OleDbDataReader = myCommand.ExecuteReader()
+                Dim Adp As OleDbDataAdapter = New OleDbDataAdapter(SQLstring, mycon)
+                Adp.Fill(Ds)
+                Try
+                    If Pattern_Result = "Ascending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
+                        End If
+                    ElseIf Pattern_Result = "Descending" Then
+                        If Pattern_Result_Sort = "Count" Then
+                            Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        ElseIf Pattern_Result_Sort = "Sum - Primary" Then
+                            Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
+                        End If
                     End If
-                ElseIf Pattern_Result = "Descending" Then
-                    If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                    ElseIf Pattern_Result_Sort = "Sum - Primary" Then
-                        Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
-                    End If
-                End If
-            Catch ex As Exception
+                Catch ex As Exception
+                End Try
+                DataGridView5.DataSource = Ds.Tables(0)
+                myCommand.Cancel()
+            Finally
+                mycon.Close()
             End Try
-            DataGridView5.DataSource = Ds.Tables(0)
-            myCommand.Cancel()
-            mycon.Close()
         End If
         UpDateMyStatus()
         NumericSettings(2, False)

@@ -52,7 +52,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Sec_MidRangeValue = Sec_MidRangeValue + Val(gReMinVal1)
             ElseIf QuadrantsAnalysis_Status = "BasedOnValues" Then
                 '..........Pri Value
-                Dim Diff As Integer = 0
+                Dim Diff As Double = 0
                 Diff = (gReMaxVal - gReMinVal) / 4
                 Pri_Q1_Value = gReMinVal + Diff
                 Pri_Q2_Value = Pri_Q1_Value + Diff
@@ -63,7 +63,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Pri_Q4_Value = gReMaxVal
                 End If
                 '..........Sec Value
-                Dim Diff1 As Integer = 0
+                Dim Diff1 As Double = 0
                 Diff1 = (gReMaxVal1 - gReMinVal1) / 4
                 Sec_Q1_Value = gReMinVal1 + Diff1
                 Sec_Q2_Value = Sec_Q1_Value + Diff1
@@ -106,16 +106,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing = True Then
                             sqlstr1 = " SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                 "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                                 "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
                             sqlstr1 = " SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                     "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
+                                     "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing = True Then
-                            sqlstr1 = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                            sqlstr1 = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
-                            sqlstr1 = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal
+                            sqlstr1 = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal
                         End If
                     End If
                 End If
@@ -136,34 +136,37 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds1)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds1)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    conne.Close()
                 End Try
-                cmd.Cancel()
-                conne.Close()
             End If
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -221,16 +224,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing = True Then
                             sqlstr1 = " SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                                "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
                             sqlstr1 = " SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                    "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
+                                    "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing = True Then
-                            sqlstr1 = " SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                            sqlstr1 = " SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
-                            sqlstr1 = " SELECT 'Quadrants-2' As Type, " & gReIncrVal & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal
+                            sqlstr1 = " SELECT 'Quadrants-2' As Type, " & gReIncrVal & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal
                         End If
                     End If
                 End If
@@ -251,37 +254,40 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne1.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne1
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne1)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds2)
-                Catch ex As Exception
-                End Try
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne1
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne1)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds2)
+                    Catch ex As Exception
+                    End Try
 
-                cmd.Cancel()
-                conne1.Close()
+                    cmd.Cancel()
+                Finally
+                    conne1.Close()
+                End Try
             End If
 
             '*** Sorting
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -332,16 +338,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 ElseIf QuadrantsAnalysis_Status = "BasedOnValues" Then
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing = True Then
-                            sqlstr1 = " SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld" & "," & "'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                            sqlstr1 = " SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld" & "," & "'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
                             sqlstr1 = " SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                  "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
+                                  "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing = True Then
-                            sqlstr1 = " SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                            sqlstr1 = " SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
-                            sqlstr1 = " SELECT 'Quadrants-3' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal
+                            sqlstr1 = " SELECT 'Quadrants-3' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal
                         End If
                     End If
                 End If
@@ -362,36 +368,39 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne2.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne2
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne2)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds3)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne2
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne2)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds3)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    conne2.Close()
                 End Try
-                cmd.Cancel()
-                conne2.Close()
             End If
 
             '*** Sorting
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -445,16 +454,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing = True Then
                             sqlstr1 = " SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                                "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
                             sqlstr1 = " SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                  "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
+                                  "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing = True Then
-                            sqlstr1 = " SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                            sqlstr1 = " SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
-                            sqlstr1 = " SELECT 'Quadrants-4' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "  "
+                            sqlstr1 = " SELECT 'Quadrants-4' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "  "
                         End If
                     End If
                 End If
@@ -475,36 +484,39 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne3.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne3
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne3)
-                da.Fill(Ds)
                 Try
-                    da.Fill(Ds4)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne3
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne3)
+                    da.Fill(Ds)
+                    Try
+                        da.Fill(Ds4)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    conne3.Close()
                 End Try
-                cmd.Cancel()
-                conne3.Close()
             End If
 
             '*** Sorting
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -574,34 +586,34 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing = True Then
                             sqlstr1 = " SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                  "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
+                                  "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
                                   "Union All " & " " & "SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                      "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
+                                      "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
                                       "Union All " & " " & "SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                      "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
+                                      "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
                                       "Union All " & " " & "SELECT Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                          "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                                          "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
                             sqlstr1 = " SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                   "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & _
+                                   "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "   " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & _
                                   "Union All " & " " & "SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                      "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & _
+                                      "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & _
                                       "Union All " & " " & "SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                        "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & _
+                                        "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " " & _
                                     "Union All " & " " & "SELECT " & gReIncrVal & "," & "Round(" & gReFirstFld & ",2)" & " As " & gReFirstFld & "," & "Round(" & gReSecFld & ",2)" & " As " & gReSecFld & "," & "Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld," & "Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld," & _
-                                        "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
+                                        "Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type" & " " & "FROM [" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing = True Then
-                            sqlstr1 = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
-                                      "Union All " & " " & "SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
-                                      "Union All " & " " & "SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
-                                       "Union All " & " " & "SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
+                            sqlstr1 = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
+                                      "Union All " & " " & "SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
+                                      "Union All " & " " & "SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld & " " & _
+                                       "Union All " & " " & "SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum (" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum (" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReFirstFld & "," & gReSecFld
                         Else
-                            sqlstr1 = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal & " " & _
-                                       "Union All " & " " & "SELECT 'Quadrants-2' As Type, " & gReIncrVal & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal & " " & _
-                                       "Union All " & " " & "SELECT 'Quadrants-3' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal & " " & _
-                                       "Union All " & " " & "SELECT 'Quadrants-4' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ")" & " " & "And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "  "
+                            sqlstr1 = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ")" & " " & "And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal & " " & _
+                                       "Union All " & " " & "SELECT 'Quadrants-2' As Type, " & gReIncrVal & "," & "Count (" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count (" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal & " " & _
+                                       "Union All " & " " & "SELECT 'Quadrants-3' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & " " & "GROUP BY " & gReIncrVal & " " & _
+                                       "Union All " & " " & "SELECT 'Quadrants-4' As Type, " & gReIncrVal & "," & "Count(" & gReFirstFld & ")" & " As Count_PriFld" & "," & "Count(" & gReSecFld & ")" & " As Count_SecFld" & "," & "Round(Sum(" & gReFirstFld & "),2)" & " As Sum_Pri_Fld" & "," & "Round(Sum(" & gReSecFld & "),2)" & " As Sum_Sec_Fld " & " " & "FROM " & " " & "[" & tabname & "]" & " " & "Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ")" & " " & "And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")" & " " & Replace(gReActualcond, "WHERE", " and ", 1, 1) & "  " & "GROUP BY " & gReIncrVal & "  "
                         End If
                     End If
                 End If
@@ -622,28 +634,31 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 conne5.Open()
-                Dim cmd As New OleDbCommand
-                Dim Dr As OleDbDataReader
-                Dim da As OleDbDataAdapter
-                cmd.Connection = conne5
-                cmd.CommandText = sqlstr1
-                Dr = cmd.ExecuteReader
-                da = New OleDbDataAdapter(sqlstr1, conne5)
-                da.Fill(Ds)
-                cmd.Cancel()
-                conne5.Close()
+                Try
+                    Dim cmd As New OleDbCommand
+                    Dim Dr As OleDbDataReader
+                    Dim da As OleDbDataAdapter
+                    cmd.Connection = conne5
+                    cmd.CommandText = sqlstr1
+                    Dr = cmd.ExecuteReader
+                    da = New OleDbDataAdapter(sqlstr1, conne5)
+                    da.Fill(Ds)
+                    cmd.Cancel()
+                Finally
+                    conne5.Close()
+                End Try
             End If
             '*** Sorting
             Try
                 If Pattern_Result = "Ascending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" = True Then
                     If Pattern_Result_Sort = "Count" = True Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" = True Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                     End If

@@ -45,7 +45,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 Sec_MidRangeValue = ((Val(gReMaxVal1) - Val(gReMinVal1)) / 2)
                 Sec_MidRangeValue = Sec_MidRangeValue + Val(gReMinVal1)
             ElseIf QuadrantsAnalysis_Status = "BasedOnValues" Then
-                Dim gQ1Val As Integer = 0
+                Dim gQ1Val As Double = 0
                 gQ1Val = (gReMaxVal - gReMinVal) / 4
                 Pri_Q1_Value = gReMinVal + gQ1Val
                 Pri_Q2_Value = Pri_Q1_Value + gQ1Val
@@ -57,7 +57,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     Pri_Q4_Value = gReMaxVal
                 End If
 
-                Dim gQ1Val1 As Integer = 0
+                Dim gQ1Val1 As Double = 0
 
                 gQ1Val1 = (gReMaxVal1 - gReMinVal1) / 4
                 Sec_Q1_Value = gReMinVal1 + gQ1Val1
@@ -107,16 +107,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
 
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & ""
+                            SQLQuery = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & ""
                         End If
                     End If
 
@@ -141,37 +141,40 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 End If
 
                 connection.Open()
-                Dim cmd As New OleDbCommand
-                cmd.Connection = connection
-                cmd.CommandText = SQLQuery
-                Dim rdr As OleDbDataReader
-                rdr = cmd.ExecuteReader
-                Dim adp As New OleDbDataAdapter(SQLQuery, connection)
-                adp.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp.Fill(Ds1)
-                Catch ex As Exception
+                    Dim cmd As New OleDbCommand
+                    cmd.Connection = connection
+                    cmd.CommandText = SQLQuery
+                    Dim rdr As OleDbDataReader
+                    rdr = cmd.ExecuteReader
+                    Dim adp As New OleDbDataAdapter(SQLQuery, connection)
+                    adp.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp.Fill(Ds1)
+                    Catch ex As Exception
+                    End Try
+                    cmd.Cancel()
+                Finally
+                    connection.Close()
                 End Try
-                cmd.Cancel()
-                connection.Close()
 
             End If
 
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds1.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds1.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds1.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -236,17 +239,17 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
                         End If
 
 
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT 'Quadrants-2' As Type, " & gReIncrVal & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & ""
+                            SQLQuery = " SELECT 'Quadrants-2' As Type, " & gReIncrVal & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & ""
                         End If
                     End If
                 End If
@@ -268,37 +271,40 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection1.Open()
-                Dim cmd1 As New OleDbCommand
-                cmd1.Connection = connection1
-                cmd1.CommandText = SQLQuery
-                Dim rdr1 As OleDbDataReader
-
-                rdr1 = cmd1.ExecuteReader
-                Dim adp1 As New OleDbDataAdapter(SQLQuery, connection1)
-                adp1.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp1.Fill(Ds2)
-                Catch ex As Exception
+                    Dim cmd1 As New OleDbCommand
+                    cmd1.Connection = connection1
+                    cmd1.CommandText = SQLQuery
+                    Dim rdr1 As OleDbDataReader
+
+                    rdr1 = cmd1.ExecuteReader
+                    Dim adp1 As New OleDbDataAdapter(SQLQuery, connection1)
+                    adp1.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp1.Fill(Ds2)
+                    Catch ex As Exception
+                    End Try
+                    cmd1.Cancel()
+                Finally
+                    connection1.Close()
                 End Try
-                cmd1.Cancel()
-                connection1.Close()
             End If
 
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds2.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds2.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds2.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -356,16 +362,16 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
 
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT 'Quadrants-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & ""
+                            SQLQuery = " SELECT 'Quadrants-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & ""
                         End If
                     End If
                 End If
@@ -387,37 +393,40 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection2.Open()
-                Dim cmd2 As New OleDbCommand
-                cmd2.Connection = connection2
-                cmd2.CommandText = SQLQuery
-                Dim rdr2 As OleDbDataReader
-
-                rdr2 = cmd2.ExecuteReader
-                Dim adp2 As New OleDbDataAdapter(SQLQuery, connection2)
-                adp2.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp2.Fill(Ds3)
-                Catch ex As Exception
+                    Dim cmd2 As New OleDbCommand
+                    cmd2.Connection = connection2
+                    cmd2.CommandText = SQLQuery
+                    Dim rdr2 As OleDbDataReader
+
+                    rdr2 = cmd2.ExecuteReader
+                    Dim adp2 As New OleDbDataAdapter(SQLQuery, connection2)
+                    adp2.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp2.Fill(Ds3)
+                    Catch ex As Exception
+                    End Try
+                    cmd2.Cancel()
+                Finally
+                    connection2.Close()
                 End Try
-                cmd2.Cancel()
-                connection2.Close()
             End If
 
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds3.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds3.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds3.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -475,18 +484,18 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
                         End If
 
 
                     ElseIf gCFPatternOptions = "Summary" Then
 
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT 'Quadrants-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "  "
+                            SQLQuery = " SELECT 'Quadrants-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "  "
                         End If
                     End If
                 End If
@@ -508,39 +517,42 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection3.Open()
-                Dim cmd3 As New OleDbCommand
-                cmd3.Connection = connection3
-                cmd3.CommandText = SQLQuery
-                Dim rdr3 As OleDbDataReader
-
-                rdr3 = cmd3.ExecuteReader
-                Dim adp3 As New OleDbDataAdapter(SQLQuery, connection3)
-
-
-                adp3.Fill(Ds)
-
-                'creating dataset table for sampling below line added
                 Try
-                    adp3.Fill(Ds4)
-                Catch ex As Exception
+                    Dim cmd3 As New OleDbCommand
+                    cmd3.Connection = connection3
+                    cmd3.CommandText = SQLQuery
+                    Dim rdr3 As OleDbDataReader
+
+                    rdr3 = cmd3.ExecuteReader
+                    Dim adp3 As New OleDbDataAdapter(SQLQuery, connection3)
+
+
+                    adp3.Fill(Ds)
+
+                    'creating dataset table for sampling below line added
+                    Try
+                        adp3.Fill(Ds4)
+                    Catch ex As Exception
+                    End Try
+                    cmd3.Cancel()
+                Finally
+                    connection3.Close()
                 End Try
-                cmd3.Cancel()
-                connection3.Close()
             End If
 
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
-                        Ds4.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
+                        Ds4.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                         Ds4.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
@@ -595,15 +607,15 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                 ElseIf QuadrantsAnalysis_Status = "BasedOnValues" Then
                     If gCFPatternOptions = "Details" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " Union All  SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " Union All  SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " Union All  SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-1' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "   GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " Union All  SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-2' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " Union All  SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-3' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & " Union All  SELECT " & gReIncrVal & ",Round(" & gReFirstFld & ",2) As " & gReFirstFld & ",Round(" & gReSecFld & ",2) As " & gReSecFld & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld,'Quadrants-4' As Type FROM [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ")  " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "," & gReFirstFld & "," & gReSecFld & ""
                         End If
                     ElseIf gCFPatternOptions = "Summary" Then
                         If gReIncrVal = Nothing Then
-                            SQLQuery = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
+                            SQLQuery = " SELECT 'Quadrants-1' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT 'Quadrants-2' As Type,Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT 'Quadrants-3' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & " Union All  SELECT 'Quadrants-4' As Type,Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum (" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum (" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReFirstFld & "," & gReSecFld & ""
                         Else
-                            SQLQuery = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & Pri_Q1_Value & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & Sec_Q1_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & " Union All  SELECT 'Quadrants-2' As Type, " & gReIncrVal & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q1_Value & " and " & gReFirstFld & " <= " & Pri_Q2_Value & ") And (" & gReSecFld & " > " & Sec_Q1_Value & " and " & gReSecFld & " <= " & Sec_Q2_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & " Union All  SELECT 'Quadrants-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q2_Value & " and " & gReFirstFld & " <= " & Pri_Q3_Value & ") And (" & gReSecFld & " > " & Sec_Q2_Value & " and " & gReSecFld & " <= " & Sec_Q3_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & " Union All  SELECT 'Quadrants-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & Pri_Q3_Value & " and " & gReFirstFld & " <= " & Pri_Q4_Value & ") And (" & gReSecFld & " > " & Sec_Q3_Value & " and " & gReSecFld & " <= " & Sec_Q4_Value & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "  "
+                            SQLQuery = " SELECT 'Quadrants-1' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " >= " & gReMinVal & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q1_Value) & ") And (" & gReSecFld & " >= " & gReMinVal1 & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q1_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & " Union All  SELECT 'Quadrants-2' As Type, " & gReIncrVal & ",Count (" & gReFirstFld & ") As Count_PriFld,Count (" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q1_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q2_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q1_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q2_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & " Union All  SELECT 'Quadrants-3' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q2_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q3_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q2_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q3_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " GROUP BY " & gReIncrVal & " Union All  SELECT 'Quadrants-4' As Type, " & gReIncrVal & ",Count(" & gReFirstFld & ") As Count_PriFld,Count(" & gReSecFld & ") As Count_SecFld,Round(Sum(" & gReFirstFld & "),2) As Sum_Pri_Fld,Round(Sum(" & gReSecFld & "),2) As Sum_Sec_Fld  FROM  [" & tabname & "] Where (" & gReFirstFld & " > " & NumericLiteral(Pri_Q3_Value) & " and " & gReFirstFld & " <= " & NumericLiteral(Pri_Q4_Value) & ") And (" & gReSecFld & " > " & NumericLiteral(Sec_Q3_Value) & " and " & gReSecFld & " <= " & NumericLiteral(Sec_Q4_Value) & ") " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & "  GROUP BY " & gReIncrVal & "  "
 
                         End If
                     End If
@@ -626,29 +638,32 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
                     End If
                 End If
                 connection4.Open()
-                Dim cmd4 As New OleDbCommand
-                cmd4.Connection = connection4
-                cmd4.CommandText = SQLQuery
-                Dim rdr4 As OleDbDataReader
+                Try
+                    Dim cmd4 As New OleDbCommand
+                    cmd4.Connection = connection4
+                    cmd4.CommandText = SQLQuery
+                    Dim rdr4 As OleDbDataReader
 
-                rdr4 = cmd4.ExecuteReader
-                Dim adp4 As New OleDbDataAdapter(SQLQuery, connection4)
-                adp4.Fill(Ds)
+                    rdr4 = cmd4.ExecuteReader
+                    Dim adp4 As New OleDbDataAdapter(SQLQuery, connection4)
+                    adp4.Fill(Ds)
 
-                cmd4.Cancel()
-                connection4.Close()
+                    cmd4.Cancel()
+                Finally
+                    connection4.Close()
+                End Try
             End If
 
             Try
                 If Pattern_Result = "Ascending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Asc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Asc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Asc"
                     End If
                 ElseIf Pattern_Result = "Descending" Then
                     If Pattern_Result_Sort = "Count" Then
-                        Ds.Tables(0).DefaultView.Sort = "Count_PS Desc"
+                        Ds.Tables(0).DefaultView.Sort = "Count_PriFld Desc"
                     ElseIf Pattern_Result_Sort = "Sum - Primary" Then
                         Ds.Tables(0).DefaultView.Sort = "Sum_Pri_Fld Desc"
                     End If

@@ -225,6 +225,21 @@ Public Class CurateTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_ReversePolarity_KeepsBlankCells()
+        Dim a As New AddIn({"Name", "Amount"}, {"a", 100}, {"b", Nothing}, {"c", -5})
+        Clean(a, "Mnu_ReversePolarity", Nothing, "Amount")
+        Assert.Equal(New Object() {-100.0, Nothing, 5.0}, New Object() {a.Sheet.Cells(2, 2).Value, a.Sheet.Cells(3, 2).Value, a.Sheet.Cells(4, 2).Value})
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_ReversePolarity_FieldNotInHeader_FlipsTheOthers()
+        Dim a As New AddIn({"Ref. No", "Amount"}, {1, 100}, {2, -5})
+        Clean(a, "Mnu_ReversePolarity", Nothing, "Ref# No", "Amount")
+        Assert.Equal({-100.0, 5.0}, {CDbl(a.Sheet.Cells(2, 2).Value), CDbl(a.Sheet.Cells(3, 2).Value)})
+        Assert.Contains("Field Ref# No was not found in the header row", a.Messages)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_RoundOff_RoundsToDecimalPlaces()
         Dim a = Book()
         Press(a, "Mnu_RoundOff", Sub(f)
@@ -236,6 +251,61 @@ Public Class CurateTests
                                      If Not f.IsDisposed Then f.Close()
                                  End Sub)
         Assert.Equal(70.5, CDbl(a.Sheet.Cells(4, 3).Value))
+    End Sub
+
+    ''' <summary>Rounds the given fields of a's sheet to one decimal place, placed as the radio button of that name says.</summary>
+    Private Shared Sub RoundOff(a As AddIn, placement As String, ParamArray fields As String())
+        Press(a, "Mnu_RoundOff", Sub(f)
+                                     AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_NumericFld"), fields)
+                                     AddIn.Ctl(Of TextBox)(f, "Txt_DecimalPlace").Text = "1"
+                                     AddIn.Ctl(Of RadioButton)(f, placement).Checked = True
+                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     If Not f.IsDisposed Then f.Close()
+                                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_OverwriteTwoFields_RoundsEachInPlace()
+        Dim a As New AddIn({"Name", "Amount", "Tax"}, {"a", 1.26, 2.31}, {"b", 3.44, 4.58})
+        RoundOff(a, "Rb_ExistingColumn", "Amount", "Tax")
+        Assert.Equal({1.3, 3.4, 2.3, 4.6}, {CDbl(a.Sheet.Cells(2, 2).Value), CDbl(a.Sheet.Cells(3, 2).Value), CDbl(a.Sheet.Cells(2, 3).Value), CDbl(a.Sheet.Cells(3, 3).Value)})
+        Assert.Null(a.Sheet.Cells(1, 4).Value)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_OverwriteHeaderWithSpaceOrDot_RoundsItOrSaysSo()
+        Dim a As New AddIn({"Name", "Ref. No", "Net Amount"}, {"a", 7, 1.26}, {"b", 8, 3.44})
+        RoundOff(a, "Rb_ExistingColumn", "Ref# No", "Net Amount")
+        Assert.Equal({"a", "7", "1.3", "b", "8", "3.4", Nothing}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(2, 3).Value), CStr(a.Sheet.Cells(3, 1).Value), CStr(a.Sheet.Cells(3, 2).Value), CStr(a.Sheet.Cells(3, 3).Value), CStr(a.Sheet.Cells(1, 4).Value)})
+        Assert.Contains("Field Ref# No was not found in the header row", a.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_DataFromColumnB_AddsTheColumnAfterIt()
+        Dim a As New AddIn({Nothing, "Name", "Amount"}, {Nothing, "a", 1.26}, {Nothing, "b", 3.44})
+        RoundOff(a, "Rb_LastColumn", "Amount")
+        Assert.Equal({"Amount", "1.26", "Round_Amount", "1.3"}, {CStr(a.Sheet.Cells(1, 3).Value), CStr(a.Sheet.Cells(2, 3).Value), CStr(a.Sheet.Cells(1, 4).Value), CStr(a.Sheet.Cells(2, 4).Value)})
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_RoundOff_FieldNamePartOfAnother_FillsEveryRow()
+        Dim a As New AddIn({"Amount Paid", "Amount"}, {1.26, 2.31}, {3.44, 4.58})
+        RoundOff(a, "Rb_LastColumn", "Amount Paid", "Amount")
+        Assert.Equal({"Round_Amount", "2.3", "4.6"}, {CStr(a.Sheet.Cells(1, 4).Value), CStr(a.Sheet.Cells(2, 4).Value), CStr(a.Sheet.Cells(3, 4).Value)})
+    End Sub
+
+    ''' <summary>From Search and Run: OK with nothing ticked, then the dialog closed by its window button.</summary>
+    <Fact>
+    Public Sub SearchAndRun_RoundOffAndReversePolarity_ClosedAfterPleaseSelect_TurnAlertsBackOn()
+        Dim a = Book()
+        For Each job In {"Round Off", "Reverse Polarity"}
+            a.RunFromSearch(job, Sub(f)
+                                     If f.GetType().Name.StartsWith("Frm_Search") Then Return
+                                     AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                     f.Close()
+                                 End Sub)
+            Assert.True(a.Excel.DisplayAlerts AndAlso a.Excel.ScreenUpdating, job)
+        Next
     End Sub
 
     <Fact>

@@ -653,11 +653,123 @@ Public Class ProfileTests
         Assert.Equal(1, redraws)
     End Sub
 
+    ''' <summary>Quadrants to a sheet of this workbook, with statistics: the Statistics sheet's header row holds its own five
+    ''' names and no header of the quadrant data.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_StatisticsToSheet_HasOnlyItsOwnHeaders()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 80, 2}, {"Cyan", 50, 5})
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    f.BeginInvoke(Sub()
+                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                                      AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                  End Sub)
+                End Sub, "Frm_ExcelSheet_Location",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Statistics")
+        Assert.Equal({"Rule", "Count", "Perc_Count", "Sum_PrimaryFld", "Perc_PrimaryFld", Nothing, Nothing},
+                     Enumerable.Range(1, 7).Select(Function(c) CStr(ws.Cells(1, c).Value)).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_Data_Quadrants_NoPrimaryField_SaysSelectPrimaryField()
         Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9})
         a.Press("Mnu_Data_Quadrants", Sub(f) Click(f, "Btn_OK"))
         Assert.Equal({"Please select primary field"}, a.Messages)
+    End Sub
+
+    ''' <summary>Under a locale whose decimal separator is a comma, a double-click on a row of Quadrant 4 whose amount has
+    ''' decimals drills down to that party's records of that amount.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_DoubleClickOnADecimalValueUnderACommaLocale_DrillsDownToItsRecords()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Bolt", 90, 9}, {"Acme", 20, 8}, {"Bolt", 70.5, 7}, {"Cyan", 50, 5})
+        Dim drilled As List(Of String) = Nothing
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Data_Quadrants", Answers(
+                    "Frm_Data_PatternAnalysis1",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Cbo_AnalysisFld"), "Party")
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    End Sub,
+                    "Frm_ResultForm_PatternAnalysis_Data",
+                    Sub(f)
+                        ' Amount 10..90 splits at 50, Qty 1..9 at 5: Bolt's 70.5 lies in Quadrant 4.
+                        Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView4")
+                        Dim row = g.Rows.Cast(Of DataGridViewRow)().First(Function(r) Convert.ToString(r.Cells(0).Value) = "Bolt" AndAlso Convert.ToDouble(r.Cells(1).Value) = 70.5)
+                        g.CurrentCell = row.Cells(0)
+                        g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, row.Index)})
+                        f.Close()
+                    End Sub,
+                    "FrmDrillDownResult",
+                    Sub(f)
+                        drilled = Grid(f, "DataGridView1")
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Equal({"Bolt|70,5|7|Q 4.1 to Q 4.4"}, drilled)
+    End Sub
+
+    ''' <summary>The dialog's default sort (Count, Ascending) puts a quadrant's pairs in order of their count: in
+    ''' Quadrant 1 the twice-seen pair (10, 1) comes after the pairs seen once.</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_SortsEachQuadrantByCountAsTheDialogsDefaultAsks()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 1}, {"Acme", 10, 1}, {"Bolt", 20, 2}, {"Bolt", 90, 9}, {"Cyan", 50, 5})
+        Dim q1 As List(Of String) = Nothing
+        a.Press("Mnu_Data_Quadrants", Then_(
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                Sub(f)
+                    q1 = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(q1 IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"20|2|1|1|20|2|Quadrants-1", "50|5|1|1|50|5|Quadrants-1", "10|1|2|2|20|2|Quadrants-1"}, q1)
+    End Sub
+
+    ''' <summary>By values, a field's range is cut in four equal parts even when a part is less than 1: Amount and Qty
+    ''' 1..3 in parts of 0.5, so 2|2 is in Quadrant 2 (1.5..2) and 3|3 in Quadrant 4 (2.5..3).</summary>
+    <Fact>
+    Public Sub Mnu_Data_Quadrants_ByValuesCutsASmallRangeInFourParts()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 1, 1}, {"Bolt", 2, 2}, {"Cyan", 3, 3})
+        Dim q As New List(Of String)
+        ' Under a comma locale the quarter bounds (1.5, 2, 2.5) still go into the queries as numbers.
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Data_Quadrants", Then_(
+                    Sub(f)
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_Values").Checked = True
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                        AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                        AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    End Sub, "Frm_ResultForm_PatternAnalysis_Data",
+                    Sub(f)
+                        For i = 1 To 4
+                            q.Add(String.Join(" ", Grid(f, "DataGridView" & i)))
+                        Next
+                        f.Close()
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.True(q.Count = 4, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"1|1|1|1|1|1|Quadrants-1", "2|2|1|1|2|2|Quadrants-2", "", "3|3|1|1|3|3|Quadrants-4"}, q)
     End Sub
 
     ''' <summary>The numeric-field jobs refuse a sheet with no numeric column, with the handler's own message.</summary>

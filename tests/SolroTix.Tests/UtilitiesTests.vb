@@ -212,11 +212,100 @@ Public Class UtilitiesTests
         End Try
     End Sub
 
+    ''' <summary>The dialog a Search and Run entry starts, by its type name, with " (sampling)" when it opened for a sample.</summary>
+    Private Shared Function ToolOfEntry(menu As String, name As String) As String
+        Dim a As New AddIn({"Party", "When", "Amount"}, {"Acme", New Date(2024, 1, 5), 100}, {"Bolt", New Date(2024, 2, 6), 250}, {"Cask", New Date(2024, 3, 7), 75})
+        Dim opened As New List(Of String)
+        Dim messages = a.RunFromSearch(name, Sub(f)
+                                                 opened.Add(f.GetType().Name & If(SolroTix.GlobalVariable1.Sampling_Status, " (sampling)", ""))
+                                                 f.Close()
+                                             End Sub, menu)
+        Return If(opened.FirstOrDefault(), "none; messages: " & String.Join(" / ", messages))
+    End Function
+
+    ''' <summary>Search and Run lists one name under several menus (the Menu column of the add-in's function list); an
+    ''' entry that the run dispatcher's Gaps test took (it runs only under Identify, a menu the list has not) starts the
+    ''' tool of its own menu, as that menu's ribbon button does.</summary>
+    <Theory>
+    <InlineData("Profile", "Numeric", "frmsatisfiedRandomNumeric")>
+    <InlineData("Profile", "Date", "FrmStratifiedRandomDate")>
+    <InlineData("Analysis", "Character", "Frm_CharAnalysis")>
+    <InlineData("Criteria", "Numeric ", "Frm_NumberAnalysis (sampling)")>
+    <InlineData("Data", "Gaps (Numeric)", "FrmGAPSNumeric")>
+    Public Sub Mnu_SearchAndRun_EntryTheGapsTestTookStartsTheToolOfItsMenu(menu As String, name As String, tool As String)
+        Assert.Equal(tool, ToolOfEntry(menu, name))
+    End Sub
+
+    ''' <summary>An entry whose name an earlier, plain test of the run dispatcher takes for another menu's tool starts the
+    ''' tool of its own menu.</summary>
+    <Theory>
+    <InlineData("Profile", "Quadrants", "Frm_Data_PatternAnalysis1 (sampling)")>
+    <InlineData("Analysis", "Aging", "Frm_AgingAnalysis")>
+    <InlineData("Query", "Benford's Law", "FrmBenfordsLaw")>
+    <InlineData("Relate", "Duplicates", "Frm_Validate_Duplicates")>
+    <InlineData("Analysis", "Stratify Numeric", "FrmStatifyNumeric")>
+    Public Sub Mnu_SearchAndRun_EntryOfANameAnotherMenuHasStartsTheToolOfItsMenu(menu As String, name As String, tool As String)
+        Assert.Equal(tool, ToolOfEntry(menu, name))
+    End Sub
+
+    ''' <summary>In the recently used list the last column is the function's name, not the favourites' tick box: a click
+    ''' on a name (there, as in the favourites view) leaves it as it is.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_RecentListTakesAClickOnAFunctionName()
+        Dim a = Book()
+        Settle(8000)
+        a.Press("Mnu_Classify",
+                Sub(f)
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboAnalysisClassifyClassification"), "Party")
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lvSelFlds"), "Amount")
+                    f.BeginInvoke(New MethodInvoker(AddressOf AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick))
+                End Sub,
+                Sub(f) f.Close())
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        Try
+            AddIn.Ctl(Of RadioButton)(s, "Rb_Recently").Checked = True
+            Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+            g.CurrentCell = g.Rows(0).Cells(g.Columns.Count - 1)
+            GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(g.Columns.Count - 1, 0)})
+            Assert.Equal({"Classify"}, g.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("Function").Value)).ToArray())
+        Finally
+            s.Close()
+        End Try
+    End Sub
+
     ''' <summary>The rows of the named grid as "cell|cell|..." lines, joined by spaces.</summary>
     Private Shared Function GridText(f As Form, name As String) As String
         Return String.Join(" ", AddIn.Ctl(Of DataGridView)(f, name).Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
             Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Select(Function(c) Convert.ToString(c.Value)))))
     End Function
+
+    ''' <summary>"Classifier: Quadrant" with statistics to an Excel sheet: the Statistics sheet is headed by its own five
+    ''' columns, with no header of the quadrant table (six columns) left over its empty sixth column.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrant_StatisticsToExcel_HeadsTheSheetWithItsOwnColumnsOnly()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"A", 30, 4}, {"B", 20, 8}, {"C", 80, 2}, {"D", 90, 9})
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    f.BeginInvoke(Sub()
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                                      AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                                      AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                                      AddIn.Ctl(Of CheckBox)(f, "Chk_Statistics").Checked = True
+                                      AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                                      AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                      If f.Visible Then f.Close()
+                                  End Sub)
+                ElseIf f.Name = "Frm_ExcelSheet_Location" Then
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End If
+            End Sub)
+        Assert.Empty(messages)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Statistics")
+        Assert.Equal("Rule|Count|Perc_Count|Sum_PrimaryFld|Perc_PrimaryFld|", String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+    End Sub
 
     ''' <summary>Search and Run's "Classifier: Quadrant" (Frm_PatternAnalysis1, in sampling mode: summary by the
     ''' character field) splits the rows at the mid-range of each numeric field: Amount 10..90 at 50, Qty 1..9 at 5.</summary>
@@ -238,10 +327,86 @@ Public Class UtilitiesTests
                 End If
             End Sub)
         Assert.True(q.Count = 5, "no result form; messages: " & String.Join(" / ", messages))
-        ' Type|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld, a grid a quadrant; All is the four in turn.
+        ' Type|Party|Count_PriFld|Count_SecFld|Sum_Pri_Fld|Sum_Sec_Fld, a grid a quadrant; All is the four, sorted as the
+        ' dialog's default asks (Count, Ascending).
         Assert.Equal({"Quadrant-1|A|2|2|40|5", "Quadrant-2|C|1|1|80|2", "Quadrant-3|B|1|1|20|8", "Quadrant-4|D|1|1|90|9",
-                      "Quadrant-1|A|2|2|40|5 Quadrant-2|C|1|1|80|2 Quadrant-3|B|1|1|20|8 Quadrant-4|D|1|1|90|9"}, q)
+                      "Quadrant-2|C|1|1|80|2 Quadrant-3|B|1|1|20|8 Quadrant-4|D|1|1|90|9 Quadrant-1|A|2|2|40|5"}, q)
     End Sub
+
+    ''' <summary>A row at the least value of one field and past the mid-range of the other lands in its quadrant:
+    ''' Amount 70 with the least Qty 1 in Quadrant-2, the least Amount 10 with Qty 7 in Quadrant-3.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantPutsARowAtAFieldsLeastValueInItsQuadrant()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 70, 1}, {"D", 10, 7}, {"E", 90, 9})
+        Assert.Equal({"Quadrant-1|A|1|1|10|1", "Quadrant-2|C|1|1|70|1", "Quadrant-3|B|1|1|20|8 Quadrant-3|D|1|1|10|7",
+                      "Quadrant-4|E|1|1|90|9"}, ClassifierQuadrantGrids(a, False).Take(4))
+    End Sub
+
+    ''' <summary>To an Excel sheet: the same quadrants, a sheet each, with the rows at a field's least value.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantToExcel_PutsARowAtAFieldsLeastValueInItsQuadrant()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 10, 1}, {"B", 20, 8}, {"C", 70, 1}, {"D", 10, 7}, {"E", 90, 9})
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True ' opens the sheet-location dialog
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close()
+                ElseIf f.Name = "Frm_ExcelSheet_Location" Then
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                Else
+                    f.Close()
+                End If
+            End Sub)
+        Dim sheets As New List(Of String)
+        For Each ws In a.Excel.ActiveWorkbook.Worksheets
+            If ws.Name <> "Quadrant2" AndAlso ws.Name <> "Quadrant3" Then Continue For
+            sheets.Add(ws.Name & ": " & String.Join(" / ", Enumerable.Range(2, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 6).Select(Function(c) CStr(ws.Cells(r, c).Value)))).Where(Function(r) r <> "|||||")))
+        Next
+        Assert.True(sheets.Count = 2, "messages: " & String.Join(" / ", messages))
+        Assert.Equal({"Quadrant3: Quadrant-3|B|1|1|20|8 / Quadrant-3|D|1|1|10|7", "Quadrant2: Quadrant-2|C|1|1|70|1"}, sheets)
+    End Sub
+
+    ''' <summary>By values, a field's range is cut in four equal parts even when a part is less than 1: Amount and Qty
+    ''' 1..3 in parts of 0.5, so 2|2 is in Quadrant-2 (1.5..2) and 3|3 in Quadrant-4 (2.5..3); under a comma locale too,
+    ''' the bounds going into the queries as numbers.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_ClassifierQuadrantByValuesCutsASmallRangeInFourParts()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"A", 1, 1}, {"B", 2, 2}, {"C", 3, 3})
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.Equal({"Quadrant-1|A|1|1|1|1", "Quadrant-2|B|1|1|2|2", "", "Quadrant-4|C|1|1|3|3"}, ClassifierQuadrantGrids(a, True).Take(4))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+    End Sub
+
+    ''' <summary>The rows of the five result grids of Search and Run's "Classifier: Quadrant" on Party, Amount and Qty,
+    ''' split at the mid-range of each field (or, by values, in four equal parts of its range).</summary>
+    Private Shared Function ClassifierQuadrantGrids(a As AddIn, byValues As Boolean) As List(Of String)
+        Dim q As New List(Of String)
+        Dim messages = a.RunFromSearch("Classifier: Quadrant",
+            Sub(f)
+                If f.Name = "Frm_PatternAnalysis1" Then
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Values").Checked = byValues
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_AnalysisFld").SelectedItem = "Party"
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Amount"
+                    AddIn.Ctl(Of ComboBox)(f, "Cbo_SummaryField").SelectedItem = "Qty"
+                    AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                    If f.Visible Then f.Close()
+                Else
+                    q.AddRange(Enumerable.Range(1, 5).Select(Function(i) GridText(f, "DataGridView" & i)))
+                    f.Close()
+                End If
+            End Sub)
+        Assert.True(q.Count = 5, "no result form; messages: " & String.Join(" / ", messages))
+        Return q
+    End Function
 
     ''' <summary>The Quadrant classifier's result chart: after a few chart types are tried, a change of one of the
     ''' chart's options redraws the chart once (the wait cursor shows once), and no step shows a message.</summary>
