@@ -6,7 +6,7 @@ Imports Microsoft.Office.Interop.Excel
 Public Class Frm_SeggregateRowsFontStyle
     Private lastrow As Long
     Private selectedFields As New ArrayList
-    Private RowCount As Byte = 1
+    Private RowCount As Integer = 1
     Private colNum As Byte = 1
     Private ASNameOrig As String = Nothing
     Private ASName As String = Nothing
@@ -80,14 +80,14 @@ Public Class Frm_SeggregateRowsFontStyle
             End If
             Dim ASName As String = Nothing
             ASName = ThisAddIn.Application.ActiveSheet.Name
-            Dim usedRowCount As Byte = 1
+            Dim usedRowCount As Integer = 1
             usedRowCount = ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
             ColCnt = ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
             colcount2 = ColCnt
             Dim selField As String = Nothing
             Dim SelColumn As Byte = 1
             Dim selectedColumnArray As New List(Of String)
-            Dim selectedColumnIntArray As New List(Of Integer)
+            Dim selectedColumnIntArray As New List(Of Double)
             Dim rng As Range
             ' Keeps the footer row out of the scan.
             If chk_RetainFooter.Checked = True Then
@@ -99,7 +99,7 @@ Public Class Frm_SeggregateRowsFontStyle
                     For x As Integer = 1 To ColCnt Step 1
                         ' Header text is matched in row 1. Option Compare Text makes the match
                         ' ignore case.
-                        If selField = ThisAddIn.Application.ActiveSheet.Cells(1, x).value.ToString Then
+                        If selField = Convert.ToString(ThisAddIn.Application.ActiveSheet.Cells(1, x).value) Then
                             SelColumn = x
                             Exit For
                         End If
@@ -117,8 +117,8 @@ Public Class Frm_SeggregateRowsFontStyle
                 Try
                     For Each citem As Range In ThisAddIn.Application.Selection
                         selectedColumnArray.Add(citem.Font.FontStyle)
-                        ' Font.Size is stored as Integer, so a fractional size such as 10.5 is
-                        ' rounded when listed.
+                        ' Font.Size is stored as Double, so a fractional size such as 10.5 is
+                        ' listed as it is.
                         selectedColumnIntArray.Add(citem.Font.Size)
                     Next
                 Catch ex As Exception
@@ -127,7 +127,7 @@ Public Class Frm_SeggregateRowsFontStyle
             Next
 
             Dim FinalFormatList As New List(Of String)
-            Dim FinalIntFormatList As New List(Of Integer)
+            Dim FinalIntFormatList As New List(Of Double)
             Dim S1 As New List(Of String)
             Dim S2 As New List(Of String)
             ' Distinct keeps first-seen order, so the lists follow the order in which values first
@@ -327,7 +327,7 @@ Public Class Frm_SeggregateRowsFontStyle
                 For iter2 As Integer = 0 To selectedFields.Count - 1 Step 1
                     Selfield = selectedFields(iter2).ToString
                     For x As Integer = 1 To ColCnt Step 1
-                        If Selfield = ThisAddIn.Application.Worksheets(ASName).cells(1, x).value.ToString Then
+                        If Selfield = Convert.ToString(ThisAddIn.Application.Worksheets(ASName).cells(1, x).value) Then
                             colNum = x
                             Exit For
                         End If
@@ -365,8 +365,8 @@ Public Class Frm_SeggregateRowsFontStyle
                     ' Close hides the dialog before the moves start. This handler keeps running to
                     ' the end.
                     Me.Close()
-                    Dim tempnum As Byte = 2
-                    Dim iter2a As Byte = 0
+                    Dim tempnum As Integer = 2
+                    Dim iter2a As Integer = 0
                     Try
                         For Each citem As Range In rng
                             iter2a = iter2a + 1
@@ -383,8 +383,7 @@ Public Class Frm_SeggregateRowsFontStyle
                                 ' ClearContents keeps the cell's formatting, so an emptied cell
                                 ' still carries the font that matched.
                                 citem.ClearContents()
-                            End If
-                            If selectedIntFormat.Contains(CStr(citem.Font.Size)) Then
+                            ElseIf selectedIntFormat.Contains(CStr(citem.Font.Size)) Then
                                 PasteInSelectedRange(citem, tempnum, Iter)
                                 citem.ClearContents()
                             End If
@@ -411,7 +410,7 @@ Public Class Frm_SeggregateRowsFontStyle
                     For tempx = 0 To selectedFields.Count - 1 Step 1
                         Selfield = selectedFields(tempx).ToString
                         For x As Integer = 1 To colcount2 Step 1
-                            If Selfield = ThisAddIn.Application.Worksheets(ASName).cells(1, x).value.ToString Then
+                            If Selfield = Convert.ToString(ThisAddIn.Application.Worksheets(ASName).cells(1, x).value) Then
                                 colNum = x
                                 Exit For
                             End If
@@ -440,8 +439,8 @@ Public Class Frm_SeggregateRowsFontStyle
                         End With
                         rng.Select()
                         Me.Close()
-                        Dim tempnum As Byte = 2
-                        Dim iter2a As Byte = 0
+                        Dim tempnum As Integer = 2
+                        Dim iter2a As Integer = 0
                         Try
                             For Each citem As Range In rng
                                 iter2a = iter2a + 1
@@ -484,7 +483,7 @@ Public Class Frm_SeggregateRowsFontStyle
             End If
 
             Dim tempChkVal As String = Nothing
-            Dim CurRowRead As Byte = 1
+            Dim CurRowRead As Integer = 1
             ThisAddIn.Application.ActiveSheet.UsedRange.Select()
             For Each cb As Object In ThisAddIn.Application.Selection.Borders
                 cb.LineStyle = XlLineStyle.xlLineStyleNone
@@ -492,7 +491,7 @@ Public Class Frm_SeggregateRowsFontStyle
             ThisAddIn.Application.ActiveSheet.Range("1:1").Font.Bold = True
 
             Dim ColNumTemp2 As Byte = 1
-            Dim CurRowNum As Byte = 1
+            Dim CurRowNum As Integer = 1
             Dim eveval As String = Nothing
             If rb_NewRows.Checked = True Then
                 ThisAddIn.Application.Worksheets(ASName).select()
@@ -500,7 +499,7 @@ Public Class Frm_SeggregateRowsFontStyle
                 For i As Integer = 0 To selectedFields.Count - 1 Step 1
                     tempChkVal = selectedFields(i).ToString
                     For j As Integer = 1 To CCount Step 1
-                        If tempChkVal = ThisAddIn.Application.Worksheets(ASName).cells(1, j).value.ToString Then
+                        If tempChkVal = Convert.ToString(ThisAddIn.Application.Worksheets(ASName).cells(1, j).value) Then
                             ColNumTemp2 = j
                             Exit For
                         End If
@@ -568,9 +567,13 @@ Public Class Frm_SeggregateRowsFontStyle
                         ' never the header.
                         rngTemp = ThisAddIn.Application.Range(ThisAddIn.Application.Cells(3, tempcoladd(i1)), ThisAddIn.Application.Cells(temprownum, tempcoladd(i1)))
                         rngTemp.Select()
-                        ' SpecialCells raises an error when the range holds no blank cells. The
-                        ' outer Catch then ends the handler, and later columns are not filled.
-                        ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks).Select()
+                        ' SpecialCells raises an error when the range holds no blank cells. That
+                        ' column is then skipped and the later columns are still filled.
+                        Try
+                            ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks).Select()
+                        Catch ex1 As Exception
+                            Continue For
+                        End Try
                         ' Cancels the copy mode left by Rangeop.Copy in PasteInSelectedRange.
                         ThisAddIn.Application.CutCopyMode = False
                         ThisAddIn.Application.Selection.Clear()
@@ -602,10 +605,10 @@ Public Class Frm_SeggregateRowsFontStyle
         End Try
 
     End Sub
-    Private Sub PasteInSelectedRange(ByVal Rangeop As Excel.Range, ByVal Rownum As Byte, ByVal IterCount As Byte)
+    Private Sub PasteInSelectedRange(ByVal Rangeop As Excel.Range, ByVal Rownum As Integer, ByVal IterCount As Byte)
         Try
             Rangeop.Copy()
-            Dim targetRow As Byte = 1
+            Dim targetRow As Long = 1
             Dim colcount As Byte = 1
             If rb_NewRows.Checked = True Then
                 targetRow = lastrow + Rownum
@@ -613,7 +616,7 @@ Public Class Frm_SeggregateRowsFontStyle
                 ThisAddIn.Application.Worksheets(ASName).Paste()
                 ThisAddIn.Application.Worksheets(ASName).Columns.Autofit()
             ElseIf rb_NewColumns.Checked = True Then
-                Dim SelValue As Byte = 1
+                Dim SelValue As Integer = 1
                 ' An address such as "$C$12" splits on "$" into "", "C" and "12". Index 2 is the
                 ' row, so the pasted cell stays on its source row in the new column.
                 SelValue = Split(Rangeop.Address, "$")(2)
@@ -668,11 +671,11 @@ Public Class Frm_SeggregateRowsFontStyle
                 Dim cellval As String = Nothing
                 For i = 1 To CellColumnNum Step 1
                     cellval = ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString
-                    ' String.Contains is ordinal, so Option Compare Text does not apply here. Any
-                    ' header that contains the chosen name matches, so "Amount" picks up
-                    ' "Amount1", "Amount2" and "NetAmount". Each match is applied as its own sort,
-                    ' and the last one applied decides the final order.
-                    If cellval.Contains(selCol) Then
+                    ' The match is ordinal, so Option Compare Text does not apply here. A header
+                    ' matches when it is the chosen name, alone or followed by a number, so
+                    ' "Amount" picks up "Amount1" and "Amount2" but not "NetAmount". Each match is
+                    ' applied as its own sort, and the last one applied decides the final order.
+                    If cellval.StartsWith(selCol, StringComparison.Ordinal) AndAlso (cellval.Length = selCol.Length OrElse IsNumeric(cellval.Substring(selCol.Length))) Then
                         intFldIndex.Add(i)
                     End If
                 Next
@@ -683,7 +686,7 @@ Public Class Frm_SeggregateRowsFontStyle
                     CellColumnNum1 = ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                     Dim cellval1 As String = Nothing
                     ThisAddIn.Application.Worksheets(SheetName).Select()
-                    If chk_RetainFooter.Checked = True Then
+                    If chk_RetainFooter.Checked = True AndAlso x = 0 Then
                         lastrow = lastrow - 2
                         rng = ThisAddIn.Application.Range(ThisAddIn.Application.Cells(1, intFldIndex(x)), ThisAddIn.Application.Cells(lastrow, intFldIndex(x)))
                     Else
@@ -724,7 +727,7 @@ Public Class Frm_SeggregateRowsFontStyle
                 Dim cellval As String = Nothing
                 For i = 1 To CellColumnNum Step 1
                     cellval = ThisAddIn.Application.ActiveSheet.cells(1, i).value.ToString
-                    If cellval.Contains(selCol) Then
+                    If cellval.StartsWith(selCol, StringComparison.Ordinal) AndAlso (cellval.Length = selCol.Length OrElse IsNumeric(cellval.Substring(selCol.Length))) Then
                         intFldIndex.Add(i)
                     End If
                 Next
@@ -736,7 +739,7 @@ Public Class Frm_SeggregateRowsFontStyle
                     Dim cellval1 As String = Nothing
                     ThisAddIn.Application.Worksheets(SheetName).Select()
                     Dim rng1 As Excel.Range
-                    If chk_RetainFooter.Checked = True Then
+                    If chk_RetainFooter.Checked = True AndAlso x = 0 Then
                         lastrow = lastrow - 2
                         rng = ThisAddIn.Application.Range(ThisAddIn.Application.Cells(2, intFldIndex(x)), ThisAddIn.Application.Cells(lastrow, intFldIndex(x)))
                         rng1 = ThisAddIn.Application.Range(ThisAddIn.Application.Cells(2, intFldIndex(x)), ThisAddIn.Application.Cells(lastrow, CellColumnNum1))
