@@ -39,12 +39,19 @@ Public Class Frm_SelectAssignment
             dgv_AssignmentDetails.Columns(0).Visible = False
             OledbConn.Close()
         Catch ex As Exception
+            MessageBox.Show("Could not load assignments: " & ex.Message)
+        Finally
+            OledbConn.Close()
         End Try
     End Sub
 
     Private Sub btn_OK_Click(sender As Object, e As EventArgs) Handles btn_OK.Click
-        ' MultiSelect is off, so the loop reads at most one row. With no row selected, ID 1 is
-        ' passed on.
+        ' MultiSelect is off, so the loop reads at most one row. With no row selected, the user
+        ' is asked to select one.
+        If dgv_AssignmentDetails.SelectedRows.Count = 0 Then
+            MessageBox.Show("Please select an assignment.")
+            Exit Sub
+        End If
         Dim selectedId As Integer = 1
         For Each row As DataGridViewRow In dgv_AssignmentDetails.SelectedRows
             selectedId = CInt(row.Cells("Assign_ID").Value)
