@@ -173,6 +173,7 @@ Public Class Frm_SendEmails
         ' whole number throws here.
         Dim StNo As Integer = STRng
         Dim EndNo As Integer = ENRng
+        Dim failedIds As String = ""
         Dim ALpha As String = REMOVEALPHA(Txt_StartingRange.Text)
         alValues.Clear()
         Mail_Ids.Clear()
@@ -306,8 +307,8 @@ Public Class Frm_SendEmails
                         objMessage.From = FromAddress
                         objMessage.To.Add(New MailAddress(SrstrFromEmailID))
                         ' CC and BCC are added only when the box is ticked and the matching status
-                        ' string is exactly "True". A bad address stops the rest of the CC/BCC
-                        ' list from being added, but the message is still sent.
+                        ' string is exactly "True". A bad address stops this message from being
+                        ' sent, and the failure is reported.
                         Try
                             If Chk_AddCC.Checked Then
                                 If Mailing_CCStatus = "True" Then
@@ -325,10 +326,11 @@ Public Class Frm_SendEmails
                                 End If
                             End If
                         Catch ex As Exception
+                            Throw
                         End Try
                         ' A new Attachment is built for each recipient, and disposing the message
                         ' in the Using block also releases its attachments. A failing file stops
-                        ' the later files from being attached.
+                        ' this message from being sent, and the failure is reported.
                         Try
                             For Attachment As Integer = 0 To Mailing_Attachment.Count - 1
                                 Dim SrstrAttachment As String = Mailing_Attachment(Attachment).ToString
@@ -336,7 +338,7 @@ Public Class Frm_SendEmails
                                 objMessage.Attachments.Add(data)
                             Next
                         Catch ex As Exception
-
+                            Throw
                         End Try
 
 
@@ -354,7 +356,7 @@ Public Class Frm_SendEmails
 
 
                 Catch ex As Exception
-
+                    failedIds &= vbCrLf & sar1 & ": " & ex.Message
                 End Try
             End If
         Next
@@ -365,11 +367,14 @@ last:
 
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        If failedIds <> "" Then
+            MessageBox.Show("The following mails could not be sent:" & failedIds, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
     End Sub
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
         Me.Close()
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
     Private Sub btnHelp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelp.Click
