@@ -168,6 +168,7 @@ Public Class Frm_SendMail_AllFormatType
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
+            Try
             STartProgressBar()
 
             Dim myarray As New ArrayList
@@ -268,10 +269,12 @@ Public Class Frm_SendMail_AllFormatType
 
             Me.Close()
 
+            Finally
             EndProgressBar()
 
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            End Try
 
         End If
     End Sub
@@ -279,8 +282,8 @@ Public Class Frm_SendMail_AllFormatType
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
         Me.Close()
 
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
 
     End Sub
 
