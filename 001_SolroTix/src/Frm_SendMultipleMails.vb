@@ -270,13 +270,14 @@ Public Class Frm_SendMultipleMails
             EmailID = Trim(Txt_EmailId.Text) & Lbl_MailType.Text
         End If
         Password = Trim(Txt_Password.Text)
+        Dim failedMails As String = ""
         For ar As Integer = 0 To objArray.Count - 1
             ' Empty cells give Nothing and are skipped without sending.
             If objArray(ar) IsNot Nothing Then
                 Dim MailSubject As String
 
                 ' Each recipient has its own Try, so a bad address, a refused login or an SMTP
-                ' error skips only that mail and the loop carries on with no message shown.
+                ' error skips only that mail and the loop carries on; failures are listed after it.
                 Try
 
                     ' This holds the recipient address, lower-cased, not a subject. The real
@@ -340,7 +341,11 @@ Public Class Frm_SendMultipleMails
                                     For cc As Integer = 0 To Mailing_CCMailIDs.Count - 1
                                         Dim CCMailIDs As String = Mailing_CCMailIDs(cc).ToString
 
-                                        message.CC.Add(New MailAddress("" & CCMailIDs & ""))
+                                        Try
+                                            message.CC.Add(New MailAddress("" & CCMailIDs & ""))
+                                        Catch exCCItem As Exception
+
+                                        End Try
                                     Next
 
                                 End If
@@ -349,7 +354,11 @@ Public Class Frm_SendMultipleMails
                                     For bcc As Integer = 0 To Mailing_BccMailIDs.Count - 1
                                         Dim BccMailIDs As String = Mailing_BccMailIDs(bcc).ToString
 
-                                        message.Bcc.Add(New MailAddress("" & BccMailIDs & ""))
+                                        Try
+                                            message.Bcc.Add(New MailAddress("" & BccMailIDs & ""))
+                                        Catch exBccItem As Exception
+
+                                        End Try
                                     Next
 
                                 End If
@@ -358,8 +367,8 @@ Public Class Frm_SendMultipleMails
                         Catch exCC As Exception
 
                         End Try
-                        ' If any attachment path fails, the attachments after it are left off and
-                        ' the mail goes out without them.
+                        ' If any attachment path fails, that mail is not sent and the failure is
+                        ' listed after the loop.
                         Try
                             For atch As Integer = 0 To Mailing_Attachment.Count - 1
                                 Dim Attachments As String = Mailing_Attachment(atch).ToString
@@ -368,7 +377,7 @@ Public Class Frm_SendMultipleMails
                                 message.Attachments.Add(attachedfile)
                             Next
                         Catch exA As Exception
-
+                            Throw
                         End Try
 
                         ' Order matters here. Setting UseDefaultCredentials to True puts the
@@ -386,7 +395,7 @@ Public Class Frm_SendMultipleMails
                     End Using
 
                 Catch ex As Exception
-
+                    failedMails = failedMails & objArray(ar).ToString & " - " & ex.Message & vbCrLf
                 End Try
 
 
@@ -398,13 +407,16 @@ Public Class Frm_SendMultipleMails
         EndProgressBar()
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        If failedMails <> "" Then
+            MessageBox.Show("Some mails could not be sent:" & vbCrLf & failedMails, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
     End Sub
 
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
 
         Me.Close()
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
 
 
     End Sub
