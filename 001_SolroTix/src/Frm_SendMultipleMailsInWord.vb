@@ -162,6 +162,7 @@ Public Class Frm_SendMultipleMailsInWord
             Dim SelectedRangeValue As New ArrayList
             Dim sSelectdeRowStart, sSelectdeRowEnd As String
             Dim RowStart, RowEnd As Integer
+            Dim FailedCount As Integer = 0
 
             sSelectdeRowStart = Trim(Txt_StartingRange.Text)
             sSelectdeRowEnd = Trim(Txt_EndingRange.Text)
@@ -223,6 +224,10 @@ Public Class Frm_SendMultipleMailsInWord
                 Try
                     Dim TempMsgResult As Object = MessageBox.Show("Selected Doc file will open, Please copy the content from doc file and paste in opened form.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     If TempMsgResult = System.Windows.Forms.DialogResult.OK Then
+                        Dim WordIdsBefore As New ArrayList
+                        For Each openWord As Process In Diagnostics.Process.GetProcessesByName("WINWORD")
+                            WordIdsBefore.Add(openWord.Id)
+                        Next
                         Process.Start(Txt_SelectedFileType.Text)
                         ' This blocks the Excel UI thread for 10 seconds while Word opens the
                         ' file.
@@ -240,12 +245,12 @@ Public Class Frm_SendMultipleMailsInWord
                         End Try
                         'Kill Word process
                         Try
-                            ' This ends every WINWORD process, including any the user had open
-                            ' beforehand.
+                            ' This ends only the WINWORD processes that were not already running
+                            ' before the file was opened.
                             Dim localByName As Process() = Diagnostics.Process.GetProcessesByName("WINWORD")
                             If localByName.Length > 0 Then
                                 For Each curProcess As Process In localByName
-                                    curProcess.Kill()
+                                    If Not WordIdsBefore.Contains(curProcess.Id) Then curProcess.Kill()
                                 Next
                             End If
                         Catch ex As Exception
@@ -257,7 +262,7 @@ Public Class Frm_SendMultipleMailsInWord
                 End Try
             End If
             For i As Integer = 0 To SelectedRangeValue.Count - 1
-                Dim MailId As String = SelectedRangeValue.Item(i).ToString
+                Dim MailId As String = CStr(SelectedRangeValue.Item(i))
                 If MailId Is Nothing Then
                 Else
                     Try
@@ -292,7 +297,7 @@ Public Class Frm_SendMultipleMailsInWord
                             ' is read as markup.
                             mMsg.IsBodyHtml = True
 
-                            Dim smtp As New SmtpClient()
+                            Using smtp As New SmtpClient()
                             smtp.Host = Server_Name & ""
                             If Chk_SSLCertification.Checked = True Then
                                 smtp.EnableSsl = True
@@ -347,11 +352,13 @@ Public Class Frm_SendMultipleMailsInWord
                             ' A non-numeric port throws here for every recipient, so nothing is
                             ' sent.
                             smtp.Port = CInt(Port_No)
-                            ' Send failures are swallowed and the loop moves to the next address
-                            ' with no report.
+                            ' Send failures are counted and the loop moves to the next address;
+                            ' the count is reported after the loop.
                             smtp.Send(mMsg)
+                            End Using
                         End Using
                     Catch ex As Exception
+                        FailedCount += 1
                     End Try
                 End If
             Next
@@ -362,6 +369,9 @@ EndMails:
             ' Alerts and screen updating are restored only on paths that reach this label.
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            If FailedCount > 0 Then
+                MessageBox.Show(FailedCount & " mail(s) could not be sent.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
         End If
     End Sub
 
@@ -371,8 +381,8 @@ EndMails:
 
     Private Sub Btn_Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_Cancel.Click
         Me.Close()
-        Globals.ThisAddIn.Application.DisplayAlerts = False
-        Globals.ThisAddIn.Application.ScreenUpdating = False
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
 #End Region
