@@ -61,28 +61,29 @@ Public Class Frm_SentenceCase
                 Ary_SelectedFlds.Add(Chk_SelectFlds.CheckedItems(i).ToString())
             Next
 
-            RowCol = Chk_SelectFlds.Items.Count
+            RowCol = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, Globals.ThisAddIn.Application.ActiveSheet.Columns.Count).End(Excel.XlDirection.xlToLeft).Column
 
-            ' Errors here are swallowed so the cursor reset, Close and EndProgressBar below still
-            ' run.
+            ' Errors here are reported and then passed over so the cursor reset, Close and
+            ' EndProgressBar below still run.
             Try
                 Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
                 Globals.ThisAddIn.Application.ScreenUpdating = False
-                ' Header cells in row 1 are scanned from column Items.Count back to column 1, and
-                ' every checked name is tried against each header.
+                ' Header cells in row 1 are scanned from the last used header column back to
+                ' column 1, and every checked name is tried against each header.
                 For col As Integer = RowCol To 1 Step -1
                     For r As Integer = 0 To Ary_SelectedFlds.Count - 1
                         Dim str As String = Ary_SelectedFlds(r).ToString()
-                        ' Under Option Compare Text this header match ignores letter case.
-                        If (Globals.ThisAddIn.Application.ActiveSheet.Cells(1, col).Value = str) Then
+                        ' Under Option Compare Text this header match ignores letter case. The
+                        ' header is compared as text, so a numeric header does not throw.
+                        If (Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, col).Value) = str) Then
                             Globals.ThisAddIn.Application.ActiveSheet.Columns(col).Select()
                             Call SentenceCase()
                         End If
                     Next
                 Next
 
-            Catch
-
+            Catch exCase As Exception
+                MessageBox.Show(exCase.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
             Globals.ThisAddIn.Application.Cells(1, 1).Select()
