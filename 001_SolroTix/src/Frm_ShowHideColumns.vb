@@ -20,15 +20,15 @@ Public Class Frm_ShowHideColumns
             Btn_OK.Text = "Hide"
             ' IntCols is kept for Btn_OK_Click, which walks the same columns 1 to IntCols, so both
             ' passes cover the same range of the sheet.
-            IntCols = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.columns.count
+            IntCols = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.columns.count - 1
             For i As Integer = 1 To IntCols
                 If Globals.ThisAddIn.Application.ActiveSheet.Columns(i).EntireColumn.Hidden = True Then
 
                     ' Each list item is the row 1 header of that column; hidden columns go to the
                     ' Unhide list and visible ones to the Hide list.
-                    lstShowFlds.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).Value)
+                    lstShowFlds.Items.Add(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).Value))
                 Else
-                    lstHideFlds.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).Value)
+                    lstHideFlds.Items.Add(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, i).Value))
                 End If
             Next
         Catch ex As Exception
@@ -70,7 +70,7 @@ Public Class Frm_ShowHideColumns
                 For j As Integer = 1 To IntCols
                     ' Columns are matched by header text, not position, so every column whose
                     ' header equals a checked item is changed, duplicates included.
-                    If lstCol.Contains(Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).Value) Then
+                    If lstCol.Contains(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).Value)) Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(j).EntireColumn.Hidden = True
                     End If
                 Next
@@ -85,7 +85,7 @@ Public Class Frm_ShowHideColumns
                     Exit Sub
                 End If
                 For j As Integer = 1 To IntCols
-                    If lstCol.Contains(Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).Value) Then
+                    If lstCol.Contains(Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).Value)) Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(j).EntireColumn.Hidden = False
                     End If
                 Next
