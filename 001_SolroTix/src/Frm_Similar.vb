@@ -62,7 +62,7 @@ Public Class Frm_Similar
                 ' itself.
                 rbtn_Values.Checked = True
             End Try
-            GroupBox3.Enabled = True
+            GroupBox3.Enabled = rbtn_Columns.Checked
         ElseIf rbtn_Values.Checked = True Then
             cbo_Value1.DropDownStyle = ComboBoxStyle.Simple
             cbo_Value2.DropDownStyle = ComboBoxStyle.Simple
@@ -132,8 +132,8 @@ Public Class Frm_Similar
 
             Try
                 ' When editing a saved template, the run is flagged as a modification and the old
-                ' row is deleted first. Cancel resets this flag.
-                If SavedTemplate_UpdateStatus = "True" Then
+                ' row is deleted first, when the inputs will pass the checks below. Cancel resets this flag.
+                If SavedTemplate_UpdateStatus = "True" AndAlso Not (eCTemp = "Yes" AndAlso rbtn_Values.Checked = True) AndAlso Not (cbo_Value1.Text = Nothing And cbo_Value1.SelectedItem = Nothing) AndAlso Not (cbo_Value2.Text = Nothing And cbo_Value2.SelectedItem = Nothing) Then
                     SavedTemplate_ModifiedStatus = "True"
                     Delete_SavedTemplate_SelectedRow()
                 End If
@@ -770,10 +770,16 @@ Public Class Frm_Similar
                         Catch ex As Exception
                         End Try
                         Try
+                            ' The copy sits at the source's column, so it is listed at the source's position.
+                            Dim srcPos As Integer = gCFOrderFields.IndexOf(cbo_Value2.SelectedItem.ToString)
                             cbo_Value2.Items.Add(NewColName)
                             Dim count As Integer = cbo_Value2.Items.Count - 1
                             cbo_Value2.SelectedIndex = count
-                            gCFOrderFields.Add(NewColName)
+                            If srcPos >= 0 Then
+                                gCFOrderFields.Insert(srcPos, NewColName)
+                            Else
+                                gCFOrderFields.Add(NewColName)
+                            End If
                         Catch ex As Exception
                         End Try
                     End If
@@ -845,6 +851,7 @@ Public Class Frm_Similar
                             Dim StrQry1 As String = Nothing
                             Try
                                 gRESelFld_ToDis = New ArrayList
+                                gReIncrVal = Nothing
                                 For j As Integer = 0 To gCFOrderFields.Count - 1
                                     gReIncrVal = gReIncrVal & gCFOrderFields(j).ToString & ","
                                 Next
@@ -884,7 +891,7 @@ Public Class Frm_Similar
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             Call EndProgressBar()
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                            Exit Sub
+                                            GoTo lbl
                                         End If
                                         AryClassifyFld.Clear()
                                         AryClassifyDel.Clear()
@@ -907,6 +914,7 @@ Public Class Frm_Similar
                             Dim StrQry1 As String = Nothing
                             Try
                                 gRESelFld_ToDis = New ArrayList
+                                gReIncrVal = Nothing
                                 For j As Integer = 0 To gCFOrderFields.Count - 1
                                     gReIncrVal = gReIncrVal & gCFOrderFields(j).ToString & ","
                                 Next
@@ -946,7 +954,7 @@ Public Class Frm_Similar
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             Call EndProgressBar()
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                            Exit Sub
+                                            GoTo lbl
                                         End If
                                         AryClassifyFld.Clear()
                                         AryClassifyDel.Clear()

@@ -447,4 +447,31 @@ Public Class Profile2Tests
         Assert.Empty(a.Messages)
         Assert.Equal(Enumerable.Range(1, 11 - band).Select(Function(j) $"Xco|{11 - band},5|{j}"), rows)
     End Sub
+
+    ' ---- helper-C (issue 53): Frm_Similar ----
+
+    ''' <summary>As eLambda runs it with a strip option: the copy of Value 2 is inserted at Value 2's column, and Value 1
+    ''' is compared with that copy, not with the column the inserted copy shifted into its old list position.</summary>
+    <Fact>
+    Public Sub Mnu_Similar_ViaELambda_WithStripOption_ComparesTheCopyOfValue2()
+        Dim a As New AddIn({"Name1", "Name2", "Other"}, {"Acme", "Acme", "Zeta"}, {"Bolt", "Bolt", "Kite"})
+        Try
+            a.Press("Mnu_Similar",
+                    Sub(f)
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                        AddIn.Ctl(Of RadioButton)(f, "rbtn_Columns").PerformClick()
+                        AddIn.Ctl(Of ComboBox)(f, "cbo_Value1").SelectedItem = "Name1"
+                        AddIn.Ctl(Of ComboBox)(f, "cbo_Value2").SelectedItem = "Name2"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_SoundEx_Others").Checked = True
+                        Click(f, "btn_OK")
+                    End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Name1", "Name2_Dup", "Name2", "Other", "Similar"}, Enumerable.Range(1, 5).Select(Function(c) Convert.ToString(a.Sheet.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Similar", "True", "True"}, Column(a, 5))
+    End Sub
+
 End Class
