@@ -4,7 +4,7 @@ Imports SolroTix.ExtensionMethods
 Imports Excel = Microsoft.Office.Interop.Excel
 
 ''' <summary>
-''' Joins the primary sheet to a chosen secondary sheet by adding one VLOOKUP column per selected
+''' Joins the primary sheet to a chosen secondary sheet by adding one lookup column per selected
 ''' secondary column. It then filters on those columns for the chosen outputs and finally deletes
 ''' them again.
 ''' </summary>
@@ -60,7 +60,7 @@ Public Class Frm_SimpleJoin
                 Next
             Else
                 For i = 0 To gCFAllFields.Count - 1
-                    Chlb_PrimaryFields.Items.Add(gCFOrderFields(i))
+                    Chlb_PrimaryFields.Items.Add(gCFAllFields(i))
                 Next
             End If
 
@@ -153,14 +153,13 @@ Public Class Frm_SimpleJoin
                 SelGroupFldVar = CboGroupBy.CheckedItems(i).ToString
 
                 Try
-                    ' "0" is VLOOKUP's range_lookup argument, which means exact match only.
+                    ' "0" is MATCH's match_type argument, which means exact match only.
                     OutputOption = "0"
                     Dim formatarray As New ArrayList
                     Dim totalcolumns As Integer = 0
                     Try
-                        ' The primary sheet's used column count, taken here, becomes the right
-                        ' edge of the lookup range on the secondary sheet. A PositionFld beyond
-                        ' that edge makes VLOOKUP return #REF!.
+                        ' The primary sheet's used column count, taken here, places the new
+                        ' lookup column.
                         Dim numColumns = Globals.ThisAddIn.Application.Worksheets(cboJoinPriFiles.SelectedItem.ToString).UsedRange.Columns.Count
                         totalcolumns = CInt(numColumns)
                         For j = 1 To numColumns
@@ -183,10 +182,9 @@ Public Class Frm_SimpleJoin
                         ' OrgPositionFld keeps its value from an earlier pass or run.
                         For z = CountArray To 1 Step -1
                             Dim k As Integer = z - 1
-                            ' This compares SelectedItem, the highlighted entry, not the checked
-                            ' one. With CheckOnClick a single click does both. Option Compare Text
-                            ' makes header matches case-insensitive.
-                            If Chlb_PrimaryFields.SelectedItem = formatarray(k).ToString Then
+                            ' This compares the checked key. Option Compare Text makes header
+                            ' matches case-insensitive.
+                            If Chlb_PrimaryFields.CheckedItems(0).ToString = formatarray(k).ToString Then
                                 OrgPositionFld = CStr(z - count)
                             End If
                         Next
@@ -208,6 +206,7 @@ Public Class Frm_SimpleJoin
                     Globals.ThisAddIn.Application.Sheets(cboJoinSecFiles.SelectedItem).Activate
                     Dim totalrows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
                     Dim formatarray1 As New ArrayList
+                    Dim KeyFld As String = "1"
                     Try
                         Dim numColumns1 = Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).UsedRange.Columns.Count
                         For j = 1 To numColumns1
@@ -215,14 +214,14 @@ Public Class Frm_SimpleJoin
                                 formatarray1.Add(Globals.ThisAddIn.Application.Worksheets(cboJoinSecFiles.SelectedItem.ToString).Cells(1, j).value)
                             End If
                         Next
-                        ' VLOOKUP always matches against the first column of its range, which
-                        ' starts at R1C1. The key is therefore looked up in column A of the
-                        ' secondary sheet, whichever secondary field is checked. PositionFld is
-                        ' the 1-based position of the chosen header, so a header third among the
-                        ' non-blank headers gives 3.
+                        ' KeyFld and PositionFld are the 1-based positions of the checked key and
+                        ' the chosen header, so a header third among the non-blank headers gives 3.
                         For x = 0 To formatarray1.Count - 1
                             If SelGroupFldVar = formatarray1(x).ToString Then
                                 PositionFld = CStr(x + 1)
+                            End If
+                            If Chlb_SecondaryFields.CheckedItems(0).ToString = formatarray1(x).ToString Then
+                                KeyFld = CStr(x + 1)
                             End If
                         Next
                     Catch ex As Exception
@@ -231,9 +230,9 @@ Public Class Frm_SimpleJoin
 
                     Globals.ThisAddIn.Application.Sheets(cboJoinPriFiles.SelectedItem).Activate
                     Globals.ThisAddIn.Application.Range(Repstr & "2").Select()
-                    ' Example result: =VLOOKUP(RC[-4],'Sales'!R1C1:R100C6,3,0). The sheet name is
-                    ' quoted so that names with spaces work.
-                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=VLOOKUP(RC[" & OrgPositionFld & "],'" & cboJoinSecFiles.SelectedItem.ToString & "'!R1C1:R" & totalrows & "C" & totalcolumns & "," & PositionFld & "," & OutputOption & ")"
+                    ' Example result: =INDEX('Sales'!R1C3:R100C3,MATCH(RC[-4],'Sales'!R1C1:R100C1,0)).
+                    ' The sheet name is quoted so that names with spaces work.
+                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "=INDEX('" & cboJoinSecFiles.SelectedItem.ToString & "'!R1C" & PositionFld & ":R" & totalrows & "C" & PositionFld & ",MATCH(RC[" & OrgPositionFld & "],'" & cboJoinSecFiles.SelectedItem.ToString & "'!R1C" & KeyFld & ":R" & totalrows & "C" & KeyFld & "," & OutputOption & "))"
 
                     Globals.ThisAddIn.Application.Range(Repstr & "2").Select()
                     Globals.ThisAddIn.Application.Selection.AutoFill(Destination:=Globals.ThisAddIn.Application.Range(Repstr & "2:" & Repstr & "" & Tcolumns & ""))
@@ -251,7 +250,7 @@ Public Class Frm_SimpleJoin
                     Globals.ThisAddIn.Application.Columns(Repstr & ":" & Repstr & "").Select()
                     ' Keys with no match return #N/A and are turned into 0, so the queries below
                     ' can test = 0 or <> 0. A found value that is itself 0, or a blank cell, which
-                    ' VLOOKUP returns as 0, looks the same as no match.
+                    ' INDEX returns as 0, looks the same as no match.
                     Globals.ThisAddIn.Application.Selection.Replace(What:="#N/A", _
                                                             Replacement:="0", LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, _
                                                             MatchCase:=False, SearchFormat:=False, ReplaceFormat:=False)
@@ -308,12 +307,12 @@ Public Class Frm_SimpleJoin
                         If cDs.Tables(0).Rows.Count = 0 Then
                             EndProgressBar()
                             MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
+                            GoTo RemoveAddedColumns
                         End If
                     Else
                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         EndProgressBar()
-                        Exit Sub
+                        GoTo RemoveAddedColumns
                     End If
                     AddToAuditLog(cDs.Tables(0).Rows.Count)
                     EndProgressBar()
@@ -334,12 +333,12 @@ Public Class Frm_SimpleJoin
                         If cDs.Tables(0).Rows.Count = 0 Then
                             EndProgressBar()
                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
+                            GoTo RemoveAddedColumns
                         End If
                     Else
                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         EndProgressBar()
-                        Exit Sub
+                        GoTo RemoveAddedColumns
                     End If
                     AddToAuditLog(cDs.Tables(0).Rows.Count)
                     EndProgressBar()
@@ -369,12 +368,12 @@ Public Class Frm_SimpleJoin
                         If cDs.Tables(0).Rows.Count = 0 Then
                             EndProgressBar()
                             MessageBox.Show("No Records Found", "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                            Exit Sub
+                            GoTo RemoveAddedColumns
                         End If
                     Else
                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         EndProgressBar()
-                        Exit Sub
+                        GoTo RemoveAddedColumns
                     End If
                     AddToAuditLog(cDs.Tables(0).Rows.Count)
                     EndProgressBar()
@@ -403,6 +402,7 @@ Public Class Frm_SimpleJoin
                     With FrmNavigat
                         If FrmResultsEarlyBinding() Then
                             If cDs.Tables(0).Rows.Count = 0 Then
+                                ShtName = "QJ_FullyMatched"
                                 LoadEmptySheet()
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -423,12 +423,11 @@ Public Class Frm_SimpleJoin
                     End With
                 End If
                 ' This copy is taken while the added lookup columns are still on the sheet, before
-                ' they are removed below. If a sheet named QJ_AllInPrimary already exists, the
-                ' rename throws and the outer Catch skips every remaining step.
+                ' they are removed below. ListOfSheetNames picks the name, as in LoadEmptySheet.
                 If Chk_AllInPrimary.Checked = True Then
                     Globals.ThisAddIn.Application.Sheets(ActShtName).Select
                     Globals.ThisAddIn.Application.Sheets(ActShtName).Copy(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ActShtName))
-                    Globals.ThisAddIn.Application.ActiveSheet.Name() = "QJ_AllInPrimary"
+                    Globals.ThisAddIn.Application.ActiveSheet.Name() = ListOfSheetNames("QJ_AllInPrimary")
                     Globals.ThisAddIn.Application.Range("A2").Select()
                     Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
                 End If
@@ -436,7 +435,7 @@ Public Class Frm_SimpleJoin
                     Dim FSQString As String = Nothing
                     For i = 0 To TotCreatedCol.Count - 1
 
-                        Dim FullyStr As String = TotCreatedCol(i).ToString
+                        Dim FullyStr As String = "[" & TotCreatedCol(i).ToString & "]"
                         FSQString &= FullyStr & " = 0 And "
                     Next
 
@@ -451,6 +450,7 @@ Public Class Frm_SimpleJoin
                     With FrmNavigat
                         If FrmResultsEarlyBinding() Then
                             If cDs.Tables(0).Rows.Count = 0 Then
+                                ShtName = "QJ_NotInSecondary"
                                 LoadEmptySheet()
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -469,16 +469,17 @@ Public Class Frm_SimpleJoin
             End If
 
             ' The added columns are removed so that the primary sheet ends up with its original
-            ' columns. Find uses xlPart across all cells, so a header or value that merely
-            ' contains colname can be matched first. Any failure stops the remaining deletions
-            ' silently.
+            ' columns. Find searches the header row backwards for a whole match, so the rightmost
+            ' such header, which is the added one, is matched first. Any failure stops the
+            ' remaining deletions silently.
+RemoveAddedColumns:
             Try
                 Globals.ThisAddIn.Application.Sheets(ActShtName).Activate
 
                 For itr As Integer = 0 To TotCreatedCol.Count - 1
                     Dim colname As String = Nothing
                     colname = TotCreatedCol(itr).ToString
-                    Globals.ThisAddIn.Application.Cells.Find(colname, Globals.ThisAddIn.Application.ActiveCell, Excel.XlFindLookIn.xlFormulas, Excel.XlLookAt.xlPart, Excel.XlSearchOrder.xlByRows, Excel.XlSearchDirection.xlNext, False, Missing.Value, False).Select()
+                    Globals.ThisAddIn.Application.ActiveSheet.Rows(1).Find(colname, Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1), Excel.XlFindLookIn.xlFormulas, Excel.XlLookAt.xlWhole, Excel.XlSearchOrder.xlByRows, Excel.XlSearchDirection.xlPrevious, False, Missing.Value, False).Select()
                     Dim MyAddress As Object = Globals.ThisAddIn.Application.Selection.Address()
                     MyAddress = REMOVEALPHA(MyAddress)
                     Globals.ThisAddIn.Application.Columns(MyAddress & ":" & MyAddress).Select()
@@ -542,10 +543,10 @@ Public Class Frm_SimpleJoin
 
         End Try
 
+        Dim oleDBConn As New OleDb.OleDbConnection
         Try
             Dim lstSecondryColName As New ArrayList
             Chlb_SecondaryFields.Items.Clear()
-            Dim oleDBConn As New OleDb.OleDbConnection
             Dim dtShtNames As New DataTable
             Dim dt As New DataTable
             Dim shtIdx As Integer
@@ -635,19 +636,23 @@ Public Class Frm_SimpleJoin
             buttonOK.Enabled = True
 
             ' Header-row text replaces the OLE DB column names only when both lists have the same
-            ' length. Otherwise the OLE DB names stay, and SecondaryShtFlds keeps its contents
-            ' from the previous selection. CboGroupBy is filled from SecondaryShtFlds.
+            ' length. Otherwise the OLE DB names stay in both lists. CboGroupBy is filled from
+            ' SecondaryShtFlds.
+            SecondaryShtFlds.Clear()
             If lstSecondryColName.Count = lstCastColName.Count Then
                 Chlb_SecondaryFields.Items.Clear()
-                SecondaryShtFlds.Clear()
                 For i = 0 To lstCastColName.Count - 1
                     Chlb_SecondaryFields.Items.Add(lstCastColName(i).ToString)
                     SecondaryShtFlds.Add(lstCastColName(i).ToString)
                 Next
+            Else
+                SecondaryShtFlds.AddRange(lstSecondryColName)
             End If
 
         Catch ex As Exception
 
+        Finally
+            oleDBConn.Close()
         End Try
 
 

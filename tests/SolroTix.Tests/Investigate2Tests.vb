@@ -1302,4 +1302,40 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
     End Sub
 
+    ' ---- helper-C (issue 53): Frm_SimpleJoin ----
+
+    ''' <summary>Quick Join matches on the checked secondary key wherever it stands, reads an added column past the primary's
+    ''' width, and afterwards takes off only the added column, not a primary column whose header contains its name.</summary>
+    <Fact>
+    Public Sub Mnu_SimpleJoin_MatchesTheCheckedKeyAndKeepsThePrimaryColumns()
+        Dim a As New AddIn({"Party", "Credit Rate", "Amount"}, {"Acme", "A", 100}, {"Beta", "B", 200}, {"Acme", "C", 50}, {"Gamma", "D", 75})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Rates"
+        Dim rows = {New Object() {"Code", "Party", "Note", "Rate"}, New Object() {"C1", "Acme", "x", 1.5}, New Object() {"C2", "Beta", "y", 2}}
+        For r = 0 To rows.Length - 1
+            For c = 0 To rows(r).Length - 1
+                ws.Cells(r + 1, c + 1).Value = rows(r)(c)
+            Next
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_SimpleJoin",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboJoinSecFiles"), "Rates")
+                    Dim p = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_PrimaryFields"), s = AddIn.Ctl(Of CheckedListBox)(f, "Chlb_SecondaryFields")
+                    AddIn.Tick(p, "Party")
+                    p.SelectedItem = "Party"
+                    AddIn.Tick(s, "Party")
+                    s.SelectedItem = "Party"
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "CboGroupBy"), "Rate")
+                    Click(f, "buttonOK")
+                End Sub)
+        Dim col = Function(sh As Object, c As Integer) Enumerable.Range(1, 5).Select(Function(r) CStr(sh.Cells(r, c).Value)).ToArray()
+        Assert.Equal({"Rate", "1.5", "2", "1.5", "0"}, col(SheetNamed(a, "QJ_AllInPrimary"), 4))
+        Dim primary = wb.Worksheets("Sheet1")
+        Assert.Equal({"Party", "Credit Rate", "Amount", Nothing}, Enumerable.Range(1, 4).Select(Function(c) CStr(primary.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Credit Rate", "A", "B", "C", "D"}, col(primary, 2))
+    End Sub
+
 End Class
