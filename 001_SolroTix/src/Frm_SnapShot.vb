@@ -49,7 +49,7 @@ Public Class Frm_SnapShot
         End Try
 
         Try
-            WBName = WBName.Replace(".xls", "")
+            WBName = WBName.Replace(".xlsm", "").Replace(".xlsb", "").Replace(".xls", "")
         Catch ex As Exception
 
         End Try
@@ -82,6 +82,8 @@ Public Class Frm_SnapShot
                 SaveLocation = dreaderTORunTemplate(0).ToString
 
             End While
+            dreaderTORunTemplate.Close()
+            ConnectTORunTemplate.Close()
             Txt_ExistingLocation.Text = SaveLocation
         Catch ex As Exception
 
@@ -123,6 +125,9 @@ Public Class Frm_SnapShot
             conn.Close()
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+        Finally
+            If dr IsNot Nothing Then dr.Close()
+            conn.Close()
         End Try
     End Sub
 
@@ -142,14 +147,15 @@ Public Class Frm_SnapShot
 
         Call STartProgressBar()
 
+        Dim ConnectTORunTemplate As New OleDbConnection
+        Dim strinsert As String = Nothing
             Try
-                Dim ConnectTORunTemplate As New OleDbConnection
                 Dim cmdTORunTemplate As OleDbCommand
             ConnectTORunTemplate.ConnectionString = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;"
                 ConnectTORunTemplate.Open()
 
             Dim StrRunTemp As String
-            Dim strinsert As String = Nothing
+            strinsert = Nothing
 
 
             If Rb_DefaultLocation.Checked = True Then
@@ -178,8 +184,8 @@ Public Class Frm_SnapShot
             Else
                 StrSnapShotName = Trim(Txt_SnapShotName.Text)
             End If
-            ' The row is inserted before the workbook is saved, so a failed SaveAs still leaves a
-            ' row listed. PerformedAt comes from the database clock, not from the Now used in the
+            ' The row is inserted before the workbook is saved, and a failed SaveAs removes it
+            ' again below. PerformedAt comes from the database clock, not from the Now used in the
             ' file name.
             StrRunTemp = "Insert Into [SnapShotDetails] ([SnapShotName],[PerformedAt],[FilePath]) Values (?,Now(),?)"
 
@@ -194,8 +200,10 @@ Public Class Frm_SnapShot
             cmdTORunTemplate.Cancel()
             ConnectTORunTemplate.Close()
             Catch ex As Exception
-
-
+                ConnectTORunTemplate.Close()
+                Call EndProgressBar()
+                MessageBox.Show("Snapshot details could not be recorded." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
 
         Dim SheetName As String = Nothing
@@ -208,22 +216,39 @@ Public Class Frm_SnapShot
         ' Copy with no arguments puts the sheet into a new workbook, which becomes the active
         ' workbook. The SaveAs calls below rely on this, so nothing may activate another workbook
         ' in between.
+        Try
         Globals.ThisAddIn.Application.Sheets(SheetName).Copy()
 
         If Rb_DefaultLocation.Checked = True Then
             If Chk_WBWithTimeStamp.Checked = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\" & Trim(Txt_SnapShotName.Text) & "_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strinsert, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
             Else
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\" & Trim(Txt_SnapShotName.Text) & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
             End If
         ElseIf Rb_UserLocation.Checked = True Then
             If Chk_WBWithTimeStamp.Checked = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Trim(Txt_ExistingLocation.Text) & "\" & Trim(Txt_SnapShotName.Text) & "_" & Now.Day & "_" & Now.Month & "_" & Now.Year & "_" & Now.Hour & "_" & Now.Minute & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strinsert, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
             Else
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Trim(Txt_ExistingLocation.Text) & "\" & Trim(Txt_SnapShotName.Text) & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
             End If
 
         End If
+        Catch ex As Exception
+            If Not File.Exists(If(strinsert, "")) Then
+                Try
+                    ConnectTORunTemplate.Open()
+                    Dim cmdRemove As New OleDbCommand("Delete From [SnapShotDetails] Where [FilePath] = ?", ConnectTORunTemplate)
+                    cmdRemove.Parameters.AddWithValue("@FilePath", If(strinsert, ""))
+                    cmdRemove.ExecuteNonQuery()
+                Catch exRemove As Exception
+                    Console.WriteLine(exRemove.Message)
+                End Try
+                ConnectTORunTemplate.Close()
+            End If
+            Call EndProgressBar()
+            MessageBox.Show("Snapshot file could not be saved." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End Try
 
         Globals.ThisAddIn.Application.Range("A1").Select()
 
@@ -358,9 +383,8 @@ Public Class Frm_SnapShot
         Catch ex As Exception
             Call EndProgressBar()
             MessageBox.Show("Snapshot not available in this specified locatinon", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            ' Exit Try carries on below, so the opened message and Close also run after this error
-            ' message.
-            Exit Try
+            ' Exit Sub skips the opened message and Close below after this error message.
+            Exit Sub
         End Try
 
         MessageBox.Show("Selected snapshot file are opened.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -384,6 +408,7 @@ Public Class Frm_SnapShot
         Dim CoyTheme1 As String = Nothing
         ' Deletes the file of every listed row, not just the selected ones. Paths that no longer
         ' exist are skipped without a message.
+        Try
         For i = 0 To Dgv_SnapShot.Rows.Count - 1
             CoyTheme1 = Dgv_SnapShot.Rows(i).Cells(2).Value.ToString
 
@@ -391,6 +416,11 @@ Public Class Frm_SnapShot
                 System.IO.File.Delete(CoyTheme1)
             End If
         Next
+        Catch ex As Exception
+            Call EndProgressBar()
+            MessageBox.Show("Snapshot files could not be deleted from location." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End Try
 
 
         ' Rows are cleared only after the file loop. An exception in that loop ends the handler
@@ -413,6 +443,8 @@ Public Class Frm_SnapShot
             Catch ex As Exception
                 Call EndProgressBar()
                 Console.WriteLine(ex.Message)
+                MessageBox.Show("Snapshot files could not be cleared from list." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
 
             End Try
 
@@ -459,9 +491,9 @@ Public Class Frm_SnapShot
 
     Private Sub Btn_SaveLocation_Click(sender As Object, e As EventArgs) Handles Btn_SaveLocation.Click
 
+        Dim conn As New OleDbConnection
         Try
 
-            Dim conn As New OleDbConnection
             Dim cmd As New OleDbCommand
             Dim strQuery1 As String = Nothing
             Dim strQueryEditInformation As String = Nothing
@@ -485,7 +517,8 @@ Public Class Frm_SnapShot
             conn.Close()
 
         Catch ex As Exception
-
+            conn.Close()
+            MessageBox.Show("Save location could not be stored." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
