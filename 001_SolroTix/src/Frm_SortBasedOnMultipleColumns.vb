@@ -76,8 +76,8 @@ Public Class Frm_SortBasedOnMultipleColumns
                 Dim words() As String = stringAddress.Split(":")
                 words(1) = words(1).Replace("$", "")
 
-                ' Each checked column gets its own sort pass in checked order, so later passes
-                ' reorder rows already sorted by earlier ones.
+                ' Each checked column adds its key in checked order, and every pass sorts by
+                ' all keys added so far, so the first checked column stays the primary key.
                 For k = 0 To Chlb_SelectFields.CheckedItems.Count - 1
 
                     Dim lookValue As String = ""
@@ -103,9 +103,11 @@ Public Class Frm_SortBasedOnMultipleColumns
 
                     Globals.ThisAddIn.Application.Range(strCurrentFieldValue).Select()
 
-                    ' The keys are cleared so the previous column's key is not applied again in
-                    ' this pass.
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(strWorkSheetName).Sort.SortFields.Clear()
+                    ' The keys are cleared only before the first column, so each later pass
+                    ' keeps the keys of the earlier columns.
+                    If k = 0 Then
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(strWorkSheetName).Sort.SortFields.Clear()
+                    End If
 
 
                     If Rb_Ascending.Checked = True Then
@@ -141,6 +143,9 @@ Public Class Frm_SortBasedOnMultipleColumns
             Catch ex As Exception
                 ' On any error the dialog stays open and the remaining columns are not sorted.
                 EndProgressBar()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Return
             End Try
 
