@@ -42,9 +42,9 @@ Partial Public Class Frm_Sparklines
             For i = 0 To gCFStr.Count - 1
                 cb_BaseColumn.Items.Add(gCFStr(i))
             Next
-            ' If gCFStr is empty this throws, and the catch below also skips the two default text
-            ' values.
-            cb_BaseColumn.SelectedIndex = 0
+            ' A base column is selected only when gCFStr has entries, so the two default text
+            ' values are always set.
+            If cb_BaseColumn.Items.Count > 0 Then cb_BaseColumn.SelectedIndex = 0
 
             txt_TrendCondtion.Text = 0
             txt_Resultcondition.Text = "25"
@@ -131,6 +131,7 @@ Partial Public Class Frm_Sparklines
                                     EndProgressBar()
                                     Exit Sub
                                 ElseIf result = DialogResult.No Then
+                                    EndProgressBar()
                                     Exit Sub
                                 End If
                             Else
