@@ -34,12 +34,12 @@ Partial Public Class Frm_Sparklines
                     Dim colNo As String = SparkLine_Range
                     colNo = REMOVEALPHA(colNo)
                     Dim Lastcell As String = colNo.Split(":")(1)
-                    ' Asc reads only the first character of Lastcell, and the result steps
-                    ' back TotColCnt code points. With Lastcell "N" and TotColCnt 3, firstcell
+                    ' Lastcell is read as a column, and firstcell is the column TotColCnt
+                    ' places to its left. With Lastcell "N" and TotColCnt 3, firstcell
                     ' is "K". Replace then swaps every occurrence of Lastcell in the range
                     ' text. Any failure in this block is swallowed and the range stays as
                     ' typed.
-                    Dim firstcell As String = Chr(Asc(Lastcell) - TotColCnt)
+                    Dim firstcell As String = Split(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, Globals.ThisAddIn.Application.ActiveSheet.Range(Lastcell & "1").Column - TotColCnt).Address, "$")(1)
                     SparkLine_Range = SparkLine_Range.Replace(Lastcell, firstcell)
                 End If
             Catch ex As Exception
@@ -175,12 +175,12 @@ Partial Public Class Frm_Sparklines
                 ' column are gone before the next column is filled.
                 For i As Integer = EhRow To 2 Step -1
                     ' Assigning the cell value to an Integer rounds it, and half-values round
-                    ' to the even neighbour: 12.5 compares as 12 and 13.5 as 14. A non-numeric
-                    ' threshold makes CInt throw, and the catch then skips the rest of this
-                    ' block, including the column delete.
+                    ' to the even neighbour: 12.5 compares as 12 and 13.5 as 14. With the
+                    ' filter on, a non-numeric threshold makes CInt throw, and the catch then
+                    ' skips the rest of this block, including the column delete.
                     Dim vari As Integer = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, LastColCnt + 1).Value
-                    If vari > CInt(txt_Resultcondition.Text) Then
-                        If Chk_Variances.Checked = True Then
+                    If Chk_Variances.Checked = True Then
+                        If vari > CInt(txt_Resultcondition.Text) Then
                             Globals.ThisAddIn.Application.ActiveSheet.Rows(i).EntireRow.Delete()
                         End If
                     End If
@@ -205,8 +205,8 @@ Partial Public Class Frm_Sparklines
                     ' One threshold and one check box drive the filter for Count, Sum,
                     ' Average, Minimum, Maximum and MVF. Count is computed and filtered even
                     ' when Chk_Count is unchecked; only its column is removed afterwards.
-                    If vari > CInt(txt_TrendCondtion.Text) Then
-                        If Chk_Count_Occurrence.Checked = True Then
+                    If Chk_Count_Occurrence.Checked = True Then
+                        If vari > CInt(txt_TrendCondtion.Text) Then
                             Globals.ThisAddIn.Application.ActiveSheet.Rows(i).EntireRow.Delete()
                         End If
                     End If
@@ -392,9 +392,10 @@ Partial Public Class Frm_Sparklines
 
                     sh_address = Split(sh_address, ":")(1)
                     sh_address = sh_address.Replace("$", "")
-                    ' Inserting column B shifts every existing column one place right. B
-                    ' becomes the sparkline column, headed in B1.
+                    ' Inserting column B shifts every existing column one place right, the
+                    ' chosen data too. B becomes the sparkline column, headed in B1.
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("B").Insert(Shift:=XlInsertShiftDirection.xlShiftToRight)
+                    SparkLine_Range = Globals.ThisAddIn.Application.ActiveSheet.Range(SparkLine_Range).Offset(0, 1).Address
                     Globals.ThisAddIn.Application.ActiveSheet.Range("B1").Value = "Sparklines"
                     Globals.ThisAddIn.Application.ActiveSheet.Range("C" & ShRow & ":" & EhRange).Select()
                     ' The sparkline cells in column B must stay selected, because the styling
@@ -488,27 +489,33 @@ Partial Public Class Frm_Sparklines
                         Dim cn As New SqlConnection
                         Dim dt As New DataTable
                         cn = New SqlConnection(Server_Connection.Svr_ConnectionString)
-                        cn.Open()
-                        ' Doubling "]" keeps a table name that contains "]" inside the
-                        ' brackets as one identifier.
-                        Dim strsql As String = "Select * from [" & Replace(Server_Connection.Svr_gReTblNo, "]", "]]") & "]"
-                        Dim da As New SqlDataAdapter(strsql, cn)
-                        da.Fill(dt)
-                        cDs = New DataSet
-                        cDs.Tables.Add(dt)
-                        cn.Close()
+                        Try
+                            cn.Open()
+                            ' Doubling "]" keeps a table name that contains "]" inside the
+                            ' brackets as one identifier.
+                            Dim strsql As String = "Select * from [" & Replace(Server_Connection.Svr_gReTblNo, "]", "]]") & "]"
+                            Dim da As New SqlDataAdapter(strsql, cn)
+                            da.Fill(dt)
+                            cDs = New DataSet
+                            cDs.Tables.Add(dt)
+                        Finally
+                            cn.Close()
+                        End Try
                     ElseIf Server_Connection.Svr_sCAAT_Active = False Then
                         Dim Excel_cn As New OleDb.OleDbConnection
                         Dim dt As New DataTable
                         ' HDR=YES makes the first row of the source supply the column names.
                         Excel_cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & """Excel 12.0;HDR=YES;""")
-                        Excel_cn.Open()
-                        Dim Excel_cmd As String = "Select * from [" & Replace(tabname, "]", "]]") & "]"
-                        Dim Excel_da As New OleDb.OleDbDataAdapter(Excel_cmd, Excel_cn)
-                        Excel_da.Fill(dt)
-                        cDs = New DataSet
-                        cDs.Tables.Add(dt)
-                        Excel_cn.Close()
+                        Try
+                            Excel_cn.Open()
+                            Dim Excel_cmd As String = "Select * from [" & Replace(tabname, "]", "]]") & "]"
+                            Dim Excel_da As New OleDb.OleDbDataAdapter(Excel_cmd, Excel_cn)
+                            Excel_da.Fill(dt)
+                            cDs = New DataSet
+                            cDs.Tables.Add(dt)
+                        Finally
+                            Excel_cn.Close()
+                        End Try
                     End If
 
                     'To fill the gridview
@@ -521,6 +528,8 @@ Partial Public Class Frm_Sparklines
                         If cDs.Tables(0).Rows.Count = 0 Then
                             EndProgressBar()
                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            win.Dispose()
+                            Close()
                             Exit Sub
                         Else
                             win.DataGridView1.DoubleBuffered(True)
@@ -557,14 +566,20 @@ Partial Public Class Frm_Sparklines
                                         Chart1.Height = RangeAddress.Height
                                         Chart1 = Nothing
                                         Call EndProgressBar()
+                                        win.Dispose()
+                                        Close()
                                         Exit Sub
                                     Else
+                                        Call EndProgressBar()
+                                        win.Dispose()
+                                        Close()
                                         Exit Sub
                                     End If
                                 End If
 
                                 ' ShowDialog blocks until the viewer is closed.
                                 win.ShowDialog()
+                                win.Dispose()
                                 Call EndProgressBar()
                             Catch ex As Exception
 
@@ -609,7 +624,7 @@ Partial Public Class Frm_Sparklines
                     Dim ChartRangeAddress As Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.Range(DataSheetColChartadd & "1:" & FilEsheetColChartadd & "13")
                     Dim ch As Excel.ChartObject
                     Dim Chart1 As Excel.ChartObject
-                    ch = Globals.ThisAddIn.Application.ActiveSheet.ChartObjects(1)
+                    ch = Globals.ThisAddIn.Application.ActiveSheet.ChartObjects(Globals.ThisAddIn.Application.ActiveSheet.ChartObjects.Count)
                     Chart1 = ch
                     Chart1.Top = ChartRangeAddress(1).Top
                     Chart1.Left = ChartRangeAddress(1).Left
@@ -621,7 +636,7 @@ Partial Public Class Frm_Sparklines
                     Dim ChartRangeAddress As Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.Range("A" & nRow_Cnt + 2 & ":G" & nRow_Cnt + 15)
                     Dim ch As Excel.ChartObject
                     Dim Chart1 As Excel.ChartObject
-                    ch = Globals.ThisAddIn.Application.ActiveSheet.ChartObjects(1)
+                    ch = Globals.ThisAddIn.Application.ActiveSheet.ChartObjects(Globals.ThisAddIn.Application.ActiveSheet.ChartObjects.Count)
                     Chart1 = ch
                     Chart1.Top = ChartRangeAddress(1).Top
                     Chart1.Left = ChartRangeAddress(1).Left
