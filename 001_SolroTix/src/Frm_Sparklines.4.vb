@@ -60,6 +60,7 @@ Partial Public Class Frm_Sparklines
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
+            EndPrb()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
@@ -118,7 +119,7 @@ Partial Public Class Frm_Sparklines
     ''' <summary>
     ''' The column pickers are shown only while the combine option is checked.
     ''' </summary>
-    Private Sub rad_OptionCombine_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rad_OptionCombine.Click
+    Private Sub rad_OptionCombine_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rad_OptionCombine.CheckedChanged
         If rad_OptionCombine.Checked = True Then
             Me.Grp_Combine_Column.Visible = True
         Else
@@ -179,18 +180,16 @@ Partial Public Class Frm_Sparklines
 
             ' Row 1 holds the headers, so values start at row 2.
             For ro = 2 To row
-                ' Amounts are read as Integer, so fractions are rounded to the nearest whole
-                ' number, with ties going to the even value (12.5 becomes 12, 13.5 becomes 14). An
-                ' empty cell reads as 0.
-                Dim debit As Integer = Globals.ThisAddIn.Application.Cells(ro, d_n).value
-                Dim credit As Integer = Globals.ThisAddIn.Application.Cells(ro, c_n).value
+                ' Amounts are read as Double, so fractions are kept. An empty cell reads as 0.
+                Dim debit As Double = Globals.ThisAddIn.Application.Cells(ro, d_n).value
+                Dim credit As Double = Globals.ThisAddIn.Application.Cells(ro, c_n).value
                 Try
-                    ' Minus-debit rule. Debit 100 and credit 30 give 70. Debit 0 and credit 30
+                    ' Minus-debit rule. Debit 100 and credit 30 give -70. Debit 0 and credit 30
                     ' give 30. Debit 100 and credit 0 give -100, and a debit that is already
                     ' negative is kept as it is.
                     If Rb_minusdebit.Checked = True Then
                         If debit <> 0 And credit <> 0 Then
-                            Dim equal As Integer = debit - credit
+                            Dim equal As Double = credit - debit
                             Globals.ThisAddIn.Application.Cells(ro, totalCol).value = equal
                         ElseIf debit = 0 Then
                             Globals.ThisAddIn.Application.Cells(ro, totalCol).value = credit
@@ -203,10 +202,10 @@ Partial Public Class Frm_Sparklines
                         End If
                     ElseIf Rb_minuscredit.Checked = True Then
                         ' Minus-credit rule, the mirror of the one above. Credit 100 and debit 30
-                        ' give 70. Credit 0 and debit 30 give 30. Credit 100 and debit 0 give
+                        ' give -70. Credit 0 and debit 30 give 30. Credit 100 and debit 0 give
                         ' -100.
                         If credit <> 0 And debit <> 0 Then
-                            Dim equal As Integer = credit - debit
+                            Dim equal As Double = debit - credit
                             Globals.ThisAddIn.Application.Cells(ro, totalCol).value = equal
                         ElseIf credit = 0 Then
                             Globals.ThisAddIn.Application.Cells(ro, totalCol).value = debit
@@ -271,12 +270,12 @@ Partial Public Class Frm_Sparklines
 
             ' Same sign rules as CombineColumn, applied with the second set of option buttons.
             For ro = 2 To row1
-                Dim debit As Integer = Globals.ThisAddIn.Application.Cells(ro, d_n1).value
-                Dim credit As Integer = Globals.ThisAddIn.Application.Cells(ro, c_n1).value
+                Dim debit As Double = Globals.ThisAddIn.Application.Cells(ro, d_n1).value
+                Dim credit As Double = Globals.ThisAddIn.Application.Cells(ro, c_n1).value
                 Try
                     If Rb_minusdebit1.Checked = True Then
                         If debit <> 0 And credit <> 0 Then
-                            Dim equal As Integer = debit - credit
+                            Dim equal As Double = credit - debit
                             Globals.ThisAddIn.Application.Cells(ro, totalCol1).value = equal
                         ElseIf debit = 0 Then
                             Globals.ThisAddIn.Application.Cells(ro, totalCol1).value = credit
@@ -289,7 +288,7 @@ Partial Public Class Frm_Sparklines
                         End If
                     ElseIf Rb_minuscredit1.Checked = True Then
                         If credit <> 0 And debit <> 0 Then
-                            Dim equal As Integer = credit - debit
+                            Dim equal As Double = debit - credit
                             Globals.ThisAddIn.Application.Cells(ro, totalCol1).value = equal
                         ElseIf credit = 0 Then
                             Globals.ThisAddIn.Application.Cells(ro, totalCol1).value = debit
@@ -317,7 +316,7 @@ Partial Public Class Frm_Sparklines
     ''' <summary>
     ''' The pickers for multiple columns are shown only while this option is checked.
     ''' </summary>
-    Private Sub Chk_CombineMultipleDrCr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Chk_CombineMultipleDrCr.Click
+    Private Sub Chk_CombineMultipleDrCr_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Chk_CombineMultipleDrCr.CheckedChanged
         If Chk_CombineMultipleDrCr.Checked = True Then
             Me.Grp_Combine_MultipleCol.Visible = True
         Else
