@@ -38,8 +38,12 @@ Partial Public Class Frm_Sparklines
             deletedSheetName = "Ext_" & OriginalSheet
             Globals.ThisAddIn.Application.ActiveSheet.Name = deletedSheetName
         Catch ex As Exception
-            deletedSheetName = "ExtractedSheet"
-            Globals.ThisAddIn.Application.ActiveSheet.Name = deletedSheetName
+            Try
+                deletedSheetName = "ExtractedSheet"
+                Globals.ThisAddIn.Application.ActiveSheet.Name = deletedSheetName
+            Catch ex2 As Exception
+                deletedSheetName = CType(Globals.ThisAddIn.Application.ActiveSheet.Name, String)
+            End Try
         End Try
 
         Dim StartSecondRange As String = ""
@@ -58,6 +62,11 @@ Partial Public Class Frm_Sparklines
 
         Else
             MessageBox.Show("Selected range columns are not even number.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Dim prevAlerts As Boolean = Globals.ThisAddIn.Application.DisplayAlerts
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Globals.ThisAddIn.Application.ActiveSheet.Delete()
+            Globals.ThisAddIn.Application.DisplayAlerts = prevAlerts
+            Globals.ThisAddIn.Application.Sheets(OriginalSheet).Activate()
             Exit Sub
         End If
 
@@ -77,18 +86,16 @@ Partial Public Class Frm_Sparklines
 
         For i = 1 To TotColCnt
 
-            ' Asc reads only the first character, so columns are stepped by character code, for
+            ' Columns are stepped by column number from the first selected column, for
             ' example B to C.
-            startCol1 = Chr(Asc(startCol1))
-            debitCol1 = Globals.ThisAddIn.Application.Range(startCol1 & "1").Value
-            startCol2 = Chr(Asc(startCol1) + 1)
-            creditCol1 = Globals.ThisAddIn.Application.Range(startCol2 & "1").Value
+            Dim colNo As Integer = oRng.Column + (i - 1) * 2
+            debitCol1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, colNo).Value
+            creditCol1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, colNo + 1).Value
 
             ' Combine_Multiple_Column gets the pair through the debitCol1 and creditCol1 fields,
             ' so both must be set before this call.
             Combine_Multiple_Column()
             ' The next pair starts just after the credit column, so B,C is followed by D,E.
-            startCol1 = Chr(Asc(startCol2) + 1)
         Next
 
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit
@@ -116,7 +123,7 @@ Partial Public Class Frm_Sparklines
     End Function
     Private Sub TL_DeleteColumn()
         Try
-            Dim ColumnCnt As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            Dim ColumnCnt As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
 
             ' Columns are deleted from right to left, so a deletion never shifts a column that has
             ' not been checked yet.
@@ -126,7 +133,7 @@ Partial Public Class Frm_Sparklines
                 End If
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
     Private Sub TL_BlankColumn()
