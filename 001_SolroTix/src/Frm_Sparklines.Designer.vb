@@ -118,9 +118,7 @@ Partial Class Frm_Sparklines
         Me.Input.AccessibleName = "tabCtrlNumericStratIndex"
         Me.Input.BackColor = System.Drawing.SystemColors.Control
         Me.Input.Controls.Add(Me.Label5)
-        Me.Input.Controls.Add(Me.rb_PriDescending)
         Me.Input.Controls.Add(Me.Chk_CombineMultipleDrCr)
-        Me.Input.Controls.Add(Me.rb_PriAscending)
         Me.Input.Controls.Add(Me.rad_OptionCombine)
         Me.Input.Controls.Add(Me.cb_BaseColumn)
         Me.Input.Controls.Add(Me.Grp_Combine_MultipleCol)
@@ -145,7 +143,7 @@ Partial Class Frm_Sparklines
         Me.Label5.Text = "STEP 3:"
         'rb_PriDescending
         Me.rb_PriDescending.AutoSize = True
-        Me.rb_PriDescending.Location = New System.Drawing.Point(290, 54)
+        Me.rb_PriDescending.Location = New System.Drawing.Point(271, 45)
         Me.rb_PriDescending.Name = "rb_PriDescending"
         Me.rb_PriDescending.Size = New System.Drawing.Size(82, 17)
         Me.rb_PriDescending.TabIndex = 1
@@ -162,7 +160,7 @@ Partial Class Frm_Sparklines
         'rb_PriAscending
         Me.rb_PriAscending.AutoSize = True
         Me.rb_PriAscending.Checked = True
-        Me.rb_PriAscending.Location = New System.Drawing.Point(181, 54)
+        Me.rb_PriAscending.Location = New System.Drawing.Point(162, 45)
         Me.rb_PriAscending.Name = "rb_PriAscending"
         Me.rb_PriAscending.Size = New System.Drawing.Size(75, 17)
         Me.rb_PriAscending.TabIndex = 0
@@ -220,6 +218,8 @@ Partial Class Frm_Sparklines
         Me.Label1.TabIndex = 0
         Me.Label1.Text = "Primary Column :"
         'GroupBox1
+        Me.GroupBox1.Controls.Add(Me.rb_PriDescending)
+        Me.GroupBox1.Controls.Add(Me.rb_PriAscending)
         Me.GroupBox1.Controls.Add(Me.Label3)
         Me.GroupBox1.Location = New System.Drawing.Point(19, 9)
         Me.GroupBox1.Name = "GroupBox1"
