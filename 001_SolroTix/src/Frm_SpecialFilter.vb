@@ -126,7 +126,8 @@ Public Class Frm_SpecialFilter
                 Exit Sub
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            Exit Sub
         End Try
         ' The comparison ignores case because of Option Compare Text. The text must stay identical
         ' to the placeholder added in Load.
