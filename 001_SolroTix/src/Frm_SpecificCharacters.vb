@@ -40,7 +40,7 @@ Public Class Frm_SpecificCharacters
                 Exit Sub
             End If
         End If
-        If Not Chk_S1.Checked And Not Chk_S2.Checked And Not Chk_S3.Checked And Not Chk_S4.Checked And Not Chk_S5.Checked And Not Chk_S6.Checked And Not Chk_S7.Checked And Not Chk_S8.Checked And Not Chk_S9.Checked And Not Chk_S10.Checked And Not Chk_S11.Checked And Not Chk_S12.Checked And Not Chk_S13.Checked And Not Chk_S14.Checked And Not Chk_S15.Checked And Not Chk_S16.Checked And Not Chk_S17.Checked And Not Chk_S18.Checked And Not Chk_S19.Checked And Not Chk_S20.Checked And Not Chk_S21.Checked And Not Chk_S22.Checked And Not Chk_S23.Checked And Not Chk_S24.Checked And Not Chk_S25.Checked And Not Chk_S26.Checked And Not Chk_S27.Checked And Not Chk_S28.Checked And Not Chk_S29.Checked And Not Chk_S30.Checked And Not Chk_S31.Checked And Not Chk_S32.Checked And Not Chk_S33.Checked And Not Chk_Others.Checked Then
+        If Not Chk_S1.Checked And Not Chk_S2.Checked And Not Chk_S3.Checked And Not Chk_S4.Checked And Not Chk_S5.Checked And Not Chk_S6.Checked And Not Chk_S7.Checked And Not Chk_S8.Checked And Not Chk_S9.Checked And Not Chk_S10.Checked And Not Chk_S11.Checked And Not Chk_S12.Checked And Not Chk_S13.Checked And Not Chk_S14.Checked And Not Chk_S15.Checked And Not Chk_S16.Checked And Not Chk_S17.Checked And Not Chk_S18.Checked And Not Chk_S19.Checked And Not Chk_S20.Checked And Not Chk_S21.Checked And Not Chk_S22.Checked And Not Chk_S23.Checked And Not Chk_S24.Checked And Not Chk_S25.Checked And Not Chk_S26.Checked And Not Chk_S27.Checked And Not Chk_S28.Checked And Not Chk_S29.Checked And Not Chk_S30.Checked And Not Chk_S31.Checked And Not Chk_S32.Checked And Not Chk_S33.Checked And Not Chk_S34.Checked And Not Chk_Space.Checked And Not Chk_Others.Checked Then
             MessageBox.Show("Please select atleast one character to perform this function", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -55,23 +55,25 @@ Public Class Frm_SpecificCharacters
             Dim SelectedAddress, Selected_Column_Letter_only As String
             SelectedAddress = Nothing
             Selected_Column_Letter_only = Nothing
+            Dim HeaderRow As Integer = 0
             Try
-                ' Search runs by rows from after the active cell and matches part of a cell, so
-                ' the first cell containing the name wins. If nothing matches, Select fails, the
-                ' exception is dropped, and the loop below works on whatever selection is already
-                ' current.
-                Globals.ThisAddIn.Application.Cells.Find(What:=RemoveFldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                ' Search runs by rows from after the active cell and matches the whole cell, so
+                ' the first cell equal to the name wins. If nothing matches, Select fails and
+                ' this field is skipped.
+                Globals.ThisAddIn.Application.Cells.Find(What:=RemoveFldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 SelectedAddress = Globals.ThisAddIn.Application.Selection.Address
+                HeaderRow = Globals.ThisAddIn.Application.ActiveCell.Row
                 ' The result is used as a column reference, e.g. "C" becomes "C:C".
                 Selected_Column_Letter_only = REMOVEALPHA(SelectedAddress)
                 Globals.ThisAddIn.Application.Columns(Selected_Column_Letter_only & ":" & Selected_Column_Letter_only).Select()
             Catch ex As Exception
+                Continue For
             End Try
             intCols = Globals.ThisAddIn.Application.Selection.Columns.Count
             intRows = Globals.ThisAddIn.Application.Selection.Rows.Count
-            rowrange = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            rowrange = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             ' A whole selected column reports 1048576 rows, the sheet's row limit. The loop is cut
-            ' to the used range's row count, e.g. 500 rows instead of 1048576.
+            ' to the used range's last row, e.g. 500 rows instead of 1048576.
             Dim IsFullColumn As Boolean = (intRows = 1048576)
             If IsFullColumn = True Then
                 intRows = rowrange
@@ -79,7 +81,7 @@ Public Class Frm_SpecificCharacters
 
             sel_Rowindex = Globals.ThisAddIn.Application.ActiveCell.Row
 
-            For i = 1 To intRows
+            For i = HeaderRow + 1 To intRows
                 For j = 1 To intCols
 
                     ' When the active cell is in row 1, i is moved from 1 to 2 before the cell is
@@ -179,6 +181,7 @@ Public Class Frm_SpecificCharacters
                 Chk_S31.Checked = True
                 Chk_S32.Checked = True
                 Chk_S33.Checked = True
+                Chk_S34.Checked = True
                 Chk_Space.Checked = True
                 Chk_Others.Checked = True
 
@@ -216,6 +219,7 @@ Public Class Frm_SpecificCharacters
                 Chk_S31.Checked = False
                 Chk_S32.Checked = False
                 Chk_S33.Checked = False
+                Chk_S34.Checked = False
                 Chk_Space.Checked = False
                 Chk_Others.Checked = False
             End If
@@ -249,22 +253,24 @@ Public Class Frm_SpecificCharacters
             Dim SelectedAddress, Selected_Column_Letter_only As String
             SelectedAddress = Nothing
             Selected_Column_Letter_only = Nothing
-
+            Dim HeaderRow As Integer = 0
             Try
-                ' Same partial, row-by-row match as in Btn_OK_Click. A header that is not found
-                ' leaves the previous selection in place.
-                Globals.ThisAddIn.Application.Cells.Find(What:=RemoveFldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlPart, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                ' Whole-cell, row-by-row match, as in Btn_OK_Click. A header that is not found is
+                ' skipped.
+                Globals.ThisAddIn.Application.Cells.Find(What:=RemoveFldName, After:=Globals.ThisAddIn.Application.ActiveCell, LookAt:=XlLookAt.xlWhole, LookIn:=XlFindLookIn.xlFormulas, SearchOrder:=XlSearchOrder.xlByRows, SearchDirection:=XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                 SelectedAddress = Globals.ThisAddIn.Application.Selection.Address
+                HeaderRow = Globals.ThisAddIn.Application.ActiveCell.Row
                 Selected_Column_Letter_only = REMOVEALPHA(SelectedAddress)
                 Globals.ThisAddIn.Application.Columns(Selected_Column_Letter_only & ":" & Selected_Column_Letter_only).Select()
             Catch ex As Exception
+                Continue For
             End Try
 
             intCols = Globals.ThisAddIn.Application.Selection.Columns.Count
             intRows = Globals.ThisAddIn.Application.Selection.Rows.Count
-            rowrange = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-            ' 1048576 is the row count of a full column. It is replaced by the used range's row
-            ' count so the loop stops at the data.
+            rowrange = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
+            ' 1048576 is the row count of a full column. It is replaced by the used range's last
+            ' row so the loop stops at the data.
             Dim IsFullColumn As Boolean = (intRows = 1048576)
             If IsFullColumn = True Then
                 intRows = rowrange
@@ -273,10 +279,8 @@ Public Class Frm_SpecificCharacters
             sel_Rowindex = Globals.ThisAddIn.Application.ActiveCell.Row
 
             Try
-                For i = 1 To intRows
+                For i = HeaderRow + 1 To intRows
                     For j = 1 To intCols
-                        ' Row 1 is treated as the header row and stepped over, exactly as in
-                        ' Btn_OK_Click.
                         If sel_Rowindex = 1 And i = 1 Then
                             i = i + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(i, j)
@@ -325,7 +329,7 @@ Public Class Frm_SpecificCharacters
             RemoveSplChar = " "
             RemoveSpecificChar(RemoveSplChar)
         End If
-        If Chk_S1.Checked = True Or Chk_S2.Checked = True Or Chk_S3.Checked = True Or Chk_S4.Checked = True Or Chk_S5.Checked = True Or Chk_S6.Checked = True Or Chk_S7.Checked = True Or Chk_S8.Checked = True Or Chk_S9.Checked = True Or Chk_S10.Checked = True Or Chk_S11.Checked = True Or Chk_S12.Checked = True Or Chk_S13.Checked = True Or Chk_S14.Checked = True Or Chk_S15.Checked = True Or Chk_S16.Checked = True Or Chk_S17.Checked = True Or Chk_S18.Checked = True Or Chk_S19.Checked = True Or Chk_S20.Checked = True Or Chk_S21.Checked = True Or Chk_S22.Checked = True Or Chk_S23.Checked = True Or Chk_S24.Checked = True Or Chk_S25.Checked = True Or Chk_S26.Checked = True Or Chk_S27.Checked = True Or Chk_S28.Checked = True Or Chk_S29.Checked = True Or Chk_S30.Checked = True Or Chk_S31.Checked = True Or Chk_S32.Checked = True Or Chk_S33.Checked = True Or Chk_Others.Checked = True Then
+        If Chk_S1.Checked = True Or Chk_S2.Checked = True Or Chk_S3.Checked = True Or Chk_S4.Checked = True Or Chk_S5.Checked = True Or Chk_S6.Checked = True Or Chk_S7.Checked = True Or Chk_S8.Checked = True Or Chk_S9.Checked = True Or Chk_S10.Checked = True Or Chk_S11.Checked = True Or Chk_S12.Checked = True Or Chk_S13.Checked = True Or Chk_S14.Checked = True Or Chk_S15.Checked = True Or Chk_S16.Checked = True Or Chk_S17.Checked = True Or Chk_S18.Checked = True Or Chk_S19.Checked = True Or Chk_S20.Checked = True Or Chk_S21.Checked = True Or Chk_S22.Checked = True Or Chk_S23.Checked = True Or Chk_S24.Checked = True Or Chk_S25.Checked = True Or Chk_S26.Checked = True Or Chk_S27.Checked = True Or Chk_S28.Checked = True Or Chk_S29.Checked = True Or Chk_S30.Checked = True Or Chk_S31.Checked = True Or Chk_S32.Checked = True Or Chk_S33.Checked = True Or Chk_S34.Checked = True Or Chk_Others.Checked = True Then
             If Chk_S1.Checked = True Then
                 RemoveSplChar = "!"
                 RemoveSpecificChar(RemoveSplChar)

@@ -1110,4 +1110,47 @@ Public Class CurateTests
         Assert.Equal(#2021-12-01#, Date.FromOADate(CDbl(a.Sheet.Cells(2, 4).Value2)))
         Assert.Equal(#2024-03-07#, Date.FromOADate(CDbl(a.Sheet.Cells(3, 4).Value2)))
     End Sub
+
+    ' helper-E: Harmonise Data's character removal (Frm_SpecificCharacters).
+
+    ''' <summary>Runs Harmonise Data on Sheet1 with only the named column ticked: All, or Specific when pick is given
+    ''' (pick answers the character picker).</summary>
+    Private Shared Sub Harmonise(a As AddIn, field As String, Optional pick As Action(Of Form) = Nothing)
+        Dim main = OnForm("Frm_HarmoniseData",
+                               Sub(f)
+                                   AddIn.Ctl(Of ComboBox)(f, "CboSplitBy").SelectedItem = "Sheet1"
+                                   Dim cols = AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectCommomCol")
+                                   For i = 0 To cols.Items.Count - 1
+                                       cols.SetItemChecked(i, cols.Items(i).ToString() = field)
+                                   Next
+                                   AddIn.Ctl(Of RadioButton)(f, If(pick Is Nothing, "Rb_All", "Rb_Specific")).Checked = True
+                                   ' Clicked after this answer returns, so that the harness can answer the picker.
+                                   f.BeginInvoke(New MethodInvoker(Sub() AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()))
+                               End Sub)(0)
+        a.Press("Mnu_HarmoniseData", Enumerable.Repeat(Of Action(Of Form))(Sub(f)
+                                                                              If pick IsNot Nothing AndAlso f.GetType().Name = "Frm_SpecificCharacters" Then pick(f) Else main(f)
+                                                                          End Sub, 8).ToArray())
+    End Sub
+
+    ''' <summary>All cleans the column whose header is the ticked name, not an earlier header that contains it.</summary>
+    <Fact>
+    Public Sub Mnu_HarmoniseData_All_NameInsideAnEarlierHeader_CleansTheTickedColumn()
+        Dim a As New AddIn({"Code", "Full Name", "Name"}, {"X#1", "A#b", "C#d"})
+        Harmonise(a, "Name")
+        Assert.Equal({"X#1", "A#b", "Cd"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(2, 3).Value)})
+    End Sub
+
+    ''' <summary>Specific with only Space ticked removes the spaces of the ticked column, not of an earlier header that
+    ''' contains its name.</summary>
+    <Fact>
+    Public Sub Mnu_HarmoniseData_SpecificSpaceOnly_RemovesSpacesFromTheTickedColumn()
+        Dim a As New AddIn({"Code", "Full Name", "Name"}, {"X 1", "A b", "C d"})
+        Harmonise(a, "Name", Sub(f)
+                                 AddIn.Ctl(Of CheckBox)(f, "Chk_Space").Checked = True
+                                 AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                 If Not f.IsDisposed Then f.Close()
+                             End Sub)
+        Assert.Equal({"Undo Operations is not possible in this function"}, a.Messages)
+        Assert.Equal({"X 1", "A b", "Cd"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(2, 3).Value)})
+    End Sub
 End Class
