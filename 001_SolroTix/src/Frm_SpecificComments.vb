@@ -86,6 +86,10 @@ Public Class Frm_SpecificComments
         GlobalVariable1.EmptyGlobalVariables()
 
         If rbtn_Range.Checked = True Then
+            If tb_SRow.Text = "" Or tb_ERow.Text = "" Or tb_SColumn.Text = "" Or tb_EColumn.Text = "" Then
+                ErrorProvider1.SetError(rbtn_Range, "Provide start and end rows and columns")
+                Exit Sub
+            End If
             ' Equal start and end values pass these checks, so a single row or column is allowed.
             If CInt(tb_SRow.Text) > CInt(tb_ERow.Text) Then
                 ErrorProvider1.SetError(tb_SRow, "Start row should be less than end row")
@@ -139,19 +143,20 @@ Public Class Frm_SpecificComments
 
         Catch ex As Exception
             Globals.ThisAddIn.Application.ScreenUpdating = True
-
+            MessageBox.Show("Could not complete the operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
 
-        ' Runs whether or not the copy succeeded, so the sheet repaints while cells are coloured.
+        ' Runs once the copy has succeeded, so the sheet repaints while cells are coloured.
         Globals.ThisAddIn.Application.ScreenUpdating = True
 
         ''To search the entire work sheet
         If rbtn_EntireSheet.Checked = True Then
             Dim colNum As Long
-            ' Counts come from UsedRange, but the loops index the sheet from cell (1, 1).
-            colNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            ' The last used column and row come from UsedRange, and the loops index the sheet from cell (1, 1).
+            colNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
             Dim rowNum As Integer
-            rowNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            rowNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Try
                 For i As Integer = 1 To rowNum
@@ -307,11 +312,12 @@ Public Class Frm_SpecificComments
                 Globals.ThisAddIn.Application.ActiveSheet.cells(1, 1).select()
                 MessageBox.Show("Results have been highlighted.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
-
+                MessageBox.Show("Could not complete the operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             End Try
         End If
-        ' Reached after either branch finishes, including when an outer Catch has swallowed an
-        ' error.
+        ' Reached after either branch finishes, including when the entire-sheet outer Catch has
+        ' swallowed an error.
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Me.Close()
     End Sub
