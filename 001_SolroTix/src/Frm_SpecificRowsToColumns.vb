@@ -208,7 +208,7 @@ Public Class Frm_SpecificRowsToColumns
             Dim cessContri As Double = 0
             Dim othercontri As Double = 0
             Dim multiplevalues As Double = 0
-            Dim roaddr As Integer = 1
+            Dim roaddr As Integer = 0
             Dim colConvert As String = cb_ConvertColumn.SelectedItem.ToString()
             Dim colValueCol As String = cb_ValueColumn.SelectedItem.ToString()
             Dim GroupValCol As String = cb_GroupByCols.SelectedItem.ToString()
@@ -231,7 +231,7 @@ Public Class Frm_SpecificRowsToColumns
             Next
 
             ' Terms come from the load* fields, not from the header boxes, so editing a header
-            ' does not change what is matched.
+            ' does not change what is matched, unless the header is cleared and has no column.
             firstField = loadFirstVal
             secField = loadSecVal
             thirdField = loadThirdVal
@@ -239,16 +239,16 @@ Public Class Frm_SpecificRowsToColumns
 
             ' String.Contains("") is true for every text, so an empty term would take every row.
             ' The placeholder keeps unused slots from matching everything.
-            If firstField = "" Then
+            If firstField = "" Or igstContrirow = 0 Then
                 firstField = "Nothing"
             End If
-            If secField = "" Then
+            If secField = "" Or sgstContrirow = 0 Then
                 secField = "Nothing"
             End If
-            If thirdField = "" Then
+            If thirdField = "" Or cgstContrirow = 0 Then
                 thirdField = "Nothing"
             End If
-            If fourthfield = "" Then
+            If fourthfield = "" Or cessContrirow = 0 Then
                 fourthfield = "Nothing"
             End If
 
@@ -256,7 +256,7 @@ Public Class Frm_SpecificRowsToColumns
             ' only where two adjacent group values differ, so the rows of one group must sit
             ' together.
             For RCount As Integer = 2 To lastR
-                othervalue = LCase(Globals.ThisAddIn.Application.Sheets(cpsheetname).Cells(RCount, cnvrtCol).Value)
+                othervalue = LCase(Globals.ThisAddIn.Application.Sheets(cpsheetname).Cells(RCount, cnvrtCol).Value & "")
 
                 mymonthfromDate = Globals.ThisAddIn.Application.Sheets(cpsheetname).Cells(RCount, GroupCol).Value
                 mymonthTONew = Globals.ThisAddIn.Application.Sheets(cpsheetname).Cells(RCount + 1, GroupCol).Value
@@ -406,6 +406,10 @@ Public Class Frm_SpecificRowsToColumns
             Globals.ThisAddIn.Application.DisplayAlerts = False
             EndPrb()
         Catch ex As Exception
+            EndPrb()
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("Could not open the selected workbook.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
         End Try
     End Sub
 
