@@ -243,10 +243,15 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                     If rb_Rows.Checked = True Then
                         gReSecFld = "rows"
                         For i = 0 To chkl_SelectFillFromAboveCols.CheckedItems.Count - 1
-                            ' Checked names are appended with no separator and added to whatever
-                            ' gRePeriodType holds on entry. Checking A and B adds "AB".
-                            gRePeriodType = gRePeriodType & chkl_SelectFillFromAboveCols.CheckedItems.Item(i).ToString
+                            ' Checked names are separated with commas and added to whatever
+                            ' gRePeriodType holds on entry. The trailing comma is trimmed below,
+                            ' so checking A and B adds "A,B".
+                            gRePeriodType = gRePeriodType & chkl_SelectFillFromAboveCols.CheckedItems.Item(i).ToString & ","
                         Next
+                        Try
+                            gRePeriodType = gRePeriodType.TrimEnd(",")
+                        Catch ex As Exception
+                        End Try
                     End If
                 ElseIf rb_MultipleColumn.Checked Then
                     gReintFld = "multiple"
