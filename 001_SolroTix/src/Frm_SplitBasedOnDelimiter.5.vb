@@ -92,7 +92,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                         Dim coltoSplit As String = Nothing
                         Dim sheetnameToWorkon As String = Nothing
                         Dim index As Integer = 0
-                        sheetnameToWorkon = Globals.ThisAddIn.Application.ActiveSheet.Name
+                        sheetnameToWorkon = WSName
                         Globals.ThisAddIn.Application.Worksheets(sheetnameToWorkon).Select()
                         ' Copy(After:=...) places the duplicate right after the current sheet and
                         ' makes it the active sheet. The rename below therefore applies to the
@@ -210,16 +210,17 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                 Try
 
                                     Dim string2 As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(r, lastusedIndex).Value
+                                    string1 = string2
                                     Try
-                                        ' The delimiter is used as a regular-expression pattern,
+                                        ' The delimiter is matched as literal text,
                                         ' case-insensitive. Each match is replaced by its
                                         ' lower-case form so the ordinal Split below finds it.
                                         ' Example: delimiter "AND" turns "xAndy" into "xandy",
                                         ' which splits into "x" and "y".
-                                        string1 = Regex.Replace(string2, selectionValue, selectionuclcase, RegexOptions.IgnoreCase)
+                                        string1 = Regex.Replace(string2, Regex.Escape(selectionValue), selectionuclcase, RegexOptions.IgnoreCase)
 
                                         If selectionvalue2 <> "" Then
-                                            string1 = Regex.Replace(string1, selectionvalue2, selectionvalue2lcase, RegexOptions.IgnoreCase)
+                                            string1 = Regex.Replace(string1, Regex.Escape(selectionvalue2), selectionvalue2lcase, RegexOptions.IgnoreCase)
                                         End If
 
                                     Catch ex2 As Exception
@@ -387,10 +388,11 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             t = 2
                             While t <= lastrow
                                 Dim string2 As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(t, lastusedIndex).Value
+                                string1 = string2
                                 Try
-                                    string1 = Regex.Replace(string2, selectionValue, selectionuclcase, RegexOptions.IgnoreCase)
+                                    string1 = Regex.Replace(string2, Regex.Escape(selectionValue), selectionuclcase, RegexOptions.IgnoreCase)
                                     If selectionvalue2 <> "" Then
-                                        string1 = Regex.Replace(string1, selectionvalue2, selectionvalue2lcase, RegexOptions.IgnoreCase)
+                                        string1 = Regex.Replace(string1, Regex.Escape(selectionvalue2), selectionvalue2lcase, RegexOptions.IgnoreCase)
                                     End If
 
                                 Catch ex2 As Exception
@@ -412,11 +414,12 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                         If strArray.Count = 1 Then
                                         Else
 
-                                            ' Columns are inserted only once, while on the first
-                                            ' data row: txt_MaxNoOfSplits - 1 of them right of the
+                                            ' Columns are inserted only once, on the first row
+                                            ' that splits: txt_MaxNoOfSplits - 1 of them right of the
                                             ' duplicate, so a cap of 3 adds two.
-                                            If t = 2 Then
+                                            If collength = 0 Then
                                                 For y As Integer = 1 To CType(CInt(txt_MaxNoOfSplits.Text) - 1, Integer) Step 1
+                                                    collength = collength + 1
                                                     Globals.ThisAddIn.Application.ActiveSheet.Columns((lastusedIndex) + 1).Select()
                                                     Globals.ThisAddIn.Application.Selection.Insert(Shift:=XlInsertShiftDirection.xlShiftToRight)
                                                 Next
@@ -495,10 +498,10 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             '-------------Check for the Blank Column
                             For colNo As Long = lastcolumn1 To 1 Step -1
                                 ' Walks right to left so deleting a column does not shift columns
-                                ' still to be checked. Any column of the whole sheet with exactly
-                                ' one non-empty cell is deleted, not only the split columns.
+                                ' still to be checked. Any column of the whole sheet whose only
+                                ' non-empty cell is its header is deleted, not only the split columns.
                                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(colNo)) = 1 Then
-                                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, colNo).value IsNot DBNull.Value Then
+                                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, colNo).value IsNot Nothing Then
 
                                         Globals.ThisAddIn.Application.ActiveSheet.Columns(colNo).EntireColumn.Delete()
                                     End If
@@ -597,7 +600,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                     Dim sheetnameToWorkon As String = Nothing
                     Dim indexCol As Object
                     Dim index As Integer = 0
-                    sheetnameToWorkon = Globals.ThisAddIn.Application.ActiveSheet.Name
+                    sheetnameToWorkon = WSName
                     Globals.ThisAddIn.Application.Worksheets(sheetnameToWorkon).Select()
                     Globals.ThisAddIn.Application.Worksheets(sheetnameToWorkon).Copy(After:=Globals.ThisAddIn.Application.ActiveSheet)
                     Dim copysheetnameToWorkon As String = Nothing
@@ -654,7 +657,11 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                 ' MATCH is repeated for every row and column because duplicates
                                 ' inserted for other listed columns shift positions. The duplicate
                                 ' always sits right of the column found.
-                                indexCol = Globals.ThisAddIn.Application.WorksheetFunction.Match(coltoSplit, Globals.ThisAddIn.Application.Sheets(copysheetnameToWorkon).Rows(1), 0)
+                                Try
+                                    indexCol = Globals.ThisAddIn.Application.WorksheetFunction.Match(coltoSplit, Globals.ThisAddIn.Application.Sheets(copysheetnameToWorkon).Rows(1), 0)
+                                Catch ex As Exception
+                                    Continue For
+                                End Try
                                 ' The duplicate is made only while on the first data row; later
                                 ' rows just step one column right to reach it.
                                 If lastRowval = 2 Then
@@ -685,10 +692,9 @@ Partial Public Class Frm_SplitBasedOnDelimiter
 
                                         Dim Selectvalue As String = selectionvaluelcase(k).ToLower()
                                         Try
-                                            ' Same case normalisation as in single-column mode. A
-                                            ' delimiter that is not a valid pattern is skipped by
-                                            ' the catch.
-                                            string2 = Regex.Replace(string2, selectionvaluelcase(k), Selectvalue, RegexOptions.IgnoreCase)
+                                            ' Same case normalisation as in single-column mode,
+                                            ' with the delimiter matched as literal text.
+                                            string2 = Regex.Replace(string2, Regex.Escape(selectionvaluelcase(k)), Selectvalue, RegexOptions.IgnoreCase)
                                         Catch ex1 As Exception
 
                                         End Try
@@ -850,11 +856,16 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             Catch ex As Exception
 
                             End Try
+                            seperator0 = selectionArray
                             seperator1 = selectionArray
                             coltoSplit = cbotext
                             'Return the position of the selected column name within the header row
 
-                            indexCol = Globals.ThisAddIn.Application.WorksheetFunction.Match(coltoSplit, Globals.ThisAddIn.Application.Sheets(copysheetnameToWorkon).Rows(1), 0)
+                            Try
+                                indexCol = Globals.ThisAddIn.Application.WorksheetFunction.Match(coltoSplit, Globals.ThisAddIn.Application.Sheets(copysheetnameToWorkon).Rows(1), 0)
+                            Catch ex As Exception
+                                Continue For
+                            End Try
                             'COPY and INSERT Column just next to the spliting column
                             Globals.ThisAddIn.Application.ActiveSheet.Columns(indexCol).Select()
                             Globals.ThisAddIn.Application.Selection.Copy()
@@ -877,7 +888,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
 
                                     Dim Selectvalue As String = seperator1(k).ToLower()
                                     Try
-                                        string1 = Regex.Replace(string1, seperator1(k), Selectvalue, RegexOptions.IgnoreCase)
+                                        string1 = Regex.Replace(string1, Regex.Escape(seperator1(k)), Selectvalue, RegexOptions.IgnoreCase)
                                     Catch ex1 As Exception
 
                                     End Try
@@ -899,8 +910,9 @@ Partial Public Class Frm_SplitBasedOnDelimiter
 
                                         If strArray.Count = 1 Then
                                         Else
-                                            If t = 2 Then
+                                            If collength = 0 Then
                                                 For y As Integer = 1 To CType(CInt(txt_MaxNoOfSplits.Text) - 1, Integer) Step 1
+                                                    collength = collength + 1
                                                     Globals.ThisAddIn.Application.ActiveSheet.Columns((indexCol) + 1).Select()
                                                     Globals.ThisAddIn.Application.Selection.Insert(Shift:=XlInsertShiftDirection.xlShiftToRight)
                                                 Next
@@ -961,7 +973,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             '-------------Check for the Blank Column
                             For colNo As Long = lastcolumn1 To 1 Step -1
                                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(colNo)) = 1 Then
-                                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, colNo).value IsNot DBNull.Value Then
+                                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, colNo).value IsNot Nothing Then
                                         Globals.ThisAddIn.Application.ActiveSheet.Columns(colNo).EntireColumn.Delete()
                                     End If
                                 End If
