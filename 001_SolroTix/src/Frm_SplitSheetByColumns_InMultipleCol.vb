@@ -17,7 +17,7 @@ Public Class Frm_SplitSheetByColumns_InMultipleCol
             Dim LastCol As Object
             ' Only header cells in row 1 are read; blank headers are skipped, and a failure keeps
             ' whatever was read so far.
-            LastCol = Globals.ThisAddIn.Application.Worksheets(gReSecFld).UsedRange.Columns.Count
+            LastCol = Globals.ThisAddIn.Application.Worksheets(gReSecFld).UsedRange.Column + Globals.ThisAddIn.Application.Worksheets(gReSecFld).UsedRange.Columns.Count - 1
             For i = 1 To LastCol
                 If Not Globals.ThisAddIn.Application.Worksheets(gReSecFld).Cells(1, i).value Is Nothing Then
                     m_A.Add(Globals.ThisAddIn.Application.Worksheets(gReSecFld).Cells(1, i).value)
