@@ -62,12 +62,14 @@ Public Class Frm_SplitWB2Worksheets
             Exit Sub
         End If
         Call STartProgressBar()
+        Dim CopyWb As Excel.Workbook = Nothing
         Try
 
             Dim WBName, Orgworksheet As String
             WBName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Orgworksheet = Globals.ThisAddIn.Application.ActiveSheet.Name
             Folderpath = Trim(Txt_FolderPath.Text)
+            Dim usedNames As New System.Collections.Generic.HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
             For cnt = 0 To Chk_SelectWorksheets.CheckedItems.Count - 1
                 Dim Actworksheet As String = Nothing
                 Actworksheet = Chk_SelectWorksheets.CheckedItems(cnt).ToString()
@@ -75,13 +77,19 @@ Public Class Frm_SplitWB2Worksheets
                 Try
                     ' Keeps only letters, digits and underscore, then prefixes an underscore when
                     ' a digit leads, so "1 Sales-Q1" becomes "_1SalesQ1". If nothing is left,
-                    ' Substring throws, ActWsNm stays empty and ActShtName keeps the previous
-                    ' sheet's value.
+                    ' a numbered name is used, and a name already used in this run gets a suffix.
                     ActWsNm = Regex.Replace(Actworksheet, "[^A-Za-z0-9_]", "")
+                    If ActWsNm = "" Then ActWsNm = "Sheet" & (cnt + 1)
                     Dim s1 = ActWsNm.Substring(0, 1)
                     If s1 = "0" Or s1 = "1" Or s1 = "2" Or s1 = "3" Or s1 = "4" Or s1 = "5" Or s1 = "6" Or s1 = "7" Or s1 = "8" Or s1 = "9" Then
                         ActWsNm = "_" & ActWsNm
                     End If
+                    Dim baseNm As String = ActWsNm
+                    Dim sfx As Integer = 1
+                    Do While Not usedNames.Add(ActWsNm)
+                        sfx += 1
+                        ActWsNm = baseNm & "_" & sfx
+                    Loop
                     ActShtName = ActWsNm
                 Catch ex As Exception
                 End Try
@@ -91,6 +99,7 @@ Public Class Frm_SplitWB2Worksheets
                 ' Copy with no destination creates a new workbook and makes it active, so every
                 ' ActiveWorkbook call until the window closes acts on the copy.
                 Globals.ThisAddIn.Application.Sheets(Actworksheet & "").Copy()
+                CopyWb = Globals.ThisAddIn.Application.ActiveWorkbook
                 ' FileFormat 51 is the .xlsx format, and DisplayAlerts is off, so an existing file
                 ' of the same name is replaced without a prompt.
                 Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Folderpath & "\" & ActWsNm & ".xlsx", FileFormat:=51, CreateBackup:=False, AccessMode:=Excel.XlSaveAsAccessMode.xlNoChange)
@@ -119,6 +128,7 @@ Public Class Frm_SplitWB2Worksheets
                 End Try
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Globals.ThisAddIn.Application.ActiveWindow.Close()
+                CopyWb = Nothing
 
                 ' Reactivates the source workbook by name so the next Sheets lookup resolves
                 ' against it and not against a closed copy.
@@ -137,6 +147,10 @@ Public Class Frm_SplitWB2Worksheets
 
         Catch ex As Exception
             EndProgressBar()
+            If CopyWb IsNot Nothing Then
+                CopyWb.Close(SaveChanges:=False)
+            End If
+            MessageBox.Show("Unable to split the worksheets. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         Call EndProgressBar()
         Me.Close()
@@ -183,9 +197,9 @@ Public Class Frm_SplitWB2Worksheets
             actShtNmstr = ActShtName
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(actShtNmstr).Activate()
-            ' Despite the variable name, this bound is a column count, and columns are counted
-            ' from column A.
-            vLastRowNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+            ' Despite the variable name, this bound is a column number, and it reaches the last
+            ' used column wherever the used range starts.
+            vLastRowNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(actShtNmstr).Activate()
 
 
@@ -232,7 +246,7 @@ Public Class Frm_SplitWB2Worksheets
             actShtNmstr = ActShtName
 
             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(actShtNmstr).Activate()
-            vLastRowNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            vLastRowNum = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Dim vRowNum As Long
 
