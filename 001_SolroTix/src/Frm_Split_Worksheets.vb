@@ -27,6 +27,7 @@ Partial Public Class Frm_Split_Worksheets
                 lstAvlSheets.Items.Add(strExlFile)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, QuickTip, MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
