@@ -54,10 +54,11 @@ Partial Public Class Frm_StrataAnalysis
                 radioAutoFill.Checked = True
                 OptAll.Checked = True
             Catch ex As Exception
-                ' This path does not exit, so the input field list and the tab removal below still
-                ' run after Close.
+                ' This path exits after Close, so the input field list and the tab removal below do
+                ' not run.
                 MessageBox.Show("Please select a file", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Me.Close()
+                Exit Sub
             End Try
         Catch ex As Exception
 
