@@ -20,8 +20,8 @@ Partial Public Class Frm_StrataAnalysis
 
         
 
-        ' These stay off until the end of this handler. Every Exit Sub below returns before they
-        ' are switched back on.
+        ' These stay off until the end of this handler. Every Exit Sub below switches them back
+        ' on first.
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Globals.ThisAddIn.Application.DisplayAlerts = False
 
@@ -49,6 +49,8 @@ Partial Public Class Frm_StrataAnalysis
             ' Setting DialogResult to None keeps the dialog open so the user can fix the
             ' intervals.
             Me.DialogResult = DialogResult.None
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Exit Sub
 
         ElseIf (dgIntervals.RowCount = 1 And dgIntervals.Rows(0).Cells(0).Value = Nothing) Then
@@ -57,6 +59,8 @@ Partial Public Class Frm_StrataAnalysis
             MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Me.DialogResult = DialogResult.None
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Exit Sub
         End If
 
@@ -74,6 +78,8 @@ Partial Public Class Frm_StrataAnalysis
                         MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                         Me.DialogResult = DialogResult.None
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
                         Exit Sub
                     End If
                     If IsNumeric(dtFrom.Rows(x).Cells(1).Value) = True Then
@@ -83,6 +89,8 @@ Partial Public Class Frm_StrataAnalysis
                         MessageBox.Show("Please enter numeric values for stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
                         Me.DialogResult = DialogResult.None
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
                         Exit Sub
                     End If
                 Next
@@ -209,6 +217,8 @@ Partial Public Class Frm_StrataAnalysis
                 ALgReActualcond = gReActualcond
                 ALgReRngFrom = gReRngFrom
                 ALgReRngTo = gReRngTo
+                ALgLowerBound = Nothing
+                AlgUpperBound = Nothing
                 Try
                     For iFrom = 0 To gLowerBound.Count - 1
                         ALgLowerBound = ALgLowerBound & gLowerBound(iFrom) & ","
@@ -234,9 +244,8 @@ Partial Public Class Frm_StrataAnalysis
 
                 With frmResults
 
-                    ' If loading fails, the message is shown and the whole handler exits. The
-                    ' remaining fields are not run, the sheets are not merged, and ScreenUpdating
-                    ' and DisplayAlerts stay off.
+                    ' If loading fails, the message is shown and the loop stops. The remaining
+                    ' fields are not run, and the sheets loaded so far are merged.
                     If FrmResultsEarlyBinding() = True Then
                         ' A result with no rows loads nothing into Excel, but it is still written
                         ' to the audit log with a count of 0.
@@ -250,7 +259,7 @@ Partial Public Class Frm_StrataAnalysis
                     Else
                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                         EndProgressBar()
-                        Exit Sub
+                        Exit For
                     End If
 
 
@@ -320,7 +329,7 @@ Partial Public Class Frm_StrataAnalysis
                         Dim i As Integer = 50
                         Do While i >= 1
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Select()
-                            celldata = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value
+                            celldata = Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value)
 
                             ' String.Contains is case-sensitive even under Option Compare Text.
                             ' The order matters: "Range" is checked first, and "Cnt" headers get
@@ -339,11 +348,11 @@ Partial Public Class Frm_StrataAnalysis
 
                             ElseIf celldata.Contains("PercOfCount") Then
 
-                                Globals.ThisAddIn.Application.Selection.Style = "Comma"
+                                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).EntireColumn.Style = "Comma"
 
                             ElseIf celldata.Contains("Cnt") Then
                             Else
-                                Globals.ThisAddIn.Application.Selection.Style = "Comma"
+                                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).EntireColumn.Style = "Comma"
                             End If
                             i = i - 1
                         Loop
@@ -430,7 +439,7 @@ Partial Public Class Frm_StrataAnalysis
                         Dim i As Integer = 50
                         Do While i >= 1
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Select()
-                            celldata = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value
+                            celldata = Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).Value)
 
                             If celldata.Contains("Range") Then
                                 Try
@@ -446,11 +455,11 @@ Partial Public Class Frm_StrataAnalysis
 
                             ElseIf celldata.Contains("PercOfCount") Then
 
-                                Globals.ThisAddIn.Application.Selection.Style = "Comma"
+                                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).EntireColumn.Style = "Comma"
 
                             ElseIf celldata.Contains("Cnt") Then
                             Else
-                                Globals.ThisAddIn.Application.Selection.Style = "Comma"
+                                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).EntireColumn.Style = "Comma"
                             End If
                             i = i - 1
 
@@ -474,17 +483,19 @@ Partial Public Class Frm_StrataAnalysis
 
         Catch ex As Exception
             ' A failure before or during the per-field loop closes the form and shows
-            ' WINCER_Err_Msg. It exits without switching ScreenUpdating and DisplayAlerts back on.
+            ' WINCER_Err_Msg. It switches ScreenUpdating and DisplayAlerts back on before exiting.
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             EndProgressBar()
 
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Exit Sub
         End Try
-        ' This restores the Excel settings that were switched off at the start. It is reached only
-        ' when the run completes or when the merge errors above are swallowed.
+        ' This restores the Excel settings that were switched off at the start. It is reached
+        ' when the run completes, when loading a field fails, or when merge errors are swallowed.
         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
         Globals.ThisAddIn.Application.ScreenUpdating = True
         Globals.ThisAddIn.Application.DisplayAlerts = True

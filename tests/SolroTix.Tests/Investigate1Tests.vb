@@ -782,4 +782,21 @@ Public Class Investigate1Tests
         Assert.Null(grid)
     End Sub
 
+    ''' <summary>Row-wise, the columns of two fields are laid side by side (Cond2) once the header scan passes the empty
+    ''' header cells to the right of the result.</summary>
+    <Fact>
+    Public Sub Mnu_StrataAnalysis_TwoFieldsRowWise_PairsTheirColumns()
+        Dim a As New AddIn(Mixed)
+        Press(a, "Mnu_StrataAnalysis", Sub(f)
+                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToStratify"), "Amount", "Qty")
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "1000"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "500"
+                                           AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                           Click(f, "buttonOk")
+                                       End Sub)
+        Assert.Equal("Range|Range|Cnt_Amount|Cnt_Qty|PercOfCount_Amount|PercOfCount_Qty|Sum_Amount|Sum_Qty|PercOfSum_Amount|PercOfSum_Qty",
+                     Row(a.Excel.ActiveWorkbook.Worksheets("Strata_Analysis_RowWise"), 1, 10))
+    End Sub
+
 End Class
