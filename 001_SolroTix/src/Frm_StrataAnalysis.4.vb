@@ -56,10 +56,10 @@ Partial Public Class Frm_StrataAnalysis
 					lastrow = newRow
 					count = count + 1
 
-					' The count reaches 50 on the 50th row, so at most 49 bands are ever kept.
+					' The count passes 50 only on a 51st row, so at most 50 bands are kept.
 					' This cap also ends the loop when the step does not move val1 toward the
 					' maximum.
-					If count >= 50 Then
+					If count > 50 Then
 						dgIntervals.Rows.Clear()
 						MessageBox.Show("Stratification cannot be set for more than 50 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 						Exit Sub
@@ -130,6 +130,8 @@ Partial Public Class Frm_StrataAnalysis
 
 	Private Sub cboFieldToStratify_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboFieldToStratify.SelectedIndexChanged
 		dgIntervals.Rows.Clear()
+		OrgVal = 0
+		OrgVal1 = 0
 		Dim sValueSelected As String = cboFieldToStratify.SelectedItem.ToString()
 		Dim strquery As String
 		' Brackets let field and table names contain spaces.
@@ -143,6 +145,7 @@ Partial Public Class Frm_StrataAnalysis
 			cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
 		End If
 		cn.Open()
+		Try
 		Dim cm As OleDb.OleDbCommand
 		Dim dr As OleDb.OleDbDataReader
 		cm = New OleDb.OleDbCommand(strquery, cn)
@@ -154,9 +157,8 @@ Partial Public Class Frm_StrataAnalysis
 		End While
 		dr.Close()
 		Try
-			' A value of 0 means no first minimum has been stored yet. The box shows the smaller
-			' of the stored first minimum and the current one. A non-numeric or empty result fails
-			' the Integer conversion and leaves the box unchanged.
+			' OrgVal is reset when a field is picked, so the box shows that field's minimum. A
+			' non-numeric or empty result fails the Integer conversion and leaves the box unchanged.
 			If OrgVal = 0 Then
 				OrgVal = resultqry
 			End If
@@ -180,10 +182,11 @@ Partial Public Class Frm_StrataAnalysis
 			resultqry = drMax(0).ToString()
 		End While
 		drMax.Close()
-		cn.Close()
+		Finally
+			cn.Close()
+		End Try
 		Try
-			' The box shows the smaller of the first stored maximum and the current one, with 0
-			' meaning none stored.
+			' OrgVal1 is reset when a field is picked, so the box shows that field's maximum.
 			If OrgVal1 = 0 Then
 				OrgVal1 = resultqry
 			End If
@@ -200,6 +203,7 @@ Partial Public Class Frm_StrataAnalysis
 		' The suggested step is a tenth of the range, rounded to a Long with ties going to the
 		' even number. For example, min 0 and max 125 gives 12.5, which becomes 12.
 		Dim myval As Long = Val(Val(txtResultMaxValue.Text) - Val(txtResultMinValue.Text)) / 10
+		If myval = 0 Then myval = 1
 		txtResultIncrementValue.Text = myval
 
 	End Sub
@@ -234,7 +238,7 @@ Partial Public Class Frm_StrataAnalysis
 				' The sheet name already exists, so a suffix is added
 				If (Rb_RowWise.Checked = True) Then
 
-					' The suffix is the current second, 0 to 59.
+					' The suffix starts at the current second and rises until the name is free.
 					sr = "Strata_Analysis_RowWise_" & Now.Second
 
 				ElseIf (Rb_ColWise.Checked = True) Then
@@ -242,6 +246,12 @@ Partial Public Class Frm_StrataAnalysis
 					sr = "Strata_Analysis_ColWise_" & Now.Second
 
 				End If
+				Dim sfx As Integer = Now.Second
+				Dim sBase As String = Strings.Left(sr, InStrRev(sr, "_"))
+				While SheetNameExists(sr)
+					sfx += 1
+					sr = sBase & sfx
+				End While
 				Globals.ThisAddIn.Application.ActiveSheet.Name = sr
 
 				' The first created sheet name is kept in Org_SheetName, and later ones go into
@@ -336,6 +346,7 @@ Partial Public Class Frm_StrataAnalysis
 
 			Me.Cursor = Cursors.Default
 		Catch ex As Exception
+			MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 		End Try
 
 	End Sub
@@ -352,4 +363,11 @@ Partial Public Class Frm_StrataAnalysis
 			GC.Collect()
 		End Try
 	End Sub
+
+	Private Function SheetNameExists(ByVal name As String) As Boolean
+		For Each ws As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+			If String.Equals(CStr(ws.Name), name, StringComparison.OrdinalIgnoreCase) Then Return True
+		Next
+		Return False
+	End Function
 End Class

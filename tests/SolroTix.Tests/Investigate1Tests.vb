@@ -799,4 +799,22 @@ Public Class Investigate1Tests
                      Row(a.Excel.ActiveWorkbook.Worksheets("Strata_Analysis_RowWise"), 1, 10))
     End Sub
 
+    ''' <summary>0 to 490 in steps of 10 is exactly 50 strata, which the cap of 50 keeps.</summary>
+    <Fact>
+    Public Sub Mnu_StrataAnalysis_FillKeepsExactlyFiftyStrata()
+        Dim a As New AddIn(Mixed)
+        Dim rows = 0
+        Press(a, "Mnu_StrataAnalysis", Sub(f)
+                                           AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToStratify"), "Amount")
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMinValue").Text = "0"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultMaxValue").Text = "490"
+                                           AddIn.Ctl(Of TextBox)(f, "txtResultIncrementValue").Text = "10"
+                                           AddIn.Ctl(Of Button)(f, "buttonFill").PerformClick()
+                                           rows = AddIn.Ctl(Of DataGridView)(f, "dgIntervals").Rows.Cast(Of DataGridViewRow)().Count(Function(r) Not r.IsNewRow)
+                                           f.Close()
+                                       End Sub)
+        Assert.Empty(a.Messages)
+        Assert.Equal(50, rows)
+    End Sub
+
 End Class
