@@ -13,7 +13,7 @@ Partial Public Class Frm_StrataAnalysis
 
             ' Counts down so deleting a row shifts only rows already checked, never one still to
             ' be tested.
-            For i = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count To 1 Step -1
+            For i = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1 To 1 Step -1
                 ' CountA is zero only when the row holds no value of any kind, text and error
                 ' values included.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.rows(i)) = 0 Then
@@ -29,7 +29,7 @@ Partial Public Class Frm_StrataAnalysis
             Dim j As Long
 
             ' Steps backward for the same reason as the row scan.
-            For j = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count To 1 Step -1
+            For j = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1 To 1 Step -1
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(j)) = 0 Then
                     If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, j).value Is DBNull.Value Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(j).EntireColumn.Delete()
