@@ -43,6 +43,7 @@ Partial Public Class Frm_StrataAnalysis
     Private Sub CmdFX_Click(sender As Object, e As EventArgs) Handles CmdFX.Click
         Dim frmAnaliticalFilter As FrmAnaliticalFilter = New FrmAnaliticalFilter
         frmAnaliticalFilter.ShowDialog()
+        frmAnaliticalFilter.Dispose()
         ' ShowDialog blocks, so the global is read only after the filter dialog closes, whatever
         ' result it returned.
         txtCondition.Text = gSoAPAnalyticalFilter
