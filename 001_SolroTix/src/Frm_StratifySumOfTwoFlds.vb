@@ -11,13 +11,12 @@ Public Class Frm_StratifySumOfTwoFlds
         cboFieldToTotal.Items.Clear()
 
         Try ' add the numeric fields
-            ' A field can be in both gCFNum and gCFMoney, so both checks run for every field.
+            ' A field can be in both gCFNum and gCFMoney, so it is added only once.
             For nField = 0 To gCFOrderFields.Count - 1
                 If gCFNum.Contains(gCFOrderFields(nField).ToString) Then
                     cboFieldToStratify.Items.Add(gCFOrderFields(nField))
                     cboFieldToTotal.Items.Add(gCFOrderFields(nField))
-                End If
-                If gCFMoney.Contains(gCFOrderFields(nField).ToString) Then
+                ElseIf gCFMoney.Contains(gCFOrderFields(nField).ToString) Then
                     cboFieldToStratify.Items.Add(gCFOrderFields(nField))
                     cboFieldToTotal.Items.Add(gCFOrderFields(nField))
                 End If
@@ -26,8 +25,10 @@ Public Class Frm_StratifySumOfTwoFlds
 
         End Try
 
-        cboFieldToStratify.SelectedIndex = 0
-        cboFieldToTotal.SelectedIndex = 0
+        If cboFieldToStratify.Items.Count > 0 Then
+            cboFieldToStratify.SelectedIndex = 0
+            cboFieldToTotal.SelectedIndex = 0
+        End If
 
 
     End Sub
@@ -43,7 +44,7 @@ Public Class Frm_StratifySumOfTwoFlds
             Exit Sub
         End If
 
-        If cboFieldToTotal.SelectedIndex = 0 Then
+        If cboFieldToTotal.SelectedIndex < 0 Then
             MessageBox.Show("Please select Field to Total", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -146,6 +147,10 @@ Public Class Frm_StratifySumOfTwoFlds
             EndProgressBar()
             Me.Close()
         Catch ex As Exception
+            EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 

@@ -1339,4 +1339,20 @@ Public Class ProfileTests
                                                                               "Please enter a value less than 10 Records"))}, a.Messages)
         Next
     End Sub
+
+    ' helper-G: Frm_StratifySumOfTwoFlds.
+    ''' <summary>The sum of two fields takes the first listed field (the default) as the field to total too: Amount
+    ''' times Amount lands in the column after the sheet's own.</summary>
+    <Fact>
+    Public Sub Mnu_SatKeyfield_SumOfTwoFields_TakesTheFirstFieldAsTheFieldToTotal()
+        Dim a As New AddIn({"Party", "Amount", "Qty"}, {"Acme", 10, 2}, {"Bolt", 50, 3})
+        a.Press("Mnu_SatKeyfield",
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_StratifySumOfTwoFlds").Checked = True
+                    f.Close()
+                End Sub,
+                Sub(f) Click(f, "buttonOk"))
+        Assert.DoesNotContain("Please select Field to Total", a.Messages)
+        Assert.Equal({100.0, 2500.0}, {CDbl(a.Sheet.Cells(2, 4).Value), CDbl(a.Sheet.Cells(3, 4).Value)})
+    End Sub
 End Class
