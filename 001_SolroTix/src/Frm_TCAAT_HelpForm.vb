@@ -10,7 +10,7 @@ Public Class Frm_TCAAT_HelpForm
                 Help.ShowHelp(Me, GlobalVariable1.TCAAT_gReHelpFile, HelpNavigator.Find, "")
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
