@@ -20,10 +20,10 @@ Partial Public Class Frm_TCAAT_Sparklines
             ' exception is caught below, so every control keeps its designer state.
             workBookName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             ' Any name containing ".xls" passes, so ".xlsx", ".xlsm" and ".xlsb" all match and the
-            ' first test adds nothing. Contains is case-sensitive: "BOOK.XLSX" fails and takes the
-            ' Else branch. A never-saved workbook such as "Book1" has no extension and also takes
+            ' first test adds nothing. The name is lower-cased first, so "BOOK.XLSX" also matches.
+            ' A never-saved workbook such as "Book1" has no extension and takes
             ' the Else branch.
-            If (workBookName.Contains(".xlsx")) Or (workBookName.Contains(".xls")) = True Then
+            If (workBookName.ToLowerInvariant().Contains(".xlsx")) Or (workBookName.ToLowerInvariant().Contains(".xls")) = True Then
 
 
                 ' The workbook already has an Excel file name, so no save location is needed.
