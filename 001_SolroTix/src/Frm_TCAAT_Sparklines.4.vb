@@ -207,7 +207,7 @@ Partial Public Class Frm_TCAAT_Sparklines
                         ' 60.4 is compared as 60.
                         Dim codee As Integer = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, cols1 + 1).Value
                         ' A non-numeric threshold throws here. The Catch then skips the rest of
-                        ' the block, including the column delete.
+                        ' the block, and the Catch removes the variance column itself.
                         If codee > CInt(txt_Resultcondition.Text) Then
                             GoTo REREFE20
                         End If
@@ -223,7 +223,9 @@ REREFE20:
                     ' why the Count column can start at cols1 + 2.
                     Globals.ThisAddIn.Application.ActiveSheet.Columns(cols1 + 1).EntireColumn.Delete()
                 Catch ex As Exception
-
+                    If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, cols1 + 1).Value = "Variance" Then
+                        Globals.ThisAddIn.Application.ActiveSheet.Columns(cols1 + 1).EntireColumn.Delete()
+                    End If
                 End Try
 
 
@@ -530,6 +532,8 @@ REREFE28:
                         ' selection must stay on the B-column cells that get the group.
                         Globals.ThisAddIn.Application.ActiveSheet.Range("B" & R & ":B" & eR).Select()
 
+                        rangeaddss = Globals.ThisAddIn.Application.ActiveSheet.Range(rangeaddss).Offset(0, 1).Address
+
                         If rb_Lines.Checked = True Then
 
                             Globals.ThisAddIn.Application.ActiveSheet.Range("$B$" & R & ":$B$" & eR).SparklineGroups.Add(Type:=Excel.XlSparkType.xlSparkLine, SourceData:=rangeaddss)
@@ -666,6 +670,7 @@ REREFE28:
                             If cDs.Tables(0).Rows.Count = 0 Then
                                 EndProgressBar()
                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Me.Close()
                                 Exit Sub
                             End If
                             .DataGridView1.DoubleBuffered(True)
@@ -708,6 +713,8 @@ REREFE28:
                                         End With
                                         EndProgressBar()
                                     Else
+                                        EndProgressBar()
+                                        Me.Close()
                                         Exit Sub
                                     End If
                                 Else
@@ -757,7 +764,7 @@ REREFE28:
                         Globals.ThisAddIn.Application.ActiveChart.ApplyLayout(1)
                         ' This branch places the chart in the seven columns after the used range,
                         ' rows 1 to 13.
-                        If rb_RightofData.Checked = False Then
+                        If rb_RightofData.Checked = True Then
 
                             Dim ix As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                             Dim secord As String = ""
