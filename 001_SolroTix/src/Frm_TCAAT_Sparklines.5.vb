@@ -24,8 +24,8 @@ Partial Public Class Frm_TCAAT_Sparklines
 
             ''for clean column after combine
             Try
-                ' Errors from either combine are swallowed, so the sparklines are still added
-                ' afterwards.
+                ' An error from either combine goes on to the outer Catch, so no sparklines are
+                ' added afterwards.
                 If rad_OptionCombine.Checked = True Then
                     Call CombineColumn()
                 End If
@@ -33,7 +33,7 @@ Partial Public Class Frm_TCAAT_Sparklines
                     Call Multiple_Col2Combine()
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
 
             processThread.Show("Adding Sparklines...Please wait...")
@@ -56,8 +56,10 @@ Partial Public Class Frm_TCAAT_Sparklines
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
         Catch ex As Exception
+            Call EndPrb()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -138,17 +140,17 @@ Partial Public Class Frm_TCAAT_Sparklines
 
             ' Row 1 holds the headers, so the data starts at row 2.
             For i As Long = 2 To row
-                ' The implicit Integer conversion rounds fractional amounts, so 12.5 becomes 12
-                ' and 12.7 becomes 13. An empty cell reads as 0. Text that is not a number throws
+                ' The amounts are read as Decimal, so fractional amounts such as cents are kept.
+                ' An empty cell reads as 0. Text that is not a number throws
                 ' here, outside the inner Try, which ends the whole loop and skips the Save.
-                Dim debitValue As Integer = Globals.ThisAddIn.Application.Cells(i, d_n).value
-                Dim creditValue As Integer = Globals.ThisAddIn.Application.Cells(i, c_n).value
+                Dim debitValue As Decimal = Globals.ThisAddIn.Application.Cells(i, d_n).value
+                Dim creditValue As Decimal = Globals.ThisAddIn.Application.Cells(i, c_n).value
                 Try
                     If Rb_minusdebit.Checked = True Then
                         ' Both sides are non-zero, so the net is debit minus credit. For example,
                         ' debit 500 and credit 200 gives 300.
                         If debitValue <> 0 And creditValue <> 0 Then
-                            Dim dr As Integer = debitValue - creditValue
+                            Dim dr As Decimal = debitValue - creditValue
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = dr
                         ElseIf debitValue = 0 Then
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = creditValue
@@ -167,7 +169,7 @@ Partial Public Class Frm_TCAAT_Sparklines
                         ' credit 500 and debit 200 gives 300, and a lone positive credit of 500 is
                         ' written as "-500".
                         If creditValue <> 0 And debitValue <> 0 Then
-                            Dim cr As Integer = creditValue - debitValue
+                            Dim cr As Decimal = creditValue - debitValue
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = cr
                         ElseIf creditValue = 0 Then
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = debitValue
@@ -191,7 +193,7 @@ Partial Public Class Frm_TCAAT_Sparklines
             Call Me.Close()
 
         Catch ex As Exception
-
+            Throw
         End Try
         Me.Close()
     End Sub
