@@ -21,13 +21,18 @@ Partial Public Class Frm_TCAAT_Sparklines
         Globals.ThisAddIn.Application.Sheets(sheetname).Copy(after:=Globals.ThisAddIn.Application.Sheets(sheetname))
 
         ' Renaming fails when "Ext_" plus the name passes Excel's 31-character limit or the name
-        ' is already taken, so a fixed name is used instead.
+        ' is already taken, so a fixed name is used instead, with a number added if it is taken.
         Try
             FileUploedName = "Ext_" & sheetname
             Globals.ThisAddIn.Application.ActiveSheet.Name = FileUploedName
 
         Catch ex As Exception
             FileUploedName = "ExtractedSheet"
+            Dim n As Integer = 1
+            Do While SheetNameTaken(FileUploedName)
+                n += 1
+                FileUploedName = "ExtractedSheet" & n
+            Loop
             Globals.ThisAddIn.Application.ActiveSheet.Name = FileUploedName
         End Try
 
@@ -65,19 +70,17 @@ Partial Public Class Frm_TCAAT_Sparklines
         End Try
 
 
-        ' Only the first character of each column letter is used, and each step moves one letter.
+        ' Each step moves two columns from the first selected column.
         ' For example, "B:E" gives the pairs B/C and D/E, with headers read from row 1.
+        Dim startCol As Integer = rng.Column
         For i = 1 To TotColCnt
-            XcolumnReplace = Chr(Asc(XcolumnReplace))
-            debitCol1 = Globals.ThisAddIn.Application.Range(XcolumnReplace & "1").Value
-            YcolumnReplace = Chr(Asc(XcolumnReplace) + 1)
-            creditCol1 = Globals.ThisAddIn.Application.Range(YcolumnReplace & "1").Value
+            debitCol1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, startCol + 2 * (i - 1)).Value
+            creditCol1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, startCol + 2 * (i - 1) + 1).Value
 
             ' The pair's headers reach this call only through the debitCol1 and creditCol1 fields
             ' set just above.
             Combine_Multiple_Column()
 
-            XcolumnReplace = Chr(Asc(YcolumnReplace) + 1)
         Next
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
 
@@ -92,6 +95,12 @@ Partial Public Class Frm_TCAAT_Sparklines
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Globals.ThisAddIn.Application.Range("A1").Select()
     End Sub
+    Private Function SheetNameTaken(ByVal name As String) As Boolean
+        For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
+            If String.Equals(CStr(sh.Name), name, StringComparison.OrdinalIgnoreCase) Then Return True
+        Next
+        Return False
+    End Function
     ''' <summary>
     ''' Returns Nothing when no letter, colon or space is found, for example for empty or all-digit
     ''' input.
@@ -138,7 +147,7 @@ Partial Public Class Frm_TCAAT_Sparklines
                 ' This targets columns that hold exactly one non-empty cell, such as a header with
                 ' no data.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(lngIndex)) = 1 Then
-                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, lngIndex).value() Is DBNull.Value Then
+                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, lngIndex).value() Is Nothing Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(lngIndex).EntireColumn.Delete()
                     End If
                 End If
