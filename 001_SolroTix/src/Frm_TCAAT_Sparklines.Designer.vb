@@ -452,9 +452,7 @@ Partial Class Frm_TCAAT_Sparklines
         Me.Input.AccessibleName = "tabCtrlNumericStratIndex"
         Me.Input.BackColor = System.Drawing.SystemColors.Control
         Me.Input.Controls.Add(Me.Grb_SelectLocation)
-        Me.Input.Controls.Add(Me.rb_PriDescending)
         Me.Input.Controls.Add(Me.Chk_CombineMultipleDrCr)
-        Me.Input.Controls.Add(Me.rb_PriAscending)
         Me.Input.Controls.Add(Me.rad_OptionCombine)
         Me.Input.Controls.Add(Me.cb_BaseColumn)
         Me.Input.Controls.Add(Me.Grp_Combine_MultipleCol)
@@ -529,7 +527,7 @@ Partial Class Frm_TCAAT_Sparklines
         'rb_PriDescending
         '
         Me.rb_PriDescending.AutoSize = True
-        Me.rb_PriDescending.Location = New System.Drawing.Point(290, 135)
+        Me.rb_PriDescending.Location = New System.Drawing.Point(271, 45)
         Me.rb_PriDescending.Name = "rb_PriDescending"
         Me.rb_PriDescending.Size = New System.Drawing.Size(82, 17)
         Me.rb_PriDescending.TabIndex = 1
@@ -550,7 +548,7 @@ Partial Class Frm_TCAAT_Sparklines
         '
         Me.rb_PriAscending.AutoSize = True
         Me.rb_PriAscending.Checked = True
-        Me.rb_PriAscending.Location = New System.Drawing.Point(181, 135)
+        Me.rb_PriAscending.Location = New System.Drawing.Point(162, 45)
         Me.rb_PriAscending.Name = "rb_PriAscending"
         Me.rb_PriAscending.Size = New System.Drawing.Size(75, 17)
         Me.rb_PriAscending.TabIndex = 0
@@ -622,6 +620,8 @@ Partial Class Frm_TCAAT_Sparklines
         '
         'GroupBox1
         '
+        Me.GroupBox1.Controls.Add(Me.rb_PriDescending)
+        Me.GroupBox1.Controls.Add(Me.rb_PriAscending)
         Me.GroupBox1.Location = New System.Drawing.Point(19, 90)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(392, 75)
