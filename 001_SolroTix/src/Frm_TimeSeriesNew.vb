@@ -40,7 +40,7 @@ Public Class Frm_TimeSeriesNew
             Else
 
                 For j = 0 To gCFAllFields.Count - 1
-                    cb_TimeScale.Items.Add(gCFOrderFields.Item(j))
+                    cb_TimeScale.Items.Add(gCFAllFields.Item(j))
                 Next
             End If
 
@@ -64,13 +64,14 @@ Public Class Frm_TimeSeriesNew
                 ErrorProvider1.SetError(Me.txt_ForcastCycle, "Please provide the number of seasons to forecast")
                 Exit Sub
             Else
-                ' A value CInt cannot parse leaves forcastCycle at its previous value, which is 0
-                ' on the first run. A bad seasonal length instead throws out to the outer Catch,
+                ' A forecast count CInt cannot parse is flagged on its field and the run stops.
+                ' A bad seasonal length instead throws out to the outer Catch,
                 ' which restores Excel settings and closes the form.
                 Try
                     forcastCycle = CInt(txt_ForcastCycle.Text)
                 Catch ex As Exception
-
+                    ErrorProvider1.SetError(Me.txt_ForcastCycle, "Please provide the number of seasons to forecast")
+                    Exit Sub
                 End Try
 
                 SeasonalLength = CInt(txt_SeasonalLength.Text)
@@ -195,11 +196,11 @@ Public Class Frm_TimeSeriesNew
 
 
             ' rowindex is the first sheet row written by the moving-average, centred-average and
-            ' seasonal-irregular columns, so all three stay aligned. Integer assignment rounds
-            ' half to even: length 4 gives 2 + 2 = 4, length 3 gives 2 + 1 = 3, length 5 gives 2 +
-            ' 1 = 3, length 7 gives 4 + 1 = 5.
+            ' seasonal-irregular columns, so all three stay aligned. Odd lengths round the half
+            ' up: length 4 gives 2 + 2 = 4, length 3 gives 2 + 1 = 3, length 5 gives 3 +
+            ' 1 = 4, length 7 gives 4 + 1 = 5.
             If isOdd = True Then
-                rowindex = ((Mynumber / 2))
+                rowindex = Math.Ceiling(Mynumber / 2)
                 rowindex = rowindex + 1
             Else
                 rowindex = ((Mynumber / 2))
@@ -324,11 +325,11 @@ Public Class Frm_TimeSeriesNew
                         StnumCell = Globals.ThisAddIn.Application.ActiveSheet.Cells(CellValue, CMAColNo).Value
                         StdenomCell = Globals.ThisAddIn.Application.ActiveSheet.Cells(CellValue, yRes).Value
 
-                        ' Blank centred-average cells read as 0 and are skipped, as is a value of
-                        ' exactly 1. The header row throws on conversion and is skipped by the
+                        ' Blank centred-average cells read as 0 and are skipped. The header row
+                        ' throws on conversion and is skipped by the
                         ' Catch. Results are written contiguously from rowindex, so a skip inside
                         ' the filled range shifts later rows up.
-                        Dim ZeroCheck As Boolean = (StnumCell = 1 Or StnumCell = 0)
+                        Dim ZeroCheck As Boolean = (StnumCell = 0)
                         If ZeroCheck Then
                         Else
                             StValue.Add(Math.Round(StdenomCell / StnumCell, 3))
@@ -642,7 +643,7 @@ Public Class Frm_TimeSeriesNew
         Try
             Workbk = Nothing
             chartnameTr = Nothing
-            Workbk = Globals.ThisAddIn.Application.ActiveSheet.Name
+            Workbk = "'" & CStr(Globals.ThisAddIn.Application.ActiveSheet.Name).Replace("'", "''") & "'"
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
             'Y Values
@@ -715,12 +716,14 @@ Public Class Frm_TimeSeriesNew
             Globals.ThisAddIn.Application.Sheets.Add(Before:=Globals.ThisAddIn.Application.Sheets(sheet))
             Try
                 ' If the name cannot be set, for example because it is taken or exceeds Excel's
-                ' 31-character limit, the current second is appended and the rename is retried.
+                ' 31-character limit, the name is shortened to fit with the current second
+                ' appended and the rename is retried.
                 NewSheetName = Asheet & "_TimeSeries"
                 Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName
 
             Catch ex As Exception
-                NewSheetName = NewSheetName & "_" & Now.Second
+                Dim suffix As String = "_" & Now.Second
+                NewSheetName = NewSheetName.Substring(0, Math.Min(NewSheetName.Length, 31 - suffix.Length)) & suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = NewSheetName
             End Try
 

@@ -520,4 +520,23 @@ Partial Public Class AnalyseTests
         Assert.Equal("9|4.6|16.7|-12.1|-263|1|0|-1", g(9))
         Assert.Equal(10, g.Count)
     End Sub
+
+    ' helper-H: Frm_TimeSeriesNew
+    ''' <summary>A sheet with a long name (its name and "_TimeSeries" pass Excel's 31 characters) still gets its result
+    ''' sheet, and a season of 5 centres each moving average on the middle of its five periods (row 4 for periods 1-5).</summary>
+    <Fact>
+    Public Sub Mnu_TimeSeries_LongSheetNameAndOddSeasonCentreTheAveragesOnTheirSeason()
+        Dim a As New AddIn({"Month", "Sales"}, {"M1", 1}, {"M2", 2}, {"M3", 3}, {"M4", 4}, {"M5", 5}, {"M6", 6}, {"M7", 7}, {"M8", 8}, {"M9", 9}, {"M10", 10})
+        a.Excel.ActiveWorkbook.Worksheets(1).Name = "Monthly Sales North Region"
+        a.Excel.ActiveWorkbook.Save()
+        Run(a, "Mnu_TimeSeries", Sub(f) f.BeginInvoke(Sub()
+                                                           AddIn.Ctl(Of TextBox)(f, "txt_SeasonalLength").Text = "5"
+                                                           AddIn.Ctl(Of TextBox)(f, "txt_ForcastCycle").Text = "1"
+                                                           AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                       End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.StartsWith("Monthly Sales North Region_T", CStr(ws.Name))
+        Assert.Equal("Moving Average", CStr(ws.Cells(1, 4).Value))
+        Assert.Equal({"", "", "3", "4", "5", "6", "7", "8", "", ""}, Enumerable.Range(2, 10).Select(Function(r) If(CStr(ws.Cells(r, 4).Value), "")))
+    End Sub
 End Class
