@@ -1356,10 +1356,15 @@ Public Class Frm_TipOftheDay
                 lbl_TipNo.Text = Tip_Number
                 TipNavigation.Value = Tip_Number
                 ShowTip_ofTheDay()
+            Else
+                ' No name matched: the daily tip. Exit Try goes on to the registry read below.
+                ' Tip_Number cannot tell this apart, as the designer's spin box range has already
+                ' set it to 1 through ValueChanged.
+                Exit Try
             End If
-            ' This line runs whether or not any name above matched. So the registry steps below
-            ' are reached only when a step in the chain throws. The empty Catch turns that
-            ' exception into a fall-through to the registry read.
+            ' A matched name ends here. The registry steps below are reached when no name matched
+            ' or when a step in the chain throws: the empty Catch turns that exception into a
+            ' fall-through to the registry read.
             Exit Sub
         Catch ex As Exception
         End Try
@@ -1372,6 +1377,7 @@ Public Class Frm_TipOftheDay
             ' throws, and the Catch leaves Tip_Number as it was.
             Registry = Microsoft.Win32.Registry.CurrentUser.OpenSubKey("Software\" & Tip_RegistryPath & "", True)
             Tip_Number = Registry.GetValue("gTipNo")
+            Registry.Close()
         Catch ex As Exception
 
         End Try
@@ -1384,9 +1390,8 @@ Public Class Frm_TipOftheDay
             TipNavigation.Value = CInt(Tip_Number)
             lbl_TipNo.Text = Tip_Number
         Catch ex As Exception
-
+            Tip_Number = 1
         End Try
-        Tip_Number = 1
         ShowTip_ofTheDay()
     End Sub
 
@@ -1399,7 +1404,7 @@ Public Class Frm_TipOftheDay
     ''' </summary>
     Private Sub ShowTip_ofTheDay()
         Dim ReadCommand As OleDbCommand = New OleDbCommand()
-        Dim reader As OleDbDataReader
+        Dim reader As OleDbDataReader = Nothing
         Dim select_query As String
         Dim OledbConnection_Tip As OleDbConnection
         Dim Project_Password As [String] = "DATABASE_PASSWORD_PLACEHOLDER"
@@ -1530,6 +1535,9 @@ Public Class Frm_TipOftheDay
             ' the provider is missing. The exception text goes only to the console.
             MessageBox.Show("Cannot read file. Download & install AccessDatabaseEngine from Microsoft's website to open this file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             System.Console.WriteLine(ex.Message)
+        Finally
+            If reader IsNot Nothing Then reader.Close()
+            OledbConnection_Tip.Close()
         End Try
     End Sub
 
@@ -1552,6 +1560,8 @@ Public Class Frm_TipOftheDay
                 TipNavigation.Value = CInt(Tip_Number)
                 ShowTip_ofTheDay()
                 lbl_TipNo.Text = Tip_Number
+            Else
+                Tip_Number = Tip_Number - 1
             End If
         Else
             TipNavigation.Value = CInt(Tip_Number)
@@ -1600,6 +1610,8 @@ Public Class Frm_TipOftheDay
                 TipNavigation.Value = CInt(Tip_Number)
                 ShowTip_ofTheDay()
                 lbl_TipNo.Text = Tip_Number
+            Else
+                Tip_Number = Tip_Number + 1
             End If
 
         Else
@@ -1663,6 +1675,7 @@ Public Class Frm_TipOftheDay
                 ' gShowTip is stored as the text "False", not as a Boolean value, on every close
                 ' that reaches this line.
                 Registry.SetValue("gShowTip", "False")
+                Registry.Close()
             Catch ex As Exception
 
             End Try

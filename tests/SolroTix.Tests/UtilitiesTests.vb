@@ -748,4 +748,39 @@ Public Class UtilitiesTests
         a.Press("Mnu_eCAAT_Reactivate_Formatted_License", FillAndSend(a, "Btn_ActivateFormatted", 3000, "Txt_ClientName", "Acme", "Txt_16DigitSerialNumber", "ABCD-EFGH-IJKL-MNOP", "Txt_EmailID", "audit@acme.example"))
         Assert.Equal({"Specify Client Name", "Specify a correct Serial Number", "Please enter Valid email id format", "Please enter Password"}, a.Messages)
     End Sub
+
+    ' helper-H: Frm_TipOftheDay
+    ''' <summary>The daily tip goes on from the one last closed (its number is kept in the registry key that the setup
+    ''' makes), and stepping past the last tip twice and back, declining to wrap, stays on the tips.</summary>
+    <Fact>
+    Public Sub Mnu_TipOfTheDay_ShowsTheNextTipEachDayAndStaysOnTheTipsWhenNotWrapping()
+        Dim a = Book()
+        Microsoft.Win32.Registry.CurrentUser.CreateSubKey("Software\MicrosoftWave3XL\\JavaVM").Close()
+        Dim shown As New List(Of String)
+        a.Press("Mnu_TipOfTheDay", Sub(f)
+                                       shown.Add(AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text)
+                                       f.Close()
+                                   End Sub)
+        a.Press("Mnu_TipOfTheDay", Sub(f)
+                                       shown.Add(AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text & ":" & AddIn.Ctl(Of Label)(f, "Lbl_FunctionHeader").Text)
+                                       Dim no As New Timer With {.Interval = 100} ' closes "Do you want to go to tip 1?": No
+                                       AddHandler no.Tick, Sub()
+                                                               For Each m In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                                                                   m.Close()
+                                                               Next
+                                                           End Sub
+                                       no.Start()
+                                       Try
+                                           For Each b In {"Btn_LastTip", "Btn_NextTip", "Btn_NextTip", "Btn_PreviousTip"}
+                                               AddIn.Ctl(Of Button)(f, b).PerformClick()
+                                           Next
+                                           shown.Add(AddIn.Ctl(Of Label)(f, "lbl_TipNo").Text)
+                                       Catch ex As Exception
+                                           shown.Add(ex.GetType().Name)
+                                       End Try
+                                       no.Stop()
+                                       f.Close()
+                                   End Sub)
+        Assert.Equal({"1", "2:The 'Classify' function:", "251"}, shown)
+    End Sub
 End Class
