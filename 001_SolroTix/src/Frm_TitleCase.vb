@@ -48,18 +48,18 @@ Public Class Frm_TitleCase
             For i As Integer = 0 To Chk_SelectFlds.CheckedItems.Count - 1
                 Ary_SelectedFlds.Add(Chk_SelectFlds.CheckedItems(i).ToString)
             Next
-            reccount = Chk_SelectFlds.Items.Count
+            reccount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
             Try
                 Globals.ThisAddIn.Application.ActiveSheet.Cells.Select()
                 Globals.ThisAddIn.Application.ScreenUpdating = False
-                ' Only the first reccount columns are checked, where reccount is the number of
-                ' listed fields, so the ticked fields must lie within those leading columns.
+                ' Every column up to the last used column is checked, where reccount is that
+                ' column's number, so a ticked field is found wherever it lies.
                 For iColumnHOrd As Integer = reccount To 1 Step -1
                     For iFldloop As Integer = 0 To Ary_SelectedFlds.Count - 1
                         Dim FNm As String = Ary_SelectedFlds(iFldloop).ToString
-                        ' This late-bound comparison follows Option Compare Text, so header case
+                        ' This string comparison follows Option Compare Text, so header case
                         ' is ignored.
-                        If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, iColumnHOrd).Value = FNm Then
+                        If Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, iColumnHOrd).Value) = FNm Then
                             Globals.ThisAddIn.Application.ActiveSheet.Columns(iColumnHOrd).Select()
                             rowcount = Globals.ThisAddIn.Application.Selection.Rows.Count
                             colcount = Globals.ThisAddIn.Application.Selection.Columns.Count
@@ -88,6 +88,8 @@ Public Class Frm_TitleCase
                                                     ' "Abc Def".
                                                     Globals.ThisAddIn.Application.Selection.Cells(rowloop, ColLoop).value = StrConv(Globals.ThisAddIn.Application.Selection.Cells(rowloop, ColLoop).value, VbStrConv.ProperCase)
                                                 End If
+                                            Catch ex As System.Runtime.InteropServices.COMException
+                                                Throw
                                             Catch ex As Exception
                                             End Try
                                         End With
@@ -97,6 +99,8 @@ Public Class Frm_TitleCase
                                                 If Globals.ThisAddIn.Application.Selection.Cells(rowloop, ColLoop).value.ToString IsNot DBNull.Value Or Globals.ThisAddIn.Application.Selection.Cells(rowloop, ColLoop).value.ToString <> Nothing Then
                                                     Globals.ThisAddIn.Application.Selection.Cells(rowloop, ColLoop).value = StrConv(Globals.ThisAddIn.Application.Selection.Cells(rowloop, ColLoop).value, VbStrConv.ProperCase)
                                                 End If
+                                            Catch ex As System.Runtime.InteropServices.COMException
+                                                Throw
                                             Catch ex As Exception
                                             End Try
                                         End With
@@ -108,6 +112,7 @@ Public Class Frm_TitleCase
                 Next
             Catch ex As Exception
 
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
             ' The loop leaves whole columns selected, so the selection is reset to A1.
             Globals.ThisAddIn.Application.Cells(1, 1).Select()
