@@ -104,9 +104,8 @@ Public Class Frm_TextAsSimultaneously
         Dim aa As Integer = 0
         aa = ArList.Count()
         ' Each Case passes Sheets an array of exactly aa names, and Select then groups those
-        ' sheets. Only totals from 1 to 50 are matched. That means up to 49 checked sheets plus
-        ' the active one. With more, no Case runs, no grouping happens, and the question below is
-        ' still shown.
+        ' sheets. Totals from 1 to 50 are matched by their own Case. With more, Case Else passes
+        ' the whole list as one array of names.
         Select Case aa
             Case 1
                 ' Sheets receives a String array, so each ArList entry, held as Object, is
@@ -210,6 +209,8 @@ Public Class Frm_TextAsSimultaneously
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {ArList(0), ArList(1), ArList(2), ArList(3), ArList(4), ArList(5), ArList(6), ArList(7), ArList(8), ArList(9), ArList(10), ArList(11), ArList(12), ArList(13), ArList(14), ArList(15), ArList(16), ArList(17), ArList(18), ArList(19), ArList(20), ArList(21), ArList(22), ArList(23), ArList(24), ArList(25), ArList(26), ArList(27), ArList(28), ArList(29), ArList(30), ArList(31), ArList(32), ArList(33), ArList(34), ArList(35), ArList(36), ArList(37), ArList(38), ArList(39), ArList(40), ArList(41), ArList(42), ArList(43), ArList(44), ArList(45), ArList(46), ArList(47), ArList(48)}).Select()
             Case 50
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {ArList(0), ArList(1), ArList(2), ArList(3), ArList(4), ArList(5), ArList(6), ArList(7), ArList(8), ArList(9), ArList(10), ArList(11), ArList(12), ArList(13), ArList(14), ArList(15), ArList(16), ArList(17), ArList(18), ArList(19), ArList(20), ArList(21), ArList(22), ArList(23), ArList(24), ArList(25), ArList(26), ArList(27), ArList(28), ArList(29), ArList(30), ArList(31), ArList(32), ArList(33), ArList(34), ArList(35), ArList(36), ArList(37), ArList(38), ArList(39), ArList(40), ArList(41), ArList(42), ArList(43), ArList(44), ArList(45), ArList(46), ArList(47), ArList(48), ArList(49)}).Select()
+            Case Else
+                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ArList.ToArray(GetType(String))).Select()
         End Select
         ' The group is already selected while this question is shown. Yes keeps it, No drops it,
         ' and Cancel matches neither branch, so the form stays open with the group still selected.
