@@ -37,12 +37,16 @@ Partial Public Class Frm_StrataAnalysis
             ' Setting DialogResult to None keeps the dialog open so the user can correct the
             ' input.
             Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Exit Sub
         ElseIf dgIntervals.RowCount = 1 And dgIntervals.Rows(0).Cells(0).Value = Nothing Then
             tabCtrlNumericStrat.SelectedIndex = 0
             MessageBox.Show("Please fill the Intervals", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Exit Sub
         Else
             ' Both lists were cleared at the top of the method, so the bounds are always read
@@ -262,6 +266,8 @@ Partial Public Class Frm_StrataAnalysis
 
                             ALgReRngFrom = gReRngFrom
                             ALgReRngTo = gReRngTo
+                            ALgLowerBound = Nothing
+                            AlgUpperBound = Nothing
 
                             Try
                                 For intlow As Integer = 0 To gLowerBound.Count - 1
@@ -304,9 +310,10 @@ Partial Public Class Frm_StrataAnalysis
                                 Else
                                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     EndProgressBar()
-                                    ' Returning here leaves ScreenUpdating and DisplayAlerts as
-                                    ' they were set at the top. Only the final block turns them
-                                    ' back on.
+                                    ' ScreenUpdating and DisplayAlerts are turned back on before
+                                    ' returning here.
+                                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                                    Globals.ThisAddIn.Application.DisplayAlerts = True
                                     Exit Sub
                                 End If
                             End With
@@ -603,6 +610,8 @@ Partial Public Class Frm_StrataAnalysis
 
                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
 
                         Exit Sub
                     End Try
