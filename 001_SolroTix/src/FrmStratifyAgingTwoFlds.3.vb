@@ -453,9 +453,9 @@ lbl1:
                     thisrow = b
 
                     RowInd = RowInd + 1
-                    ' Adding the 50th band clears the grid and stops, so at most 49 bands are
+                    ' Adding a 51st band clears the grid and stops, so at most 50 bands are
                     ' kept.
-                    If RowInd >= 50 Then
+                    If RowInd > 50 Then
                         dgIntervals1.Rows.Clear()
                         MessageBox.Show("Stratification cannot be set for more than 50 Stratums", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
