@@ -311,8 +311,7 @@ Public Class Frm_SendMultipleMailsInWord
                             'CC and Bcc
                             Try
                                 ' CC/Bcc are used only while the box is still checked. One bad CC
-                                ' address skips the remaining CC and all Bcc for this message, but
-                                ' the message is still sent.
+                                ' or Bcc address stops this message, and the failure is counted.
                                 If Chk_AddCC.Checked = True Then
                                     If Mailing_CCStatus = "True" Then
                                         For j As Integer = 0 To Mailing_CCMailIDs.Count - 1
@@ -330,11 +329,11 @@ Public Class Frm_SendMultipleMailsInWord
                                     End If
                                 End If
                             Catch ex As Exception
-
+                                Throw
                             End Try
                             Try
-                                ' A failing attachment path stops the remaining attachments for
-                                ' this message; the message is still sent.
+                                ' A failing attachment path stops this message, and the failure
+                                ' is counted.
                                 For k As Integer = 0 To Mailing_Attachment.Count - 1
                                     Dim Attachement As String = Mailing_Attachment(k).ToString
                                     Dim attach As System.Net.Mail.Attachment = _
@@ -342,7 +341,7 @@ Public Class Frm_SendMultipleMailsInWord
                                     mMsg.Attachments.Add(attach)
                                 Next
                             Catch ex As Exception
-
+                                Throw
                             End Try
 
                             ' Order matters. Setting UseDefaultCredentials replaces Credentials,
