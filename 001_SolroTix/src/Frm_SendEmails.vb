@@ -293,7 +293,7 @@ Public Class Frm_SendEmails
 
                         objMessage.IsBodyHtml = True
 
-                        Dim SMTPDtls As New SmtpClient
+                        Using SMTPDtls As New SmtpClient
                         SMTPDtls.Host = "" & servername & ""
 
                         If Chk_SSLCertification.Checked = True Then
@@ -351,6 +351,7 @@ Public Class Frm_SendEmails
                         ' throws, and that recipient is skipped by the outer Catch.
                         SMTPDtls.Port = portname
                         SMTPDtls.Send(objMessage)
+                        End Using
 
                     End Using
 

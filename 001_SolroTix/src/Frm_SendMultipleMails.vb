@@ -312,7 +312,7 @@ Public Class Frm_SendMultipleMails
 
                         message.IsBodyHtml = True
 
-                        Dim smtps As New SmtpClient()
+                        Using smtps As New SmtpClient()
 
                         smtps.Host = "" & ServerName & ""
 
@@ -392,6 +392,7 @@ Public Class Frm_SendMultipleMails
                         ' per-recipient Try catches it, so every recipient is then skipped.
                         smtps.Port = CInt(PortNumber)
                         smtps.Send(message)
+                        End Using
                     End Using
 
                 Catch ex As Exception
