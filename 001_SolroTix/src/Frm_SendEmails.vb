@@ -163,6 +163,8 @@ Public Class Frm_SendEmails
         ' on at the end of the method.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Dim failedIds As String = ""
+        Try
         STartProgressBar()
         Dim alValues As New ArrayList
         Dim STRng As String = Trim(Txt_StartingRange.Text)
@@ -173,7 +175,6 @@ Public Class Frm_SendEmails
         ' whole number throws here.
         Dim StNo As Integer = STRng
         Dim EndNo As Integer = ENRng
-        Dim failedIds As String = ""
         Dim ALpha As String = REMOVEALPHA(Txt_StartingRange.Text)
         alValues.Clear()
         Mail_Ids.Clear()
@@ -364,10 +365,12 @@ Public Class Frm_SendEmails
 
 last:
         Me.Close()
+        Finally
         EndProgressBar()
 
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
         If failedIds <> "" Then
             MessageBox.Show("The following mails could not be sent:" & failedIds, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If

@@ -199,6 +199,8 @@ Public Class Frm_SendMultipleMails
         ' it ends.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
+        Dim failedMails As String = ""
+        Try
         STartProgressBar()
 
 
@@ -270,7 +272,6 @@ Public Class Frm_SendMultipleMails
             EmailID = Trim(Txt_EmailId.Text) & Lbl_MailType.Text
         End If
         Password = Trim(Txt_Password.Text)
-        Dim failedMails As String = ""
         For ar As Integer = 0 To objArray.Count - 1
             ' Empty cells give Nothing and are skipped without sending.
             If objArray(ar) IsNot Nothing Then
@@ -405,9 +406,11 @@ Public Class Frm_SendMultipleMails
         Next
 
         Me.Close()
+        Finally
         EndProgressBar()
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
+        End Try
         If failedMails <> "" Then
             MessageBox.Show("Some mails could not be sent:" & vbCrLf & failedMails, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If

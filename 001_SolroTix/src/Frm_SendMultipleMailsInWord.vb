@@ -157,12 +157,13 @@ Public Class Frm_SendMultipleMailsInWord
         Else
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
+            Dim FailedCount As Integer = 0
 
+            Try
             STartProgressBar()
             Dim SelectedRangeValue As New ArrayList
             Dim sSelectdeRowStart, sSelectdeRowEnd As String
             Dim RowStart, RowEnd As Integer
-            Dim FailedCount As Integer = 0
 
             sSelectdeRowStart = Trim(Txt_StartingRange.Text)
             sSelectdeRowEnd = Trim(Txt_EndingRange.Text)
@@ -364,10 +365,11 @@ Public Class Frm_SendMultipleMailsInWord
 EndMails:
 
             Me.Close()
+            Finally
             EndProgressBar()
-            ' Alerts and screen updating are restored only on paths that reach this label.
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            End Try
             If FailedCount > 0 Then
                 MessageBox.Show(FailedCount & " mail(s) could not be sent.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End If
