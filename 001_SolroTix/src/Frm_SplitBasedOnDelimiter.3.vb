@@ -177,6 +177,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
 
                             Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname)
                             Dim SourceValue As String = rng.Value
+                            splittedText = SourceValue
                             Try
 
                                 ' Every case variant of the delimiter is rewritten in lower case,
@@ -339,11 +340,13 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                     Dim firstColPos As Integer = 0
                     Dim NoOfColumns As Integer = 0
                     Dim ColNo As Integer = 0
+                    Dim ColsInserted As Boolean = False
                     Dim i As Integer = 2
 
                     Do While i <= lastRow
                         Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname)
                         Dim SourceValue As String = rng.Value
+                        splittedText = SourceValue
                         Try
 
                             splittedText = System.Text.RegularExpressions.Regex.Replace(SourceValue, Regex.Escape(selectDel), lodelim, RegexOptions.IgnoreCase)
@@ -365,17 +368,18 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                 ' A value with no delimiter leaves its row as it is.
                                 If main.Count = 1 Then
                                 Else
-                                    ' Columns are inserted only while handling row 2, and only
-                                    ' when row 2 itself splits. That inserts max − 1 columns right
+                                    ' Columns are inserted once, while handling the first row
+                                    ' that splits. That inserts max − 1 columns right
                                     ' after the copy, and piece 0 overwrites the copy. Example:
                                     ' max 3 inserts 2 columns, and the pieces go to the copy and
                                     ' the two new columns.
-                                    If i = 2 Then
+                                    If Not ColsInserted Then
                                         For n = 1 To CInt(txt_MaxNoOfSplits.Text) - 1
 
                                             Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
                                             Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
                                         Next
+                                        ColsInserted = True
                                     End If
                                     ' Runs to max − 1 whatever the number of pieces. With fewer
                                     ' pieces, main(n) throws once the existing ones are written,
@@ -492,6 +496,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
             If multiColList.Count = 0 Then
                 MessageBox.Show("Please select the columns and delimiters to perform the action.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
+                Try
                 Try
                     ' Errors in the saved-template step are swallowed so that the split still runs.
                     If SavedTemplate_UpdateStatus = "True" Then
@@ -637,14 +642,15 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                     CalVal = rng3.Value
                                     ' In VB a String compared with Nothing is compared as "", so
                                     ' the first two tests both mean the cell below is non-empty. A
-                                    ' row is inserted only when that cell already holds data, or
-                                    ' when this cell's old value equals currString. Otherwise the
+                                    ' row is inserted only when that cell already holds data, when
+                                    ' this cell's old value equals currString, or when the rows
+                                    ' already inserted for this record are used up. Otherwise the
                                     ' piece goes into the empty cell below, so a later listed
                                     ' column reuses rows already inserted for an earlier one.
                                     ' Example: row 2 holds "x;y" in the first column and "p;q" in
                                     ' the second. The first inserts row 3 for "y", and the second
                                     ' finds its row-3 cell empty and writes "q" there.
-                                    If CalVal <> "" Or CalVal <> Nothing Or FirstVal = currString Then
+                                    If CalVal <> "" Or CalVal <> Nothing Or FirstVal = currString Or n > rno - FirstReplaceColpos Then
                                         Globals.ThisAddIn.Application.ActiveSheet.Rows((FirstReplaceColpos + n) & ":" & (FirstReplaceColpos + n)).Select()
                                         Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftDown)
                                         Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname).Value = main(n).ToString
@@ -747,8 +753,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                         Dim SplitColName As String = ""
                         Dim OnDelim As String = ""
                         Dim SecondDelim As String = ""
-                        ' arrDelim stays Nothing in this branch, and String.Split with a Nothing
-                        ' separator array splits on white space.
+                        ' arrDelim is set to the parsed delimiters once they are read below.
                         Dim arrDelim() As String = Nothing
                         Dim arrRowDelim() As String = Nothing
                         Dim SplitCol() As String = multiColList.Item(k).ToString.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
@@ -763,6 +768,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                         End Try
 
                         arrRowDelim = delimCol
+                        arrDelim = delimCol
                         sourceSplit = SplitColName
                         Firstcolumnname = Globals.ThisAddIn.Application.WorksheetFunction.Match(sourceSplit, Globals.ThisAddIn.Application.Sheets(SheetName).Rows(1), 0)
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname).Select()
@@ -776,6 +782,7 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                         Dim firstColPos As Integer = 0
                         Dim NoOfColumns As Integer = 0
                         Dim ColNo As Integer = 0
+                        Dim ColsInserted As Boolean = False
                         Dim i As Integer = 2
 
                         Do While i <= lastRow
@@ -812,12 +819,13 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                                     End If
                                     If main.Count = 1 Then
                                     Else
-                                        If i = 2 Then
+                                        If Not ColsInserted Then
                                             For n = 1 To CInt(txt_MaxNoOfSplits.Text) - 1
 
                                                 Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
                                                 Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
                                             Next
+                                            ColsInserted = True
                                         End If
                                         For n = 0 To CInt(txt_MaxNoOfSplits.Text) - 1
 
@@ -909,6 +917,12 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                 Globals.ThisAddIn.Application.DisplayAlerts = True
 
                 Me.Close()
+                Catch ex As Exception
+                    EndPrb()
+                    Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Globals.ThisAddIn.Application.DisplayAlerts = True
+                    Me.Close()
+                End Try
 
             End If
         End If

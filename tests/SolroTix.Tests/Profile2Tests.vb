@@ -474,4 +474,31 @@ Public Class Profile2Tests
         Assert.Equal({"Similar", "True", "True"}, Column(a, 5))
     End Sub
 
+    ' helper-F: Split by Delimiter.
+
+    ''' <summary>Split by Delimiter into columns: an empty cell after a split row stays empty (it took that row's parts),
+    ''' and with a cap of 2 the part column is inserted at the first row that splits, not only when row 2 does (the
+    ''' parts overwrote Amount).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_EmptyCellAndCappedSplitKeepOtherRowsAndColumns()
+        Dim a As New AddIn({"Code", "Amount"}, {"US", 100}, {"IN,KA", 50}, {Nothing, 25})
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    Click(f, "btn_OK")
+                End Sub)
+        Assert.Equal({"US|US||100", "IN,KA|IN|KA|50", "|||25"}, DataRows(a.Excel.ActiveWorkbook.Worksheets("Sheet1_c")))
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Single").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_c1")
+        Assert.Equal("Code|Code1|Code2|Amount", String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+        Assert.Equal({"US|US||100", "IN,KA|IN|KA|50", "|||25"}, DataRows(ws))
+    End Sub
 End Class
