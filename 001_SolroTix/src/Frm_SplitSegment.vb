@@ -32,9 +32,11 @@ Public Class Frm_SplitSegment
 
     Private Sub btn_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         ' The multi-workbook path runs in place of everything below. It also closes the dialog and
-        ' restores alerts, screen updating and the cursor itself.
+        ' restores alerts, screen updating and the cursor itself. A rejected input keeps the dialog
+        ' open with its error shown.
         If eLambda_Status = "True" Then
             eLambda_SplitSheetBySegment_Function()
+            If ErrorProvider1.GetError(Me.cbo_InputValue) <> "" Or ErrorProvider1.GetError(Me.NumericUpDown1) <> "" Then Exit Sub
             Me.Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -158,10 +160,9 @@ Public Class Frm_SplitSegment
                                 For S As Integer = 2 To totrows
                                     Try
                                         ' .Text is the cell's displayed, formatted text, not its
-                                        ' underlying value. Split receives a String where a Char
-                                        ' is expected, so only the first character of SplitValue
-                                        ' acts as the separator.
-                                        Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(SplitValue)
+                                        ' underlying value. The whole of SplitValue acts as the
+                                        ' separator.
+                                        Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(New String() {SplitValue}, StringSplitOptions.None)
                                         Dim V_index As Integer = SplitArraybyCriteria.Count
                                         Dim Act_index As String = Nothing
                                         Dim ActualIndex As Integer = 0
@@ -187,7 +188,7 @@ Public Class Frm_SplitSegment
 
                                 For S As Integer = 2 To totrows
                                     Try
-                                        Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(SplitValue)
+                                        Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(New String() {SplitValue}, StringSplitOptions.None)
                                         ' Segment 1 reads index 0, the leftmost part. Segment 0
                                         ' reads index -1, and a segment past the last part is out
                                         ' of range; both throw, so the row is left blank.
@@ -428,8 +429,9 @@ Public Class Frm_SplitSegment
                 Dim asWorksheet As String
                 asWorksheet = eLambda_WorksheetNames(EachSheet).ToString
                 ' Sheet names not found in the current workbook are skipped. Every read and write
-                ' below goes through ActiveSheet.
+                ' below goes through ActiveSheet, so the listed sheet is activated first.
                 If myArraySheets.Contains(asWorksheet) = True Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(asWorksheet).Activate()
 
 
                     WINCER_PF.processThread.Show("Loading """ & asWorksheet & """ Results...Please Wait")
@@ -498,7 +500,7 @@ Public Class Frm_SplitSegment
                                     If (Seg_Val.Contains("-")) Then
                                         For S As Integer = 2 To totrows
                                             Try
-                                                Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(SplitValue)
+                                                Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(New String() {SplitValue}, StringSplitOptions.None)
                                                 Dim V_index As Integer = SplitArraybyCriteria.Count
                                                 Dim Act_index As String = Nothing
                                                 Dim ActualIndex As Integer = 0
@@ -515,7 +517,7 @@ Public Class Frm_SplitSegment
 
                                         For S As Integer = 2 To totrows
                                             Try
-                                                Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(SplitValue)
+                                                Dim SplitArraybyCriteria() As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(S, A).text.Split(New String() {SplitValue}, StringSplitOptions.None)
                                                 Result_Val = SplitArraybyCriteria(CInt(Me.tb_SegmentValue.Text) - 1)
                                                 Globals.ThisAddIn.Application.ActiveSheet.Cells(S, newcol).value = Result_Val
                                             Catch ex As Exception

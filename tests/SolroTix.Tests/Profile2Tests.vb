@@ -474,7 +474,7 @@ Public Class Profile2Tests
         Assert.Equal({"Similar", "True", "True"}, Column(a, 5))
     End Sub
 
-    ' helper-F: Split by Delimiter.
+    ' helper-F: Split by Delimiter and Split Segment.
 
     ''' <summary>Split by Delimiter into columns: an empty cell after a split row stays empty (it took that row's parts),
     ''' and with a cap of 2 the part column is inserted at the first row that splits, not only when row 2 does (the
@@ -500,5 +500,35 @@ Public Class Profile2Tests
         Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_c1")
         Assert.Equal("Code|Code1|Code2|Amount", String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(1, c).Value))))
         Assert.Equal({"US|US||100", "IN,KA|IN|KA|50", "|||25"}, DataRows(ws))
+    End Sub
+
+    ''' <summary>Split Segment as eLambda runs it on two listed sheets: each listed sheet gets its own segment column
+    ''' (the active sheet got one per listed name and the other sheet none).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSegment_ViaELambda_WritesTheSegmentOnEachListedSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,MH", 100})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Other"
+        rs.Cells(1, 1).Value = "Code"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "US,NY"
+        rs.Cells(2, 2).Value = 50
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_SplitSegment",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Other"}
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    AddIn.Ctl(Of NumericUpDown)(f, "NumericUpDown1").Value = 2
+                    Click(f, "btn_OK")
+                End Sub)
+        SolroTix.GlobalVariable1.eLambda_Status = "False"
+        Assert.Equal({"Split Segment", "MH"}, Column(a, 3, wb.Worksheets("Sheet1")))
+        Assert.Equal({"", ""}, Column(a, 4, wb.Worksheets("Sheet1")))
+        Assert.Equal({"Split Segment", "NY"}, Column(a, 3, rs))
     End Sub
 End Class
