@@ -62,9 +62,9 @@ Public Class Frm_SplitSheet_ByDateTime
 #End Region
         If Svr_sCAAT_Active = True Then
             Try
-                ' This runs before the field check, so the saved-template row is already deleted if
-                ' validation later rejects the selection.
-                If SavedTemplate_UpdateStatus = "True" Then
+                ' This runs before the main field check, so the saved-template row is deleted only
+                ' when a field is selected.
+                If SavedTemplate_UpdateStatus = "True" AndAlso SplitFieldSelected() Then
                     SavedTemplate_ModifiedStatus = "True"
                     Delete_SavedTemplate_SelectedRow()
                 End If
@@ -79,9 +79,9 @@ Public Class Frm_SplitSheet_ByDateTime
                 ' without changing the sheet.
                 If eCTemp = "Yes" Then
                     Try
-                        ' This runs before the field check, so the saved-template row is already deleted if
-                        ' validation later rejects the selection.
-                        If SavedTemplate_UpdateStatus = "True" Then
+                        ' This runs before the field check, so the saved-template row is deleted only
+                        ' when a field is selected.
+                        If SavedTemplate_UpdateStatus = "True" AndAlso SplitFieldSelected() Then
                             SavedTemplate_ModifiedStatus = "True"
                             Delete_SavedTemplate_SelectedRow()
                         End If
@@ -90,6 +90,7 @@ Public Class Frm_SplitSheet_ByDateTime
 
                     End Try
                     LoadTo_eC_Template()
+                    If Not SplitFieldSelected() Then Exit Sub
                     Me.Close()
                     Exit Sub
                 End If
@@ -527,7 +528,7 @@ Public Class Frm_SplitSheet_ByDateTime
             If CboSplitBy.SelectedItem Is Nothing Then
                 ErrorProvider1.SetError(CboSplitBy, "Please Select  a Field")
                 Exit Sub
-            ElseIf CboSplitBy.SelectedItem = "None" Then
+            ElseIf CboSplitBy.SelectedItem = "--Please Select Column Name--" Then
                 ErrorProvider1.SetError(CboSplitBy, "Please Select a Field")
                 Exit Sub
             End If
@@ -674,6 +675,10 @@ Public Class Frm_SplitSheet_ByDateTime
         End Using
     End Sub
 
+    Private Function SplitFieldSelected() As Boolean
+        Return CboSplitBy.SelectedItem IsNot Nothing AndAlso CboSplitBy.SelectedItem.ToString <> "--Please Select Column Name--"
+    End Function
+
     ''' <summary>
     ''' Runs the same sheet steps as the OK path for each listed workbook. Listed sheets the
     ''' workbook does not have are skipped, and each workbook is saved.
@@ -725,6 +730,7 @@ Public Class Frm_SplitSheet_ByDateTime
                     If sheetsAry.Contains(WSName) = False Then
                         Continue For
                     End If
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(WSName).Activate()
                     processThread.Show("Loading " & Chr(34) & WSName & "" & Chr(34) & " Results...Please Wait")
                     tabname = WSName + "$"
                     Dim irow As Integer
