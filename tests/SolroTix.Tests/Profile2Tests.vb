@@ -531,4 +531,32 @@ Public Class Profile2Tests
         Assert.Equal({"", ""}, Column(a, 4, wb.Worksheets("Sheet1")))
         Assert.Equal({"Split Segment", "NY"}, Column(a, 3, rs))
     End Sub
+
+    ''' <summary>Split by Delimiter as eLambda runs it on two listed sheets: each listed sheet is copied and split (the
+    ''' second copy was made of the first one's copy).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_ViaELambda_SplitsEachListedSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,MH", 100})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Other"
+        rs.Cells(1, 1).Value = "Code"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "US,NY"
+        rs.Cells(2, 2).Value = 50
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Other"}
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    Click(f, "btn_OK")
+                End Sub)
+        SolroTix.GlobalVariable1.eLambda_Status = "False"
+        Assert.Equal({"IN,MH|IN|MH|100"}, DataRows(wb.Worksheets("Sheet1_c")))
+        Assert.Equal({"US,NY|US|NY|50"}, DataRows(wb.Worksheets("Other_c")))
+    End Sub
 End Class
