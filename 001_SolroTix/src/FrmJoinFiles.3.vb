@@ -39,8 +39,8 @@ Partial Public Class FrmJoinFiles
             cboAccuPri.SelectedIndex = 0
             Dim indOrderfield, indOrderFieldAccu As Integer
             lstJoinPriFlds.Items.Clear()
-            ' When the counts match, both lists show the ordered fields. Otherwise lstAccuPriFlds
-            ' shows every field.
+            ' When the counts match, both lists show the ordered fields. Otherwise both show
+            ' every field.
             If gCFAllFields.Count = gCFOrderFields.Count Then
                 For indOrderfield = 0 To gCFOrderFields.Count - 1
                     lstJoinPriFlds.Items.Add(gCFOrderFields(indOrderfield))
@@ -48,7 +48,7 @@ Partial Public Class FrmJoinFiles
                 Next
             Else
                 For indOrderFieldAccu = 0 To gCFAllFields.Count - 1
-                    lstJoinPriFlds.Items.Add(gCFOrderFields(indOrderFieldAccu))
+                    lstJoinPriFlds.Items.Add(gCFAllFields(indOrderFieldAccu))
                     lstAccuPriFlds.Items.Add(gCFAllFields(indOrderFieldAccu))
                 Next
             End If
@@ -123,8 +123,8 @@ Partial Public Class FrmJoinFiles
                 Next
             Else
                 For indOrderFieldAccu = 0 To gCFAllFields.Count - 1
-                    lst_PriFld.Items.Add(gCFOrderFields(indOrderFieldAccu))
-                    SelectFld.Add(gCFOrderFields(indOrderFieldAccu))
+                    lst_PriFld.Items.Add(gCFAllFields(indOrderFieldAccu))
+                    SelectFld.Add(gCFAllFields(indOrderFieldAccu))
                 Next
             End If
 

@@ -59,8 +59,8 @@ Public Class FrmJoinFiles1
             Cbo_PriFile.SelectedIndex = 0
             lst_PriFld.Items.Clear()
 
-            ' Both branches list gCFOrderFields; only the loop bound differs. An exception
-            ' anywhere in this Try also skips filling the secondary sheet list.
+            ' When the counts match, the ordered fields are listed; otherwise every field. An
+            ' exception anywhere in this Try also skips filling the secondary sheet list.
             If gCFAllFields.Count = gCFOrderFields.Count Then
                 For i = 0 To gCFOrderFields.Count - 1
                     lst_PriFld.Items.Add(gCFOrderFields(i))
@@ -68,8 +68,8 @@ Public Class FrmJoinFiles1
                 Next
             Else
                 For i = 0 To gCFAllFields.Count - 1
-                    lst_PriFld.Items.Add(gCFOrderFields(i))
-                    SelectFld.Add(gCFOrderFields(i))
+                    lst_PriFld.Items.Add(gCFAllFields(i))
+                    SelectFld.Add(gCFAllFields(i))
                 Next
             End If
             For m = 0 To AvailableSheets.Count - 1

@@ -39,9 +39,7 @@ Partial Public Class Frm_CompareNColumn
 
 
             lstJoinPriFlds.Items.Clear()
-            ' When the counts differ, the loop indexes gCFOrderFields up to gCFAllFields.Count -
-            ' 1. gCFOrderFields must therefore hold at least that many items, or loading stops at
-            ' the Catch.
+            ' When the counts differ, both lists show every field, as gCFAllFields lists them.
             If gCFAllFields.Count = gCFOrderFields.Count Then
                 For i = 0 To gCFOrderFields.Count - 1
                     lstJoinPriFlds.Items.Add(gCFOrderFields(i))
@@ -49,7 +47,7 @@ Partial Public Class Frm_CompareNColumn
                 Next
             Else
                 For j = 0 To gCFAllFields.Count - 1
-                    lstJoinPriFlds.Items.Add(gCFOrderFields(j))
+                    lstJoinPriFlds.Items.Add(gCFAllFields(j))
                     lstAccuPriFlds.Items.Add(gCFAllFields(j))
                 Next
             End If

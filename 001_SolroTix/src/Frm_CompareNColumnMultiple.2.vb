@@ -42,7 +42,7 @@ Partial Public Class Frm_CompareNColumnMultiple
             Else
                 For x As Integer = 0 To gCFAllFields.Count - 1
                     Dim NR As String = Nothing
-                    NR = CStr(gCFOrderFields(x))
+                    NR = CStr(gCFAllFields(x))
                     Try
                         NR = NR.Replace("#", ".")
                     Catch ex As Exception

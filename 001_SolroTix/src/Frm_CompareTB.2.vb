@@ -36,8 +36,8 @@ Partial Public Class Frm_CompareTB
                 Next
             Else
                 For K = 0 To gCFAllFields.Count - 1
-                    lstJoinPriFlds.Items.Add(gCFOrderFields(K))
-                    lstAccuPriFlds.Items.Add(gCFOrderFields(K))
+                    lstJoinPriFlds.Items.Add(gCFAllFields(K))
+                    lstAccuPriFlds.Items.Add(gCFAllFields(K))
                 Next
             End If
 
