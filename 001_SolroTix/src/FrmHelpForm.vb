@@ -9,8 +9,8 @@ Public Class FrmHelpForm
     End Sub
     ''' <summary>
     ''' A gReHelpVal of 1 opens the table of contents and 2 opens the search page. Any other value
-    ''' opens nothing. Every exception from ShowHelp is caught and dropped, so the caller gets no
-    ''' sign that the help file failed to open. All the variants below follow this same pattern.
+    ''' opens nothing. An exception from ShowHelp, such as for a help file that is missing, is shown
+    ''' to the user. All the variants below follow this same pattern.
     ''' </summary>
     Public Sub HelpFileLoad()
         Try
@@ -22,7 +22,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -38,7 +38,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -56,7 +56,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -71,7 +71,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -86,7 +86,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -104,7 +104,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -118,7 +118,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -136,7 +136,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -150,7 +150,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -164,7 +164,7 @@ Public Class FrmHelpForm
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

@@ -1697,13 +1697,14 @@ Public Class Frm_TipOftheDay
     End Sub
 
     ''' <summary>
-    ''' Opens the TipoftheDay.html topic in the help file named by gReHelpFile. Any failure to open
-    ''' it is ignored without a message.
+    ''' Opens the TipoftheDay.html topic in the help file named by gReHelpFile. A failure to open
+    ''' it is shown to the user.
     ''' </summary>
     Private Sub Frm_TipOftheDay_HelpButtonClicked(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles Me.HelpButtonClicked
         Try
             Help.ShowHelp(Me, gReHelpFile, HelpNavigator.Topic, "TipoftheDay.html")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "Help", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
