@@ -158,10 +158,10 @@ Public Class Frm_TrendAnalysis_New
     Protected Sub AddChart()
         Try
             ' These locals hide the fields. Asheet here is the active sheet, meaning the new
-            ' sheet, so every series refers to it.
+            ' sheet, so every series refers to it; its name is quoted, as it may hold spaces.
             Dim Asheet As String = Nothing
             Dim NewSheetName As String = Nothing
-            Asheet = Globals.ThisAddIn.Application.ActiveSheet.Name
+            Asheet = "'" & CStr(Globals.ThisAddIn.Application.ActiveSheet.Name).Replace("'", "''") & "'"
             Globals.ThisAddIn.Application.ScreenUpdating = False
             Globals.ThisAddIn.Application.DisplayAlerts = False
             ' The source column is charted down to RowCntWithForcast, so the forecast rows show as
@@ -230,9 +230,10 @@ Public Class Frm_TrendAnalysis_New
                 NewSheetName = Asheet & "_TrendAnalysis"
                 Globals.ThisAddIn.Application.ActiveSheet.name = NewSheetName
             Catch ex As Exception
-                ' This catches a rejected rename, such as a name already in use, and retries with
-                ' "_" plus the current second.
-                NewSheetName = NewSheetName & "_" & Now.Second
+                ' This catches a rejected rename, such as a name already in use or over Excel's 31
+                ' characters, and retries with the name shortened to fit "_" plus the current second.
+                Dim suffix As String = "_" & Now.Second
+                NewSheetName = NewSheetName.Substring(0, Math.Min(NewSheetName.Length, 31 - suffix.Length)) & suffix
                 Globals.ThisAddIn.Application.ActiveSheet.name = NewSheetName
             End Try
             Try
