@@ -67,8 +67,8 @@ Public Class Frm_LowerCase
                     For chk As Integer = 0 To Ary_SelectedFlds.Count - 1
                         Dim sTrimStr As String = Ary_SelectedFlds(chk).ToString()
                         ' Option Compare Text makes this header match case-insensitive, so "Name"
-                        ' also matches "NAME".
-                        If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, rcnt).Value = sTrimStr Then
+                        ' also matches "NAME". It compares text, so a numeric header does not throw.
+                        If Convert.ToString(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, rcnt).Value) = sTrimStr Then
                             ' The code below reads Selection and ActiveCell, so this column must
                             ' be selected first; with a whole column selected, rowindex is 1 and
                             ' columnCount is 1.
