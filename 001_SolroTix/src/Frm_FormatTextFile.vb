@@ -201,11 +201,13 @@ Public Class Frm_FormatTextFile
             Globals.ThisAddIn.Application.Sheets(sheetName).Copy(After:=Globals.ThisAddIn.Application.Sheets(sheetName))
             Try
                 ASName = sheetName & "_copy"
-                ' Renaming throws when a sheet of that name already exists. The fallback appends
-                ' the current second, e.g. "Data_copy" becomes "Data_copy42".
+                ' Renaming throws when a sheet of that name already exists or the name passes
+                ' Excel's 31 characters. The fallback appends the current second, e.g.
+                ' "Data_copy" becomes "Data_copy42", shortening the sheet's name to fit.
                 Globals.ThisAddIn.Application.ActiveSheet.Name = sheetName & "_copy"
             Catch ex As Exception
-                ASName = sheetName & "_copy" & Now.Second
+                Dim suffix As String = "_copy" & Now.Second
+                ASName = sheetName.Substring(0, Math.Min(sheetName.Length, 31 - suffix.Length)) & suffix
                 Globals.ThisAddIn.Application.ActiveSheet.Name = ASName
             End Try
             Globals.ThisAddIn.Application.Worksheets(ASName).Select()

@@ -35,9 +35,11 @@ Partial Public Class Frm_ImportTextFilesWithFormatting
 
                 Globals.ThisAddIn.Application.ActiveSheet.Name = Sheet_Name
             Catch ex As Exception
-                ' Renaming fails if the "_Copy" name already exists, so the current second is
-                ' appended, e.g. "Report_Copy_37".
-                Sheet_Name = Sheet_Name_Now & "_Copy" & "_" & Now.Second
+                ' Renaming fails if the "_Copy" name already exists or passes Excel's 31
+                ' characters, so the current second is appended, e.g. "Report_Copy_37", with the
+                ' sheet's name shortened to fit.
+                Dim suffix As String = "_Copy" & "_" & Now.Second
+                Sheet_Name = Sheet_Name_Now.Substring(0, Math.Min(Sheet_Name_Now.Length, 31 - suffix.Length)) & suffix
                 Try
                     Globals.ThisAddIn.Application.ActiveSheet.Name = Sheet_Name
                 Catch

@@ -415,10 +415,12 @@ Partial Public Class Frm_ParatoAnalysis
                         newshtName = actSheetName & "_Chart"
                         Globals.ThisAddIn.Application.ActiveSheet.Name = newshtName
                     Catch ex As Exception
-                        ' If the "_Chart" name is taken, the current second (0 to 59) is appended.
-                        ' This second rename is not guarded, so a clash here reaches the outer
-                        ' handler and closes the form.
-                        newshtName = actSheetName & "_Chart" & Now.Second
+                        ' If the "_Chart" name is taken or passes Excel's 31 characters, the current
+                        ' second (0 to 59) is appended, the sheet's name shortened to fit. This
+                        ' second rename is not guarded, so a clash here reaches the outer handler
+                        ' and closes the form.
+                        Dim suffix As String = "_Chart" & Now.Second
+                        newshtName = actSheetName.Substring(0, Math.Min(actSheetName.Length, 31 - suffix.Length)) & suffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = newshtName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(newshtName).Activate()

@@ -212,9 +212,10 @@ Partial Public Class Frm_Pattern
                         Globals.ThisAddIn.Application.ActiveSheet.Name = oChartName
                     Catch ex As Exception
                         ' Runs when the plain name is taken or rejected, and appends the current
-                        ' second (0 to 59), e.g. "_Chart37". If that name also fails, the outer
-                        ' catch ends the routine.
-                        oChartName = TLSheet & "_Chart" & Now.Second
+                        ' second (0 to 59), e.g. "_Chart37", TLSheet's name shortened to fit Excel's
+                        ' 31 characters. If that name also fails, the outer catch ends the routine.
+                        Dim suffix As String = "_Chart" & Now.Second
+                        oChartName = TLSheet.Substring(0, Math.Min(TLSheet.Length, 31 - suffix.Length)) & suffix
                         Globals.ThisAddIn.Application.ActiveSheet.Name = oChartName
                     End Try
                     Globals.ThisAddIn.Application.Worksheets(oChartName).Activate()
