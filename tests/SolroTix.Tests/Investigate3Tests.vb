@@ -773,4 +773,56 @@ Public Class Investigate3Tests
         Assert.Contains("Please Provide the Values to Find.", a.Messages)
     End Sub
 
+    ' ---- helper D: Frm_Sparklines (Mnu_for_Sparklines) ----
+    Private Shared ReadOnly NumbersOnly As Object()() = {
+        New Object() {"Qty", "Rate", "Amount"},
+        New Object() {2, 50, 100},
+        New Object() {3, 20, 70},
+        New Object() {4, 10, 40}}
+
+    ' Column B is inserted for the sparklines, so the chosen data B2:D4 moves to C2:E4.
+    <Fact>
+    Public Sub Mnu_for_Sparklines_SparklinesReadTheChosenDataAfterTheirColumnIsInserted()
+        Dim a = Run(TwoAcme, "Mnu_for_Sparklines",
+                    Sub(f)
+                        AddIn.Ctl(Of TextBox)(f, "txt_selectRange").Text = "B2:D4"
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Sparklines_Sheet1")
+        Assert.Equal("Party|Sparklines|Qty|Rate|Amount", Row(ws, 1, 5))
+        Assert.Equal("C2:E4", CStr(ws.Range("B2:B4").SparklineGroups.Item(1).SourceData).Replace("$", ""))
+    End Sub
+
+    ' A sheet with no text column: the filter thresholds still get their defaults, so no helper column stays.
+    <Fact>
+    Public Sub Mnu_for_Sparklines_OnANumberOnlySheetAddsOnlyTheChosenStatistics()
+        Dim a = Run(NumbersOnly, "Mnu_for_Sparklines",
+                    Sub(f)
+                        AddIn.Ctl(Of TextBox)(f, "txt_selectRange").Text = "B2:C4"
+                        AddIn.Ctl(Of CheckBox)(f, "Chk_Sum").Checked = True
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Sparklines_Sheet1")
+        Assert.Equal("Qty|Sum|Sparklines|Rate|Amount|", Row(ws, 1, 6))
+    End Sub
+
+    ' Minus (-) as debit: debits count negative, credits positive, also on a row that has both; cents are kept.
+    <Fact>
+    Public Sub Mnu_for_Sparklines_CombinedDebitAndCreditKeepTheSignAndTheCents()
+        Dim a = Run({New Object() {"Party", "Debit", "Credit"},
+                     New Object() {"Acme", 100.5, 30.25},
+                     New Object() {"Bolt", 0, 40},
+                     New Object() {"Core", 20, 0}}, "Mnu_for_Sparklines",
+                    Sub(f)
+                        AddIn.Ctl(Of TextBox)(f, "txt_selectRange").Text = "B2:D4"
+                        AddIn.Ctl(Of RadioButton)(f, "rad_OptionCombine").Checked = True
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_DebitColumn"), "Debit")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cmb_CreditColumn"), "Credit")
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_minusdebit").Checked = True
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Sheet1")
+        Assert.Equal({"-70.25", "40", "-20"}, Enumerable.Range(2, 3).Select(Function(r) CStr(ws.Cells(r, 4).Value)).ToArray())
+    End Sub
+
 End Class
