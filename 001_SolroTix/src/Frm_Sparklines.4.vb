@@ -26,8 +26,8 @@ Partial Public Class Frm_Sparklines
 
             End Try
 
-            ' Combine errors are swallowed so that sparklines are still added to the selected
-            ' range.
+            ' An error from either combine goes on to the outer Catch, so no sparklines are
+            ' added afterwards.
             Try
                 If rad_OptionCombine.Checked = True Then
                     CombineColumn()
@@ -36,7 +36,7 @@ Partial Public Class Frm_Sparklines
                     Multiple_Col2Combine()
                 End If
             Catch ex As Exception
-
+                Throw
             End Try
             ' The progress display shown here is ended by EndPrb after the cleanup.
             processThread.Show("Adding Sparklines...Please wait...")
@@ -63,6 +63,7 @@ Partial Public Class Frm_Sparklines
             EndPrb()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -226,9 +227,8 @@ Partial Public Class Frm_Sparklines
             Me.Close()
 
         Catch ex As Exception
-
+            Throw
         End Try
-        ' Closes the form even when a step above failed.
         Me.Close()
     End Sub
 
