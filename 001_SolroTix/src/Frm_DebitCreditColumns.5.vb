@@ -451,13 +451,13 @@ L2:
                                     Dim val1 As Double = Globals.ThisAddIn.Application.Cells(row_count, d_n).value
                                     Dim val2 As Double = Globals.ThisAddIn.Application.Cells(row_count, c_n).value
                                     If Rb_minusdebit.Checked = True Then
-                                        ' When both values are non-zero, the row holds debit minus
-                                        ' credit: 100 and 30 give 70. When one value is zero, the
+                                        ' When both values are non-zero, the row holds credit minus
+                                        ' debit: 100 and 30 give -70. When one value is zero, the
                                         ' other is written, and a positive debit gets a "-"
                                         ' prefix: 0 and 30 give 30, 250 and 0 give "-250". Both
                                         ' zero gives 0.
                                         If val1 <> 0 And val2 <> 0 Then
-                                            Dim TotalVal As Double = val1 - val2
+                                            Dim TotalVal As Double = val2 - val1
                                             Globals.ThisAddIn.Application.Cells(row_count, Total_col).value = TotalVal
 
                                         Else
@@ -478,10 +478,10 @@ L2:
                                     Else
                                         If Rb_minuscredit.Checked = True Then
                                             ' This mirrors the minus-debit rule with the sides
-                                            ' swapped: 100 credit and 30 debit give 70, and a lone
+                                            ' swapped: 100 credit and 30 debit give -70, and a lone
                                             ' positive credit gets the "-" prefix.
                                             If val2 <> 0 And val1 <> 0 Then
-                                                Dim TotalVal As Double = val2 - val1
+                                                Dim TotalVal As Double = val1 - val2
                                                 Globals.ThisAddIn.Application.Cells(row_count, Total_col).value = TotalVal
 
                                             Else

@@ -117,19 +117,18 @@ Partial Public Class Frm_TransposeSpecial
 
                 For i As Long = 2 To row
 
-                    ' CInt turns an empty cell into 0 and rounds fractions to even, so 2.5 becomes
-                    ' 2 and 3.5 becomes 4.
-                    Dim debit As Integer = CInt(Globals.ThisAddIn.Application.Cells(i, d_n).value)
-                    Dim kredit As Integer = CInt(Globals.ThisAddIn.Application.Cells(i, c_n).value)
+                    ' CDbl turns an empty cell into 0 and keeps fractions such as cents.
+                    Dim debit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, d_n).value)
+                    Dim kredit As Double = CDbl(Globals.ThisAddIn.Application.Cells(i, c_n).value)
                     ' A failure here skips only this row, and the loop goes on with the next one.
                     Try
                         If Rb_minusdebit.Checked = True Then
 
 
                             ' When both sides are nonzero the result is the difference. For
-                            ' example, debit 500 and credit 200 give 300.
+                            ' example, debit 500 and credit 200 give -300.
                             If debit <> 0 And kredit <> 0 Then
-                                Dim res As Integer = debit - kredit
+                                Dim res As Double = kredit - debit
 
                                 Globals.ThisAddIn.Application.Cells(i, totalCol).value = res
 
@@ -153,9 +152,9 @@ Partial Public Class Frm_TransposeSpecial
                         ElseIf Rb_minuscredit.Checked = True Then
 
                             ' This mirrors the debit branch with the roles swapped. For example,
-                            ' credit 500 and debit 200 give 300.
+                            ' credit 500 and debit 200 give -300.
                             If kredit <> 0 And debit <> 0 Then
-                                Dim res As Integer = kredit - debit
+                                Dim res As Double = debit - kredit
 
                                 Globals.ThisAddIn.Application.Cells(i, totalCol).value = res
                             ElseIf kredit = 0 Then

@@ -97,13 +97,13 @@ Partial Public Class Frm_Trendline
                     End If
                 Next
                 For i As Long = 2 To row
-                    Dim debitValue As Integer = Globals.ThisAddIn.Application.Cells(i, d_n).value
-                    Dim creditValue As Integer = Globals.ThisAddIn.Application.Cells(i, c_n).value
+                    Dim debitValue As Double = Globals.ThisAddIn.Application.Cells(i, d_n).value
+                    Dim creditValue As Double = Globals.ThisAddIn.Application.Cells(i, c_n).value
                     Try
                         If DB_Trendline4 = "Debit" Then
                             If debitValue <> 0 And creditValue <> 0 Then
 
-                                Dim total As Integer = debitValue - creditValue
+                                Dim total As Double = creditValue - debitValue
                                 Globals.ThisAddIn.Application.Cells(i, totalCol).value = total
                             ElseIf debitValue = 0 Then
                                 Globals.ThisAddIn.Application.Cells(i, totalCol).value = creditValue
@@ -116,7 +116,7 @@ Partial Public Class Frm_Trendline
                             End If
                         ElseIf DB_Trendline4 = "Credit" Then
                             If creditValue <> 0 And debitValue <> 0 Then
-                                Dim total As Integer = creditValue - debitValue
+                                Dim total As Double = debitValue - creditValue
                                 Globals.ThisAddIn.Application.Cells(i, totalCol).value = total
                             ElseIf creditValue = 0 Then
                                 Globals.ThisAddIn.Application.Cells(i, totalCol).value = debitValue
