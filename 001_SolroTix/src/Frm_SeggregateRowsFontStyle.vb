@@ -283,9 +283,11 @@ Public Class Frm_SeggregateRowsFontStyle
             Try
                 ThisAddIn.Application.ActiveSheet.Name = ASNameOrig & "_copy"
             Catch ex As Exception
-                ' Used when the name is taken or rejected. Now.Second (0–59) is appended, and a
-                ' second failure goes to the outer Catch.
-                ThisAddIn.Application.ActiveSheet.Name = ASNameOrig & "_copy" & Now.Second
+                ' Used when the name is taken or rejected. Now.Second (0–59) is appended, the
+                ' sheet's name shortened to fit Excel's 31 characters, and a second failure goes
+                ' to the outer Catch.
+                Dim suffix As String = "_copy" & Now.Second
+                ThisAddIn.Application.ActiveSheet.Name = ASNameOrig.Substring(0, Math.Min(ASNameOrig.Length, 31 - suffix.Length)) & suffix
             End Try
             ASName = ThisAddIn.Application.ActiveSheet.name
             RowCount = ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count

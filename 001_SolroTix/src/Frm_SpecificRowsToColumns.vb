@@ -133,11 +133,12 @@ Public Class Frm_SpecificRowsToColumns
 
             Try
                 ' Renaming fails if the name is taken or longer than 31 characters, and the
-                ' current second is then appended. If that also fails, the outer handler reports
-                ' the error.
+                ' current second is then appended, the sheet's name shortened to fit. If that also
+                ' fails, the outer handler reports the error.
                 Globals.ThisAddIn.Application.ActiveSheet.Name = actsheet & "_copy"
             Catch ex As Exception
-                Globals.ThisAddIn.Application.ActiveSheet.Name = actsheet & "_copy" & Now.Second
+                Dim suffix As String = "_copy" & Now.Second
+                Globals.ThisAddIn.Application.ActiveSheet.Name = actsheet.Substring(0, Math.Min(actsheet.Length, 31 - suffix.Length)) & suffix
             End Try
 
             cpsheetname = Globals.ThisAddIn.Application.ActiveSheet.name
