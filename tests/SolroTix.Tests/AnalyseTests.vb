@@ -521,7 +521,6 @@ Partial Public Class AnalyseTests
         Assert.Equal(10, g.Count)
     End Sub
 
-    ' helper-H: Frm_TimeSeriesNew
     ''' <summary>A sheet with a long name (its name and "_TimeSeries" pass Excel's 31 characters) still gets its result
     ''' sheet, and a season of 5 centres each moving average on the middle of its five periods (row 4 for periods 1-5).</summary>
     <Fact>

@@ -1111,8 +1111,6 @@ Public Class CurateTests
         Assert.Equal(#2024-03-07#, Date.FromOADate(CDbl(a.Sheet.Cells(3, 4).Value2)))
     End Sub
 
-    ' helper-E: Harmonise Data's character removal (Frm_SpecificCharacters).
-
     ''' <summary>Runs Harmonise Data on Sheet1 with only the named column ticked: All, or Specific when pick is given
     ''' (pick answers the character picker).</summary>
     Private Shared Sub Harmonise(a As AddIn, field As String, Optional pick As Action(Of Form) = Nothing)

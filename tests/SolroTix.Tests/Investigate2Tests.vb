@@ -1302,8 +1302,6 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
     End Sub
 
-    ' ---- helper-C (issue 53): Frm_SimpleJoin ----
-
     ''' <summary>Quick Join matches on the checked secondary key wherever it stands, reads an added column past the primary's
     ''' width, and afterwards takes off only the added column, not a primary column whose header contains its name.</summary>
     <Fact>

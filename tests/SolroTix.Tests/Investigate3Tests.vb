@@ -773,7 +773,6 @@ Public Class Investigate3Tests
         Assert.Contains("Please Provide the Values to Find.", a.Messages)
     End Sub
 
-    ' ---- helper D: Frm_Sparklines (Mnu_for_Sparklines) ----
     Private Shared ReadOnly NumbersOnly As Object()() = {
         New Object() {"Qty", "Rate", "Amount"},
         New Object() {2, 50, 100},

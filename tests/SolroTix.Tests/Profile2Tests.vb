@@ -448,8 +448,6 @@ Public Class Profile2Tests
         Assert.Equal(Enumerable.Range(1, 11 - band).Select(Function(j) $"Xco|{11 - band},5|{j}"), rows)
     End Sub
 
-    ' ---- helper-C (issue 53): Frm_Similar ----
-
     ''' <summary>As eLambda runs it with a strip option: the copy of Value 2 is inserted at Value 2's column, and Value 1
     ''' is compared with that copy, not with the column the inserted copy shifted into its old list position.</summary>
     <Fact>
@@ -473,8 +471,6 @@ Public Class Profile2Tests
         Assert.Equal({"Name1", "Name2_Dup", "Name2", "Other", "Similar"}, Enumerable.Range(1, 5).Select(Function(c) Convert.ToString(a.Sheet.Cells(1, c).Value)).ToArray())
         Assert.Equal({"Similar", "True", "True"}, Column(a, 5))
     End Sub
-
-    ' helper-F: Split by Delimiter and Split Segment.
 
     ''' <summary>Split by Delimiter into columns: an empty cell after a split row stays empty (it took that row's parts),
     ''' and with a cap of 2 the part column is inserted at the first row that splits, not only when row 2 does (the

@@ -1340,7 +1340,6 @@ Public Class ProfileTests
         Next
     End Sub
 
-    ' helper-G: Frm_StratifySumOfTwoFlds.
     ''' <summary>The sum of two fields takes the first listed field (the default) as the field to total too: Amount
     ''' times Amount lands in the column after the sheet's own.</summary>
     <Fact>

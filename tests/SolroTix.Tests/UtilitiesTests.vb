@@ -749,7 +749,6 @@ Public Class UtilitiesTests
         Assert.Equal({"Specify Client Name", "Specify a correct Serial Number", "Please enter Valid email id format", "Please enter Password"}, a.Messages)
     End Sub
 
-    ' helper-H: Frm_TipOftheDay
     ''' <summary>The daily tip goes on from the one last closed (its number is kept in the registry key that the setup
     ''' makes), and stepping past the last tip twice and back, declining to wrap, stays on the tips.</summary>
     <Fact>
