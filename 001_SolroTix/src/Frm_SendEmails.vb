@@ -165,211 +165,211 @@ Public Class Frm_SendEmails
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Dim failedIds As String = ""
         Try
-        STartProgressBar()
-        Dim alValues As New ArrayList
-        Dim STRng As String = Trim(Txt_StartingRange.Text)
-        Dim ENRng As String = Trim(Txt_EndingRange.Text)
-        STRng = REMOVENUMERIC(STRng)
-        ENRng = REMOVENUMERIC(ENRng)
-        ' This is an implicit String to Integer conversion, so text that does not reduce to a
-        ' whole number throws here.
-        Dim StNo As Integer = STRng
-        Dim EndNo As Integer = ENRng
-        Dim ALpha As String = REMOVEALPHA(Txt_StartingRange.Text)
-        alValues.Clear()
-        Mail_Ids.Clear()
-        If Rb_Range.Checked Then
-            ' Every row from StNo to EndNo inclusive is read from the starting cell's column only,
-            ' and the ending cell's column is ignored. Rows 2 to 10 give 9 addresses; an end row
-            ' below the start row reads none.
-            For part_no As Integer = StNo To EndNo
-                Dim cellvalue As String = CType(CType(Globals.ThisAddIn.Application, Microsoft.Office.Interop.Excel._Application).Range(ALpha & part_no, Type.Missing).Value, String)
-                alValues.Add(cellvalue)
-                Mail_Ids.Add(cellvalue)
-            Next
-        ElseIf Rb_Colunm.Checked Then
-            Dim rowcount As Integer = 0
-            rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
-            Dim colcount As Integer = 0
-            ' The match position plus one is used as the worksheet column, so gCFOrderFields must
-            ' be in the sheet's column order. The third field maps to column 3.
-            For CFO_1 As Integer = 0 To gCFOrderFields.Count - 1
-                If gCFOrderFields(CFO_1) = Cbo_SelectColumns.SelectedItem.ToString() Then
-                    colcount = CFO_1 + 1
-                    Exit For
-                End If
-            Next
-            ' Row 1 is taken as the header and skipped. The upper bound is the used range's row
-            ' count.
-            For row_no As Integer = 2 To rowcount
-                Dim cellvalue As String = CType(Globals.ThisAddIn.Application.ActiveSheet.Cells(row_no, colcount).Value, String)
-                alValues.Add(cellvalue)
-                Mail_Ids.Add(cellvalue)
-            Next
-        End If
+            STartProgressBar()
+            Dim alValues As New ArrayList
+            Dim STRng As String = Trim(Txt_StartingRange.Text)
+            Dim ENRng As String = Trim(Txt_EndingRange.Text)
+            STRng = REMOVENUMERIC(STRng)
+            ENRng = REMOVENUMERIC(ENRng)
+            ' This is an implicit String to Integer conversion, so text that does not reduce to a
+            ' whole number throws here.
+            Dim StNo As Integer = STRng
+            Dim EndNo As Integer = ENRng
+            Dim ALpha As String = REMOVEALPHA(Txt_StartingRange.Text)
+            alValues.Clear()
+            Mail_Ids.Clear()
+            If Rb_Range.Checked Then
+                ' Every row from StNo to EndNo inclusive is read from the starting cell's column only,
+                ' and the ending cell's column is ignored. Rows 2 to 10 give 9 addresses; an end row
+                ' below the start row reads none.
+                For part_no As Integer = StNo To EndNo
+                    Dim cellvalue As String = CType(CType(Globals.ThisAddIn.Application, Microsoft.Office.Interop.Excel._Application).Range(ALpha & part_no, Type.Missing).Value, String)
+                    alValues.Add(cellvalue)
+                    Mail_Ids.Add(cellvalue)
+                Next
+            ElseIf Rb_Colunm.Checked Then
+                Dim rowcount As Integer = 0
+                rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                Dim colcount As Integer = 0
+                ' The match position plus one is used as the worksheet column, so gCFOrderFields must
+                ' be in the sheet's column order. The third field maps to column 3.
+                For CFO_1 As Integer = 0 To gCFOrderFields.Count - 1
+                    If gCFOrderFields(CFO_1) = Cbo_SelectColumns.SelectedItem.ToString() Then
+                        colcount = CFO_1 + 1
+                        Exit For
+                    End If
+                Next
+                ' Row 1 is taken as the header and skipped. The upper bound is the used range's row
+                ' count.
+                For row_no As Integer = 2 To rowcount
+                    Dim cellvalue As String = CType(Globals.ThisAddIn.Application.ActiveSheet.Cells(row_no, colcount).Value, String)
+                    alValues.Add(cellvalue)
+                    Mail_Ids.Add(cellvalue)
+                Next
+            End If
 
-        Mail_ServerName = ""
-        Mail_Port = ""
-        Mail_EmailId = ""
-        Mail_Password = ""
-        Mail_CertificateStatus = ""
-        If Chk_SSLCertification.Checked Then
-            Mail_CertificateStatus = "True"
-        Else
-            Mail_CertificateStatus = "False"
-        End If
-        Dim servername As String
-        Dim portname As String
-        Dim emailid, password As String
-        servername = ""
-        portname = ""
-        emailid = ""
-        password = ""
-        servername = Trim(Txt_ServerName.Text)
-        Mail_ServerName = servername
-        portname = Trim(Txt_PortNo.Text)
-        Mail_Port = portname
-        ' For a preset, the user types only the part before the suffix and the label's suffix is
-        ' appended. The combined address is used both as the sender and as the SMTP user name.
-        If Cbo_SelectTypeofMails.SelectedItem = "Other" Then
-            emailid = Trim(Txt_EmailId.Text)
-            Mail_EmailId = emailid
-        Else
-            emailid = Trim(Txt_EmailId.Text) + Lbl_MailType.Text
-            Mail_EmailId = emailid
-        End If
-        password = Trim(Txt_Password.Text)
-        Mail_Password = password
+            Mail_ServerName = ""
+            Mail_Port = ""
+            Mail_EmailId = ""
+            Mail_Password = ""
+            Mail_CertificateStatus = ""
+            If Chk_SSLCertification.Checked Then
+                Mail_CertificateStatus = "True"
+            Else
+                Mail_CertificateStatus = "False"
+            End If
+            Dim servername As String
+            Dim portname As String
+            Dim emailid, password As String
+            servername = ""
+            portname = ""
+            emailid = ""
+            password = ""
+            servername = Trim(Txt_ServerName.Text)
+            Mail_ServerName = servername
+            portname = Trim(Txt_PortNo.Text)
+            Mail_Port = portname
+            ' For a preset, the user types only the part before the suffix and the label's suffix is
+            ' appended. The combined address is used both as the sender and as the SMTP user name.
+            If Cbo_SelectTypeofMails.SelectedItem = "Other" Then
+                emailid = Trim(Txt_EmailId.Text)
+                Mail_EmailId = emailid
+            Else
+                emailid = Trim(Txt_EmailId.Text) + Lbl_MailType.Text
+                Mail_EmailId = emailid
+            End If
+            password = Trim(Txt_Password.Text)
+            Mail_Password = password
 
-        ' The progress bar is stopped before a modal dialog is opened. In Copy Content mode, the
-        ' send loop below is skipped.
-        EndProgressBar()
-        If Rb_Input.Checked Then
-            Dim f As New Frm_MailTemplate
-            f.ShowDialog()
-        ElseIf Rb_CopyContent.Checked Then
-            Dim f As New Frm_PasteCopiedContent
-            f.ShowDialog()
-            GoTo last
-        End If
-        STartProgressBar()
-        For Mail_1 As Integer = 0 To alValues.Count - 1
-            Dim sar1 As String = CStr(alValues(Mail_1))
-            ' Empty cells come back as Nothing and are skipped rather than sent.
-            If sar1 IsNot Nothing Then
-                ' Any failure for one recipient is caught here, so the remaining recipients are
-                ' still tried.
-                Try
+            ' The progress bar is stopped before a modal dialog is opened. In Copy Content mode, the
+            ' send loop below is skipped.
+            EndProgressBar()
+            If Rb_Input.Checked Then
+                Dim f As New Frm_MailTemplate
+                f.ShowDialog()
+            ElseIf Rb_CopyContent.Checked Then
+                Dim f As New Frm_PasteCopiedContent
+                f.ShowDialog()
+                GoTo last
+            End If
+            STartProgressBar()
+            For Mail_1 As Integer = 0 To alValues.Count - 1
+                Dim sar1 As String = CStr(alValues(Mail_1))
+                ' Empty cells come back as Nothing and are skipped rather than sent.
+                If sar1 IsNot Nothing Then
+                    ' Any failure for one recipient is caught here, so the remaining recipients are
+                    ' still tried.
+                    Try
 
-                    Dim SrstrFromEmailID As String
-                    ' The recipient address is lower-cased before use.
-                    SrstrFromEmailID = LCase(sar1)
+                        Dim SrstrFromEmailID As String
+                        ' The recipient address is lower-cased before use.
+                        SrstrFromEmailID = LCase(sar1)
 
-                    Dim FromAddress As New MailAddress(Mailing_Name & " <" & emailid & ">")
-                    Using objMessage As New MailMessage()
-                        ' The HTML body joins the greeting, the four body parts and the signature,
-                        ' with each part preceded by a blank line.
-                        Dim msgMain As String = Nothing
-                        objMessage.Subject = Mailing_Subject & ""
+                        Dim FromAddress As New MailAddress(Mailing_Name & " <" & emailid & ">")
+                        Using objMessage As New MailMessage()
+                            ' The HTML body joins the greeting, the four body parts and the signature,
+                            ' with each part preceded by a blank line.
+                            Dim msgMain As String = Nothing
+                            objMessage.Subject = Mailing_Subject & ""
 
-                        msgMain = msgMain & Mailing_GenericAddressName & ""
-                        msgMain = msgMain & "<br />"
+                            msgMain = msgMain & Mailing_GenericAddressName & ""
+                            msgMain = msgMain & "<br />"
 
-                        msgMain &= "<br />" & Mailing_GenericMailBody1
-                        msgMain &= "<br />"
+                            msgMain &= "<br />" & Mailing_GenericMailBody1
+                            msgMain &= "<br />"
 
-                        msgMain &= "<br />" & Mailing_GenericMailBody2
-                        msgMain &= "<br />"
+                            msgMain &= "<br />" & Mailing_GenericMailBody2
+                            msgMain &= "<br />"
 
-                        msgMain &= "<br />" & Mailing_GenericMailBody3
-                        msgMain &= "<br />"
+                            msgMain &= "<br />" & Mailing_GenericMailBody3
+                            msgMain &= "<br />"
 
-                        msgMain &= "<br />" & Mailing_GenericMailBody4
-                        msgMain &= "<br />"
+                            msgMain &= "<br />" & Mailing_GenericMailBody4
+                            msgMain &= "<br />"
 
-                        msgMain &= "<br />" & Mailing_Signature
-                        msgMain &= "<br /><br />"
+                            msgMain &= "<br />" & Mailing_Signature
+                            msgMain &= "<br /><br />"
 
-                        objMessage.Body = msgMain
+                            objMessage.Body = msgMain
 
-                        objMessage.IsBodyHtml = True
+                            objMessage.IsBodyHtml = True
 
-                        Using SMTPDtls As New SmtpClient
-                        SMTPDtls.Host = "" & servername & ""
+                            Using SMTPDtls As New SmtpClient
+                                SMTPDtls.Host = "" & servername & ""
 
-                        If Chk_SSLCertification.Checked = True Then
-                            SMTPDtls.EnableSsl = True
-                        ElseIf Chk_SSLCertification.Checked = False Then
-                            SMTPDtls.EnableSsl = False
-                        End If
-
-                        Dim SMTPUserinfo As New System.Net.NetworkCredential("" & emailid & "", "" & password & "")
-
-                        objMessage.From = FromAddress
-                        objMessage.To.Add(New MailAddress(SrstrFromEmailID))
-                        ' CC and BCC are added only when the box is ticked and the matching status
-                        ' string is exactly "True". A bad address stops this message from being
-                        ' sent, and the failure is reported.
-                        Try
-                            If Chk_AddCC.Checked Then
-                                If Mailing_CCStatus = "True" Then
-                                    For CC_Email As Integer = 0 To Mailing_CCMailIDs.Count - 1
-                                        Dim SrstrCCEmailID As String = Mailing_CCMailIDs(CC_Email).ToString
-                                        objMessage.CC.Add(New MailAddress("" & SrstrCCEmailID & ""))
-                                    Next
+                                If Chk_SSLCertification.Checked = True Then
+                                    SMTPDtls.EnableSsl = True
+                                ElseIf Chk_SSLCertification.Checked = False Then
+                                    SMTPDtls.EnableSsl = False
                                 End If
-                                If Mailing_BccStatus = "True" Then
 
-                                    For BCC_Email As Integer = 0 To Mailing_BccMailIDs.Count - 1
-                                        Dim SrstrBCCEmailID As String = Mailing_BccMailIDs(BCC_Email).ToString
-                                        objMessage.Bcc.Add(New MailAddress("" & SrstrBCCEmailID & ""))
+                                Dim SMTPUserinfo As New System.Net.NetworkCredential("" & emailid & "", "" & password & "")
+
+                                objMessage.From = FromAddress
+                                objMessage.To.Add(New MailAddress(SrstrFromEmailID))
+                                ' CC and BCC are added only when the box is ticked and the matching status
+                                ' string is exactly "True". A bad address stops this message from being
+                                ' sent, and the failure is reported.
+                                Try
+                                    If Chk_AddCC.Checked Then
+                                        If Mailing_CCStatus = "True" Then
+                                            For CC_Email As Integer = 0 To Mailing_CCMailIDs.Count - 1
+                                                Dim SrstrCCEmailID As String = Mailing_CCMailIDs(CC_Email).ToString
+                                                objMessage.CC.Add(New MailAddress("" & SrstrCCEmailID & ""))
+                                            Next
+                                        End If
+                                        If Mailing_BccStatus = "True" Then
+
+                                            For BCC_Email As Integer = 0 To Mailing_BccMailIDs.Count - 1
+                                                Dim SrstrBCCEmailID As String = Mailing_BccMailIDs(BCC_Email).ToString
+                                                objMessage.Bcc.Add(New MailAddress("" & SrstrBCCEmailID & ""))
+                                            Next
+                                        End If
+                                    End If
+                                Catch ex As Exception
+                                    Throw
+                                End Try
+                                ' A new Attachment is built for each recipient, and disposing the message
+                                ' in the Using block also releases its attachments. A failing file stops
+                                ' this message from being sent, and the failure is reported.
+                                Try
+                                    For Attachment As Integer = 0 To Mailing_Attachment.Count - 1
+                                        Dim SrstrAttachment As String = Mailing_Attachment(Attachment).ToString
+                                        Dim data As Attachment = New Attachment(SrstrAttachment)
+                                        objMessage.Attachments.Add(data)
                                     Next
-                                End If
-                            End If
-                        Catch ex As Exception
-                            Throw
-                        End Try
-                        ' A new Attachment is built for each recipient, and disposing the message
-                        ' in the Using block also releases its attachments. A failing file stops
-                        ' this message from being sent, and the failure is reported.
-                        Try
-                            For Attachment As Integer = 0 To Mailing_Attachment.Count - 1
-                                Dim SrstrAttachment As String = Mailing_Attachment(Attachment).ToString
-                                Dim data As Attachment = New Attachment(SrstrAttachment)
-                                objMessage.Attachments.Add(data)
-                            Next
-                        Catch ex As Exception
-                            Throw
-                        End Try
+                                Catch ex As Exception
+                                    Throw
+                                End Try
 
 
-                        ' Setting UseDefaultCredentials replaces Credentials, so the explicit
-                        ' credentials must be assigned after it or the typed account would not be
-                        ' used.
-                        SMTPDtls.UseDefaultCredentials = True
-                        SMTPDtls.Credentials = SMTPUserinfo
-                        ' Port is an Integer, so the port text is converted here. Non-numeric text
-                        ' throws, and that recipient is skipped by the outer Catch.
-                        SMTPDtls.Port = portname
-                        SMTPDtls.Send(objMessage)
+                                ' Setting UseDefaultCredentials replaces Credentials, so the explicit
+                                ' credentials must be assigned after it or the typed account would not be
+                                ' used.
+                                SMTPDtls.UseDefaultCredentials = True
+                                SMTPDtls.Credentials = SMTPUserinfo
+                                ' Port is an Integer, so the port text is converted here. Non-numeric text
+                                ' throws, and that recipient is skipped by the outer Catch.
+                                SMTPDtls.Port = portname
+                                SMTPDtls.Send(objMessage)
+                            End Using
+
                         End Using
 
-                    End Using
 
+                    Catch ex As Exception
+                        failedIds &= vbCrLf & sar1 & ": " & ex.Message
+                    End Try
+                End If
+            Next
 
-                Catch ex As Exception
-                    failedIds &= vbCrLf & sar1 & ": " & ex.Message
-                End Try
-            End If
-        Next
-
-last:
-        Me.Close()
+    last:
+            Me.Close()
         Finally
-        EndProgressBar()
+            EndProgressBar()
 
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
         If failedIds <> "" Then
             MessageBox.Show("The following mails could not be sent:" & failedIds, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)

@@ -169,111 +169,111 @@ Public Class Frm_SendMail_AllFormatType
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
             Try
-            STartProgressBar()
+                STartProgressBar()
 
-            Dim myarray As New ArrayList
+                Dim myarray As New ArrayList
 
-            Dim KStr As String = Trim(Txt_StartingRange.Text)
-            Dim Tstr As String = Trim(Txt_EndingRange.Text)
+                Dim KStr As String = Trim(Txt_StartingRange.Text)
+                Dim Tstr As String = Trim(Txt_EndingRange.Text)
 
-            KStr = REMOVENUMERIC(KStr)
-            Tstr = REMOVENUMERIC(Tstr)
+                KStr = REMOVENUMERIC(KStr)
+                Tstr = REMOVENUMERIC(Tstr)
 
-            ' CInt throws unless each text left by REMOVENUMERIC is numeric. This runs in Column
-            ' mode too, so both range boxes must hold convertible text even when a column is
-            ' chosen.
-            Dim CStart As Integer = CInt(KStr)
-            Dim Cend As Integer = CInt(Tstr)
-            Dim KStr1 As String = REMOVEALPHA(Txt_StartingRange.Text)
+                ' CInt throws unless each text left by REMOVENUMERIC is numeric. This runs in Column
+                ' mode too, so both range boxes must hold convertible text even when a column is
+                ' chosen.
+                Dim CStart As Integer = CInt(KStr)
+                Dim Cend As Integer = CInt(Tstr)
+                Dim KStr1 As String = REMOVEALPHA(Txt_StartingRange.Text)
 
-            myarray.Clear()
-            ' Mail_Ids is cleared on each run so addresses from an earlier run are not carried
-            ' over.
-            Mail_Ids.Clear()
-            If Rb_Range.Checked = True Then
-                ' If the ending row is below the starting row, the loop runs zero times and no
-                ' addresses are collected.
-                For Count As Integer = CStart To Cend
-
-
-                    ' The column text from REMOVEALPHA is joined with each row number to form a
-                    ' cell address. Empty cells come back as Nothing and are still added.
-                    Dim Value As String = Globals.ThisAddIn.Application.Range(KStr1 & CStr(Count)).Value
-                    myarray.Add(Value)
-                    Mail_Ids.Add(Value)
-
-                Next
-            ElseIf Rb_Colunm.Checked = True Then
-                Dim Kint As Integer = 0
-                Kint = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
-                Dim fieldno As Integer = 0
-                For K As Integer = 0 To gCFOrderFields.Count - 1
-                    If gCFOrderFields(K) = Cbo_SelectColumns.SelectedItem.ToString Then
-                        ' Excel columns are 1-based, so the field at list index 0 maps to column
-                        ' 1. The search goes by name because the combo is filtered and starts with
-                        ' a placeholder, so combo indexes don't line up with gCFOrderFields.
-                        fieldno = K + 1
-                        Exit For
-                    End If
-                Next
-                ' Row 1 is skipped as the header. Rows 2 up to the used-range row count are read,
-                ' and blank cells are added as well.
-                For K As Integer = 2 To Kint
-                    Dim KValue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(K, fieldno).Value
-                    myarray.Add(KValue)
-                    Mail_Ids.Add(KValue)
-                Next
-
-            End If
-
-            Mail_ServerName = ""
-            Mail_Port = ""
-            Mail_EmailId = ""
-            Mail_Password = ""
-            Mail_CertificateStatus = ""
-
-            If Chk_SSLCertification.Checked = True Then
-                ' The SSL setting is stored as the text "True" or "False", not as a Boolean.
-                Mail_CertificateStatus = "True"
-            Else
-                Mail_CertificateStatus = "False"
-            End If
+                myarray.Clear()
+                ' Mail_Ids is cleared on each run so addresses from an earlier run are not carried
+                ' over.
+                Mail_Ids.Clear()
+                If Rb_Range.Checked = True Then
+                    ' If the ending row is below the starting row, the loop runs zero times and no
+                    ' addresses are collected.
+                    For Count As Integer = CStart To Cend
 
 
-            Dim KMailServer As String = ""
-            Dim KPort As String = ""
-            Dim KEmailId As String = ""
-            Dim KPassword As String = ""
+                        ' The column text from REMOVEALPHA is joined with each row number to form a
+                        ' cell address. Empty cells come back as Nothing and are still added.
+                        Dim Value As String = Globals.ThisAddIn.Application.Range(KStr1 & CStr(Count)).Value
+                        myarray.Add(Value)
+                        Mail_Ids.Add(Value)
 
-            KMailServer = Trim(Txt_ServerName.Text)
-            Mail_ServerName = KMailServer
+                    Next
+                ElseIf Rb_Colunm.Checked = True Then
+                    Dim Kint As Integer = 0
+                    Kint = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                    Dim fieldno As Integer = 0
+                    For K As Integer = 0 To gCFOrderFields.Count - 1
+                        If gCFOrderFields(K) = Cbo_SelectColumns.SelectedItem.ToString Then
+                            ' Excel columns are 1-based, so the field at list index 0 maps to column
+                            ' 1. The search goes by name because the combo is filtered and starts with
+                            ' a placeholder, so combo indexes don't line up with gCFOrderFields.
+                            fieldno = K + 1
+                            Exit For
+                        End If
+                    Next
+                    ' Row 1 is skipped as the header. Rows 2 up to the used-range row count are read,
+                    ' and blank cells are added as well.
+                    For K As Integer = 2 To Kint
+                        Dim KValue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(K, fieldno).Value
+                        myarray.Add(KValue)
+                        Mail_Ids.Add(KValue)
+                    Next
 
-            KPort = Trim(Txt_PortNo.Text)
-            Mail_Port = KPort
+                End If
 
-            If Cbo_SelectTypeofMails.SelectedItem = "Other" Then
-                KEmailId = Trim(Txt_EmailId.Text)
-                Mail_EmailId = KEmailId
-            Else
-                KEmailId = Trim(Txt_EmailId.Text) + Lbl_MailType.Text
-                Mail_EmailId = KEmailId
-            End If
+                Mail_ServerName = ""
+                Mail_Port = ""
+                Mail_EmailId = ""
+                Mail_Password = ""
+                Mail_CertificateStatus = ""
 
-            KPassword = Trim(Txt_Password.Text)
-            Mail_Password = KPassword
+                If Chk_SSLCertification.Checked = True Then
+                    ' The SSL setting is stored as the text "True" or "False", not as a Boolean.
+                    Mail_CertificateStatus = "True"
+                Else
+                    Mail_CertificateStatus = "False"
+                End If
 
-            Dim KFrm_PasteCopiedContent As New Frm_PasteCopiedContent
-            ' ShowDialog blocks until the template dialog closes. All Mail_ values are set before
-            ' it opens, and this form closes only afterwards.
-            KFrm_PasteCopiedContent.ShowDialog()
 
-            Me.Close()
+                Dim KMailServer As String = ""
+                Dim KPort As String = ""
+                Dim KEmailId As String = ""
+                Dim KPassword As String = ""
+
+                KMailServer = Trim(Txt_ServerName.Text)
+                Mail_ServerName = KMailServer
+
+                KPort = Trim(Txt_PortNo.Text)
+                Mail_Port = KPort
+
+                If Cbo_SelectTypeofMails.SelectedItem = "Other" Then
+                    KEmailId = Trim(Txt_EmailId.Text)
+                    Mail_EmailId = KEmailId
+                Else
+                    KEmailId = Trim(Txt_EmailId.Text) + Lbl_MailType.Text
+                    Mail_EmailId = KEmailId
+                End If
+
+                KPassword = Trim(Txt_Password.Text)
+                Mail_Password = KPassword
+
+                Dim KFrm_PasteCopiedContent As New Frm_PasteCopiedContent
+                ' ShowDialog blocks until the template dialog closes. All Mail_ values are set before
+                ' it opens, and this form closes only afterwards.
+                KFrm_PasteCopiedContent.ShowDialog()
+
+                Me.Close()
 
             Finally
-            EndProgressBar()
+                EndProgressBar()
 
-            Globals.ThisAddIn.Application.DisplayAlerts = True
-            Globals.ThisAddIn.Application.ScreenUpdating = True
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
             End Try
 
         End If

@@ -201,215 +201,215 @@ Public Class Frm_SendMultipleMails
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Dim failedMails As String = ""
         Try
-        STartProgressBar()
+            STartProgressBar()
 
 
-        Dim objArray As New ArrayList
+            Dim objArray As New ArrayList
 
 
-        Dim StartingRange As String = Trim(Txt_StartingRange.Text)
+            Dim StartingRange As String = Trim(Txt_StartingRange.Text)
 
-        Dim EndingRange As String = Trim(Txt_EndingRange.Text)
-
-
-        ' These conversions run in both modes, so the range boxes must yield integers even when
-        ' Column is chosen. CInt throws on non-numeric text and nothing catches it in this
-        ' handler.
-        StartingRange = REMOVENUMERIC(StartingRange)
-
-        EndingRange = REMOVENUMERIC(EndingRange)
-
-        Dim s As Integer = CInt(StartingRange)
-
-        Dim EndNo As Integer = CInt(EndingRange)
+            Dim EndingRange As String = Trim(Txt_EndingRange.Text)
 
 
-        Dim AlphaCharacter As String = REMOVEALPHA(Txt_StartingRange.Text)
+            ' These conversions run in both modes, so the range boxes must yield integers even when
+            ' Column is chosen. CInt throws on non-numeric text and nothing catches it in this
+            ' handler.
+            StartingRange = REMOVENUMERIC(StartingRange)
 
-        objArray.Clear()
-        If Rb_Range.Checked = True Then
-            ' The loop is inclusive. If the ending row is below the starting row, nothing is
-            ' collected.
-            For i As Integer = s To EndNo
+            EndingRange = REMOVENUMERIC(EndingRange)
 
-                ' The cell address is the column text joined to row i, read from the active sheet.
-                ' For example, "B" with i = 5 reads B5.
-                Dim comboText As String = CStr(Globals.ThisAddIn.Application.Range(AlphaCharacter & CStr(i) & "").Value)
+            Dim s As Integer = CInt(StartingRange)
 
-                objArray.Add(comboText)
-            Next
-        ElseIf Rb_Colunm.Checked = True Then
-            Dim RowCount As Integer = 0
-            RowCount = (Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count)
-            Dim ColNo As Integer = 0
-
-            For icl As Integer = 0 To gCFOrderFields.Count - 1
-                If gCFOrderFields(icl) = Cbo_SelectColumns.SelectedItem.ToString Then
-                    ' Excel columns are 1-based, so the third field in gCFOrderFields maps to
-                    ' column 3. This relies on the field order matching the sheet's column order.
-                    ColNo = icl + 1
-                    Exit For
-                End If
-            Next
-            ' Row 1 is taken as the header row, so reading starts at row 2.
-            For Count As Integer = 2 To RowCount
-                Dim Serialnovalue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(Count, ColNo).Value
-                objArray.Add(Serialnovalue)
-            Next
-        End If
-
-        Dim ServerName As String = ""
-        Dim PortNumber As String = ""
-        Dim EmailID As String = ""
-        Dim Password As String = ""
+            Dim EndNo As Integer = CInt(EndingRange)
 
 
-        ServerName = Trim(Txt_ServerName.Text)
-        PortNumber = Trim(Txt_PortNo.Text)
-        If Cbo_SelectTypeofMails.SelectedItem = "Other" Then
-            EmailID = Trim(Txt_EmailId.Text)
-        Else
-            EmailID = Trim(Txt_EmailId.Text) & Lbl_MailType.Text
-        End If
-        Password = Trim(Txt_Password.Text)
-        For ar As Integer = 0 To objArray.Count - 1
-            ' Empty cells give Nothing and are skipped without sending.
-            If objArray(ar) IsNot Nothing Then
-                Dim MailSubject As String
+            Dim AlphaCharacter As String = REMOVEALPHA(Txt_StartingRange.Text)
 
-                ' Each recipient has its own Try, so a bad address, a refused login or an SMTP
-                ' error skips only that mail and the loop carries on; failures are listed after it.
-                Try
+            objArray.Clear()
+            If Rb_Range.Checked = True Then
+                ' The loop is inclusive. If the ending row is below the starting row, nothing is
+                ' collected.
+                For i As Integer = s To EndNo
 
-                    ' This holds the recipient address, lower-cased, not a subject. The real
-                    ' subject is set from Mailing_Subject below.
-                    MailSubject = LCase(objArray(ar).ToString)
-                    ' MailAddress parses the "Display Name <address>" form, with Mailing_Name as
-                    ' the display name.
-                    Dim fromAddress As New MailAddress("" & Mailing_Name & " <" & EmailID & ">")
-                    Using message As New MailMessage()
-                        Dim messageBody As String = Nothing
+                    ' The cell address is the column text joined to row i, read from the active sheet.
+                    ' For example, "B" with i = 5 reads B5.
+                    Dim comboText As String = CStr(Globals.ThisAddIn.Application.Range(AlphaCharacter & CStr(i) & "").Value)
 
-                        message.Subject = Mailing_Subject & ""
+                    objArray.Add(comboText)
+                Next
+            ElseIf Rb_Colunm.Checked = True Then
+                Dim RowCount As Integer = 0
+                RowCount = (Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count)
+                Dim ColNo As Integer = 0
 
-                        ' messageBody starts as Nothing, and string concatenation treats that as
-                        ' empty text.
-                        messageBody = messageBody + Mailing_GenericAddressName & ""
-
-                        ' Each template part is separated by a blank line made of two <br /> tags,
-                        ' because the body is sent as HTML.
-                        messageBody = messageBody + "<br />" & "<br />" & Mailing_GenericMailBody1
-                        messageBody = messageBody + "<br />"
-                        messageBody = messageBody + "<br />" & Mailing_GenericMailBody2
-                        messageBody = messageBody + "<br />"
-                        messageBody = messageBody + "<br />" & Mailing_GenericMailBody3
-                        messageBody = messageBody + "<br />"
-                        messageBody = messageBody + "<br />" & Mailing_GenericMailBody4
-                        messageBody = messageBody + "<br />"
-                        messageBody = messageBody + "<br />" & Mailing_Signature
-                        messageBody = messageBody + "<br /><br />"
-
-                        message.Body = messageBody
-
-                        message.IsBodyHtml = True
-
-                        Using smtps As New SmtpClient()
-
-                        smtps.Host = "" & ServerName & ""
-
-
-                        If Chk_SSLCertification.Checked = True Then
-
-                            smtps.EnableSsl = True
-
-                        ElseIf Chk_SSLCertification.Checked = False Then
-
-                            smtps.EnableSsl = False
-                        End If
-
-                        Dim networkCredential As New NetworkCredential("" & EmailID & "", "" & Password & "")
-
-
-                        message.From = fromAddress
-                        message.To.Add(New MailAddress(MailSubject))
-
-                        Try
-
-                            ' CC and BCC are added only when the box is ticked and the stored
-                            ' status is the text "True".
-                            If Chk_AddCC.Checked = True Then
-                                If Mailing_CCStatus = "True" Then
-                                    For cc As Integer = 0 To Mailing_CCMailIDs.Count - 1
-                                        Dim CCMailIDs As String = Mailing_CCMailIDs(cc).ToString
-
-                                        Try
-                                            message.CC.Add(New MailAddress("" & CCMailIDs & ""))
-                                        Catch exCCItem As Exception
-
-                                        End Try
-                                    Next
-
-                                End If
-
-                                If Mailing_BccStatus = "True" Then
-                                    For bcc As Integer = 0 To Mailing_BccMailIDs.Count - 1
-                                        Dim BccMailIDs As String = Mailing_BccMailIDs(bcc).ToString
-
-                                        Try
-                                            message.Bcc.Add(New MailAddress("" & BccMailIDs & ""))
-                                        Catch exBccItem As Exception
-
-                                        End Try
-                                    Next
-
-                                End If
-                            End If
-
-                        Catch exCC As Exception
-
-                        End Try
-                        ' If any attachment path fails, that mail is not sent and the failure is
-                        ' listed after the loop.
-                        Try
-                            For atch As Integer = 0 To Mailing_Attachment.Count - 1
-                                Dim Attachments As String = Mailing_Attachment(atch).ToString
-                                Dim attachedfile As New System.Net.Mail.Attachment(Attachments)
-
-                                message.Attachments.Add(attachedfile)
-                            Next
-                        Catch exA As Exception
-                            Throw
-                        End Try
-
-                        ' Order matters here. Setting UseDefaultCredentials to True puts the
-                        ' Windows logon in Credentials, so the account credential has to be
-                        ' assigned after it to take effect.
-                        smtps.UseDefaultCredentials = True
-
-
-                        smtps.Credentials = networkCredential
-
-                        ' The port must be plain digits. CInt throws otherwise, and the
-                        ' per-recipient Try catches it, so every recipient is then skipped.
-                        smtps.Port = CInt(PortNumber)
-                        smtps.Send(message)
-                        End Using
-                    End Using
-
-                Catch ex As Exception
-                    failedMails = failedMails & objArray(ar).ToString & " - " & ex.Message & vbCrLf
-                End Try
-
-
+                For icl As Integer = 0 To gCFOrderFields.Count - 1
+                    If gCFOrderFields(icl) = Cbo_SelectColumns.SelectedItem.ToString Then
+                        ' Excel columns are 1-based, so the third field in gCFOrderFields maps to
+                        ' column 3. This relies on the field order matching the sheet's column order.
+                        ColNo = icl + 1
+                        Exit For
+                    End If
+                Next
+                ' Row 1 is taken as the header row, so reading starts at row 2.
+                For Count As Integer = 2 To RowCount
+                    Dim Serialnovalue As String = Globals.ThisAddIn.Application.ActiveSheet.Cells(Count, ColNo).Value
+                    objArray.Add(Serialnovalue)
+                Next
             End If
 
-        Next
+            Dim ServerName As String = ""
+            Dim PortNumber As String = ""
+            Dim EmailID As String = ""
+            Dim Password As String = ""
 
-        Me.Close()
+
+            ServerName = Trim(Txt_ServerName.Text)
+            PortNumber = Trim(Txt_PortNo.Text)
+            If Cbo_SelectTypeofMails.SelectedItem = "Other" Then
+                EmailID = Trim(Txt_EmailId.Text)
+            Else
+                EmailID = Trim(Txt_EmailId.Text) & Lbl_MailType.Text
+            End If
+            Password = Trim(Txt_Password.Text)
+            For ar As Integer = 0 To objArray.Count - 1
+                ' Empty cells give Nothing and are skipped without sending.
+                If objArray(ar) IsNot Nothing Then
+                    Dim MailSubject As String
+
+                    ' Each recipient has its own Try, so a bad address, a refused login or an SMTP
+                    ' error skips only that mail and the loop carries on; failures are listed after it.
+                    Try
+
+                        ' This holds the recipient address, lower-cased, not a subject. The real
+                        ' subject is set from Mailing_Subject below.
+                        MailSubject = LCase(objArray(ar).ToString)
+                        ' MailAddress parses the "Display Name <address>" form, with Mailing_Name as
+                        ' the display name.
+                        Dim fromAddress As New MailAddress("" & Mailing_Name & " <" & EmailID & ">")
+                        Using message As New MailMessage()
+                            Dim messageBody As String = Nothing
+
+                            message.Subject = Mailing_Subject & ""
+
+                            ' messageBody starts as Nothing, and string concatenation treats that as
+                            ' empty text.
+                            messageBody = messageBody + Mailing_GenericAddressName & ""
+
+                            ' Each template part is separated by a blank line made of two <br /> tags,
+                            ' because the body is sent as HTML.
+                            messageBody = messageBody + "<br />" & "<br />" & Mailing_GenericMailBody1
+                            messageBody = messageBody + "<br />"
+                            messageBody = messageBody + "<br />" & Mailing_GenericMailBody2
+                            messageBody = messageBody + "<br />"
+                            messageBody = messageBody + "<br />" & Mailing_GenericMailBody3
+                            messageBody = messageBody + "<br />"
+                            messageBody = messageBody + "<br />" & Mailing_GenericMailBody4
+                            messageBody = messageBody + "<br />"
+                            messageBody = messageBody + "<br />" & Mailing_Signature
+                            messageBody = messageBody + "<br /><br />"
+
+                            message.Body = messageBody
+
+                            message.IsBodyHtml = True
+
+                            Using smtps As New SmtpClient()
+
+                                smtps.Host = "" & ServerName & ""
+
+
+                                If Chk_SSLCertification.Checked = True Then
+
+                                    smtps.EnableSsl = True
+
+                                ElseIf Chk_SSLCertification.Checked = False Then
+
+                                    smtps.EnableSsl = False
+                                End If
+
+                                Dim networkCredential As New NetworkCredential("" & EmailID & "", "" & Password & "")
+
+
+                                message.From = fromAddress
+                                message.To.Add(New MailAddress(MailSubject))
+
+                                Try
+
+                                    ' CC and BCC are added only when the box is ticked and the stored
+                                    ' status is the text "True".
+                                    If Chk_AddCC.Checked = True Then
+                                        If Mailing_CCStatus = "True" Then
+                                            For cc As Integer = 0 To Mailing_CCMailIDs.Count - 1
+                                                Dim CCMailIDs As String = Mailing_CCMailIDs(cc).ToString
+
+                                                Try
+                                                    message.CC.Add(New MailAddress("" & CCMailIDs & ""))
+                                                Catch exCCItem As Exception
+
+                                                End Try
+                                            Next
+
+                                        End If
+
+                                        If Mailing_BccStatus = "True" Then
+                                            For bcc As Integer = 0 To Mailing_BccMailIDs.Count - 1
+                                                Dim BccMailIDs As String = Mailing_BccMailIDs(bcc).ToString
+
+                                                Try
+                                                    message.Bcc.Add(New MailAddress("" & BccMailIDs & ""))
+                                                Catch exBccItem As Exception
+
+                                                End Try
+                                            Next
+
+                                        End If
+                                    End If
+
+                                Catch exCC As Exception
+
+                                End Try
+                                ' If any attachment path fails, that mail is not sent and the failure is
+                                ' listed after the loop.
+                                Try
+                                    For atch As Integer = 0 To Mailing_Attachment.Count - 1
+                                        Dim Attachments As String = Mailing_Attachment(atch).ToString
+                                        Dim attachedfile As New System.Net.Mail.Attachment(Attachments)
+
+                                        message.Attachments.Add(attachedfile)
+                                    Next
+                                Catch exA As Exception
+                                    Throw
+                                End Try
+
+                                ' Order matters here. Setting UseDefaultCredentials to True puts the
+                                ' Windows logon in Credentials, so the account credential has to be
+                                ' assigned after it to take effect.
+                                smtps.UseDefaultCredentials = True
+
+
+                                smtps.Credentials = networkCredential
+
+                                ' The port must be plain digits. CInt throws otherwise, and the
+                                ' per-recipient Try catches it, so every recipient is then skipped.
+                                smtps.Port = CInt(PortNumber)
+                                smtps.Send(message)
+                            End Using
+                        End Using
+
+                    Catch ex As Exception
+                        failedMails = failedMails & objArray(ar).ToString & " - " & ex.Message & vbCrLf
+                    End Try
+
+
+                End If
+
+            Next
+
+            Me.Close()
         Finally
-        EndProgressBar()
-        Globals.ThisAddIn.Application.DisplayAlerts = True
-        Globals.ThisAddIn.Application.ScreenUpdating = True
+            EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
         If failedMails <> "" Then
             MessageBox.Show("Some mails could not be sent:" & vbCrLf & failedMails, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -217,22 +217,22 @@ Public Class Frm_SnapShot
         ' workbook. The SaveAs calls below rely on this, so nothing may activate another workbook
         ' in between.
         Try
-        Globals.ThisAddIn.Application.Sheets(SheetName).Copy()
+            Globals.ThisAddIn.Application.Sheets(SheetName).Copy()
 
-        If Rb_DefaultLocation.Checked = True Then
-            If Chk_WBWithTimeStamp.Checked = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strinsert, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
-            Else
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\" & Trim(Txt_SnapShotName.Text) & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
-            End If
-        ElseIf Rb_UserLocation.Checked = True Then
-            If Chk_WBWithTimeStamp.Checked = True Then
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strinsert, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
-            Else
-                Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Trim(Txt_ExistingLocation.Text) & "\" & Trim(Txt_SnapShotName.Text) & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
-            End If
+            If Rb_DefaultLocation.Checked = True Then
+                If Chk_WBWithTimeStamp.Checked = True Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strinsert, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                Else
+                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs("C:\ProgramData\PRISAREX\eCAAT\" & Trim(Txt_SnapShotName.Text) & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                End If
+            ElseIf Rb_UserLocation.Checked = True Then
+                If Chk_WBWithTimeStamp.Checked = True Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(strinsert, Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                Else
+                    Globals.ThisAddIn.Application.ActiveWorkbook.SaveAs(Trim(Txt_ExistingLocation.Text) & "\" & Trim(Txt_SnapShotName.Text) & ".xlsx", Excel.XlFileFormat.xlOpenXMLWorkbook, , , , False, Excel.XlSaveAsAccessMode.xlNoChange)
+                End If
 
-        End If
+            End If
         Catch ex As Exception
             If Not File.Exists(If(strinsert, "")) Then
                 Try
@@ -409,13 +409,13 @@ Public Class Frm_SnapShot
         ' Deletes the file of every listed row, not just the selected ones. Paths that no longer
         ' exist are skipped without a message.
         Try
-        For i = 0 To Dgv_SnapShot.Rows.Count - 1
-            CoyTheme1 = Dgv_SnapShot.Rows(i).Cells(2).Value.ToString
+            For i = 0 To Dgv_SnapShot.Rows.Count - 1
+                CoyTheme1 = Dgv_SnapShot.Rows(i).Cells(2).Value.ToString
 
-            If System.IO.File.Exists(CoyTheme1) Then
-                System.IO.File.Delete(CoyTheme1)
-            End If
-        Next
+                If System.IO.File.Exists(CoyTheme1) Then
+                    System.IO.File.Delete(CoyTheme1)
+                End If
+            Next
         Catch ex As Exception
             Call EndProgressBar()
             MessageBox.Show("Snapshot files could not be deleted from location." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -497,60 +497,267 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                 MessageBox.Show("Please select the columns and delimiters to perform the action.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 Try
-                Try
-                    ' Errors in the saved-template step are swallowed so that the split still runs.
-                    If SavedTemplate_UpdateStatus = "True" Then
-                        SavedTemplate_ModifiedStatus = "True"
-                        Delete_SavedTemplate_SelectedRow()
+                    Try
+                        ' Errors in the saved-template step are swallowed so that the split still runs.
+                        If SavedTemplate_UpdateStatus = "True" Then
+                            SavedTemplate_ModifiedStatus = "True"
+                            Delete_SavedTemplate_SelectedRow()
+                        End If
+                    Catch ex As Exception
+
+                    End Try
+                    Dim ColList As New List(Of String)
+                    If rb_Rows.Checked Then
+                        For i = 0 To chkl_SelectFillFromAboveCols.CheckedItems.Count - 1
+                            ColList.Add(chkl_SelectFillFromAboveCols.CheckedItems.Item(i).ToString)
+                        Next
                     End If
-                Catch ex As Exception
+                    STartProgressBar()
+                    Globals.ThisAddIn.Application.ScreenUpdating = False
+                    Globals.ThisAddIn.Application.DisplayAlerts = False
+                    Dim sourceSplit As String = Nothing
+                    Dim CurrentSheetName As String = Nothing
+                    Dim Firstcolumnname As Integer = 0
+                    CurrentSheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
+                    Globals.ThisAddIn.Application.Worksheets(CurrentSheetName).Select()
+                    Globals.ThisAddIn.Application.Worksheets(CurrentSheetName).Copy(After:=Globals.ThisAddIn.Application.ActiveSheet)
 
-                End Try
-                Dim ColList As New List(Of String)
-                If rb_Rows.Checked Then
-                    For i = 0 To chkl_SelectFillFromAboveCols.CheckedItems.Count - 1
-                        ColList.Add(chkl_SelectFillFromAboveCols.CheckedItems.Item(i).ToString)
-                    Next
-                End If
-                STartProgressBar()
-                Globals.ThisAddIn.Application.ScreenUpdating = False
-                Globals.ThisAddIn.Application.DisplayAlerts = False
-                Dim sourceSplit As String = Nothing
-                Dim CurrentSheetName As String = Nothing
-                Dim Firstcolumnname As Integer = 0
-                CurrentSheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
-                Globals.ThisAddIn.Application.Worksheets(CurrentSheetName).Select()
-                Globals.ThisAddIn.Application.Worksheets(CurrentSheetName).Copy(After:=Globals.ThisAddIn.Application.ActiveSheet)
+                    Dim SheetName As String = Nothing
 
-                Dim SheetName As String = Nothing
+                    SheetName = ListOfSheetNames(CurrentSheetName & "_c")
 
-                SheetName = ListOfSheetNames(CurrentSheetName & "_c")
+                    Try
+                        Globals.ThisAddIn.Application.ActiveSheet.Name = SheetName
+                    Catch ex As Exception
+                    End Try
+                    Globals.ThisAddIn.Application.Worksheets(SheetName).Select()
+                    Dim lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    ' Each row is split for every listed column in turn before the next row.
+                    If rb_Rows.Checked Then
+                        Dim FirstReplaceColpos As Integer = 0
+                        Dim rno As Integer = 2
+                        Do While rno <= lastRow
+                            FirstReplaceColpos = rno
+                            For k = 0 To multiColList.Count - 1
+                                Dim SplitColName As String = ""
+                                Dim OnDelim As String = ""
+                                Dim SecondDelim As String = ""
+                                ' Each entry is a column name followed by its delimiters, all
+                                ' comma-separated; count 2 splits off only the name. For
+                                ' "City,;,Comma" the name is "City" and the rest is ";,Comma".
+                                Dim SplitCol() As String = multiColList.Item(k).ToString.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
+                                SplitColName = SplitCol(0)
+                                ' Delimiters are lower-cased to match the lower-casing of values
+                                ' below. A comma delimiter is stored as the word "Comma" because
+                                ' commas separate the list, and the entry FindFirst returns is turned
+                                ' back into ",".
+                                Dim delimCol() As String = Split(LCase(SplitCol(1).ToString), ",")
+                                Try
+                                    Dim RemoveComma As Integer = FindFirst("Comma", delimCol)
+                                    If Not (RemoveComma < 0) Then
+                                        delimCol(RemoveComma) = ","
+                                    End If
+                                Catch ex As Exception
+                                End Try
 
-                Try
-                    Globals.ThisAddIn.Application.ActiveSheet.Name = SheetName
-                Catch ex As Exception
-                End Try
-                Globals.ThisAddIn.Application.Worksheets(SheetName).Select()
-                Dim lastRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                ' Each row is split for every listed column in turn before the next row.
-                If rb_Rows.Checked Then
-                    Dim FirstReplaceColpos As Integer = 0
-                    Dim rno As Integer = 2
-                    Do While rno <= lastRow
-                        FirstReplaceColpos = rno
+                                ' All three names refer to the same array, so both outcomes of the
+                                ' TwoSelected test split on the same delimiters.
+                                Dim arrDelim() As String = delimCol
+                                Dim arrRowDelim() As String = delimCol
+                                sourceSplit = SplitColName
+                                Firstcolumnname = Globals.ThisAddIn.Application.WorksheetFunction.Match(sourceSplit, Globals.ThisAddIn.Application.Sheets(SheetName).Rows(1), 0)
+
+                                ' FirstReplaceColpos holds the current row. Each listed column gets
+                                ' its copy and "1" header once, on row 2.
+                                If FirstReplaceColpos = 2 Then
+                                    Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname).Select()
+                                    Globals.ThisAddIn.Application.Selection.Copy()
+                                    Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
+                                    Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
+                                    Firstcolumnname = Firstcolumnname + 1
+                                    Globals.ThisAddIn.Application.Cells(1, Firstcolumnname).Select()
+                                    Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = SplitColName & "1"
+                                Else
+                                    ' On later rows Match still finds the original header, since the
+                                    ' copy's header has "1" appended, and the copy sits one column to
+                                    ' its right.
+                                    Firstcolumnname = Firstcolumnname + 1
+                                End If
+                                Dim currString As String = Nothing
+                                Dim replaceString As String = Nothing
+                                If k = 0 Then
+                                    ' Read only for the first listed column; for the others currString
+                                    ' stays Nothing.
+                                    Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(lastRow, Firstcolumnname)
+                                    currString = rng.Value
+                                End If
+
+                                Try
+
+                                    Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos, Firstcolumnname)
+                                    Dim ReplaceValue As String = rng.Value
+                                    replaceString = ReplaceValue
+
+                                    For r = 0 To arrRowDelim.Count - 1
+                                        Dim lowerstr As String = arrRowDelim(r).ToLower
+                                        Try
+                                            Try
+                                                replaceString = System.Text.RegularExpressions.Regex.Replace(replaceString, Regex.Escape(arrRowDelim(r)), lowerstr, RegexOptions.IgnoreCase)
+
+                                            Catch ex As Exception
+                                            End Try
+
+                                        Catch ex As Exception
+                                        End Try
+
+                                    Next
+                                    ReplaceValue = replaceString
+                                    Dim main() As String
+                                    If rb_Single.Checked Then
+                                        If TwoSelected = False Then
+                                            main = ReplaceValue.Split(arrDelim, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
+                                        Else
+                                            main = ReplaceValue.Split(delimCol, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
+                                        End If
+                                    Else
+                                        If TwoSelected = False Then
+                                            main = ReplaceValue.Split(arrDelim, StringSplitOptions.RemoveEmptyEntries)
+                                        Else
+                                            main = ReplaceValue.Split(delimCol, StringSplitOptions.RemoveEmptyEntries)
+                                        End If
+
+                                    End If
+                                    Dim FirstVal As String = Nothing
+                                    Dim rng2 As Range
+                                    rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos, Firstcolumnname)
+                                    ' The old value is kept before piece 0 overwrites it, because it
+                                    ' feeds the insert test below.
+                                    FirstVal = rng2.Value
+                                    rng2.Value = main(0).ToString
+                                    Dim n As Integer = 0
+                                    For n = 1 To main.Count - 1
+                                        Dim CalVal As String = Nothing
+                                        Dim rng3 As Range
+                                        rng3 = Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname)
+                                        CalVal = rng3.Value
+                                        ' In VB a String compared with Nothing is compared as "", so
+                                        ' the first two tests both mean the cell below is non-empty. A
+                                        ' row is inserted only when that cell already holds data, when
+                                        ' this cell's old value equals currString, or when the rows
+                                        ' already inserted for this record are used up. Otherwise the
+                                        ' piece goes into the empty cell below, so a later listed
+                                        ' column reuses rows already inserted for an earlier one.
+                                        ' Example: row 2 holds "x;y" in the first column and "p;q" in
+                                        ' the second. The first inserts row 3 for "y", and the second
+                                        ' finds its row-3 cell empty and writes "q" there.
+                                        If CalVal <> "" Or CalVal <> Nothing Or FirstVal = currString Or n > rno - FirstReplaceColpos Then
+                                            Globals.ThisAddIn.Application.ActiveSheet.Rows((FirstReplaceColpos + n) & ":" & (FirstReplaceColpos + n)).Select()
+                                            Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftDown)
+                                            Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname).Value = main(n).ToString
+                                            lastRow = lastRow + 1
+                                            ' rno and lastRow move only when a row is inserted, so the
+                                            ' outer loop skips inserted rows and its bound follows the
+                                            ' table.
+                                            rno = rno + 1
+                                        Else
+                                            Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname).Value = main(n).ToString
+
+                                        End If
+                                    Next
+                                Catch ex As Exception
+                                End Try
+                            Next
+
+                            rno = rno + 1
+                        Loop
+                        If ColList.Count > 0 Then
+                            Dim tempColName As String = Nothing
+                            Dim orgColname As String = Nothing
+                            Dim rowCount As Integer = 0
+                            Dim lastRow1 As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                            Dim lastCol1 As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                            For j = 0 To ColList.Count - 1
+                                tempColName = ColList.Item(j).ToString
+                                orgColname = System.Text.RegularExpressions.Regex.Replace(tempColName, "[^A-Za-z0-9_]", "")
+                                Try
+
+                                    Dim lastCol As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                                    Dim tempName As String = Nothing
+                                    For k = 1 To lastCol
+                                        Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, k)
+                                        tempName = rng.Value
+                                        tempName = System.Text.RegularExpressions.Regex.Replace(tempName, "[^A-Za-z0-9_]", "")
+
+                                        If tempName = orgColname Then
+                                            rowCount = k
+                                            Exit For
+                                        End If
+                                    Next
+                                Catch
+
+                                End Try
+                                Globals.ThisAddIn.Application.Worksheets(SheetName).Select()
+                                Dim sourceRange As Range
+                                sourceRange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(3, rowCount), Globals.ThisAddIn.Application.Cells(lastRow1, rowCount))
+                                sourceRange.Select()
+                                Dim OrgNumFormat As String = Nothing
+                                OrgNumFormat = Globals.ThisAddIn.Application.ActiveCell.NumberFormat
+                                Dim currentValue As String = Nothing
+                                Dim existingRange As Range
+
+                                Try
+                                    For Each existingRange In sourceRange
+                                        currentValue = existingRange.Value
+                                        If currentValue = "" Then
+                                            existingRange.Clear()
+                                        End If
+                                    Next
+                                Catch ex As Exception
+                                End Try
+                                Dim BlankEmptyRowNo As Integer = 1
+                                sourceRange.Select()
+                                Dim PasteRng As Range
+                                Try
+                                    For Each PasteRng In sourceRange
+                                        currentValue = PasteRng.Value
+                                        If currentValue = "" Then
+                                            BlankEmptyRowNo = Split(PasteRng.Address, "$")(2)
+                                            Exit For
+                                        End If
+                                    Next
+                                Catch ex As Exception
+                                End Try
+                                Dim PasterRange As Range
+                                Globals.ThisAddIn.Application.Worksheets(SheetName).Select()
+
+                                PasterRange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(BlankEmptyRowNo, rowCount), Globals.ThisAddIn.Application.Cells(lastRow1, rowCount))
+                                PasterRange.Select()
+                                Try
+                                    Globals.ThisAddIn.Application.Intersect(PasterRange, Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks)).Select()
+                                    Globals.ThisAddIn.Application.Selection.ClearContents()
+                                    Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
+                                    For Each ar As Range In Globals.ThisAddIn.Application.Selection.Areas
+                                        ar.Value = ar.Value
+                                    Next
+                                    Globals.ThisAddIn.Application.Selection.NumberFormat = OrgNumFormat
+                                    Globals.ThisAddIn.Application.Cells(1, 1).select()
+                                Catch ex As Exception
+                                End Try
+                            Next
+                        End If
+
+                    Else
+                        ' Each listed column is copied, split over all rows, named and cleaned up
+                        ' before the next one; no rows are inserted here, so lastRow stays fixed.
                         For k = 0 To multiColList.Count - 1
                             Dim SplitColName As String = ""
                             Dim OnDelim As String = ""
                             Dim SecondDelim As String = ""
-                            ' Each entry is a column name followed by its delimiters, all
-                            ' comma-separated; count 2 splits off only the name. For
-                            ' "City,;,Comma" the name is "City" and the rest is ";,Comma".
+                            ' arrDelim is set to the parsed delimiters once they are read below.
+                            Dim arrDelim() As String = Nothing
+                            Dim arrRowDelim() As String = Nothing
                             Dim SplitCol() As String = multiColList.Item(k).ToString.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
                             SplitColName = SplitCol(0)
-                            ' Delimiters are lower-cased to match the lower-casing of values
-                            ' below. A comma delimiter is stored as the word "Comma" because
-                            ' commas separate the list, and the entry FindFirst returns is turned
-                            ' back into ",".
                             Dim delimCol() As String = Split(LCase(SplitCol(1).ToString), ",")
                             Try
                                 Dim RemoveComma As Integer = FindFirst("Comma", delimCol)
@@ -560,346 +767,148 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                             Catch ex As Exception
                             End Try
 
-                            ' All three names refer to the same array, so both outcomes of the
-                            ' TwoSelected test split on the same delimiters.
-                            Dim arrDelim() As String = delimCol
-                            Dim arrRowDelim() As String = delimCol
+                            arrRowDelim = delimCol
+                            arrDelim = delimCol
                             sourceSplit = SplitColName
                             Firstcolumnname = Globals.ThisAddIn.Application.WorksheetFunction.Match(sourceSplit, Globals.ThisAddIn.Application.Sheets(SheetName).Rows(1), 0)
+                            Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname).Select()
+                            Globals.ThisAddIn.Application.Selection.Copy()
+                            Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
+                            Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
+                            Firstcolumnname = Firstcolumnname + 1
+                            Globals.ThisAddIn.Application.Cells(1, Firstcolumnname).Select()
+                            Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = SplitColName & "1"
+                            Dim main As String()
+                            Dim firstColPos As Integer = 0
+                            Dim NoOfColumns As Integer = 0
+                            Dim ColNo As Integer = 0
+                            Dim ColsInserted As Boolean = False
+                            Dim i As Integer = 2
 
-                            ' FirstReplaceColpos holds the current row. Each listed column gets
-                            ' its copy and "1" header once, on row 2.
-                            If FirstReplaceColpos = 2 Then
-                                Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname).Select()
-                                Globals.ThisAddIn.Application.Selection.Copy()
-                                Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
-                                Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
-                                Firstcolumnname = Firstcolumnname + 1
-                                Globals.ThisAddIn.Application.Cells(1, Firstcolumnname).Select()
-                                Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = SplitColName & "1"
-                            Else
-                                ' On later rows Match still finds the original header, since the
-                                ' copy's header has "1" appended, and the copy sits one column to
-                                ' its right.
-                                Firstcolumnname = Firstcolumnname + 1
-                            End If
-                            Dim currString As String = Nothing
-                            Dim replaceString As String = Nothing
-                            If k = 0 Then
-                                ' Read only for the first listed column; for the others currString
-                                ' stays Nothing.
-                                Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(lastRow, Firstcolumnname)
-                                currString = rng.Value
-                            End If
+                            Do While i <= lastRow
+                                Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname)
+                                Dim SourceValue As String = rng.Value
+                                Dim replaceString As String = SourceValue
 
-                            Try
-
-                                Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos, Firstcolumnname)
-                                Dim ReplaceValue As String = rng.Value
-                                replaceString = ReplaceValue
 
                                 For r = 0 To arrRowDelim.Count - 1
                                     Dim lowerstr As String = arrRowDelim(r).ToLower
                                     Try
                                         Try
-                                            replaceString = System.Text.RegularExpressions.Regex.Replace(replaceString, Regex.Escape(arrRowDelim(r)), lowerstr, RegexOptions.IgnoreCase)
+                                            replaceString = Regex.Replace(replaceString, Regex.Escape(arrRowDelim(r)), lowerstr, RegexOptions.IgnoreCase)
 
                                         Catch ex As Exception
                                         End Try
 
                                     Catch ex As Exception
                                     End Try
-
                                 Next
-                                ReplaceValue = replaceString
-                                Dim main() As String
-                                If rb_Single.Checked Then
-                                    If TwoSelected = False Then
-                                        main = ReplaceValue.Split(arrDelim, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
-                                    Else
-                                        main = ReplaceValue.Split(delimCol, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
-                                    End If
-                                Else
-                                    If TwoSelected = False Then
-                                        main = ReplaceValue.Split(arrDelim, StringSplitOptions.RemoveEmptyEntries)
-                                    Else
-                                        main = ReplaceValue.Split(delimCol, StringSplitOptions.RemoveEmptyEntries)
-                                    End If
-
-                                End If
-                                Dim FirstVal As String = Nothing
-                                Dim rng2 As Range
-                                rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos, Firstcolumnname)
-                                ' The old value is kept before piece 0 overwrites it, because it
-                                ' feeds the insert test below.
-                                FirstVal = rng2.Value
-                                rng2.Value = main(0).ToString
-                                Dim n As Integer = 0
-                                For n = 1 To main.Count - 1
-                                    Dim CalVal As String = Nothing
-                                    Dim rng3 As Range
-                                    rng3 = Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname)
-                                    CalVal = rng3.Value
-                                    ' In VB a String compared with Nothing is compared as "", so
-                                    ' the first two tests both mean the cell below is non-empty. A
-                                    ' row is inserted only when that cell already holds data, when
-                                    ' this cell's old value equals currString, or when the rows
-                                    ' already inserted for this record are used up. Otherwise the
-                                    ' piece goes into the empty cell below, so a later listed
-                                    ' column reuses rows already inserted for an earlier one.
-                                    ' Example: row 2 holds "x;y" in the first column and "p;q" in
-                                    ' the second. The first inserts row 3 for "y", and the second
-                                    ' finds its row-3 cell empty and writes "q" there.
-                                    If CalVal <> "" Or CalVal <> Nothing Or FirstVal = currString Or n > rno - FirstReplaceColpos Then
-                                        Globals.ThisAddIn.Application.ActiveSheet.Rows((FirstReplaceColpos + n) & ":" & (FirstReplaceColpos + n)).Select()
-                                        Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftDown)
-                                        Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname).Value = main(n).ToString
-                                        lastRow = lastRow + 1
-                                        ' rno and lastRow move only when a row is inserted, so the
-                                        ' outer loop skips inserted rows and its bound follows the
-                                        ' table.
-                                        rno = rno + 1
-                                    Else
-                                        Globals.ThisAddIn.Application.ActiveSheet.Cells(FirstReplaceColpos + n, Firstcolumnname).Value = main(n).ToString
-
-                                    End If
-                                Next
-                            Catch ex As Exception
-                            End Try
-                        Next
-
-                        rno = rno + 1
-                    Loop
-                    If ColList.Count > 0 Then
-                        Dim tempColName As String = Nothing
-                        Dim orgColname As String = Nothing
-                        Dim rowCount As Integer = 0
-                        Dim lastRow1 As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
-                        Dim lastCol1 As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                        For j = 0 To ColList.Count - 1
-                            tempColName = ColList.Item(j).ToString
-                            orgColname = System.Text.RegularExpressions.Regex.Replace(tempColName, "[^A-Za-z0-9_]", "")
-                            Try
-
-                                Dim lastCol As Integer = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                                Dim tempName As String = Nothing
-                                For k = 1 To lastCol
-                                    Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, k)
-                                    tempName = rng.Value
-                                    tempName = System.Text.RegularExpressions.Regex.Replace(tempName, "[^A-Za-z0-9_]", "")
-
-                                    If tempName = orgColname Then
-                                        rowCount = k
-                                        Exit For
-                                    End If
-                                Next
-                            Catch
-
-                            End Try
-                            Globals.ThisAddIn.Application.Worksheets(SheetName).Select()
-                            Dim sourceRange As Range
-                            sourceRange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(3, rowCount), Globals.ThisAddIn.Application.Cells(lastRow1, rowCount))
-                            sourceRange.Select()
-                            Dim OrgNumFormat As String = Nothing
-                            OrgNumFormat = Globals.ThisAddIn.Application.ActiveCell.NumberFormat
-                            Dim currentValue As String = Nothing
-                            Dim existingRange As Range
-
-                            Try
-                                For Each existingRange In sourceRange
-                                    currentValue = existingRange.Value
-                                    If currentValue = "" Then
-                                        existingRange.Clear()
-                                    End If
-                                Next
-                            Catch ex As Exception
-                            End Try
-                            Dim BlankEmptyRowNo As Integer = 1
-                            sourceRange.Select()
-                            Dim PasteRng As Range
-                            Try
-                                For Each PasteRng In sourceRange
-                                    currentValue = PasteRng.Value
-                                    If currentValue = "" Then
-                                        BlankEmptyRowNo = Split(PasteRng.Address, "$")(2)
-                                        Exit For
-                                    End If
-                                Next
-                            Catch ex As Exception
-                            End Try
-                            Dim PasterRange As Range
-                            Globals.ThisAddIn.Application.Worksheets(SheetName).Select()
-
-                            PasterRange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(BlankEmptyRowNo, rowCount), Globals.ThisAddIn.Application.Cells(lastRow1, rowCount))
-                            PasterRange.Select()
-                            Try
-                                Globals.ThisAddIn.Application.Intersect(PasterRange, Globals.ThisAddIn.Application.Selection.SpecialCells(XlCellType.xlCellTypeBlanks)).Select()
-                                Globals.ThisAddIn.Application.Selection.ClearContents()
-                                Globals.ThisAddIn.Application.Selection.FormulaR1C1 = "=R[-1]C"
-                                For Each ar As Range In Globals.ThisAddIn.Application.Selection.Areas
-                                    ar.Value = ar.Value
-                                Next
-                                Globals.ThisAddIn.Application.Selection.NumberFormat = OrgNumFormat
-                                Globals.ThisAddIn.Application.Cells(1, 1).select()
-                            Catch ex As Exception
-                            End Try
-                        Next
-                    End If
-
-                Else
-                    ' Each listed column is copied, split over all rows, named and cleaned up
-                    ' before the next one; no rows are inserted here, so lastRow stays fixed.
-                    For k = 0 To multiColList.Count - 1
-                        Dim SplitColName As String = ""
-                        Dim OnDelim As String = ""
-                        Dim SecondDelim As String = ""
-                        ' arrDelim is set to the parsed delimiters once they are read below.
-                        Dim arrDelim() As String = Nothing
-                        Dim arrRowDelim() As String = Nothing
-                        Dim SplitCol() As String = multiColList.Item(k).ToString.Split(",", 2, StringSplitOptions.RemoveEmptyEntries)
-                        SplitColName = SplitCol(0)
-                        Dim delimCol() As String = Split(LCase(SplitCol(1).ToString), ",")
-                        Try
-                            Dim RemoveComma As Integer = FindFirst("Comma", delimCol)
-                            If Not (RemoveComma < 0) Then
-                                delimCol(RemoveComma) = ","
-                            End If
-                        Catch ex As Exception
-                        End Try
-
-                        arrRowDelim = delimCol
-                        arrDelim = delimCol
-                        sourceSplit = SplitColName
-                        Firstcolumnname = Globals.ThisAddIn.Application.WorksheetFunction.Match(sourceSplit, Globals.ThisAddIn.Application.Sheets(SheetName).Rows(1), 0)
-                        Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname).Select()
-                        Globals.ThisAddIn.Application.Selection.Copy()
-                        Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
-                        Globals.ThisAddIn.Application.Selection.Insert(Shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
-                        Firstcolumnname = Firstcolumnname + 1
-                        Globals.ThisAddIn.Application.Cells(1, Firstcolumnname).Select()
-                        Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = SplitColName & "1"
-                        Dim main As String()
-                        Dim firstColPos As Integer = 0
-                        Dim NoOfColumns As Integer = 0
-                        Dim ColNo As Integer = 0
-                        Dim ColsInserted As Boolean = False
-                        Dim i As Integer = 2
-
-                        Do While i <= lastRow
-                            Dim rng = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname)
-                            Dim SourceValue As String = rng.Value
-                            Dim replaceString As String = SourceValue
-
-
-                            For r = 0 To arrRowDelim.Count - 1
-                                Dim lowerstr As String = arrRowDelim(r).ToLower
                                 Try
-                                    Try
-                                        replaceString = Regex.Replace(replaceString, Regex.Escape(arrRowDelim(r)), lowerstr, RegexOptions.IgnoreCase)
-
-                                    Catch ex As Exception
-                                    End Try
-
+                                    ' Leading "@" characters are stripped before splitting, so "@a@b"
+                                    ' is split as "a@b". Only this branch does this.
+                                    SourceValue = replaceString.TrimStart("@")
                                 Catch ex As Exception
+
                                 End Try
-                            Next
-                            Try
-                                ' Leading "@" characters are stripped before splitting, so "@a@b"
-                                ' is split as "a@b". Only this branch does this.
-                                SourceValue = replaceString.TrimStart("@")
-                            Catch ex As Exception
+                                Try
+                                    If rb_Single.Checked Then
+                                        If TwoSelected = False Then
+                                            main = SourceValue.Split(arrDelim, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
+                                        Else
+                                            main = SourceValue.Split(delimCol, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
+                                        End If
+                                        If main.Count = 1 Then
+                                        Else
+                                            If Not ColsInserted Then
+                                                For n = 1 To CInt(txt_MaxNoOfSplits.Text) - 1
 
-                            End Try
-                            Try
-                                If rb_Single.Checked Then
-                                    If TwoSelected = False Then
-                                        main = SourceValue.Split(arrDelim, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
-                                    Else
-                                        main = SourceValue.Split(delimCol, CInt(txt_MaxNoOfSplits.Text), StringSplitOptions.RemoveEmptyEntries)
-                                    End If
-                                    If main.Count = 1 Then
-                                    Else
-                                        If Not ColsInserted Then
-                                            For n = 1 To CInt(txt_MaxNoOfSplits.Text) - 1
+                                                    Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
+                                                    Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
+                                                Next
+                                                ColsInserted = True
+                                            End If
+                                            For n = 0 To CInt(txt_MaxNoOfSplits.Text) - 1
 
-                                                Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + 1).Select()
+                                                Dim rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname + n)
+                                                rng2.Value = main(n).ToString
+                                            Next
+
+                                        End If
+
+
+                                    Else
+                                        If TwoSelected = False Then
+                                            main = SourceValue.Split(arrDelim, StringSplitOptions.RemoveEmptyEntries)
+                                        Else
+                                            main = SourceValue.Split(delimCol, StringSplitOptions.RemoveEmptyEntries)
+                                        End If
+                                        ColNo = main.Count
+                                        If ColNo = 1 Then
+                                        ElseIf ColNo = firstColPos Or ColNo < firstColPos Then
+                                            For n = 0 To main.Count - 1
+
+                                                Dim rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname + n)
+                                                rng2.Value = main(n).ToString
+                                            Next
+                                        ElseIf ColNo > firstColPos Then
+                                            Dim ToDeleteCol As Integer = 0
+                                            ToDeleteCol = ColNo - firstColPos
+                                            For j = 1 To ToDeleteCol
+                                                NoOfColumns = NoOfColumns + 1
+
+                                                Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + firstColPos + 1).Select()
                                                 Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
                                             Next
-                                            ColsInserted = True
+                                            For n = 0 To main.Count - 1
+
+                                                Dim rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname + n)
+                                                rng2.Value = main(n).ToString
+                                            Next
+                                            firstColPos = ColNo
                                         End If
-                                        For n = 0 To CInt(txt_MaxNoOfSplits.Text) - 1
-
-                                            Dim rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname + n)
-                                            rng2.Value = main(n).ToString
-                                        Next
-
                                     End If
-
-
-                                Else
-                                    If TwoSelected = False Then
-                                        main = SourceValue.Split(arrDelim, StringSplitOptions.RemoveEmptyEntries)
-                                    Else
-                                        main = SourceValue.Split(delimCol, StringSplitOptions.RemoveEmptyEntries)
-                                    End If
-                                    ColNo = main.Count
-                                    If ColNo = 1 Then
-                                    ElseIf ColNo = firstColPos Or ColNo < firstColPos Then
-                                        For n = 0 To main.Count - 1
-
-                                            Dim rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname + n)
-                                            rng2.Value = main(n).ToString
-                                        Next
-                                    ElseIf ColNo > firstColPos Then
-                                        Dim ToDeleteCol As Integer = 0
-                                        ToDeleteCol = ColNo - firstColPos
-                                        For j = 1 To ToDeleteCol
-                                            NoOfColumns = NoOfColumns + 1
-
-                                            Globals.ThisAddIn.Application.ActiveSheet.Columns(Firstcolumnname + firstColPos + 1).Select()
-                                            Globals.ThisAddIn.Application.Selection.Insert(shift:=Excel.XlInsertShiftDirection.xlShiftToRight)
-                                        Next
-                                        For n = 0 To main.Count - 1
-
-                                            Dim rng2 = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, Firstcolumnname + n)
-                                            rng2.Value = main(n).ToString
-                                        Next
-                                        firstColPos = ColNo
-                                    End If
-                                End If
-                            Catch ex As Exception
-                            End Try
-                            i = i + 1
-                        Loop
-                        Dim RowSaved1 As Integer = 0
-                        If rb_Single.Checked Then
-                            For l = 0 To CInt(txt_MaxNoOfSplits.Text) - 1
-                                RowSaved1 = RowSaved1 + 1
-                                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, Firstcolumnname + l).Value = SplitColName & RowSaved1
-                            Next
-                        Else
-                            For l = 0 To NoOfColumns
-                                RowSaved1 = RowSaved1 + 1
-                                Globals.ThisAddIn.Application.ActiveSheet.Cells(1, Firstcolumnname + l).Value = SplitColName & RowSaved1
-                            Next
-                        End If
-
-
-                        Dim Lastcolumn1 As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                        Dim i1 As Long
-                        For i1 = Lastcolumn1 To 1 Step -1
-                            ' The same right-to-left removal of single-entry columns runs over the
-                            ' whole sheet after each listed column.
-                            If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i1)) = 1 Then
-                                If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1).value Is Nothing Then
-                                    Globals.ThisAddIn.Application.ActiveSheet.Columns(i1).EntireColumn.Delete()
-                                End If
-
+                                Catch ex As Exception
+                                End Try
+                                i = i + 1
+                            Loop
+                            Dim RowSaved1 As Integer = 0
+                            If rb_Single.Checked Then
+                                For l = 0 To CInt(txt_MaxNoOfSplits.Text) - 1
+                                    RowSaved1 = RowSaved1 + 1
+                                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, Firstcolumnname + l).Value = SplitColName & RowSaved1
+                                Next
+                            Else
+                                For l = 0 To NoOfColumns
+                                    RowSaved1 = RowSaved1 + 1
+                                    Globals.ThisAddIn.Application.ActiveSheet.Cells(1, Firstcolumnname + l).Value = SplitColName & RowSaved1
+                                Next
                             End If
+
+
+                            Dim Lastcolumn1 As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                            Dim i1 As Long
+                            For i1 = Lastcolumn1 To 1 Step -1
+                                ' The same right-to-left removal of single-entry columns runs over the
+                                ' whole sheet after each listed column.
+                                If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(i1)) = 1 Then
+                                    If Not Globals.ThisAddIn.Application.ActiveSheet.cells(1, i1).value Is Nothing Then
+                                        Globals.ThisAddIn.Application.ActiveSheet.Columns(i1).EntireColumn.Delete()
+                                    End If
+
+                                End If
+                            Next
+                            Globals.ThisAddIn.Application.ActiveSheet.Columns().Autofit
+                            Globals.ThisAddIn.Application.Cells(1, 1).select()
                         Next
-                        Globals.ThisAddIn.Application.ActiveSheet.Columns().Autofit
-                        Globals.ThisAddIn.Application.Cells(1, 1).select()
-                    Next
+
+                        Globals.ThisAddIn.Application.CutCopyMode = False
+                        Globals.ThisAddIn.Application.Cells(1, 1).Select()
+                        EndPrb()
+                        Globals.ThisAddIn.Application.ScreenUpdating = True
+                        Globals.ThisAddIn.Application.DisplayAlerts = True
+
+                        Me.Close()
+                    End If
 
                     Globals.ThisAddIn.Application.CutCopyMode = False
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
@@ -908,15 +917,6 @@ Partial Public Class Frm_SplitBasedOnDelimiter
                     Globals.ThisAddIn.Application.DisplayAlerts = True
 
                     Me.Close()
-                End If
-
-                Globals.ThisAddIn.Application.CutCopyMode = False
-                Globals.ThisAddIn.Application.Cells(1, 1).Select()
-                EndPrb()
-                Globals.ThisAddIn.Application.ScreenUpdating = True
-                Globals.ThisAddIn.Application.DisplayAlerts = True
-
-                Me.Close()
                 Catch ex As Exception
                     EndPrb()
                     Globals.ThisAddIn.Application.ScreenUpdating = True

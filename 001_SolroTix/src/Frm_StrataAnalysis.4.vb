@@ -146,42 +146,42 @@ Partial Public Class Frm_StrataAnalysis
 		End If
 		cn.Open()
 		Try
-		Dim cm As OleDb.OleDbCommand
-		Dim dr As OleDb.OleDbDataReader
-		cm = New OleDb.OleDbCommand(strquery, cn)
-		cm.CommandType = CommandType.Text
-		dr = cm.ExecuteReader()
-		' An aggregate returns one row, so resultqry holds that single value.
-		While (dr.Read())
-			resultqry = dr(0).ToString()
-		End While
-		dr.Close()
-		Try
-			' OrgVal is reset when a field is picked, so the box shows that field's minimum. A
-			' non-numeric or empty result fails the Integer conversion and leaves the box unchanged.
-			If OrgVal = 0 Then
-				OrgVal = resultqry
-			End If
-			If OrgVal >= resultqry Then
-				txtResultMinValue.Text = resultqry
-			Else
-				txtResultMinValue.Text = OrgVal
-			End If
-		Catch ex As Exception
+			Dim cm As OleDb.OleDbCommand
+			Dim dr As OleDb.OleDbDataReader
+			cm = New OleDb.OleDbCommand(strquery, cn)
+			cm.CommandType = CommandType.Text
+			dr = cm.ExecuteReader()
+			' An aggregate returns one row, so resultqry holds that single value.
+			While (dr.Read())
+				resultqry = dr(0).ToString()
+			End While
+			dr.Close()
+			Try
+				' OrgVal is reset when a field is picked, so the box shows that field's minimum. A
+				' non-numeric or empty result fails the Integer conversion and leaves the box unchanged.
+				If OrgVal = 0 Then
+					OrgVal = resultqry
+				End If
+				If OrgVal >= resultqry Then
+					txtResultMinValue.Text = resultqry
+				Else
+					txtResultMinValue.Text = OrgVal
+				End If
+			Catch ex As Exception
 
-		End Try
-		Dim StrQrymax As String
+			End Try
+			Dim StrQrymax As String
 
-		StrQrymax = "select max([" & sValueSelected & "]) from [" & tabname & "]"
-		Dim cmMax As OleDb.OleDbCommand
-		Dim drMax As OleDb.OleDbDataReader
-		cmMax = New OleDb.OleDbCommand(StrQrymax, cn)
-		cmMax.CommandType = CommandType.Text
-		drMax = cmMax.ExecuteReader()
-		While (drMax.Read())
-			resultqry = drMax(0).ToString()
-		End While
-		drMax.Close()
+			StrQrymax = "select max([" & sValueSelected & "]) from [" & tabname & "]"
+			Dim cmMax As OleDb.OleDbCommand
+			Dim drMax As OleDb.OleDbDataReader
+			cmMax = New OleDb.OleDbCommand(StrQrymax, cn)
+			cmMax.CommandType = CommandType.Text
+			drMax = cmMax.ExecuteReader()
+			While (drMax.Read())
+				resultqry = drMax(0).ToString()
+			End While
+			drMax.Close()
 		Finally
 			cn.Close()
 		End Try
