@@ -447,4 +447,112 @@ Public Class Profile2Tests
         Assert.Empty(a.Messages)
         Assert.Equal(Enumerable.Range(1, 11 - band).Select(Function(j) $"Xco|{11 - band},5|{j}"), rows)
     End Sub
+
+    ''' <summary>As eLambda runs it with a strip option: the copy of Value 2 is inserted at Value 2's column, and Value 1
+    ''' is compared with that copy, not with the column the inserted copy shifted into its old list position.</summary>
+    <Fact>
+    Public Sub Mnu_Similar_ViaELambda_WithStripOption_ComparesTheCopyOfValue2()
+        Dim a As New AddIn({"Name1", "Name2", "Other"}, {"Acme", "Acme", "Zeta"}, {"Bolt", "Bolt", "Kite"})
+        Try
+            a.Press("Mnu_Similar",
+                    Sub(f)
+                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {a.Excel.ActiveWorkbook.Name}
+                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                        AddIn.Ctl(Of RadioButton)(f, "rbtn_Columns").PerformClick()
+                        AddIn.Ctl(Of ComboBox)(f, "cbo_Value1").SelectedItem = "Name1"
+                        AddIn.Ctl(Of ComboBox)(f, "cbo_Value2").SelectedItem = "Name2"
+                        AddIn.Ctl(Of RadioButton)(f, "Rb_SoundEx_Others").Checked = True
+                        Click(f, "btn_OK")
+                    End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Name1", "Name2_Dup", "Name2", "Other", "Similar"}, Enumerable.Range(1, 5).Select(Function(c) Convert.ToString(a.Sheet.Cells(1, c).Value)).ToArray())
+        Assert.Equal({"Similar", "True", "True"}, Column(a, 5))
+    End Sub
+
+    ''' <summary>Split by Delimiter into columns: an empty cell after a split row stays empty (it took that row's parts),
+    ''' and with a cap of 2 the part column is inserted at the first row that splits, not only when row 2 does (the
+    ''' parts overwrote Amount).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_EmptyCellAndCappedSplitKeepOtherRowsAndColumns()
+        Dim a As New AddIn({"Code", "Amount"}, {"US", 100}, {"IN,KA", 50}, {Nothing, 25})
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    Click(f, "btn_OK")
+                End Sub)
+        Assert.Equal({"US|US||100", "IN,KA|IN|KA|50", "|||25"}, DataRows(a.Excel.ActiveWorkbook.Worksheets("Sheet1_c")))
+        a.Excel.ActiveWorkbook.Worksheets("Sheet1").Activate()
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    AddIn.Ctl(Of RadioButton)(f, "rb_Single").Checked = True
+                    Click(f, "btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1_c1")
+        Assert.Equal("Code|Code1|Code2|Amount", String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(ws.Cells(1, c).Value))))
+        Assert.Equal({"US|US||100", "IN,KA|IN|KA|50", "|||25"}, DataRows(ws))
+    End Sub
+
+    ''' <summary>Split Segment as eLambda runs it on two listed sheets: each listed sheet gets its own segment column
+    ''' (the active sheet got one per listed name and the other sheet none).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSegment_ViaELambda_WritesTheSegmentOnEachListedSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,MH", 100})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Other"
+        rs.Cells(1, 1).Value = "Code"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "US,NY"
+        rs.Cells(2, 2).Value = 50
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_SplitSegment",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Other"}
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    AddIn.Ctl(Of NumericUpDown)(f, "NumericUpDown1").Value = 2
+                    Click(f, "btn_OK")
+                End Sub)
+        SolroTix.GlobalVariable1.eLambda_Status = "False"
+        Assert.Equal({"Split Segment", "MH"}, Column(a, 3, wb.Worksheets("Sheet1")))
+        Assert.Equal({"", ""}, Column(a, 4, wb.Worksheets("Sheet1")))
+        Assert.Equal({"Split Segment", "NY"}, Column(a, 3, rs))
+    End Sub
+
+    ''' <summary>Split by Delimiter as eLambda runs it on two listed sheets: each listed sheet is copied and split (the
+    ''' second copy was made of the first one's copy).</summary>
+    <Fact>
+    Public Sub Mnu_SplitSheet_Delimiter_ViaELambda_SplitsEachListedSheet()
+        Dim a As New AddIn({"Code", "Amount"}, {"IN,MH", 100})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim rs = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        rs.Name = "Other"
+        rs.Cells(1, 1).Value = "Code"
+        rs.Cells(1, 2).Value = "Amount"
+        rs.Cells(2, 1).Value = "US,NY"
+        rs.Cells(2, 2).Value = 50
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.Press("Mnu_SplitSheet_Delimiter",
+                Sub(f)
+                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                    SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                    SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Other"}
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_InputValue").SelectedItem = "Code"
+                    AddIn.Ctl(Of ComboBox)(f, "cbo_SplitValue").SelectedItem = "Comma(,)"
+                    Click(f, "btn_OK")
+                End Sub)
+        SolroTix.GlobalVariable1.eLambda_Status = "False"
+        Assert.Equal({"IN,MH|IN|MH|100"}, DataRows(wb.Worksheets("Sheet1_c")))
+        Assert.Equal({"US,NY|US|NY|50"}, DataRows(wb.Worksheets("Other_c")))
+    End Sub
 End Class
