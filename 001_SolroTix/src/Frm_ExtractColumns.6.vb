@@ -3,18 +3,11 @@ Option Compare Text
 Partial Public Class Frm_ExtractColumns
     Inherits System.Windows.Forms.Form
 
-    Private Function SheetNameTaken(ByVal name As String) As Boolean
-        For Each sht As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
-            If CStr(sht.Name) = name Then Return True
-        Next
-        Return False
-    End Function
-
     Private Sub RangeToExtract()
         Dim NewshtName As String = Nothing
         Try
             NewshtName = Strings.Left("Extract_" & cb_SelectWorksheet.SelectedItem.ToString, 31)
-            If SheetNameTaken(NewshtName) Then Throw New ArgumentException(NewshtName)
+            If SheetExists(NewshtName) Then Throw New ArgumentException(NewshtName)
         Catch ex As Exception
             NewshtName = Strings.Left("Extract_" & cb_SelectWorksheet.SelectedItem.ToString, 29) & Now.Second()
         End Try

@@ -248,7 +248,7 @@ Partial Public Class Frm_StrataAnalysis
 				End If
 				Dim sfx As Integer = Now.Second
 				Dim sBase As String = Strings.Left(sr, InStrRev(sr, "_"))
-				While SheetNameExists(sr)
+				While SheetExists(sr)
 					sfx += 1
 					sr = sBase & sfx
 				End While
@@ -363,11 +363,4 @@ Partial Public Class Frm_StrataAnalysis
 			GC.Collect()
 		End Try
 	End Sub
-
-	Private Function SheetNameExists(ByVal name As String) As Boolean
-		For Each ws As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
-			If String.Equals(CStr(ws.Name), name, StringComparison.OrdinalIgnoreCase) Then Return True
-		Next
-		Return False
-	End Function
 End Class

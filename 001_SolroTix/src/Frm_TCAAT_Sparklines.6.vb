@@ -29,7 +29,7 @@ Partial Public Class Frm_TCAAT_Sparklines
         Catch ex As Exception
             FileUploedName = "ExtractedSheet"
             Dim n As Integer = 1
-            Do While SheetNameTaken(FileUploedName)
+            Do While SheetExists(FileUploedName)
                 n += 1
                 FileUploedName = "ExtractedSheet" & n
             Loop
@@ -95,12 +95,6 @@ Partial Public Class Frm_TCAAT_Sparklines
         Globals.ThisAddIn.Application.ActiveWorkbook.Save()
         Globals.ThisAddIn.Application.Range("A1").Select()
     End Sub
-    Private Function SheetNameTaken(ByVal name As String) As Boolean
-        For Each sh As Object In Globals.ThisAddIn.Application.ActiveWorkbook.Sheets
-            If String.Equals(CStr(sh.Name), name, StringComparison.OrdinalIgnoreCase) Then Return True
-        Next
-        Return False
-    End Function
     ''' <summary>
     ''' Returns Nothing when no letter, colon or space is found, for example for empty or all-digit
     ''' input.
