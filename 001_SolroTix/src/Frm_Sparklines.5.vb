@@ -86,8 +86,8 @@ Partial Public Class Frm_Sparklines
 
         For i = 1 To TotColCnt
 
-            ' Columns are stepped by column number from the first selected column, for
-            ' example B to C.
+            ' Columns are stepped by column number from the first selected column: each pair
+            ' starts just after the previous credit column, so B,C is followed by D,E.
             Dim colNo As Integer = oRng.Column + (i - 1) * 2
             debitCol1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, colNo).Value
             creditCol1 = Globals.ThisAddIn.Application.ActiveSheet.Cells(1, colNo + 1).Value
@@ -95,7 +95,6 @@ Partial Public Class Frm_Sparklines
             ' Combine_Multiple_Column gets the pair through the debitCol1 and creditCol1 fields,
             ' so both must be set before this call.
             Combine_Multiple_Column()
-            ' The next pair starts just after the credit column, so B,C is followed by D,E.
         Next
 
         Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit
