@@ -147,10 +147,10 @@ Partial Public Class Frm_TCAAT_Sparklines
                 Dim creditValue As Decimal = Globals.ThisAddIn.Application.Cells(i, c_n).value
                 Try
                     If Rb_minusdebit.Checked = True Then
-                        ' Both sides are non-zero, so the net is debit minus credit. For example,
-                        ' debit 500 and credit 200 gives 300.
+                        ' Both sides are non-zero, so the net is credit minus debit. For example,
+                        ' debit 500 and credit 200 gives -300.
                         If debitValue <> 0 And creditValue <> 0 Then
-                            Dim dr As Decimal = debitValue - creditValue
+                            Dim dr As Decimal = creditValue - debitValue
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = dr
                         ElseIf debitValue = 0 Then
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = creditValue
@@ -166,10 +166,10 @@ Partial Public Class Frm_TCAAT_Sparklines
                         End If
                     ElseIf Rb_minuscredit.Checked = True Then
                         ' This mirrors the debit branch with the sides swapped. For example,
-                        ' credit 500 and debit 200 gives 300, and a lone positive credit of 500 is
+                        ' credit 500 and debit 200 gives -300, and a lone positive credit of 500 is
                         ' written as "-500".
                         If creditValue <> 0 And debitValue <> 0 Then
-                            Dim cr As Decimal = creditValue - debitValue
+                            Dim cr As Decimal = debitValue - creditValue
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = cr
                         ElseIf creditValue = 0 Then
                             Globals.ThisAddIn.Application.Cells(i, totalCol).value = debitValue
@@ -236,12 +236,12 @@ Partial Public Class Frm_TCAAT_Sparklines
             ' Same rules as CombineColumn, but this uses the controls of the multiple-column group
             ' and the *1 fields.
             For i As Long = 2 To row1
-                Dim debitValue As Integer = Globals.ThisAddIn.Application.Cells(i, d_n1).value
-                Dim creditValue As Integer = Globals.ThisAddIn.Application.Cells(i, c_n1).value
+                Dim debitValue As Decimal = Globals.ThisAddIn.Application.Cells(i, d_n1).value
+                Dim creditValue As Decimal = Globals.ThisAddIn.Application.Cells(i, c_n1).value
                 Try
                     If Rb_minusdebit1.Checked = True Then
                         If debitValue <> 0 And creditValue <> 0 Then
-                            Dim dr As Integer = debitValue - creditValue
+                            Dim dr As Decimal = creditValue - debitValue
                             Globals.ThisAddIn.Application.Cells(i, totalCol1).value = dr
                         ElseIf debitValue = 0 Then
                             Globals.ThisAddIn.Application.Cells(i, totalCol1).value = creditValue
@@ -254,7 +254,7 @@ Partial Public Class Frm_TCAAT_Sparklines
                         End If
                     ElseIf Rb_minuscredit1.Checked = True Then
                         If creditValue <> 0 And debitValue <> 0 Then
-                            Dim cr As Integer = creditValue - debitValue
+                            Dim cr As Decimal = debitValue - creditValue
                             Globals.ThisAddIn.Application.Cells(i, totalCol1).value = cr
                         ElseIf creditValue = 0 Then
                             Globals.ThisAddIn.Application.Cells(i, totalCol1).value = debitValue
