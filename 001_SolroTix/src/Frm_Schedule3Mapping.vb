@@ -56,7 +56,7 @@ Public Class Frm_Schedule3Mapping
             MessageBox.Show("Please select/enter cell address", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
-        If LevelSheetsExist() Then
+        If SheetExists("Level1") OrElse SheetExists("Level2") OrElse SheetExists("Level3") Then
             MessageBox.Show("Level1, Level2 or Level3 sheet already exists", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         End If
@@ -244,13 +244,6 @@ NextRow:
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
-
-    Private Function LevelSheetsExist() As Boolean
-        For Each sht As Object In Globals.ThisAddIn.Application.Sheets
-            If sht.Name = "Level1" OrElse sht.Name = "Level2" OrElse sht.Name = "Level3" Then Return True
-        Next
-        Return False
-    End Function
 
     Private Sub Btn_Cancel_Click(sender As Object, e As EventArgs) Handles Btn_Cancel.Click
         Me.Close()
