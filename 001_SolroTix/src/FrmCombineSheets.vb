@@ -264,7 +264,7 @@ Public Class FrmCombineSheets
                     If SelList_Cls.Contains(" ") Then
 
                         SelList_Cls = "'" & SelList_Cls & "$'"
-                    ElseIf SelList_Cls.StartsWith("1") Or SelList_Cls.StartsWith("2") Or SelList_Cls.StartsWith("3") Or SelList_Cls.StartsWith("4") Or _
+                    ElseIf SelList_Cls.StartsWith("0") Or SelList_Cls.StartsWith("1") Or SelList_Cls.StartsWith("2") Or SelList_Cls.StartsWith("3") Or SelList_Cls.StartsWith("4") Or _
                    SelList_Cls.StartsWith("5") Or SelList_Cls.StartsWith("6") Or SelList_Cls.StartsWith("7") Or SelList_Cls.StartsWith("8") Or SelList_Cls.StartsWith("9") Then
                         SelList_Cls = "'" & SelList_Cls & "$'"
                     ElseIf SelList_Cls.StartsWith("@") Or SelList_Cls.StartsWith("!") Or SelList_Cls.StartsWith("#") Or SelList_Cls.StartsWith("$") Or SelList_Cls.StartsWith("%") Or _
@@ -282,7 +282,7 @@ Public Class FrmCombineSheets
                     If I = 0 Then
                         ' Adding a worksheet activates it, so the ActiveSheet renamed below is the
                         ' new sheet, placed after AVSheet.
-                        Dim newSheet As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
+                        Dim addedSheet As Object = objExcel.ActiveWorkbook.Worksheets.Add(After:=objWorkBook.Sheets(AVSheet))
 
                         Dim name As String = ListOfSheetNames("CombineSheets")
                         Globals.ThisAddIn.Application.ActiveSheet.Name = name
