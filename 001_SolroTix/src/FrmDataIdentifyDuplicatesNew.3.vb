@@ -191,6 +191,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                 Globals.ThisAddIn.Application.ScreenUpdating = False
 
                 Dim sheetName As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+                Dim sourceSheet As Worksheet = Globals.ThisAddIn.Application.ActiveSheet
                 Try
                     ' The used row count is treated as the last data row, which holds only while
                     ' the used range starts at row 1.
@@ -291,18 +292,20 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                     GCFNumber2 = GlobalVariable1.REMOVEALPHA(GCFNumber2)
                     Dim StartRowNo As Integer = 0
                     Dim LastCellValue As String = ""
-                    ' Counts runs of consecutive equal values, restarting at 1 whenever the value
-                    ' changes. A, A, B gives 1, 2, 1. Values that are equal but not next to each
-                    ' other in row order restart at 1, so this depends on the sort above.
+                    Dim SeenCounts As New System.Collections.Generic.Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
+                    ' Counts each value's occurrences in row order, so A, B, A gives 1, 1, 2.
+                    ' Equal values need not be next to each other.
                     For i = 2 To UsedRowsCount
-                        ' Option Compare Text makes the = comparison below case-insensitive, so
-                        ' "abc" and "ABC" count as the same run.
+                        ' The dictionary ignores case, so "abc" and "ABC" count as the same
+                        ' value.
                         Dim CellValue As String = Globals.ThisAddIn.Application.Range(GCFNumber2 & "" & i & "").Value
-                        If LastCellValue = CellValue Then
+                        If CellValue Is Nothing Then CellValue = ""
+                        If SeenCounts.TryGetValue(CellValue, StartRowNo) Then
                             StartRowNo += 1
                         Else
                             StartRowNo = 1
                         End If
+                        SeenCounts(CellValue) = StartRowNo
                         Globals.ThisAddIn.Application.Range(GCFNumber & "" & i & "").Value = StartRowNo
                         LastCellValue = CellValue
                     Next
@@ -320,7 +323,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                             Dim SQLStr As String
                             GFName = "IdentifyDuplicates_QuickSummarise"
                             Dim groupSheetName As String
-                            groupSheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
+                            groupSheetName = sheetName
                             Try
                                 ' Counts the SeqNo column per value, giving the number of rows for
                                 ' each value, ordered by the value descending rather than by
@@ -357,8 +360,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                 Globals.ThisAddIn.Application.ScreenUpdating = False
                                                 Globals.ThisAddIn.Application.DisplayAlerts = False
 
-                                                ' Undoes the placeholder replacement above, on
-                                                ' whichever sheet is active after the export.
+                                                ' Clears the placeholders from the exported
+                                                ' summary; the source sheet gets its blanks back
+                                                ' from RestoreBlankPlaceholders after all passes.
                                                 If Rb_WithBlank.Checked = True Then
                                                     For intOldRow As Integer = 0 To cboFieldToDetect.CheckedItems.Count - 1 Step 1
                                                         Dim GCFNumber, GCFString As String
@@ -423,6 +427,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                 Catch ex As Exception
                     EndProgressBar()
                 End Try
+
+                If Rb_WithBlank.Checked = True Then
+                    RestoreBlankPlaceholders(sourceSheet)
+                End If
 
                 ' The dialog is closed before Excel alerts and screen updating are restored.
                 Me.Close()
@@ -556,6 +564,22 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
             Me.Close()
         End If
 
+    End Sub
+
+    Private Sub RestoreBlankPlaceholders(ByVal srcSheet As Worksheet)
+        For Each fieldItem As Object In cboFieldToDetect.CheckedItems
+            Dim fieldName As String = fieldItem.ToString
+            Dim placeholder As String = ""
+            If gCFNum.Contains(fieldName) Then
+                placeholder = "1020304050"
+            ElseIf gCFStr.Contains(fieldName) Then
+                placeholder = "eCE_DupIdent"
+            End If
+            Dim headerCell As Range = srcSheet.Range("1:1").Find(What:=fieldName, LookIn:=XlFindLookIn.xlFormulas, LookAt:=XlLookAt.xlWhole, MatchCase:=False)
+            If placeholder <> "" AndAlso headerCell IsNot Nothing Then
+                headerCell.EntireColumn.Replace(What:=placeholder, Replacement:="", LookAt:=XlLookAt.xlWhole, MatchCase:=False)
+            End If
+        Next
     End Sub
 
 End Class

@@ -96,6 +96,26 @@ Partial Public Class AnalyseTests
         Assert.Equal({"Acme|North|100", "Acme|North|70"}, ResultRows(a, 3))
     End Sub
 
+    ''' <summary>Serial numbers in all rows on Region and Amount: the rows are sorted by Region first, so the two 50s
+    ''' are not next to each other, and the second 50 is still numbered 2.</summary>
+    <Fact>
+    Public Sub Mnu_DuplicateIdentify_SerialNumbersCountARepeatThatTheSortKeepsApart()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 50}, {"Beta", "South", 50}, {"Gamma", "North", 70})
+        a.Press("Mnu_DuplicateIdentify", Sub(f)
+                                              f.BeginInvoke(Sub()
+                                                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region", "Amount")
+                                                                AddIn.Ctl(Of RadioButton)(f, "Rb_AddUniqueInAll").Checked = True ' opens the sheet-location dialog
+                                                                AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                            End Sub)
+                                          End Sub, Sub(f)
+                                                       AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                                       AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                   End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Region_SeqNo|Region|Amount_SeqNo|Amount", "1|North|1|50", "2|North|1|70", "1|South|2|50"},
+                     Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(2, 4).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_DuplicateUnique_ListsRowsWhosePartyOccursOnce()
         Dim a = RunDuplicateJob("Mnu_DuplicateUnique")
