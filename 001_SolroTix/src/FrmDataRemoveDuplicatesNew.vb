@@ -169,11 +169,13 @@ Public Class FrmDataRemoveDuplicatesNew
             If ExcelSheetLoc_NewWB = "New_WB" Then
                 If ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    DialogResult = System.Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
 
                 If ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    DialogResult = System.Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
 
@@ -281,6 +283,7 @@ Public Class FrmDataRemoveDuplicatesNew
                     ' and goes straight to restoring Excel's flags.
                     If HarmoniseSheetStatus = "HarmonisedTrue" Then
                         Me.Close()
+                        EndProgressBar()
                         GoTo RestoreExcel
                     End If
                     ' Zero rows ends the run here, before anything is written to the audit log.
@@ -486,7 +489,7 @@ RestoreExcel:
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         Try
-            Dim xRows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            Dim xRows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
             Dim xRow As Long
             ' Rows are walked from the bottom up so that deleting a row does not shift rows still
             ' waiting to be checked.
@@ -502,6 +505,8 @@ RestoreExcel:
         Catch ex As Exception
             'No Action
         End Try
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
 
     ''' <summary>
@@ -543,11 +548,13 @@ RestoreExcel:
             If ExcelSheetLoc_NewWB = "New_WB" Then
                 If ExcelSheetLoc_WBLocation = Nothing Then
                     MessageBox.Show("Please Enter/Select Workbook save location.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    DialogResult = System.Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
 
                 If ExcelSheetLoc_WBName = Nothing Then
                     MessageBox.Show("Please Enter Workbook Name.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    DialogResult = System.Windows.Forms.DialogResult.None
                     Exit Sub
                 End If
 
@@ -640,11 +647,12 @@ RestoreExcel:
 
             Try
                 With Globals.ThisAddIn.Application
-                    ' If the window cannot be activated, the error is swallowed and the loop runs
-                    ' against whichever workbook is active.
+                    ' If the window cannot be activated, that workbook is skipped.
                     .Windows(strName).Activate()
                 End With
             Catch ex As Exception
+                I_Array = I_Array + 1
+                Continue Do
             End Try
             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
@@ -681,6 +689,7 @@ RestoreExcel:
                             ' A harmonised result ends the whole batch, not just this sheet.
                             If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                 Me.Close()
+                                EndProgressBar()
                                 GoTo RestoreExcel
                             End If
                             ' Unlike the single run, zero rows only shows a message, and the loop
@@ -699,7 +708,7 @@ RestoreExcel:
                                     Try
                                         If ExcelSheetLoc_NewWB = "New_WB" Then
                                             Dim NewWB As String = ExcelSheetLoc_WBLocation
-                                            NewFileName = ExcelSheetLoc_WBName
+                                            NewFileName = strName_Sheet & "_" & (I_Array + 1) & "_" & ExcelSheetLoc_WBName
                                             Dim AryCount As Int32 = 0
                                             AryCount = AryClassifyFld.Count
                                             Select Case AryCount

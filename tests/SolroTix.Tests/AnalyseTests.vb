@@ -128,6 +128,38 @@ Partial Public Class AnalyseTests
         Assert.Equal({"Acme|North|100", "Beta|South|50", "Gamma|East|50"}, ResultRows(a, 3))
     End Sub
 
+    ''' <summary>As eLambda runs it over two listed sheets to a new workbook: each sheet's result is saved in a workbook of its own.</summary>
+    <Fact>
+    Public Sub Mnu_DuplicateRemove_ViaELambda_ToANewWorkbook_SavesEachListedSheetsResult()
+        Dim a As New AddIn(Parties)
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets("Sheet1").Copy(After:=wb.Worksheets(1))
+        wb.Worksheets(2).Name = "Sheet2"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "rd_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames.AddRange({"Sheet1", "Sheet2"})
+        Try
+            Run(a, "Mnu_DuplicateRemove", Sub(f) f.BeginInvoke(Sub()
+                                                                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
+                                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                                                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                End Sub),
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                    AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "RDOut"
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Sheet1_1_RDOut.xlsx", "Sheet2_1_RDOut.xlsx"}, IO.Directory.GetFiles(folder).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
+    End Sub
+
     <Fact>
     Public Sub Jobs_NeedingAColumnTypeTheSheetLacks_SayWhichTypeIsMissing()
         Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
