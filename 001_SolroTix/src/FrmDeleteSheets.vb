@@ -170,10 +170,15 @@ Public Class FrmDeleteSheets
 
                         End If
                     Catch ex As Exception
+                        count += 1
                     End Try
                 Next
                 Call WINCER_PF.processThread.Close()
-                MessageBox.Show("Selected sheets have been deleted successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If count > 0 Then
+                    MessageBox.Show(count & " of the selected sheets could not be deleted.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Else
+                    MessageBox.Show("Selected sheets have been deleted successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
             Catch ex As Exception
             End Try
 
@@ -202,6 +207,8 @@ Public Class FrmDeleteSheets
                 Call WINCER_PF.processThread.Close()
                 MessageBox.Show("Selected sheets have been copied successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Catch ex As Exception
+                Call WINCER_PF.processThread.Close()
+                MessageBox.Show("Copying the selected sheets could not be completed: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
             Globals.ThisAddIn.Application.DisplayAlerts = True
         ElseIf SheetOptions = 2 Then
@@ -260,6 +267,7 @@ Public Class FrmDeleteSheets
                 ' since the success path is skipped.
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Call WINCER_PF.processThread.Close()
+                MessageBox.Show("Formatting the selected sheets could not be completed: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             End Try
         ElseIf SheetOptions = 3 Then
             Dim LocalTagname As String
@@ -294,7 +302,7 @@ Public Class FrmDeleteSheets
                             '#6
                             Globals.ThisAddIn.Application.ActiveSheet.columns.autofit()
                         Catch ex As Exception
-
+                            count += 1
                         End Try
 
                     End If
@@ -304,7 +312,11 @@ Public Class FrmDeleteSheets
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Call WINCER_PF.processThread.Close()
                 EndProgressBar()
-                MessageBox.Show("Selected sheets have been unfreeze panes successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                If count > 0 Then
+                    MessageBox.Show(count & " of the selected sheets could not be processed.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                Else
+                    MessageBox.Show("Selected sheets have been unfreeze panes successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                End If
             Catch ex As Exception
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Call WINCER_PF.processThread.Close()
