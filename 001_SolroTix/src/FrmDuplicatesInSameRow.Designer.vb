@@ -543,6 +543,16 @@ Partial Class FrmDuplicatesInSameRow
         'GrpBoxGroupOn
         '
         Me.GrpBoxGroupOn.BackColor = System.Drawing.SystemColors.Control
+        Me.GrpBoxGroupOn.Controls.Add(Me.BtnGroupSRightArrow)
+        Me.GrpBoxGroupOn.Controls.Add(Me.BtnGroupDRightArrow)
+        Me.GrpBoxGroupOn.Controls.Add(Me.BtnGroupSLeftArrow)
+        Me.GrpBoxGroupOn.Controls.Add(Me.BtnGroupDLeftArrow)
+        Me.GrpBoxGroupOn.Controls.Add(Me.BtnGroupPrioritizeUp)
+        Me.GrpBoxGroupOn.Controls.Add(Me.BtnGroupPrioritizeDown)
+        Me.GrpBoxGroupOn.Controls.Add(Me.lstGrpAvlFlds)
+        Me.GrpBoxGroupOn.Controls.Add(Me.lstGrpSelFlds)
+        Me.GrpBoxGroupOn.Controls.Add(Me.Label2)
+        Me.GrpBoxGroupOn.Controls.Add(Me.Label1)
         Me.GrpBoxGroupOn.Dock = System.Windows.Forms.DockStyle.Fill
         Me.GrpBoxGroupOn.Location = New System.Drawing.Point(3, 3)
         Me.GrpBoxGroupOn.Name = "GrpBoxGroupOn"
