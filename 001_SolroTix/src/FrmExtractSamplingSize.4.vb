@@ -90,7 +90,7 @@ Partial Public Class FrmExtractSamplingSize
                         End If
                     Next
                 Catch ex As Exception
-
+                    MessageBox.Show("Sampling size could not be applied to all rows. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
             ElseIf RadioPercentage.Checked = True Then
                 Try
