@@ -3,9 +3,9 @@ Partial Public Class FrmIdentifyChanges
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Any exception below is caught and discarded, so one failed step silently skips all later
-    ''' ones. With no workbook open, ActiveWorkbook is Nothing and setup stops before the result
-    ''' panels are hidden.
+    ''' Any exception below is caught and reported, and one failed step skips all later ones
+    ''' except hiding the result panels. With no workbook open, ActiveWorkbook is Nothing and
+    ''' setup stops early.
     ''' </summary>
     Private Sub FrmHighLightChanges_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' All three branches set the same help topic.
@@ -47,6 +47,9 @@ Partial Public Class FrmIdentifyChanges
             Chk_CompareFields.Checked = False
             GroupBox1.Enabled = False
         Catch ex As Exception
+            Panel_Changed.Visible = False
+            Panel_NotChanged.Visible = False
+            WinForms.MessageBox.Show(ex.Message, Me.Text, WinForms.MessageBoxButtons.OK, WinForms.MessageBoxIcon.Warning)
         End Try
     End Sub
 End Class
