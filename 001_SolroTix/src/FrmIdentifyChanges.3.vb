@@ -235,10 +235,10 @@ Partial Public Class FrmIdentifyChanges
 
                 Try
                     ' CurrentRegion from A1 stops at the first fully blank row or column. Rows
-                    ' come from the new sheet and columns from the secondary source sheet. Any
+                    ' come from the new sheet and columns from the fields selected on both sides. Any
                     ' count that is not read stays 0, and a loop bounded by it does not run.
                     RowCount1 = wb.Cells(1, 1).CurrentRegion.Rows.Count
-                    ColCount1 = wb1.Cells(1, 1).CurrentRegion.Columns.Count
+                    ColCount1 = Math.Min(Pri_SelFieldOrder.Count, Sec_SelFieldOrder.Count)
                 Catch ex As Exception
 
                 End Try
@@ -456,7 +456,7 @@ Partial Public Class FrmIdentifyChanges
                     End Try
 
                 Catch ex As Exception
-
+                    Throw
 
                 End Try
 
@@ -522,12 +522,12 @@ Partial Public Class FrmIdentifyChanges
                         DGV_Extract.Rows(Indx).Cells(0).Value = Extract_WorksheetName.ToString
                         ' "$B$5" is shown as "B5".
                         DGV_Extract.Rows(Indx).Cells(1).Value = UCase(Replace(Extract_Address.Item(Indx).ToString, "$", ""))
-                        If Extract_PreviousValue.Item(Indx) = Nothing Then
+                        If Extract_PreviousValue.Item(Indx) Is Nothing Then
                             DGV_Extract.Rows(Indx).Cells(2).Value = ""
                         Else
                             DGV_Extract.Rows(Indx).Cells(2).Value = Extract_PreviousValue.Item(Indx).ToString
                         End If
-                        If Extract_LatestValue.Item(Indx) = Nothing Then
+                        If Extract_LatestValue.Item(Indx) Is Nothing Then
                             DGV_Extract.Rows(Indx).Cells(3).Value = ""
                         Else
                             DGV_Extract.Rows(Indx).Cells(3).Value = Extract_LatestValue.Item(Indx).ToString
@@ -773,7 +773,7 @@ Partial Public Class FrmIdentifyChanges
 
                 Try
                     RowCount1 = wb.Cells(1, 1).CurrentRegion.Rows.Count
-                    ColCount1 = wb1.Cells(1, 1).CurrentRegion.Columns.Count
+                    ColCount1 = Math.Min(Pri_SelFieldOrder.Count, Sec_SelFieldOrder.Count)
                 Catch ex As Exception
 
                 End Try
@@ -859,7 +859,7 @@ Partial Public Class FrmIdentifyChanges
                     End Try
 
                 Catch ex As Exception
-
+                    Throw
 
                 End Try
 

@@ -419,6 +419,32 @@ Partial Public Class AnalyseTests
         Assert.Equal({"3,2=4"}, filled)
     End Sub
 
+    <Fact>
+    Public Sub Mnu_IdentifyChanges_ListsOnlyTheChangedCells_WhenTheOldSheetHasAnExtraColumn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Beta", 50})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim old = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        old.Name = "Old"
+        For Each r In {New Object() {1, "Party", "Amount", "Note"}, New Object() {2, "Acme", 0, "x"}, New Object() {3, "Beta", 50, "y"}}
+            For c = 1 To 3
+                old.Cells(r(0), c).Value = r(c)
+            Next
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Run(a, "Mnu_IdentifyChanges", Sub(f) f.BeginInvoke(Sub()
+                                                              AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2").SelectedItem = "Old"
+                                                              AddIn.Ctl(Of CheckBox)(f, "Chk_ChangedHighlight").Checked = True
+                                                              AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractListOfChanges").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "RadioGreen").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "Radio1").Checked = True
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          End Sub))
+        ' Only Acme's amount changed (0 before); the old sheet's Note column has no partner and is not compared.
+        Dim ws = wb.Worksheets("Extract-IdentifyChanges")
+        Assert.Equal({"B2|0|100", ""}, Enumerable.Range(2, 2).Select(Function(r) If(CStr(ws.Cells(r, 2).Value) = "", "", CStr(ws.Cells(r, 2).Value) & "|" & CStr(ws.Cells(r, 3).Value) & "|" & CStr(ws.Cells(r, 4).Value))))
+    End Sub
+
     Private Shared ReadOnly Orders As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},
         New Object() {"Beta", "South", 50}, New Object() {"Acme", "North", 70}, New Object() {"Beta", "South", 50}, New Object() {"Gamma", "East", 10}}
 
