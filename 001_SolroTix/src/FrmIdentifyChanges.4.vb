@@ -293,14 +293,14 @@ Partial Public Class FrmIdentifyChanges
             Lb_Newsheet.Items.Clear()
             Dim tmp_Lb_Newsheet As New ArrayList
             Try
-                ' Application.Worksheets refers to the active workbook, so the sheet is looked up
-                ' there by name. Blank header cells are skipped, so the list can be shorter than
+                ' The sheet is looked up by name in the workbook chosen in ComboWorkBookName1.
+                ' Blank header cells are skipped, so the list can be shorter than
                 ' the column count.
-                Dim LColCount = Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).UsedRange.Columns.Count
+                Dim LColCount = Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).UsedRange.Columns.Count
                 For i = 1 To LColCount
 
-                    If Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
-                        tmp_Lb_Newsheet.Add(Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value)
+                    If Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
+                        tmp_Lb_Newsheet.Add(Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value)
                     End If
                 Next
             Catch ex As Exception
