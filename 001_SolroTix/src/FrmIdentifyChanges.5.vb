@@ -32,9 +32,9 @@ Partial Public Class FrmIdentifyChanges
             End Try
 
 
+            Dim Conn_Excel As New OleDbConnection
             Try
                 Dim fileConnection As New ArrayList
-                Dim Conn_Excel As New OleDbConnection
                 Dim EXCELROWS As New DataTable
                 Dim Rs As New DataTable
                 Conn_Excel = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & _
@@ -72,17 +72,18 @@ Partial Public Class FrmIdentifyChanges
                     End If
                 Next
                 Conn_Excel.Close()
-                ' Discards the names read through OLE DB; the list ends up holding the row-1
-                ' headings gathered above. If opening the workbook fails, this step is skipped and
-                ' the list and field order stay empty.
-                Lb_OldSheet.Items.Clear()
-                For l As Integer = 0 To arr.Count - 1
-                    Lb_OldSheet.Items.Add(arr(l).ToString)
-                    Sec_SelFieldOrder.Add(arr(l).ToString)
-
-                Next
             Catch ex As Exception
+            Finally
+                Conn_Excel.Dispose()
             End Try
+            ' Discards the names read through OLE DB; the list ends up holding the row-1
+            ' headings gathered above, whether or not the workbook could be opened.
+            Lb_OldSheet.Items.Clear()
+            For l As Integer = 0 To arr.Count - 1
+                Lb_OldSheet.Items.Add(arr(l).ToString)
+                Sec_SelFieldOrder.Add(arr(l).ToString)
+
+            Next
         Catch ex As Exception
         End Try
     End Sub
