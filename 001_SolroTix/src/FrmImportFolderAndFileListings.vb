@@ -68,7 +68,6 @@ Public Class FrmImportFolderAndFileListings
                         ' at the top level only, so no file is counted twice. Subfolder files come
                         ' first in the sheet.
                         realFiles = folderInfo1.GetFiles("*.*", IO.SearchOption.AllDirectories)
-                        Dispose()
                         Application.DoEvents()
 
                         For Each item1 As IO.FileInfo In realFiles
@@ -218,6 +217,7 @@ Public Class FrmImportFolderAndFileListings
             ' screen updating.
             Me.Close()
             MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
         End Try
         Me.Close()
