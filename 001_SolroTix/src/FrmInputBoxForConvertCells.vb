@@ -21,7 +21,12 @@ Public Class FrmInputBoxForConvertCells
             End If
         Catch ex As Exception
         End Try
-        ReturnVal = CInt(TextBox1.Text)
+        Try
+            ReturnVal = CInt(TextBox1.Text)
+        Catch ex As OverflowException
+            ErrorProvider1.SetError(TextBox1, "Please enter a smaller number")
+            Exit Sub
+        End Try
         Me.Close()
     End Sub
 
