@@ -59,6 +59,10 @@ Public Class FrmInsertXRows
 
             Me.Close()
         Catch ex As Exception
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
