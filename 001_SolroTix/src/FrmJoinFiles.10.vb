@@ -8,8 +8,8 @@ Partial Public Class FrmJoinFiles
 
 
     Private Sub Load_to_Excel_Sheet1()
+        Dim FrmN As New FrmNavigate, frmNavRef = FrmN
         Try
-            Dim FrmN As New FrmNavigate, frmNavRef = FrmN
             ' An empty table leaves the grid unbound, so its RowCount stays 0 and the check below
             ' reports no records.
             If cDs.Tables(0).Rows.Count = 0 Then
@@ -19,7 +19,7 @@ Partial Public Class FrmJoinFiles
 
             If FrmN.DataGridView1.RowCount = 0 Then
                 MessageBox.Show("No Records meet the set Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                ' Exit Try skips all later steps, including closing this form and disposing FrmN.
+                ' Exit Try skips all later steps, including closing this form. FrmN is disposed in Finally.
                 Exit Try
             End If
 
@@ -212,6 +212,10 @@ Partial Public Class FrmJoinFiles
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            FrmN.Dispose()
         End Try
     End Sub
 
