@@ -9,8 +9,8 @@ Partial Public Class FrmJoinFiles
 
     ''' <summary>
     ''' Writes cDs.Tables(0) to a new sheet placed after the active one, going through a hidden
-    ''' FrmNavigate grid and the clipboard, then formats it. The outer Catch swallows every error,
-    ''' so a failure part-way leaves a half-formatted sheet and no message.
+    ''' FrmNavigate grid and the clipboard, then formats it. The outer Catch reports any error,
+    ''' though a failure part-way still leaves a half-formatted sheet.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet2()
         Try
@@ -186,6 +186,7 @@ Partial Public Class FrmJoinFiles
 
             End Try
 
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             'Entries
             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Entirerow.VerticalAlignment = Microsoft.Office.Interop.Excel.XlVAlign.xlVAlignCenter
             ' This runs after the left and right alignments above, so the header row ends up
@@ -202,6 +203,7 @@ Partial Public Class FrmJoinFiles
             f2 = Nothing
             Cursor = Cursors.Default
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
