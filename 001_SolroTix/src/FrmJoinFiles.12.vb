@@ -210,7 +210,8 @@ Partial Public Class FrmJoinFiles
 
 
         Catch ex As Exception
-
+            Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
