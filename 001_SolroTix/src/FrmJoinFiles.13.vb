@@ -14,7 +14,7 @@ Partial Public Class FrmJoinFiles
 #Region "Include Index Sheets"
     ''' <summary>
     ''' Builds the index sheet, lists every other worksheet with its visibility and used-range size,
-    ''' moves the index to the front and saves. Any failure ends the method silently, and the
+    ''' moves the index to the front and saves. Any failure ends the method with a message, and the
     ''' workbook is then not saved.
     ''' </summary>
     Private Sub Include_Index_Sheets()
@@ -111,8 +111,8 @@ Partial Public Class FrmJoinFiles
                         ElseIf nxtName.Contains("@") Or nxtName.Contains("!") Or nxtName.Contains("#") Or nxtName.Contains("$") Or nxtName.Contains("%") Or nxtName.Contains("^") Or nxtName.Contains("&") Or nxtName.Contains("*") Or nxtName.Contains("`") Or nxtName.Contains("-") Then
                             Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & nxtName & "'!A1", TextToDisplay:="'" & nxtName & "")
                         Else
-                            ' A name without special characters needs no quotes, as in Data!A1.
-                            Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="" & nxtName & "!A1", TextToDisplay:=nxtName)
+                            ' Other names are quoted too, as in 'Data'!A1.
+                            Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & nxtName & "'!A1", TextToDisplay:=nxtName)
                         End If
                         Globals.ThisAddIn.Application.cells(i + 1, 2).value = "Sheet"
                     End If
@@ -136,7 +136,7 @@ Partial Public Class FrmJoinFiles
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             EnableDisableMenuAfterExcelView()
         Catch ex As Exception
-
+            System.Windows.Forms.MessageBox.Show(ex.Message)
         End Try
     End Sub
 #End Region
