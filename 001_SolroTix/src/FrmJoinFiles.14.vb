@@ -40,7 +40,7 @@ Partial Public Class FrmJoinFiles
 
             ' iGridLines is a Single, so each string literal is converted to a number before
             ' comparing. Values 0 and 2 give Raised, 1 Single, and anything outside 0 to 10,
-            ' including fractions, falls through to Custom.
+            ' including fractions, falls through to Single.
             If iGridLines = "0" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf iGridLines = "1" Then
@@ -64,17 +64,15 @@ Partial Public Class FrmJoinFiles
             ElseIf iGridLines = "10" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom ' Set to our custom type
+                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single ' Set to the default single border
             End If
 
 
             'Assign  tags to column , S -string , c - amount / numeric , D - date
             For Each column As Object In DataGridView2.Columns
                 Dim sTyp As String
-                ' The cast throws for any column that is not a DataGridViewTextBoxColumn, or whose
-                ' ValueType is Nothing. The outer Catch then swallows it, and every later
-                ' formatting step is skipped without notice.
-                sTyp = CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                ' A column whose ValueType is Nothing gets an empty type name, and so no tag.
+                sTyp = If(CType(column, DataGridViewColumn).ValueType Is Nothing, "", CType(column, DataGridViewColumn).ValueType.FullName)
                 ' Columns of any other type, such as Guid or Object, get no tag. The next loop
                 ' only makes them unsortable.
                 If sTyp = "S" Or sTyp = "System.String" Or sTyp = "System.Boolean" Or sTyp = "System.Byte" Or sTyp = "System.Char" Then
@@ -96,17 +94,16 @@ Partial Public Class FrmJoinFiles
                     ElseIf gOptionsMainGrid_Alignment = "64" Or gOptionsMainGrid_Alignment = "Right" Then
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     Else
-                        column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
+                        column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     End If
                     DataGridView2.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 ElseIf column.Tag = "S" Then
                     If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     ElseIf gOptionsMainGrid_StringAlignment = "64" Or gOptionsMainGrid_StringAlignment = "Right" Then
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                     Else
-                        column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
+                        column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                     End If
                     column.DefaultCellStyle.WrapMode = DataGridViewTriState.True
                     Dim iCol = column.Index
@@ -115,7 +112,6 @@ Partial Public Class FrmJoinFiles
                     If gOptionsMainGrid_Case = "Upper Case" Then
                     ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                     End If
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
                 ElseIf column.Tag = "D" Then
                     If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -133,7 +129,6 @@ Partial Public Class FrmJoinFiles
                     Else
                         DataGridView2.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                     End If
-                    column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
                 End If
             Next
         Catch
@@ -216,9 +211,13 @@ Partial Public Class FrmJoinFiles
                 End If
             Catch ex As Exception
 
+            Finally
+                If OLEDBDataAdapter IsNot Nothing Then OLEDBDataAdapter.Dispose()
+                If OLEDBCommand IsNot Nothing Then OLEDBCommand.Dispose()
             End Try
 
         Next
+        oleDbConn.Close()
         cDs = DrillDataSet
     End Sub
 
@@ -244,7 +243,7 @@ Partial Public Class FrmJoinFiles
                     ShtNoDel.Add(SheetFileName)
 
                 Catch ex As Exception
-
+                    SheetFileName = Globals.ThisAddIn.Application.ActiveSheet.Name
                 End Try
                 Globals.ThisAddIn.Application.Sheets(SheetFileName).Select()
                 Globals.ThisAddIn.Application.Range("A1").Select()
