@@ -25,7 +25,7 @@ Partial Public Class FrmJoinFiles
                 setabname = "'" & setabname & "'"
             End If
             ' s is the workbook path. HDR=YES makes the first row the column names.
-            Dim connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             connection.Open()
             Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             ' The restriction array is catalog, schema, table, column, so only the chosen sheet's
@@ -73,6 +73,7 @@ Partial Public Class FrmJoinFiles
                 End If
             Next
             connection.Close()
+            End Using
         Catch ex As Exception
 
         End Try
@@ -84,7 +85,7 @@ Partial Public Class FrmJoinFiles
         Dim ColType As String = Nothing
         Dim ColFld As String = Nothing
         Try
-            Dim connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             connection.Open()
             Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
@@ -121,6 +122,7 @@ Partial Public Class FrmJoinFiles
                 End If
             Next
             connection.Close()
+            End Using
 
         Catch ex As Exception
 
@@ -160,7 +162,7 @@ Partial Public Class FrmJoinFiles
         End Try
     End Sub
     ''' <summary>
-    ''' This matches RelSecFlds but reads Cbo_SecFile and skips the numeric-name quoting. It returns
+    ''' This matches RelSecFlds but reads Cbo_SecFile. It returns
     ''' the type held in ColFld.
     ''' </summary>
     Private Function RelSecFlds1(ByVal SelCol As String) As String
@@ -175,7 +177,10 @@ Partial Public Class FrmJoinFiles
             Else
                 setabname = setabname & "$"
             End If
-            Dim connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            If IsNumeric(CStr(Cbo_SecFile.SelectedItem)) Then
+                setabname = "'" & setabname & "'"
+            End If
+            Using connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             connection.Open()
             Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
@@ -212,6 +217,7 @@ Partial Public Class FrmJoinFiles
                 End If
             Next
             connection.Close()
+            End Using
 
         Catch ex As Exception
 
