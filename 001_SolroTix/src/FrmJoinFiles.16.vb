@@ -28,11 +28,13 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             ' DialogResult.None keeps the dialog open after the message.
             Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Exit Sub
         End If
         If lst_SecFld.SelectedItem = "" Then
             MessageBox.Show("Please select a secondary field to match", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Exit Sub
         End If
         aTyrp1 = RelSecFlds1(lst_SecFld.SelectedItem)
         aTyrp2 = RelPriFlds(lst_PriFld.SelectedItem)
@@ -44,9 +46,9 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
             ' Example: tabname "Sales", primary "ID", setabname "Cust", secondary "CustID" gives
             ' "[Sales].[ID] = [Cust].[CustID]".
             Dim si As Object = ("[" & tabname & "].[") & lst_PriFld.SelectedItem & "] = [" & setabname & "].[" & lst_SecFld.SelectedItem & "]"
-            For i = 0 To lstJoinMatchingFlds.Items.Count - 1
+            For i = 0 To lst_Cond.Items.Count - 1
                 Try
-                    If si = lstJoinMatchingFlds.Items.Item(i) Then
+                    If si = lst_Cond.Items.Item(i) Then
                         Exit Sub
                     End If
                 Catch
@@ -110,6 +112,7 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
             Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
@@ -224,6 +227,7 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
             ' in the query relies on.
             SConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
+        Try
         SConnection.Open()
         Dim SSQlQuery As String = Nothing
         Dim SSQL_Command As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand()
@@ -238,6 +242,9 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
         End While
         SSQL_Reader.Close()
         SSQL_Command.Cancel()
+        Finally
+            SConnection.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
