@@ -105,15 +105,18 @@ Partial Public Class FrmJoinFiles
                 Globals.ThisAddIn.Application.Workbooks.Open(xDirect & ActiveSheetName)
 
                 Dim ws5 As String = Nothing
+                Try
 
                 ws5 = Cbo_SecFile.SelectedItem.ToString
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ws5).Select()
                 Globals.ThisAddIn.Application.Sheets(ws5).Activate()
 
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ws5).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(GlobalVariable1.AVSheet))
-                ' The workbook is closed by the same name it was opened under, after the copy
-                ' already sits in Cp.
+                Finally
+                ' The workbook is closed by the same name it was opened under, once the copy
+                ' is done or has failed.
                 Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+                End Try
                 ' The name is read back from the active sheet, not taken from ws5, because Excel
                 ' renames a copy whose name is already taken, e.g. "Data (2)".
                 CopiedSheet = Globals.ThisAddIn.Application.ActiveSheet.Name
@@ -121,6 +124,8 @@ Partial Public Class FrmJoinFiles
                 GlobalVariable1.ShtNo.Add(CopiedSheet)
             End If
         Catch ex As Exception
+            CopiedSheet = Nothing
+            buttonOK.Enabled = False
         End Try
 
         Dim arrTempFld As New ArrayList
@@ -129,10 +134,10 @@ Partial Public Class FrmJoinFiles
             Dim LC, LR
             ' Headers are taken from row 1 over as many columns as the used range has. Empty cells
             ' are skipped.
-            LC = Globals.ThisAddIn.Application.Worksheets(Cbo_SecFile.SelectedItem.ToString).UsedRange.Columns.Count
+            LC = Globals.ThisAddIn.Application.Worksheets(CopiedSheet).UsedRange.Columns.Count
             For LR = 1 To LC
-                If Globals.ThisAddIn.Application.Worksheets(Cbo_SecFile.SelectedItem.ToString).Cells(1, LR).value IsNot Nothing Then
-                    arrTempFld.Add(Globals.ThisAddIn.Application.Worksheets(Cbo_SecFile.SelectedItem.ToString).Cells(1, LR).value)
+                If Globals.ThisAddIn.Application.Worksheets(CopiedSheet).Cells(1, LR).value IsNot Nothing Then
+                    arrTempFld.Add(Globals.ThisAddIn.Application.Worksheets(CopiedSheet).Cells(1, LR).value)
                 End If
             Next
         Catch ex As Exception
@@ -230,6 +235,8 @@ Partial Public Class FrmJoinFiles
                 lstAccuPriFlds.SetSelected(I, True)
             Next
         Catch ex As Exception
+        Finally
+            If objcnx IsNot Nothing Then objcnx.Close()
         End Try
     End Sub
 
