@@ -39,8 +39,8 @@ Partial Public Class FrmJoinFiles
             Exit Sub
         End If
 
-        ' Any exception in the duplicate check is swallowed and matching continues with the type
-        ' check.
+        ' Any exception in the duplicate check is reported and the click ends without adding a
+        ' match.
         Try
             FillStatistics()
             ' FillStatistics sets both counters. Validation equal to Validation1 - 1 is taken to
@@ -115,7 +115,11 @@ Partial Public Class FrmJoinFiles
                 End If
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+            Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Exit Sub
         End Try
 
         Dim aly As Object
