@@ -96,7 +96,7 @@ Partial Public Class FrmJoinFiles
                     End If
                 End If
             Next
-            gReMaxVal = gReMaxVal.TrimEnd(",")
+            If gReMaxVal IsNot Nothing Then gReMaxVal = gReMaxVal.TrimEnd(",")
             SecondaryVal = gReMaxVal
         Catch ex As Exception
 
@@ -125,7 +125,7 @@ Partial Public Class FrmJoinFiles
                 End If
 
             Next
-            gReMinVal = gReMinVal.TrimEnd(",")
+            If gReMinVal IsNot Nothing Then gReMinVal = gReMinVal.TrimEnd(",")
             PrimaryVal = gReMinVal
         Catch ex As Exception
 
