@@ -73,7 +73,7 @@ Partial Public Class FrmJoinFiles
                             ' CDec parses with the current culture; text that is not a number
                             ' falls through to the catch.
                             Dim result As String = CStr(CDec(s))
-                            DataGridView2.Rows(i).Cells(x).Value = (String.Format("{0:n}", CStr(result)))
+                            DataGridView2.Rows(i).Cells(x).Value = (String.Format("{0:n}", CDec(result)))
                             Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, x + 1) = DataGridView2.Rows(i).Cells(x).Value
                         Else
                             Globals.ThisAddIn.Application.ActiveSheet.cells(i + 2, x + 1) = DataGridView2.Rows(i).Cells(x).Value
