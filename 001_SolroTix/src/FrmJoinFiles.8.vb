@@ -14,7 +14,7 @@ Partial Public Class FrmJoinFiles
             If (.DataGridView1.RowCount = 0) Then
                 ' Passing only After adds the sheet after the last sheet, and Excel makes it the
                 ' active sheet, so the renames below apply to it.
-                Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(, Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.Sheets.Count))
+                Dim NewSheet As Object = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets.Add(, Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.Sheets.Count))
                 ' Option Compare Text makes these join-type matches case-insensitive. If none
                 ' matches, the sheet keeps Excel's default name.
                 If (gReintFld = "Records From Both the Files") Then
@@ -57,7 +57,7 @@ Partial Public Class FrmJoinFiles
                     End Try
 
                 End If
-                Globals.ThisAddIn.Application.Sheets(SheetFileName).Select
+                NewSheet.Select
                 Globals.ThisAddIn.Application.Range("A1").Select
                 Globals.ThisAddIn.Application.Selection.Font.Bold = True
                 Globals.ThisAddIn.Application.ActiveCell.FormulaR1C1 = "No Record Found"
