@@ -11,9 +11,10 @@ Partial Public Class FrmNavigate
 
     ''' <summary>
     ''' Applies the chart type named in lstChartType to both Series1 and Series2, binds only Series1
-    ''' to the fields chosen in CboXAxis and CboYAxis, and sets options for that type. Nothing is
-    ''' reset between calls, so settings made for one type stay in place when another type is chosen
-    ''' later. These include DrawingStyle, Legend2, LightStyle, Perspective and IsRightAngleAxes.
+    ''' to the fields chosen in CboXAxis and CboYAxis, and sets options for that type. Apart from
+    ''' DrawingStyle, which Bar and Column set back to Default, nothing is reset between calls, so
+    ''' settings made for one type stay in place when another type is chosen later. These include
+    ''' Legend2, LightStyle, Perspective and IsRightAngleAxes.
     ''' </summary>
     Private Sub ChartTypeCases()
 
@@ -43,6 +44,7 @@ Partial Public Class FrmNavigate
                     ' nothing on its own.
                     Chart1.Series("Series1").IsXValueIndexed = True
                     Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem.ToString
+                    Chart1.Series("Series1")("DrawingStyle") = "Default"
                     title1.Text = "3D Bar chart."
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     ' Bar and Cylinder never set Enable3D. Whether they draw in 3D depends on what
@@ -57,8 +59,8 @@ Partial Public Class FrmNavigate
                     'hide margin from left vertical axis
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
-                    ' DrawingStyle stays on Series1 after another type is chosen, so a later Bar
-                    ' or Column choice keeps drawing cylinders.
+                    ' DrawingStyle stays on Series1 after another type is chosen, until Bar or
+                    ' Column sets it back to Default.
                     Chart1.Series("Series1")("DrawingStyle") = "Cylinder"
                 Case "Point"
                     Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Point
@@ -147,7 +149,7 @@ Partial Public Class FrmNavigate
                     Chart1.Series("Series1")("LineTension") = "0.6"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                    Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                    Chart1.Series("Series1")("ShowMarkerLines") = "true"
                     title1.Text = "3D Area chart."
                 Case "SplineArea"
 
@@ -158,7 +160,7 @@ Partial Public Class FrmNavigate
                     Chart1.Series("Series1")("LineTension") = "0.6"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                    Chart1.Series("Series1").CustomProperties = "ShowMarkerLines=true"
+                    Chart1.Series("Series1")("ShowMarkerLines") = "true"
                     title1.Text = "3D SplineArea chart."
                 Case "Doughnut"
                     Chart1.Series("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -187,7 +189,7 @@ Partial Public Class FrmNavigate
 
                     Chart1.Series("Series1").IsValueShownAsLabel = True
 
-                    Chart1.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
+                    If Chart1.Legends.FindByName("Legend2") Is Nothing Then Chart1.Legends.Add(New DataVisualization.Charting.Legend("Legend2"))
                     Chart1.Legends("Legend2").DockedToChartArea = "Default"
                     ' Pointing Series1 at Legend2 shows its entries in the legend docked inside
                     ' the Default area instead of the chart's first legend.
@@ -261,7 +263,7 @@ Partial Public Class FrmNavigate
                     Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series("Series1")("LineTension") = "0.5"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
-                    Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                    Chart1.Series("Series1")("ShowMarkerLines") = "true"
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
 
                     Chart1.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
@@ -277,7 +279,7 @@ Partial Public Class FrmNavigate
                     Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series("Series1")("LineTension") = "0.5"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
-                    Chart1.Series("Series1").CustomProperties = "ShowMarkerLines = true"
+                    Chart1.Series("Series1")("ShowMarkerLines") = "true"
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                     Chart1.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                     Chart1.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -307,6 +309,7 @@ Partial Public Class FrmNavigate
                     Chart1.Series("Series1").XValueMember = CboXAxis.SelectedItem
                     Chart1.Series("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series("Series1").IsValueShownAsLabel = True
+                    Chart1.Series("Series1")("DrawingStyle") = "Default"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = True
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                     title1.Text = "3D Column chart."
