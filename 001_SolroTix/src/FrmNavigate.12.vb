@@ -32,7 +32,7 @@ Partial Public Class FrmNavigate
             Try
                 ' Option Compare Text makes these name tests ignore case. Only the types listed
                 ' here can keep the second tab, and any other type loses it.
-                If GFName = "SNumeric" Or GFName = "SCharacter" Or GFName = "SDate" Or GFName = "SKeyfield" Or GFName = "QuickSummarise" Or GFName = "KeySummarise" Or GFName = "Count" Or GFName = "Total" Or GFName = "Classify" Or GFName = "Aging" Or GFName = "TopLastRecord" Or GFName = "SummarizeDuplicatesSingle" Or GFName = "Duplicates In Same Rows" Or GFName = "Outliers" Or GFName = "MVF" Or GFName = "RSF" Or GFName = "MIS" Or GFName = "Benfords Law" Or GFName = "AuthenticationCheck" Or GFName = "AnalyticalReview" Or GFName = "ListToFind" Or GFName = "SoundEx" Then
+                If GFName = "SNumeric" Or GFName = "SCharacter" Or GFName = "SDate" Or GFName = "SKeyfield" Or GFName = "QuickSummarise" Or GFName = "KeySummarise" Or GFName = "Count" Or GFName = "Total" Or GFName = "Classify" Or GFName = "Aging" Or GFName = "TopLastRecord" Or GFName = "TopLastRecords" Or GFName = "SummarizeDuplicatesSingle" Or GFName = "Duplicates In Same Rows" Or GFName = "Outliers" Or GFName = "MVF" Or GFName = "RSF" Or GFName = "MIS" Or GFName = "Benfords Law" Or GFName = "AuthenticationCheck" Or GFName = "AnalyticalReview" Or GFName = "ListToFind" Or GFName = "SoundEx" Then
                     If GFName = "TopLastRecord" Then
                         ' The empty Then keeps the second tab only for the "Summary" option.
                         If gCFTopLastOptions = "Summary" Then : Else : TabControl1.TabPages.RemoveAt(1) : End If
