@@ -751,7 +751,7 @@ Partial Public Class FrmNavigate
             ' retried on a fresh STA thread, as with SetText above.
             System.Windows.Forms.Clipboard.Clear()
         Catch ex As Exception
-            If Not th1.IsAlive Then
+            If th1 Is Nothing OrElse Not th1.IsAlive Then
                 th1 = New System.Threading.Thread(New Threading.ThreadStart(Sub()
                                                                                 System.Windows.Forms.Clipboard.Clear()
                                                                             End Sub))
@@ -868,7 +868,7 @@ Partial Public Class FrmNavigate
                                     TextQualifier:=Excel.XlTextQualifier.xlTextQualifierDoubleQuote, _
                                     ConsecutiveDelimiter:=False, Tab:=True, Semicolon:=False, _
                                     Comma:=False, Space:=False, Other:=False, _
-                                    FieldInfo:=New Integer() {Ab1, 4}, TrailingMinusNumbers:=True)
+                                    FieldInfo:=New Integer() {1, 4}, TrailingMinusNumbers:=True)
                                 .Cells(1, 1).Select()
 
                             End If
