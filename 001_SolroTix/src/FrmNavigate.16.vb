@@ -39,9 +39,8 @@ Partial Public Class FrmNavigate
                 Try
                     For Each col In DataGridView1.Columns
 
-                        ' The cast throws for any column that is not a text box column. The catch
-                        ' then stops tagging the remaining columns and also skips DateSettings.
-                        Dim z As String = CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                        ' Every grid column type, check box columns included, exposes ValueType.
+                        Dim z As String = CType(col, DataGridViewColumn).ValueType.FullName
 
                         ' Option Compare Text makes these comparisons case-insensitive, so "c" and
                         ' "C" match alike.
@@ -190,6 +189,8 @@ Partial Public Class FrmNavigate
             End Try
 
             EndPrb()
+            ' Screen updating stays off for the split's next sheet; the split forms turn it back on
+            ' after their last sheet.
 
         Catch ex As Exception
         End Try
