@@ -17,9 +17,6 @@ Partial Public Class FrmNavigate
 
         Try
 
-            ' Widths are measured here, with the font and formats that were in place before this
-            ' method set them.
-            DataGridView1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
             DataGridView1.AllowUserToOrderColumns = True
             DataGridView1.SelectionMode = DataGridViewSelectionMode.CellSelect
             DataGridView1.AllowUserToAddRows = False
@@ -39,7 +36,7 @@ Partial Public Class FrmNavigate
 
             ' The Select compares this Single with string labels, so the value 3 matches "3".
             ' Values 0 and 2 give Raised, 1 Single. Any value outside 0 to 10, or with a fraction, gives
-            ' Custom.
+            ' Single.
             Dim LGridLine As Single = gOptionsMainGrid_GridLines
 
             Select Case LGridLine
@@ -66,15 +63,15 @@ Partial Public Class FrmNavigate
                 Case "10"
                     DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
                 Case Else
-                    DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                    DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End Select
 
             ' Tags must all be set before the next loop, which reads them.
             For Each Column As Object In DataGridView1.Columns
 
-                ' A column that is not a DataGridViewTextBoxColumn, or whose ValueType is Nothing,
-                ' throws here and ends the whole styling block.
-                Dim lTypeName As String = CType(Column, DataGridViewTextBoxColumn).ValueType.FullName
+                ' Every column type, check box columns included, has a ValueType. A column whose
+                ' ValueType is Nothing throws here and ends the whole styling block.
+                Dim lTypeName As String = CType(Column, DataGridViewColumn).ValueType.FullName
 
                 ' Types not listed keep their existing Tag.
                 Select Case lTypeName
@@ -152,6 +149,9 @@ Partial Public Class FrmNavigate
                 End If
 
             Next
+
+            ' Widths are measured last, with the font and formats set above.
+            DataGridView1.AutoResizeColumns(DataGridViewAutoSizeColumnsMode.AllCells)
 
         Catch
         End Try

@@ -50,6 +50,25 @@ Public Class ResultFormTests
         Assert.True(String.IsNullOrEmpty(CStr(sheet.Cells(3, 1).Value)))
     End Sub
 
+    ''' <summary>Result form exported to a sheet (LoadClassify styles the grid first): a Yes/No column, bound as a check
+    ''' box column, no longer stops the styling, so the amount column after it is still right-aligned as a number.</summary>
+    <Fact>
+    Public Sub FrmNavigate_ABooleanColumnLeavesTheNextColumnStyledAsANumber()
+        Dim a As New AddIn({"Paid", "Amount"}, {True, 100})
+        Dim t As New Data.DataTable
+        t.Columns.Add("Paid", GetType(Boolean))
+        t.Columns.Add("Amount", GetType(Double))
+        t.Rows.Add(True, 100)
+        SolroTix.GlobalVariable1.cDs = New Data.DataSet
+        SolroTix.GlobalVariable1.cDs.Tables.Add(t)
+        SolroTix.GlobalVariable1.GFName = "Total"
+        Using f As New SolroTix.FrmNavigate()
+            f.LoadClassify()
+            Dim amount = AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Columns("Amount")
+            Assert.Equal(DataGridViewContentAlignment.MiddleRight, amount.DefaultCellStyle.Alignment)
+        End Using
+    End Sub
+
     ''' <summary>Numeric Analysis result: a click on a column's header states its statistics over the numbers only; a
     ''' blank amount (here the first row) is left out, so the minimum is the smallest amount, not 0 (which prints blank).</summary>
     <Fact>
