@@ -40,6 +40,8 @@ Partial Public Class FrmNavigate
         Dim FileName, FileExt As String
         FileName = GlobalVariable1.SavaAsFilename
         FileExt = GlobalVariable1.SaveAsFileExt
+        ' Cancel leaves no file name: nothing is written and no message is shown.
+        If FileName = Nothing Then Exit Sub
         ' A "txt" extension in any case gives a tab-separated file. Any other extension gives
         ' commas.
         If LCase(FileExt) = "txt" Then
@@ -50,7 +52,7 @@ Partial Public Class FrmNavigate
                 MessageBox.Show("File Saved Successfully", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         Else
 
@@ -59,19 +61,19 @@ Partial Public Class FrmNavigate
                 MessageBox.Show("File Saved Successfully", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
         End If
     End Sub
     Public Sub ExportCSV(ByVal Table As System.Data.DataTable, ByVal Location As String, Optional ByVal Delemeter As String = ",")
 
         ' Column headers go on the first line. The "sc_no" column is left out, matched in any
-        ' letter case. A delimiter is written only when another column follows by ordinal.
+        ' letter case. A delimiter is written only when another exported column follows.
         Using Writer As System.IO.StreamWriter = New System.IO.StreamWriter(Location)
             For Each column As System.Data.DataColumn In Table.Columns
                 If LCase(column.ColumnName) <> "sc_no" Then
                     Writer.Write(column.ColumnName.ToString())
-                    If column.Ordinal + 1 < Table.Columns.Count Then Writer.Write(Delemeter)
+                    If HasNextExportColumn(Table, column.Ordinal) Then Writer.Write(Delemeter)
                 End If
             Next column
             Writer.WriteLine()
@@ -85,16 +87,17 @@ Partial Public Class FrmNavigate
                             Writer.Write(CDate(row(column)).ToString("dd MMMM yyyy"))
                         Else
                             Dim RowData As String = row(column).ToString()
-                            ' Only values containing a carriage return are wrapped in double
-                            ' quotes. Other values are written as they are.
-                            If RowData.Contains(vbCr) Then
-                                Writer.Write(Chr(34) & row(column).ToString() & Chr(34))
+                            ' Values containing a carriage return, the delimiter or a double quote
+                            ' are wrapped in double quotes, with inner quotes doubled. Other values
+                            ' are written as they are.
+                            If RowData.Contains(vbCr) OrElse RowData.Contains(Delemeter) OrElse RowData.Contains(Chr(34)) Then
+                                Writer.Write(Chr(34) & RowData.Replace(Chr(34), Chr(34) & Chr(34)) & Chr(34))
                             Else
                                 Writer.Write(row(column).ToString())
                             End If
 
                         End If
-                        If column.Ordinal + 1 < Table.Columns.Count Then Writer.Write(Delemeter)
+                        If HasNextExportColumn(Table, column.Ordinal) Then Writer.Write(Delemeter)
                     End If
                 Next column
                 Writer.WriteLine()
@@ -102,5 +105,12 @@ Partial Public Class FrmNavigate
             Writer.Close()
         End Using
     End Sub
+
+    Private Function HasNextExportColumn(ByVal Table As System.Data.DataTable, ByVal Ordinal As Integer) As Boolean
+        For i As Integer = Ordinal + 1 To Table.Columns.Count - 1
+            If LCase(Table.Columns(i).ColumnName) <> "sc_no" Then Return True
+        Next
+        Return False
+    End Function
 
 End Class

@@ -50,6 +50,22 @@ Public Class ResultFormTests
         Assert.True(String.IsNullOrEmpty(CStr(sheet.Cells(3, 1).Value)))
     End Sub
 
+    ''' <summary>Result form, Save As a comma-separated file: a party name holding a comma is quoted, so it stays one
+    ''' field, and the sc_no column, left out and last in the table, leaves no empty field at the end of each line.</summary>
+    <Fact>
+    Public Sub FrmNavigate_SaveAsCsvQuotesACommaAndEndsEachLineAtTheLastExportedColumn()
+        Dim t As New Data.DataTable
+        t.Columns.Add("Party", GetType(String))
+        t.Columns.Add("Amount", GetType(Integer))
+        t.Columns.Add("sc_no", GetType(Integer))
+        t.Rows.Add("Acme, Ltd", 100, 1)
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "saveas_" & Guid.NewGuid().ToString("N") & ".csv")
+        Using f As New SolroTix.FrmNavigate()
+            f.ExportCSV(t, file, ",")
+        End Using
+        Assert.Equal({"Party,Amount", """Acme, Ltd"",100"}, IO.File.ReadAllLines(file))
+    End Sub
+
     ''' <summary>Result form exported to a sheet (LoadClassify styles the grid first): a Yes/No column, bound as a check
     ''' box column, no longer stops the styling, so the amount column after it is still right-aligned as a number.</summary>
     <Fact>
