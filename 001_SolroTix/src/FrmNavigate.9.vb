@@ -49,8 +49,9 @@ Partial Public Class FrmNavigate
             EndProgressBar()
             Exit Sub
         Catch ex As Exception
-            ' Any failure only ends the progress bar; nothing is copied and no message is shown.
+            ' Any failure ends the progress bar and shows the error; nothing is copied.
             EndProgressBar()
+            MessageBox.Show(ex.Message, Application.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
