@@ -27,6 +27,8 @@ Partial Public Class FrmResultForm
         If GlobalVariable1.GFName = "StraRandomNumeric" Or GlobalVariable1.GFName = "SRSDate" Or GlobalVariable1.GFName = "SRSCharacter" Then
             RibbonPanelSampling.Enabled = True
         End If
+
+        Me.ResumeLayout()
     End Sub
 
     Private Sub FrmResultForm_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
