@@ -78,11 +78,11 @@ Partial Public Class FrmResultForm
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
         End Select
 
-        ' Every column must be a DataGridViewTextBoxColumn, or CType throws. Types not listed
+        ' Any column type is read through its DataGridViewColumn value type. Types not listed
         ' leave Tag unset, and the next loop then styles nothing for that column.
         For Each col As Object In DataGridView1.Columns
             'select the type and assign an alignment value to tag
-            Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(col, DataGridViewColumn).ValueType.FullName
                 'text values
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
