@@ -36,6 +36,7 @@ Partial Public Class FrmResultForm
 
         Dim minaadapterData As New OleDbDataAdapter(QryString, cnt)
         Dim minaDatasetData As New DataSet
+        Try
         minaadapterData.Fill(minaDatasetData, "MyTable")
         ' resultsetData is created with New, so the Merge branch is the one that runs.
         If IsNothing(resultsetData) Then
@@ -45,7 +46,9 @@ Partial Public Class FrmResultForm
             resultsetData.Merge(minaDatasetData.Tables(0))
         End If
 
-        cnt.Close()
+        Finally
+            cnt.Close()
+        End Try
 
         selResult = minaDatasetData
 
@@ -95,8 +98,8 @@ Partial Public Class FrmResultForm
                 ' 5, 12.
                 For csrValue = 1 To selResult.Tables(0).Rows.Count - 1
                     Try
-                        Dim row1value As Integer = 0
-                        Dim row2Values As Integer = 0
+                        Dim row1value As Long = 0
+                        Dim row2Values As Long = 0
                         If selResult.Tables(0).Rows(csrValue)(csrCnt) Is DBNull.Value Then
                             row1value = 0
                         Else
@@ -191,8 +194,11 @@ Partial Public Class FrmResultForm
 
         adapter = New OleDbDataAdapter(myQryString, cnt)
         Dim ds As New DataSet
-        adapter.Fill(ds, "MyTable")
-        cnt.Close()
+        Try
+            adapter.Fill(ds, "MyTable")
+        Finally
+            cnt.Close()
+        End Try
 
         SystematicDS = New DataSet
 
@@ -405,9 +411,9 @@ NewStart1:
 check11:
 
         For outqty As Integer = 0 To GlobalVariable1.cDs.Tables(0).Rows.Count - 1
-            ' This compares as strings with Option Compare Text, not as numbers. For example, "10"
-            ' sorts before "9", so a numeric range is honoured only when values have equal length.
-            If GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString >= GlobalVariable1.gReMinVal And GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString <= GlobalVariable1.gReMaxVal Then
+            ' This compares the leading numeric part of each value and of the limits as numbers,
+            ' so values of differing lengths are ordered by their numeric size.
+            If Val(GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString) >= Val(GlobalVariable1.gReMinVal) And Val(GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString) <= Val(GlobalVariable1.gReMaxVal) Then
             Else
                 GlobalVariable1.cDs.Tables(0).Rows.RemoveAt(outqty)
                 GoTo check11
@@ -446,15 +452,15 @@ check11:
         Rcnt = GlobalVariable1.cDs.Tables(0).Rows.Count
         Ccnt = GlobalVariable1.cDs.Tables(0).Columns.Count
 
-        For loopcount = 1 To Ccnt
+        For loopcount = 0 To Ccnt - 1
             If GlobalVariable1.cDs.Tables(0).Columns(loopcount).ColumnName = "IsMissing" Then
                 While (Rcnt > 1)
                     ' This walks from the bottom and compares each IsMissing value with the row
                     ' above. Delete only marks filled rows as deleted, so the indices of the rows
                     ' above stay valid while walking up.
-                    If GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount).value = GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 2)(loopcount).value Then
+                    If GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount) = GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 2)(loopcount) Then
 
-                    ElseIf GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount).value = Nothing Then
+                    ElseIf GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount) = Nothing Then
                         ' Together with the decrement below, a Nothing value moves up two rows, so
                         ' the row above is never compared.
                         Rcnt = Rcnt - 1
