@@ -288,8 +288,8 @@ Partial Public Class FrmResultForm
         End Try
         Try
             ExportToExcel_New(ResultTable.Tables(0).AsDataView.Table, tmpPath)
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
     Private Sub ExportToExcel_New(ByVal dtTemp As DataTable, ByVal filepath As String)
@@ -301,9 +301,10 @@ Partial Public Class FrmResultForm
         End If
         Dim xlsApp As Excel.Application
         xlsApp = New Excel.Application
-        Dim xlsAppWorksheets As Excel.Workbook
+        Dim xlsAppWorksheets As Excel.Workbook = Nothing
+        Dim xlsAppWorksheet As Excel.Worksheet = Nothing
+        Try
         xlsAppWorksheets = xlsApp.Workbooks.Add
-        Dim xlsAppWorksheet As Excel.Worksheet
         xlsAppWorksheet = xlsAppWorksheets.ActiveSheet
 
         ' Export column names 
@@ -338,17 +339,19 @@ Partial Public Class FrmResultForm
         End With
         xlsAppWorksheet.Columns.AutoFit()
         xlsAppWorksheets.SaveAs(fileNameAndPath)
+        Finally
 
         ' The order is: worksheet released, workbook closed and released, Excel quit last. Any COM
         ' reference still held keeps the Excel process alive after Quit.
         ReleaseObject(xlsAppWorksheet)
-        xlsAppWorksheets.Close()
+        If xlsAppWorksheets IsNot Nothing Then xlsAppWorksheets.Close(False)
         ReleaseObject(xlsAppWorksheets)
         xlsApp.Quit()
         ReleaseObject(xlsApp)
         ' Collecting finalizes wrappers still held implicitly, for example those created by
         ' Cells.Item, so Excel can exit.
         GC.Collect()
+        End Try
 
         ' DateDifference results use the query from DateDiffFunction instead of the random sample.
         If (GFName = "DateDifference") Then
@@ -485,14 +488,15 @@ Partial Public Class FrmResultForm
                 End Using
 
             End Using
-            ' This reads back the sheet named Table, with the same random ordering by SC_NO.
-            QryString = "SELECT TOP " & gReFirstFld & " " & gReMaxVal & " FROM [Table$] ORDER BY Rnd(SC_NO)"
+            ' This reads back the sheet created above, with the same random ordering by SC_NO.
+            QryString = "SELECT TOP " & gReFirstFld & " " & gReMaxVal & " FROM [" & Table.TableName & "$] ORDER BY Rnd(SC_NO)"
 
             cDs = Random_FillDataset(QryString, CommandType.Text, Location)
             Me.ResumeLayout()
             DataGridView1.DoubleBuffered(True)
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -503,14 +507,15 @@ Partial Public Class FrmResultForm
         Dim oda As System.Data.OleDb.OleDbDataAdapter = Nothing
         Dim connection As OleDbConnection
         ' The demo flag switches the source to a fixed Access database instead of the Excel
-        ' workbook at s.
+        ' workbook at Path.
         If gREeCAATDemo Then
             connection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
         Else
-            connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & Path & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         ' The connection is opened outside the Try, so a failure to open propagates to the caller.
         connection.Open()
+        cn = connection
         Try
 
             Try
