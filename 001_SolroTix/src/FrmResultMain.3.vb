@@ -281,8 +281,9 @@ Partial Public Class FrmResultMain
             End If
             Dim ktest, kstr As String
             Dim kcmd As OleDbCommand
-            Dim krdr As OleDbDataReader
+            Dim krdr As OleDbDataReader = Nothing
             adcnn.Open()
+            Try
             kstr = Nothing
             ktest = Nothing
             ' The prefix is the first cc characters of the field in the first row only. Every gap
@@ -298,7 +299,10 @@ Partial Public Class FrmResultMain
 
             krdr.Close()
             kcmd.Cancel()
-            adcnn.Close()
+            Finally
+                If krdr IsNot Nothing Then krdr.Close()
+                adcnn.Close()
+            End Try
             Dim dt As New DataTable("Gaps")
             dt.Columns.Add("Gaps_From", GetType(String))
             dt.Columns.Add("Gaps_To", GetType(String))
