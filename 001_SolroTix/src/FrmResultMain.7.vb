@@ -27,17 +27,20 @@ Partial Public Class FrmResultMain
             MyCn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         MyCn.Open()
-        MyDa = New OleDbDataAdapter(QryString, MyCn)
-        oDs2 = New DataSet
-        MyDa.Fill(oDs2, "MyTable")
-        If IsNothing(pds) Then
-            pds = oDs2.Tables(0)
-        Else
-            pds.Merge(oDs2.Tables(0))
-        End If
-        MyCn.Close()
+        Try
+            MyDa = New OleDbDataAdapter(QryString, MyCn)
+            oDs2 = New DataSet
+            MyDa.Fill(oDs2, "MyTable")
+            If IsNothing(pds) Then
+                pds = oDs2.Tables(0)
+            Else
+                pds.Merge(oDs2.Tables(0))
+            End If
+        Finally
+            MyCn.Close()
+        End Try
         ' RunningTotal is added as the last column. The loop below finds its index by name.
-        oDs2.Tables(0).Columns.Add("RunningTotal", GetType(Long))
+        oDs2.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
         Dim rtTempInt1, TotalVal As Integer
         Dim FoundVal As Boolean
         rtTempInt1 = 0
@@ -56,7 +59,7 @@ Partial Public Class FrmResultMain
             ffld = ffld.TrimEnd("]")
             If ffld = oDs2.Tables(0).Columns(i).ColumnName Then
                 Try
-                    If oDs2.Tables(0).Rows(0)(i).ToString Is System.DBNull.Value Then
+                    If oDs2.Tables(0).Rows(0)(i) Is System.DBNull.Value Then
                         oDs2.Tables(0).Rows(0)(rtTempInt1) = 0
                     Else
                         oDs2.Tables(0).Rows(0)(rtTempInt1) = oDs2.Tables(0).Rows(0)(i)
@@ -69,7 +72,7 @@ Partial Public Class FrmResultMain
                 ' Values 10, null, 5 give 10, 10, 15.
                 For row As Integer = 1 To oDs2.Tables(0).Rows.Count - 1
                     Try
-                        Dim rtTempInt2, rtTempInt3 As Integer
+                        Dim rtTempInt2, rtTempInt3 As Decimal
                         rtTempInt2 = 0
                         rtTempInt3 = 0
                         If oDs2.Tables(0).Rows(row)(i) Is System.DBNull.Value Then
@@ -249,10 +252,13 @@ Partial Public Class FrmResultMain
         End If
 
         MyCn.Open()
-        Dim MyDa As OleDbDataAdapter = New OleDbDataAdapter(OI, MyCn)
         Dim oDs2 As DataSet = New DataSet
-        MyDa.Fill(oDs2, "MyTable")
-        MyCn.Close()
+        Try
+            Dim MyDa As OleDbDataAdapter = New OleDbDataAdapter(OI, MyCn)
+            MyDa.Fill(oDs2, "MyTable")
+        Finally
+            MyCn.Close()
+        End Try
 
         Dim oDs As DataSet = New DataSet
         Dim i, X As Integer
@@ -280,6 +286,7 @@ Partial Public Class FrmResultMain
         STVal = 0
         NoOfRecsSel = 0
         For i = 0 To oDs2.Tables(0).Rows.Count - 1
+            If TXTNoOfRecs <= 0 Then Exit For
             STPos = STPos + TXTNoOfRecs
             Dim TOS As String
             TOS = Nothing
@@ -437,9 +444,9 @@ Ya0:
                 ' The walk goes from the bottom row upward. A row whose IsMissing is Nothing also
                 ' skips the row above it.
                 While T1 > 1
-                    If cDs.Tables(0).Rows(T1 - 1).Item(i).value = cDs.Tables(0).Rows(T1 - 2).Item(i).value Then
+                    If cDs.Tables(0).Rows(T1 - 1).Item(i) = cDs.Tables(0).Rows(T1 - 2).Item(i) Then
 
-                    ElseIf cDs.Tables(0).Rows(T1 - 1).Item(i).value = Nothing Then
+                    ElseIf cDs.Tables(0).Rows(T1 - 1).Item(i) = Nothing Then
                         T1 = T1 - 1
                     Else
                         ' Delete only marks the row. It stays in the table until AcceptChanges,
