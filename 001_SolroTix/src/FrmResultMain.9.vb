@@ -26,7 +26,10 @@ Partial Public Class FrmResultMain
                          currentfilename, Microsoft.Office.Interop.Excel.XlFileFormat.xlWorkbookNormal, , , , , _
                          Microsoft.Office.Interop.Excel.XlSaveAsAccessMode.xlNoChange, , , , , )
         Catch ex As Exception
-
+            CType(Globals.ThisAddIn.Application.ActiveWorkbook, _
+                         Microsoft.Office.Interop.Excel._Workbook).Close(False)
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Throw
         End Try
 
         Try
@@ -59,12 +62,16 @@ Partial Public Class FrmResultMain
             CType(Globals.ThisAddIn.Application.ActiveWorkbook, _
                          Microsoft.Office.Interop.Excel._Workbook).Close()
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            CType(Globals.ThisAddIn.Application.ActiveWorkbook, _
+                         Microsoft.Office.Interop.Excel._Workbook).Close(False)
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Throw
         End Try
 
 
-        ' This is reached even when saving or writing fails, because both blocks above swallow
-        ' every exception.
+        ' This is reached only when writing and saving succeeded, because both blocks above
+        ' close the workbook and rethrow on any exception.
         Globals.ThisAddIn.Application.ScreenUpdating = True
 
         If GlobalVariable1.GFName = "DateDifference" Then
@@ -111,7 +118,7 @@ Partial Public Class FrmResultMain
             Using Cn As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;;" & _
             "Data Source=" & Location & _
             ";Extended Properties=""Excel 12.0 Xml;" & _
-            "HDR=YES;IMEX=1""")
+            "HDR=YES""")
 
                 Cn.Open()
                 SQLColumn = "CREATE TABLE [" & Table.TableName & "] ("
@@ -190,7 +197,7 @@ Partial Public Class FrmResultMain
             DataGridView1.DoubleBuffered(True)
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
