@@ -94,7 +94,7 @@ Partial Public Class FrmResultNew1
                             Dim dr = Dt.NewRow()
                             For i As Integer = 0 To (ColCount - 1)
                                 ' An empty cell is written as 0 into the Double column.
-                                If row.Cells(i).Value.ToString = Nothing Then
+                                If row.Cells(i).Value Is Nothing OrElse row.Cells(i).Value.ToString = Nothing Then
                                     rCtr = 0
                                     dr(i) = rCtr
 
@@ -102,6 +102,7 @@ Partial Public Class FrmResultNew1
                                     dr(i) = row.Cells(i).Value.ToString
                                 End If
                             Next
+                            Dt.Rows.Add(dr)
                         Next
                     Catch ex As Exception
 
@@ -170,6 +171,7 @@ Partial Public Class FrmResultNew1
                                     dr(i) = row.Cells(i).Value
                                 End If
                             Next
+                            Dt.Rows.Add(dr)
                         Next
 
                         FrmResultDataSet = New DataSet()
