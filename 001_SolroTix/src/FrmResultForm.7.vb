@@ -54,7 +54,7 @@ Partial Public Class FrmResultForm
 
         ' The column is added after Fill, so it is the last column. The loop below finds its
         ' index.
-        selResult.Tables(0).Columns.Add("RunningTotal", GetType(Int64))
+        selResult.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
 
         Dim rowresultcnt As Integer = 0
         Dim runCnt As Integer = 0
@@ -86,7 +86,7 @@ Partial Public Class FrmResultForm
                     If selResult.Tables(0).Rows(0)(csrCnt) Is DBNull.Value Then
                         selResult.Tables(0).Rows(0)(cmtIdx) = 0
                     Else
-                        selResult.Tables(0).Rows(0)(cmtIdx) = CInt(Val(selResult.Tables(0).Rows(0)(csrCnt)))
+                        selResult.Tables(0).Rows(0)(cmtIdx) = Val(selResult.Tables(0).Rows(0)(csrCnt))
                     End If
 
                 Catch ex As Exception
@@ -98,8 +98,8 @@ Partial Public Class FrmResultForm
                 ' 5, 12.
                 For csrValue = 1 To selResult.Tables(0).Rows.Count - 1
                     Try
-                        Dim row1value As Long = 0
-                        Dim row2Values As Long = 0
+                        Dim row1value As Decimal = 0
+                        Dim row2Values As Decimal = 0
                         If selResult.Tables(0).Rows(csrValue)(csrCnt) Is DBNull.Value Then
                             row1value = 0
                         Else

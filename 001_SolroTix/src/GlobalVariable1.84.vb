@@ -6,7 +6,7 @@ Partial Public Class GlobalVariable1
 
     Private Shared Sub CumulativeTotal_NoIndex()
         '------------Cumulative Total without Index---------'
-        cDs.Tables(0).Columns.Add("RunningTotal", GetType(Int64))
+        cDs.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
         Dim total As Integer = 0
         Dim i As Integer = 0
         Dim j As Integer = 0
@@ -23,7 +23,7 @@ Partial Public Class GlobalVariable1
         For i = 0 To cDs.Tables(0).Columns.Count - 1
             If (FrstFld = cDs.Tables(0).Columns.Item(i).ColumnName) Then
                 Try
-                    If (cDs.Tables(0).Rows(0).Item(i).ToString Is DBNull.Value) Then
+                    If (cDs.Tables(0).Rows(0).Item(i) Is DBNull.Value) Then
                         cDs.Tables(0).Rows(0).Item(j) = 0
                     Else
                         cDs.Tables(0).Rows(0).Item(j) = cDs.Tables(0).Rows(0).Item(i)
@@ -37,8 +37,8 @@ Partial Public Class GlobalVariable1
                 For k As Integer = 1 To cDs.Tables(0).Rows.Count - 1
 
                     Try
-                        Dim xx As Integer = 0
-                        Dim yy As Integer = 0
+                        Dim xx As Decimal = 0
+                        Dim yy As Decimal = 0
                         If (cDs.Tables(0).Rows(k).Item(i) Is DBNull.Value) Then
                             xx = 0
                         Else
@@ -145,7 +145,7 @@ Partial Public Class GlobalVariable1
             da = New OleDbDataAdapter(selCmd)
             da.Fill(dsUnique1, "MyTable")
 
-            dsUnique1.Tables(0).Columns.Add("RunningTotal", GetType(Int64))
+            dsUnique1.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
             Dim total As Integer = 0
             Dim i1 As Integer = 0
             Dim j1 As Integer = 0
@@ -163,7 +163,7 @@ Partial Public Class GlobalVariable1
                 FrstFld = FrstFld.TrimEnd("]")
                 If (FrstFld = dsUnique1.Tables(0).Columns.Item(i).ColumnName) Then
                     Try
-                        If (dsUnique1.Tables(0).Rows(0).Item(i).ToString Is DBNull.Value) Then
+                        If (dsUnique1.Tables(0).Rows(0).Item(i) Is DBNull.Value) Then
                             dsUnique1.Tables(0).Rows(0).Item(j1) = 0
                         Else
                             dsUnique1.Tables(0).Rows(0).Item(j1) = dsUnique1.Tables(0).Rows(0).Item(i)
@@ -177,8 +177,8 @@ Partial Public Class GlobalVariable1
                     For k As Integer = 1 To dsUnique1.Tables(0).Rows.Count - 1
 
                         Try
-                            Dim xx As Integer = 0
-                            Dim yy As Integer = 0
+                            Dim xx As Decimal = 0
+                            Dim yy As Decimal = 0
                             If (dsUnique1.Tables(0).Rows(k).Item(i) Is DBNull.Value) Then
                                 xx = 0
                             Else

@@ -422,6 +422,25 @@ Public Class ProfileTests
         Assert.Equal({"Party|Region|Amount|RunningTotal", "Acme|North|100|100", "Bolt|South|50|150", "Acme|South|25|175", "Bolt|North|10|185", "Acme|North|5|190"}, grid)
     End Sub
 
+    ''' <summary>Amounts with decimals, the first one blank: the running total keeps the decimals, and the blank first
+    ''' amount starts it at 0.</summary>
+    <Fact>
+    Public Sub Mnu_CumulativeTotal_KeepsDecimalsAndStartsABlankFirstAmountAtZero()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", Nothing}, {"Bolt", 10.5}, {"Cyan", 20.25})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_CumulativeTotal",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisCumulativeTotal").SelectedItem = "Amount"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Amount|RunningTotal", "Acme||0", "Bolt|10.5|10.5", "Cyan|20.25|30.75"}, grid)
+    End Sub
+
     ''' <summary>A batch (eLambda) subtotal with growth factor on Sheet2, while Sheet1 (other regions) is active: the
     ''' growth factor restarts at 1 on the first row of each of Sheet2's regions.</summary>
     <Fact>
