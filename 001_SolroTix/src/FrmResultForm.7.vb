@@ -233,6 +233,7 @@ Partial Public Class FrmResultForm
         columnloop = 0
         rowloop = 0
         For rowcnt = 0 To ds.Tables(0).Rows.Count - 1
+            If intervalValue <= 0 Then Exit For
 
             ' intervalcount is the 1-based position of the next row to pick, so the row read is
             ' intervalcount - 1.
