@@ -398,7 +398,8 @@ YX0:
         T2 = cDs.Tables(0).Columns.Count
         For RowCnt As Integer = 1 To T1 - 1
             ' This is the same reduction as DateGaps_Result, with "0000" as the marker value. Here
-            ' the range test below compares ddval as a String.
+            ' the range test below compares the leading numeric part of ddval and the limits as
+            ' numbers.
             If cDs.Tables(0).Rows(RowCnt).Item(0) = "0000" Then
                 cDs.Tables(0).Rows(RowCnt).Item(0) = cDs.Tables(0).Rows(RowCnt - 1).Item(0)
                 cDs.Tables(0).Rows(RowCnt).Item(1) = cDs.Tables(0).Rows(RowCnt - 1).Item(1)
@@ -419,7 +420,7 @@ Ya0:
         For rowIndex As Integer = 0 To cDs.Tables(0).Rows.Count - 1
             Dim ddval As String
             ddval = cDs.Tables(0).Rows(rowIndex).Item(0).ToString
-            If ddval >= gReMinVal And ddval <= gReMaxVal Then
+            If Val(ddval) >= Val(gReMinVal) And Val(ddval) <= Val(gReMaxVal) Then
             Else
                 cDs.Tables(0).Rows.RemoveAt(rowIndex)
                 GoTo Ya0
@@ -438,8 +439,8 @@ Ya0:
         Dim T1, T2 As Integer
         T1 = cDs.Tables(0).Rows.Count
         T2 = cDs.Tables(0).Columns.Count
-        ' The search starts at column 1, so an IsMissing column at index 0 is never handled.
-        For i As Integer = 1 To T2 - 1
+        ' Every column is searched, including an IsMissing column at index 0.
+        For i As Integer = 0 To T2 - 1
             If cDs.Tables(0).Columns(i).ColumnName = "IsMissing" Then
                 ' The walk goes from the bottom row upward. A row whose IsMissing is Nothing also
                 ' skips the row above it.
