@@ -406,7 +406,7 @@ Partial Public Class FrmResultForm
             InsertSQL = ""
             ValuesSQL = ""
 
-            Using ExcelConnection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;;Data Source=" & Location & ";Extended Properties=""Excel 12.0 Xml;HDR=YES;IMEX=1""")
+            Using ExcelConnection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;;Data Source=" & Location & ";Extended Properties=""Excel 12.0 Xml;HDR=YES""")
                 ExcelConnection.Open()
 
                 '----------------------- Creating the column structure & Binding the command to the Excel file-------------------------------------------

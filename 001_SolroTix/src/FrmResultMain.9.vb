@@ -190,7 +190,7 @@ Partial Public Class FrmResultMain
                     End Using
                 End Using
             End Using
-            QryString = "SELECT TOP " & GlobalVariable1.gReFirstFld & " " & GlobalVariable1.gReMaxVal & " FROM [Table$] ORDER BY Rnd(SC_NO)"
+            QryString = "SELECT TOP " & GlobalVariable1.gReFirstFld & " " & GlobalVariable1.gReMaxVal & " FROM [" & Table.TableName & "$] ORDER BY Rnd(SC_NO)"
             GlobalVariable1.cDs = Random_FillDataset(QryString, CommandType.Text, Location)
 
             Me.ResumeLayout()
