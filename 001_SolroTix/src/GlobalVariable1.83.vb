@@ -637,7 +637,7 @@ Partial Public Class GlobalVariable1
             ' and nm = 4.
             Dim nm As Integer
             Dim ConnOle As OleDb.OleDbConnection, cmdOle As OleDb.OleDbCommand
-            Dim rdrOle As OleDb.OleDbDataReader
+            Dim rdrOle As OleDb.OleDbDataReader = Nothing
             For i As Integer = 0 To gReSecFld.Length - 1
                 If UCase(gReSecFld(i)) = "N" Then
                     nm = nm + 1
@@ -656,6 +656,7 @@ Partial Public Class GlobalVariable1
             ConnOle.Open()
             Dim strNum As String = Nothing
             Dim N_strSQL As String = Nothing
+            Try
             ' The prefix is read from one row only, so every value in the field is taken to share
             ' the same first jj characters. With no rows, strNum stays Nothing and adds nothing
             ' when joined.
@@ -668,7 +669,10 @@ Partial Public Class GlobalVariable1
             End While
             rdrOle.Close()
             cmdOle.Cancel()
-            ConnOle.Close()
+            Finally
+                If rdrOle IsNot Nothing Then rdrOle.Close()
+                ConnOle.Close()
+            End Try
 
             ' cDs must already hold the gap rows here, because this branch does not fill it. The
             ' from value is in column 0, the to value in column 1 and the range in column 2.
