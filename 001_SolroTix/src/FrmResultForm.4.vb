@@ -25,14 +25,18 @@ Partial Public Class FrmResultForm
         End If
 
         DBConn.Open()
-        TblDT = DBConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+        Try
+            TblDT = DBConn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
-        ' Restricting on tabname limits the rows to that table's columns.
-        ColDT = DBConn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+            ' Restricting on tabname limits the rows to that table's columns.
+            ColDT = DBConn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+        Finally
+            DBConn.Dispose()
+        End Try
 
         For j = 0 To ColDT.Rows.Count - 1
 
-            If TblDT.Rows(x)("TABLE_TYPE").ToString = "TABLE" Then
+            If TblDT.Select("TABLE_NAME = '" & ColDT.Rows(j)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
 
                 ColDataType = ColDT.Rows(j)("DATA_TYPE")
 
@@ -362,12 +366,12 @@ Mtd:
                         ' Sums of percentage columns are rounded to whole numbers.
                         CV = Math.Round(CV)
                     End If
-                    ' "#,#" drops decimals: values 10, 20 and 35 give Avg 21.67, shown as "22".
+                    ' "#,0.##" keeps two decimals: values 10, 20 and 35 give Avg 21.67.
                     lblStat.Text = "                             Count: " & CN.ToString("#,#") & "             " &
-                        "Sum: " & CV.ToString("#,#") & "             " &
-                        "Max: " & cvm.ToString("#,#") & "            " &
-                        "Min: " & cvx.ToString("#,#") & "            " &
-                        "Avg: " & CA.ToString("#,#")
+                        "Sum: " & CV.ToString("#,0.##") & "             " &
+                        "Max: " & cvm.ToString("#,0.##") & "            " &
+                        "Min: " & cvx.ToString("#,0.##") & "            " &
+                        "Avg: " & CA.ToString("#,0.##")
                     lblStat.Visible = True
                 Catch
                 End Try
