@@ -125,13 +125,18 @@ Partial Public Class FrmResultMain
 
         con.Open()
 
-        Dim idx As Integer
-        Dim dtTables As DataTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-        ' The restriction array runs catalog, schema, table, column, so only columns of tabname
-        ' are returned.
-        Dim dtColumns As DataTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+        Dim dtTables As DataTable
+        Dim dtColumns As DataTable
+        Try
+            dtTables = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            ' The restriction array runs catalog, schema, table, column, so only columns of tabname
+            ' are returned.
+            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+        Finally
+            con.Dispose()
+        End Try
         For i As Integer = 0 To dtColumns.Rows.Count - 1
-            If dtTables.Rows(idx).Item("TABLE_TYPE").ToString = "TABLE" Then
+            If dtTables.Select("TABLE_NAME = '" & dtColumns.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Select Case dtColumns.Rows(i)("DATA_TYPE")
                     Case 130, 201, 129, 202
                         PrimaryField.Add("[" & (dtColumns.Rows(i)("COLUMN_NAME").ToString) & "]")
