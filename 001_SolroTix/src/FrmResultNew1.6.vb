@@ -153,19 +153,19 @@ RePort:
                     Nvalue = Convert.ToDouble(CDec(sum / pnumber))
                     Nvalue = Convert.ToDouble(Math.Round(CDec(Nvalue), 2))
 
-                    ' Math.Round uses banker's rounding, but "#,#" rounds away from zero. So a sum
-                    ' of 2.5 shows as 2 here, where unrounded it would show as 3.
+                    ' Math.Round uses banker's rounding, so a sum of 2.5 shows as 2 here, where
+                    ' unrounded it would show as 2.5.
                     If ColName.Contains("PercentageOf") Then
                         sum = Math.Round(sum)
                     End If
 
-                    ' "#,#" drops decimals and renders zero as empty text. An average of 12.35
-                    ' shows as 12, and a count of 0 shows nothing.
+                    ' "#,0.##" keeps two decimals, so an average of 12.35 shows as 12.35; "#,#"
+                    ' renders a count of 0 as empty text.
                     lblStat.Text = "                             Count: " + pnumber.ToString("#,#") + _
-                                   "             Sum: " + sum.ToString("#,#") + _
-                                   "             Max: " + max2.ToString("#,#") + _
-                                   "            Min: " + min2.ToString("#,#") + _
-                                   "            Avg: " + Nvalue.ToString("#,#")
+                                   "             Sum: " + sum.ToString("#,0.##") + _
+                                   "             Max: " + max2.ToString("#,0.##") + _
+                                   "            Min: " + min2.ToString("#,0.##") + _
+                                   "            Avg: " + Nvalue.ToString("#,0.##")
 
                     lblStat.Visible = True
                 Catch

@@ -348,8 +348,8 @@ Partial Public Class FrmResultMain
                         RMSum = Math.Round(RMSum)
                     End If
 
-                    ' "#,#" shows no decimals, so an average of 12.34 appears as 12.
-                    lblStat.Text = "                             Count: " & RMRecCount.ToString("#,#") & "             Sum: " & RMSum.ToString("#,#") & "             Max: " & RMHmh.ToString("#,#") & "            Min: " & RMHml.ToString("#,#") & "            Avg: " & RMBal.ToString("#,#")
+                    ' "#,0.##" keeps two decimals, so an average of 12.34 appears as 12.34.
+                    lblStat.Text = "                             Count: " & RMRecCount.ToString("#,#") & "             Sum: " & RMSum.ToString("#,0.##") & "             Max: " & RMHmh.ToString("#,0.##") & "            Min: " & RMHml.ToString("#,0.##") & "            Avg: " & RMBal.ToString("#,0.##")
                     lblStat.Visible = True
 
                 Catch
