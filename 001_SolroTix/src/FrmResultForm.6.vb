@@ -247,7 +247,7 @@ Partial Public Class FrmResultForm
                         Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteLiteral(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
                     Else
 
-                        Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = CDATE('" & QuoteLiteral(CelValue) & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
+                        Qry = "Select * from [" & tabname & "] WHERE format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteLiteral(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, vbTextCompare) & ""
                     End If
                 Case "Year"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
@@ -269,6 +269,8 @@ Partial Public Class FrmResultForm
             CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
             If CelValue.ToString = Nothing Then
                 Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " "
+            ElseIf CompPriFlds(gReFirstFld.ToString) = "text" Then
+                Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "='" & QuoteLiteral(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
             Else
                 Qry = "Select * from [" & tabname & "] WHERE " & gReFirstFld & "=" & CelValue & "" & Replace(gReActualcond, "WHERE", " and ", 1, 1, vbTextCompare) & " " & gDGVcurrentValueGroupBy & ""
 
@@ -413,11 +415,16 @@ Partial Public Class FrmResultForm
             DrillDataSet = FillDataset(Qry, CommandType.Text, Nothing)
             RowCount = DrillDataSet.Tables(0).Rows.Count
         Catch ex As Exception
+            ' A query the provider rejects has been reported by FillDataset (ValidateQry False);
+            ' any other failure is shown here. Either way no "no records" message follows.
+            If ValidateQry Then MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return 0
         End Try
         If RowCount >= 1 Then
             Dim frm As New FrmDrillDownResult
             DrillQryString = Qry
             frm.ShowDialog()
+            frm.Dispose()
         Else
             MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
