@@ -65,10 +65,9 @@ Partial Public Class FrmResultMain
         'Tag each column according to its value type
 
         For Each oColumn In DataGridView1.Columns
-            ' Every column must be a DataGridViewTextBoxColumn with a ValueType set, or the cast
-            ' or FullName throws. Types not listed here keep their existing Tag and get no
-            ' type-specific formatting.
-            Select Case CType(oColumn, DataGridViewTextBoxColumn).ValueType.FullName
+            ' Every column must have a ValueType set, or FullName throws. Types not listed here
+            ' keep their existing Tag and get no type-specific formatting.
+            Select Case CType(oColumn, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     oColumn.tag = "S"
                 Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
@@ -99,7 +98,7 @@ Partial Public Class FrmResultMain
 
                 'numeric column: assign number formatting
                 DataGridView1.Columns(oColumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
 
 
             ElseIf oColumn.Tag = "S" Then
@@ -122,7 +121,7 @@ Partial Public Class FrmResultMain
                 If gOptionsMainGrid_Case = "Upper Case" Then
                 ElseIf gOptionsMainGrid_Case = "Lower Case" Then
                 End If
-                oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                If oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
 
             ElseIf oColumn.Tag = "D" Then
 
@@ -144,7 +143,7 @@ Partial Public Class FrmResultMain
                 Else
                     DataGridView1.Columns(oColumn.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                 End If
-                oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+                If oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then oColumn.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
         Next
 
@@ -244,7 +243,7 @@ Partial Public Class FrmResultMain
                     Else
                         ' Numeric values are written unquoted. Anything that is not numeric is
                         ' quoted with its single quotes doubled.
-                        groupByField += arrGroupBy.GetValue(sw).ToString & "=" & If(xVal Is Nothing OrElse IsNumeric(xVal), CStr(xVal), "'" & CStr(xVal).Replace("'", "''") & "'") & ","
+                        groupByField += arrGroupBy.GetValue(sw).ToString & "=" & If(xVal Is Nothing OrElse IsNumeric(xVal), Convert.ToString(xVal, System.Globalization.CultureInfo.InvariantCulture), "'" & CStr(xVal).Replace("'", "''") & "'") & ","
                     End If
                 End If
 
