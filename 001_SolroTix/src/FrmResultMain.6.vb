@@ -33,7 +33,7 @@ Partial Public Class FrmResultMain
     '''  a. Append the corresponding metadata based on the value of CelValue to form the drill-down query.
     ''' Repeat similar steps for the other formats, such as "SCharacter", "SDate" and "Ageing", for generating a query based on the metadata available for reports
     ''' Clear the DrillDataSet dataset.
-    ''' Fill the dataset based on the query which was created above; errors are ignored.
+    ''' Fill the dataset based on the query which was created above; if that fails, the error is shown and the function returns.
     ''' If rows are retrieved, or for "CompareFiles", open a new instance of FrmDrillDownResult and show it; otherwise display "No records available to drill down".
     ''' </summary>
     ''' <returns>0</returns>
@@ -293,8 +293,10 @@ Partial Public Class FrmResultMain
                 CelValue = DataGridView1.Rows(selRowNum).Cells(For_Loop).Value
                 If CelValue.ToString = Nothing Then
                     str_list = str_list + qsFNames(For_Loop).ToString + " IS NUll AND "
-                Else
+                ElseIf IsNumeric(CelValue) Then
                     str_list = str_list + qsFNames(For_Loop).ToString + " = " & CelValue & " AND "
+                Else
+                    str_list = str_list + qsFNames(For_Loop).ToString + " = '" & QuoteSqlText(CelValue) & "' AND "
                 End If
             Next
             str_list = str_list.Trim
@@ -444,11 +446,11 @@ Partial Public Class FrmResultMain
                 Next
                 gReFirstFld = gReFirstFld.TrimEnd(",")
             End If
-            If SRBfirst.Contains(",") = True Then
+            If RBFirstArray IsNot Nothing Then
                 Dim SRBfArray() As String = SRBfirst.Split(",")
                 Dim FinalArray As String = Nothing
-                For ArrayCount As Integer = 0 To SRBfArray.Count - 1
-                    Dim Ele As String = SRBfArray(ArrayCount).ToString
+                For ArrayCount As Integer = 0 To RBFirstArray.Count - 1
+                    Dim Ele As String = DataGridView1.Rows(selRowNum).Cells(ArrayCount).Value.ToString
                     If IsDate(Ele) Then
                         Ele = CDate(Ele)
                         FinalArray = FinalArray + "format(" & RBFirstArray(ArrayCount).ToString & ",""dd/mm/yyyy"")= Format('" & QuoteSqlText(Ele) & "',""dd/mm/yyyy"")" & " and "
@@ -494,15 +496,19 @@ Partial Public Class FrmResultMain
                 CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                 If CelValue.ToString = Nothing Then
                     l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
-                Else
+                ElseIf IsNumeric(CelValue) Then
                     l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                Else
+                    l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & gReFirstFld & "='" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             ElseIf DataGridView1.CurrentCell.ColumnIndex = 2 Then
                 CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
                 If CelValue.ToString = Nothing Then
                     l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & " is Null" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
-                Else
+                ElseIf IsNumeric(CelValue) Then
                     l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & "=" & CelValue & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
+                Else
+                    l = "Select " & gReIncrVal & " from [" & gReSecFld & "]" & " WHERE " & gReFirstFld & "='" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                 End If
             End If
 
@@ -515,6 +521,10 @@ Partial Public Class FrmResultMain
             rcount = DrillDataSet.Tables(0).Rows.Count
 
         Catch ex As Exception
+            ' FillDataset reports a query the provider rejects only through ValidateQry; its empty
+            ' DataSet then has no table, so that failure is named here instead of "table 0".
+            MessageBox.Show(If(ValidateQry, ex.Message, "eCAAT has detected an error in the given criteria, please check"), "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return 0
         End Try
 
         If Not rcount < 1 Then
