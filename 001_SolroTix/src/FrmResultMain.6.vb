@@ -241,7 +241,7 @@ Partial Public Class FrmResultMain
                     If gReGroupBy = Nothing Then
                         l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteSqlText(CelValue) & "'" & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " "
                     Else
-                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = CDATE('" & QuoteSqlText(CelValue) & "') " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
+                        l = "Select " & gridfld & " from [" & tabname & "]" & " WHERE " & "format(" & gReFirstFld & ",'mm/dd/yyyy') = '" & QuoteSqlText(CelValue) & "' " & Replace(gReActualcond, "WHERE", " and ", 1, 1, CompareMethod.Text) & " " & Replace(gDGVcurrentValueGroupBy, "WHERE", " and ", 1, 1, CompareMethod.Text) & ""
                     End If
                 Case "Year"
                     CelValue = DataGridView1.Rows(selRowNum).Cells(0).Value
@@ -531,10 +531,12 @@ Partial Public Class FrmResultMain
             Dim frm As New FrmDrillDownResult
             DrillQryString = l
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf GFName = "CompareFiles" Then
             Dim frm As New FrmDrillDownResult
             DrillQryString = l
             frm.ShowDialog()
+            frm.Dispose()
         Else
             MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return 0
