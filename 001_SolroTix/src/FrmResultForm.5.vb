@@ -114,9 +114,8 @@ Partial Public Class FrmResultForm
                 End If
                 'the number of decimal places 
                 DataGridView1.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Numeric
-                ' This runs after the option check above, so numeric columns always end up
-                ' right-aligned.
-                column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight   '' added 2019
+                ' Right alignment is the default only when the option above left the alignment unset.
+                If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight   '' added 2019
             ElseIf column.Tag = "S" Then
 
                 If gOptionsMainGrid_StringAlignment = "16" Or gOptionsMainGrid_StringAlignment = "Left" Then
@@ -133,9 +132,8 @@ Partial Public Class FrmResultForm
                     Case "Upper Case"
                     Case "Lower Case"
                 End Select
-                ' This overrides the string alignment option, so text columns always end up
-                ' left-aligned.
-                column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
+                ' Left alignment is the default only when the string alignment option left it unset.
+                If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
             ElseIf column.Tag = "D" Then
                 If gOptionsMainGrid_DateAlignment.ToString = "16" Or gOptionsMainGrid_DateAlignment.ToString = "Left" Then
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -153,9 +151,8 @@ Partial Public Class FrmResultForm
                 Else
                     DataGridView1.Columns(column.Index).DefaultCellStyle.Format = gOptionsMainGrid_Date
                 End If
-                ' This overrides the date alignment option, so date columns always end up
-                ' right-aligned.
-                column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight   '' added 2019
+                ' Right alignment is the default only when the date alignment option left it unset.
+                If column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet Then column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight   '' added 2019
             End If
         Next
 
@@ -228,7 +225,7 @@ Partial Public Class FrmResultForm
                     If IsDBNull(CharacterValue) Then
                         mySqlGroupBy = mySqlGroupBy & autoSqlGroupBy.GetValue(i).ToString & " IS NULL"
                     Else
-                        mySqlGroupBy = mySqlGroupBy & autoSqlGroupBy.GetValue(i).ToString & "=" & CharacterValue & ","
+                        mySqlGroupBy = mySqlGroupBy & autoSqlGroupBy.GetValue(i).ToString & "=" & Convert.ToString(CharacterValue, System.Globalization.CultureInfo.InvariantCulture) & ","
                     End If
                 End If
 
