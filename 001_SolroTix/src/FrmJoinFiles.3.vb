@@ -34,8 +34,8 @@ Partial Public Class FrmJoinFiles
             cboJoinPriFiles.Focus()
             cboJoinPriFiles.SelectedIndex = 0
             cboAccuPri.Text = tabname
-            ' Drops the last character of tabname. For example, "Data$" becomes "Data".
-            cboAccuPri.Items.Add(GlobalVariable1.tabname.Substring(0, GlobalVariable1.tabname.Length - 1))
+            ' Drops the quoting and the trailing "$" of tabname. For example, "Data$" becomes "Data".
+            cboAccuPri.Items.Add(GlobalVariable1.tabname.Trim("'"c).TrimEnd("$"c))
             cboAccuPri.SelectedIndex = 0
             Dim indOrderfield, indOrderFieldAccu As Integer
             lstJoinPriFlds.Items.Clear()
@@ -198,14 +198,14 @@ Partial Public Class FrmJoinFiles
                         xFname = Dir(xDirect)
                         ' Option Compare Text makes this match case-insensitive, so the active
                         ' workbook is never added whatever its case.
-                        If Cp = xFname Then
+                        If Cp = xFname OrElse xFname = "" Then
                             Chk_MultipleWb.Items.Remove(xFname)
                         Else
                             Chk_MultipleWb.Items.Add(xFname)
                         End If
                         Do While xFname <> ""
                             xFname = Dir
-                            If Cp = xFname Then
+                            If Cp = xFname OrElse xFname = "" Then
                                 Chk_MultipleWb.Items.Remove(xFname)
                             Else
                                 Chk_MultipleWb.Items.Add(xFname)
@@ -249,12 +249,12 @@ Partial Public Class FrmJoinFiles
 
         End Try
 
+        Dim AccuCtrsr As OleDbConnection = Nothing
         Try
             Dim ArayFieldList As New ArrayList
             lstJoinSecFlds.Items.Clear()
             cboAccuSec.Items.Clear()
             lstAccuSecFlds.Items.Clear()
-            Dim AccuCtrsr As OleDbConnection = New OleDbConnection
             Dim AccuRs As New DataTable
             Dim AccuRs1 As New DataTable
 
@@ -324,6 +324,9 @@ Partial Public Class FrmJoinFiles
             cboAccuSec.Items.Add(setabname.TrimEnd("$"c))
             cboAccuSec.SelectedIndex = 0
             Dim i As Integer
+            For i = 0 To AccuRs.Rows.Count - 1
+                If AccuRs1.Rows.Count > 0 AndAlso AccuRs.Rows(i)("TABLE_NAME").ToString() = AccuRs1.Rows(0)("TABLE_NAME").ToString() Then Exit For
+            Next
             Dim icountflds As Integer
             For icountflds = 0 To AccuRs1.Rows.Count - 1
                 If AccuRs.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
@@ -405,6 +408,8 @@ Partial Public Class FrmJoinFiles
             Next
         Catch ex As Exception
 
+        Finally
+            If AccuCtrsr IsNot Nothing Then AccuCtrsr.Dispose()
         End Try
     End Sub
 
