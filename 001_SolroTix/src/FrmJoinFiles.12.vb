@@ -189,6 +189,7 @@ Partial Public Class FrmJoinFiles
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 Catch ex As Exception
                 End Try
+                Globals.ThisAddIn.Application.ScreenUpdating = True
 
 
 

@@ -204,6 +204,7 @@ Partial Public Class FrmJoinFiles
                 Globals.ThisAddIn.Application.Cells(1, 1).Select
             Catch ex As Exception
             End Try
+            Globals.ThisAddIn.Application.ScreenUpdating = True
 
             ' With row 2 selected, FreezePanes keeps row 1 fixed while scrolling.
             Globals.ThisAddIn.Application.ActiveSheet.Rows(2).Select

@@ -10,7 +10,7 @@ Partial Public Class FrmJoinFiles
 
     ''' <summary>
     ''' Writes the first table of cDs to a new worksheet named after the join type in gReintFld,
-    ''' then formats it. Any exception ends the method silently, leaving whatever was already
+    ''' then formats it. Any exception ends the method with a message, leaving whatever was already
     ''' written.
     ''' </summary>
     Private Sub Load_to_Excel_Sheet()
@@ -228,6 +228,7 @@ Partial Public Class FrmJoinFiles
             Catch ex As Exception
 
             End Try
+            Globals.ThisAddIn.Application.ScreenUpdating = True
 
 
             ' The column-wide alignments above also hit row 1, so the headers are centered again
@@ -247,7 +248,7 @@ Partial Public Class FrmJoinFiles
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
