@@ -862,14 +862,13 @@ Public Class FrmJoinFiles1
             Dim SecName As New ArrayList
             lst_SecFld.Items.Clear()
 
-            Dim con As New OleDbConnection
             Dim dtSchemaTable As New DataTable
             Dim dtColumns As New DataTable
             Dim SchemaRow As Integer
 
             ' HDR=YES makes the first row supply the column names. s must already hold the
             ' workbook path, because it is set outside this method.
-            con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             con.Open()
             dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
@@ -923,6 +922,7 @@ Public Class FrmJoinFiles1
             Next
 
             con.Close()
+            End Using
             Btn_Eql.Enabled = True
             ' When the counts agree, the header order read from row 1 replaces the order returned
             ' by the schema.
@@ -1359,11 +1359,10 @@ Public Class FrmJoinFiles1
             Else
                 setabname = setabname & "$"
             End If
-            Dim con As OleDbConnection
             Dim dtSchemaTable As DataTable
             Dim dtColumns As DataTable
 
-            con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             con.Open()
             dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
@@ -1412,6 +1411,7 @@ Public Class FrmJoinFiles1
                 End If
             Next
             con.Close()
+            End Using
         Catch ex As Exception
 
         End Try
@@ -1428,11 +1428,10 @@ Public Class FrmJoinFiles1
         Dim SchemaRow As Integer
         Try
 
-            Dim con As OleDbConnection
             Dim dtSchemaTable As DataTable
             Dim dtColumns As DataTable
 
-            con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+            Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             con.Open()
             dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
             ' tabname is passed as stored, with its $ and quotes, unlike the stripped form shown
@@ -1479,6 +1478,7 @@ Public Class FrmJoinFiles1
                 End If
             Next
             con.Close()
+            End Using
         Catch ex As Exception
 
         End Try
