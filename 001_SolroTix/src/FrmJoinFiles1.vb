@@ -872,10 +872,10 @@ Public Class FrmJoinFiles1
             con.Open()
             dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
-            ' The table names used by the provider end in $, and names containing spaces are
-            ' quoted: "My Sheet" becomes "'My Sheet$'" and "Data" becomes "Data$".
+            ' The table names used by the provider end in $, and names containing spaces, or
+            ' numbers, are quoted: "My Sheet" becomes "'My Sheet$'" and "Data" becomes "Data$".
             setabname = Sheet
-            If setabname.Contains(" ") Then
+            If setabname.Contains(" ") OrElse IsNumeric(setabname) Then
                 setabname = "'" & setabname & "$" & "'"
             Else
                 setabname = setabname & "$"
@@ -1354,7 +1354,7 @@ Public Class FrmJoinFiles1
             ' setabname is shared outside this method and is overwritten here.
             setabname = Nothing
             setabname = Cbo_SecFile.SelectedItem
-            If setabname.Contains(" ") Then
+            If setabname.Contains(" ") OrElse IsNumeric(setabname) Then
                 setabname = "'" & setabname & "$" & "'"
             Else
                 setabname = setabname & "$"
