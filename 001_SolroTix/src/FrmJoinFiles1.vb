@@ -967,7 +967,7 @@ Public Class FrmJoinFiles1
             Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
