@@ -1154,7 +1154,7 @@ Public Class FrmJoinFiles1
                     aStr = aStr.Replace(vbCr, "")
                     Dim chk = aStr.Contains(".")
                     If chk Then
-                        Dim imy As String = CStr(CDec(aStr))
+                        Dim imy As Decimal = CDec(aStr)
                         DataGridView2.Rows.Item(p).Cells(q).Value = String.Format("{0:n}", imy)
                         Globals.ThisAddIn.Application.ActiveSheet.cells(p + 2, q + 1) = DataGridView2.Rows.Item(p).Cells(q).Value
                     Else
