@@ -267,7 +267,7 @@ Public Class FrmSplitSheetByDate
                 ElseIf (sName.Contains("-") Or sName.Contains(".") Or sName.Contains(",") Or sName.Contains("@") Or sName.Contains("!") Or sName.Contains("#") Or sName.Contains("$") Or sName.Contains("%") Or sName.Contains("^") Or sName.Contains("&") Or sName.Contains("*") Or sName.Contains("`")) Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & sName & "'!A1", TextToDisplay:=sName)
                 Else
-                    Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:=sName & "!A1", TextToDisplay:=sName)
+                    Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & sName & "'!A1", TextToDisplay:=sName)
                 End If
 
                 Globals.ThisAddIn.Application.Cells(i + 1, 2).value = "Sheet"

@@ -243,7 +243,7 @@ Public Class Frm_ArrangeSheets
                         ElseIf snme.Contains("@") Or snme.Contains("!") Or snme.Contains("#") Or snme.Contains("$") Or snme.Contains("%") Or snme.Contains("^") Or snme.Contains("&") Or snme.Contains("*") Or snme.Contains("`") Or snme.Contains("-") Then
                             Globals.ThisAddIn.Application.ActiveSheet.cells(lav + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(lav + 1, 1), Address:="", SubAddress:="'" & snme & "'!A1", TextToDisplay:="'" & snme & "")
                         Else
-                            Globals.ThisAddIn.Application.ActiveSheet.cells(lav + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(lav + 1, 1), Address:="", SubAddress:=snme & "!A1", TextToDisplay:=snme)
+                            Globals.ThisAddIn.Application.ActiveSheet.cells(lav + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(lav + 1, 1), Address:="", SubAddress:="'" & snme & "'!A1", TextToDisplay:=snme)
                         End If
                         Globals.ThisAddIn.Application.Cells(lav + 1, 2).value = "Sheet"
                     End If

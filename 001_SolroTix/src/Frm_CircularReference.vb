@@ -212,7 +212,7 @@ Public Class Frm_CircularReference
                              TextToDisplay:="'" & strWorksheetVal)
                 Else
                     Globals.ThisAddIn.Application.ActiveSheet.Cells(k, 3).Hyperlinks.Add _
-                             (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(k, 3), Address:="", SubAddress:="" & strDisplayVal & "" & "!" & strCellVal, _
+                             (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(k, 3), Address:="", SubAddress:="'" & strDisplayVal & "'" & "!" & strCellVal, _
                               TextToDisplay:=strWorksheetVal)
                 End If
             Next

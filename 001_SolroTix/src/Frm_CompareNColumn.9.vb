@@ -113,7 +113,7 @@ Partial Public Class Frm_CompareNColumn
 
                             Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add _
                                        (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1),
-                                       Address:="", SubAddress:="" & SN & "!A1", TextToDisplay:=SN)
+                                       Address:="", SubAddress:="'" & SN & "'!A1", TextToDisplay:=SN)
 
                         End If
                         Globals.ThisAddIn.Application.Cells(i + 1, 2).value = "Sheet"

@@ -119,7 +119,7 @@ Partial Public Class Frm_CompareTB
                         ElseIf sName.Contains("@") Or sName.Contains("!") Or sName.Contains("#") Or sName.Contains("$") Or sName.Contains("%") Or sName.Contains("^") Or sName.Contains("&") Or sName.Contains("*") Or sName.Contains("`") Or sName.Contains("-") Then
                             Globals.ThisAddIn.Application.ActiveSheet.cells(sheetno + 1, 1).Hyperlinks.Add(Globals.ThisAddIn.Application.ActiveSheet.cells(sheetno + 1, 1), Anchor:="", Address:="", SubAddress:="'" & sName & "'!A1", TextToDisplay:="'" & sName & "")
                         Else
-                            Globals.ThisAddIn.Application.ActiveSheet.cells(sheetno + 1, 1).Hyperlinks.Add(Globals.ThisAddIn.Application.ActiveSheet.cells(sheetno + 1, 1), Anchor:="", Address:="", SubAddress:="" & sName & "!A1", TextToDisplay:=sName)
+                            Globals.ThisAddIn.Application.ActiveSheet.cells(sheetno + 1, 1).Hyperlinks.Add(Globals.ThisAddIn.Application.ActiveSheet.cells(sheetno + 1, 1), Anchor:="", Address:="", SubAddress:="'" & sName & "'!A1", TextToDisplay:=sName)
                         End If
 
                         Globals.ThisAddIn.Application.Cells(sheetno + 1, 2).value = "Sheet"

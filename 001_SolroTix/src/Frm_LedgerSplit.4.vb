@@ -127,11 +127,11 @@ Partial Public Class Frm_LedgerSplit
                      TextToDisplay:=nombreSheet)
 
                 Else
-                    ' Names that match none of the checks above are used in the link without
-                    ' quotes.
+                    ' Names that match none of the checks above are quoted in the link too, as
+                    ' in 'Data'!A1.
                     Globals.ThisAddIn.Application.ActiveSheet.cells(j + 1, 1).Hyperlinks.Add _
                     (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(j + 1, 1), _
-                     Address:="", SubAddress:=nombreSheet & "!A1", _
+                     Address:="", SubAddress:="'" & nombreSheet & "'!A1", _
                      TextToDisplay:=nombreSheet)
                 End If
 

@@ -80,7 +80,7 @@ Partial Public Class Frm_LinkAnalysis
                             Or SName.Contains("^") = True Or SName.Contains("&") = True Or SName.Contains("*") = True Or SName.Contains("`") = True Or SName.Contains("-") = True) Then 'If '@ % & - Symbol the name is contained then follow below action & this action is done bcoz vb calls this as a html tag and do it automatically. So we ue single Qoutes.
                                 Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & SName & "'!A1", TextToDisplay:="'" & SName & "" & "")
                             Else
-                                Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="" & SName & "!A1", TextToDisplay:=SName)
+                                Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & SName & "'!A1", TextToDisplay:=SName)
                             End If
                         End If
                         Globals.ThisAddIn.Application.Cells(i + 1, 2).value = "Sheet"

@@ -174,7 +174,7 @@ Public Class Frm_SortWorkShtAlphabetic
                         ElseIf SName.Contains("@") Or SName.Contains("!") Or SName.Contains("#") Or SName.Contains("$") Or SName.Contains("%") Or SName.Contains("^") Or SName.Contains("&") Or SName.Contains("*") Or SName.Contains("`") Or SName.Contains("-") Then
                             Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & SName & "'!A1", TextToDisplay:="'" & SName & "" & "")
                         Else
-                            Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:=SName & "!A1", TextToDisplay:=SName)
+                            Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" & SName & "'!A1", TextToDisplay:=SName)
                         End If
                         Globals.ThisAddIn.Application.Cells(i + 1, 2).value = "Sheet"
                     End If

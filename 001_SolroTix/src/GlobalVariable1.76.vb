@@ -127,7 +127,7 @@ Partial Public Class GlobalVariable1
 
                             Globals.ThisAddIn.Application.ActiveSheet.cells(rnum + 1, 1).Hyperlinks.Add _
                             (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(rnum + 1, 1), _
-                             Address:="", SubAddress:=sName1 + "!A1", _
+                             Address:="", SubAddress:="'" + sName1 + "'!A1", _
                              TextToDisplay:=sName1)
                         End If
                         Globals.ThisAddIn.Application.Cells(rnum + 1, 2).value = "Sheet"

@@ -104,7 +104,7 @@ Partial Public Class GlobalVariable1
 
                     Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" + sheetname + "'!A1", TextToDisplay:=sheetname)
                 Else
-                    Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:=sheetname + "!A1", TextToDisplay:=sheetname)
+                    Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(i + 1, 1), Address:="", SubAddress:="'" + sheetname + "'!A1", TextToDisplay:=sheetname)
                 End If
                 ' Application.Cells resolves against the active sheet, which is the index sheet.
                 Globals.ThisAddIn.Application.Cells(i + 1, 2).value = "Sheet"
