@@ -299,17 +299,19 @@ GoTolblEnd: 'GotoLabel to end program
             Dim Colname As String = Nothing
             Dim SelCol As String = CBOMask.SelectedItem
             If Svr_sCAAT_Active = False Then
-                Dim conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                Using conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 conn5.Open()
                 Dim vSQL5 As Object = "select max(Len(" & SEL & ")) from [" & tabname & "]"
                 Dim cmd5 As OleDbCommand = New OleDbCommand(vSQL5, conn5)
                 cmd5.CommandType = CommandType.Text
-                Dim dr5 As OleDbDataReader = cmd5.ExecuteReader
+                Using dr5 As OleDbDataReader = cmd5.ExecuteReader
                 While dr5.Read
-                    FieldLen = dr5(0).ToString
+                    FieldLen = Val(dr5(0).ToString)
                 End While
                 dr5.Close()
+                End Using
                 conn5.Close()
+                End Using
                 Colname = CompPriFlds(SelCol)
             End If
             If Colname = "text" Then
@@ -340,6 +342,9 @@ GoTolblEnd: 'GotoLabel to end program
         Dim objDR As Integer
         Dim primaryTables As DataTable = conn4.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim columns As DataTable = conn4.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+        For t As Integer = 0 To primaryTables.Rows.Count - 1
+            If primaryTables.Rows(t)("TABLE_NAME").ToString = tabname Then objDR = t
+        Next
         For k = 0 To columns.Rows.Count - 1
             If primaryTables.Rows(objDR)("TABLE_TYPE").ToString = "TABLE" Then
                 Select Case columns.Rows(k)("DATA_TYPE")
@@ -846,7 +851,7 @@ Lblend:
                             Else
                                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 EndProgressBar()
-                                Exit Sub
+                                GoTo GoTolblEnd
                             End If
                         End If
 SheetLblEnd:
