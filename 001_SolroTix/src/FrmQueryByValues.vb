@@ -159,6 +159,7 @@ Public Class FrmQueryByValues
                         End If
 
                         Svr_cnDB123.Open()
+                        Try
                         Dim CmdMax As OleDbCommand = New OleDbCommand(strQuery, Svr_cnDB123)
                         CmdMax.CommandType = CommandType.Text
                         Dim READERMax As OleDbDataReader = CmdMax.ExecuteReader()
@@ -180,7 +181,9 @@ Public Class FrmQueryByValues
                         READERMax2.Close()
                         DDE = resultqry
 
+                        Finally
                         Svr_cnDB123.Close()
+                        End Try
                     End If
                     DateTimeBig.Text = DDB
                     DateTimeSmall.Text = DDB
@@ -300,7 +303,7 @@ Public Class FrmQueryByValues
         End If
         EmptyGlobalVariables()
         ErrorProvider1.Clear()
-        If RTB.Text Is Nothing Then
+        If String.IsNullOrWhiteSpace(RTB.Text) Then
             MessageBox.Show("Please select the condition", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         Else
@@ -322,7 +325,7 @@ Public Class FrmQueryByValues
                 MessageBox.Show("Select Fields to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Else
-                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                     If gReFirstFld Is Nothing Then
                         MessageBox.Show("Select the Column contains option and then click on the select button to proceed!", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
@@ -336,7 +339,7 @@ Public Class FrmQueryByValues
             End If
             Try
                 If Svr_sCAAT_Active Then
-                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If gReFirstFld = vbNullString Then
                             res = "SELECT * from [" & Svr_gReTblNo & "] where " & SelField & " is Null "
                         Else
@@ -393,7 +396,7 @@ Public Class FrmQueryByValues
                     FrmNav.Dispose()
                     FrmNav = Nothing
                 ElseIf Not Svr_sCAAT_Active Then
-                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If gReFirstFld = vbNullString Then
                             res = "SELECT * from [" & tabname & "] where IsNull(" & SelField & ") "
                         Else
@@ -407,11 +410,11 @@ Public Class FrmQueryByValues
                     End If
                     If gCFDate.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If RadioDateBig.Checked Then
-                            res = " select * from [" & tabname & "] where " & SelField & " > format('" & DateTimeBig.Value & "' ,'DD/MM/YYYY')"
+                            res = " select * from [" & tabname & "] where " & SelField & " > #" & DateTimeBig.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                         ElseIf RadioDateSmall.Checked Then
-                            res = " select * from [" & tabname & "] where " & SelField & " < format('" & DateTimeSmall.Value & "' ,'DD/MM/YYYY')"
+                            res = " select * from [" & tabname & "] where " & SelField & " < #" & DateTimeSmall.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                         ElseIf RadioDateBetw.Checked Then
-                            res = " select * from [" & tabname & "] where " & SelField & " >= format('" & DateDiffStarting.Value & "' ,'DD/MM/YYYY') and " & SelField & " <= format('" & DateDiffEnding.Value & "' ,'DD/MM/YYYY') "
+                            res = " select * from [" & tabname & "] where " & SelField & " >= #" & DateDiffStarting.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# and " & SelField & " <= #" & DateDiffEnding.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# "
                         ElseIf RadioBlankDate.Checked Then
                             res = " select * from [" & tabname & "] where IsNull(" & SelField & ") "
                         End If
@@ -664,9 +667,10 @@ Public Class FrmQueryByValues
             Exit Sub
         End If
 
+        Dim HasBlank As Boolean = False
         For i = 0 To ColConList.SelectedItems.Count - 1
             If Len(ColConList.SelectedItems.Item(i).ToString) = 0 Then
-                RTB.Text = RTB.Text + "IS NULL ,"
+                HasBlank = True
                 gReFirstFld = gReFirstFld & (ColConList.SelectedItems.Item(i)) & ","
                 charField = charField & (SelField) & " IS NULL" & " or "
             Else
@@ -676,14 +680,19 @@ Public Class FrmQueryByValues
                     charField = charField & (SelField) & " LIKE " & "'%" & ColConList.SelectedItems.Item(i) & "%'" & " or "
 
                 ElseIf gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Then
-                    RTB.Text = RTB.Text + "'" & ColConList.SelectedItems.Item(i) & "'" + ","
+                    RTB.Text = RTB.Text + "'" & ColConList.SelectedItems.Item(i).ToString.Replace("'", "''") & "'" + ","
                     gReFirstFld = gReFirstFld & (ColConList.SelectedItems.Item(i)) & ","
                     charField = charField & (SelField) & " LIKE " & "'%" & ColConList.SelectedItems.Item(i) & "%'" & " or "
                 End If
             End If
         Next
         gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 1) & ")"
-        RTB.Text = RTB.Text.Substring(0, RTB.Text.Length - 1) & ")"
+        If RTB.Text.EndsWith("(") Then
+            RTB.Text = "[" & CheckedListColumn.SelectedItem & "] Is Null"
+        Else
+            RTB.Text = RTB.Text.Substring(0, RTB.Text.Length - 1) & ")"
+            If HasBlank Then RTB.Text = RTB.Text & " Or [" & CheckedListColumn.SelectedItem & "] Is Null"
+        End If
         charField = charField.Substring(0, charField.Length - 3) & ")"
     End Sub
 
@@ -975,6 +984,7 @@ Public Class FrmQueryByValues
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select
             Alignment()
             Globals.ThisAddIn.Application.Sheets(ASheetName).Delete
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select
             EndProgressBar()
         Catch ex As Exception
@@ -1119,7 +1129,7 @@ Public Class FrmQueryByValues
     Private Sub eLambda_DynamicQuery_Function()
         EmptyGlobalVariables()
         ErrorProvider1.Clear()
-        If RTB.Text Is Nothing Then
+        If String.IsNullOrWhiteSpace(RTB.Text) Then
             MessageBox.Show("Please select the condition", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         Else
@@ -1141,7 +1151,7 @@ Public Class FrmQueryByValues
                 MessageBox.Show("Select Fields to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Else
-                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                     If gReFirstFld Is Nothing Then
                         MessageBox.Show("Select the Column contains option and then click on the select button to proceed!", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
@@ -1159,7 +1169,9 @@ Public Class FrmQueryByValues
                 Dim wbn As String = eLambda_WorkbookNames.Item(wbc).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(wbn & "").Activate()
-                Catch ex As Exception: End Try
+                Catch ex As Exception
+                    Continue For
+                End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
                 Dim SheetsList As New ArrayList
@@ -1183,7 +1195,7 @@ Public Class FrmQueryByValues
 
                     Try
                         If Not Svr_sCAAT_Active Then
-                            If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                            If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                                 If gReFirstFld = vbNullString Then
                                     res = "SELECT * from [" & tabname & "] where IsNull(" & SelField & ") "
                                 Else
@@ -1198,12 +1210,12 @@ Public Class FrmQueryByValues
 
                             If gCFDate.Contains(CheckedListColumn.SelectedItem.ToString) Then
                                 If RadioDateBig.Checked Then
-                                    res = " select * from [" & tabname & "] where " & SelField & " > format('" & DateTimeBig.Value & "' ,'DD/MM/YYYY')"
+                                    res = " select * from [" & tabname & "] where " & SelField & " > #" & DateTimeBig.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                                 ElseIf RadioDateSmall.Checked Then
-                                    res = " select * from [" & tabname & "] where " & SelField & " < format('" & DateTimeSmall.Value & "' ,'DD/MM/YYYY')"
+                                    res = " select * from [" & tabname & "] where " & SelField & " < #" & DateTimeSmall.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
 
                                 ElseIf RadioDateBetw.Checked Then
-                                    res = " select * from [" & tabname & "] where " & SelField & " >= format('" & DateDiffStarting.Value & "' ,'DD/MM/YYYY') and " & SelField & " <= format('" & DateDiffEnding.Value & "' ,'DD/MM/YYYY') "
+                                    res = " select * from [" & tabname & "] where " & SelField & " >= #" & DateDiffStarting.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# and " & SelField & " <= #" & DateDiffEnding.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# "
 
                                 ElseIf RadioBlankDate.Checked Then
                                     res = " select * from [" & tabname & "] where IsNull(" & SelField & ") "

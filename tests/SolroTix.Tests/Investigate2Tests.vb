@@ -612,6 +612,21 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
+    Public Sub Mnu_QueryByValues_DateAfter_ExtractsOnlyTheLaterRows()
+        Dim a As New AddIn({"Party", "Posted", "Amount"}, {"Acme", #1/5/2024#, 100}, {"Beta", #1/20/2024#, 200}, {"Gamma", #2/3/2024#, 75})
+        a.Press("Mnu_QueryByValues",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of ListBox)(f, "CheckedListColumn").SelectedItem = "Posted"
+                                                    AddIn.Ctl(Of RadioButton)(f, "RadioDateBig").Checked = True
+                                                    AddIn.Ctl(Of DateTimePicker)(f, "DateTimeBig").Value = #1/13/2024#
+                                                    Click(f, "LoadQuery")
+                                                End Sub))), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)), ResultGrid(New List(Of String)))
+        ' Posted after 13 January 2024: Beta and Gamma, not Acme (5 January).
+        Dim ws = SheetNamed(a, "QueryByExample")
+        Assert.Equal({"Beta", "Gamma", ""}, Enumerable.Range(2, 3).Select(Function(r) ws.Cells(r, 1).Value & "").ToArray())
+    End Sub
+
+    <Fact>
     Public Sub Mnu_Appand_AppendsTheTickedSheetWithTheSourceSheetName()
         Dim a = TwoSheets({"Party", "Region", "Amount"}, {"Delta", "East", 10}, {"Acme", "West", 20})
         Dim none = ResultGrid(New List(Of String))
