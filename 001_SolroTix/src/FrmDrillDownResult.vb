@@ -134,6 +134,7 @@ Public Class FrmDrillDownResult
                 cn.Close()
 
             Catch ex As OleDbException
+                Throw
             End Try
         Finally
             ' Disposal runs whether or not the query succeeded. Each object is checked because a
@@ -201,7 +202,7 @@ Public Class FrmDrillDownResult
         For Each DC As Object In Me.DataGridView1.Columns()
             ' Column value types map to tags: "S" for text, "c" for numeric and "D" for date. Any
             ' type not listed gets no tag and so receives no type-specific formatting below.
-            Select Case CType(DC, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(DC, DataGridViewColumn).ValueType.FullName
                 Case Is = "S", "System.String", "System.Boolean", "System.Byte" _
                         , "System.Char"
                     DC.tag = "S"
@@ -685,6 +686,8 @@ Public Class FrmDrillDownResult
         Catch ex As Exception
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
+        Finally
+            If myFile IsNot Nothing Then myFile.Close()
         End Try
 
         '*****************************************************************************************************
@@ -896,6 +899,7 @@ Public Class FrmDrillDownResult
     Private Sub MenuCopy_Click(sender As Object, e As EventArgs) Handles MenuCopy.Click
         Dim dt As New DataTable
         dt = DataGridViewToDataTable(DataGridView1, GFName)
+        If dt Is Nothing Then Exit Sub
 
         Dim s As String = ""
         For Each c As DataColumn In dt.Columns

@@ -1055,6 +1055,38 @@ Public Class ProfileTests
         Assert.Empty(a.Messages)
     End Sub
 
+    ''' <summary>A drill-down to records with a TRUE/FALSE column (shown as check boxes) opens with its grid settings.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_DoubleClick_DrillsDownToRecordsWithATrueFalseColumn()
+        Dim a As New AddIn({"Party", "Region", "Paid", "Amount"}, {"Acme", "North", True, 10}, {"Bolt", "South", False, 20}, {"Acme", "North", True, 30},
+                           {"Cyan", "East", True, 40}, {"Bolt", "South", True, 50}, {"Cyan", "East", False, 60}, {"Acme", "North", True, 70})
+        Dim drilled As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    ' Bolt's 2 of 7 rows fall in the 91-100 tenth: South|Bolt|2|28.57.
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView10")
+                    g.CurrentCell = g.Rows(0).Cells(0)
+                    g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                    f.Close()
+                End Sub,
+                "FrmDrillDownResult",
+                Sub(f)
+                    drilled = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Empty(a.Messages) ' no "Specified cast is not valid." from the grid settings
+        Assert.Equal({"Bolt|South|False|20", "Bolt|South|True|50"}, drilled)
+    End Sub
+
     ''' <summary>Grouped by a field with decimals, under a locale whose decimal separator is a comma: a double-click on the
     ''' 11-20 band's row drills down to that group's records.</summary>
     <Fact>
