@@ -33,6 +33,11 @@ Public Class FrmDynamicFilter
         QryString = "Select * from [" & Replace(GlobalVariable1.tabname, "]", "") & "]"
         cDs = FillDataset(QryString, CommandType.Text)
         Me.ResumeLayout()
+        If cDs.Tables.Count = 0 Then
+            Me.Cursor = Cursors.Default
+            MessageBox.Show("The data could not be loaded.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
         DataGridView1.DoubleBuffered(True)
         DataGridView1.DataSource = cDs.Tables(0)
         ' The total is taken once, right after binding and before any filter. Later the label
@@ -64,6 +69,7 @@ Public Class FrmDynamicFilter
             Else
                 Accessconn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
+            cnn = Accessconn
 
             Accessconn.Open()
             cmdd = New OleDbCommand(cmd, Accessconn)
@@ -417,7 +423,7 @@ Public Class FrmDynamicFilter
         ' The tags are the keys ShowStatistics switches on: "S" for text, "c" for numbers and "D"
         ' for dates. Types not listed get no tag.
         For Each col In DataGridView1.Columns
-            Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(col, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     col.tag = "S"
                 Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
@@ -454,7 +460,7 @@ Public Class FrmDynamicFilter
         Dim row As Integer = 0
         Dim c As String = ""
         Try
-            Dim writer As New IO.StreamWriter(filename, True)
+            Using writer As New IO.StreamWriter(filename, True)
 
             For row = 0 To DataGridView1.Rows.Count - 1
                 For col = 0 To DataGridView1.Columns.Count - 1
@@ -471,6 +477,7 @@ Public Class FrmDynamicFilter
                 c = ""
             Next row
             writer.Close()
+            End Using
             MsgBox("Text written to file")
         Catch ex As Exception
             MessageBox.Show("Error occured while writing to the file." + ex.ToString)
