@@ -201,9 +201,9 @@ Partial Public Class FrmExtractSamplingSize
                     Else
                         If Svr_sCAAT_Active = True Then
                             Dim dt As Date = CDate(FieldValue)
-                            ' The date text uses dd MMMM yyyy, so the month name comes from the
-                            ' current culture.
-                            gDrillDownOptional = gDrillDownOptional & x.GetValue(i).ToString & " = " & "'" & dt.ToString("dd MMMM yyyy") & "'" & ","
+                            ' The date text uses dd MMMM yyyy, with the month name of the
+                            ' invariant culture.
+                            gDrillDownOptional = gDrillDownOptional & x.GetValue(i).ToString & " = " & "'" & dt.ToString("dd MMMM yyyy", Globalization.CultureInfo.InvariantCulture) & "'" & ","
                         ElseIf Svr_sCAAT_Active = False Then
                             gDrillDownOptional = gDrillDownOptional & x.GetValue(i).ToString & " = " & "format('" & Replace(CStr(FieldValue), "'", "''") & "','mm/dd/yyyy'),"
                         End If
@@ -245,9 +245,9 @@ Partial Public Class FrmExtractSamplingSize
         ' A string value is parsed with CDbl. A non-numeric string throws out of this function and
         ' out of AddGroupByClauseForDrillDown.
         If TypeOf value Is String Then
-            Return CStr(CDbl(value))
+            Return CDbl(value).ToString(Globalization.CultureInfo.InvariantCulture)
         End If
-        Return CStr(value)
+        Return Convert.ToString(value, Globalization.CultureInfo.InvariantCulture)
     End Function
     Private Sub DataGridView1_ColumnHeaderMouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellMouseEventArgs) Handles DataGridView1.ColumnHeaderMouseClick
         Dim column As DataGridViewColumn

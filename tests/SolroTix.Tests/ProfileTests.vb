@@ -1087,6 +1087,37 @@ Public Class ProfileTests
         Assert.Equal({"Bolt|South|False|20", "Bolt|South|True|50"}, drilled)
     End Sub
 
+    ''' <summary>Sampling the percentiles of a field with decimals, under a locale whose decimal separator is a comma: Extract
+    ''' takes the sized records of the row's value (the query no longer reads 5.5 as "5,5").</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_Percentile_OfADecimalFieldUnderACommaLocale_ExtractsTheSizedRecords()
+        Dim a As New AddIn({New Object() {"Party", "Rate"}}.Concat({5, 4, 3, 2, 1}.SelectMany(Function(k) Enumerable.Repeat(New Object() {ChrW(64 + k) & "co", k + 0.5}, k))).ToArray())
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Sampling_Percentile", Answers(
+                    "Frm_PercentileAnalysisData",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Rate"
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    "Frm_PercAnalysisResultData",
+                    Sub(f)
+                        Dim t = AddIn.Ctl(Of TabControl)(f, "TabControl1")
+                        t.SelectedTab = t.TabPages("TabPage_Rule2") ' 5,5|5|33,3: Eco's five rows
+                        Click(f, "Btn_Sampling")
+                    End Sub,
+                    "FrmExtractSamplingSize",
+                    Sub(f)
+                        AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("SamplingSize").Value = "2"
+                        Click(f, "ExtractButton")
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.Equal({"Eco", "Eco"}, SolroTix.GlobalVariable1.SamplingDataAdapter.Rows.Cast(Of Data.DataRow).Select(Function(r) CStr(r("Party"))))
+    End Sub
+
     ''' <summary>Grouped by a field with decimals, under a locale whose decimal separator is a comma: a double-click on the
     ''' 11-20 band's row drills down to that group's records.</summary>
     <Fact>
