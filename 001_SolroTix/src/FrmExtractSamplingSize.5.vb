@@ -215,7 +215,7 @@ Partial Public Class FrmExtractSamplingSize
 
     ''' <summary>
     ''' Returns up to RndVal rows copied from SourceTable, with the same schema. An empty source
-    ''' makes Next throw; the Catch then returns the empty clone.
+    ''' makes the row lookup throw; the Catch then returns the empty clone.
     ''' </summary>
     Private Function GetRanDomValues(ByVal SourceTable As DataTable, ByVal RndVal As Integer) As DataTable
 
@@ -227,9 +227,8 @@ Partial Public Class FrmExtractSamplingSize
             Dim arrLst As New ArrayList
             Dim dbLst As New ArrayList
             For i As Integer = 0 To RndVal - 1
-                ' Random.Next excludes its upper bound, so this draws from 0 to Count - 2. The
-                ' last row is reachable only through the fallback below.
-                local = rd.Next(0, SourceTable.Rows.Count - 1)
+                ' Random.Next excludes its upper bound, so this draws from 0 to Count - 1.
+                local = rd.Next(0, SourceTable.Rows.Count)
                 If arrLst.Contains(local) Then
                     dbLst.Add(local)
                 Else
@@ -238,12 +237,12 @@ Partial Public Class FrmExtractSamplingSize
             Next
             Try
 
-                ' Each duplicate is replaced by the next index, then 0, then the last row. If all
+                ' Each duplicate is replaced by the next index (wrapping to 0), then 0, then the last row. If all
                 ' three are taken the duplicate is dropped, so fewer than RndVal rows can come
                 ' back.
                 If arrLst.Count <> RndVal Then
                     For i As Integer = 0 To dbLst.Count - 1
-                        local = CInt(dbLst.Item(i)) + 1
+                        local = (CInt(dbLst.Item(i)) + 1) Mod SourceTable.Rows.Count
                         If arrLst.Contains(local) Then
                             local = 0
                             If arrLst.Contains(local) Then
