@@ -171,6 +171,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         Dim dtgToDatatable As New DataTable()
         ' Headers copied here are the grid column Names, not their header text.
         dtgToDatatable = Me.DataGridViewToDataTable(DataGridView1, GFName)
+        If dtgToDatatable Is Nothing Then Exit Sub
         Dim TextToCopy As String = ""
         'add column headers
         For Each col As DataColumn In dtgToDatatable.Columns

@@ -563,6 +563,7 @@ Public Class FrmDynamicFilter
     Private Sub CopyToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles CopyToolStripMenuItem.Click
         Dim dt As New DataTable
         dt = DataGridViewToDataTable(DataGridView1, GFName)
+        If dt Is Nothing Then Exit Sub
         Dim columnsNames As String = ""
         For Each myColumn As DataColumn In dt.Columns
             ' The last column is found by reference, so a line break follows it and tabs follow

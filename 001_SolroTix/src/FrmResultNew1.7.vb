@@ -54,6 +54,7 @@ Partial Public Class FrmResultNew1
     Private Sub MenuCopy_Click(sender As System.Object, e As System.EventArgs) Handles MenuCopy.Click
         Dim dt As New DataTable
         dt = DataGridViewToDataTable(DataGridView1, GlobalVariable1.GFName)
+        If dt Is Nothing Then Exit Sub
         Dim rws As String = ""
         Dim ToRw As Integer
         For Each dc As DataColumn In dt.Columns
