@@ -335,7 +335,7 @@ Partial Public Class FrmExtractSamplingSize
         For Each column In DataGridView1.Columns
             Dim tyfn As String
             ' Boolean, Byte and Char columns are tagged as strings. All numeric types get "c".
-            tyfn = CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            tyfn = CType(column, DataGridViewColumn).ValueType.FullName
             If tyfn = "S" Or tyfn = "System.String" Or tyfn = "System.Boolean" Or tyfn = "System.Byte" Or tyfn = "System.Char" Then
                 column.tag = "S"
             ElseIf tyfn = "N" Or tyfn = "c" Or tyfn = "System.Decimal" Or tyfn = "System.Double" Or tyfn = "System.Int16" Or tyfn = "System.Int32" Or tyfn = "System.Int64" Or tyfn = "System.SByte" Or tyfn = "System.Single" Or tyfn = "System.UInt16" Or tyfn = "System.UInt32" Or tyfn = "System.UInt64" Then
