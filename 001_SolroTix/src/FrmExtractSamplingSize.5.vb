@@ -347,7 +347,7 @@ Partial Public Class FrmExtractSamplingSize
                                 Dim dateval As Date = evalue
                                 ' The server form passes the date as a "dd MMMM yyyy" string. The
                                 ' other form wraps a "dd MMM yyyy" string in CDATE.
-                                gvalue = gvalue & orgGroupByGroupBy.GetValue(y).ToString & " = '" & dateval.ToString("dd MMMM yyyy") & "',"
+                                gvalue = gvalue & orgGroupByGroupBy.GetValue(y).ToString & " = '" & dateval.ToString("dd MMMM yyyy", Globalization.CultureInfo.InvariantCulture) & "',"
                             ElseIf Svr_sCAAT_Active = False Then
                                 gvalue = gvalue & orgGroupByGroupBy.GetValue(y).ToString & " = CDATE('" & Format(evalue, "dd MMM yyyy") & "'),"
                             End If
