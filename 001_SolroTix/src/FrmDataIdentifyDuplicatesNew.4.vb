@@ -317,18 +317,17 @@ SearchFormat:=False).Select
                                     Call STartProgressBar()
                                     ' Each pass reads SelectedUniqueColName(dup), which is filled
                                     ' only when unique serial numbers were added above. An error
-                                    ' in one pass is caught inside the loop, so the remaining
+                                    ' in one pass is shown inside the loop, and the remaining
                                     ' columns still run.
+                                    Dim ShtNameSec As String  ''Temp Sheet Name
+#Disable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
+                                    ' This is read once before the passes, so every pass
+                                    ' queries the sheet that was active when grouping began.
+                                    ShtNameSec = Globals.ThisAddIn.Application.ActiveSheet.Name
+#Enable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
                                     For dup = 0 To SelectedColName.Count - 1
                                         GFName = "IdentifyDuplicates_QuickSummarise"
 
-                                        Dim ShtNameSec As String  ''Temp Sheet Name
-#Disable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
-                                        ' This is read at the start of each pass, so a pass
-                                        ' queries whichever sheet the previous pass's export left
-                                        ' active.
-                                        ShtNameSec = Globals.ThisAddIn.Application.ActiveSheet.Name
-#Enable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
                                         Try
                                             Dim QryStc As String
                                             ' For column Vendor on sheet Dups this builds: Select
@@ -416,8 +415,10 @@ SearchFormat:=False).Select
                                                     End If
                                                 End If
                                             End With
+                                            FrmNav1.Dispose()
                                         Catch ex As Exception
-
+                                            Call EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
 
                                     Next
@@ -433,6 +434,7 @@ SearchFormat:=False).Select
                             ' after Local are not reached.
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                             Globals.ThisAddIn.Application.ScreenUpdating = True
+                            .Dispose()
                             Exit Sub
                         End If
                         ' This is reached when the result is not exported to a sheet. Execution
