@@ -345,9 +345,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
 
 			'Read the number of used columns, starting from the last column
 			rng = Globals.ThisAddIn.Application.ActiveSheet.UsedRange
-			' Columns.Count counts the columns of the used range, which sets where the backward
-			' scan starts.
-			lngCol = rng.Columns.Count
+			' The used range's first column plus its column count gives the last used column,
+			' which sets where the backward scan starts.
+			lngCol = rng.Column + rng.Columns.Count - 1
 
 			'Start the loop at the last column in the worksheet and work back towards column A
 			For cntr = lngCol To 1 Step -1
