@@ -137,8 +137,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                             ' "Sheet1" becomes "Sheet1$".
                             [tabname] = iv & "$"
                             Dim actsheet As String
-                            ' Sorting and numbering below act on the active sheet. iv is used only
-                            ' for the table name and the progress text.
+                            ' Sorting and numbering below act on the active sheet, so sheet iv is
+                            ' activated first.
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(iv).Activate()
                             actsheet = Globals.ThisAddIn.Application.ActiveSheet.Name
 
                             Try
@@ -263,9 +264,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                     ' order.
                                     For LoopNoGroup = 0 To SelectedColName.Count - 1
                                         GFName = "IdentifyDuplicates_QuickSummarise"
-                                        ' name is re-read on each pass, so after an earlier export
-                                        ' it is whatever sheet is active at that moment.
-                                        Dim name As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+                                        ' name is the listed sheet, so every pass queries the
+                                        ' source data.
+                                        Dim name As String = iv
                                         Try
                                             ' Example: field Amount on Sheet1 gives "Select
                                             ' [Amount],Count([Amount_SeqNo]) As Count_Amount_SeqNo
@@ -682,13 +683,14 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                 Try
                                                     If Chk_GroupBy.Checked = True Then
                                                         STartProgressBar()
+                                                        Dim GroupSrcSheet As String = CreatedSheetName
                                                         For LoopNoGroup = 0 To SelectedColName.Count - 1
                                                             GFName = "IdentifyDuplicates_QuickSummarise"
-                                                            Dim name As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+                                                            Dim name As String = GroupSrcSheet
                                                             Try
                                                                 ' The same query as in the all-rows branch, built
-                                                                ' from whichever sheet is active after the exports
-                                                                ' above.
+                                                                ' from the sheet exported above for this listed
+                                                                ' sheet.
                                                                 Dim cquery As String = "Select [" & SelectedColName(LoopNoGroup).ToString & "],Count([" & SelectedUniqueColName(LoopNoGroup).ToString & "]) As Count_" & SelectedUniqueColName(LoopNoGroup).ToString & " From [" & name & "$] Group By [" & SelectedColName(LoopNoGroup).ToString & "] Order By [" & SelectedColName(LoopNoGroup).ToString & "] Desc"
                                                                 gREQryStr = cquery
                                                                 Dim FrmNaviGroup As New FrmNavigate
@@ -756,11 +758,11 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                             EndProgressBar()
                                         End If
                                     Else
-                                        ' A failed query stops the whole run here; later workbooks
-                                        ' and sheets are not processed.
+                                        ' A failed query skips this sheet; later workbooks and
+                                        ' sheets are still processed.
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        Continue For
                                     End If
 
                                 End If

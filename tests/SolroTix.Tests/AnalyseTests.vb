@@ -116,6 +116,41 @@ Partial Public Class AnalyseTests
                      Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(2, 4).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
+    ''' <summary>eLambda on Sheet1 and Sheet2, serial numbers in all rows on Region: each listed sheet gets one
+    ''' Region_SeqNo column, not the active sheet one for each listed sheet.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_DuplicateIdentify_SerialNumbersGoIntoEachListedSheet()
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:B3").Value = New Object(,) {{"Party", "Region"}, {"Delta", "West"}, {"Echo", "East"}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.RunFromSearch("eLambda", Sub(f)
+                                       Select Case f.Name
+                                           Case "Frm_SampleFunction"
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1", "Sheet2")
+                                               AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                           Case "Frm_eLambda_FunctionsList"
+                                               Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+                                               g.ClearSelection()
+                                               g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = "Identify Duplicates").Selected = True
+                                               AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+                                           Case "FrmDataIdentifyDuplicatesNew"
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_AddUniqueInAll").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                           Case "Frm_ExcelSheet_Location" ' the existing workbook
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           Case Else
+                                               f.Close()
+                                       End Select
+                                   End Sub)
+        Assert.Equal({"Party|Region_SeqNo|Region|", "Party|Region_SeqNo|Region|"},
+                     {"Sheet1", "Sheet2"}.Select(Function(n) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(wb.Worksheets(n).Cells(1, c).Value)))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_DuplicateUnique_ListsRowsWhosePartyOccursOnce()
         Dim a = RunDuplicateJob("Mnu_DuplicateUnique")
