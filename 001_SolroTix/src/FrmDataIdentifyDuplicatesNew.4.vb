@@ -200,23 +200,23 @@ SearchFormat:=False).Select
                                     Dim BCol As String = Globals.ThisAddIn.Application.Selection.Address
                                     BCol = REMOVEALPHA(BCol)
 
-                                    ' Numbering restarts at 1 whenever a row's value differs from
-                                    ' the row above, and rises by 1 while the value repeats. Only
-                                    ' adjacent equal values share a sequence, so A, A, B, A gives
-                                    ' 1, 2, 1, 1. The numbers count duplicates only if rows are
-                                    ' already grouped by this column.
+                                    ' Each value's occurrences are numbered in row order, so A, A,
+                                    ' B, A gives 1, 2, 1, 3. Equal values need not be next to each
+                                    ' other.
                                     Dim Cnt As Integer = 0 ''Row Count Value
                                     Dim Str1 As String = ""
+                                    Dim Seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
                                     For RowDat As Integer = 2 To CurRows
                                         Dim Str2 As String = CStr(Globals.ThisAddIn.Application.Range(BCol & RowDat).Value)
-                                        ' Option Compare Text makes this comparison
-                                        ' case-insensitive, so "abc" followed by "ABC" continues
-                                        ' the same sequence.
-                                        If Str1 = Str2 Then
+                                        ' The dictionary ignores case, so "abc" and "ABC" count as
+                                        ' the same value.
+                                        If Str2 Is Nothing Then Str2 = ""
+                                        If Seen.TryGetValue(Str2, Cnt) Then
                                             Cnt = Cnt + 1
                                         Else
                                             Cnt = 1
                                         End If
+                                        Seen(Str2) = Cnt
                                         Globals.ThisAddIn.Application.Range(AddrColRes & RowDat).Value = Cnt
                                         Str1 = Str2
                                     Next

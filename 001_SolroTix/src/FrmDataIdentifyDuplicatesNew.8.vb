@@ -235,21 +235,21 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                 srn = REMOVEALPHA(srn)
                                 Dim cvalue As Integer = 0
                                 Dim pvalue As String = ""
-                                ' The running count works only because the rows were first sorted
-                                ' on the detected fields, which puts equal values next to each
-                                ' other. Example: sorted values A, A, A, B give 1, 2, 3, 1;
-                                ' unsorted A, A, B, A would give 1, 2, 1, 1.
+                                Dim seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
+                                ' Each value's occurrences are numbered in row order, so equal
+                                ' values need not be next to each other. Example: A, A, B, A give
+                                ' 1, 2, 1, 3, sorted or not.
                                 For r = 2 To CInt(rcount)
                                     Dim CurrentValue As String = Globals.ThisAddIn.Application.Range(srn & r & "").Value
-                                    ' Option Compare Text makes this comparison case-insensitive,
-                                    ' so "abc" after "ABC" counts as a repeat. A blank first cell
-                                    ' equals the initial empty pvalue, but cvalue starts at 0, so
-                                    ' that row still gets 1.
-                                    If pvalue = CurrentValue Then
+                                    ' The dictionary ignores case, so "abc" after "ABC" counts as a
+                                    ' repeat.
+                                    If CurrentValue Is Nothing Then CurrentValue = ""
+                                    If seen.TryGetValue(CurrentValue, cvalue) Then
                                         cvalue = cvalue + 1
                                     Else
                                         cvalue = 1
                                     End If
+                                    seen(CurrentValue) = cvalue
                                     Globals.ThisAddIn.Application.Range(COLUMNA & r & "").Value = cvalue
 
                                     pvalue = CurrentValue
@@ -600,15 +600,18 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                         srn = REMOVEALPHA(srn)
                                                         Dim cvalue As Integer = 0
                                                         Dim pvalue As String = ""
-                                                        ' Counts reflect only consecutive repeats; equal
-                                                        ' values separated by other rows restart at 1.
+                                                        Dim seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
+                                                        ' Each value's occurrences are counted in row
+                                                        ' order; equal values need not be next to each other.
                                                         For r = 2 To CInt(rcount)
                                                             Dim CurrentValue As String = Globals.ThisAddIn.Application.Range(srn & r & "").Value
-                                                            If pvalue = CurrentValue Then
+                                                            If CurrentValue Is Nothing Then CurrentValue = ""
+                                                            If seen.TryGetValue(CurrentValue, cvalue) Then
                                                                 cvalue = cvalue + 1
                                                             Else
                                                                 cvalue = 1
                                                             End If
+                                                            seen(CurrentValue) = cvalue
                                                             Globals.ThisAddIn.Application.Range(COLUMNA & r & "").Value = cvalue
 
                                                             pvalue = CurrentValue
