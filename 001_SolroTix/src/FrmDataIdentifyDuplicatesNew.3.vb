@@ -416,8 +416,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                     End If
 
                                 End With
+                                tHPop.Dispose()
                             Catch ex As Exception
-
+                                EndProgressBar()
+                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             End Try
 
                         Next

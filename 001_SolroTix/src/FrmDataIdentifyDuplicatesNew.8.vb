@@ -330,7 +330,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                     End If
                                                 End If
                                             End With
+                                            FrmNavi.Dispose()
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                     Next
                                     EndProgressBar()
@@ -749,7 +752,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                                         End If
                                                                     End If
                                                                 End With
+                                                                FrmNaviGroup.Dispose()
                                                             Catch ex As Exception
+                                                                EndProgressBar()
+                                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                             End Try
                                                         Next
                                                         EndProgressBar()
@@ -771,6 +777,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                 End If
 
                             End With
+                            FrmNavi.Dispose()
                         End If
                         ' Runs for every listed sheet name, whether found or not, on whatever
                         ' sheet is active.
