@@ -429,6 +429,11 @@ SearchFormat:=False).Select
                                 Call EndProgressBar()
                             End Try
 
+                            ' The clean-ups above act on the exported sheets, so the source sheet
+                            ' gets its blanks back here.
+                            If Rb_WithBlank.Checked = True Then
+                                RestoreBlankPlaceholders(Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(ActiveSheetName))
+                            End If
 
                             ' This path ends here, so the audit log, the dialog and the clean-up
                             ' after Local are not reached.
