@@ -36,9 +36,11 @@ Public Class FrmCombineColumn
             ElseIf Svr_sCAAT_Active = False Then
                 Dim i As Object
                 ' The available fields are the row-1 values across the used column count of the
-                ' active sheet.
+                ' active sheet; an empty header cell is skipped.
                 For i = 1 To Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                    AviField.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
+                    If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value IsNot Nothing Then
+                        AviField.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
+                    End If
                 Next
             End If
             ' The buttons start disabled. Clicking an item in either list enables Add or Remove.
@@ -379,7 +381,9 @@ Public Class FrmCombineColumn
             End If
 
         Catch ex As Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            EndProgressBar()
             Me.Close()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
@@ -421,6 +425,7 @@ Public Class FrmCombineColumn
         If Rb_ExcelSheet.Checked = True Then
             Dim frm_ExcelSheet As New Frm_ExcelSheet_Location()
             frm_ExcelSheet.ShowDialog()
+            frm_ExcelSheet.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub
