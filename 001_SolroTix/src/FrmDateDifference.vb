@@ -150,9 +150,9 @@ Public Class FrmDateDifference
             Me.buttonDataDateDifferenceSingleLeftArrow.Enabled = True
             Me.buttonDataDateDifferenceDoubleLeftArrow.Enabled = True
             Dim abs As Integer = Me.lstAvlFlds1.Items.Count - 1
-            ' The comparison is by text under Option Compare Text. Taking the last entry skips
-            ' lstAvlFlds1.SelectedIndex = 0, which would throw if the list were now empty.
-            If Me.lstAvlFlds1.SelectedItem = Me.lstAvlFlds1.Items(abs) Then
+            ' The comparison is by text under Option Compare Text. Taking the only remaining entry
+            ' skips lstAvlFlds1.SelectedIndex = 0, which would throw if the list were now empty.
+            If abs = 0 AndAlso Me.lstAvlFlds1.SelectedItem = Me.lstAvlFlds1.Items(abs) Then
                 Me.lstSelFlds2.Items.Add(Me.lstAvlFlds1.SelectedItem)
                 Me.lstAvlFlds1.Items.Remove(Me.lstAvlFlds1.SelectedItem)
                 Me.lstSelFlds2.Focus()
@@ -200,9 +200,9 @@ Public Class FrmDateDifference
             Me.buttonDataDateDifferenceDoubleRightArrow.Enabled = True
             Me.buttonDataDateDifferenceSingleLeftArrow.Enabled = True
             Dim abs As Integer = Me.lstSelFlds2.Items.Count - 1
-            ' The last-entry branch avoids setting SelectedIndex on lstSelFlds2 after it may have
+            ' The only-entry branch avoids setting SelectedIndex on lstSelFlds2 once it has
             ' become empty.
-            If Me.lstSelFlds2.SelectedItem = Me.lstSelFlds2.Items(abs) Then
+            If abs = 0 AndAlso Me.lstSelFlds2.SelectedItem = Me.lstSelFlds2.Items(abs) Then
                 Me.lstAvlFlds1.Items.Add(Me.lstSelFlds2.SelectedItem)
                 Me.lstSelFlds2.Items.Remove(Me.lstSelFlds2.SelectedItem)
                 Me.lstAvlFlds1.Focus()
@@ -317,15 +317,6 @@ Public Class FrmDateDifference
         Else
 
             '******************************Insert data to Saved Template****************************
-            Try
-                ' When a saved template is being updated, its selected row is deleted here and the
-                ' modified flag is set.
-                If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
-                    GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
-                    Delete_SavedTemplate_SelectedRow()
-                End If
-            Catch ex As Exception
-            End Try
 
             '******************************Insert data to Saved Template----------------------
 
@@ -453,7 +444,7 @@ Public Class FrmDateDifference
 
                 ' A pick in the single-select list replaces any grouping built from lstGrpSelFlds.
                 If Me.lstGrpSelFlds_new.SelectedItems.Count <> 0 Then
-                    If gReFirstFld = Me.lstGrpSelFlds_new.SelectedItem.ToString Then
+                    If gReFirstFld = "[" & Me.lstGrpSelFlds_new.SelectedItem.ToString & "]" Then
                         MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                         ' DialogResult None keeps a modal dialog open, and Exit Sub comes before
@@ -464,6 +455,15 @@ Public Class FrmDateDifference
                         gReGroupBy = "[" & Me.lstGrpSelFlds_new.SelectedItem.ToString & "]"
                     End If
                 End If
+                Try
+                    ' When a saved template is being updated, its selected row is deleted here,
+                    ' once the input checks have passed, and the modified flag is set.
+                    If GlobalVariable1.SavedTemplate_UpdateStatus = "True" Then
+                        GlobalVariable1.SavedTemplate_ModifiedStatus = "True"
+                        Delete_SavedTemplate_SelectedRow()
+                    End If
+                Catch ex As Exception
+                End Try
                 Me.Close()
                 ' Cp is read again after validation, so it names the workbook active at the moment
                 ' the run starts.
@@ -500,6 +500,7 @@ Public Class FrmDateDifference
                                 ' showing results or writing the audit log.
                                 If GlobalVariable1.HarmoniseSheetStatus = "HarmonisedTrue" Then
                                     Me.Close()
+                                    GlobalVariable1.EndProgressBar()
                                     GoTo RestoreExcelSettings
                                 End If
                                 ' This exit comes before DisplayAlerts and ScreenUpdating are
@@ -612,7 +613,8 @@ Public Class FrmDateDifference
                         .Dispose()
                     End With
                 Catch ex As Exception
-
+                    GlobalVariable1.EndProgressBar()
+                    MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
                 Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                 GlobalVariable1.EndProgressBar()
@@ -1100,7 +1102,7 @@ RestoreExcelSettings:
             End Try
 
             If Me.lstGrpSelFlds_new.SelectedItems.Count <> 0 Then
-                If gReFirstFld = Me.lstGrpSelFlds_new.SelectedItem.ToString Then
+                If gReFirstFld = "[" & Me.lstGrpSelFlds_new.SelectedItem.ToString & "]" Then
                     MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
                     Me.DialogResult = Windows.Forms.DialogResult.None
@@ -1178,6 +1180,7 @@ RestoreExcelSettings:
                                 If GlobalVariable1.FrmResultsEarlyBinding = True Then
                                     If GlobalVariable1.HarmoniseSheetStatus = "HarmonisedTrue" Then
                                         Me.Close()
+                                        GlobalVariable1.EndProgressBar()
                                         ' Jumping to the label leaves both loops, so the rest of
                                         ' the batch is skipped.
                                         GoTo RestoreExcelSettings
@@ -1267,7 +1270,8 @@ RestoreExcelSettings:
 
                         End With
                     Catch ex As Exception
-
+                        GlobalVariable1.EndProgressBar()
+                        MessageBox.Show(GlobalVariable1.WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     End Try
 NextSheet:
                     GlobalVariable1.EndProgressBar()

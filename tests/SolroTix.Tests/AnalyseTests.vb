@@ -390,6 +390,25 @@ Partial Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_DateDiffB_GroupedByTheDateFieldItself_SaysItCannot()
+        Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-03#}, {"C", #2024-01-10#})
+        Dim g As List(Of String) = Nothing
+        ' The refused dialog stays open after the message: close it once OK has returned.
+        Run(a, "Mnu_DateDiffB", Sub(f) f.BeginInvoke(Sub()
+                                                          AddIn.Ctl(Of ListBox)(f, "lstGrpSelFlds_new").SelectedItem = "Posted"
+                                                          AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                                                          AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                          f.Close()
+                                                      End Sub),
+            Sub(f)
+                g = Grid(f)
+                f.Close()
+            End Sub)
+        Assert.Null(g)
+        Assert.Equal({"Cannot Group By Field [Posted]"}, a.Messages)
+    End Sub
+
+    <Fact>
     Public Sub Mnu_OutofBounds_ListsRowsWhoseLengthDiffersFromTheMask()
         Dim a As New AddIn({"Code", "Amount"}, {"AB1", 1}, {"ABCD12", 2}, {"XY9", 3}, {"Q", 4})
         Dim mask As String = Nothing
