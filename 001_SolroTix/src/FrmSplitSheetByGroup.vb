@@ -49,7 +49,9 @@ Public Class FrmsplitsheetbyGroup
                     Dim max As Object
                     max = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                     For c As Object = 1 To max
-                        CboGroupBy.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).value)
+                        If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).value IsNot Nothing Then
+                            CboGroupBy.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).value)
+                        End If
                     Next
                 End If
 
