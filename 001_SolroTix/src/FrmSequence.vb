@@ -153,6 +153,7 @@ Public Class FrmSequence
                         ' the end of the method.
                         If HarmoniseSheetStatus = "HarmonisedTrue" Then
                             Me.Close()
+                            Call EndProgressBar()
                             Exit Try
                         End If
                         ' A run with no rows shows a message and stops here.
@@ -411,7 +412,7 @@ Public Class FrmSequence
             butnDataSequenceSingleLeftArrow.Enabled = True
             butnDataSequenceDoubleLeftArrow.Enabled = True
             Dim icount As Integer = lstAvlFlds.Items.Count - 1
-            If lstAvlFlds.SelectedItem = lstAvlFlds.Items(icount) Then
+            If icount = 0 AndAlso lstAvlFlds.SelectedItem = lstAvlFlds.Items(icount) Then
                 lstSelFlds.Items.Add(lstAvlFlds.SelectedItem)
                 lstAvlFlds.Items.Remove(lstAvlFlds.SelectedItem)
                 lstSelFlds.Focus()
@@ -459,7 +460,7 @@ Public Class FrmSequence
             butnDataSequenceDoubleRightArrow.Enabled = True
 
             Dim icount As Integer = lstSelFlds.Items.Count - 1
-            If lstSelFlds.SelectedItem = lstSelFlds.Items(icount) Then
+            If icount = 0 AndAlso lstSelFlds.SelectedItem = lstSelFlds.Items(icount) Then
                 lstAvlFlds.Items.Add(lstSelFlds.SelectedItem)
                 lstSelFlds.Items.Remove(lstSelFlds.SelectedItem)
                 lstAvlFlds.Focus()
@@ -714,6 +715,7 @@ Public Class FrmSequence
                             If FrmResultsEarlyBinding() = True Then
                                 If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                     Me.Close()
+                                    Call EndProgressBar()
                                     ' Exit Try leaves both loops and ends the whole batch.
                                     Exit Try
                                 End If
