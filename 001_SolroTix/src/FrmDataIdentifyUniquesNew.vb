@@ -960,7 +960,7 @@ Public Class FrmDataIdentifyUniquesNew
                                                 'Export to Excel And Rename WorkBook Name in Excel Application
                                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                                     Dim SheetFileName As String = ExcelSheetLoc_WBLocation
-                                                    NewFileName = ExcelSheetLoc_WBName
+                                                    NewFileName = ExtSheetName & "_" & (i1 + 1) & "_" & ExcelSheetLoc_WBName
                                                     Select Case AryClassifyFld.Count
                                                         Case 1
                                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()

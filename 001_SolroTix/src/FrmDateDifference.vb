@@ -1203,7 +1203,7 @@ RestoreExcelSettings:
                                             Try
                                                 If GlobalVariable1.ExcelSheetLoc_NewWB = "New_WB" Then
                                                     Dim strdir As String = GlobalVariable1.ExcelSheetLoc_WBLocation
-                                                    NewFileName = GlobalVariable1.ExcelSheetLoc_WBName
+                                                    NewFileName = wsII & "_" & (iwb + 1) & "_" & GlobalVariable1.ExcelSheetLoc_WBName
                                                     Dim cnt As Integer = 0
                                                     cnt = GlobalVariable1.AryClassifyFld.Count
                                                     Select Case cnt

@@ -735,7 +735,7 @@ Public Class FrmSequence
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim NewSavewbDest As String = ExcelSheetLoc_WBLocation 'New WB Destination
-                                                NewFileName = ExcelSheetLoc_WBName 'New WB Name 
+                                                NewFileName = sheet_tCount & "_" & (sCount + 1) & "_" & ExcelSheetLoc_WBName 'New WB Name 
 
                                                 Select Case AryClassifyFld.Count
                                                     Case 1
