@@ -272,6 +272,7 @@ Public Class FrmDataIdentifyUniquesNew
                         ' A harmonised sheet ends the run here, before the row count is checked.
                         If HarmoniseSheetStatus = "HarmonisedTrue" Then
                             Me.Close()
+                            EndProgressBar()
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
@@ -935,6 +936,7 @@ Public Class FrmDataIdentifyUniquesNew
                                 If FrmResultsEarlyBinding() = True Then
                                     If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                         Me.Close()
+                                        EndProgressBar()
                                         Globals.ThisAddIn.Application.DisplayAlerts = True
                                         Globals.ThisAddIn.Application.ScreenUpdating = True
                                         Exit Sub
