@@ -168,6 +168,7 @@ Partial Public Class FrmASKeyField
         If Rb_ExcelSheet.Checked = True Then
             Dim FrmSheetLoc As New Frm_ExcelSheet_Location
             FrmSheetLoc.ShowDialog()
+            FrmSheetLoc.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If

@@ -506,6 +506,7 @@ Gotolabel:
         If Rb_ExcelSheet.Checked Then
             Dim objfrm As New Frm_ExcelSheet_Location
             objfrm.ShowDialog()
+            objfrm.Dispose()
         ElseIf Rb_ResultForm.Checked Then
 
         End If

@@ -35,6 +35,7 @@ Partial Public Class FrmAnalysisOutLiers
             Else
                 Dim Criteria As New Frm_ExcelSheet_Location
                 Criteria.ShowDialog()
+                Criteria.Dispose()
 
             End If
         ElseIf Rb_ResultForm.Checked = True Then

@@ -386,6 +386,7 @@ Public Class FrmAnalysisTotal
       ' ExcelSheetLoc values.
       Dim Frm_ExcelSheet_Location As New Frm_ExcelSheet_Location
       Frm_ExcelSheet_Location.ShowDialog()
+      Frm_ExcelSheet_Location.Dispose()
     Else
       If Rb_ResultForm.Checked Then
       End If

@@ -452,6 +452,7 @@ Public Class FrmDataIdentifyUniquesNew
 
             Dim FExcelSheetLocation As New Frm_ExcelSheet_Location
             FExcelSheetLocation.ShowDialog()
+            FExcelSheetLocation.Dispose()
 
         ElseIf Rb_ResultForm.Checked = True Then
 

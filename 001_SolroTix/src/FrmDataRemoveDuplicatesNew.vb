@@ -474,6 +474,7 @@ RestoreExcel:
         If Rb_ExcelSheet.Checked = True Then
             Dim pForm As New Frm_ExcelSheet_Location
             pForm.ShowDialog()
+            pForm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

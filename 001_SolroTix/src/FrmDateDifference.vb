@@ -650,6 +650,7 @@ RestoreExcelSettings:
             If Me.Rb_ExcelSheet.Checked = True Then
                 Dim FrmSelDesc As New Frm_ExcelSheet_Location
                 FrmSelDesc.ShowDialog()
+                FrmSelDesc.Dispose()
             ElseIf Me.Rb_ResultForm.Checked = True Then
                 'Do Nothing-instantiate form at the OK_Click/Preview_Click Event
             End If

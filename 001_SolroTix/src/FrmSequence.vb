@@ -568,6 +568,7 @@ Public Class FrmSequence
         If Rb_ExcelSheet.Checked = True Then
             Dim Frm As New Frm_ExcelSheet_Location
             Frm.ShowDialog()
+            Frm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If

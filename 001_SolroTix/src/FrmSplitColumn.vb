@@ -885,6 +885,7 @@ Public Class FrmSplitColumn
         If Rb_ExcelSheet.Checked = True Then
             Dim ofrm_ExcelSheet_location As New Frm_ExcelSheet_Location
             ofrm_ExcelSheet_location.ShowDialog()
+            ofrm_ExcelSheet_location.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

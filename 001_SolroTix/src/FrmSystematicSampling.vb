@@ -506,6 +506,7 @@ tahi:
         If Me.Rb_ExcelSheet.Checked = True Then
             Dim objlocationselection As New Frm_ExcelSheet_Location
             objlocationselection.ShowDialog()
+            objlocationselection.Dispose()
         ElseIf Me.Rb_ResultForm.Checked = True Then
 
         Else

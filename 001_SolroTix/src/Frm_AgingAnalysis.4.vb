@@ -300,6 +300,7 @@ Partial Public Class Frm_AgingAnalysis
             ' The location dialog opens every time this option becomes checked.
             Dim WorkSheet_Location As New Frm_ExcelSheet_Location
             WorkSheet_Location.ShowDialog()
+            WorkSheet_Location.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

@@ -429,6 +429,7 @@ SkipDelete:
         If Rb_ExcelSheet.Checked = True Then
             Dim Frm15 As New Frm_ExcelSheet_Location
             Frm15.ShowDialog()
+            Frm15.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

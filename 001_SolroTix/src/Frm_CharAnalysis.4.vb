@@ -158,6 +158,7 @@ Partial Public Class Frm_CharAnalysis
             ' The location dialog opens every time this option becomes checked.
             Dim frm As New Frm_ExcelSheet_Location()
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

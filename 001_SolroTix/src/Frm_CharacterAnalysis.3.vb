@@ -350,6 +350,7 @@ Partial Public Class Frm_CharacterAnalysis
             Else
                 Dim OFrm As New Frm_ExcelSheet_Location
                 OFrm.ShowDialog()
+                OFrm.Dispose()
             End If
         ElseIf Rb_ResultForm.Checked = True Then
             Exit Sub

@@ -272,6 +272,7 @@ Partial Public Class Frm_Cluster
         If Rb_ExcelSheet.Checked = True Then
             Dim objfrm As New Frm_ExcelSheet_Location()
             objfrm.ShowDialog()
+            objfrm.Dispose()
 
         ElseIf Rb_ResultForm.Checked = True Then
 

@@ -219,6 +219,7 @@ Partial Public Class Frm_Compute_Compare
 
             Dim SecFrm12 As New Frm_ExcelSheet_Location
             SecFrm12.ShowDialog()
+            SecFrm12.Dispose()
 
         Else
 

@@ -260,6 +260,7 @@ Partial Public Class Frm_DateAnalysis
             ' The location dialog opens each time this option becomes checked.
             Dim frmFile As New Frm_ExcelSheet_Location
             frmFile.ShowDialog()
+            frmFile.Dispose()
         ElseIf Me.Rb_ResultForm.Checked = True Then
 
         End If

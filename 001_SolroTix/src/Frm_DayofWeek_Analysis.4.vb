@@ -162,6 +162,7 @@ Partial Public Class Frm_DayofWeek_Analysis
         If Rb_ExcelSheet.Checked = True Then
             Dim frm As New Frm_ExcelSheet_Location
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

@@ -38,6 +38,7 @@ Partial Public Class Frm_FilterAndExtractVch
         If Rb_ExcelSheet.Checked = True Then
             Dim W As New Frm_ExcelSheet_Location
             W.ShowDialog()
+            W.Dispose()
         End If
     End Sub
 

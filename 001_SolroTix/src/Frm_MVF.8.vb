@@ -76,6 +76,7 @@ Partial Public Class Frm_MVF
         If Rb_ExcelSheet.Checked = True Then
             Dim Frm As New Frm_ExcelSheet_Location
             Frm.ShowDialog()
+            Frm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

@@ -159,6 +159,7 @@ Partial Public Class Frm_MonthlyAnalysis
             ' The start-cell dialog opens each time this option becomes checked.
             Dim FrmStrtCell As New Frm_ExcelSheet_Location
             FrmStrtCell.ShowDialog()
+            FrmStrtCell.Dispose()
         ElseIf Me.Rb_ResultForm.Checked = True Then
         End If
     End Sub

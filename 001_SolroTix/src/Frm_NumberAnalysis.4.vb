@@ -131,6 +131,7 @@ Partial Public Class Frm_NumberAnalysis
                 Else
                     Dim FESL As New Frm_ExcelSheet_Location()
                     FESL.ShowDialog()
+                    FESL.Dispose()
                 End If
 
             ElseIf Rb_ResultForm.Checked = True Then

@@ -369,6 +369,7 @@ Partial Public Class Frm_NumericAnalysis
         If Rb_ExcelSheet.Checked = True Then
             Dim Frm As New Frm_ExcelSheet_Location
             Frm.ShowDialog()
+            Frm.Dispose()
 
         ElseIf Rb_ResultForm.Checked = True Then
 

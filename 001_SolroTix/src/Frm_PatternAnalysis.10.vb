@@ -141,6 +141,7 @@ Partial Public Class Frm_PatternAnalysis
         If Rb_ExcelSheet.Checked = True Then
             Dim frmSheetLocation As New Frm_ExcelSheet_Location
             frmSheetLocation.ShowDialog()
+            frmSheetLocation.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
         End If
     End Sub

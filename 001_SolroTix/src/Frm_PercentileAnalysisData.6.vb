@@ -293,6 +293,7 @@ Partial Public Class Frm_PercentileAnalysisData
         If Rb_ExcelSheet.Checked = True Then
             Dim frm As New Frm_ExcelSheet_Location
             frm.ShowDialog()
+            frm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If

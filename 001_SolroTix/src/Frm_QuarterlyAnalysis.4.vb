@@ -149,6 +149,7 @@ Partial Public Class Frm_QuarterlyAnalysis
         If Rb_ExcelSheet.Checked = True Then
             Dim frmApp As New Frm_ExcelSheet_Location
             frmApp.ShowDialog()
+            frmApp.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If

@@ -242,6 +242,7 @@ Public Class Frm_SoundEx
         If Rb_ExcelSheet.Checked = True Then
             Dim ObjExcelLoc As New Frm_ExcelSheet_Location
             ObjExcelLoc.ShowDialog()
+            ObjExcelLoc.Dispose()
         Else
             If Rb_ResultForm.Checked = True Then
 

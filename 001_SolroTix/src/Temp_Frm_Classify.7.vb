@@ -114,6 +114,7 @@ Partial Public Class Temp_Frm_Classify
             ' The index-sheet option only appears afterwards.
             Dim f_Excelworksheet As New Frm_ExcelSheet_Location
             f_Excelworksheet.ShowDialog()
+            f_Excelworksheet.Dispose()
             Chk_IndexSheet.Visible = True
         Else
             Chk_IndexSheet.Visible = False

@@ -631,6 +631,7 @@ L0:
         If Rb_ExcelSheet.Checked = True Then
             Dim ExcelSheet_Location As New Frm_ExcelSheet_Location()
             ExcelSheet_Location.ShowDialog()
+            ExcelSheet_Location.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If
