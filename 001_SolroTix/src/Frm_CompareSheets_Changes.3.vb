@@ -230,7 +230,7 @@ Partial Public Class Frm_CompareSheets_Changes
                 ' 'My Sheet$' and "Sales" becomes Sales$.
                 If cmbSheet1.Contains(" ") Then
                     cmbSheet1 = "'" + cmbSheet1 + "$'"
-                ElseIf cmbSheet1.StartsWith("1") Or cmbSheet1.StartsWith("2") Or cmbSheet1.StartsWith("3") Or cmbSheet1.StartsWith("4") Or cmbSheet1.StartsWith("5") Or cmbSheet1.StartsWith("6") Or cmbSheet1.StartsWith("7") Or cmbSheet1.StartsWith("8") Or cmbSheet1.StartsWith("9") Then
+                ElseIf cmbSheet1.StartsWith("0") Or cmbSheet1.StartsWith("1") Or cmbSheet1.StartsWith("2") Or cmbSheet1.StartsWith("3") Or cmbSheet1.StartsWith("4") Or cmbSheet1.StartsWith("5") Or cmbSheet1.StartsWith("6") Or cmbSheet1.StartsWith("7") Or cmbSheet1.StartsWith("8") Or cmbSheet1.StartsWith("9") Then
                     cmbSheet1 = "'" + cmbSheet1 + "$'"
                 ElseIf cmbSheet1.StartsWith("@") Or cmbSheet1.StartsWith("!") Or cmbSheet1.StartsWith("#") Or cmbSheet1.StartsWith("$") Or cmbSheet1.StartsWith("%") Or cmbSheet1.StartsWith("^") Or cmbSheet1.StartsWith("&") Or cmbSheet1.StartsWith("*") Or cmbSheet1.StartsWith("`") Then
                     cmbSheet1 = "'" + cmbSheet1 + "$'"
@@ -244,7 +244,7 @@ Partial Public Class Frm_CompareSheets_Changes
                 Globals.ThisAddIn.Application.ScreenUpdating = False
                 If cmbSheet2.Contains(" ") Then
                     cmbSheet2 = "'" + cmbSheet2 + "$'"
-                ElseIf cmbSheet2.StartsWith("1") Or cmbSheet2.StartsWith("2") Or cmbSheet2.StartsWith("3") Or cmbSheet2.StartsWith("4") Or cmbSheet2.StartsWith("5") Or cmbSheet2.StartsWith("6") Or cmbSheet2.StartsWith("7") Or cmbSheet2.StartsWith("8") Or cmbSheet2.StartsWith("9") Then
+                ElseIf cmbSheet2.StartsWith("0") Or cmbSheet2.StartsWith("1") Or cmbSheet2.StartsWith("2") Or cmbSheet2.StartsWith("3") Or cmbSheet2.StartsWith("4") Or cmbSheet2.StartsWith("5") Or cmbSheet2.StartsWith("6") Or cmbSheet2.StartsWith("7") Or cmbSheet2.StartsWith("8") Or cmbSheet2.StartsWith("9") Then
                     cmbSheet2 = "'" + cmbSheet2 + "$'"
                 ElseIf cmbSheet2.StartsWith("@") Or cmbSheet2.StartsWith("!") Or cmbSheet2.StartsWith("#") Or cmbSheet2.StartsWith("$") Or cmbSheet2.StartsWith("%") Or cmbSheet2.StartsWith("^") Or cmbSheet2.StartsWith("&") Or cmbSheet2.StartsWith("*") Or cmbSheet2.StartsWith("`") Then
                     cmbSheet2 = "'" + cmbSheet2 + "$'"
