@@ -108,10 +108,10 @@ Public Class FrmGAPSCharacter
                 sCmd.Cancel()
                 sCnct.Close()
 
-            Catch
+            Catch ex As Exception
                 sCmd.Cancel()
                 sCnct.Close()
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End If
@@ -239,22 +239,27 @@ Public Class FrmGAPSCharacter
                 gReActualcond = gReActualcond.Replace("[", "")
                 gReActualcond = gReActualcond.Replace("]", "")
                 Dim j As Integer
+                Dim fldNames As New System.Collections.Generic.List(Of String)
                 For j = 0 To gCFAllFields.Count - 1
                     If gReActualcond.Contains(gCFAllFields(j)) Then
-                        gReActualcond = gReActualcond.Replace(CType(gCFAllFields(j), String), CType("l.[" & gCFAllFields(j) & "] ", String))
+                        fldNames.Add(Regex.Escape(CType(gCFAllFields(j), String)))
                     End If
                 Next
+                If fldNames.Count > 0 Then
+                    fldNames.Sort(Function(a, b) b.Length.CompareTo(a.Length))
+                    gReActualcond = Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)", "l.[$1] ")
+                End If
 
                 ' sc_no is not in gCFAllFields, so it gets its own alias prefix here.
                 If LCase(gReActualcond).Contains("sc_no") Then
-                    gReActualcond = gReActualcond.Replace(CType("sc_no", String), CType("l.[sc_no]", String))
+                    gReActualcond = Regex.Replace(gReActualcond, "(?<!\w)sc_no(?!\w)", "l.[sc_no]", RegexOptions.IgnoreCase)
                 End If
             End If
             ' ----------------------------------------------------------------------------------------------------------------------
 
             ' groupby
             If Not lstGrpSelFlds.SelectedItems.Count = 0 Then
-                If gReFirstFld = lstGrpSelFlds.SelectedItem.ToString Then
+                If gReFirstFld = "[" & lstGrpSelFlds.SelectedItem.ToString & "]" Then
                     MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Me.DialogResult = DialogResult.None
@@ -403,7 +408,8 @@ Public Class FrmGAPSCharacter
                 End With
           
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
             Me.Close()
@@ -639,21 +645,26 @@ ylp:
                 gReActualcond = gReActualcond.Replace("[", "")
                 gReActualcond = gReActualcond.Replace("]", "")
                 Dim j As Integer
+                Dim fldNames As New System.Collections.Generic.List(Of String)
                 For j = 0 To gCFAllFields.Count - 1
                     If gReActualcond.Contains(gCFAllFields(j)) Then
-                        gReActualcond = gReActualcond.Replace(CType(gCFAllFields(j), String), CType("l.[" & gCFAllFields(j) & "] ", String))
+                        fldNames.Add(Regex.Escape(CType(gCFAllFields(j), String)))
                     End If
                 Next
+                If fldNames.Count > 0 Then
+                    fldNames.Sort(Function(a, b) b.Length.CompareTo(a.Length))
+                    gReActualcond = Regex.Replace(gReActualcond, "(?<!\w)(" & String.Join("|", fldNames) & ")(?!\w)", "l.[$1] ")
+                End If
 
                 If LCase(gReActualcond).Contains("sc_no") Then
-                    gReActualcond = gReActualcond.Replace(CType("sc_no", String), CType("l.[sc_no]", String))
+                    gReActualcond = Regex.Replace(gReActualcond, "(?<!\w)sc_no(?!\w)", "l.[sc_no]", RegexOptions.IgnoreCase)
                 End If
             End If
             ' ----------------------------------------------------------------------------------------------------------------------
 
             ' groupby
             If Not lstGrpSelFlds.SelectedItems.Count = 0 Then
-                If gReFirstFld = lstGrpSelFlds.SelectedItem.ToString Then
+                If gReFirstFld = "[" & lstGrpSelFlds.SelectedItem.ToString & "]" Then
                     MessageBox.Show("Cannot Group By Field " & gReFirstFld & "", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
                     Me.DialogResult = DialogResult.None
@@ -694,8 +705,10 @@ ylp:
                 End Try
 
 
-                ' s becomes the data source for the results query of this workbook.
+                ' s becomes the data source for the results query of this workbook, and Cp the
+                ' workbook the exported sheets are deleted from.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
                 Dim wsArr As New ArrayList
                 Try
@@ -748,7 +761,7 @@ ylp:
 
                                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                                     Dim Sloc As String = ExcelSheetLoc_WBLocation
-                                                    NewFileName = ExcelSheetLoc_WBName
+                                                    NewFileName = System.IO.Path.GetFileNameWithoutExtension(ExcelSheetLoc_WBName) & "_" & System.IO.Path.GetFileNameWithoutExtension(sWSfld) & "_" & sWSGroup & System.IO.Path.GetExtension(ExcelSheetLoc_WBName)
                                                     Select Case AryClassifyFld.Count
                                                         Case 1
                                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()

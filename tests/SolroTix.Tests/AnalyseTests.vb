@@ -373,6 +373,15 @@ Partial Public Class AnalyseTests
         Assert.Equal({"No Character Field Available."}, b.Messages)
     End Sub
 
+    ''' <summary>A condition on a field whose name starts with another field's name (QtyBack, Qty): every row meets it,
+    ''' so the gaps are those of all rows.</summary>
+    <Fact>
+    Public Sub Mnu_GapsCharacterB_UnderAConditionOnALongerFieldName_ListsTheGaps()
+        Dim a As New AddIn({"Invoice", "Qty", "QtyBack"}, {"INV01", 1, 1}, {"INV02", 2, 1}, {"INV05", 3, 1}, {"INV06", 4, 1}, {"INV09", 5, 1})
+        Assert.Equal({"From|To|Range", "3|4|2", "7|8|2"},
+                     ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[QtyBack] > 0"))
+    End Sub
+
     <Fact>
     Public Sub Mnu_SequenceB_WritesTheMissingNumbersToASequenceSheet()
         Dim a As New AddIn({"Party", "No"}, {"A", 1}, {"B", 2}, {"C", 4}, {"D", 5}, {"E", 8})
