@@ -60,18 +60,20 @@ Public Class FrmGAPSDate
                 conn.Open()
                 Dim cmd As OleDbCommand = New OleDbCommand(DateSQL, conn)
                 cmd.CommandType = CommandType.Text
-                Dim dr As OleDbDataReader
-                dr = cmd.ExecuteReader()
+                Dim dr As OleDbDataReader = Nothing
+                Try
+                    dr = cmd.ExecuteReader()
 
-                ' An aggregate query returns a single row, so this loop reads it once.
-                Do While dr.Read()
-                    startDate = dr(0)
-                    endDate = dr(1)
-                Loop
-
-                dr.Close()
-                cmd.Cancel()
-                conn.Close()
+                    ' An aggregate query returns a single row, so this loop reads it once.
+                    Do While dr.Read()
+                        startDate = dr(0)
+                        endDate = dr(1)
+                    Loop
+                Finally
+                    If dr IsNot Nothing Then dr.Close()
+                    cmd.Cancel()
+                    conn.Close()
+                End Try
             End If
 
             DateTimePicker1.Text = startDate
@@ -363,7 +365,9 @@ Public Class FrmGAPSDate
                     .Dispose()
                 End With
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", _
+                                MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
             ' Any failure in validation, the max query or setup lands here: the dialog closes and
@@ -704,7 +708,7 @@ linkmethod:
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
 
                                                 Dim ExcelKB As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = ExcelSheetLoc_WBName
+                                                NewFileName = System.IO.Path.GetFileNameWithoutExtension(ExcelSheetLoc_WBName) & "_" & System.IO.Path.GetFileNameWithoutExtension(eLamb_WBName) & "_" & eLamb_WsName & System.IO.Path.GetExtension(ExcelSheetLoc_WBName)
                                                 Dim Clvalue As Integer = 0
                                                 Clvalue = AryClassifyFld.Count()
                                                 Select Case Clvalue
@@ -764,6 +768,8 @@ SkipSheets:
         Catch ex As Exception
 
             EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             EndProgressBar()
