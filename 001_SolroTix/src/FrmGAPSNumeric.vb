@@ -81,6 +81,7 @@ Public Class FrmGAPSNumeric
                 lstGrpSelFlds.Items.Add(gCFAllFields(idx_GroupBy_AvailFlds))
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         ' In eLambda mode the output is forced to worksheets. Setting Checked raises
@@ -344,6 +345,8 @@ Public Class FrmGAPSNumeric
             End With
         Catch
 
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Call EndProgressBar()
@@ -424,6 +427,7 @@ NoResultsFound:
         Dim afo As FrmAnaliticalFilter = New FrmAnaliticalFilter
         afo.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        afo.Dispose()
     End Sub
 
     ''' <summary>
@@ -661,7 +665,7 @@ NoResultsFound:
                                             Try
                                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                                     Dim SavePathLoc As String = ExcelSheetLoc_WBLocation
-                                                    NewFileName = ExcelSheetLoc_WBName
+                                                    NewFileName = System.IO.Path.GetFileNameWithoutExtension(ExcelSheetLoc_WBName) + "_" + System.IO.Path.GetFileNameWithoutExtension(Section) + "_" + Section1 + System.IO.Path.GetExtension(ExcelSheetLoc_WBName)
                                                     Dim AryCount As Integer = 0
                                                     AryCount = AryClassifyFld.Count
                                                     Select Case AryCount
@@ -708,6 +712,7 @@ NoResultsFound:
 
                             End If
                         End With
+                        FrmNav.Dispose()
                     End If
 
 
@@ -729,6 +734,8 @@ NoResultsFound:
 
         Catch
 
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
             Call EndProgressBar()
