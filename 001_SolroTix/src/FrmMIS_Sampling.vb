@@ -194,7 +194,7 @@ Public Class FrmMIS_Sampling
                         myDataReader = myCounter.ExecuteReader()
                         While (myDataReader.Read())
                             FldCount = myDataReader(1)
-                            FldSum = myDataReader(0)
+                            FldSum = If(IsDBNull(myDataReader(0)), "0", myDataReader(0))
                         End While
                         myDataReader.Close()
                     Catch ex As Exception
@@ -873,6 +873,9 @@ Public Class FrmMIS_Sampling
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
             Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
             Exit Sub
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
         End Try
         Globals.ThisAddIn.Application.Cursor = Microsoft.Office.Interop.Excel.XlMousePointer.xlDefault
 
@@ -928,6 +931,10 @@ Public Class FrmMIS_Sampling
             myCounter.Cancel()
             myConnection.Close()
 
+            txtWeekStartingDate.MinDate = DateTimePicker.MinimumDateTime
+            txtWeekStartingDate.MaxDate = DateTimePicker.MaximumDateTime
+            txtWeekEndingDate.MinDate = DateTimePicker.MinimumDateTime
+            txtWeekEndingDate.MaxDate = DateTimePicker.MaximumDateTime
             txtWeekStartingDate.Text = minValue
             txtWeekEndingDate.Text = maxValue
             txtWeekStartingDate.MaxDate = maxValue

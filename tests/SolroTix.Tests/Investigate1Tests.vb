@@ -527,6 +527,31 @@ Public Class Investigate1Tests
         Assert.Equal({"Jan|2024|1|20|100", "Feb|2024|2|40|290", "Mar|2024|2|40|1060"}, grid)
     End Sub
 
+    ''' <summary>Under a condition whose rows leave the ticked Fee blank (a null total): the months still come, with no
+    ''' share of the sum.</summary>
+    <Fact>
+    Public Sub Mnu_MisB_FieldBlankInTheFilteredRows_StillCountsByMonth()
+        Dim a As New AddIn({"Party", "Amount", "Fee", "InvDate"}, {"Acme", 100, 5, New Date(2024, 1, 5)}, {"Bolt", 250, Nothing, New Date(2024, 2, 10)},
+                           {"Bolt", 60, Nothing, New Date(2024, 3, 15)})
+        Dim rows As String() = Nothing
+        Press(a, "Mnu_MisB", Sub(f)
+                                 Pick(AddIn.Ctl(Of ComboBox)(f, "cboMISDate"), "InvDate")
+                                 Dim l = AddIn.Ctl(Of CheckedListBox)(f, "lstSelFlds")
+                                 AddIn.Tick(l, "Fee")
+                                 l.SelectedIndex = 1 ' fills the Count/Sum grid
+                                 l.SelectedIndex = 0
+                                 AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[Party] = 'Bolt'"
+                                 AddIn.Ctl(Of RadioButton)(f, "Chk_Month").Checked = True
+                                 Click(f, "buttonOK")
+                             End Sub, Sub(f)
+                                          rows = AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows.Cast(Of DataGridViewRow)().Where(Function(r) Not r.IsNewRow).
+                                              Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell)().Take(6).Select(Function(c) Convert.ToString(c.Value)))).ToArray()
+                                          f.Close()
+                                      End Sub)
+        Assert.True(rows IsNot Nothing, String.Join("|", a.Messages))
+        Assert.Equal({"Feb|2024|1|50||", "Mar|2024|1|50||"}, rows)
+    End Sub
+
     <Fact>
     Public Sub Mnu_MisB_WithNoFieldTicked_AsksForOne()
         Dim grid As String() = Nothing
