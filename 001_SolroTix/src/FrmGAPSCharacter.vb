@@ -462,6 +462,7 @@ ylp:
         Dim frmfx As New FrmAnaliticalFilter
         frmfx.ShowDialog()
         txtCondition.Text = gSoAPAnalyticalFilter
+        frmfx.Dispose()
     End Sub
 
     Private Sub optAll_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OptAll.CheckedChanged
@@ -817,6 +818,7 @@ ylp:
 
 rfn:
                             End With
+                            FrmNav.Dispose()
 
 
                         Catch ex As Exception
@@ -837,6 +839,8 @@ rfn:
 
 
         Catch ex As System.Exception
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Me.Close()
             Globals.ThisAddIn.Application.Cursor = Excel.XlMousePointer.xlDefault
             Exit Sub

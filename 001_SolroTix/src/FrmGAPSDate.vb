@@ -454,7 +454,7 @@ linkmethod:
         ' The box takes whatever gSoAPAnalyticalFilter holds after the filter dialog closes,
         ' however it was closed.
         txtCondition.Text = gSoAPAnalyticalFilter
-
+        frmsoapAF.Dispose()
     End Sub
 
     Private Sub FrmGAPSDate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -754,6 +754,7 @@ linkmethod:
                             End If
 
                         End With
+                        m.Dispose()
                     Catch ex As Exception
                     End Try
 SkipSheets:

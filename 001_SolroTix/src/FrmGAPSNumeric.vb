@@ -605,8 +605,10 @@ NoResultsFound:
                 Catch ex As Exception
                     Continue For
                 End Try
-                ' s is reset for each workbook to the active workbook's full path.
+                ' s is reset for each workbook to the active workbook's full path, and Cp to its
+                ' name, the workbook the exported sheets are deleted from.
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                Cp = Globals.ThisAddIn.Application.ActiveWorkbook.Name
 
                 Dim ws1List As New ArrayList
                 Try
