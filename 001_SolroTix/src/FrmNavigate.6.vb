@@ -81,9 +81,14 @@ Partial Public Class FrmNavigate
                 myConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & GlobalVariable1.s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
             End If
         End If
-        ' Open is outside the Try, so a failure to connect reaches the caller and leaves
-        ' ValidateQry unchanged.
-        myConnection.Open()
+        ' Open is outside the main Try, so a failure to connect reaches the caller and leaves
+        ' ValidateQry unchanged; the connection is disposed first.
+        Try
+            myConnection.Open()
+        Catch
+            myConnection.Dispose()
+            Throw
+        End Try
         Try
             myCommand = New OleDbCommand(cmd, myConnection)
             myCommand.CommandType = cmdType
@@ -172,7 +177,7 @@ Partial Public Class FrmNavigate
 
         Try
             Dim VCount As Integer = ds.Tables(0).Rows.Count - 1
-            For dsRows As Integer = 1 To VCount
+            For dsRows As Integer = 0 To VCount
                 demoRow = StoresTable.NewRow
                 With demoRow
                     Dim cnt As Integer = ds.Tables(0).Columns.Count
@@ -417,9 +422,8 @@ Partial Public Class FrmNavigate
                 Next
 
                 If Cnt = 0 Then smallest = Today() : biggest = Today()
-                ' Date results are written to lblRecords, overwriting its text, while lblStat only
-                ' has Visible set.
-                lblRecords.Text = "     Count: " & Cnt.ToString("#,#") & "     Min: " & smallest.ToString("dd MMMM yyyy") & "        Max: " & biggest.ToString("dd MMMM yyyy") & "    Populations in Jan: " & Jan.ToString("#,#") & "    Feb: " & Feb.ToString("#,#") & "    March: " & Mar.ToString("#,#") & "    April: " & Apr.ToString("#,#") & "    May: " & May.ToString("#,#") & "    June: " & Jun.ToString("#,#") & "    July: " & Jul.ToString("#,#") & "    August: " & Aug.ToString("#,#") & "    September: " & Sep.ToString("#,#") & "    October: " & Oct.ToString("#,#") & "    November: " & Nov.ToString("#,#") & "    December: " & Dec.ToString("#,#")
+                ' Date results are written to lblStat, as in the other branches.
+                lblStat.Text = "     Count: " & Cnt.ToString("#,#") & "     Min: " & smallest.ToString("dd MMMM yyyy") & "        Max: " & biggest.ToString("dd MMMM yyyy") & "    Populations in Jan: " & Jan.ToString("#,#") & "    Feb: " & Feb.ToString("#,#") & "    March: " & Mar.ToString("#,#") & "    April: " & Apr.ToString("#,#") & "    May: " & May.ToString("#,#") & "    June: " & Jun.ToString("#,#") & "    July: " & Jul.ToString("#,#") & "    August: " & Aug.ToString("#,#") & "    September: " & Sep.ToString("#,#") & "    October: " & Oct.ToString("#,#") & "    November: " & Nov.ToString("#,#") & "    December: " & Dec.ToString("#,#")
 
                 lblStat.Visible = True
 
