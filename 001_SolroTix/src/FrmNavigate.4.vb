@@ -78,7 +78,7 @@ Partial Public Class FrmNavigate
             Try
                 ' The second tab is kept only for a trend chart or the listed analyses, and only
                 ' when their option matches. Every other path removes it.
-                If TrendChartDisplayForm = True Or GFName = "SNumeric" Or GFName = "SCharacter" Or GFName = "SDate" Or GFName = "SKeyfield" Or GFName = "QuickSummarise" Or GFName = "KeySummarise" Or GFName = "Count" Or GFName = "Total" Or GFName = "Classify" Or GFName = "Aging" Or GFName = "TopLastRecord" Or GFName = "SummarizeDuplicatesSingle" Or GFName = "Duplicates In Same Rows" Or GFName = "Outliers" Or GFName = "MVF" Or GFName = "RSF" Or GFName = "MIS" Or GFName = "Benfords Law" Or GFName = "AuthenticationCheck" Or GFName = "AnalyticalReview" Or GFName = "ListToFind" Or GFName = "SoundEx" Then
+                If TrendChartDisplayForm = True Or GFName = "SNumeric" Or GFName = "SCharacter" Or GFName = "SDate" Or GFName = "SKeyfield" Or GFName = "QuickSummarise" Or GFName = "KeySummarise" Or GFName = "Count" Or GFName = "Total" Or GFName = "Classify" Or GFName = "Aging" Or GFName = "TopLastRecord" Or GFName = "TopLastRecords" Or GFName = "SummarizeDuplicatesSingle" Or GFName = "Duplicates In Same Rows" Or GFName = "Outliers" Or GFName = "MVF" Or GFName = "RSF" Or GFName = "MIS" Or GFName = "Benfords Law" Or GFName = "AuthenticationCheck" Or GFName = "AnalyticalReview" Or GFName = "ListToFind" Or GFName = "SoundEx" Then
 
                     If GFName = "TopLastRecords" Then
                         If gCFTopLastOptions = "Summary" Then
