@@ -79,6 +79,8 @@ Repeat1:
         FrmSaveas.ShowDialog()
         Dim pcurFile As String = SavaAsFilename
         Dim pcurFileExt As String = SaveAsFileExt
+        ' Cancel leaves no file name: nothing is written and no message is shown.
+        If pcurFile = Nothing Then Exit Sub
         ' A "txt" extension in any case gives a tab-separated file; any other extension gives a
         ' comma-separated one.
         If (Microsoft.VisualBasic.LCase(pcurFileExt) = "txt") Then
@@ -86,13 +88,12 @@ Repeat1:
 
             Try
 
-                ' If the write throws, the success message is skipped and the handler shows
-                ' nothing.
+                ' If the write throws, the success message is skipped and the error is shown.
                 ExportCSV(cDs.Tables(0).AsDataView.Table, SavaAsFilename, vbTab)
                 MessageBox.Show("File Saved Successfully", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             End Try
 
         Else
@@ -104,7 +105,7 @@ Repeat1:
                 MessageBox.Show("File Saved Successfully", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
             End Try
 
         End If
@@ -120,9 +121,8 @@ Repeat1:
 
 
                     SWriter.Write(vDataColumn.ColumnName.ToString())
-                    ' The separator rule uses the column's ordinal, not the number of columns
-                    ' written. If SC_NO is the last column, every line ends with a separator.
-                    If (vDataColumn.Ordinal + 1) < Table.Columns.Count Then
+                    ' A separator is written only when another exported column follows.
+                    If HasNextExportColumn(Table, vDataColumn.Ordinal) Then
                         SWriter.Write(Delemeter)
                     End If
                 End If
@@ -137,10 +137,10 @@ Repeat1:
                             SWriter.Write(CDate(DataRow(DataColumns)).ToString("dd MMMM yyyy"))
                         Else
                             Dim myString As String = DataRow(DataColumns).ToString()
-                            ' Only values containing a carriage return are quoted. Separators
-                            ' inside a value are written as they are.
-                            If myString.Contains(vbCr) Then
-                                SWriter.Write("""" & DataRow(DataColumns).ToString() & """")
+                            ' Values containing a carriage return, the separator or a double
+                            ' quote are quoted, with inner quotes doubled.
+                            If myString.Contains(vbCr) OrElse myString.Contains(Delemeter) OrElse myString.Contains("""") Then
+                                SWriter.Write("""" & myString.Replace("""", """""") & """")
                             Else
                                 SWriter.Write(DataRow(DataColumns).ToString())
                             End If
@@ -148,7 +148,7 @@ Repeat1:
                         End If
 
 
-                        If (DataColumns.Ordinal + 1) < Table.Columns.Count Then
+                        If HasNextExportColumn(Table, DataColumns.Ordinal) Then
                             SWriter.Write(Delemeter)
                         End If
                     End If
@@ -159,6 +159,13 @@ Repeat1:
             SWriter.Close()
         End Using
     End Sub
+
+    Private Function HasNextExportColumn(ByVal Table As DataTable, ByVal Ordinal As Integer) As Boolean
+        For i As Integer = Ordinal + 1 To Table.Columns.Count - 1
+            If LCase(Table.Columns(i).ColumnName) <> "sc_no" Then Return True
+        Next
+        Return False
+    End Function
     Private Sub MenuExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuExcel.Click
         If DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
