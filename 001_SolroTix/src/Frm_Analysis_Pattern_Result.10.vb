@@ -47,6 +47,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1").XValueMember = CboXAxis.SelectedItem.ToString()
                     Chart1.Series.Item("Series1").IsXValueIndexed = True
                     Chart1.Series.Item("Series1").YValueMembers = CboYAxis.SelectedItem.ToString()
+                    Chart1.Series.Item("Series1")("DrawingStyle") = "Default"
                     title1.Text = "3D Bar chart."
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
@@ -59,7 +60,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.IsRightAngleAxes = True
                     ' DrawingStyle is the only setting that tells this case apart from Bar. It is
-                    ' set only on Series1.
+                    ' set only on Series1, and Bar and Column set it back to Default.
                     Chart1.Series.Item("Series1")("DrawingStyle") = "Cylinder"
                 Case "Point"
                     Chart1.Series.Item("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Point
@@ -139,7 +140,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1")("LineTension") = "0.6"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                    Chart1.Series.Item("Series1").CustomProperties = "ShowMarkerLines=true"
+                    Chart1.Series.Item("Series1")("ShowMarkerLines") = "true"
                     title1.Text = "3D Area chart."
                 Case "SplineArea"
                     Chart1.Series.Item("Series1").ChartType = DataVisualization.Charting.SeriesChartType.SplineArea
@@ -149,7 +150,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1")("LineTension") = "0.6"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
-                    Chart1.Series.Item("Series1").CustomProperties = "ShowMarkerLines=true"
+                    Chart1.Series.Item("Series1")("ShowMarkerLines") = "true"
                     title1.Text = "3D SplineArea chart."
                 Case "Doughnut"
                     Chart1.Series.Item("Series1").ChartType = DataVisualization.Charting.SeriesChartType.Doughnut
@@ -174,9 +175,9 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series.Item("Series1")("PieLabelStyle") = lstLabelStyle.SelectedItem.ToString()
                     Chart1.Series.Item("Series1").IsValueShownAsLabel = True
-                    ' Legend names in a chart must be unique. The pie steps that follow run only
-                    ' when no legend named Legend2 exists yet.
-                    Chart1.Legends.Add(New Legend("Legend2"))
+                    ' Legend names in a chart must be unique, so Legend2 is added only the first
+                    ' time Pie is picked.
+                    If Chart1.Legends.FindByName("Legend2") Is Nothing Then Chart1.Legends.Add(New Legend("Legend2"))
                     ' Docking to "Default" draws the legend inside the chart area rather than
                     ' beside the chart.
                     Chart1.Legends("Legend2").DockedToChartArea = "Default"
@@ -246,7 +247,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series.Item("Series1")("LineTension") = "0.5"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
-                    Chart1.Series.Item("Series1").CustomProperties = "ShowMarkerLines = true"
+                    Chart1.Series.Item("Series1")("ShowMarkerLines") = "true"
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                     ' LightStyle, Perspective and IsRightAngleAxes are chart-area settings. No
                     ' other case resets them, so they carry over to any type picked afterwards.
@@ -263,7 +264,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series.Item("Series1")("LineTension") = "0.5"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = False
-                    Chart1.Series.Item("Series1").CustomProperties = "ShowMarkerLines = true"
+                    Chart1.Series.Item("Series1")("ShowMarkerLines") = "true"
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                     Chart1.ChartAreas("Default").Area3DStyle.LightStyle = LightStyle.Simplistic
                     Chart1.ChartAreas("Default").Area3DStyle.Perspective = 10
@@ -293,6 +294,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                     Chart1.Series.Item("Series1").XValueMember = CboXAxis.SelectedItem
                     Chart1.Series.Item("Series1").YValueMembers = CboYAxis.SelectedItem
                     Chart1.Series.Item("Series1").IsValueShownAsLabel = True
+                    Chart1.Series.Item("Series1")("DrawingStyle") = "Default"
                     Chart1.ChartAreas("Default").AxisX.IsMarginVisible = True
                     Chart1.ChartAreas("Default").Area3DStyle.Enable3D = True
                     title1.Text = "3D Column chart."
