@@ -70,7 +70,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
         DataGridView1.Font = GlobalVariable1.gOptionsResultsGrid_Font
 
         ' The option is compared as text. Codes "0" and "2" give Raised, "1" Single, and any unlisted value
-        ' gives Custom.
+        ' gives Single.
         Select Case GlobalVariable1.gOptionsMainGrid_GridLines
             Case "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -95,7 +95,7 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
             Case "10"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Case Else
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
         End Select
 
         ' Every column is tagged from its value type, whatever its column class. A column whose

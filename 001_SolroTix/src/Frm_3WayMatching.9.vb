@@ -31,7 +31,7 @@ Partial Public Class Frm_3WayMatching
             Dim i As Single
             i = gOptionsMainGrid_GridLines
             ' The option is read into a Single and compared with numeric strings. The values 0
-            ' and 2 give Raised, 1 Single, and any value outside 0 to 10 gives Custom.
+            ' and 2 give Raised, 1 Single, and any value outside 0 to 10 gives Single.
             If i = "0" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf i = "1" Then
@@ -55,14 +55,14 @@ Partial Public Class Frm_3WayMatching
             ElseIf i = "10" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End If
-            ' Every column must be a DataGridViewTextBoxColumn with a ValueType set. Otherwise the
-            ' cast or FullName throws, and the empty Catch skips all remaining setup, including
-            ' the alignment loop below. Booleans, bytes and chars are tagged as text. Types not
+            ' Every column type, check box columns included, has a ValueType. A column whose
+            ' ValueType is Nothing throws on FullName, and the empty Catch skips all remaining setup,
+            ' including the alignment loop below. Booleans, bytes and chars are tagged as text. Types not
             ' listed keep their tag and get no alignment or format below.
             For Each col As Object In DataGridView2.Columns
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         col.tag = "S"
                     ' Numeric columns are tagged "c", not "N", and the loop below accepts both.

@@ -314,7 +314,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
         For Each Clmn In DataGridView1.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -336,7 +336,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
         For Each Clmn In DataGridView2.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -358,7 +358,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
         For Each Clmn In DataGridView3.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -380,7 +380,7 @@ Partial Public Class Frm_AgingAnalysisResult
 
         For Each Clmn In DataGridView4.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -401,7 +401,7 @@ Partial Public Class Frm_AgingAnalysisResult
         Next
         For Each Clmn In DataGridView5.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -422,7 +422,7 @@ Partial Public Class Frm_AgingAnalysisResult
         Next
         For Each Clmn In DataGridView6.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -443,7 +443,7 @@ Partial Public Class Frm_AgingAnalysisResult
         Next
         For Each Clmn In DataGridView7.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -464,7 +464,7 @@ Partial Public Class Frm_AgingAnalysisResult
         Next
         For Each Clmn In DataGridView8.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -486,7 +486,7 @@ Partial Public Class Frm_AgingAnalysisResult
         Next
         For Each Clmn In DataGridView9.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"
@@ -507,7 +507,7 @@ Partial Public Class Frm_AgingAnalysisResult
         Next
         For Each Clmn In DataGridView10.Columns
 
-            Dim ClmnTyp As String = CType(Clmn, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim ClmnTyp As String = CType(Clmn, DataGridViewColumn).ValueType.FullName
             Select Case ClmnTyp
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     Clmn.tag = "S"

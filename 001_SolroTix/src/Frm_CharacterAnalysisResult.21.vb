@@ -718,7 +718,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Cbo_LoadTab.SelectedIndex = 0
         For Each column As Object In DataGridView1.Columns
 
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -744,7 +744,7 @@ Partial Public Class Frm_CharacterAnalysisResult
 
         For Each column As Object In DataGridView2.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -768,7 +768,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
         For Each column As Object In DataGridView3.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -792,7 +792,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
         For Each column As Object In DataGridView4.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -816,7 +816,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
         For Each column As Object In DataGridView5.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -841,7 +841,7 @@ Partial Public Class Frm_CharacterAnalysisResult
 
         For Each column As Object In DataGridView6.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -865,7 +865,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
         For Each column As Object In DataGridView7.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -890,7 +890,7 @@ Partial Public Class Frm_CharacterAnalysisResult
 
         For Each column As Object In DataGridView8.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -914,7 +914,7 @@ Partial Public Class Frm_CharacterAnalysisResult
         Next
         For Each column As Object In DataGridView9.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -939,7 +939,7 @@ Partial Public Class Frm_CharacterAnalysisResult
 
         For Each column As Object In DataGridView10.Columns
             With column
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                         column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

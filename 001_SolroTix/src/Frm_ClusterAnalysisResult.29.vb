@@ -475,7 +475,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
 
             For Each au As Object In DataGridView1.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -960,7 +960,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Cbo_LoadTab.SelectedIndex = 0
 
             For Each au As Object In DataGridView1.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -983,7 +983,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView2.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1006,7 +1006,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView3.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1029,7 +1029,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView4.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1052,7 +1052,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView5.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1075,7 +1075,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView6.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1098,7 +1098,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView7.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1121,7 +1121,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView8.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1144,7 +1144,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each au As Object In DataGridView9.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"
@@ -1168,7 +1168,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
 
             For Each au As Object In DataGridView10.Columns
-                Dim vbu As String = CType(au, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim vbu As String = CType(au, DataGridViewColumn).ValueType.FullName
                 Select Case vbu
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         au.tag = "S"

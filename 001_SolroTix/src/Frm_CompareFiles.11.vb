@@ -54,7 +54,7 @@ Partial Public Class Frm_CompareFiles
             colstyle = gOptionsMainGrid_GridLines
 
             ' A Single compared with these strings is compared as a number. 0 and 2 give
-            ' Raised, 1 Single, and a fractional value or one outside 0 to 10 gives Custom.
+            ' Raised, 1 Single, and a fractional value or one outside 0 to 10 gives Single.
             Select Case colstyle
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -79,14 +79,14 @@ Partial Public Class Frm_CompareFiles
                 Case "10"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
                 Case Else
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End Select
 
             For Each col In DataGridView2.Columns
-                ' A column that is not a DataGridViewTextBoxColumn, or that has no ValueType,
-                ' throws here. The Catch then ends the method, so neither loop handles any later
+                ' Every column type, check box columns included, has a ValueType; a column with
+                ' none throws here. The Catch then ends the method, so neither loop handles any later
                 ' column.
-                Select Case CType(col, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(col, DataGridViewColumn).ValueType.FullName
                     ' Byte and Char are tagged as text, not numbers. Unlisted types keep their
                     ' existing Tag and get no styling below apart from NotSortable.
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"

@@ -40,7 +40,7 @@ Partial Public Class Frm_CompareNColumnFourFiles
             Me.DataGridView2.Font = gOptionsResultsGrid_Font
             Dim n As Single = gOptionsMainGrid_GridLines
             ' n is a Single, so each string literal is converted and compared as a number. Values
-            ' 0 and 2 give Raised, 1 Single, and anything fractional or outside 0 to 10 gives Custom.
+            ' 0 and 2 give Raised, 1 Single, and anything fractional or outside 0 to 10 gives Single.
             ' If the option cannot convert to Single, the assignment above throws and the empty
             ' Catch skips every later step.
             If (n = "0") Then
@@ -66,17 +66,17 @@ Partial Public Class Frm_CompareNColumnFourFiles
             ElseIf (n = "10") Then
                 Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                Me.DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End If
             '=====================================================================================
 
             '////////////////////////// STEP 2 ///////////////////////////
             For Each c As Object In DataGridView2.Columns
-                ' A column that is not a DataGridViewTextBoxColumn, or has no ValueType, throws
-                ' here. The empty Catch then ends the method, so that column and every later one
+                ' Every column type, check box columns included, has a ValueType; a column with none
+                ' throws here. The empty Catch then ends the method, so that column and every later one
                 ' keep no Tag and get no format. Types not listed, such as Guid, also get no Tag,
                 ' and step 3 only turns off their sorting.
-                Select Case CType(c, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(c, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         c.tag = "S"  'string
                     ' Option Compare Text makes these labels case-insensitive, so "c" and "C"

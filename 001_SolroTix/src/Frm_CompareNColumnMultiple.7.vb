@@ -44,7 +44,7 @@ Partial Public Class Frm_CompareNColumnMultiple
 
             ' The option is a Single, and each branch compares it with a numeric string that VB
             ' converts to a number. Values 0 and 2 give Raised, 1 Single, and any value outside 0 to
-            ' 10, a fraction included, gives Custom.
+            ' 10, a fraction included, gives Single.
             If MyGridLine = "0" Then
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
             ElseIf MyGridLine = "1" Then
@@ -68,15 +68,15 @@ Partial Public Class Frm_CompareNColumnMultiple
             ElseIf MyGridLine = "10" Then 'horizontal sunken
                 DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Else
-                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End If
 
             'Set Alignment accordingly
             For Each DataColoumn As Object In DataGridView2.Columns
-                ' Every column must be a text box column with a ValueType. Any other column throws
-                ' here, and the outer Catch then ends the method, skipping the remaining columns
+                ' Every column type, check box columns included, has a ValueType; a column with none
+                ' throws here, and the outer Catch then ends the method, skipping the remaining columns
                 ' and the whole format loop.
-                Dim DColType As String = CType(DataColoumn, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim DColType As String = CType(DataColoumn, DataGridViewColumn).ValueType.FullName
                 ' Types not listed keep their existing Tag, so the format loop below leaves those
                 ' columns untouched. Numeric types are tagged "c", which the format loop treats
                 ' the same as "N".

@@ -101,7 +101,7 @@ Partial Public Class Frm_ExportResult
             DataGridView2.ForeColor = gOptionsResultsGrid_ForeColor
             DataGridView2.Font = gOptionsResultsGrid_Font
 
-            ' Codes 0 and 2 give Raised borders, 1 Single, and any value other than 0 to 10 gives Custom.
+            ' Codes 0 and 2 give Raised borders, 1 Single, and any value other than 0 to 10 gives Single.
             Select Case gOptionsMainGrid_GridLines
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -126,7 +126,7 @@ Partial Public Class Frm_ExportResult
                 Case "10"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
                 Case Else
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End Select
             ' Each column is read through the base column type, so check box columns are tagged
             ' by value type too. An error here stops tagging, so later columns keep whatever Tag

@@ -140,7 +140,7 @@ Partial Public Class Frm_JoinFilesTest
             DataGridView2.ForeColor = gOptionsResultsGrid_ForeColor
 
             DataGridView2.Font = gOptionsResultsGrid_Font
-            ' "0" and "2" give Raised, "1" Single; any value not listed gives Custom.
+            ' "0" and "2" give Raised, "1" Single; any value not listed gives Single.
             Select Case gOptionsMainGrid_GridLines
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -165,7 +165,7 @@ Partial Public Class Frm_JoinFilesTest
                 Case "10"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
                 Case Else
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
 
             End Select
 

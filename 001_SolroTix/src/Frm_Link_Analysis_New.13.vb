@@ -33,7 +33,7 @@ Partial Public Class Frm_Link_Analysis_New
             CorrectIndex = gOptionsMainGrid_GridLines
 
             ' The value is compared with the string labels numerically, so only whole values 0 to
-            ' 10 pick a named style. Anything else, such as 11 or 2.5, falls to Custom.
+            ' 10 pick a named style. Anything else, such as 11 or 2.5, falls to Single.
             Select Case CorrectIndex
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -58,7 +58,7 @@ Partial Public Class Frm_Link_Analysis_New
                 Case "10"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
                 Case Else
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End Select
 
             ' Any kind of column is accepted. A column with no ValueType falls to Case Else and

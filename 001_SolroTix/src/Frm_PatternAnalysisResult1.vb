@@ -259,10 +259,10 @@ Public Class Frm_PatternAnalysisResult1
         Dim values As Object
         ' Tags each column "S", "c" or "D" from its value type. ShowStatistics picks its branch
         ' from this tag once a header click copies it into Me.Tag. Boolean and Byte columns count
-        ' as text. A type not listed, for example System.Guid, gets no tag. The CType throws for
-        ' any column that is not a DataGridViewTextBoxColumn, and Load does not catch that.
+        ' as text. A type not listed, for example System.Guid, gets no tag. Every column type,
+        ' check box columns included, has a ValueType.
         For Each values In DataGridView1.Columns
-            Select Case CType(values, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(values, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     values.tag = "S"
                     values.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -277,7 +277,7 @@ Public Class Frm_PatternAnalysisResult1
 
 
         For Each values In DataGridView2.Columns
-            Select Case CType(values, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(values, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     values.tag = "S"
                     values.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -290,7 +290,7 @@ Public Class Frm_PatternAnalysisResult1
             End Select
         Next values
         For Each values In DataGridView3.Columns
-            Select Case CType(values, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(values, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     values.tag = "S"
                     values.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -303,7 +303,7 @@ Public Class Frm_PatternAnalysisResult1
             End Select
         Next values
         For Each values In DataGridView4.Columns
-            Select Case CType(values, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(values, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     values.tag = "S"
                     values.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

@@ -105,7 +105,7 @@ Partial Public Class Frm_PercAnalysisResult
             Dim dcTypeName As String
             ' Tests use the full .NET type name, e.g. "System.Int32". A type not listed in any
             ' branch, such as System.Guid, keeps its existing tag and alignment.
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -158,7 +158,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView2.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -201,7 +201,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView3.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -242,7 +242,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView4.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -283,7 +283,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView5.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -325,7 +325,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView6.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -366,7 +366,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView7.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -406,7 +406,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView8.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -448,7 +448,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView9.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -489,7 +489,7 @@ Partial Public Class Frm_PercAnalysisResult
         '======================================================================================
         For Each dc As Object In DataGridView10.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _
@@ -530,7 +530,7 @@ Partial Public Class Frm_PercAnalysisResult
         '==============================================================================================================
         For Each dc As Object In DataGridView11.Columns
             Dim dcTypeName As String
-            dcTypeName = CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+            dcTypeName = CType(dc, DataGridViewColumn).ValueType.FullName
             If dcTypeName = "S" _
                 Or dcTypeName = "System.String" _
                 Or dcTypeName = "System.Boolean" _

@@ -107,10 +107,10 @@ Partial Class Frm_PercAnalysisResultData
         Cbo_LoadTab.SelectedIndex = 0
 
         ' The same type-based formatting repeats for each of the eleven grids, and a change to one
-        ' loop has to be copied to the others. Every column must be a DataGridViewTextBoxColumn
-        ' with ValueType set, or the cast or FullName throws outside any Try and Load stops.
+        ' loop has to be copied to the others. Every column type, check box columns included, has
+        ' a ValueType; a column with none throws on FullName outside any Try and Load stops.
         For Each column As Object In DataGridView1.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 ' Byte, Boolean and Char count as text here, so they get tag "S", left alignment
                 ' and no number format. SByte falls under the numeric case.
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
@@ -145,7 +145,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView2.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -167,7 +167,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView3.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -189,7 +189,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView4.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -211,7 +211,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView5.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -233,7 +233,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView6.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -255,7 +255,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView7.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -277,7 +277,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView8.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -299,7 +299,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView9.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -321,7 +321,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView10.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -343,7 +343,7 @@ Partial Class Frm_PercAnalysisResultData
         Next
 
         For Each column As Object In DataGridView11.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

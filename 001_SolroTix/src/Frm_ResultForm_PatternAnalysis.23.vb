@@ -371,7 +371,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
         Try
             For Each colspro As Object In DataGridView1.Columns
-                Select Case CType(colspro, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(colspro, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         colspro.tag = "S"
                         colspro.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -384,7 +384,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End Select
             Next
             For Each colspro As Object In DataGridView2.Columns
-                Select Case CType(colspro, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(colspro, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         colspro.tag = "S"
                         colspro.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -397,7 +397,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End Select
             Next
             For Each colspro As Object In DataGridView3.Columns
-                Select Case CType(colspro, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(colspro, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         colspro.tag = "S"
                         colspro.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -410,7 +410,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End Select
             Next
             For Each colspro As Object In DataGridView4.Columns
-                Select Case CType(colspro, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(colspro, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         colspro.tag = "S"
                         colspro.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -423,7 +423,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
                 End Select
             Next
             For Each colspro As Object In DataGridView5.Columns
-                Select Case CType(colspro, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(colspro, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         colspro.tag = "S"
                         colspro.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

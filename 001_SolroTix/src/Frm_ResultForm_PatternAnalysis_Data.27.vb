@@ -698,7 +698,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
         Try
             'added for right/left alignment
             For Each dc As Object In DataGridView1.Columns
-                Select Case CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(dc, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         dc.tag = "S"
                         dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -712,7 +712,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
 
             For Each dc As Object In DataGridView2.Columns
-                Select Case CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(dc, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         dc.tag = "S"
                         dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -726,7 +726,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
 
             For Each dc As Object In DataGridView3.Columns
-                Select Case CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(dc, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         dc.tag = "S"
                         dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -740,7 +740,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
 
             For Each dc As Object In DataGridView4.Columns
-                Select Case CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(dc, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         dc.tag = "S"
                         dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -754,7 +754,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
 
             For Each dc As Object In DataGridView5.Columns
-                Select Case CType(dc, DataGridViewTextBoxColumn).ValueType.FullName
+                Select Case CType(dc, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         dc.tag = "S"
                         dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

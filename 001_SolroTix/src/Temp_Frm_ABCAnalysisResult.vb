@@ -176,7 +176,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
 
         NumericSettings(2, False)
         For Each dgc As Object In DataGridView1.Columns
-            Dim FieldType As String = CType(dgc, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim FieldType As String = CType(dgc, DataGridViewColumn).ValueType.FullName
             If FieldType = "S" Or FieldType = "System.String" Or FieldType = "System.Boolean" Or FieldType = "System.Byte" Or FieldType = "System.Char" Then
                 dgc.tag = "S"
                 dgc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -190,7 +190,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
         Next
 
         For Each dgc As Object In DataGridView2.Columns
-            Dim FieldType As String = CType(dgc, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim FieldType As String = CType(dgc, DataGridViewColumn).ValueType.FullName
             If FieldType = "S" Or FieldType = "System.String" Or FieldType = "System.Boolean" Or FieldType = "System.Byte" Or FieldType = "System.Char" Then
                 dgc.tag = "S"
                 dgc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -204,7 +204,7 @@ Partial Public Class Temp_Frm_ABCAnalysisResult
         Next
 
         For Each dgc As Object In DataGridView3.Columns
-            Dim FieldType As String = CType(dgc, DataGridViewTextBoxColumn).ValueType.FullName
+            Dim FieldType As String = CType(dgc, DataGridViewColumn).ValueType.FullName
             If FieldType = "S" Or FieldType = "System.String" Or FieldType = "System.Boolean" Or FieldType = "System.Byte" Or FieldType = "System.Char" Then
                 dgc.tag = "S"
                 dgc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

@@ -120,7 +120,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
         UpDateMyStatus()
         NumericSettings(2, False)
         For Each column In DataGridView1.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"  ' Strings, widen as necessary
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -134,7 +134,7 @@ Public Class Temp_Frm_ParatoAnalysisResult
         Next
 
         For Each column In DataGridView2.Columns
-            Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(column, DataGridViewColumn).ValueType.FullName
                 Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"  ' Strings, widen as necessary
                     column.tag = "S"
                     column.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
