@@ -304,9 +304,14 @@ Partial Public Class FrmAnalysisStatistics
             connection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
 
-        ' Open sits outside the Try, so a failure to open propagates to the caller before the
-        ' Finally can dispose the connection.
-        connection.Open()
+        ' Open sits outside the main Try, so a failure to open propagates to the caller; the
+        ' connection is disposed first.
+        Try
+            connection.Open()
+        Catch
+            connection.Dispose()
+            Throw
+        End Try
 
         Try
             command = New OleDbCommand(cmd, connection)

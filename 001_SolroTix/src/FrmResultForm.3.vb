@@ -371,9 +371,14 @@ Partial Public Class FrmResultForm
 
         End If
 
-        ' Open is outside the Try, so a connection failure goes to the caller without setting
-        ' ValidateQry.
-        cn.Open()
+        ' Open is outside the main Try, so a connection failure goes to the caller without setting
+        ' ValidateQry; the connection is disposed first.
+        Try
+            cn.Open()
+        Catch
+            cn.Dispose()
+            Throw
+        End Try
 
         Try
 

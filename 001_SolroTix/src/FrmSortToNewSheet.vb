@@ -351,9 +351,14 @@ Public Class FrmSortToNewSheet
         ' HDR=YES makes the ACE provider read the first sheet row as column names, and the
         ' bracketed names in the ORDER BY refer to those names.
         Dim cnOle As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-        ' Open sits outside the Try, so a failure to open the workbook goes to the caller's Catch
-        ' rather than to the criteria message.
-        cnOle.Open()
+        ' Open sits outside the main Try, so a failure to open the workbook goes to the caller's
+        ' Catch rather than to the criteria message; the connection is disposed first.
+        Try
+            cnOle.Open()
+        Catch
+            cnOle.Dispose()
+            Throw
+        End Try
         '
         ' Execute the query and store the result in the data adapter
         '
