@@ -222,7 +222,7 @@ Repeat1:
             EndProgressBar()
         Catch eX As Exception
             EndProgressBar()
-
+            MessageBox.Show(eX.Message, "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
         End Try
 
 
