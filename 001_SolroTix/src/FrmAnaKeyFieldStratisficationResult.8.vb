@@ -43,8 +43,8 @@ Partial Public Class FrmAnaKeyFieldStratisficationResult
                         ' the cell must hold a date in exactly that form.
                         strWhere = strWhere & "format(" & arrFields.GetValue(i).ToString & ",""dd/mm/yyyy"")= '" & Replace(strDate, "'", "''") & "' and "
                     ElseIf isNumericField(arrFields.GetValue(i).ToString) Then
-                        ' Numeric values go in unquoted, as the cell prints them.
-                        strWhere = strWhere & arrFields.GetValue(i).ToString & "=" & DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value & " and "
+                        ' Numeric values go in unquoted, written in the invariant culture.
+                        strWhere = strWhere & arrFields.GetValue(i).ToString & "=" & Convert.ToString(DataGridView1.Rows(selRowNum).Cells(arrFields.GetValue(i).ToString).Value, System.Globalization.CultureInfo.InvariantCulture) & " and "
                     End If
                 End If
             Next

@@ -56,7 +56,7 @@ Partial Public Class Frm_Analysis_Pattern_Result
                 If IsDBNull(DGVcurrentCellValue) Then
                     strGroupBy = strGroupBy & orgGroupByStrArray.GetValue(loopCount).ToString & " IS NULL"
                 Else
-                    strGroupBy = strGroupBy & orgGroupByStrArray.GetValue(loopCount).ToString & "=" & DGVcurrentCellValue & ","
+                    strGroupBy = strGroupBy & orgGroupByStrArray.GetValue(loopCount).ToString & "=" & Convert.ToString(DGVcurrentCellValue, System.Globalization.CultureInfo.InvariantCulture) & ","
                 End If
             End If
             Try

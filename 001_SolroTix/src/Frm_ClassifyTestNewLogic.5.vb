@@ -98,7 +98,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                 Dim dt As Date = CntValue
                                 ' The server form compares against a 'dd MMM yyyy' string, and the
                                 ' local form wraps the same format in CDATE.
-                                Str_TmpWhereClause = Str_TmpWhereClause & arr1.GetValue(JK).ToString() & " = '" & dt.ToString("dd MMM yyyy") & "',"
+                                Str_TmpWhereClause = Str_TmpWhereClause & arr1.GetValue(JK).ToString() & " = '" & dt.ToString("dd MMM yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',"
 
                             ElseIf Svr_sCAAT_Active = False Then
                                 Str_TmpWhereClause = Str_TmpWhereClause & arr1.GetValue(JK).ToString() & " = CDATE('" & Format(CntValue, "dd MMM yyyy") & "'),"

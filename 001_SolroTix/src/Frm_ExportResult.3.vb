@@ -306,8 +306,8 @@ Partial Public Class Frm_ExportResult
                         If Svr_sCAAT_Active = True Then
                             Dim tmpStr As Date = CDate(CntValue)
                             ' Dates are written as "dd MMM yyyy", for example '05 Mar 2020', with
-                            ' the month abbreviation taken from the current culture.
-                            tmpReGroupByDrillDownClause = tmpReGroupByDrillDownClause + "" & GrpByMainFields.GetValue(i).ToString & " = " + "'" + tmpStr.ToString("dd MMM yyyy") + "',"
+                            ' the month abbreviation of the invariant culture.
+                            tmpReGroupByDrillDownClause = tmpReGroupByDrillDownClause + "" & GrpByMainFields.GetValue(i).ToString & " = " + "'" + tmpStr.ToString("dd MMM yyyy", System.Globalization.CultureInfo.InvariantCulture) + "',"
                         ElseIf Svr_sCAAT_Active = False Then
                             tmpReGroupByDrillDownClause = tmpReGroupByDrillDownClause + "" & GrpByMainFields.GetValue(i).ToString & " = " + "CDATE(" + "'" + Format(CntValue, "dd MMM yyyy") + "')" + ","
 

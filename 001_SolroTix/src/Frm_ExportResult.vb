@@ -188,7 +188,7 @@ Partial Public Class Frm_ExportResult
                             Dim dateval As Date = CDate(CntValue)
                             ' Server dates are sent as a quoted text literal in the dd MMM yyyy
                             ' format.
-                            selWhereClause = selWhereClause & ArrFieldName.GetValue(i).ToString & " = '" & dateval.ToString("dd MMM yyyy") & "',"
+                            selWhereClause = selWhereClause & ArrFieldName.GetValue(i).ToString & " = '" & dateval.ToString("dd MMM yyyy", System.Globalization.CultureInfo.InvariantCulture) & "',"
                         ElseIf Svr_sCAAT_Active = False Then
                             ' The displayed value is passed through CDATE, with any single quotes
                             ' doubled.

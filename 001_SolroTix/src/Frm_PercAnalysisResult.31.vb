@@ -197,13 +197,13 @@ Partial Public Class Frm_PercAnalysisResult
 
     ''' <summary>
     ''' A string is quoted, also one that looks like a number (a code such as "007"): "abc" gives
-    ''' 'abc'. Non-strings are emitted as their text form.
+    ''' 'abc'. Non-strings are emitted as their text form in the invariant culture.
     ''' </summary>
     Private Shared Function NumericLiteral_31(value As Object) As String
         If TypeOf value Is String Then
             Dim text As String = DirectCast(value, String)
             Return "'" & text.Replace("'", "''") & "'"
         End If
-        Return "" & value
+        Return Convert.ToString(value, System.Globalization.CultureInfo.InvariantCulture)
     End Function
 End Class

@@ -254,7 +254,7 @@ Partial Public Class Frm_Trendline
                     If IsDBNull(CntValue) Then
                         dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & " IS NULL"
                     Else
-                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & "=" & CntValue & ","
+                        dgvCurrentValue = dgvCurrentValue & SplitColumn.GetValue(cnt).ToString & "=" & Convert.ToString(CntValue, System.Globalization.CultureInfo.InvariantCulture) & ","
                     End If
                 End If
                 Try

@@ -319,6 +319,6 @@ Partial Public Class Frm_ParatoAnalysis
         If TypeOf value Is String Then
             Return Double.Parse(CStr(value), NumberStyles.Float Or NumberStyles.AllowThousands).ToString("R", CultureInfo.InvariantCulture)
         End If
-        Return Convert.ToString(value)
+        Return Convert.ToString(value, CultureInfo.InvariantCulture)
     End Function
 End Class
