@@ -564,7 +564,7 @@ Partial Public Class FrmASKeyField
                                                     ''Saving Sheet to New File
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                                         Dim ExcelSheetLoc_Path As String = ExcelSheetLoc_WBLocation
-                                                        NewFileName = ExcelSheetLoc_WBName
+                                                        NewFileName = SheetName & "_" & (j + 1) & "_" & ExcelSheetLoc_WBName
                                                         Dim NoOfClassifyFieldsCnt As Integer = 0
                                                         NoOfClassifyFieldsCnt = AryClassifyFld.Count
 
@@ -853,7 +853,7 @@ Skip:
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim ExcelSheetLoc_Path As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = ExcelSheetLoc_WBName
+                                                NewFileName = SheetName & "_" & (j + 1) & "_" & ExcelSheetLoc_WBName
                                                 Dim NoOfClassifyFieldsCnt As Integer = 0
                                                 NoOfClassifyFieldsCnt = AryClassifyFld.Count
 

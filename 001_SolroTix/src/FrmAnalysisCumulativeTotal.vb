@@ -1080,7 +1080,7 @@ Gotolabel:
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim ExcelSheetLoc_WBLocn As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = ExcelSheetLoc_WBName
+                                                NewFileName = eLambda_WorksheetName & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                                                 Dim m As Integer = 0
                                                 m = AryClassifyFld.Count
                                                 Select Case m

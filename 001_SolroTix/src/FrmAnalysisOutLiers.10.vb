@@ -337,7 +337,7 @@ Partial Public Class FrmAnalysisOutLiers
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                                         Dim NewFilePath As String = ExcelSheetLoc_WBLocation
-                                                        NewFileName = ExcelSheetLoc_WBName
+                                                        NewFileName = eLambda_CurrentWst & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                                                         Dim Selcount As Integer = 0
 
                                                         Selcount = AryClassifyFld.Count
@@ -699,7 +699,7 @@ Partial Public Class FrmAnalysisOutLiers
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim NewFilePath As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = ExcelSheetLoc_WBName
+                                                NewFileName = eLambda_CurrentWst & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                                                 Dim Selcount As Integer = 0
 
                                                 Selcount = AryClassifyFld.Count

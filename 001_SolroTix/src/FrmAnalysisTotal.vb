@@ -576,7 +576,7 @@ Public Class FrmAnalysisTotal
                         Try
                           If ExcelSheetLoc_NewWB = "New_WB" Then
                             Dim Str_WbLocatin As String = ExcelSheetLoc_WBLocation
-                            NewFileName = ExcelSheetLoc_WBName
+                            NewFileName = exws & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                             Select Case AryClassifyFld.Count
                               Case 1
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()

@@ -627,7 +627,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                                         Dim ExcelSheetLoc_WBLoc As String = ExcelSheetLoc_WBLocation
-                                                        NewFileName = ExcelSheetLoc_WBName
+                                                        NewFileName = iv & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                                                         Dim sheetcount As Integer = 0
                                                         sheetcount = AryClassifyFld.Count
                                                         ' Sheets.Copy with no destination creates a new

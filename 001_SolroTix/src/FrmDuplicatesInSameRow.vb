@@ -921,7 +921,7 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
                                     If ExcelSheetLoc_NewWB = "New_WB" Then
 
                                         Dim SavingLocation As String = ExcelSheetLoc_WBLocation
-                                        NewFileName = ExcelSheetLoc_WBName
+                                        NewFileName = sheetname & "_" & (xy + 1) & "_" & ExcelSheetLoc_WBName
 
                                         Dim SefFilter As Integer = 0
 

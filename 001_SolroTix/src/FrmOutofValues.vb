@@ -805,7 +805,7 @@ Lblend:
                                     Try
                                         If ExcelSheetLoc_NewWB = "New_WB" Then
                                             Dim ToPath As String = ExcelSheetLoc_WBLocation
-                                            NewFileName = ExcelSheetLoc_WBName
+                                            NewFileName = WorksheetStrings & "_" & (w + 1) & "_" & ExcelSheetLoc_WBName
                                             Dim acount As Integer = 0
                                             acount = AryClassifyFld.Count
                                             Select Case acount

@@ -601,7 +601,7 @@ SkipDelete:
                                             Try
                                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                                     Dim lCD As String = ExcelSheetLoc_WBLocation
-                                                    NewFileName = ExcelSheetLoc_WBName
+                                                    NewFileName = eLambda_WorksheetNamesM & "_" & (NMP + 1) & "_" & ExcelSheetLoc_WBName
                                                     Dim recZ As Integer = 0
                                                     recZ = AryClassifyFld.Count
                                                     Select Case recZ

@@ -211,7 +211,7 @@ Partial Public Class Frm_CharacterAnalysis
                                                         Try
                                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                                 Dim WBfp As String = ExcelSheetLoc_WBLocation
-                                                                NewFileName = ExcelSheetLoc_WBName
+                                                                NewFileName = W & "_" & (c + 1) & "_" & ExcelSheetLoc_WBName
                                                                 Dim num As Integer = 0
 
                                                                 num = AryClassifyFld.Count

@@ -555,6 +555,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
                                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                                 Dim Location As String = ExcelSheetLoc_WBLocation
                                                                 NewFileName = ExcelSheetLoc_WBName
+                                                                If eLambda_Status = "True" Then NewFileName = WorksheetName & "_" & (a + 1) & "_" & ExcelSheetLoc_WBName
                                                                 ' Sheets(array).Copy with no destination creates a
                                                                 ' new workbook and makes it active, which the SaveAs
                                                                 ' below relies on. Only 1 to 5 result sheets are

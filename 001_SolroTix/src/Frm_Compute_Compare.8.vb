@@ -473,7 +473,7 @@ CountOnly:
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
 
                                                         Dim ChDriverLetter As String = ExcelSheetLoc_WBLocation
-                                                        NewFileName = ExcelSheetLoc_WBName
+                                                        NewFileName = eLambda_WS & "_" & (Multi_WB + 1) & "_" & ExcelSheetLoc_WBName
                                                         Dim NoCountVal As Integer = 0
                                                         NoCountVal = AryClassifyFld.Count
                                                         ' Only one to five result sheets are handled; any

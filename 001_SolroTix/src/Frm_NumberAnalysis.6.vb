@@ -321,7 +321,7 @@ Partial Public Class Frm_NumberAnalysis
                                         If ExcelSheetLoc_NewWB = "New_WB" Then
                                             Dim NewPath As String
                                             NewPath = ExcelSheetLoc_WBLocation
-                                            NewFileName = ExcelSheetLoc_WBName
+                                            NewFileName = eLambda_WssName & "_" & (wbIdx + 1) & "_" & ExcelSheetLoc_WBName
                                             Dim fldnme As Integer = 0
                                             fldnme = AryClassifyFld.Count()
                                             ' Only one or two result sheets are copied to the new

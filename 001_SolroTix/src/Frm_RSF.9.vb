@@ -368,7 +368,7 @@ Partial Public Class Frm_RSF
                                     Dim Counter As Integer
 
                                     WBloc = GlobalVariable1.ExcelSheetLoc_WBLocation
-                                    NewFileName = GlobalVariable1.ExcelSheetLoc_WBName
+                                    NewFileName = Sheetname & "_" & (SheetACL_LoopCounter + 1) & "_" & GlobalVariable1.ExcelSheetLoc_WBName
 
                                     Counter = 0
 

@@ -579,6 +579,7 @@ ClassifyCompleted:
                                                         Dim strSaveAs As String = ExcelSheetLoc_WBLocation
                                                         Dim intval As Integer = 0
                                                         NewFileName = ExcelSheetLoc_WBName
+                                                        If eLambda_Status = "True" Then NewFileName = Str_VariableSheet & "_" & (z + 1) & "_" & ExcelSheetLoc_WBName
                                                         intval = AryClassifyFld.Count
                                                         ' Copying an array of sheets with no Before or After
                                                         ' argument puts the copies in a new workbook and
