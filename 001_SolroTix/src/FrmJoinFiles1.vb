@@ -1271,9 +1271,8 @@ Public Class FrmJoinFiles1
 
             'Code added for SetTagColumnProperty
             For Each columnX In DataGridView2.Columns
-                ' The cast throws for any column that is not a text box column. The outer Catch
-                ' then skips every setting below, including sort mode, formats and alignment.
-                Select Case CType(columnX, DataGridViewTextBoxColumn).ValueType.FullName
+                ' Any column type is read, so a Boolean (check box) column does not throw.
+                Select Case CType(columnX, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         columnX.tag = "S"
                     Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"

@@ -345,9 +345,8 @@ ReportD:
 Err_Proc:
         Try
             For Each column In DataGridView1.Columns
-                ' The cast throws for any column that is not a DataGridViewTextBoxColumn. That
-                ' ends the loop, and later columns keep their previous Tag.
-                Select Case CType(column, DataGridViewTextBoxColumn).ValueType.FullName
+                ' Any column type is read, so a Boolean (check box) column does not end the loop.
+                Select Case CType(column, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         column.tag = "S"
                     Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", _

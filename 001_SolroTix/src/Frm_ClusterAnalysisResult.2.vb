@@ -436,7 +436,7 @@ Partial Public Class Frm_ClusterAnalysisResult
 
             Dim column1 As Object
             For Each column1 In DataGridView1.Columns
-                Dim myval As String = CType(column1, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column1, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column1.tag = "S"
                     column1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -880,7 +880,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Dim column1, column2, column3, column4, column5, column6, column7, column8, column9, column10 As Object
 
             For Each column1 In DataGridView1.Columns
-                Dim myval As String = CType(column1, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column1, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column1.tag = "S"
                     column1.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -902,7 +902,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column2 In DataGridView2.Columns
-                Dim myval As String = CType(column2, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column2, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column2.tag = "S"
                     column2.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -924,7 +924,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column3 In DataGridView3.Columns
-                Dim myval As String = CType(column3, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column3, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column3.tag = "S"
                     column3.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -946,7 +946,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column4 In DataGridView4.Columns
-                Dim myval As String = CType(column4, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column4, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column4.tag = "S"
                     column4.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -968,7 +968,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column5 In DataGridView5.Columns
-                Dim myval As String = CType(column5, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column5, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column5.tag = "S"
                     column5.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -990,7 +990,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column6 In DataGridView6.Columns
-                Dim myval As String = CType(column6, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column6, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column6.tag = "S"
                     column6.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -1012,7 +1012,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column7 In DataGridView7.Columns
-                Dim myval As String = CType(column7, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column7, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column7.tag = "S"
                     column7.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -1034,7 +1034,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column8 In DataGridView8.Columns
-                Dim myval As String = CType(column8, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column8, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column8.tag = "S"
                     column8.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -1056,7 +1056,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column9 In DataGridView9.Columns
-                Dim myval As String = CType(column9, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column9, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column9.tag = "S"
                     column9.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft
@@ -1078,7 +1078,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Next
 
             For Each column10 In DataGridView10.Columns
-                Dim myval As String = CType(column10, DataGridViewTextBoxColumn).ValueType.FullName
+                Dim myval As String = CType(column10, DataGridViewColumn).ValueType.FullName
                 If myval = "S" OrElse myval = "System.String" OrElse myval = "System.Boolean" OrElse myval = "System.Byte" OrElse myval = "System.Char" Then
                     column10.tag = "S"
                     column10.DefaultCellStyle.Alignment = DataGridViewContentAlignment.BottomLeft

@@ -577,7 +577,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
 
         Try
             For Each col As Object In DataGridView1.Columns
-                Select Case (CType(col, DataGridViewTextBoxColumn)).ValueType.FullName
+                Select Case (CType(col, DataGridViewColumn)).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         col.tag = "S"
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -591,7 +591,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
             'Set Column Alignment for Tab-2
             For Each col As Object In DataGridView2.Columns
-                Select Case (CType(col, DataGridViewTextBoxColumn)).ValueType.FullName
+                Select Case (CType(col, DataGridViewColumn)).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         col.tag = "S"
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -605,7 +605,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
             'Set Column Alignment for Tab-3
             For Each col As Object In DataGridView3.Columns
-                Select Case (CType(col, DataGridViewTextBoxColumn)).ValueType.FullName
+                Select Case (CType(col, DataGridViewColumn)).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         col.tag = "S"
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -619,7 +619,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
             'Set Column Alignment for Tab-4
             For Each col As Object In DataGridView4.Columns
-                Select Case (CType(col, DataGridViewTextBoxColumn)).ValueType.FullName
+                Select Case (CType(col, DataGridViewColumn)).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         col.tag = "S"
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
@@ -633,7 +633,7 @@ Partial Public Class Frm_ResultForm_PatternAnalysis_Data
             Next
             'Set Column Alignment for Tab-5
             For Each col As Object In DataGridView5.Columns
-                Select Case (CType(col, DataGridViewTextBoxColumn)).ValueType.FullName
+                Select Case (CType(col, DataGridViewColumn)).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         col.tag = "S"
                         col.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft

@@ -17,9 +17,9 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         '/// Respective Data Grid View's Column Tag Change into Resepective Data Type Name
         '/// For Grid View 1
         For Each _Column As Object In DataGridView1.Columns
-            ' Every column must be a DataGridViewTextBoxColumn with ValueType set, or this line
-            ' throws and Load stops before the cursor and BringToFront steps.
-            Select Case CType(_Column, DataGridViewTextBoxColumn).ValueType.FullName
+            ' Every column must have ValueType set, or this line throws and Load stops before the
+            ' cursor and BringToFront steps.
+            Select Case CType(_Column, DataGridViewColumn).ValueType.FullName
                 ' Under Option Compare Text this match ignores case, so "s" matches like "S". A
                 ' column whose type is in no list keeps its tag and alignment as they were.
                 Case "S", _
@@ -65,7 +65,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         For Each _Column As Object In DataGridView2.Columns
             ' Grid 2 uses the same type lists and codes as grid 1, so a change to one list must be
             ' made in all four loops.
-            Select Case CType(_Column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(_Column, DataGridViewColumn).ValueType.FullName
                 Case "S", _
                      "System.String", _
                      "System.Boolean", _
@@ -100,7 +100,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         '/// For Grid View 3
         For Each _Column As Object In DataGridView3.Columns
             ' Grid 3 uses the same rules as grid 1.
-            Select Case CType(_Column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(_Column, DataGridViewColumn).ValueType.FullName
                 Case "S", _
                      "System.String", _
                      "System.Boolean", _
@@ -135,7 +135,7 @@ Partial Public Class Temp_Frm_ABCDAnalysisResult
         '/// For Grid View 4
         For Each _Column As Object In DataGridView4.Columns
             ' Grid 4 uses the same rules as grid 1.
-            Select Case CType(_Column, DataGridViewTextBoxColumn).ValueType.FullName
+            Select Case CType(_Column, DataGridViewColumn).ValueType.FullName
                 Case "S", _
                      "System.String", _
                      "System.Boolean", _

@@ -1087,6 +1087,30 @@ Public Class ProfileTests
         Assert.Equal({"Bolt|South|False|20", "Bolt|South|True|50"}, drilled)
     End Sub
 
+    ''' <summary>The percentiles of a TRUE/FALSE field (a check-box column in the result grids) open the result window.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_OfATrueFalseField_ShowsTheResultWindow()
+        Dim a As New AddIn({"Party", "Region", "Paid", "Amount"}, {"Acme", "North", True, 10}, {"Bolt", "South", False, 20}, {"Acme", "North", True, 30},
+                           {"Cyan", "East", True, 40}, {"Bolt", "South", True, 50}, {"Cyan", "East", False, 60}, {"Acme", "North", True, 70})
+        Dim shown As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Paid"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    shown = Grid(f, "DataGridView10")
+                    f.Close()
+                End Sub))
+        Assert.True(shown IsNot Nothing, "no result window (its Load stopped at the check-box column) " & String.Join(" / ", a.Messages))
+        ' South/True is 1 of the 7 rows, in the 91-100 tenth.
+        Assert.Equal({"South|True|1|14.2857142857143"}, shown)
+    End Sub
+
     ''' <summary>Sampling the percentiles of a field with decimals, under a locale whose decimal separator is a comma: Extract
     ''' takes the sized records of the row's value (the query no longer reads 5.5 as "5,5").</summary>
     <Fact>
