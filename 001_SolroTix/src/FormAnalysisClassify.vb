@@ -851,12 +851,11 @@ Public Class FormAnalysisClassify
         Dim dtColtypeName As String = Nothing
         Dim connection As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         connection.Open()
-        Dim i As Integer
 
         Dim tTypedt As DataTable = connection.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim dtCol As DataTable = connection.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
         For k As Integer = 0 To dtCol.Rows.Count - 1
-            If tTypedt.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If tTypedt.Select("TABLE_NAME = '" & dtCol.Rows(k)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim ttype As Object = dtCol.Rows(k)("DATA_TYPE")
                 Dim check As Boolean = (ttype = 130 OrElse ttype = 201 OrElse ttype = 129 OrElse ttype = 202)
                 If check = True Then

@@ -202,12 +202,12 @@ Public Class FrmArrangeColumn
         con.Open()
         Try
         Dim tTbl, tCol As DataTable
-        Dim t, count, x As Integer
+        Dim count, x As Integer
         Dim dt As Object
         tTbl = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object(2) {})
         tCol = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
         For count = 0 To tCol.Rows.Count - 1
-            If tTbl.Rows(t).Item("TABLE_TYPE").ToString() = "TABLE" Then
+            If tTbl.Select("TABLE_NAME = '" & tCol.Rows(count)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 dt = tCol.Rows(count).Item("DATA_TYPE")
                 If (dt = ADODB.DataTypeEnum.adWChar OrElse dt = ADODB.DataTypeEnum.adLongVarChar OrElse dt = ADODB.DataTypeEnum.adChar OrElse dt = ADODB.DataTypeEnum.adVarWChar) Then
                     PriColName.Add(tCol.Rows(count).Item("COLUMN_NAME").ToString())

@@ -198,7 +198,6 @@ Public Class FrmAuthentication
 
         Dim tmptyp As String = Nothing
         Dim tmp As String = Nothing
-        Dim j As Integer
         Dim cnn As OleDbConnection
         Dim schemaTable As DataTable
         Dim i As Integer
@@ -212,7 +211,7 @@ Public Class FrmAuthentication
         dt = cnn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
         For i = 0 To dt.Rows.Count - 1
-            If schemaTable.Rows(j)("TABLE_TYPE").ToString = "TABLE" Then
+            If schemaTable.Select("TABLE_NAME = '" & dt.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Select Case (dt.Rows(i)("DATA_TYPE")) ' text
                     Case 130, 201, 129, 202
                         PriColName.Add(dt.Rows(i)("COLUMN_NAME").ToString)

@@ -98,13 +98,12 @@ Public Class FrmColumnProperties
 
         Dim cnn1 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         cnn1.Open()
-        Dim x As Integer
         Dim Na As DataTable = cnn1.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object(2) {})
         Dim Nc As DataTable = cnn1.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
         For i As Integer = 0 To Nc.Rows.Count - 1
 
-            If Na.Rows(x)("TABLE_TYPE").ToString = "TABLE" Then
+            If Na.Select("TABLE_NAME = '" & Nc.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
 
                 Dim dt = Nc.Rows(i)("DATA_TYPE")
                 If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then

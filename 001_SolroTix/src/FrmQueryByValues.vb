@@ -471,7 +471,6 @@ Public Class FrmQueryByValues
         Dim cnDB123 As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         cnDB123.Open()
         '***--Prime Fields
-        Dim Row As Integer
         Dim SchemaTable As DataTable
         SchemaTable = cnDB123.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim SchemaTableColumns As DataTable
@@ -480,7 +479,7 @@ Public Class FrmQueryByValues
         For j As Integer = 0 To (SchemaTableColumns.Rows.Count - 1)
 
 
-            If SchemaTable.Rows(Row).Item("TABLE_TYPE").ToString = "TABLE" Then
+            If SchemaTable.Select("TABLE_NAME = '" & SchemaTableColumns.Rows(j)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim FBDatType As Object
                 FBDatType = SchemaTableColumns.Rows(j).Item("DATA_TYPE")
 

@@ -93,9 +93,8 @@ Public Class FrmRowView
         dbconn1.Open()
         Dim schemaTable As Data.DataTable = dbconn1.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim ColumnsTable As Data.DataTable = dbconn1.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
-        Dim i As Integer
         For j As Integer = 0 To ColumnsTable.Rows.Count - 1
-            If schemaTable.Rows(i).Item("TABLE_TYPE").ToString = "TABLE" Then
+            If schemaTable.Select("TABLE_NAME = '" & ColumnsTable.Rows(j)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim dataType = ColumnsTable.Rows(j).Item("DATA_TYPE")
                 ' These are the DATA_TYPE codes from the OLE DB column schema. The branches are
                 ' tested in order, so a code listed in two branches, such as 131, takes the first

@@ -685,13 +685,12 @@ Public Class FrmSplitColumn
         Dim tType As Object
         Dim numberType As Boolean
         Dim Block
-        Dim block1 As Integer
 
         Dim dtTable As System.Data.DataTable = cn1.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim dtColumns As System.Data.DataTable = cn1.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
 
         For i = 0 To dtColumns.Rows.Count - 1
-            If (dtTable.Rows(block1)("TABLE_TYPE").ToString() = "TABLE") Then
+            If (dtTable.Select("TABLE_NAME = '" & dtColumns.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0) Then
                 tType = dtColumns.Rows(i)("DATA_TYPE")
                 ' The codes are DATA_TYPE values from the OLE DB column schema. The groups are
                 ' tested in order, so a code listed in more than one group takes the label of the

@@ -95,14 +95,13 @@ Public Class FrmSplitSheetByDate
         Dim cn As OleDbConnection
         cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         cn.Open()
-        Dim tbname As Integer
         Dim schemaTable As System.Data.DataTable
         schemaTable = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object(2) {})
         Dim schemaTable1 As System.Data.DataTable
         schemaTable1 = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.tabname, Nothing})
         Dim j As Integer
         For j = 0 To schemaTable1.Rows.Count - 1
-            If schemaTable.Rows(tbname)("TABLE_TYPE").ToString = "TABLE" Then
+            If schemaTable.Select("TABLE_NAME = '" & schemaTable1.Rows(j)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim i = schemaTable1.Rows(j)("DATA_TYPE")
                 If (i = 130) Or (i = 201) Or (i = 129) Or (i = 202) Then  'i = 130 (Text) or i = 129 and 202
                     PriColName.Add(schemaTable1.Rows(j)("COLUMN_NAME").ToString)

@@ -596,11 +596,10 @@ Public Class FrmsplitsheetbyGroup
 
         con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         con.Open()
-        Dim j As Integer
         Dim tables As System.Data.DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim columns As System.Data.DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
         For i As Integer = 0 To columns.Rows.Count - 1
-            If Not tables.Rows(j).Item("TABLE_TYPE").ToString() = "TABLE" Then
+            If Not tables.Select("TABLE_NAME = '" & columns.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Continue For
             End If
 

@@ -360,12 +360,11 @@ Public Class FrmTagRowsByColumn
         Dim TagCol As String = Nothing
         Dim dbconn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         dbconn.Open()
-        Dim i As Integer
         Try
             Dim schema As DataTable = dbconn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New [Object]() {Nothing, Nothing, Nothing})
             Dim clmnstable As DataTable = dbconn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New [Object]() {Nothing, Nothing, tabname, Nothing})
             For tmp1 = 0 To clmnstable.Rows.Count - 1
-                If schema.Rows(i)("TABLE_TYPE").ToString() = "TABLE" Then
+                If schema.Select("TABLE_NAME = '" & clmnstable.Rows(tmp1)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                     Select Case (clmnstable.Rows(tmp1)("DATA_TYPE"))
                         Case 130, 201, 129, 202
                             ' PriColName and PriColType are never cleared, so each call appends

@@ -74,7 +74,6 @@ Partial Public Class Frm_ClassifyTestNewLogic
         Dim ColType As String = Nothing
         Dim conn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
         conn.Open()
-        Dim index As Integer
         Dim tableName As String
         Dim selTabName As String = Nothing
         Dim dtSheet As DataTable = conn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object(2) {})
@@ -82,7 +81,7 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
         For i = 0 To dt.Rows.Count - 1
 
-            If dtSheet.Rows(index)("TABLE_TYPE").ToString() = "TABLE" Then
+            If dtSheet.Select("TABLE_NAME = '" & dt.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim ty = dt.Rows(i)("DATA_TYPE")
 
                 If (ty = OleDbType.WChar OrElse ty = OleDbType.LongVarChar OrElse ty = OleDbType.Char OrElse ty = OleDbType.VarWChar) Then

@@ -348,7 +348,6 @@ Public Class Sampling_TopLastRecords
     Private Function CompPriFlds(ByVal SelCol As String) As String
         Dim Col As String = Nothing
         Dim colType As String = Nothing
-        Dim TotCntr As Integer
         Dim ADOTab As DataTable
         Dim ADO_Flds As DataTable
         Dim Cntr2 As Integer
@@ -366,7 +365,7 @@ Public Class Sampling_TopLastRecords
 
         For Cntr2 = 0 To ADO_Flds.Rows.Count - 1
 
-            If ADOTab.Rows(TotCntr).Item("TABLE_TYPE").ToString = "TABLE" Then
+            If ADOTab.Select("TABLE_NAME = '" & ADO_Flds.Rows(Cntr2)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
 
                 Dim data As Object = ADO_Flds.Rows(Cntr2).Item("DATA_TYPE")
                 Dim res As Boolean

@@ -72,12 +72,11 @@ Partial Public Class Temp_Frm_Classify
         Dim cn As OleDbConnection
         cn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + GlobalVariable1.s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
         cn.Open()
-        Dim i As Integer
         Dim dTbl As DataTable = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object(2) {})
         Dim dCol As DataTable = cn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, GlobalVariable1.tabname, Nothing})
         Dim M As Integer
         For M = 0 To dCol.Rows.Count - 1
-            If dTbl.Rows(i)("TABLE_TYPE").ToString = "TABLE" Then
+            If dTbl.Select("TABLE_NAME = '" & dCol.Rows(M)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim ty As Object = dCol.Rows(M)("DATA_TYPE")
                 If (ty = 130 OrElse ty = 201 OrElse ty = 129 OrElse ty = 202) Then
                     PriColName.Add(dCol.Rows(M)("COLUMN_NAME").ToString)
