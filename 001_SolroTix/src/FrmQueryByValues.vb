@@ -70,7 +70,9 @@ Public Class FrmQueryByValues
             ElseIf Not Svr_sCAAT_Active Then
                 Dim EndCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 For i = 1 To EndCol
-                    CheckedListColumn.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
+                    If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value IsNot Nothing Then
+                        CheckedListColumn.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
+                    End If
                 Next
             End If
 
