@@ -138,11 +138,11 @@ Partial Public Class FrmIdentifyChanges
                 End If
 
                 ' Jet reads a worksheet as the table "name$". Names with a space, a leading digit
-                ' 1–9 or any of the listed punctuation are also wrapped in single quotes. "Data"
+                ' 0–9 or any of the listed punctuation are also wrapped in single quotes. "Data"
                 ' becomes [Data$] and "Old Data" becomes ['Old Data$'] in the FROM clause.
                 If Sheet1.Contains(" ") Then
                     Sheet1 = "'" & Sheet1 & "$'"
-                ElseIf (Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
+                ElseIf (Sheet1.StartsWith("0") Or Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
                 ElseIf (Sheet1.StartsWith("@") Or Sheet1.StartsWith("!") Or Sheet1.StartsWith("#") Or Sheet1.StartsWith("$") Or Sheet1.StartsWith("%") Or Sheet1.StartsWith("^") Or Sheet1.StartsWith("&") Or Sheet1.StartsWith("*") Or Sheet1.StartsWith("`")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
@@ -158,7 +158,7 @@ Partial Public Class FrmIdentifyChanges
 
                 If Sheet2.Contains(" ") Then
                     Sheet2 = "'" & Sheet2 & "$'"
-                ElseIf (Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
+                ElseIf (Sheet2.StartsWith("0") Or Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
                 ElseIf (Sheet2.StartsWith("@") Or Sheet2.StartsWith("!") Or Sheet2.StartsWith("#") Or Sheet2.StartsWith("$") Or Sheet2.StartsWith("%") Or Sheet2.StartsWith("^") Or Sheet2.StartsWith("&") Or Sheet2.StartsWith("*") Or Sheet2.StartsWith("`")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
@@ -680,7 +680,7 @@ Partial Public Class FrmIdentifyChanges
 
                 If Sheet1.Contains(" ") Then
                     Sheet1 = "'" & Sheet1 & "$'"
-                ElseIf (Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
+                ElseIf (Sheet1.StartsWith("0") Or Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
                 ElseIf (Sheet1.StartsWith("@") Or Sheet1.StartsWith("!") Or Sheet1.StartsWith("#") Or Sheet1.StartsWith("$") Or Sheet1.StartsWith("%") Or Sheet1.StartsWith("^") Or Sheet1.StartsWith("&") Or Sheet1.StartsWith("*") Or Sheet1.StartsWith("`")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
@@ -694,7 +694,7 @@ Partial Public Class FrmIdentifyChanges
 
                 If Sheet2.Contains(" ") Then
                     Sheet2 = "'" & Sheet2 & "$'"
-                ElseIf (Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
+                ElseIf (Sheet2.StartsWith("0") Or Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
                 ElseIf (Sheet2.StartsWith("@") Or Sheet2.StartsWith("!") Or Sheet2.StartsWith("#") Or Sheet2.StartsWith("$") Or Sheet2.StartsWith("%") Or Sheet2.StartsWith("^") Or Sheet2.StartsWith("&") Or Sheet2.StartsWith("*") Or Sheet2.StartsWith("`")) Then
                     Sheet2 = "'" & Sheet2 & "$'"

@@ -322,12 +322,12 @@ Partial Public Class FrmIdentifyChanges
                 ' Overwrites the shared GlobalVariable1.setabname with the table name built below.
                 GlobalVariable1.setabname = ComboSheetName1.SelectedItem
                 ' Builds the table name OLE DB expects for this sheet. Names with a space, a
-                ' leading digit 1-9, or one of the listed symbols become 'Name$', and the rest
+                ' leading digit 0-9, or one of the listed symbols become 'Name$', and the rest
                 ' become Name$. Example: "Q1 Sales" gives "'Q1 Sales$'" and "Data" gives "Data$".
                 ' The column query below filters on this exact string.
                 If GlobalVariable1.setabname.Contains(" ") Then
                     GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'"
-                ElseIf GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
+                ElseIf GlobalVariable1.setabname.StartsWith("0") Or GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
                     GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'"
                 ElseIf GlobalVariable1.setabname.StartsWith("@") Or GlobalVariable1.setabname.StartsWith("!") Or GlobalVariable1.setabname.StartsWith("#") Or GlobalVariable1.setabname.StartsWith("$") Or GlobalVariable1.setabname.StartsWith("%") Or GlobalVariable1.setabname.StartsWith("^") Or GlobalVariable1.setabname.StartsWith("&") Or GlobalVariable1.setabname.StartsWith("*") Or GlobalVariable1.setabname.StartsWith("`") Then
                     GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'"
