@@ -273,6 +273,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
 			If Rb_ExcelSheet.Checked = True Then
 				Dim objChooseExcelSheet_Loc As Frm_ExcelSheet_Location = New Frm_ExcelSheet_Location
 				objChooseExcelSheet_Loc.ShowDialog()
+				objChooseExcelSheet_Loc.Dispose()
 			ElseIf Rb_ResultForm.Checked = True Then
 			End If
 		End If

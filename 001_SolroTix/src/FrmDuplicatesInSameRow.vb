@@ -656,6 +656,7 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
         If Rb_ExcelSheet.Checked = True Then
             Dim ExcelSheetForm As New Frm_ExcelSheet_Location
             ExcelSheetForm.ShowDialog()
+            ExcelSheetForm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If

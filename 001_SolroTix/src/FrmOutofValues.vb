@@ -423,6 +423,7 @@ GoTolblEnd: 'GotoLabel to end program
         If Rb_ExcelSheet.Checked = True Then
             Dim ExcelWB_Location As New Frm_ExcelSheet_Location
             ExcelWB_Location.ShowDialog()
+            ExcelWB_Location.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If
