@@ -52,6 +52,7 @@ Partial Class FrmDataIdentifyDuplicatesNew
                     ' skipping the export, the audit log and the dialog.
                     If HarmoniseSheetStatus = "HarmonisedTrue" Then
                         Me.Close()
+                        EndProgressBar()
                         GoTo Local
                     Else
                         ' This exits before alerts and screen updating are turned off, so nothing

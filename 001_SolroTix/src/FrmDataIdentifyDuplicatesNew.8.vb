@@ -513,6 +513,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                         ' restoring the Excel settings.
                                         If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                             Me.Close()
+                                            EndProgressBar()
                                             GoTo RestoreExcelSettings
                                         ElseIf cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
