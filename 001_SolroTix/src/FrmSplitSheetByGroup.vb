@@ -782,7 +782,7 @@ Public Class FrmsplitsheetbyGroup
                 ElseIf SheetName2.Contains("-") Or SheetName2.Contains(".") Or SheetName2.Contains(",") Or SheetName2.Contains("@") Or SheetName2.Contains("!") Or SheetName2.Contains("#") Or SheetName2.Contains("$") Or SheetName2.Contains("%") Or SheetName2.Contains("^") Or SheetName2.Contains("&") Or SheetName2.Contains("*") Or SheetName2.Contains("`") Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)
                 Else
-                    Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="" & SheetName2 & "!A1", TextToDisplay:=SheetName2)
+                    Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)
                 End If
 
                 Globals.ThisAddIn.Application.Cells(stringcnt + 1, 2).value = "Sheet"
