@@ -309,7 +309,7 @@ Partial Public Class Frm_AgingAnalysis
                                 Try
                                     If WB_Status = "New" Then
                                         Dim lstring_WBLocation As String = GlobalVariable1.WB_Location
-                                        Dim lstring_WBName As String = GlobalVariable1.WB_Name
+                                        Dim lstring_WBName As String = lobjString_Sheet & "_" & (i + 1) & "_" & GlobalVariable1.WB_Name
                                         Dim lint_Count As Integer = 0
                                         lint_Count = GlobalVariable1.AryClassifyFld.Count
                                         ' Sheets(array).Copy with no destination puts the copies

@@ -293,7 +293,7 @@ Partial Public Class Frm_CharAnalysis
                         Try
                             If WB_Status = "New" Then
                                 Dim location As String = WB_Location
-                                Dim Name As String = WB_Name
+                                Dim Name As String = sh & "_" & (k + 1) & "_" & WB_Name
 
                                 Dim sheetCount As Integer = 0
                                 sheetCount = AryClassifyFld.Count

@@ -335,7 +335,7 @@ Partial Public Class Frm_Cluster
                                         Try
                                             If GlobalVariable1.WB_Status = "New" Then
                                                 Dim wbLocation As String = GlobalVariable1.WB_Location
-                                                Dim newWbName As String = GlobalVariable1.WB_Name
+                                                Dim newWbName As String = wsName & "_" & (wbIndex + 1) & "_" & GlobalVariable1.WB_Name
                                                 Dim sheetCount As Integer = 0
                                                 sheetCount = GlobalVariable1.AryClassifyFld.Count
                                                 ' 1 to 15 sheet names are listed one Case a count,

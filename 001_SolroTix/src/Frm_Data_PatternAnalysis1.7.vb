@@ -342,7 +342,7 @@ Partial Public Class Frm_Data_PatternAnalysis1
                                     Dim xLoc As String
                                     Dim xWBName As String
                                     xLoc = WB_Location
-                                    xWBName = WB_Name
+                                    xWBName = swb & "_" & (ip + 1) & "_" & WB_Name
                                     ipStr = 0
                                     ipStr = AryClassifyFld.Count
                                     ' Copying several sheets together places them all in one new

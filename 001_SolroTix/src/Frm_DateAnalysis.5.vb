@@ -332,7 +332,7 @@ Partial Public Class Frm_DateAnalysis
                         Try
                             If WB_Status = "New" Then
                                 Dim Location As String = WB_Location
-                                Dim Book_Name As String = WB_Name
+                                Dim Book_Name As String = gWS & "_" & (wb + 1) & "_" & WB_Name
                                 Dim Count As Integer = 0
 
                                 Count = AryClassifyFld.Count

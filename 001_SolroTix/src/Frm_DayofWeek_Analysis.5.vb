@@ -336,7 +336,7 @@ Partial Public Class Frm_DayofWeek_Analysis
 
                                 If WB_Status = "New" Then
                                     Dim WB_Location_New As String = WB_Location
-                                    Dim WB_Name_New As String = WB_Name
+                                    Dim WB_Name_New As String = exWorksheetName & "_" & (cl1 + 1) & "_" & WB_Name
 
                                     Dim iCopy As Integer = 0
                                     iCopy = AryClassifyFld.Count

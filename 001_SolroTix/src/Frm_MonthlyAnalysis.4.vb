@@ -370,7 +370,7 @@ Partial Public Class Frm_MonthlyAnalysis
                                     Dim Path As String
                                     Dim Name As String
                                     Path = WB_Location
-                                    Name = WB_Name
+                                    Name = wscnt & "_" & (icount + 1) & "_" & WB_Name
 
                                     ' Only 1 to 15 result sheets are handled. With any other count
                                     ' nothing is copied or saved.

@@ -361,7 +361,7 @@ Partial Public Class Frm_NumericAnalysis
                                         Dim LoactionWB As String
                                         LoactionWB = WB_Location
                                         Dim NameWB As String
-                                        NameWB = WB_Name
+                                        NameWB = iWSht & "_" & (ifiles + 1) & "_" & WB_Name
                                         Dim iReOrder As Integer = 0
 
                                         iReOrder = AryClassifyFld.Count()

@@ -393,7 +393,7 @@ Partial Public Class Frm_Pattern
                             Try
                                 If WB_Status = "New" Then
                                     Dim WB_LPath As String = WB_Location
-                                    Dim WB_neName As String = WB_Name
+                                    Dim WB_neName As String = sheetname & "_" & (w + 1) & "_" & WB_Name
                                     Dim fldcnt As Integer = 0
                                     fldcnt = AryClassifyFld.Count
                                     ' Handles 1 to 15 result sheets. With 0 or more than 15 names

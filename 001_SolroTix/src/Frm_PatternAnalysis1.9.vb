@@ -422,7 +422,7 @@ Partial Public Class Frm_PatternAnalysis1
                                     Dim Directory As String
                                     Directory = WB_Location
                                     Dim NewFile As String
-                                    NewFile = WB_Name + ".xlsx"
+                                    NewFile = SheetTabName & "_" & (IntIndex + 1) & "_" & WB_Name + ".xlsx"
                                     Dim FieldCount As Integer
                                     FieldCount = 0
                                     FieldCount = AryClassifyFld.Count

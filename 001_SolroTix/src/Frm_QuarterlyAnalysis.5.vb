@@ -359,7 +359,7 @@ Partial Public Class Frm_QuarterlyAnalysis
                             Try
                                 If WB_Status = "New" Then  ' New workbook details
                                     Dim TmpNewWB_Loc As String = WB_Location
-                                    Dim TmpNewWB_Name As String = WB_Name
+                                    Dim TmpNewWB_Name As String = FieldName & "_" & (i + 1) & "_" & WB_Name
                                     Dim TmpWorksheetCount As Integer = 0
                                     TmpWorksheetCount = AryClassifyFld.Count
                                     ' Only 1 to 15 result sheets match a Case. Any other count
