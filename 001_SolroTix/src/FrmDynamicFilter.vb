@@ -462,21 +462,21 @@ Public Class FrmDynamicFilter
         Try
             Using writer As New IO.StreamWriter(filename, True)
 
-            For row = 0 To DataGridView1.Rows.Count - 1
-                For col = 0 To DataGridView1.Columns.Count - 1
-                    If (Not TypeOf DataGridView1.Item(col, row).Value Is DBNull) Then
-                        val = CStr(DataGridView1.Item(col, row).Value)
-                    Else
-                        val = ""
-                    End If
-                    ' Values are joined with commas and no quoting, and each line ends with a
-                    ' trailing comma. No header row is written.
-                    c += val & ","
-                Next col
-                writer.WriteLine(c)
-                c = ""
-            Next row
-            writer.Close()
+                For row = 0 To DataGridView1.Rows.Count - 1
+                    For col = 0 To DataGridView1.Columns.Count - 1
+                        If (Not TypeOf DataGridView1.Item(col, row).Value Is DBNull) Then
+                            val = CStr(DataGridView1.Item(col, row).Value)
+                        Else
+                            val = ""
+                        End If
+                        ' Values are joined with commas and no quoting, and each line ends with a
+                        ' trailing comma. No header row is written.
+                        c += val & ","
+                    Next col
+                    writer.WriteLine(c)
+                    c = ""
+                Next row
+                writer.Close()
             End Using
             MsgBox("Text written to file")
         Catch ex As Exception

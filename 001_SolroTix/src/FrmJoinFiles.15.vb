@@ -26,53 +26,53 @@ Partial Public Class FrmJoinFiles
             End If
             ' s is the workbook path. HDR=YES makes the first row the column names.
             Using connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            connection.Open()
-            Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            ' The restriction array is catalog, schema, table, column, so only the chosen sheet's
-            ' columns are returned.
-            Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
-            Dim odbcform As New FrmJoinFiles
-            Dim tableIndex As Integer
-            For i As Integer = 0 To schemaCol.Rows.Count - 1
-                ' tableIndex stays 0, so every column is judged by the TABLE_TYPE of the first
-                ' entry in the table list, not by its own sheet.
-                If (schemaTable.Rows(tableIndex)("TABLE_TYPE").ToString() = "TABLE") Then
-                    Dim dt As Object = schemaCol.Rows(i)("DATA_TYPE")
+                connection.Open()
+                Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                ' The restriction array is catalog, schema, table, column, so only the chosen sheet's
+                ' columns are returned.
+                Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+                Dim odbcform As New FrmJoinFiles
+                Dim tableIndex As Integer
+                For i As Integer = 0 To schemaCol.Rows.Count - 1
+                    ' tableIndex stays 0, so every column is judged by the TABLE_TYPE of the first
+                    ' entry in the table list, not by its own sheet.
+                    If (schemaTable.Rows(tableIndex)("TABLE_TYPE").ToString() = "TABLE") Then
+                        Dim dt As Object = schemaCol.Rows(i)("DATA_TYPE")
 
-                    ' DATA_TYPE holds OLE DB type codes. 131 is tested in the Number branch first,
-                    ' so it is always reported as Number and never reaches the Date branch.
-                    If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then
-                        ' The name and type lists grow in step and are never cleared here.
-                        ' Repeated calls append duplicates, and the lookup below returns the first
-                        ' match.
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("text")
-                    ElseIf dt = 3 OrElse dt = 4 OrElse
-                                             dt = 2 OrElse dt = 14 OrElse dt = 5 OrElse dt = 131 OrElse
-                                             dt = 16 OrElse dt = 21 OrElse dt = 19 OrElse dt = 18 OrElse
-                                             dt = 17 OrElse dt = 20 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("Number")
-                    ElseIf dt = 7 OrElse dt = 133 OrElse dt = 135 OrElse dt = 131 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("Date")
-                    ElseIf dt = 6 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("Currency")
+                        ' DATA_TYPE holds OLE DB type codes. 131 is tested in the Number branch first,
+                        ' so it is always reported as Number and never reaches the Date branch.
+                        If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then
+                            ' The name and type lists grow in step and are never cleared here.
+                            ' Repeated calls append duplicates, and the lookup below returns the first
+                            ' match.
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("text")
+                        ElseIf dt = 3 OrElse dt = 4 OrElse
+                                                 dt = 2 OrElse dt = 14 OrElse dt = 5 OrElse dt = 131 OrElse
+                                                 dt = 16 OrElse dt = 21 OrElse dt = 19 OrElse dt = 18 OrElse
+                                                 dt = 17 OrElse dt = 20 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("Number")
+                        ElseIf dt = 7 OrElse dt = 133 OrElse dt = 135 OrElse dt = 131 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("Date")
+                        ElseIf dt = 6 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("Currency")
 
+                        End If
                     End If
-                End If
-            Next
-            For l As Object = 0 To SecRelName.Count - 1
-                ' With Option Compare Text this late-bound comparison ignores case, so "amount"
-                ' matches "Amount".
-                If SecRelName(l) = SelCol Then
-                    ColFld = CStr(SecRelName(l))
-                    ColType = CStr(SecRelType(l))
-                    Exit For
-                End If
-            Next
-            connection.Close()
+                Next
+                For l As Object = 0 To SecRelName.Count - 1
+                    ' With Option Compare Text this late-bound comparison ignores case, so "amount"
+                    ' matches "Amount".
+                    If SecRelName(l) = SelCol Then
+                        ColFld = CStr(SecRelName(l))
+                        ColType = CStr(SecRelType(l))
+                        Exit For
+                    End If
+                Next
+                connection.Close()
             End Using
         Catch ex As Exception
 
@@ -86,42 +86,42 @@ Partial Public Class FrmJoinFiles
         Dim ColFld As String = Nothing
         Try
             Using connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            connection.Open()
-            Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
-            Dim odbcform As New FrmJoinFiles
-            Dim tableIndex As Integer
-            For i As Integer = 0 To schemaCol.Rows.Count - 1
-                If (schemaTable.Rows(tableIndex)("TABLE_TYPE").ToString() = "TABLE") Then
-                    Dim dt As Object = schemaCol.Rows(i)("DATA_TYPE")
+                connection.Open()
+                Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
+                Dim odbcform As New FrmJoinFiles
+                Dim tableIndex As Integer
+                For i As Integer = 0 To schemaCol.Rows.Count - 1
+                    If (schemaTable.Rows(tableIndex)("TABLE_TYPE").ToString() = "TABLE") Then
+                        Dim dt As Object = schemaCol.Rows(i)("DATA_TYPE")
 
-                    If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then
-                        PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        PriRelType.Add("text")
-                    ElseIf dt = 3 OrElse dt = 4 OrElse
-                                             dt = 2 OrElse dt = 14 OrElse dt = 5 OrElse dt = 131 OrElse
-                                             dt = 16 OrElse dt = 21 OrElse dt = 19 OrElse dt = 18 OrElse
-                                             dt = 17 OrElse dt = 20 Then
-                        PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        PriRelType.Add("Number")
-                    ElseIf dt = 7 OrElse dt = 133 OrElse dt = 135 OrElse dt = 131 Then
-                        PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        PriRelType.Add("Date")
-                    ElseIf dt = 6 Then
-                        PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        PriRelType.Add("Currency")
+                        If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then
+                            PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            PriRelType.Add("text")
+                        ElseIf dt = 3 OrElse dt = 4 OrElse
+                                                 dt = 2 OrElse dt = 14 OrElse dt = 5 OrElse dt = 131 OrElse
+                                                 dt = 16 OrElse dt = 21 OrElse dt = 19 OrElse dt = 18 OrElse
+                                                 dt = 17 OrElse dt = 20 Then
+                            PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            PriRelType.Add("Number")
+                        ElseIf dt = 7 OrElse dt = 133 OrElse dt = 135 OrElse dt = 131 Then
+                            PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            PriRelType.Add("Date")
+                        ElseIf dt = 6 Then
+                            PriRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            PriRelType.Add("Currency")
 
+                        End If
                     End If
-                End If
-            Next
-            For l As Object = 0 To PriRelName.Count - 1
-                If PriRelName(l) = SelCol Then
-                    ColFld = CStr(PriRelName(l))
-                    ColType = CStr(PriRelType(l))
-                    Exit For
-                End If
-            Next
-            connection.Close()
+                Next
+                For l As Object = 0 To PriRelName.Count - 1
+                    If PriRelName(l) = SelCol Then
+                        ColFld = CStr(PriRelName(l))
+                        ColType = CStr(PriRelType(l))
+                        Exit For
+                    End If
+                Next
+                connection.Close()
             End Using
 
         Catch ex As Exception
@@ -181,42 +181,42 @@ Partial Public Class FrmJoinFiles
                 setabname = "'" & setabname & "'"
             End If
             Using connection As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            connection.Open()
-            Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
-            Dim odbcform As New FrmJoinFiles
-            Dim tableIndex As Integer
-            For i As Integer = 0 To schemaCol.Rows.Count - 1
-                If (schemaTable.Rows(tableIndex)("TABLE_TYPE").ToString() = "TABLE") Then
-                    Dim dt As Object = schemaCol.Rows(i)("DATA_TYPE")
+                connection.Open()
+                Dim schemaTable As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                Dim schemaCol As DataTable = connection.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
+                Dim odbcform As New FrmJoinFiles
+                Dim tableIndex As Integer
+                For i As Integer = 0 To schemaCol.Rows.Count - 1
+                    If (schemaTable.Rows(tableIndex)("TABLE_TYPE").ToString() = "TABLE") Then
+                        Dim dt As Object = schemaCol.Rows(i)("DATA_TYPE")
 
-                    If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("text")
-                    ElseIf dt = 3 OrElse dt = 4 OrElse
-                                             dt = 2 OrElse dt = 14 OrElse dt = 5 OrElse dt = 131 OrElse
-                                             dt = 16 OrElse dt = 21 OrElse dt = 19 OrElse dt = 18 OrElse
-                                             dt = 17 OrElse dt = 20 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("Number")
-                    ElseIf dt = 7 OrElse dt = 133 OrElse dt = 135 OrElse dt = 131 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("Date")
-                    ElseIf dt = 6 Then
-                        SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
-                        SecRelType.Add("Currency")
+                        If dt = 130 OrElse dt = 201 OrElse dt = 129 OrElse dt = 202 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("text")
+                        ElseIf dt = 3 OrElse dt = 4 OrElse
+                                                 dt = 2 OrElse dt = 14 OrElse dt = 5 OrElse dt = 131 OrElse
+                                                 dt = 16 OrElse dt = 21 OrElse dt = 19 OrElse dt = 18 OrElse
+                                                 dt = 17 OrElse dt = 20 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("Number")
+                        ElseIf dt = 7 OrElse dt = 133 OrElse dt = 135 OrElse dt = 131 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("Date")
+                        ElseIf dt = 6 Then
+                            SecRelName.Add(schemaCol.Rows(i)("COLUMN_NAME").ToString())
+                            SecRelType.Add("Currency")
 
+                        End If
                     End If
-                End If
-            Next
-            For l As Object = 0 To SecRelName.Count - 1
-                If SecRelName(l) = SelCol Then
-                    ColName = CStr(SecRelName(l))
-                    ColFld = CStr(SecRelType(l))
-                    Exit For
-                End If
-            Next
-            connection.Close()
+                Next
+                For l As Object = 0 To SecRelName.Count - 1
+                    If SecRelName(l) = SelCol Then
+                        ColName = CStr(SecRelName(l))
+                        ColFld = CStr(SecRelType(l))
+                        Exit For
+                    End If
+                Next
+                connection.Close()
             End Using
 
         Catch ex As Exception

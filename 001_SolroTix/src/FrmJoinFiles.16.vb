@@ -228,20 +228,20 @@ Partial Public Class FrmJoinFiles 'THIS IS THE JOIN FORM.
             SConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         End If
         Try
-        SConnection.Open()
-        Dim SSQlQuery As String = Nothing
-        Dim SSQL_Command As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand()
-        ' The "$" suffix makes the ACE provider address a whole worksheet rather than a named
-        ' range.
-        SSQlQuery = "SELECT Count(*) As N From (SELECT DISTINCT([" & lstJoinSecFlds.SelectedItem & "]) From [" & cboJoinSecFiles.SelectedItem.ToString() & "$])"
-        SSQL_Command = New System.Data.OleDb.OleDbCommand(SSQlQuery, SConnection)
-        Dim SSQL_Reader As System.Data.OleDb.OleDbDataReader = SSQL_Command.ExecuteReader
-        ' The count query returns one row, so Validation ends up holding that single value.
-        While SSQL_Reader.Read()
-            Validation = CInt((SSQL_Reader(0).ToString))
-        End While
-        SSQL_Reader.Close()
-        SSQL_Command.Cancel()
+            SConnection.Open()
+            Dim SSQlQuery As String = Nothing
+            Dim SSQL_Command As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand()
+            ' The "$" suffix makes the ACE provider address a whole worksheet rather than a named
+            ' range.
+            SSQlQuery = "SELECT Count(*) As N From (SELECT DISTINCT([" & lstJoinSecFlds.SelectedItem & "]) From [" & cboJoinSecFiles.SelectedItem.ToString() & "$])"
+            SSQL_Command = New System.Data.OleDb.OleDbCommand(SSQlQuery, SConnection)
+            Dim SSQL_Reader As System.Data.OleDb.OleDbDataReader = SSQL_Command.ExecuteReader
+            ' The count query returns one row, so Validation ends up holding that single value.
+            While SSQL_Reader.Read()
+                Validation = CInt((SSQL_Reader(0).ToString))
+            End While
+            SSQL_Reader.Close()
+            SSQL_Command.Cancel()
         Finally
             SConnection.Dispose()
         End Try

@@ -107,15 +107,15 @@ Partial Public Class FrmJoinFiles
                 Dim ws5 As String = Nothing
                 Try
 
-                ws5 = Cbo_SecFile.SelectedItem.ToString
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ws5).Select()
-                Globals.ThisAddIn.Application.Sheets(ws5).Activate()
+                    ws5 = Cbo_SecFile.SelectedItem.ToString
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ws5).Select()
+                    Globals.ThisAddIn.Application.Sheets(ws5).Activate()
 
-                Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ws5).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(GlobalVariable1.AVSheet))
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(ws5).Copy(After:=Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(GlobalVariable1.AVSheet))
                 Finally
-                ' The workbook is closed by the same name it was opened under, once the copy
-                ' is done or has failed.
-                Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
+                    ' The workbook is closed by the same name it was opened under, once the copy
+                    ' is done or has failed.
+                    Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
                 End Try
                 ' The name is read back from the active sheet, not taken from ws5, because Excel
                 ' renames a copy whose name is already taken, e.g. "Data (2)".

@@ -869,59 +869,59 @@ Public Class FrmJoinFiles1
             ' HDR=YES makes the first row supply the column names. s must already hold the
             ' workbook path, because it is set outside this method.
             Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            con.Open()
-            dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                con.Open()
+                dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
-            ' The table names used by the provider end in $, and names containing spaces, or
-            ' numbers, are quoted: "My Sheet" becomes "'My Sheet$'" and "Data" becomes "Data$".
-            setabname = Sheet
-            If setabname.Contains(" ") OrElse IsNumeric(setabname) Then
-                setabname = "'" & setabname & "$" & "'"
-            Else
-                setabname = setabname & "$"
-            End If
-            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
-                                      {Nothing, Nothing, setabname, Nothing})
+                ' The table names used by the provider end in $, and names containing spaces, or
+                ' numbers, are quoted: "My Sheet" becomes "'My Sheet$'" and "Data" becomes "Data$".
+                setabname = Sheet
+                If setabname.Contains(" ") OrElse IsNumeric(setabname) Then
+                    setabname = "'" & setabname & "$" & "'"
+                Else
+                    setabname = setabname & "$"
+                End If
+                dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
+                                          {Nothing, Nothing, setabname, Nothing})
 
-            Dim DataType As Object
-            For i = 0 To dtColumns.Rows.Count - 1
-                ' SchemaRow is never changed from 0, so every column row is tested against the
-                ' TABLE_TYPE of the first schema table.
-                If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
-                    DataType = dtColumns.Rows(i)("DATA_TYPE")
-                    ' Columns whose DATA_TYPE is in none of these groups are not listed.
-                    Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
-                    If bl Then
-                        lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                        SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                    Else
-                        'Number
-                        bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
-
+                Dim DataType As Object
+                For i = 0 To dtColumns.Rows.Count - 1
+                    ' SchemaRow is never changed from 0, so every column row is tested against the
+                    ' TABLE_TYPE of the first schema table.
+                    If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
+                        DataType = dtColumns.Rows(i)("DATA_TYPE")
+                        ' Columns whose DATA_TYPE is in none of these groups are not listed.
+                        Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
                         If bl Then
                             lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                             SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                         Else
-                            'Date/Time
-                            bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
+                            'Number
+                            bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
+
                             If bl Then
                                 lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                                 SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                             Else
-                                'Currency
-                                bl = DataType = 6
+                                'Date/Time
+                                bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
                                 If bl Then
                                     lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                                     SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                Else
+                                    'Currency
+                                    bl = DataType = 6
+                                    If bl Then
+                                        lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                        SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
 
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
+                Next
 
-            con.Close()
+                con.Close()
             End Using
             Btn_Eql.Enabled = True
             ' When the counts agree, the header order read from row 1 replaces the order returned
@@ -1362,54 +1362,54 @@ Public Class FrmJoinFiles1
             Dim dtColumns As DataTable
 
             Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            con.Open()
-            dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
-                                      {Nothing, Nothing, setabname, Nothing})
-            Dim fc3 As New FrmJoinFiles
+                con.Open()
+                dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
+                                          {Nothing, Nothing, setabname, Nothing})
+                Dim fc3 As New FrmJoinFiles
 
-            For i = 0 To dtColumns.Rows.Count - 1
-                If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
-                    Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
-                    Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
-                    If bl Then
-                        ' SecRelName and SecRelType are only ever appended to, and they stay
-                        ' paired by index. Entries from earlier calls stay ahead of new ones, so
-                        ' the first type ever stored for a column name is the one returned below.
-                        SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                        SecRelType.Add("text")
-                    Else
-                        bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
+                For i = 0 To dtColumns.Rows.Count - 1
+                    If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
+                        Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
+                        Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
                         If bl Then
+                            ' SecRelName and SecRelType are only ever appended to, and they stay
+                            ' paired by index. Entries from earlier calls stay ahead of new ones, so
+                            ' the first type ever stored for a column name is the one returned below.
                             SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                            SecRelType.Add("Number")
+                            SecRelType.Add("text")
                         Else
-                            bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
+                            bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
                             If bl Then
                                 SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                SecRelType.Add("Date")
+                                SecRelType.Add("Number")
                             Else
-                                bl = DataType = 6
+                                bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
                                 If bl Then
                                     SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                    SecRelType.Add("Currency")
+                                    SecRelType.Add("Date")
+                                Else
+                                    bl = DataType = 6
+                                    If bl Then
+                                        SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                        SecRelType.Add("Currency")
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
+                Next
 
 
-            For i = 0 To SecRelName.Count - 1
-                ' Option Compare Text makes the name match ignore case.
-                If SecRelName(i) = SelCol Then
-                    RelName = SecRelName(i)
-                    RetColType = SecRelType(i)
-                    Exit For
-                End If
-            Next
-            con.Close()
+                For i = 0 To SecRelName.Count - 1
+                    ' Option Compare Text makes the name match ignore case.
+                    If SecRelName(i) = SelCol Then
+                        RelName = SecRelName(i)
+                        RetColType = SecRelType(i)
+                        Exit For
+                    End If
+                Next
+                con.Close()
             End Using
         Catch ex As Exception
 
@@ -1431,52 +1431,52 @@ Public Class FrmJoinFiles1
             Dim dtColumns As DataTable
 
             Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            con.Open()
-            dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            ' tabname is passed as stored, with its $ and quotes, unlike the stripped form shown
-            ' in Cbo_PriFile.
-            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
-                                      {Nothing, Nothing, tabname, Nothing})
-            Dim fc3 As New FrmJoinFiles
-            For i = 0 To dtColumns.Rows.Count - 1
-                If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
-                    Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
-                    Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
-                    If bl Then
-                        ' Same rule as RelSecFlds: PriRelName and PriRelType grow on every call,
-                        ' and the earliest matching entry wins.
-                        PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                        PriRelType.Add("text")
-                    Else
-                        bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
+                con.Open()
+                dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                ' tabname is passed as stored, with its $ and quotes, unlike the stripped form shown
+                ' in Cbo_PriFile.
+                dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
+                                          {Nothing, Nothing, tabname, Nothing})
+                Dim fc3 As New FrmJoinFiles
+                For i = 0 To dtColumns.Rows.Count - 1
+                    If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
+                        Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
+                        Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
                         If bl Then
+                            ' Same rule as RelSecFlds: PriRelName and PriRelType grow on every call,
+                            ' and the earliest matching entry wins.
                             PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                            PriRelType.Add("Number")
+                            PriRelType.Add("text")
                         Else
-                            bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
+                            bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
                             If bl Then
                                 PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                PriRelType.Add("Date")
+                                PriRelType.Add("Number")
                             Else
-                                bl = DataType = 6
+                                bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
                                 If bl Then
                                     PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                    PriRelType.Add("Currency")
+                                    PriRelType.Add("Date")
+                                Else
+                                    bl = DataType = 6
+                                    If bl Then
+                                        PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                        PriRelType.Add("Currency")
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
+                Next
 
-            For i = 0 To PriRelName.Count - 1
-                If PriRelName(i) = SelCol Then
-                    RelName = PriRelName(i)
-                    RetColType = PriRelType(i)
-                    Exit For
-                End If
-            Next
-            con.Close()
+                For i = 0 To PriRelName.Count - 1
+                    If PriRelName(i) = SelCol Then
+                        RelName = PriRelName(i)
+                        RetColType = PriRelType(i)
+                        Exit For
+                    End If
+                Next
+                con.Close()
             End Using
         Catch ex As Exception
 

@@ -300,17 +300,17 @@ GoTolblEnd: 'GotoLabel to end program
             Dim SelCol As String = CBOMask.SelectedItem
             If Svr_sCAAT_Active = False Then
                 Using conn5 As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                conn5.Open()
-                Dim vSQL5 As Object = "select max(Len(" & SEL & ")) from [" & tabname & "]"
-                Dim cmd5 As OleDbCommand = New OleDbCommand(vSQL5, conn5)
-                cmd5.CommandType = CommandType.Text
-                Using dr5 As OleDbDataReader = cmd5.ExecuteReader
-                While dr5.Read
-                    FieldLen = Val(dr5(0).ToString)
-                End While
-                dr5.Close()
-                End Using
-                conn5.Close()
+                    conn5.Open()
+                    Dim vSQL5 As Object = "select max(Len(" & SEL & ")) from [" & tabname & "]"
+                    Dim cmd5 As OleDbCommand = New OleDbCommand(vSQL5, conn5)
+                    cmd5.CommandType = CommandType.Text
+                    Using dr5 As OleDbDataReader = cmd5.ExecuteReader
+                        While dr5.Read
+                            FieldLen = Val(dr5(0).ToString)
+                        End While
+                        dr5.Close()
+                    End Using
+                    conn5.Close()
                 End Using
                 Colname = CompPriFlds(SelCol)
             End If

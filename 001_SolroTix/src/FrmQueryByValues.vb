@@ -162,29 +162,29 @@ Public Class FrmQueryByValues
 
                         Svr_cnDB123.Open()
                         Try
-                        Dim CmdMax As OleDbCommand = New OleDbCommand(strQuery, Svr_cnDB123)
-                        CmdMax.CommandType = CommandType.Text
-                        Dim READERMax As OleDbDataReader = CmdMax.ExecuteReader()
+                            Dim CmdMax As OleDbCommand = New OleDbCommand(strQuery, Svr_cnDB123)
+                            CmdMax.CommandType = CommandType.Text
+                            Dim READERMax As OleDbDataReader = CmdMax.ExecuteReader()
 
-                        While READERMax.Read()
-                            resultqry = READERMax.Item(0).ToString
-                        End While
-                        READERMax.Close()
-                        DDB = resultqry
+                            While READERMax.Read()
+                                resultqry = READERMax.Item(0).ToString
+                            End While
+                            READERMax.Close()
+                            DDB = resultqry
 
-                        Dim strQuery1 = "Select max([" & sender.Text & "]) From [" & tabname & "]"
-                        Dim CmdMax2 As OleDbCommand = New OleDbCommand(strQuery1, Svr_cnDB123)
-                        CmdMax2.CommandType = CommandType.Text
-                        Dim READERMax2 As OleDbDataReader = CmdMax2.ExecuteReader()
+                            Dim strQuery1 = "Select max([" & sender.Text & "]) From [" & tabname & "]"
+                            Dim CmdMax2 As OleDbCommand = New OleDbCommand(strQuery1, Svr_cnDB123)
+                            CmdMax2.CommandType = CommandType.Text
+                            Dim READERMax2 As OleDbDataReader = CmdMax2.ExecuteReader()
 
-                        While READERMax2.Read()
-                            resultqry = READERMax2.Item(0).ToString
-                        End While
-                        READERMax2.Close()
-                        DDE = resultqry
+                            While READERMax2.Read()
+                                resultqry = READERMax2.Item(0).ToString
+                            End While
+                            READERMax2.Close()
+                            DDE = resultqry
 
                         Finally
-                        Svr_cnDB123.Close()
+                            Svr_cnDB123.Close()
                         End Try
                     End If
                     DateTimeBig.Text = DDB

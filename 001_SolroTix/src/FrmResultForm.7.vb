@@ -37,14 +37,14 @@ Partial Public Class FrmResultForm
         Dim minaadapterData As New OleDbDataAdapter(QryString, cnt)
         Dim minaDatasetData As New DataSet
         Try
-        minaadapterData.Fill(minaDatasetData, "MyTable")
-        ' resultsetData is created with New, so the Merge branch is the one that runs.
-        If IsNothing(resultsetData) Then
-            resultsetData = minaDatasetData.Tables(0)
-        Else
-            'if datatable has values, merge to resultsetData
-            resultsetData.Merge(minaDatasetData.Tables(0))
-        End If
+            minaadapterData.Fill(minaDatasetData, "MyTable")
+            ' resultsetData is created with New, so the Merge branch is the one that runs.
+            If IsNothing(resultsetData) Then
+                resultsetData = minaDatasetData.Tables(0)
+            Else
+                'if datatable has values, merge to resultsetData
+                resultsetData.Merge(minaDatasetData.Tables(0))
+            End If
 
         Finally
             cnt.Close()

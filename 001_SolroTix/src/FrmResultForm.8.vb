@@ -304,53 +304,53 @@ Partial Public Class FrmResultForm
         Dim xlsAppWorksheets As Excel.Workbook = Nothing
         Dim xlsAppWorksheet As Excel.Worksheet = Nothing
         Try
-        xlsAppWorksheets = xlsApp.Workbooks.Add
-        xlsAppWorksheet = xlsAppWorksheets.ActiveSheet
+            xlsAppWorksheets = xlsApp.Workbooks.Add
+            xlsAppWorksheet = xlsAppWorksheets.ActiveSheet
 
-        ' Export column names 
-        With dtTemp
-            Dim col As DataColumn
-            Dim row1 As DataRow
-            Dim colIndex As Integer = 0
-            Dim rowIndex As Integer = 0
-            For Each col In .Columns
-                colIndex = colIndex + 1
-                Dim AlpKeyHdr As Integer = Len(col.ColumnName)
-                Dim myWord As String
-                myWord = col.ColumnName
-                myWord = myWord.Substring(0, 1)
-                If (myWord.ToString = "'") Then
-                    ' Excel treats a leading apostrophe as a hidden text prefix, so a second one
-                    ' is added to keep it visible. A header 'Amt is written as ''Amt and shown as
-                    ' 'Amt.
-                    xlsAppWorksheet.Cells.Item(1, colIndex) = "'" & col.ColumnName
-                Else
-                    xlsAppWorksheet.Cells.Item(1, colIndex) = col.ColumnName
-                End If
-            Next
-            For Each row1 In .Rows
-                rowIndex = rowIndex + 1
-                colIndex = 0
+            ' Export column names 
+            With dtTemp
+                Dim col As DataColumn
+                Dim row1 As DataRow
+                Dim colIndex As Integer = 0
+                Dim rowIndex As Integer = 0
                 For Each col In .Columns
                     colIndex = colIndex + 1
-                    xlsAppWorksheet.Cells.Item(rowIndex + 1, colIndex) = row1.Item(col.ColumnName)
+                    Dim AlpKeyHdr As Integer = Len(col.ColumnName)
+                    Dim myWord As String
+                    myWord = col.ColumnName
+                    myWord = myWord.Substring(0, 1)
+                    If (myWord.ToString = "'") Then
+                        ' Excel treats a leading apostrophe as a hidden text prefix, so a second one
+                        ' is added to keep it visible. A header 'Amt is written as ''Amt and shown as
+                        ' 'Amt.
+                        xlsAppWorksheet.Cells.Item(1, colIndex) = "'" & col.ColumnName
+                    Else
+                        xlsAppWorksheet.Cells.Item(1, colIndex) = col.ColumnName
+                    End If
                 Next
-            Next
-        End With
-        xlsAppWorksheet.Columns.AutoFit()
-        xlsAppWorksheets.SaveAs(fileNameAndPath)
+                For Each row1 In .Rows
+                    rowIndex = rowIndex + 1
+                    colIndex = 0
+                    For Each col In .Columns
+                        colIndex = colIndex + 1
+                        xlsAppWorksheet.Cells.Item(rowIndex + 1, colIndex) = row1.Item(col.ColumnName)
+                    Next
+                Next
+            End With
+            xlsAppWorksheet.Columns.AutoFit()
+            xlsAppWorksheets.SaveAs(fileNameAndPath)
         Finally
 
-        ' The order is: worksheet released, workbook closed and released, Excel quit last. Any COM
-        ' reference still held keeps the Excel process alive after Quit.
-        ReleaseObject(xlsAppWorksheet)
-        If xlsAppWorksheets IsNot Nothing Then xlsAppWorksheets.Close(False)
-        ReleaseObject(xlsAppWorksheets)
-        xlsApp.Quit()
-        ReleaseObject(xlsApp)
-        ' Collecting finalizes wrappers still held implicitly, for example those created by
-        ' Cells.Item, so Excel can exit.
-        GC.Collect()
+            ' The order is: worksheet released, workbook closed and released, Excel quit last. Any COM
+            ' reference still held keeps the Excel process alive after Quit.
+            ReleaseObject(xlsAppWorksheet)
+            If xlsAppWorksheets IsNot Nothing Then xlsAppWorksheets.Close(False)
+            ReleaseObject(xlsAppWorksheets)
+            xlsApp.Quit()
+            ReleaseObject(xlsApp)
+            ' Collecting finalizes wrappers still held implicitly, for example those created by
+            ' Cells.Item, so Excel can exit.
+            GC.Collect()
         End Try
 
         ' DateDifference results use the query from DateDiffFunction instead of the random sample.

@@ -284,21 +284,21 @@ Partial Public Class FrmResultMain
             Dim krdr As OleDbDataReader = Nothing
             adcnn.Open()
             Try
-            kstr = Nothing
-            ktest = Nothing
-            ' The prefix is the first cc characters of the field in the first row only. Every gap
-            ' bound then gets that same prefix, so this assumes all values share it. If the sheet
-            ' is empty, kstr stays Nothing and the bounds carry no prefix.
-            ktest = "Select top 1 left(" & gReFirstFld & "," & cc & ") from [" & tabname & "]"
-            kcmd = New OleDbCommand(ktest, adcnn)
-            kcmd.CommandType = CommandType.Text
-            krdr = kcmd.ExecuteReader()
-            While krdr.Read()
-                kstr = krdr.Item(0).ToString
-            End While
+                kstr = Nothing
+                ktest = Nothing
+                ' The prefix is the first cc characters of the field in the first row only. Every gap
+                ' bound then gets that same prefix, so this assumes all values share it. If the sheet
+                ' is empty, kstr stays Nothing and the bounds carry no prefix.
+                ktest = "Select top 1 left(" & gReFirstFld & "," & cc & ") from [" & tabname & "]"
+                kcmd = New OleDbCommand(ktest, adcnn)
+                kcmd.CommandType = CommandType.Text
+                krdr = kcmd.ExecuteReader()
+                While krdr.Read()
+                    kstr = krdr.Item(0).ToString
+                End While
 
-            krdr.Close()
-            kcmd.Cancel()
+                krdr.Close()
+                kcmd.Cancel()
             Finally
                 If krdr IsNot Nothing Then krdr.Close()
                 adcnn.Close()

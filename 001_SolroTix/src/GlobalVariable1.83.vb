@@ -657,18 +657,18 @@ Partial Public Class GlobalVariable1
             Dim strNum As String = Nothing
             Dim N_strSQL As String = Nothing
             Try
-            ' The prefix is read from one row only, so every value in the field is taken to share
-            ' the same first jj characters. With no rows, strNum stays Nothing and adds nothing
-            ' when joined.
-            N_strSQL = "Select top 1 left(" & gReFirstFld & "," & jj & ") from [" & tabname & "]"
-            cmdOle = New OleDb.OleDbCommand(N_strSQL, ConnOle)
-            cmdOle.CommandType = CommandType.Text
-            rdrOle = cmdOle.ExecuteReader()
-            While rdrOle.Read
-                strNum = rdrOle.Item(0).ToString()
-            End While
-            rdrOle.Close()
-            cmdOle.Cancel()
+                ' The prefix is read from one row only, so every value in the field is taken to share
+                ' the same first jj characters. With no rows, strNum stays Nothing and adds nothing
+                ' when joined.
+                N_strSQL = "Select top 1 left(" & gReFirstFld & "," & jj & ") from [" & tabname & "]"
+                cmdOle = New OleDb.OleDbCommand(N_strSQL, ConnOle)
+                cmdOle.CommandType = CommandType.Text
+                rdrOle = cmdOle.ExecuteReader()
+                While rdrOle.Read
+                    strNum = rdrOle.Item(0).ToString()
+                End While
+                rdrOle.Close()
+                cmdOle.Cancel()
             Finally
                 If rdrOle IsNot Nothing Then rdrOle.Close()
                 ConnOle.Close()
