@@ -506,6 +506,7 @@ Gotolabel:
         If Rb_ExcelSheet.Checked Then
             Dim objfrm As New Frm_ExcelSheet_Location
             objfrm.ShowDialog()
+            objfrm.Dispose()
         ElseIf Rb_ResultForm.Checked Then
 
         End If
@@ -1079,7 +1080,7 @@ Gotolabel:
                                         Try
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim ExcelSheetLoc_WBLocn As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = ExcelSheetLoc_WBName
+                                                NewFileName = eLambda_WorksheetName & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                                                 Dim m As Integer = 0
                                                 m = AryClassifyFld.Count
                                                 Select Case m

@@ -386,6 +386,7 @@ Public Class FrmAnalysisTotal
       ' ExcelSheetLoc values.
       Dim Frm_ExcelSheet_Location As New Frm_ExcelSheet_Location
       Frm_ExcelSheet_Location.ShowDialog()
+      Frm_ExcelSheet_Location.Dispose()
     Else
       If Rb_ResultForm.Checked Then
       End If
@@ -575,7 +576,7 @@ Public Class FrmAnalysisTotal
                         Try
                           If ExcelSheetLoc_NewWB = "New_WB" Then
                             Dim Str_WbLocatin As String = ExcelSheetLoc_WBLocation
-                            NewFileName = ExcelSheetLoc_WBName
+                            NewFileName = exws & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                             Select Case AryClassifyFld.Count
                               Case 1
                                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()

@@ -52,6 +52,7 @@ Partial Class FrmDataIdentifyDuplicatesNew
                     ' skipping the export, the audit log and the dialog.
                     If HarmoniseSheetStatus = "HarmonisedTrue" Then
                         Me.Close()
+                        EndProgressBar()
                         GoTo Local
                     Else
                         ' This exits before alerts and screen updating are turned off, so nothing
@@ -200,23 +201,23 @@ SearchFormat:=False).Select
                                     Dim BCol As String = Globals.ThisAddIn.Application.Selection.Address
                                     BCol = REMOVEALPHA(BCol)
 
-                                    ' Numbering restarts at 1 whenever a row's value differs from
-                                    ' the row above, and rises by 1 while the value repeats. Only
-                                    ' adjacent equal values share a sequence, so A, A, B, A gives
-                                    ' 1, 2, 1, 1. The numbers count duplicates only if rows are
-                                    ' already grouped by this column.
+                                    ' Each value's occurrences are numbered in row order, so A, A,
+                                    ' B, A gives 1, 2, 1, 3. Equal values need not be next to each
+                                    ' other.
                                     Dim Cnt As Integer = 0 ''Row Count Value
                                     Dim Str1 As String = ""
+                                    Dim Seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
                                     For RowDat As Integer = 2 To CurRows
                                         Dim Str2 As String = CStr(Globals.ThisAddIn.Application.Range(BCol & RowDat).Value)
-                                        ' Option Compare Text makes this comparison
-                                        ' case-insensitive, so "abc" followed by "ABC" continues
-                                        ' the same sequence.
-                                        If Str1 = Str2 Then
+                                        ' The dictionary ignores case, so "abc" and "ABC" count as
+                                        ' the same value.
+                                        If Str2 Is Nothing Then Str2 = ""
+                                        If Seen.TryGetValue(Str2, Cnt) Then
                                             Cnt = Cnt + 1
                                         Else
                                             Cnt = 1
                                         End If
+                                        Seen(Str2) = Cnt
                                         Globals.ThisAddIn.Application.Range(AddrColRes & RowDat).Value = Cnt
                                         Str1 = Str2
                                     Next
@@ -317,18 +318,17 @@ SearchFormat:=False).Select
                                     Call STartProgressBar()
                                     ' Each pass reads SelectedUniqueColName(dup), which is filled
                                     ' only when unique serial numbers were added above. An error
-                                    ' in one pass is caught inside the loop, so the remaining
+                                    ' in one pass is shown inside the loop, and the remaining
                                     ' columns still run.
+                                    Dim ShtNameSec As String  ''Temp Sheet Name
+#Disable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
+                                    ' This is read once before the passes, so every pass
+                                    ' queries the sheet that was active when grouping began.
+                                    ShtNameSec = Globals.ThisAddIn.Application.ActiveSheet.Name
+#Enable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
                                     For dup = 0 To SelectedColName.Count - 1
                                         GFName = "IdentifyDuplicates_QuickSummarise"
 
-                                        Dim ShtNameSec As String  ''Temp Sheet Name
-#Disable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
-                                        ' This is read at the start of each pass, so a pass
-                                        ' queries whichever sheet the previous pass's export left
-                                        ' active.
-                                        ShtNameSec = Globals.ThisAddIn.Application.ActiveSheet.Name
-#Enable Warning BC42016 ' Conversion from 'Object' to 'String' is not allowed when using the Strict option or the Option Strict statement.
                                         Try
                                             Dim QryStc As String
                                             ' For column Vendor on sheet Dups this builds: Select
@@ -416,8 +416,10 @@ SearchFormat:=False).Select
                                                     End If
                                                 End If
                                             End With
+                                            FrmNav1.Dispose()
                                         Catch ex As Exception
-
+                                            Call EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
 
                                     Next
@@ -428,11 +430,17 @@ SearchFormat:=False).Select
                                 Call EndProgressBar()
                             End Try
 
+                            ' The clean-ups above act on the exported sheets, so the source sheet
+                            ' gets its blanks back here.
+                            If Rb_WithBlank.Checked = True Then
+                                RestoreBlankPlaceholders(Globals.ThisAddIn.Application.Workbooks(Cp).Worksheets(ActiveSheetName))
+                            End If
 
                             ' This path ends here, so the audit log, the dialog and the clean-up
                             ' after Local are not reached.
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                             Globals.ThisAddIn.Application.ScreenUpdating = True
+                            .Dispose()
                             Exit Sub
                         End If
                         ' This is reached when the result is not exported to a sheet. Execution

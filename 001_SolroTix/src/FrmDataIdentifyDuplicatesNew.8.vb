@@ -137,8 +137,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                             ' "Sheet1" becomes "Sheet1$".
                             [tabname] = iv & "$"
                             Dim actsheet As String
-                            ' Sorting and numbering below act on the active sheet. iv is used only
-                            ' for the table name and the progress text.
+                            ' Sorting and numbering below act on the active sheet, so sheet iv is
+                            ' activated first.
+                            Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(iv).Activate()
                             actsheet = Globals.ThisAddIn.Application.ActiveSheet.Name
 
                             Try
@@ -234,21 +235,21 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                 srn = REMOVEALPHA(srn)
                                 Dim cvalue As Integer = 0
                                 Dim pvalue As String = ""
-                                ' The running count works only because the rows were first sorted
-                                ' on the detected fields, which puts equal values next to each
-                                ' other. Example: sorted values A, A, A, B give 1, 2, 3, 1;
-                                ' unsorted A, A, B, A would give 1, 2, 1, 1.
+                                Dim seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
+                                ' Each value's occurrences are numbered in row order, so equal
+                                ' values need not be next to each other. Example: A, A, B, A give
+                                ' 1, 2, 1, 3, sorted or not.
                                 For r = 2 To CInt(rcount)
                                     Dim CurrentValue As String = Globals.ThisAddIn.Application.Range(srn & r & "").Value
-                                    ' Option Compare Text makes this comparison case-insensitive,
-                                    ' so "abc" after "ABC" counts as a repeat. A blank first cell
-                                    ' equals the initial empty pvalue, but cvalue starts at 0, so
-                                    ' that row still gets 1.
-                                    If pvalue = CurrentValue Then
+                                    ' The dictionary ignores case, so "abc" after "ABC" counts as a
+                                    ' repeat.
+                                    If CurrentValue Is Nothing Then CurrentValue = ""
+                                    If seen.TryGetValue(CurrentValue, cvalue) Then
                                         cvalue = cvalue + 1
                                     Else
                                         cvalue = 1
                                     End If
+                                    seen(CurrentValue) = cvalue
                                     Globals.ThisAddIn.Application.Range(COLUMNA & r & "").Value = cvalue
 
                                     pvalue = CurrentValue
@@ -263,9 +264,9 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                     ' order.
                                     For LoopNoGroup = 0 To SelectedColName.Count - 1
                                         GFName = "IdentifyDuplicates_QuickSummarise"
-                                        ' name is re-read on each pass, so after an earlier export
-                                        ' it is whatever sheet is active at that moment.
-                                        Dim name As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+                                        ' name is the listed sheet, so every pass queries the
+                                        ' source data.
+                                        Dim name As String = iv
                                         Try
                                             ' Example: field Amount on Sheet1 gives "Select
                                             ' [Amount],Count([Amount_SeqNo]) As Count_Amount_SeqNo
@@ -329,7 +330,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                     End If
                                                 End If
                                             End With
+                                            FrmNavi.Dispose()
                                         Catch ex As Exception
+                                            EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                     Next
                                     EndProgressBar()
@@ -509,6 +513,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                         ' restoring the Excel settings.
                                         If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                             Me.Close()
+                                            EndProgressBar()
                                             GoTo RestoreExcelSettings
                                         ElseIf cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
@@ -599,15 +604,18 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                         srn = REMOVEALPHA(srn)
                                                         Dim cvalue As Integer = 0
                                                         Dim pvalue As String = ""
-                                                        ' Counts reflect only consecutive repeats; equal
-                                                        ' values separated by other rows restart at 1.
+                                                        Dim seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
+                                                        ' Each value's occurrences are counted in row
+                                                        ' order; equal values need not be next to each other.
                                                         For r = 2 To CInt(rcount)
                                                             Dim CurrentValue As String = Globals.ThisAddIn.Application.Range(srn & r & "").Value
-                                                            If pvalue = CurrentValue Then
+                                                            If CurrentValue Is Nothing Then CurrentValue = ""
+                                                            If seen.TryGetValue(CurrentValue, cvalue) Then
                                                                 cvalue = cvalue + 1
                                                             Else
                                                                 cvalue = 1
                                                             End If
+                                                            seen(CurrentValue) = cvalue
                                                             Globals.ThisAddIn.Application.Range(COLUMNA & r & "").Value = cvalue
 
                                                             pvalue = CurrentValue
@@ -620,7 +628,7 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                 Try
                                                     If ExcelSheetLoc_NewWB = "New_WB" Then
                                                         Dim ExcelSheetLoc_WBLoc As String = ExcelSheetLoc_WBLocation
-                                                        NewFileName = ExcelSheetLoc_WBName
+                                                        NewFileName = iv & "_" & (i + 1) & "_" & ExcelSheetLoc_WBName
                                                         Dim sheetcount As Integer = 0
                                                         sheetcount = AryClassifyFld.Count
                                                         ' Sheets.Copy with no destination creates a new
@@ -682,13 +690,14 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                 Try
                                                     If Chk_GroupBy.Checked = True Then
                                                         STartProgressBar()
+                                                        Dim GroupSrcSheet As String = CreatedSheetName
                                                         For LoopNoGroup = 0 To SelectedColName.Count - 1
                                                             GFName = "IdentifyDuplicates_QuickSummarise"
-                                                            Dim name As String = Globals.ThisAddIn.Application.ActiveSheet.Name
+                                                            Dim name As String = GroupSrcSheet
                                                             Try
                                                                 ' The same query as in the all-rows branch, built
-                                                                ' from whichever sheet is active after the exports
-                                                                ' above.
+                                                                ' from the sheet exported above for this listed
+                                                                ' sheet.
                                                                 Dim cquery As String = "Select [" & SelectedColName(LoopNoGroup).ToString & "],Count([" & SelectedUniqueColName(LoopNoGroup).ToString & "]) As Count_" & SelectedUniqueColName(LoopNoGroup).ToString & " From [" & name & "$] Group By [" & SelectedColName(LoopNoGroup).ToString & "] Order By [" & SelectedColName(LoopNoGroup).ToString & "] Desc"
                                                                 gREQryStr = cquery
                                                                 Dim FrmNaviGroup As New FrmNavigate
@@ -744,7 +753,10 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                                         End If
                                                                     End If
                                                                 End With
+                                                                FrmNaviGroup.Dispose()
                                                             Catch ex As Exception
+                                                                EndProgressBar()
+                                                                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                             End Try
                                                         Next
                                                         EndProgressBar()
@@ -756,16 +768,17 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                             EndProgressBar()
                                         End If
                                     Else
-                                        ' A failed query stops the whole run here; later workbooks
-                                        ' and sheets are not processed.
+                                        ' A failed query skips this sheet; later workbooks and
+                                        ' sheets are still processed.
                                         MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         EndProgressBar()
-                                        Exit Sub
+                                        Continue For
                                     End If
 
                                 End If
 
                             End With
+                            FrmNavi.Dispose()
                         End If
                         ' Runs for every listed sheet name, whether found or not, on whatever
                         ' sheet is active.

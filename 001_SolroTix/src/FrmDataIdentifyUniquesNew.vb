@@ -272,6 +272,7 @@ Public Class FrmDataIdentifyUniquesNew
                         ' A harmonised sheet ends the run here, before the row count is checked.
                         If HarmoniseSheetStatus = "HarmonisedTrue" Then
                             Me.Close()
+                            EndProgressBar()
                             Globals.ThisAddIn.Application.DisplayAlerts = True
                             Globals.ThisAddIn.Application.ScreenUpdating = True
                             Exit Sub
@@ -451,6 +452,7 @@ Public Class FrmDataIdentifyUniquesNew
 
             Dim FExcelSheetLocation As New Frm_ExcelSheet_Location
             FExcelSheetLocation.ShowDialog()
+            FExcelSheetLocation.Dispose()
 
         ElseIf Rb_ResultForm.Checked = True Then
 
@@ -935,6 +937,7 @@ Public Class FrmDataIdentifyUniquesNew
                                 If FrmResultsEarlyBinding() = True Then
                                     If HarmoniseSheetStatus = "HarmonisedTrue" Then
                                         Me.Close()
+                                        EndProgressBar()
                                         Globals.ThisAddIn.Application.DisplayAlerts = True
                                         Globals.ThisAddIn.Application.ScreenUpdating = True
                                         Exit Sub
@@ -960,7 +963,7 @@ Public Class FrmDataIdentifyUniquesNew
                                                 'Export to Excel And Rename WorkBook Name in Excel Application
                                                 If ExcelSheetLoc_NewWB = "New_WB" Then
                                                     Dim SheetFileName As String = ExcelSheetLoc_WBLocation
-                                                    NewFileName = ExcelSheetLoc_WBName
+                                                    NewFileName = ExtSheetName & "_" & (i1 + 1) & "_" & ExcelSheetLoc_WBName
                                                     Select Case AryClassifyFld.Count
                                                         Case 1
                                                             Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(New String() {AryClassifyFld(0)}).Select()

@@ -656,6 +656,7 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
         If Rb_ExcelSheet.Checked = True Then
             Dim ExcelSheetForm As New Frm_ExcelSheet_Location
             ExcelSheetForm.ShowDialog()
+            ExcelSheetForm.Dispose()
         ElseIf Rb_ResultForm.Checked = True Then
 
         End If
@@ -921,7 +922,7 @@ L1:         Globals.ThisAddIn.Application.DisplayAlerts = True
                                     If ExcelSheetLoc_NewWB = "New_WB" Then
 
                                         Dim SavingLocation As String = ExcelSheetLoc_WBLocation
-                                        NewFileName = ExcelSheetLoc_WBName
+                                        NewFileName = sheetname & "_" & (xy + 1) & "_" & ExcelSheetLoc_WBName
 
                                         Dim SefFilter As Integer = 0
 

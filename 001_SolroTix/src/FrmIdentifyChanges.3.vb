@@ -138,11 +138,11 @@ Partial Public Class FrmIdentifyChanges
                 End If
 
                 ' Jet reads a worksheet as the table "name$". Names with a space, a leading digit
-                ' 1–9 or any of the listed punctuation are also wrapped in single quotes. "Data"
+                ' 0–9 or any of the listed punctuation are also wrapped in single quotes. "Data"
                 ' becomes [Data$] and "Old Data" becomes ['Old Data$'] in the FROM clause.
                 If Sheet1.Contains(" ") Then
                     Sheet1 = "'" & Sheet1 & "$'"
-                ElseIf (Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
+                ElseIf (Sheet1.StartsWith("0") Or Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
                 ElseIf (Sheet1.StartsWith("@") Or Sheet1.StartsWith("!") Or Sheet1.StartsWith("#") Or Sheet1.StartsWith("$") Or Sheet1.StartsWith("%") Or Sheet1.StartsWith("^") Or Sheet1.StartsWith("&") Or Sheet1.StartsWith("*") Or Sheet1.StartsWith("`")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
@@ -158,7 +158,7 @@ Partial Public Class FrmIdentifyChanges
 
                 If Sheet2.Contains(" ") Then
                     Sheet2 = "'" & Sheet2 & "$'"
-                ElseIf (Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
+                ElseIf (Sheet2.StartsWith("0") Or Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
                 ElseIf (Sheet2.StartsWith("@") Or Sheet2.StartsWith("!") Or Sheet2.StartsWith("#") Or Sheet2.StartsWith("$") Or Sheet2.StartsWith("%") Or Sheet2.StartsWith("^") Or Sheet2.StartsWith("&") Or Sheet2.StartsWith("*") Or Sheet2.StartsWith("`")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
@@ -235,10 +235,10 @@ Partial Public Class FrmIdentifyChanges
 
                 Try
                     ' CurrentRegion from A1 stops at the first fully blank row or column. Rows
-                    ' come from the new sheet and columns from the secondary source sheet. Any
+                    ' come from the new sheet and columns from the fields selected on both sides. Any
                     ' count that is not read stays 0, and a loop bounded by it does not run.
                     RowCount1 = wb.Cells(1, 1).CurrentRegion.Rows.Count
-                    ColCount1 = wb1.Cells(1, 1).CurrentRegion.Columns.Count
+                    ColCount1 = Math.Min(Pri_SelFieldOrder.Count, Sec_SelFieldOrder.Count)
                 Catch ex As Exception
 
                 End Try
@@ -456,7 +456,7 @@ Partial Public Class FrmIdentifyChanges
                     End Try
 
                 Catch ex As Exception
-
+                    Throw
 
                 End Try
 
@@ -522,12 +522,12 @@ Partial Public Class FrmIdentifyChanges
                         DGV_Extract.Rows(Indx).Cells(0).Value = Extract_WorksheetName.ToString
                         ' "$B$5" is shown as "B5".
                         DGV_Extract.Rows(Indx).Cells(1).Value = UCase(Replace(Extract_Address.Item(Indx).ToString, "$", ""))
-                        If Extract_PreviousValue.Item(Indx) = Nothing Then
+                        If Extract_PreviousValue.Item(Indx) Is Nothing Then
                             DGV_Extract.Rows(Indx).Cells(2).Value = ""
                         Else
                             DGV_Extract.Rows(Indx).Cells(2).Value = Extract_PreviousValue.Item(Indx).ToString
                         End If
-                        If Extract_LatestValue.Item(Indx) = Nothing Then
+                        If Extract_LatestValue.Item(Indx) Is Nothing Then
                             DGV_Extract.Rows(Indx).Cells(3).Value = ""
                         Else
                             DGV_Extract.Rows(Indx).Cells(3).Value = Extract_LatestValue.Item(Indx).ToString
@@ -680,7 +680,7 @@ Partial Public Class FrmIdentifyChanges
 
                 If Sheet1.Contains(" ") Then
                     Sheet1 = "'" & Sheet1 & "$'"
-                ElseIf (Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
+                ElseIf (Sheet1.StartsWith("0") Or Sheet1.StartsWith("1") Or Sheet1.StartsWith("2") Or Sheet1.StartsWith("3") Or Sheet1.StartsWith("4") Or Sheet1.StartsWith("5") Or Sheet1.StartsWith("6") Or Sheet1.StartsWith("7") Or Sheet1.StartsWith("8") Or Sheet1.StartsWith("9")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
                 ElseIf (Sheet1.StartsWith("@") Or Sheet1.StartsWith("!") Or Sheet1.StartsWith("#") Or Sheet1.StartsWith("$") Or Sheet1.StartsWith("%") Or Sheet1.StartsWith("^") Or Sheet1.StartsWith("&") Or Sheet1.StartsWith("*") Or Sheet1.StartsWith("`")) Then
                     Sheet1 = "'" & Sheet1 & "$'"
@@ -694,7 +694,7 @@ Partial Public Class FrmIdentifyChanges
 
                 If Sheet2.Contains(" ") Then
                     Sheet2 = "'" & Sheet2 & "$'"
-                ElseIf (Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
+                ElseIf (Sheet2.StartsWith("0") Or Sheet2.StartsWith("1") Or Sheet2.StartsWith("2") Or Sheet2.StartsWith("3") Or Sheet2.StartsWith("4") Or Sheet2.StartsWith("5") Or Sheet2.StartsWith("6") Or Sheet2.StartsWith("7") Or Sheet2.StartsWith("8") Or Sheet2.StartsWith("9")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
                 ElseIf (Sheet2.StartsWith("@") Or Sheet2.StartsWith("!") Or Sheet2.StartsWith("#") Or Sheet2.StartsWith("$") Or Sheet2.StartsWith("%") Or Sheet2.StartsWith("^") Or Sheet2.StartsWith("&") Or Sheet2.StartsWith("*") Or Sheet2.StartsWith("`")) Then
                     Sheet2 = "'" & Sheet2 & "$'"
@@ -773,7 +773,7 @@ Partial Public Class FrmIdentifyChanges
 
                 Try
                     RowCount1 = wb.Cells(1, 1).CurrentRegion.Rows.Count
-                    ColCount1 = wb1.Cells(1, 1).CurrentRegion.Columns.Count
+                    ColCount1 = Math.Min(Pri_SelFieldOrder.Count, Sec_SelFieldOrder.Count)
                 Catch ex As Exception
 
                 End Try
@@ -859,7 +859,7 @@ Partial Public Class FrmIdentifyChanges
                     End Try
 
                 Catch ex As Exception
-
+                    Throw
 
                 End Try
 

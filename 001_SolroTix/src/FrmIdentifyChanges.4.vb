@@ -293,14 +293,14 @@ Partial Public Class FrmIdentifyChanges
             Lb_Newsheet.Items.Clear()
             Dim tmp_Lb_Newsheet As New ArrayList
             Try
-                ' Application.Worksheets refers to the active workbook, so the sheet is looked up
-                ' there by name. Blank header cells are skipped, so the list can be shorter than
+                ' The sheet is looked up by name in the workbook chosen in ComboWorkBookName1.
+                ' Blank header cells are skipped, so the list can be shorter than
                 ' the column count.
-                Dim LColCount = Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).UsedRange.Columns.Count
+                Dim LColCount = Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).UsedRange.Columns.Count
                 For i = 1 To LColCount
 
-                    If Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
-                        tmp_Lb_Newsheet.Add(Globals.ThisAddIn.Application.Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value)
+                    If Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value IsNot Nothing Then
+                        tmp_Lb_Newsheet.Add(Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName1.Text).Worksheets(ComboSheetName1.SelectedItem.ToString()).Cells(1, i).value)
                     End If
                 Next
             Catch ex As Exception
@@ -322,12 +322,12 @@ Partial Public Class FrmIdentifyChanges
                 ' Overwrites the shared GlobalVariable1.setabname with the table name built below.
                 GlobalVariable1.setabname = ComboSheetName1.SelectedItem
                 ' Builds the table name OLE DB expects for this sheet. Names with a space, a
-                ' leading digit 1-9, or one of the listed symbols become 'Name$', and the rest
+                ' leading digit 0-9, or one of the listed symbols become 'Name$', and the rest
                 ' become Name$. Example: "Q1 Sales" gives "'Q1 Sales$'" and "Data" gives "Data$".
                 ' The column query below filters on this exact string.
                 If GlobalVariable1.setabname.Contains(" ") Then
                     GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'"
-                ElseIf GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
+                ElseIf GlobalVariable1.setabname.StartsWith("0") Or GlobalVariable1.setabname.StartsWith("1") Or GlobalVariable1.setabname.StartsWith("2") Or GlobalVariable1.setabname.StartsWith("3") Or GlobalVariable1.setabname.StartsWith("4") Or GlobalVariable1.setabname.StartsWith("5") Or GlobalVariable1.setabname.StartsWith("6") Or GlobalVariable1.setabname.StartsWith("7") Or GlobalVariable1.setabname.StartsWith("8") Or GlobalVariable1.setabname.StartsWith("9") Then
                     GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'"
                 ElseIf GlobalVariable1.setabname.StartsWith("@") Or GlobalVariable1.setabname.StartsWith("!") Or GlobalVariable1.setabname.StartsWith("#") Or GlobalVariable1.setabname.StartsWith("$") Or GlobalVariable1.setabname.StartsWith("%") Or GlobalVariable1.setabname.StartsWith("^") Or GlobalVariable1.setabname.StartsWith("&") Or GlobalVariable1.setabname.StartsWith("*") Or GlobalVariable1.setabname.StartsWith("`") Then
                     GlobalVariable1.setabname = "'" & GlobalVariable1.setabname & "$'"

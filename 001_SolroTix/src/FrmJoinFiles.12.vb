@@ -189,6 +189,7 @@ Partial Public Class FrmJoinFiles
                     Globals.ThisAddIn.Application.Cells(1, 1).Select()
                 Catch ex As Exception
                 End Try
+                Globals.ThisAddIn.Application.ScreenUpdating = True
 
 
 
@@ -210,7 +211,8 @@ Partial Public Class FrmJoinFiles
 
 
         Catch ex As Exception
-
+            Cursor = Cursors.Default
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub

@@ -862,67 +862,67 @@ Public Class FrmJoinFiles1
             Dim SecName As New ArrayList
             lst_SecFld.Items.Clear()
 
-            Dim con As New OleDbConnection
             Dim dtSchemaTable As New DataTable
             Dim dtColumns As New DataTable
             Dim SchemaRow As Integer
 
             ' HDR=YES makes the first row supply the column names. s must already hold the
             ' workbook path, because it is set outside this method.
-            con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            con.Open()
-            dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+            Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                con.Open()
+                dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
 
-            ' The table names used by the provider end in $, and names containing spaces are
-            ' quoted: "My Sheet" becomes "'My Sheet$'" and "Data" becomes "Data$".
-            setabname = Sheet
-            If setabname.Contains(" ") Then
-                setabname = "'" & setabname & "$" & "'"
-            Else
-                setabname = setabname & "$"
-            End If
-            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
-                                      {Nothing, Nothing, setabname, Nothing})
+                ' The table names used by the provider end in $, and names containing spaces, or
+                ' numbers, are quoted: "My Sheet" becomes "'My Sheet$'" and "Data" becomes "Data$".
+                setabname = Sheet
+                If setabname.Contains(" ") OrElse IsNumeric(setabname) Then
+                    setabname = "'" & setabname & "$" & "'"
+                Else
+                    setabname = setabname & "$"
+                End If
+                dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
+                                          {Nothing, Nothing, setabname, Nothing})
 
-            Dim DataType As Object
-            For i = 0 To dtColumns.Rows.Count - 1
-                ' SchemaRow is never changed from 0, so every column row is tested against the
-                ' TABLE_TYPE of the first schema table.
-                If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
-                    DataType = dtColumns.Rows(i)("DATA_TYPE")
-                    ' Columns whose DATA_TYPE is in none of these groups are not listed.
-                    Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
-                    If bl Then
-                        lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                        SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                    Else
-                        'Number
-                        bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
-
+                Dim DataType As Object
+                For i = 0 To dtColumns.Rows.Count - 1
+                    ' SchemaRow is never changed from 0, so every column row is tested against the
+                    ' TABLE_TYPE of the first schema table.
+                    If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
+                        DataType = dtColumns.Rows(i)("DATA_TYPE")
+                        ' Columns whose DATA_TYPE is in none of these groups are not listed.
+                        Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
                         If bl Then
                             lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                             SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                         Else
-                            'Date/Time
-                            bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
+                            'Number
+                            bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
+
                             If bl Then
                                 lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                                 SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                             Else
-                                'Currency
-                                bl = DataType = 6
+                                'Date/Time
+                                bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
                                 If bl Then
                                     lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
                                     SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                Else
+                                    'Currency
+                                    bl = DataType = 6
+                                    If bl Then
+                                        lst_SecFld.Items.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                        SecName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
 
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
+                Next
 
-            con.Close()
+                con.Close()
+            End Using
             Btn_Eql.Enabled = True
             ' When the counts agree, the header order read from row 1 replaces the order returned
             ' by the schema.
@@ -967,7 +967,7 @@ Public Class FrmJoinFiles1
             Globals.ThisAddIn.Application.Workbooks(ActiveSheetName).Close()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -1154,7 +1154,7 @@ Public Class FrmJoinFiles1
                     aStr = aStr.Replace(vbCr, "")
                     Dim chk = aStr.Contains(".")
                     If chk Then
-                        Dim imy As String = CStr(CDec(aStr))
+                        Dim imy As Decimal = CDec(aStr)
                         DataGridView2.Rows.Item(p).Cells(q).Value = String.Format("{0:n}", imy)
                         Globals.ThisAddIn.Application.ActiveSheet.cells(p + 2, q + 1) = DataGridView2.Rows.Item(p).Cells(q).Value
                     Else
@@ -1271,9 +1271,8 @@ Public Class FrmJoinFiles1
 
             'Code added for SetTagColumnProperty
             For Each columnX In DataGridView2.Columns
-                ' The cast throws for any column that is not a text box column. The outer Catch
-                ' then skips every setting below, including sort mode, formats and alignment.
-                Select Case CType(columnX, DataGridViewTextBoxColumn).ValueType.FullName
+                ' Any column type is read, so a Boolean (check box) column does not throw.
+                Select Case CType(columnX, DataGridViewColumn).ValueType.FullName
                     Case "S", "System.String", "System.Boolean", "System.Byte", "System.Char"
                         columnX.tag = "S"
                     Case "N", "c", "System.Decimal", "System.Double", "System.Int16", "System.Int32", "System.Int64", "System.SByte", "System.Single", "System.UInt16", "System.UInt32", "System.UInt64"
@@ -1354,64 +1353,64 @@ Public Class FrmJoinFiles1
             ' setabname is shared outside this method and is overwritten here.
             setabname = Nothing
             setabname = Cbo_SecFile.SelectedItem
-            If setabname.Contains(" ") Then
+            If setabname.Contains(" ") OrElse IsNumeric(setabname) Then
                 setabname = "'" & setabname & "$" & "'"
             Else
                 setabname = setabname & "$"
             End If
-            Dim con As OleDbConnection
             Dim dtSchemaTable As DataTable
             Dim dtColumns As DataTable
 
-            con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            con.Open()
-            dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
-                                      {Nothing, Nothing, setabname, Nothing})
-            Dim fc3 As New FrmJoinFiles
+            Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                con.Open()
+                dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
+                                          {Nothing, Nothing, setabname, Nothing})
+                Dim fc3 As New FrmJoinFiles
 
-            For i = 0 To dtColumns.Rows.Count - 1
-                If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
-                    Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
-                    Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
-                    If bl Then
-                        ' SecRelName and SecRelType are only ever appended to, and they stay
-                        ' paired by index. Entries from earlier calls stay ahead of new ones, so
-                        ' the first type ever stored for a column name is the one returned below.
-                        SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                        SecRelType.Add("text")
-                    Else
-                        bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
+                For i = 0 To dtColumns.Rows.Count - 1
+                    If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
+                        Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
+                        Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
                         If bl Then
+                            ' SecRelName and SecRelType are only ever appended to, and they stay
+                            ' paired by index. Entries from earlier calls stay ahead of new ones, so
+                            ' the first type ever stored for a column name is the one returned below.
                             SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                            SecRelType.Add("Number")
+                            SecRelType.Add("text")
                         Else
-                            bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
+                            bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
                             If bl Then
                                 SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                SecRelType.Add("Date")
+                                SecRelType.Add("Number")
                             Else
-                                bl = DataType = 6
+                                bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
                                 If bl Then
                                     SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                    SecRelType.Add("Currency")
+                                    SecRelType.Add("Date")
+                                Else
+                                    bl = DataType = 6
+                                    If bl Then
+                                        SecRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                        SecRelType.Add("Currency")
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
+                Next
 
 
-            For i = 0 To SecRelName.Count - 1
-                ' Option Compare Text makes the name match ignore case.
-                If SecRelName(i) = SelCol Then
-                    RelName = SecRelName(i)
-                    RetColType = SecRelType(i)
-                    Exit For
-                End If
-            Next
-            con.Close()
+                For i = 0 To SecRelName.Count - 1
+                    ' Option Compare Text makes the name match ignore case.
+                    If SecRelName(i) = SelCol Then
+                        RelName = SecRelName(i)
+                        RetColType = SecRelType(i)
+                        Exit For
+                    End If
+                Next
+                con.Close()
+            End Using
         Catch ex As Exception
 
         End Try
@@ -1428,57 +1427,57 @@ Public Class FrmJoinFiles1
         Dim SchemaRow As Integer
         Try
 
-            Dim con As OleDbConnection
             Dim dtSchemaTable As DataTable
             Dim dtColumns As DataTable
 
-            con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-            con.Open()
-            dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
-            ' tabname is passed as stored, with its $ and quotes, unlike the stripped form shown
-            ' in Cbo_PriFile.
-            dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
-                                      {Nothing, Nothing, tabname, Nothing})
-            Dim fc3 As New FrmJoinFiles
-            For i = 0 To dtColumns.Rows.Count - 1
-                If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
-                    Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
-                    Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
-                    If bl Then
-                        ' Same rule as RelSecFlds: PriRelName and PriRelType grow on every call,
-                        ' and the earliest matching entry wins.
-                        PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                        PriRelType.Add("text")
-                    Else
-                        bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
+            Using con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                con.Open()
+                dtSchemaTable = con.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
+                ' tabname is passed as stored, with its $ and quotes, unlike the stripped form shown
+                ' in Cbo_PriFile.
+                dtColumns = con.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() _
+                                          {Nothing, Nothing, tabname, Nothing})
+                Dim fc3 As New FrmJoinFiles
+                For i = 0 To dtColumns.Rows.Count - 1
+                    If dtSchemaTable.Rows(SchemaRow)("TABLE_TYPE").ToString = "TABLE" Then
+                        Dim DataType As Object = dtColumns.Rows(i)("DATA_TYPE")
+                        Dim bl = DataType = 130 OrElse DataType = 201 OrElse DataType = 129 OrElse DataType = 202
                         If bl Then
+                            ' Same rule as RelSecFlds: PriRelName and PriRelType grow on every call,
+                            ' and the earliest matching entry wins.
                             PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                            PriRelType.Add("Number")
+                            PriRelType.Add("text")
                         Else
-                            bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
+                            bl = DataType = 3 OrElse DataType = 4 OrElse DataType = 2 OrElse DataType = 14 OrElse DataType = 5 OrElse DataType = 131 OrElse DataType = 16 OrElse DataType = 21 OrElse DataType = 19 OrElse DataType = 18 OrElse DataType = 17 OrElse DataType = 20
                             If bl Then
                                 PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                PriRelType.Add("Date")
+                                PriRelType.Add("Number")
                             Else
-                                bl = DataType = 6
+                                bl = DataType = 7 OrElse DataType = 133 OrElse DataType = 135 OrElse DataType = 131
                                 If bl Then
                                     PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
-                                    PriRelType.Add("Currency")
+                                    PriRelType.Add("Date")
+                                Else
+                                    bl = DataType = 6
+                                    If bl Then
+                                        PriRelName.Add(dtColumns.Rows(i)("COLUMN_NAME").ToString)
+                                        PriRelType.Add("Currency")
+                                    End If
                                 End If
                             End If
                         End If
                     End If
-                End If
-            Next
+                Next
 
-            For i = 0 To PriRelName.Count - 1
-                If PriRelName(i) = SelCol Then
-                    RelName = PriRelName(i)
-                    RetColType = PriRelType(i)
-                    Exit For
-                End If
-            Next
-            con.Close()
+                For i = 0 To PriRelName.Count - 1
+                    If PriRelName(i) = SelCol Then
+                        RelName = PriRelName(i)
+                        RetColType = PriRelType(i)
+                        Exit For
+                    End If
+                Next
+                con.Close()
+            End Using
         Catch ex As Exception
 
         End Try

@@ -70,7 +70,9 @@ Public Class FrmQueryByValues
             ElseIf Not Svr_sCAAT_Active Then
                 Dim EndCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                 For i = 1 To EndCol
-                    CheckedListColumn.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
+                    If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value IsNot Nothing Then
+                        CheckedListColumn.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, i).value)
+                    End If
                 Next
             End If
 
@@ -159,28 +161,31 @@ Public Class FrmQueryByValues
                         End If
 
                         Svr_cnDB123.Open()
-                        Dim CmdMax As OleDbCommand = New OleDbCommand(strQuery, Svr_cnDB123)
-                        CmdMax.CommandType = CommandType.Text
-                        Dim READERMax As OleDbDataReader = CmdMax.ExecuteReader()
+                        Try
+                            Dim CmdMax As OleDbCommand = New OleDbCommand(strQuery, Svr_cnDB123)
+                            CmdMax.CommandType = CommandType.Text
+                            Dim READERMax As OleDbDataReader = CmdMax.ExecuteReader()
 
-                        While READERMax.Read()
-                            resultqry = READERMax.Item(0).ToString
-                        End While
-                        READERMax.Close()
-                        DDB = resultqry
+                            While READERMax.Read()
+                                resultqry = READERMax.Item(0).ToString
+                            End While
+                            READERMax.Close()
+                            DDB = resultqry
 
-                        Dim strQuery1 = "Select max([" & sender.Text & "]) From [" & tabname & "]"
-                        Dim CmdMax2 As OleDbCommand = New OleDbCommand(strQuery1, Svr_cnDB123)
-                        CmdMax2.CommandType = CommandType.Text
-                        Dim READERMax2 As OleDbDataReader = CmdMax2.ExecuteReader()
+                            Dim strQuery1 = "Select max([" & sender.Text & "]) From [" & tabname & "]"
+                            Dim CmdMax2 As OleDbCommand = New OleDbCommand(strQuery1, Svr_cnDB123)
+                            CmdMax2.CommandType = CommandType.Text
+                            Dim READERMax2 As OleDbDataReader = CmdMax2.ExecuteReader()
 
-                        While READERMax2.Read()
-                            resultqry = READERMax2.Item(0).ToString
-                        End While
-                        READERMax2.Close()
-                        DDE = resultqry
+                            While READERMax2.Read()
+                                resultqry = READERMax2.Item(0).ToString
+                            End While
+                            READERMax2.Close()
+                            DDE = resultqry
 
-                        Svr_cnDB123.Close()
+                        Finally
+                            Svr_cnDB123.Close()
+                        End Try
                     End If
                     DateTimeBig.Text = DDB
                     DateTimeSmall.Text = DDB
@@ -300,7 +305,7 @@ Public Class FrmQueryByValues
         End If
         EmptyGlobalVariables()
         ErrorProvider1.Clear()
-        If RTB.Text Is Nothing Then
+        If String.IsNullOrWhiteSpace(RTB.Text) Then
             MessageBox.Show("Please select the condition", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         Else
@@ -322,7 +327,7 @@ Public Class FrmQueryByValues
                 MessageBox.Show("Select Fields to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Else
-                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                     If gReFirstFld Is Nothing Then
                         MessageBox.Show("Select the Column contains option and then click on the select button to proceed!", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
@@ -336,7 +341,7 @@ Public Class FrmQueryByValues
             End If
             Try
                 If Svr_sCAAT_Active Then
-                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If gReFirstFld = vbNullString Then
                             res = "SELECT * from [" & Svr_gReTblNo & "] where " & SelField & " is Null "
                         Else
@@ -393,7 +398,7 @@ Public Class FrmQueryByValues
                     FrmNav.Dispose()
                     FrmNav = Nothing
                 ElseIf Not Svr_sCAAT_Active Then
-                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                    If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If gReFirstFld = vbNullString Then
                             res = "SELECT * from [" & tabname & "] where IsNull(" & SelField & ") "
                         Else
@@ -407,11 +412,11 @@ Public Class FrmQueryByValues
                     End If
                     If gCFDate.Contains(CheckedListColumn.SelectedItem.ToString) Then
                         If RadioDateBig.Checked Then
-                            res = " select * from [" & tabname & "] where " & SelField & " > format('" & DateTimeBig.Value & "' ,'DD/MM/YYYY')"
+                            res = " select * from [" & tabname & "] where " & SelField & " > #" & DateTimeBig.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                         ElseIf RadioDateSmall.Checked Then
-                            res = " select * from [" & tabname & "] where " & SelField & " < format('" & DateTimeSmall.Value & "' ,'DD/MM/YYYY')"
+                            res = " select * from [" & tabname & "] where " & SelField & " < #" & DateTimeSmall.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                         ElseIf RadioDateBetw.Checked Then
-                            res = " select * from [" & tabname & "] where " & SelField & " >= format('" & DateDiffStarting.Value & "' ,'DD/MM/YYYY') and " & SelField & " <= format('" & DateDiffEnding.Value & "' ,'DD/MM/YYYY') "
+                            res = " select * from [" & tabname & "] where " & SelField & " >= #" & DateDiffStarting.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# and " & SelField & " <= #" & DateDiffEnding.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# "
                         ElseIf RadioBlankDate.Checked Then
                             res = " select * from [" & tabname & "] where IsNull(" & SelField & ") "
                         End If
@@ -468,7 +473,6 @@ Public Class FrmQueryByValues
         Dim cnDB123 As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         cnDB123.Open()
         '***--Prime Fields
-        Dim Row As Integer
         Dim SchemaTable As DataTable
         SchemaTable = cnDB123.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim SchemaTableColumns As DataTable
@@ -477,7 +481,7 @@ Public Class FrmQueryByValues
         For j As Integer = 0 To (SchemaTableColumns.Rows.Count - 1)
 
 
-            If SchemaTable.Rows(Row).Item("TABLE_TYPE").ToString = "TABLE" Then
+            If SchemaTable.Select("TABLE_NAME = '" & SchemaTableColumns.Rows(j)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim FBDatType As Object
                 FBDatType = SchemaTableColumns.Rows(j).Item("DATA_TYPE")
 
@@ -664,9 +668,10 @@ Public Class FrmQueryByValues
             Exit Sub
         End If
 
+        Dim HasBlank As Boolean = False
         For i = 0 To ColConList.SelectedItems.Count - 1
             If Len(ColConList.SelectedItems.Item(i).ToString) = 0 Then
-                RTB.Text = RTB.Text + "IS NULL ,"
+                HasBlank = True
                 gReFirstFld = gReFirstFld & (ColConList.SelectedItems.Item(i)) & ","
                 charField = charField & (SelField) & " IS NULL" & " or "
             Else
@@ -676,14 +681,19 @@ Public Class FrmQueryByValues
                     charField = charField & (SelField) & " LIKE " & "'%" & ColConList.SelectedItems.Item(i) & "%'" & " or "
 
                 ElseIf gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Then
-                    RTB.Text = RTB.Text + "'" & ColConList.SelectedItems.Item(i) & "'" + ","
+                    RTB.Text = RTB.Text + "'" & ColConList.SelectedItems.Item(i).ToString.Replace("'", "''") & "'" + ","
                     gReFirstFld = gReFirstFld & (ColConList.SelectedItems.Item(i)) & ","
                     charField = charField & (SelField) & " LIKE " & "'%" & ColConList.SelectedItems.Item(i) & "%'" & " or "
                 End If
             End If
         Next
         gReFirstFld = gReFirstFld.Substring(0, gReFirstFld.Length - 1) & ")"
-        RTB.Text = RTB.Text.Substring(0, RTB.Text.Length - 1) & ")"
+        If RTB.Text.EndsWith("(") Then
+            RTB.Text = "[" & CheckedListColumn.SelectedItem & "] Is Null"
+        Else
+            RTB.Text = RTB.Text.Substring(0, RTB.Text.Length - 1) & ")"
+            If HasBlank Then RTB.Text = RTB.Text & " Or [" & CheckedListColumn.SelectedItem & "] Is Null"
+        End If
         charField = charField.Substring(0, charField.Length - 3) & ")"
     End Sub
 
@@ -975,6 +985,7 @@ Public Class FrmQueryByValues
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select
             Alignment()
             Globals.ThisAddIn.Application.Sheets(ASheetName).Delete
+            Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select
             EndProgressBar()
         Catch ex As Exception
@@ -1119,7 +1130,7 @@ Public Class FrmQueryByValues
     Private Sub eLambda_DynamicQuery_Function()
         EmptyGlobalVariables()
         ErrorProvider1.Clear()
-        If RTB.Text Is Nothing Then
+        If String.IsNullOrWhiteSpace(RTB.Text) Then
             MessageBox.Show("Please select the condition", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
         Else
@@ -1141,7 +1152,7 @@ Public Class FrmQueryByValues
                 MessageBox.Show("Select Fields to perform this function.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             Else
-                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFStr.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                     If gReFirstFld Is Nothing Then
                         MessageBox.Show("Select the Column contains option and then click on the select button to proceed!", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Exit Sub
@@ -1159,7 +1170,9 @@ Public Class FrmQueryByValues
                 Dim wbn As String = eLambda_WorkbookNames.Item(wbc).ToString
                 Try
                     Globals.ThisAddIn.Application.Windows(wbn & "").Activate()
-                Catch ex As Exception: End Try
+                Catch ex As Exception
+                    Continue For
+                End Try
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
                 Dim SheetsList As New ArrayList
@@ -1183,7 +1196,7 @@ Public Class FrmQueryByValues
 
                     Try
                         If Not Svr_sCAAT_Active Then
-                            If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Then
+                            If gCFNum.Contains(CheckedListColumn.SelectedItem.ToString) Or gCFMoney.Contains(CheckedListColumn.SelectedItem.ToString) Then
                                 If gReFirstFld = vbNullString Then
                                     res = "SELECT * from [" & tabname & "] where IsNull(" & SelField & ") "
                                 Else
@@ -1198,12 +1211,12 @@ Public Class FrmQueryByValues
 
                             If gCFDate.Contains(CheckedListColumn.SelectedItem.ToString) Then
                                 If RadioDateBig.Checked Then
-                                    res = " select * from [" & tabname & "] where " & SelField & " > format('" & DateTimeBig.Value & "' ,'DD/MM/YYYY')"
+                                    res = " select * from [" & tabname & "] where " & SelField & " > #" & DateTimeBig.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
                                 ElseIf RadioDateSmall.Checked Then
-                                    res = " select * from [" & tabname & "] where " & SelField & " < format('" & DateTimeSmall.Value & "' ,'DD/MM/YYYY')"
+                                    res = " select * from [" & tabname & "] where " & SelField & " < #" & DateTimeSmall.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "#"
 
                                 ElseIf RadioDateBetw.Checked Then
-                                    res = " select * from [" & tabname & "] where " & SelField & " >= format('" & DateDiffStarting.Value & "' ,'DD/MM/YYYY') and " & SelField & " <= format('" & DateDiffEnding.Value & "' ,'DD/MM/YYYY') "
+                                    res = " select * from [" & tabname & "] where " & SelField & " >= #" & DateDiffStarting.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# and " & SelField & " <= #" & DateDiffEnding.Value.ToString("MM/dd/yyyy", System.Globalization.CultureInfo.InvariantCulture) & "# "
 
                                 ElseIf RadioBlankDate.Checked Then
                                     res = " select * from [" & tabname & "] where IsNull(" & SelField & ") "

@@ -36,22 +36,25 @@ Partial Public Class FrmResultForm
 
         Dim minaadapterData As New OleDbDataAdapter(QryString, cnt)
         Dim minaDatasetData As New DataSet
-        minaadapterData.Fill(minaDatasetData, "MyTable")
-        ' resultsetData is created with New, so the Merge branch is the one that runs.
-        If IsNothing(resultsetData) Then
-            resultsetData = minaDatasetData.Tables(0)
-        Else
-            'if datatable has values, merge to resultsetData
-            resultsetData.Merge(minaDatasetData.Tables(0))
-        End If
+        Try
+            minaadapterData.Fill(minaDatasetData, "MyTable")
+            ' resultsetData is created with New, so the Merge branch is the one that runs.
+            If IsNothing(resultsetData) Then
+                resultsetData = minaDatasetData.Tables(0)
+            Else
+                'if datatable has values, merge to resultsetData
+                resultsetData.Merge(minaDatasetData.Tables(0))
+            End If
 
-        cnt.Close()
+        Finally
+            cnt.Close()
+        End Try
 
         selResult = minaDatasetData
 
         ' The column is added after Fill, so it is the last column. The loop below finds its
         ' index.
-        selResult.Tables(0).Columns.Add("RunningTotal", GetType(Int64))
+        selResult.Tables(0).Columns.Add("RunningTotal", GetType(Decimal))
 
         Dim rowresultcnt As Integer = 0
         Dim runCnt As Integer = 0
@@ -83,7 +86,7 @@ Partial Public Class FrmResultForm
                     If selResult.Tables(0).Rows(0)(csrCnt) Is DBNull.Value Then
                         selResult.Tables(0).Rows(0)(cmtIdx) = 0
                     Else
-                        selResult.Tables(0).Rows(0)(cmtIdx) = CInt(Val(selResult.Tables(0).Rows(0)(csrCnt)))
+                        selResult.Tables(0).Rows(0)(cmtIdx) = Val(selResult.Tables(0).Rows(0)(csrCnt))
                     End If
 
                 Catch ex As Exception
@@ -95,8 +98,8 @@ Partial Public Class FrmResultForm
                 ' 5, 12.
                 For csrValue = 1 To selResult.Tables(0).Rows.Count - 1
                     Try
-                        Dim row1value As Integer = 0
-                        Dim row2Values As Integer = 0
+                        Dim row1value As Decimal = 0
+                        Dim row2Values As Decimal = 0
                         If selResult.Tables(0).Rows(csrValue)(csrCnt) Is DBNull.Value Then
                             row1value = 0
                         Else
@@ -191,8 +194,11 @@ Partial Public Class FrmResultForm
 
         adapter = New OleDbDataAdapter(myQryString, cnt)
         Dim ds As New DataSet
-        adapter.Fill(ds, "MyTable")
-        cnt.Close()
+        Try
+            adapter.Fill(ds, "MyTable")
+        Finally
+            cnt.Close()
+        End Try
 
         SystematicDS = New DataSet
 
@@ -227,6 +233,7 @@ Partial Public Class FrmResultForm
         columnloop = 0
         rowloop = 0
         For rowcnt = 0 To ds.Tables(0).Rows.Count - 1
+            If intervalValue <= 0 Then Exit For
 
             ' intervalcount is the 1-based position of the next row to pick, so the row read is
             ' intervalcount - 1.
@@ -405,9 +412,9 @@ NewStart1:
 check11:
 
         For outqty As Integer = 0 To GlobalVariable1.cDs.Tables(0).Rows.Count - 1
-            ' This compares as strings with Option Compare Text, not as numbers. For example, "10"
-            ' sorts before "9", so a numeric range is honoured only when values have equal length.
-            If GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString >= GlobalVariable1.gReMinVal And GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString <= GlobalVariable1.gReMaxVal Then
+            ' This compares the leading numeric part of each value and of the limits as numbers,
+            ' so values of differing lengths are ordered by their numeric size.
+            If Val(GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString) >= Val(GlobalVariable1.gReMinVal) And Val(GlobalVariable1.cDs.Tables(0).Rows(outqty)(0).ToString) <= Val(GlobalVariable1.gReMaxVal) Then
             Else
                 GlobalVariable1.cDs.Tables(0).Rows.RemoveAt(outqty)
                 GoTo check11
@@ -446,15 +453,15 @@ check11:
         Rcnt = GlobalVariable1.cDs.Tables(0).Rows.Count
         Ccnt = GlobalVariable1.cDs.Tables(0).Columns.Count
 
-        For loopcount = 1 To Ccnt
+        For loopcount = 0 To Ccnt - 1
             If GlobalVariable1.cDs.Tables(0).Columns(loopcount).ColumnName = "IsMissing" Then
                 While (Rcnt > 1)
                     ' This walks from the bottom and compares each IsMissing value with the row
                     ' above. Delete only marks filled rows as deleted, so the indices of the rows
                     ' above stay valid while walking up.
-                    If GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount).value = GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 2)(loopcount).value Then
+                    If GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount) = GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 2)(loopcount) Then
 
-                    ElseIf GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount).value = Nothing Then
+                    ElseIf GlobalVariable1.cDs.Tables(0).Rows(Rcnt - 1)(loopcount) = Nothing Then
                         ' Together with the decrement below, a Nothing value moves up two rows, so
                         ' the row above is never compared.
                         Rcnt = Rcnt - 1

@@ -281,24 +281,28 @@ Partial Public Class FrmResultMain
             End If
             Dim ktest, kstr As String
             Dim kcmd As OleDbCommand
-            Dim krdr As OleDbDataReader
+            Dim krdr As OleDbDataReader = Nothing
             adcnn.Open()
-            kstr = Nothing
-            ktest = Nothing
-            ' The prefix is the first cc characters of the field in the first row only. Every gap
-            ' bound then gets that same prefix, so this assumes all values share it. If the sheet
-            ' is empty, kstr stays Nothing and the bounds carry no prefix.
-            ktest = "Select top 1 left(" & gReFirstFld & "," & cc & ") from [" & tabname & "]"
-            kcmd = New OleDbCommand(ktest, adcnn)
-            kcmd.CommandType = CommandType.Text
-            krdr = kcmd.ExecuteReader()
-            While krdr.Read()
-                kstr = krdr.Item(0).ToString
-            End While
+            Try
+                kstr = Nothing
+                ktest = Nothing
+                ' The prefix is the first cc characters of the field in the first row only. Every gap
+                ' bound then gets that same prefix, so this assumes all values share it. If the sheet
+                ' is empty, kstr stays Nothing and the bounds carry no prefix.
+                ktest = "Select top 1 left(" & gReFirstFld & "," & cc & ") from [" & tabname & "]"
+                kcmd = New OleDbCommand(ktest, adcnn)
+                kcmd.CommandType = CommandType.Text
+                krdr = kcmd.ExecuteReader()
+                While krdr.Read()
+                    kstr = krdr.Item(0).ToString
+                End While
 
-            krdr.Close()
-            kcmd.Cancel()
-            adcnn.Close()
+                krdr.Close()
+                kcmd.Cancel()
+            Finally
+                If krdr IsNot Nothing Then krdr.Close()
+                adcnn.Close()
+            End Try
             Dim dt As New DataTable("Gaps")
             dt.Columns.Add("Gaps_From", GetType(String))
             dt.Columns.Add("Gaps_To", GetType(String))

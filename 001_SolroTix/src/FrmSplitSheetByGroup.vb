@@ -49,7 +49,9 @@ Public Class FrmsplitsheetbyGroup
                     Dim max As Object
                     max = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
                     For c As Object = 1 To max
-                        CboGroupBy.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).value)
+                        If Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).value IsNot Nothing Then
+                            CboGroupBy.Items.Add(Globals.ThisAddIn.Application.ActiveSheet.Cells(1, c).value)
+                        End If
                     Next
                 End If
 
@@ -594,11 +596,10 @@ Public Class FrmsplitsheetbyGroup
 
         con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;" & "Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         con.Open()
-        Dim j As Integer
         Dim tables As System.Data.DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim columns As System.Data.DataTable = con.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tabname, Nothing})
         For i As Integer = 0 To columns.Rows.Count - 1
-            If Not tables.Rows(j).Item("TABLE_TYPE").ToString() = "TABLE" Then
+            If Not tables.Select("TABLE_NAME = '" & columns.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Continue For
             End If
 
@@ -781,7 +782,7 @@ Public Class FrmsplitsheetbyGroup
                 ElseIf SheetName2.Contains("-") Or SheetName2.Contains(".") Or SheetName2.Contains(",") Or SheetName2.Contains("@") Or SheetName2.Contains("!") Or SheetName2.Contains("#") Or SheetName2.Contains("$") Or SheetName2.Contains("%") Or SheetName2.Contains("^") Or SheetName2.Contains("&") Or SheetName2.Contains("*") Or SheetName2.Contains("`") Then
                     Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)
                 Else
-                    Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="" & SheetName2 & "!A1", TextToDisplay:=SheetName2)
+                    Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1).Hyperlinks.Add(Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(stringcnt + 1, 1), Address:="", SubAddress:="'" & SheetName2 & "'!A1", TextToDisplay:=SheetName2)
                 End If
 
                 Globals.ThisAddIn.Application.Cells(stringcnt + 1, 2).value = "Sheet"

@@ -96,6 +96,61 @@ Partial Public Class AnalyseTests
         Assert.Equal({"Acme|North|100", "Acme|North|70"}, ResultRows(a, 3))
     End Sub
 
+    ''' <summary>Serial numbers in all rows on Region and Amount: the rows are sorted by Region first, so the two 50s
+    ''' are not next to each other, and the second 50 is still numbered 2.</summary>
+    <Fact>
+    Public Sub Mnu_DuplicateIdentify_SerialNumbersCountARepeatThatTheSortKeepsApart()
+        Dim a As New AddIn({"Party", "Region", "Amount"}, {"Acme", "North", 50}, {"Beta", "South", 50}, {"Gamma", "North", 70})
+        a.Press("Mnu_DuplicateIdentify", Sub(f)
+                                              f.BeginInvoke(Sub()
+                                                                AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region", "Amount")
+                                                                AddIn.Ctl(Of RadioButton)(f, "Rb_AddUniqueInAll").Checked = True ' opens the sheet-location dialog
+                                                                AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                            End Sub)
+                                          End Sub, Sub(f)
+                                                       AddIn.Ctl(Of RadioButton)(f, "Rb_ExistingWorkbook").Checked = True
+                                                       AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                                   End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets("Sheet1")
+        Assert.Equal({"Region_SeqNo|Region|Amount_SeqNo|Amount", "1|North|1|50", "2|North|1|70", "1|South|2|50"},
+                     Enumerable.Range(1, 4).Select(Function(r) String.Join("|", Enumerable.Range(2, 4).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
+    End Sub
+
+    ''' <summary>eLambda on Sheet1 and Sheet2, serial numbers in all rows on Region: each listed sheet gets one
+    ''' Region_SeqNo column, not the active sheet one for each listed sheet.</summary>
+    <Fact>
+    Public Sub Mnu_eLambda_DuplicateIdentify_SerialNumbersGoIntoEachListedSheet()
+        Dim a As New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim two = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        two.Name = "Sheet2"
+        two.Range("A1:B3").Value = New Object(,) {{"Party", "Region"}, {"Delta", "West"}, {"Echo", "East"}}
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        a.RunFromSearch("eLambda", Sub(f)
+                                       Select Case f.Name
+                                           Case "Frm_SampleFunction"
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1", "Sheet2")
+                                               AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                           Case "Frm_eLambda_FunctionsList"
+                                               Dim g = AddIn.Ctl(Of DataGridView)(f, "DGVResults1")
+                                               g.ClearSelection()
+                                               g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = "Identify Duplicates").Selected = True
+                                               AddIn.Ctl(Of Button)(f, "Btn_Run").PerformClick()
+                                           Case "FrmDataIdentifyDuplicatesNew"
+                                               AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Region")
+                                               AddIn.Ctl(Of RadioButton)(f, "Rb_AddUniqueInAll").Checked = True
+                                               AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                           Case "Frm_ExcelSheet_Location" ' the existing workbook
+                                               AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                                           Case Else
+                                               f.Close()
+                                       End Select
+                                   End Sub)
+        Assert.Equal({"Party|Region_SeqNo|Region|", "Party|Region_SeqNo|Region|"},
+                     {"Sheet1", "Sheet2"}.Select(Function(n) String.Join("|", Enumerable.Range(1, 4).Select(Function(c) CStr(wb.Worksheets(n).Cells(1, c).Value)))).ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_DuplicateUnique_ListsRowsWhosePartyOccursOnce()
         Dim a = RunDuplicateJob("Mnu_DuplicateUnique")
@@ -106,6 +161,38 @@ Partial Public Class AnalyseTests
     Public Sub Mnu_DuplicateRemove_KeepsOneRowPerParty()
         Dim a = RunDuplicateJob("Mnu_DuplicateRemove")
         Assert.Equal({"Acme|North|100", "Beta|South|50", "Gamma|East|50"}, ResultRows(a, 3))
+    End Sub
+
+    ''' <summary>As eLambda runs it over two listed sheets to a new workbook: each sheet's result is saved in a workbook of its own.</summary>
+    <Fact>
+    Public Sub Mnu_DuplicateRemove_ViaELambda_ToANewWorkbook_SavesEachListedSheetsResult()
+        Dim a As New AddIn(Parties)
+        Dim wb = a.Excel.ActiveWorkbook
+        wb.Worksheets("Sheet1").Copy(After:=wb.Worksheets(1))
+        wb.Worksheets(2).Name = "Sheet2"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "rd_" & Guid.NewGuid().ToString("N"))
+        IO.Directory.CreateDirectory(folder)
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames.AddRange({"Sheet1", "Sheet2"})
+        Try
+            Run(a, "Mnu_DuplicateRemove", Sub(f) f.BeginInvoke(Sub()
+                                                                    SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "cboFieldToDetect"), "Party")
+                                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_ExcelSheet").Checked = True
+                                                                    AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                                End Sub),
+                Sub(f)
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_NewWorkbook").Checked = True
+                    AddIn.Ctl(Of TextBox)(f, "Txt_ExistingLocation").Text = folder
+                    AddIn.Ctl(Of TextBox)(f, "Txt_TempName").Text = "RDOut"
+                    AddIn.Ctl(Of Button)(f, "cmdOK").PerformClick()
+                End Sub)
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Assert.Equal({"Sheet1_1_RDOut.xlsx", "Sheet2_1_RDOut.xlsx"}, IO.Directory.GetFiles(folder).Select(Function(p) IO.Path.GetFileName(p)).OrderBy(Function(n) n))
     End Sub
 
     <Fact>
@@ -286,6 +373,15 @@ Partial Public Class AnalyseTests
         Assert.Equal({"No Character Field Available."}, b.Messages)
     End Sub
 
+    ''' <summary>A condition on a field whose name starts with another field's name (QtyBack, Qty): every row meets it,
+    ''' so the gaps are those of all rows.</summary>
+    <Fact>
+    Public Sub Mnu_GapsCharacterB_UnderAConditionOnALongerFieldName_ListsTheGaps()
+        Dim a As New AddIn({"Invoice", "Qty", "QtyBack"}, {"INV01", 1, 1}, {"INV02", 2, 1}, {"INV05", 3, 1}, {"INV06", 4, 1}, {"INV09", 5, 1})
+        Assert.Equal({"From|To|Range", "3|4|2", "7|8|2"},
+                     ResultGrid(a, "Mnu_GapsCharacterB", Sub(f) AddIn.Ctl(Of TextBox)(f, "txtCondition").Text = "[QtyBack] > 0"))
+    End Sub
+
     <Fact>
     Public Sub Mnu_SequenceB_WritesTheMissingNumbersToASequenceSheet()
         Dim a As New AddIn({"Party", "No"}, {"A", 1}, {"B", 2}, {"C", 4}, {"D", 5}, {"E", 8})
@@ -300,6 +396,25 @@ Partial Public Class AnalyseTests
         Dim g = ResultGrid(a, "Mnu_DateDiffB", Sub(f) Return)
         Assert.Equal("Party|Posted|DateDiffcol", g(0))
         Assert.Equal({"A|2", "B|7", "C|0"}, g.Skip(1).Select(Function(r) r.Split("|"c)(0) & "|" & r.Split("|"c)(2)))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_DateDiffB_GroupedByTheDateFieldItself_SaysItCannot()
+        Dim a As New AddIn({"Party", "Posted"}, {"A", #2024-01-01#}, {"B", #2024-01-03#}, {"C", #2024-01-10#})
+        Dim g As List(Of String) = Nothing
+        ' The refused dialog stays open after the message: close it once OK has returned.
+        Run(a, "Mnu_DateDiffB", Sub(f) f.BeginInvoke(Sub()
+                                                          AddIn.Ctl(Of ListBox)(f, "lstGrpSelFlds_new").SelectedItem = "Posted"
+                                                          AddIn.Ctl(Of RadioButton)(f, "Rb_ResultForm").Checked = True
+                                                          AddIn.Ctl(Of Button)(f, "buttonOK").PerformClick()
+                                                          f.Close()
+                                                      End Sub),
+            Sub(f)
+                g = Grid(f)
+                f.Close()
+            End Sub)
+        Assert.Null(g)
+        Assert.Equal({"Cannot Group By Field [Posted]"}, a.Messages)
     End Sub
 
     <Fact>
@@ -365,6 +480,32 @@ Partial Public Class AnalyseTests
         ' Only Beta's amount changed (55 before): green (colour index 4); nothing else is filled.
         Dim filled = From r In Enumerable.Range(1, 4) From c In Enumerable.Range(1, 3) Where CInt(ws.Cells(r, c).Interior.ColorIndex) <> -4142 Select r & "," & c & "=" & CInt(ws.Cells(r, c).Interior.ColorIndex)
         Assert.Equal({"3,2=4"}, filled)
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_IdentifyChanges_ListsOnlyTheChangedCells_WhenTheOldSheetHasAnExtraColumn()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", 100}, {"Beta", 50})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim old = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        old.Name = "Old"
+        For Each r In {New Object() {1, "Party", "Amount", "Note"}, New Object() {2, "Acme", 0, "x"}, New Object() {3, "Beta", 50, "y"}}
+            For c = 1 To 3
+                old.Cells(r(0), c).Value = r(c)
+            Next
+        Next
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Run(a, "Mnu_IdentifyChanges", Sub(f) f.BeginInvoke(Sub()
+                                                              AddIn.Ctl(Of ComboBox)(f, "ComboSheetName2").SelectedItem = "Old"
+                                                              AddIn.Ctl(Of CheckBox)(f, "Chk_ChangedHighlight").Checked = True
+                                                              AddIn.Ctl(Of CheckBox)(f, "Chk_ExtractListOfChanges").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "RadioGreen").Checked = True
+                                                              AddIn.Ctl(Of RadioButton)(f, "Radio1").Checked = True
+                                                              AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                                          End Sub))
+        ' Only Acme's amount changed (0 before); the old sheet's Note column has no partner and is not compared.
+        Dim ws = wb.Worksheets("Extract-IdentifyChanges")
+        Assert.Equal({"B2|0|100", ""}, Enumerable.Range(2, 2).Select(Function(r) If(CStr(ws.Cells(r, 2).Value) = "", "", CStr(ws.Cells(r, 2).Value) & "|" & CStr(ws.Cells(r, 3).Value) & "|" & CStr(ws.Cells(r, 4).Value))))
     End Sub
 
     Private Shared ReadOnly Orders As Object()() = {New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North", 100},

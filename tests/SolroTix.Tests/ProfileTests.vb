@@ -422,6 +422,25 @@ Public Class ProfileTests
         Assert.Equal({"Party|Region|Amount|RunningTotal", "Acme|North|100|100", "Bolt|South|50|150", "Acme|South|25|175", "Bolt|North|10|185", "Acme|North|5|190"}, grid)
     End Sub
 
+    ''' <summary>Amounts with decimals, the first one blank: the running total keeps the decimals, and the blank first
+    ''' amount starts it at 0.</summary>
+    <Fact>
+    Public Sub Mnu_CumulativeTotal_KeepsDecimalsAndStartsABlankFirstAmountAtZero()
+        Dim a As New AddIn({"Party", "Amount"}, {"Acme", Nothing}, {"Bolt", 10.5}, {"Cyan", 20.25})
+        Dim grid As List(Of String) = Nothing
+        a.Press("Mnu_CumulativeTotal",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisCumulativeTotal").SelectedItem = "Amount"
+                    Click(f, "buttonOK")
+                End Sub,
+                Sub(f)
+                    grid = GridRows(f)
+                    f.Close()
+                End Sub)
+        Assert.True(grid IsNot Nothing, "no result form; messages: " & String.Join(" / ", a.Messages))
+        Assert.Equal({"Party|Amount|RunningTotal", "Acme||0", "Bolt|10.5|10.5", "Cyan|20.25|30.75"}, grid)
+    End Sub
+
     ''' <summary>A batch (eLambda) subtotal with growth factor on Sheet2, while Sheet1 (other regions) is active: the
     ''' growth factor restarts at 1 on the first row of each of Sheet2's regions.</summary>
     <Fact>
@@ -1034,6 +1053,93 @@ Public Class ProfileTests
         Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
         Assert.Equal({"Bolt|South|20", "Bolt|South|50", "Bolt|South|90"}, drilled)
         Assert.Empty(a.Messages)
+    End Sub
+
+    ''' <summary>A drill-down to records with a TRUE/FALSE column (shown as check boxes) opens with its grid settings.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_DoubleClick_DrillsDownToRecordsWithATrueFalseColumn()
+        Dim a As New AddIn({"Party", "Region", "Paid", "Amount"}, {"Acme", "North", True, 10}, {"Bolt", "South", False, 20}, {"Acme", "North", True, 30},
+                           {"Cyan", "East", True, 40}, {"Bolt", "South", True, 50}, {"Cyan", "East", False, 60}, {"Acme", "North", True, 70})
+        Dim drilled As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Party"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    ' Bolt's 2 of 7 rows fall in the 91-100 tenth: South|Bolt|2|28.57.
+                    Dim g = AddIn.Ctl(Of DataGridView)(f, "DataGridView10")
+                    g.CurrentCell = g.Rows(0).Cells(0)
+                    g.GetType().GetMethod("OnCellDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(g, {New DataGridViewCellEventArgs(0, 0)})
+                    f.Close()
+                End Sub,
+                "FrmDrillDownResult",
+                Sub(f)
+                    drilled = Grid(f, "DataGridView1")
+                    f.Close()
+                End Sub))
+        Assert.True(drilled IsNot Nothing, String.Join(" / ", a.Messages))
+        Assert.Empty(a.Messages) ' no "Specified cast is not valid." from the grid settings
+        Assert.Equal({"Bolt|South|False|20", "Bolt|South|True|50"}, drilled)
+    End Sub
+
+    ''' <summary>The percentiles of a TRUE/FALSE field (a check-box column in the result grids) open the result window.</summary>
+    <Fact>
+    Public Sub Mnu_Percentile_OfATrueFalseField_ShowsTheResultWindow()
+        Dim a As New AddIn({"Party", "Region", "Paid", "Amount"}, {"Acme", "North", True, 10}, {"Bolt", "South", False, 20}, {"Acme", "North", True, 30},
+                           {"Cyan", "East", True, 40}, {"Bolt", "South", True, 50}, {"Cyan", "East", False, 60}, {"Acme", "North", True, 70})
+        Dim shown As List(Of String) = Nothing
+        a.Press("Mnu_Percentile", Answers(
+                "Frm_PercentileAnalysisData",
+                Sub(f)
+                    AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Paid"
+                    AddIn.Ctl(Of RadioButton)(f, "Rb_Summary").Checked = True
+                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                    Click(f, "Btn_OK")
+                End Sub,
+                "Frm_PercAnalysisResultData",
+                Sub(f)
+                    shown = Grid(f, "DataGridView10")
+                    f.Close()
+                End Sub))
+        Assert.True(shown IsNot Nothing, "no result window (its Load stopped at the check-box column) " & String.Join(" / ", a.Messages))
+        ' South/True is 1 of the 7 rows, in the 91-100 tenth.
+        Assert.Equal({"South|True|1|14.2857142857143"}, shown)
+    End Sub
+
+    ''' <summary>Sampling the percentiles of a field with decimals, under a locale whose decimal separator is a comma: Extract
+    ''' takes the sized records of the row's value (the query no longer reads 5.5 as "5,5").</summary>
+    <Fact>
+    Public Sub Mnu_Sampling_Percentile_OfADecimalFieldUnderACommaLocale_ExtractsTheSizedRecords()
+        Dim a As New AddIn({New Object() {"Party", "Rate"}}.Concat({5, 4, 3, 2, 1}.SelectMany(Function(k) Enumerable.Repeat(New Object() {ChrW(64 + k) & "co", k + 0.5}, k))).ToArray())
+        Dim was = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            a.Press("Mnu_Sampling_Percentile", Answers(
+                    "Frm_PercentileAnalysisData",
+                    Sub(f)
+                        AddIn.Ctl(Of ComboBox)(f, "cboAnalysisField").SelectedItem = "Rate"
+                        Click(f, "Btn_OK")
+                    End Sub,
+                    "Frm_PercAnalysisResultData",
+                    Sub(f)
+                        Dim t = AddIn.Ctl(Of TabControl)(f, "TabControl1")
+                        t.SelectedTab = t.TabPages("TabPage_Rule2") ' 5,5|5|33,3: Eco's five rows
+                        Click(f, "Btn_Sampling")
+                    End Sub,
+                    "FrmExtractSamplingSize",
+                    Sub(f)
+                        AddIn.Ctl(Of DataGridView)(f, "DataGridView1").Rows(0).Cells("SamplingSize").Value = "2"
+                        Click(f, "ExtractButton")
+                    End Sub))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = was
+        End Try
+        Assert.Equal({"Eco", "Eco"}, SolroTix.GlobalVariable1.SamplingDataAdapter.Rows.Cast(Of Data.DataRow).Select(Function(r) CStr(r("Party"))))
     End Sub
 
     ''' <summary>Grouped by a field with decimals, under a locale whose decimal separator is a comma: a double-click on the
