@@ -106,7 +106,7 @@ Partial Public Class FrmNavigate
         End Using
     End Sub
 
-    Private Function HasNextExportColumn(ByVal Table As System.Data.DataTable, ByVal Ordinal As Integer) As Boolean
+    Friend Shared Function HasNextExportColumn(ByVal Table As System.Data.DataTable, ByVal Ordinal As Integer) As Boolean
         For i As Integer = Ordinal + 1 To Table.Columns.Count - 1
             If LCase(Table.Columns(i).ColumnName) <> "sc_no" Then Return True
         Next

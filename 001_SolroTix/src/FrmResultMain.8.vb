@@ -122,7 +122,7 @@ Repeat1:
 
                     SWriter.Write(vDataColumn.ColumnName.ToString())
                     ' A separator is written only when another exported column follows.
-                    If HasNextExportColumn(Table, vDataColumn.Ordinal) Then
+                    If FrmNavigate.HasNextExportColumn(Table, vDataColumn.Ordinal) Then
                         SWriter.Write(Delemeter)
                     End If
                 End If
@@ -148,7 +148,7 @@ Repeat1:
                         End If
 
 
-                        If HasNextExportColumn(Table, DataColumns.Ordinal) Then
+                        If FrmNavigate.HasNextExportColumn(Table, DataColumns.Ordinal) Then
                             SWriter.Write(Delemeter)
                         End If
                     End If
@@ -160,12 +160,6 @@ Repeat1:
         End Using
     End Sub
 
-    Private Function HasNextExportColumn(ByVal Table As DataTable, ByVal Ordinal As Integer) As Boolean
-        For i As Integer = Ordinal + 1 To Table.Columns.Count - 1
-            If LCase(Table.Columns(i).ColumnName) <> "sc_no" Then Return True
-        Next
-        Return False
-    End Function
     Private Sub MenuExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuExcel.Click
         If DataGridView1.RowCount = 0 Then
             MessageBox.Show("No Records meet the set Criteria", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
