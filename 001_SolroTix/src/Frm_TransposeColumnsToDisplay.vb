@@ -147,71 +147,71 @@ Public Class Frm_TransposeColumnsToDisplay
 
         'Check Column Name Dimensions Have Column names Assigned Individually 1 by 1
         Try
-            ' Headings are checked for duplicates on their untrimmed text, although they are
-            ' stored trimmed.
-            If Txt_ColumnName1.Text <> "" Then
-                If Ary_ListOfColumnNames.Contains((Txt_ColumnName1.Text)) Then
+            ' Headings are checked for duplicates on their trimmed text, as they are stored
+            ' trimmed.
+            If Trim(Txt_ColumnName1.Text) <> "" Then
+                If Ary_ListOfColumnNames.Contains(Trim(Txt_ColumnName1.Text)) Then
                     MessageBox.Show("Please remove duplicate column names as you entered.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Ary_ListOfLedgerNames.Clear()
                     Ary_ListOfColumnNames.Clear()
                     Exit Sub
                 Else
-                    Ary_ListOfColumnNames.Add(Txt_ColumnName1.Text)
+                    Ary_ListOfColumnNames.Add(Trim(Txt_ColumnName1.Text))
                 End If
             End If
 
-            If Txt_ColumnName2.Text <> "" Then
-                If Ary_ListOfColumnNames.Contains((Txt_ColumnName2.Text)) Then
+            If Trim(Txt_ColumnName2.Text) <> "" Then
+                If Ary_ListOfColumnNames.Contains(Trim(Txt_ColumnName2.Text)) Then
                     MessageBox.Show("Please remove duplicate column names as you entered.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Ary_ListOfLedgerNames.Clear()
                     Ary_ListOfColumnNames.Clear()
                     Exit Sub
                 Else
-                    Ary_ListOfColumnNames.Add(Txt_ColumnName2.Text)
+                    Ary_ListOfColumnNames.Add(Trim(Txt_ColumnName2.Text))
                 End If
             End If
 
-            If Txt_ColumnName3.Text <> "" Then
-                If Ary_ListOfColumnNames.Contains((Txt_ColumnName3.Text)) Then
+            If Trim(Txt_ColumnName3.Text) <> "" Then
+                If Ary_ListOfColumnNames.Contains(Trim(Txt_ColumnName3.Text)) Then
                     MessageBox.Show("Please remove duplicate column names as you entered.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Ary_ListOfLedgerNames.Clear()
                     Ary_ListOfColumnNames.Clear()
                     Exit Sub
                 Else
-                    Ary_ListOfColumnNames.Add(Txt_ColumnName3.Text)
+                    Ary_ListOfColumnNames.Add(Trim(Txt_ColumnName3.Text))
                 End If
             End If
 
-            If Txt_ColumnName4.Text <> "" Then
-                If Ary_ListOfColumnNames.Contains((Txt_ColumnName4.Text)) Then
+            If Trim(Txt_ColumnName4.Text) <> "" Then
+                If Ary_ListOfColumnNames.Contains(Trim(Txt_ColumnName4.Text)) Then
                     MessageBox.Show("Please remove duplicate column names as you entered.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Ary_ListOfLedgerNames.Clear()
                     Ary_ListOfColumnNames.Clear()
                     Exit Sub
                 Else
-                    Ary_ListOfColumnNames.Add(Txt_ColumnName4.Text)
+                    Ary_ListOfColumnNames.Add(Trim(Txt_ColumnName4.Text))
                 End If
             End If
 
-            If Txt_ColumnName5.Text <> "" Then
-                If Ary_ListOfColumnNames.Contains((Txt_ColumnName5.Text)) Then
+            If Trim(Txt_ColumnName5.Text) <> "" Then
+                If Ary_ListOfColumnNames.Contains(Trim(Txt_ColumnName5.Text)) Then
                     MessageBox.Show("Please remove duplicate column names as you entered.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Ary_ListOfLedgerNames.Clear()
                     Ary_ListOfColumnNames.Clear()
                     Exit Sub
                 Else
-                    Ary_ListOfColumnNames.Add(Txt_ColumnName5.Text)
+                    Ary_ListOfColumnNames.Add(Trim(Txt_ColumnName5.Text))
                 End If
             End If
 
-            If Txt_ColumnName6.Text <> "" Then
-                If Ary_ListOfColumnNames.Contains((Txt_ColumnName6.Text)) Then
+            If Trim(Txt_ColumnName6.Text) <> "" Then
+                If Ary_ListOfColumnNames.Contains(Trim(Txt_ColumnName6.Text)) Then
                     MessageBox.Show("Please remove duplicate column names as you entered.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Ary_ListOfLedgerNames.Clear()
                     Ary_ListOfColumnNames.Clear()
                     Exit Sub
                 Else
-                    Ary_ListOfColumnNames.Add(Txt_ColumnName6.Text)
+                    Ary_ListOfColumnNames.Add(Trim(Txt_ColumnName6.Text))
                 End If
             End If
 
