@@ -38,6 +38,8 @@ Partial Public Class Frm_TransposeSpecial
                 ElseIf itemz = Str2 Then
                     col_Add = "B"
                     ncol = "2"
+                Else
+                    Continue For
                 End If
                 Try
 
@@ -59,7 +61,7 @@ Partial Public Class Frm_TransposeSpecial
                 ' Starts at row 2 so the header text is not converted.
                 For J As Integer = 2 To LRow
                     Try
-                        If Globals.ThisAddIn.Application.ActiveSheet.Cells(J, ncol).Value.ToString() Is Nothing Or Globals.ThisAddIn.Application.ActiveSheet.Cells(J, ncol).Value.ToString() Is DBNull.Value Then
+                        If Globals.ThisAddIn.Application.ActiveSheet.Cells(J, ncol).Value Is Nothing Or Globals.ThisAddIn.Application.ActiveSheet.Cells(J, ncol).Value Is DBNull.Value Then
                             Continue For
                         Else
                             ' Converting through a formula and then pasting values back leaves a
