@@ -40,9 +40,9 @@ Partial Public Class Frm_TransposeSpecial
                 End If
             Next
 
-            ' This throws when no ordered field is in gCFStr; the outer Catch then skips every
-            ' later loading step, and the form opens with empty lists and no defaults.
-            cb_BaseColumn.SelectedIndex = 0
+            ' No base column is selected when no ordered field is in gCFStr; later loading
+            ' steps still run.
+            If cb_BaseColumn.Items.Count > 0 Then cb_BaseColumn.SelectedIndex = 0
 
             AddGroupByFieldsPre(lstGrpSelFlds)
 
@@ -52,11 +52,13 @@ Partial Public Class Frm_TransposeSpecial
                 cmb_CreditColumn.Items.Add(gCFNum(i))
             Next
 
-            ' Like the base list, this throws on an empty gCFNum and the outer Catch skips the
-            ' remaining defaults.
-            cb_TransposeColumn.SelectedIndex = 0
-            cmb_DebitColumn.SelectedIndex = 0
-            cmb_CreditColumn.SelectedIndex = 0
+            ' Like the base list, nothing is selected on an empty gCFNum and the remaining
+            ' defaults are still set.
+            If gCFNum.Count > 0 Then
+                cb_TransposeColumn.SelectedIndex = 0
+                cmb_DebitColumn.SelectedIndex = 0
+                cmb_CreditColumn.SelectedIndex = 0
+            End If
 
             ' The integer 1 is implicitly converted to the text "1".
             txt_TrendCondtion.Text = 1
@@ -80,11 +82,13 @@ Partial Public Class Frm_TransposeSpecial
         tabCtrlNumericStrat.TabPages.RemoveAt(3)
         Try
 
-            ' OpenSubKey returns Nothing when Excel.Application is not registered, so the chained
+            ' OpenSubKey returns Nothing when Excel.Application is not registered, so the next
             ' call throws, the Catch swallows it, and msoffice stays Nothing.
-            Dim subkey As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.OpenSubKey("Excel.Application", False).OpenSubKey("CurVer", False)
-            msoffice = subkey.GetValue("").ToString
-            subkey.Close()
+            Using excelKey As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.OpenSubKey("Excel.Application", False)
+                Using subkey As Microsoft.Win32.RegistryKey = excelKey.OpenSubKey("CurVer", False)
+                    msoffice = subkey.GetValue("").ToString
+                End Using
+            End Using
         Catch ex As Exception
 
         End Try
