@@ -19,11 +19,15 @@ Partial Public Class Frm_TransposeSpecial
         If cb_BaseColumn.SelectedItem = "" Then
             Call EndProgressBar()
             MessageBox.Show("Please select Primary Column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
         If cb_TransposeColumn.SelectedItem = "" Then
             Call EndProgressBar()
             MessageBox.Show("Please select Column to Transpose.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
         Try
@@ -31,6 +35,8 @@ Partial Public Class Frm_TransposeSpecial
             If rb_ResultsSummary.Checked And cb_SummaryCol.SelectedItem = "" Then
                 Call EndProgressBar()
                 MessageBox.Show("Please select summary column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
             End If
         Catch ex As Exception
@@ -127,8 +133,11 @@ Partial Public Class Frm_TransposeSpecial
                         ' bracketed identifiers.
                         SQLString = "Select [" & cb_BaseColumn.SelectedItem.ToString.Replace("]", "]]") & "],[" & cb_TransposeColumn.SelectedItem.ToString.Replace("]", "]]") & "] from " & "[" & Svr_gReTblNo & "]"
                         Dim da As New SqlDataAdapter(SQLString, cnn)
-                        da.Fill(dt)
-                        cnn.Close()
+                        Try
+                            da.Fill(dt)
+                        Finally
+                            cnn.Close()
+                        End Try
                         ' cDs is replaced by a new DataSet holding only the two selected columns.
                         cDs = New DataSet
                         cDs.Tables.Add(dt)
@@ -148,8 +157,11 @@ Partial Public Class Frm_TransposeSpecial
                         cnn.Open()
                         SQLString = "Select [" & cb_BaseColumn.SelectedItem.ToString & "],[" & cb_TransposeColumn.SelectedItem.ToString & "] from [" & tabname & "]"
                         Dim da As New OleDb.OleDbDataAdapter(SQLString, cnn)
-                        da.Fill(dt)
-                        cnn.Close()
+                        Try
+                            da.Fill(dt)
+                        Finally
+                            cnn.Close()
+                        End Try
                     End If
 
                     processThread.Show("Adding Trendlines...Please wait.")
@@ -166,6 +178,8 @@ Partial Public Class Frm_TransposeSpecial
                     Date_Formatting()
 
                 Catch ex As Exception
+                    Call EndPrb()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
                 Call EndPrb()
             End If
