@@ -474,6 +474,9 @@ Partial Class Frm_TransposeSpecial
 
         End Try
 
+        Globals.ThisAddIn.Application.Cells(1, 1).Select()
+        Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
+
         Try
             If gReGroupBy = "" Or rb_ResultsSummary.Checked = True Then
                 Globals.ThisAddIn.Application.ActiveSheet.Columns("B:B").ColumnWidth = 25
@@ -484,8 +487,6 @@ Partial Class Frm_TransposeSpecial
 
         End Try
 
-        Globals.ThisAddIn.Application.Cells(1, 1).Select()
-        Globals.ThisAddIn.Application.ActiveSheet.Columns.Autofit()
         Globals.ThisAddIn.Application.Range("A1").Select()
 
     End Sub
