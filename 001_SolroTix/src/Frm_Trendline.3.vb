@@ -20,15 +20,17 @@ Partial Public Class Frm_Trendline
             Chk_TL_Parent.Visible = False
             Chk_TL_PrimaryGroup.Visible = False
         End If
+        Dim ProgressStarted As Boolean = False
         Try
             Dim ActiveBK As String = Nothing
             ' With no active workbook, ActiveWorkbook is Nothing and reading Name throws. The
             ' outer Catch then skips both branches, so every control keeps its designer state.
             ActiveBK = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            ' String.Contains is ordinal and case-sensitive, unlike the = tests in this file.
+            ' The name is lowered first, so this match ignores case like the = tests in this file.
             ' Because ".xls" is also part of ".xlsx", ".xlsm" and ".xlsb", any of these passes.
-            If ActiveBK.Contains(".xlsx") Or ActiveBK.Contains(".xls") Then
+            If ActiveBK.ToLower().Contains(".xlsx") Or ActiveBK.ToLower().Contains(".xls") Then
                 GlobalVariable1.STartProgressBar()
+                ProgressStarted = True
                 Me.GroupBox1.Visible = True
                 Me.GroupBox3.Visible = True
                 Grb_SelectLocation.Enabled = False
@@ -209,8 +211,8 @@ Partial Public Class Frm_Trendline
                 Catch ex As Exception
 
                 End Try
-                ' Pairs with STartProgressBar above; it is not reached if an exception escapes
-                ' before this point.
+                ' Pairs with STartProgressBar above; if an exception escapes before this point,
+                ' the outer Catch ends the bar instead.
                 GlobalVariable1.EndProgressBar()
             Else
                 Grb_SelectLocation.Enabled = True
@@ -226,17 +228,24 @@ Partial Public Class Frm_Trendline
             End If
 
         Catch ex As Exception
-
+            If ProgressStarted Then
+                GlobalVariable1.EndProgressBar()
+                MsgBox(ex.Message)
+            End If
 
         End Try
         Try
             ' OpenSubKey returns Nothing when the key is absent. The chained call then throws, and
             ' the Catch leaves msoffice unset.
-            Dim OfficeVersion As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.OpenSubKey("Excel.Application", False).OpenSubKey("CurVer", False)
-            ' An empty name reads the key's default value, which has the form
-            ' "Excel.Application.N".
-            msoffice = OfficeVersion.GetValue("").ToString
-            OfficeVersion.Close()
+            Using ExcelApp As Microsoft.Win32.RegistryKey = My.Computer.Registry.ClassesRoot.OpenSubKey("Excel.Application", False)
+                Dim OfficeVersion As Microsoft.Win32.RegistryKey = ExcelApp.OpenSubKey("CurVer", False)
+                Using OfficeVersion
+                    ' An empty name reads the key's default value, which has the form
+                    ' "Excel.Application.N".
+                    msoffice = OfficeVersion.GetValue("").ToString
+                    OfficeVersion.Close()
+                End Using
+            End Using
         Catch ex As Exception
 
         End Try
