@@ -107,7 +107,7 @@ Partial Public Class Frm_Trendline
                 If rb_TrColAsc.Checked = True Then
                     DB_Trendline8 = "TransAsc"
                 ElseIf rb_TrColDesc.Checked = True Then
-                    DB_Trendline8 = "TransAsc"
+                    DB_Trendline8 = "TransDesc"
                 End If
 
 
@@ -299,16 +299,22 @@ Aftererror:
         If cb_BaseColumn.SelectedItem = "" Then
             MessageBox.Show("Please select Primary Column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         ElseIf cb_TransposeColumn.SelectedItem = "" Then
             MessageBox.Show("Please select Column to Transpose.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
         Try
             If rb_ResultsSummary.Checked = True And cb_SummaryCol.SelectedItem = "" Then
                 MessageBox.Show("Please select summary column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
                 Exit Sub
 
             End If
@@ -391,10 +397,13 @@ Aftererror:
                     ' Any "]" is removed from each name because the names are wrapped in brackets,
                     ' where a "]" would end the identifier early. For example, "Amt]Q1" is sent as
                     ' [AmtQ1].
-                    Dim query As String = "Select [" & cb_BaseColumn.SelectedItem.ToString.Replace("]", "") & "],[" & cb_TransposeColumn.SelectedItem.ToString.Replace("]", "") & "] from [" & tabname & "]"
-                    da = New OleDb.OleDbDataAdapter(query, con)
-                    da.Fill(dt)
-                    con.Close()
+                    Try
+                        Dim query As String = "Select [" & cb_BaseColumn.SelectedItem.ToString.Replace("]", "") & "],[" & cb_TransposeColumn.SelectedItem.ToString.Replace("]", "") & "] from [" & tabname & "]"
+                        da = New OleDb.OleDbDataAdapter(query, con)
+                        da.Fill(dt)
+                    Finally
+                        con.Close()
+                    End Try
                     Try
                         ' Only the display-form path uses the table read above. AddTrendLine is
                         ' called without it.
@@ -448,9 +457,13 @@ Aftererror:
         ' and then nothing is run.
         If DB_Trendline5 = "" Then
             MessageBox.Show("Please select Primary Column.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         ElseIf DB_Trendline7 = "" Then
             MessageBox.Show("Please select Column to Transpose.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            Globals.ThisAddIn.Application.ScreenUpdating = True
             Exit Sub
         End If
         Try
@@ -501,10 +514,13 @@ Aftererror:
 
                     con = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34) & "")
                     con.Open()
-                    Dim query As String = "Select [" & DB_Trendline5.ToString.Replace("]", "") & "],[" & DB_Trendline7.ToString.Replace("]", "") & "] from [" & tabname & "]"
-                    da = New OleDb.OleDbDataAdapter(query, con)
-                    da.Fill(dt)
-                    con.Close()
+                    Try
+                        Dim query As String = "Select [" & DB_Trendline5.ToString.Replace("]", "") & "],[" & DB_Trendline7.ToString.Replace("]", "") & "] from [" & tabname & "]"
+                        da = New OleDb.OleDbDataAdapter(query, con)
+                        da.Fill(dt)
+                    Finally
+                        con.Close()
+                    End Try
                     Try
                         ' The stored "DisplayForm" choice decides between the table-based routine
                         ' and the worksheet routine, the same way Rb_DisplayForm does in
