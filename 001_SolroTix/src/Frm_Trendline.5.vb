@@ -250,7 +250,7 @@ Partial Public Class Frm_Trendline
                 End If
                 Globals.ThisAddIn.Application.Worksheets(strsheetName).Cells(1, 1).Select()
             Catch ex As Exception
-
+                Throw
             End Try
 
             Dim OldVal As String = ""
