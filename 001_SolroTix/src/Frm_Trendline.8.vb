@@ -161,7 +161,7 @@ Partial Public Class Frm_Trendline
                         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(orig_sheet).Sort.SortFields.Add(Key:=Globals.ThisAddIn.Application.Worksheets(orig_sheet).Range(Trans_Ref & "2:" & Trans_Ref & ordig_Nrow), SortOn:=XlSortOn.xlSortOnValues, _
                          Order:=XlSortOrder.xlAscending, DataOption:= _
                          XlSortDataOption.xlSortNormal)
-                    ElseIf GlobalVariable1.DB_Trendline8 = "TransAsc" Then
+                    ElseIf GlobalVariable1.DB_Trendline8 = "TransDesc" Then
                         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(orig_sheet).Sort.SortFields.Add(Key:=Globals.ThisAddIn.Application.Worksheets(orig_sheet).Range(Trans_Ref & "2:" & Trans_Ref & ordig_Nrow), SortOn:=XlSortOn.xlSortOnValues, _
                          Order:=XlSortOrder.xlDescending, DataOption:= _
                          XlSortDataOption.xlSortNormal)
@@ -200,7 +200,7 @@ Partial Public Class Frm_Trendline
                         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(orig_sheet).Sort.SortFields.Add(Key:=Globals.ThisAddIn.Application.Worksheets(orig_sheet).Range(Trans_Ref & "2:" & Trans_Ref & ordig_Nrow), SortOn:=XlSortOn.xlSortOnValues, _
                          Order:=XlSortOrder.xlAscending, DataOption:= _
                          XlSortDataOption.xlSortNormal)
-                    ElseIf GlobalVariable1.DB_Trendline8 = "TransAsc" Then
+                    ElseIf GlobalVariable1.DB_Trendline8 = "TransDesc" Then
                         Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(orig_sheet).Sort.SortFields.Add(Key:=Globals.ThisAddIn.Application.Worksheets(orig_sheet).Range(Trans_Ref & "2:" & Trans_Ref & ordig_Nrow), SortOn:=XlSortOn.xlSortOnValues, _
                          Order:=XlSortOrder.xlDescending, DataOption:= _
                          XlSortDataOption.xlSortNormal)
@@ -490,11 +490,13 @@ Partial Public Class Frm_Trendline
 
             Try
                 ' An empty new sheet with no shapes means no group was written. This exit restores
-                ' alerts and screen updating but does not call EndPrb or close the form.
+                ' alerts and screen updating, calls EndPrb and closes the form.
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.UsedRange) = 0 And Globals.ThisAddIn.Application.ActiveSheet.Shapes.Count = 0 Then
                     Globals.ThisAddIn.Application.Worksheets(new_sheet).Cells(1, 1).Value = "No Records available"
+                    GlobalVariable1.EndPrb()
                     Globals.ThisAddIn.Application.DisplayAlerts = True
                     Globals.ThisAddIn.Application.ScreenUpdating = True
+                    Me.Close()
                     Exit Sub
                 End If
             Catch ex As Exception
