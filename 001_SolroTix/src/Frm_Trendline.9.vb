@@ -317,57 +317,57 @@ Partial Public Class Frm_Trendline
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
             If gReGroupBy = "" Or DB_Trendline21 = "Summary" Then
-                ' A column is deleted when DB_Trendline14.Add returns True for its marker.
+                ' A column is deleted when DB_Trendline14 contains its marker.
                 ' Deletion runs right to left, from MVF to Count, so each deletion leaves the
                 ' letters of the columns still to be checked unchanged. Deleting B first would
                 ' move MVF from G to F and the G deletion would then hit the wrong column.
-                If DB_Trendline14.Add("NAMVF") Then
+                If DB_Trendline14.Contains("NAMVF") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("G:G").Delete()
                 End If
-                If DB_Trendline14.Add("NAMaximum") Then
+                If DB_Trendline14.Contains("NAMaximum") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("F:F").Delete()
                 End If
-                If DB_Trendline14.Add("NAMinimum") Then
+                If DB_Trendline14.Contains("NAMinimum") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("E:E").Delete()
                 End If
-                If DB_Trendline14.Add("NAAverage") Then
+                If DB_Trendline14.Contains("NAAverage") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("D:D").Delete()
                 End If
-                If DB_Trendline14.Add("NASum") Then
+                If DB_Trendline14.Contains("NASum") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("C:C").Delete()
                 End If
-                If DB_Trendline14.Add("NACount") Then
+                If DB_Trendline14.Contains("NACount") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("B:B").Delete()
                 End If
             ElseIf gReGroupBy <> "" Then
                 ' Same right-to-left order, shifted one column right by the group column.
-                If DB_Trendline14.Add("NAMVF") Then
+                If DB_Trendline14.Contains("NAMVF") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("H:H").Delete()
                 End If
-                If DB_Trendline14.Add("NAMaximum") Then
+                If DB_Trendline14.Contains("NAMaximum") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("G:G").Delete()
                 End If
-                If DB_Trendline14.Add("NAMinimum") Then
+                If DB_Trendline14.Contains("NAMinimum") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("F:F").Delete()
                 End If
-                If DB_Trendline14.Add("NAAverage") Then
+                If DB_Trendline14.Contains("NAAverage") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("E:E").Delete()
                 End If
-                If DB_Trendline14.Add("NASum") Then
+                If DB_Trendline14.Contains("NASum") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("D:D").Delete()
                 End If
-                If DB_Trendline14.Add("NACount") Then
+                If DB_Trendline14.Contains("NACount") Then
                     Globals.ThisAddIn.Application.DisplayAlerts = False
                     Globals.ThisAddIn.Application.ActiveSheet.Columns("C:C").Delete()
                 End If
