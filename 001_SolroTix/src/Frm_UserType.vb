@@ -132,8 +132,8 @@ Public Class Frm_UserType
                     p.Arguments = User_selected_mode
                 End If
                 ' Process.Start runs before the workbooks are closed. If it throws, including when
-                ' the elevation prompt is declined, the outer Catch skips both the workbook close
-                ' and Me.Close.
+                ' the elevation prompt is declined, the outer Catch skips the workbook close,
+                ' shows the error and closes the form.
                 Process.Start(p)
                 Try
                     Close_Excel_Applications()
@@ -141,6 +141,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -834,9 +836,7 @@ Public Class Frm_UserType
                 Dim Book_FullName As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim Book_Name As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 If Book_FullName.Contains("\") Then
-                Else
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
-
                 End If
             Next
         Catch ex As Exception
