@@ -19,7 +19,8 @@ Partial Public Class Frm_ValidateGSTIN
                     _FrmTrimAndClean.ShowDialog()
                 End If
             Catch ex As Exception
-
+                EndProgressBar()
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
 
         End If
