@@ -37,8 +37,12 @@ Public Class Frm_ValidateMobileNos
     End Sub
 
     Private Sub Btn_OK_Click(sender As Object, e As EventArgs) Handles Btn_OK.Click
-        ' Alerts and screen updates stay off until the end of this handler and are turned back on
-        ' after Close.
+        If Cbo_GSTINField.SelectedIndex <= 0 Then
+            MessageBox.Show("Please Select Column Name", "Validate Mobile Nos.", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+        ' Alerts and screen updates stay off until this handler returns, and are turned back on
+        ' before it does.
         Globals.ThisAddIn.Application.DisplayAlerts = False
         Globals.ThisAddIn.Application.ScreenUpdating = False
         WINCER_PF.processThread.Show("Validating Mobile Numbers...Please Wait")
@@ -123,7 +127,7 @@ Public Class Frm_ValidateMobileNos
                                 Try
                                     If Chk_Ignore91.Checked = True Then
                                         Dim str As String = ModStr.Substring(0, 2)
-                                        If str = "91" Then
+                                        If str = "91" AndAlso ModStr.Length > 10 Then
                                             ModStr = ModStr.TrimStart("9")
                                             ModStr = ModStr.TrimStart("1")
                                         End If
@@ -165,7 +169,11 @@ Public Class Frm_ValidateMobileNos
                     End If
                 Next
             Catch ex As Exception
-
+                EndProgressBar()
+                MessageBox.Show(ex.Message, "Validate Mobile Nos.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                Globals.ThisAddIn.Application.ScreenUpdating = True
+                Exit Sub
             End Try
             ' This copies the header format of the last original column onto the new status
             ' header.
@@ -239,7 +247,8 @@ Public Class Frm_ValidateMobileNos
                             Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 1).Select()
                             Globals.ThisAddIn.Application.ActiveSheet.Columns.AutoFit()
                         Catch ex As Exception
-
+                            ShName = Globals.ThisAddIn.Application.ActiveSheet.Name
+                            MessageBox.Show(ex.Message, "Validate Mobile Nos.", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         End Try
                     Catch ex As Exception
 

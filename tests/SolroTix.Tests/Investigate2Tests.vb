@@ -987,6 +987,30 @@ Public Class Investigate2Tests
         Assert.Equal("Valid", CStr(ws.Cells(4, 3).Value))
     End Sub
 
+    ''' <summary>Ignore 91: a plain ten-digit number that begins with 91 keeps its 91 and is valid.</summary>
+    <Fact>
+    Public Sub Mnu_ValidateMobileNumber_Ignore91KeepsATenDigitNumberThatBeginsWith91()
+        Dim a As New AddIn({"Name", "Mobile"}, {"A", 9123456789.0}, {"B", 919123456789.0})
+        a.Press("Mnu_ValidateMobileNumber",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GSTINField"), "Mobile")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Ignore91").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Valid", CStr(ws.Cells(2, 3).Value))
+        Assert.Equal("Valid", CStr(ws.Cells(3, 3).Value))
+    End Sub
+
+    ''' <summary>OK with no column picked: asked to pick one, and the sheet gets no status column.</summary>
+    <Fact>
+    Public Sub Mnu_ValidateMobileNumber_NoColumnPickedAsksForOne()
+        Dim a As New AddIn({"Name", "Mobile"}, {"A", 9876543210.0})
+        a.Press("Mnu_ValidateMobileNumber", Sub(f) Click(f, "Btn_OK"))
+        Assert.True(a.Messages.Contains("Please Select Column Name"), String.Join("|", a.Messages))
+        Assert.Null(a.Excel.ActiveWorkbook.Worksheets(1).Cells(1, 3).Value)
+    End Sub
+
     ''' <summary>A sheet with no column of the type the job needs: the handler's own message, no dialog.</summary>
     <Theory>
     <InlineData("Mnu_VerifyNumbers", "No Numeric Fields Available")>
