@@ -84,12 +84,14 @@ Partial Public Class Frm_Validate_Duplicates
 
                 Dim wbktitle = eLambda_WorkbookNames(i).ToString
 
-                ' If activation fails, the error is ignored and the previously active workbook is
-                ' the one scanned and saved below.
+                ' If activation fails, the user is told and this workbook is skipped.
                 Try
                     Globals.ThisAddIn.Application.Windows _
                     (If(wbktitle Is Nothing, "", wbktitle)).Activate()
                 Catch ex As Exception
+                    MessageBox.Show("The workbook """ & wbktitle & """ could not be activated and was skipped.", "eCAAT",
+                                    MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -162,6 +164,9 @@ Partial Public Class Frm_Validate_Duplicates
                     Globals.ThisAddIn.Application.Windows _
                     (If(wbktitle Is Nothing, "", wbktitle)).Activate()
                 Catch ex As Exception
+                    MessageBox.Show("The workbook """ & wbktitle & """ could not be activated and was skipped.", "eCAAT",
+                                    MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Continue For
                 End Try
 
                 s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
