@@ -115,6 +115,7 @@ Partial Public Class Frm_Validate_Duplicates
 
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Else
+                                        Dim OleDbCon As System.Data.OleDb.OleDbConnection = Nothing
                                         Try
                                             ' The distinct values are bound first so the loop
                                             ' below can read each one back from the grid.
@@ -126,7 +127,7 @@ Partial Public Class Frm_Validate_Duplicates
                                             ' HDR=YES makes the first sheet row the field names.
                                             ' That is why columns are named in brackets by their
                                             ' header text.
-                                            Dim OleDbCon As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                            OleDbCon = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                             OleDbCon.Open()
                                             Dim gReGroupByValue As String = Nothing
                                             ' One drill query per grid row, all over the single
@@ -160,12 +161,12 @@ Partial Public Class Frm_Validate_Duplicates
                                                                 ' match the empty value read for them. Single quotes
                                                                 ' are doubled for the literal, e.g. O'Neil becomes
                                                                 ' 'O''Neil'.
-                                                                gReGroupByZLS = "IIf(IsNull([" + ValueOFF + "]),'', [" + ValueOFF + "]) = '" + Replace(gReGroupByValue, "'", "''") + "' And "
+                                                                gReGroupByZLS = gReGroupByZLS & "IIf(IsNull([" + ValueOFF + "]),'', [" + ValueOFF + "]) = '" + Replace(gReGroupByValue, "'", "''") + "' And "
 
                                                             ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(gbf).ToString) Then
                                                                 ' Numeric grouping fields are compared as text: CStr
                                                                 ' of the stored value against the grid value.
-                                                                gReGroupByZLS = gReGroupByZLS & "Cstr(IIf(IsNull([" + ValueOFF + "]),'',[" + ValueOFF + "])) = '" + Replace(gReGroupByValue, "'", "''") + "'"
+                                                                gReGroupByZLS = gReGroupByZLS & "Cstr(IIf(IsNull([" + ValueOFF + "]),'',[" + ValueOFF + "])) = '" + Replace(gReGroupByValue, "'", "''") + "' And "
 
                                                             End If
                                                         Next
@@ -186,16 +187,16 @@ Partial Public Class Frm_Validate_Duplicates
                                                     gReGroupByZLS = gReGroupByZLS.TrimEnd(" ")
                                                     If rb_Details.Checked = True Then
                                                         If gCFStr.Contains(cell_Value) Then
-                                                            ' Primary Details keeps the rows where both columns
-                                                            ' hold this value. CelValue & "" turns Nothing into
+                                                            ' Primary Details keeps the rows where the primary
+                                                            ' column holds this value. CelValue & "" turns Nothing into
                                                             ' "" before quotes are doubled.
-                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE " + gReGroupByZLS + " and [" + cell_Value + "] = '" & Replace(CelValue & "", "'", "''") & "' And [" & cell_Value1 & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE " + gReGroupByZLS + " and [" + cell_Value + "] = '" & Replace(CelValue & "", "'", "''") & "'"
                                                         Else
                                                             ' Non-text columns get the value unquoted. If it
                                                             ' renders empty or as non-numeric text, the query
                                                             ' fails and the Catch below skips it, so that value
                                                             ' adds no rows.
-                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE " + gReGroupByZLS + " and [" + cell_Value + "] = " & CelValue & " and [" & cell_Value1 & "] = " & CelValue & ""
+                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE " + gReGroupByZLS + " and [" + cell_Value + "] = " & CelValue & ""
 
 
                                                         End If
@@ -206,9 +207,9 @@ Partial Public Class Frm_Validate_Duplicates
                                                 Else
                                                     If rb_Details.Checked = True Then
                                                         If gCFStr.Contains(cell_Value) Then
-                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE [" + cell_Value + "] = '" & Replace(CelValue & "", "'", "''") & "' And [" & cell_Value1 & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE [" + cell_Value + "] = '" & Replace(CelValue & "", "'", "''") & "'"
                                                         Else
-                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE [" + cell_Value + "] = " & CelValue & " And [" & cell_Value1 & "] = " & CelValue & ""
+                                                            DrillDataQuery = "Select " + FldNames + " From [" + gReFirstFld + "] WHERE [" + cell_Value + "] = " & CelValue & ""
 
 
                                                         End If
@@ -247,7 +248,7 @@ Partial Public Class Frm_Validate_Duplicates
                                             OleDbCon.Close()
                                             ' If no drill query succeeded, DrillDataSet has no
                                             ' table. Tables(0) then throws, and the Catch around
-                                            ' this block skips binding and export.
+                                            ' this block reports it.
                                             FrmRs1.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                             cDs = New DataSet
                                             ' From here cDs holds the drilled detail rows, not the
@@ -263,7 +264,9 @@ Partial Public Class Frm_Validate_Duplicates
                                             .ExportToExcel()
 
                                         Catch ex As Exception
-
+                                            If OleDbCon IsNot Nothing Then OleDbCon.Close()
+                                            Call EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
 
                                     End If
@@ -411,13 +414,14 @@ Partial Public Class Frm_Validate_Duplicates
 
                                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Else
+                                        Dim OleDbCon As System.Data.OleDb.OleDbConnection = Nothing
                                         Try
                                             FrmRs1.DataGridView1.DataSource = cDs.Tables(0)
                                             DrillDataSet = New DataSet
                                             Dim OleDbcmd As System.Data.OleDb.OleDbCommand = Nothing
                                             Dim OleDbDa As System.Data.OleDb.OleDbDataAdapter = Nothing
                                             Dim DrillDs1 As New DataSet
-                                            Dim OleDbCon As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                            OleDbCon = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                             OleDbCon.Open()
                                             Dim gReGroupByValue As String = Nothing
                                             For ar As Integer = 0 To FrmRs1.DataGridView1.Rows.Count - 1
@@ -427,18 +431,20 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Dim gReGroupByZLS As String = Nothing
                                                     Try
                                                         For gbf As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                            ' Unlike the Primary branch there is no per-field
-                                                            ' Try here. A failed lookup ends the loop for this
-                                                            ' row, and the filter is built from the fields
-                                                            ' handled so far.
-                                                            gReGroupByValue = FrmRs1.DataGridView1.Rows.Item(ar).Cells(lstGrpSelFlds.CheckedItems(gbf).ToString).Value
+                                                            ' As in the Primary branch, a failed lookup uses ""
+                                                            ' for this field and the loop goes on.
+                                                            Try
+                                                                gReGroupByValue = FrmRs1.DataGridView1.Rows.Item(ar).Cells(lstGrpSelFlds.CheckedItems(gbf).ToString).Value
+                                                            Catch ex As Exception
+                                                                gReGroupByValue = ""
+                                                            End Try
                                                             Dim ValueOFF As String = Nothing
                                                             ValueOFF = lstGrpSelFlds.CheckedItems(gbf).ToString
 
                                                             If gCFStr.Contains(lstGrpSelFlds.CheckedItems(gbf).ToString) Then
-                                                                gReGroupByZLS = "IIf(IsNull([" + ValueOFF + "]),'', [" + ValueOFF + "]) = '" + Replace(gReGroupByValue, "'", "''") + "' And "
+                                                                gReGroupByZLS = gReGroupByZLS & "IIf(IsNull([" + ValueOFF + "]),'', [" + ValueOFF + "]) = '" + Replace(gReGroupByValue, "'", "''") + "' And "
                                                             ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(gbf).ToString) Then
-                                                                gReGroupByZLS = gReGroupByZLS & "Cstr(IIf(IsNull([" + ValueOFF + "]),'',[" + ValueOFF + "])) = '" + Replace(gReGroupByValue, "'", "''") + "'"
+                                                                gReGroupByZLS = gReGroupByZLS & "Cstr(IIf(IsNull([" + ValueOFF + "]),'',[" + ValueOFF + "])) = '" + Replace(gReGroupByValue, "'", "''") + "' And "
 
                                                             End If
                                                         Next
@@ -515,7 +521,9 @@ Partial Public Class Frm_Validate_Duplicates
                                             .ExportToExcel()
 
                                         Catch ex As Exception
-
+                                            If OleDbCon IsNot Nothing Then OleDbCon.Close()
+                                            Call EndProgressBar()
+                                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
 
                                     End If
@@ -551,9 +559,9 @@ Partial Public Class Frm_Validate_Duplicates
                             AddTo_TemplateLog(1)
                         Else
                             If gReGroupBy = Nothing Then
-                                gREQryStr = "SELECT Distinct [" + cell_Value + "], Count([" + cell_Value + "]) as [Count_" + cell_Value + "] FROM [" + gReFirstFld + "] WHERE [" + cell_Value + "] In (SELECT [" + cell_Value1 + "] FROM [" + gReFirstFld + "] ) Group By [" + cell_Value + "]"
+                                gREQryStr = "SELECT Distinct [" + cell_Value + "], Count([" + cell_Value + "]) as [Count_" + cell_Value + "] FROM [" + gReFirstFld + "] WHERE [" + cell_Value + "] Not In (SELECT [" + cell_Value1 + "] FROM [" + gReFirstFld + "] ) Group By [" + cell_Value + "]"
                             Else
-                                gREQryStr = "SELECT Distinct [" + cell_Value + "]," + gReGroupBy + ",Count([" + cell_Value + "]) as [Count_" + cell_Value + "] FROM [" + gReFirstFld + "] WHERE [" + cell_Value + "] In (SELECT [" + cell_Value1 + "] FROM [" + gReFirstFld + "] ) Group By " + gReGroupBy + ",[" + cell_Value + "]"
+                                gREQryStr = "SELECT Distinct [" + cell_Value + "]," + gReGroupBy + ",Count([" + cell_Value + "]) as [Count_" + cell_Value + "] FROM [" + gReFirstFld + "] WHERE [" + cell_Value + "] Not In (SELECT [" + cell_Value1 + "] FROM [" + gReFirstFld + "] ) Group By " + gReGroupBy + ",[" + cell_Value + "]"
                             End If
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
 
