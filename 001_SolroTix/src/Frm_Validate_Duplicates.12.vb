@@ -193,15 +193,13 @@ Partial Public Class Frm_Validate_Duplicates
                                                 Else
                                                     If rb_Details.Checked Then
                                                         If gCFStr.Contains(Prim) Then
-                                                            ' Both placeholders take the key of the current
-                                                            ' result row, so the two Add calls below must stay
-                                                            ' paired with them.
-                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?" & " And [" & Sec & "] = ?"
-                                                            DrillParams.Add(If(CelValue, ""))
+                                                            ' The placeholder takes the key of the current
+                                                            ' result row, so the Add call below must stay
+                                                            ' paired with it.
+                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?"
                                                             DrillParams.Add(If(CelValue, ""))
                                                         Else
-                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?" & " And [" & Sec & "] = ?"
-                                                            DrillParams.Add(.DataGridView1.Rows(RowIndex).Cells(0).Value)
+                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?"
                                                             DrillParams.Add(.DataGridView1.Rows(RowIndex).Cells(0).Value)
                                                         End If
                                                     End If
@@ -238,7 +236,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                         DrillDataSet.Merge(ds_DrillDown)
                                                     End If
                                                 Catch ex As Exception
-
+                                                    cn_DrillDown.Close()
+                                                    Throw
                                                 End Try
                                             Next
                                             '''''''''***************************************************
@@ -255,7 +254,8 @@ Partial Public Class Frm_Validate_Duplicates
                                             End If
                                             .ExportToExcel()
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                     End If
 
@@ -361,12 +361,11 @@ Partial Public Class Frm_Validate_Duplicates
                 resultform = True
                 Try
                     Dim Prim As String = Nothing
-                    ' In this branch the column roles swap: Prim takes the column chosen for
-                    ' the secondary sheet and Sec the one chosen for the primary sheet. The
-                    ' queries still read from gReFirstFld.
-                    Prim = cb_SecShtCols.SelectedItem.ToString
+                    ' Prim takes the column chosen for the primary sheet and Sec the one
+                    ' chosen for the secondary sheet. The queries read from gReFirstFld.
+                    Prim = cb_PriShtCols.SelectedItem.ToString
                     Dim Sec As String = Nothing
-                    Sec = cb_PriShtCols.SelectedItem.ToString
+                    Sec = cb_SecShtCols.SelectedItem.ToString
                     gReFirstFld = PrimSht & "$"
                     GFName = "ValidateDuplicates"
                     gReSecFld = cboSecondarySheet.SelectedItem.ToString & "$"
@@ -493,7 +492,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                         DrillDataSet.Merge(ds_DrillDown)
                                                     End If
                                                 Catch ex As Exception
-
+                                                    cn_DrillDown.Close()
+                                                    Throw
                                                 End Try
                                             Next
                                             '''''''''***************************************************
@@ -508,7 +508,8 @@ Partial Public Class Frm_Validate_Duplicates
                                             End If
                                             .ExportToExcel()
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                     End If
 
@@ -545,9 +546,9 @@ Partial Public Class Frm_Validate_Duplicates
                             AddTo_TemplateLog(1)
                         Else
                             If gReGroupBy = Nothing Then
-                                gREQryStr = "SELECT Distinct [" & Prim & "], Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By [" & Prim & "]"
+                                gREQryStr = "SELECT Distinct [" & Prim & "], Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] Not In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By [" & Prim & "]"
                             Else
-                                gREQryStr = "SELECT Distinct [" & Prim & "]," & gReGroupBy & ",Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & Prim & "]"
+                                gREQryStr = "SELECT Distinct [" & Prim & "]," & gReGroupBy & ",Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] Not In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & Prim & "]"
                             End If
 
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
