@@ -115,7 +115,7 @@ Partial Public Class Frm_Validate_Duplicates
             chk_SelectAllFields.Checked = True
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, If(Svr_sCAAT_Active, "sCAAT", "eCAAT"), MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -201,8 +201,9 @@ Partial Public Class Frm_Validate_Duplicates
                         mconection.Close()
                     End Using
                 Catch ex As System.Exception
+                    MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
-                ' A failed schema query is swallowed above, so any columns read before the error
+                ' A failed schema query is reported above, and any columns read before the error
                 ' are still listed.
                 For icnt2 As System.Int32 = 0 To OrderFields.Count - 1
                     cb_SecShtCols.Items.Add(OrderFields(icnt2))
@@ -237,6 +238,9 @@ Partial Public Class Frm_Validate_Duplicates
                         End If
                     Next col2
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    OrderFields.Clear()
+                    Exit Sub
                 End Try
 
                 ' HDR=YES makes the provider treat row 1 as column names, the same row read above.
