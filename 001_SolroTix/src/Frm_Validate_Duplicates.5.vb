@@ -140,12 +140,13 @@ Partial Public Class Frm_Validate_Duplicates
                                         ' HDR=YES takes the first worksheet row as column names,
                                         ' so the bracketed field names must match those headers.
                                         ' ACE reads the workbook file on disk.
-                                        Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                        Using cn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         cn.Open()
                                         Dim dblVariable As String = Nothing
                                         ' One detail query for each key row in the grid.
                                         For i As Integer = 0 To .DataGridView1.Rows.Count - 1
                                             Dim strOleSelCriteria As String = Nothing
+                                            Dim KeyParameters() As OleDbParameter = Nothing
                                             ' Cell 0 is the first column of the bound query. That
                                             ' is the key column z when there is no grouping, and
                                             ' the first group field when grouping is on.
@@ -158,7 +159,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                         ' Single quotes are doubled so the value can sit
                                                         ' inside a quoted SQL literal. For example, a'b
                                                         ' becomes a''b.
-                                                        dblVariable = Replace(CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(intgr).ToString()).Value), "'", "''")
+                                                        dblVariable = Replace(CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(intgr).ToString()).Value & ""), "'", "''")
 
 
                                                         strValue = lstGrpSelFlds.CheckedItems(intgr).ToString()
@@ -195,7 +196,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                 ' Only Details builds a row query. Summary leaves
                                                 ' the criteria empty.
                                                 If rb_Details.Checked = True Then
-                                                    strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE " + gIMCelvalue + ""
+                                                    strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE " + gIMCelvalue + " And Cstr(IIf(IsNull([" + z + "]),'',[" + z + "])) = ?"
+                                                    KeyParameters = {New OleDbParameter("?", CStr(.DataGridView1.Rows(i).Cells(z).Value & ""))}
                                                 ElseIf rb_Summary.Checked = True Then
 
                                                 End If
@@ -206,9 +208,9 @@ Partial Public Class Frm_Validate_Duplicates
                                                     ' Any other column gets the value inserted unquoted,
                                                     ' as a number.
                                                     If gCFStr.Contains(z) Then
-                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = '" & Replace(CelValue & "", "'", "''") & "' And [" + Q + "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = '" & Replace(CelValue & "", "'", "''") & "'"
                                                     Else
-                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = " & CelValue & " And [" + Q + "] = " & CelValue & ""
+                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = " & CelValue & ""
                                                     End If
 
                                                 ElseIf rb_Summary.Checked = True Then
@@ -228,7 +230,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                 ' Allows up to 300 seconds for each detail query.
                                                 cmd.CommandTimeout = 300
 
-                                                AssignParameters(cmd, Nothing)
+                                                AssignParameters(cmd, KeyParameters)
                                                 da = New OleDbDataAdapter(cmd)
                                                 da.Fill(drnew)
 
@@ -247,6 +249,7 @@ Partial Public Class Frm_Validate_Duplicates
                                             End Try
                                         Next
                                         cn.Close()
+                                        End Using
 
 
                                         ' The grid switches from the key list to the merged detail
@@ -272,6 +275,8 @@ Partial Public Class Frm_Validate_Duplicates
                                         End If
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
 
                                 Else
@@ -402,11 +407,11 @@ Partial Public Class Frm_Validate_Duplicates
 
                 Try
                     Dim z As String = Nothing
-                    ' In this mode the columns swap roles: z comes from the secondary column list
-                    ' and Q from the primary one.
-                    z = cb_SecShtCols.SelectedItem.ToString()
+                    ' z is the key column of the first sheet and Q is the matching column of the
+                    ' second sheet.
+                    z = cb_PriShtCols.SelectedItem.ToString()
                     Dim Q As String = Nothing
-                    Q = cb_PriShtCols.SelectedItem.ToString()
+                    Q = cb_SecShtCols.SelectedItem.ToString()
 
 
                     gReFirstFld = gRePrimFld + "$"
@@ -465,18 +470,19 @@ Partial Public Class Frm_Validate_Duplicates
                                         Dim cmd As OleDb.OleDbCommand = Nothing
                                         Dim da As OleDb.OleDbDataAdapter = Nothing
                                         Dim ds As New DataSet()
-                                        Dim cn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                        Using cn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                         cn.Open()
                                         Dim dblVariable As String = Nothing
                                         For i As Integer = 0 To .DataGridView1.Rows.Count - 1
                                             Dim strOleSelCriteria As String = Nothing
+                                            Dim KeyParameters() As OleDbParameter = Nothing
                                             CelValue = .DataGridView1.Rows(i).Cells(0).Value
                                             If gReGroupBy <> Nothing Then
                                                 Dim gIMCelvalue As String = Nothing
                                                 Try
                                                     For intgr As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                                         Dim strValue As String
-                                                        dblVariable = Replace(CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(intgr).ToString()).Value), "'", "''")
+                                                        dblVariable = Replace(CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(intgr).ToString()).Value & ""), "'", "''")
 
 
                                                         strValue = lstGrpSelFlds.CheckedItems(intgr).ToString()
@@ -504,7 +510,8 @@ Partial Public Class Frm_Validate_Duplicates
 
 
                                                 If rb_Details.Checked = True Then
-                                                    strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE " + gIMCelvalue + ""
+                                                    strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE " + gIMCelvalue + " And Cstr(IIf(IsNull([" + z + "]),'',[" + z + "])) = ?"
+                                                    KeyParameters = {New OleDbParameter("?", CStr(.DataGridView1.Rows(i).Cells(z).Value & ""))}
                                                 ElseIf rb_Summary.Checked = True Then
 
                                                 End If
@@ -530,7 +537,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                 cmd.CommandType = CommandType.Text
                                                 cmd.CommandTimeout = 300
 
-                                                AssignParameters(cmd, Nothing)
+                                                AssignParameters(cmd, KeyParameters)
                                                 da = New OleDbDataAdapter(cmd)
                                                 da.Fill(drnew)
 
@@ -546,6 +553,7 @@ Partial Public Class Frm_Validate_Duplicates
                                             End Try
                                         Next
                                         cn.Close()
+                                        End Using
 
                                         ' Replaces the key list with the detail rows collected for
                                         ' each missing key.
@@ -566,6 +574,8 @@ Partial Public Class Frm_Validate_Duplicates
                                         End If
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
 
                                 Else
@@ -605,11 +615,11 @@ Partial Public Class Frm_Validate_Duplicates
                             Call AddTo_TemplateLog(1)
                         Else
                             If gReGroupBy = Nothing Then
-                                gREQryStr = "SELECT Distinct [" + z + "], Count([" + z + "]) as [Count_" + z + "] FROM [" + gReFirstFld + "] WHERE [" + z + "] In" + " (SELECT [" + Q + "] FROM [" + gReSecFld + "] ) Group By [" + z + "]"
+                                gREQryStr = "SELECT Distinct [" + z + "], Count([" + z + "]) as [Count_" + z + "] FROM [" + gReFirstFld + "] WHERE [" + z + "] Not In" + " (SELECT [" + Q + "] FROM [" + gReSecFld + "] ) Group By [" + z + "]"
 
                             Else
                                 gREQryStr = "SELECT Distinct " + gReGroupBy + ", [" + z + "],Count([" + z + "]) as [Count_" + z + "] FROM [" _
-                                          + gReFirstFld + "] WHERE [" + z + "] In" + " (SELECT [" + Q + "] FROM [" + gReSecFld + "] ) Group By " + gReGroupBy + ",[" + z + "]"
+                                          + gReFirstFld + "] WHERE [" + z + "] Not In" + " (SELECT [" + Q + "] FROM [" + gReSecFld + "] ) Group By " + gReGroupBy + ",[" + z + "]"
                             End If
 
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
@@ -650,7 +660,8 @@ Partial Public Class Frm_Validate_Duplicates
 
 
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
