@@ -93,6 +93,7 @@ Partial Public Class Frm_Validate_Duplicates
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
+                                Dim MyConnection As OleDbConnection = Nothing
                                 Try
                                     ' The key list is bound first so the loop can read each key
                                     ' and its grouping values back from the grid rows.
@@ -101,7 +102,6 @@ Partial Public Class Frm_Validate_Duplicates
                                     Dim CommanD As OleDbCommand = Nothing
                                     Dim DataAdapteR As OleDbDataAdapter = Nothing
                                     Dim DS As New DataSet
-                                    Dim MyConnection As OleDbConnection
                                     ' HDR=YES makes the first row of each sheet its column names,
                                     ' and the bracketed names in every query refer to those names.
                                     ' Data Source is the workbook's file path, so the sheets are
@@ -122,7 +122,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                     ' The grid cell is found by column name. This works
                                                     ' because the key query selected the same grouping
                                                     ' columns.
-                                                    SECFN = .DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(g).ToString).Value
+                                                    SECFN = Convert.ToString(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(g).ToString).Value)
                                                     Dim colvalSEc As String
                                                     colvalSEc = lstGrpSelFlds.CheckedItems(g).ToString
                                                     ' A grouping column joins the filter only when it is
@@ -147,7 +147,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                     End If
                                                 Next
                                             Catch ex As Exception
-
+                                                Throw
                                             End Try
                                             ' Each filter piece ends in " And "; these trims strip
                                             ' that last connector. For example,
@@ -164,7 +164,8 @@ Partial Public Class Frm_Validate_Duplicates
                                             If rb_Details.Checked = True Then
                                                 SelectQueri = "SELECT SELFLD From [ReFirstFld$] WHERE ReWhere"
                                                 Dim TempSelFldVal As String = Nothing
-                                                TempSelFldVal = "Select " + AllColNames + " From [" & gReFirstFld & "] WHERE " + wherestr + ""
+                                                TempSelFldVal = "Select " + AllColNames + " From [" & gReFirstFld & "] WHERE [" & FirstSheet & "] = ? And " + wherestr + ""
+                                                RowParameters.Insert(0, New OleDbParameter With {.ParameterName = "?", .Value = CelValue})
                                                 SelectQueri = TempSelFldVal
                                             ElseIf rb_Summary.Checked = True Then
                                             End If
@@ -197,8 +198,8 @@ Partial Public Class Frm_Validate_Duplicates
 
                                             End If
                                         End If
-                                        ' A failing query for one key is swallowed. That key adds
-                                        ' no rows, and the loop moves on to the next key.
+                                        ' A failing query for one key stops the loop, and the
+                                        ' error is reported below.
                                         Try
                                             DS = New DataSet
                                             CommanD = New OleDbCommand(SelectQueri, MyConnection)
@@ -224,7 +225,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                 DrillDataSet.Merge(DS)
                                             End If
                                         Catch ex As Exception
-
+                                            Throw
                                         End Try
                                     Next
                                     ' One connection serves every key query and is closed once,
@@ -251,7 +252,9 @@ Partial Public Class Frm_Validate_Duplicates
                                         .Dispose()
                                     End If
                                 Catch ex As Exception
-
+                                    If MyConnection IsNot Nothing Then MyConnection.Close()
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 ' Excel alerts and screen updating are turned back on before the
@@ -342,14 +345,13 @@ Partial Public Class Frm_Validate_Duplicates
                     Dim SecondSheetWhereNotExist As String
                     Dim gRefirstFldColName As String
                     Dim gReSecondFldColName As String
-                    ' Only the two column choices trade places here. gReFirstFld and gReSecFld
-                    ' still come from the primary and secondary sheet lists, as in the primary
-                    ' branch.
+                    ' The two column choices and the two sheets trade places here, so each
+                    ' column is read from its own sheet.
                     FirstSheet = cb_SecShtCols.SelectedItem.ToString
                     SecondSheetWhereNotExist = cb_PriShtCols.SelectedItem.ToString
-                    gReFirstFld = MultiSheetPriFirst1 & "$"
+                    gReFirstFld = cboSecondarySheet.SelectedItem.ToString & "$"
                     GFName = "ValidateDuplicates"
-                    gReSecFld = cboSecondarySheet.SelectedItem.ToString & "$"
+                    gReSecFld = MultiSheetPriFirst1 & "$"
                     If rb_Details.Checked = True Then
                         DetailsOrSummary = "Details"
                         If gReGroupBy = Nothing Then
@@ -367,13 +369,13 @@ Partial Public Class Frm_Validate_Duplicates
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
+                                Dim MyConnection As OleDbConnection = Nothing
                                 Try
                                     .DataGridView1.DataSource = cDs.Tables(0)
                                     DrillDataSet = New DataSet
                                     Dim CommanD As OleDbCommand = Nothing
                                     Dim DataAdapteR As OleDbDataAdapter = Nothing
                                     Dim DS As New DataSet
-                                    Dim MyConnection As OleDbConnection
                                     MyConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     MyConnection.Open()
                                     Dim SECFN As String = Nothing
@@ -385,7 +387,7 @@ Partial Public Class Frm_Validate_Duplicates
                                             Dim wherestr As String = Nothing
                                             Try
                                                 For g As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                    SECFN = .DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(g).ToString).Value
+                                                    SECFN = Convert.ToString(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(g).ToString).Value)
                                                     Dim colvalSEc As String
                                                     colvalSEc = lstGrpSelFlds.CheckedItems(g).ToString
                                                     If gCFStr.Contains(lstGrpSelFlds.CheckedItems(g).ToString) = True Then
@@ -400,7 +402,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                     End If
                                                 Next
                                             Catch ex As Exception
-
+                                                Throw
                                             End Try
                                             ' Same trailing " And " trim as in the primary branch,
                                             ' and the call order matters for the same reason.
@@ -412,7 +414,8 @@ Partial Public Class Frm_Validate_Duplicates
                                             If rb_Details.Checked = True Then
                                                 SelectQueri = "SELECT SELFLD From [ReFirstFld$] WHERE ReWhere"
                                                 Dim TempSelFldVal As String = Nothing
-                                                TempSelFldVal = "Select " + AllColNames + " From [" & gReFirstFld & "] WHERE " + wherestr + ""
+                                                TempSelFldVal = "Select " + AllColNames + " From [" & gReFirstFld & "] WHERE [" & FirstSheet & "] = ? And " + wherestr + ""
+                                                RowParameters.Insert(0, New OleDbParameter With {.ParameterName = "?", .Value = CelValue})
                                                 SelectQueri = TempSelFldVal
                                             ElseIf rb_Summary.Checked = True Then
                                             End If
@@ -457,7 +460,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                 DrillDataSet.Merge(DS)
                                             End If
                                         Catch ex As Exception
-
+                                            Throw
                                         End Try
                                     Next
                                     MyConnection.Close()
@@ -476,7 +479,9 @@ Partial Public Class Frm_Validate_Duplicates
                                         .Dispose()
                                     End If
                                 Catch ex As Exception
-
+                                    If MyConnection IsNot Nothing Then MyConnection.Close()
+                                    EndProgressBar()
+                                    MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
