@@ -144,7 +144,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                         ' Cells are looked up by grouping field name. This
                                                         ' relies on the grouped query returning each
                                                         ' grouping field as a column of that name.
-                                                        PriFiledVal = .DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(i_q).ToString()).Value
+                                                        PriFiledVal = Convert.ToString(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(i_q).ToString()).Value)
                                                         Dim GrpFld As String = lstGrpSelFlds.CheckedItems(i_q).ToString()
                                                         If gCFStr.Contains(lstGrpSelFlds.CheckedItems(i_q).ToString()) Then
                                                             ' Single quotes in the cell value are doubled so the
@@ -177,12 +177,12 @@ Partial Public Class Frm_Validate_Duplicates
                                                 GrpCriteria = GrpCriteria.TrimEnd(" ")
                                                 If rb_Details.Checked = True Then
                                                     If gCFStr.Contains(FirstColName) Then
-                                                        ' Drills to rows where both the first and the second
-                                                        ' column equal the value, limited to the row's
+                                                        ' Drills to rows where the first column equals the
+                                                        ' value, limited to the row's
                                                         ' group.
-                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE " & GrpCriteria & " and [" & FirstColName & "] = @DrillValue And [" & SecFldCol & "] = @DrillValue"
+                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE " & GrpCriteria & " and [" & FirstColName & "] = @DrillValue"
                                                     Else
-                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE " & GrpCriteria & " and [" & FirstColName & "] = @DrillValue and [" & SecFldCol & "] = @DrillValue"
+                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE " & GrpCriteria & " and [" & FirstColName & "] = @DrillValue"
                                                     End If
                                                 ElseIf rb_Summary.Checked = True Then
                                                 End If
@@ -193,9 +193,9 @@ Partial Public Class Frm_Validate_Duplicates
                                                     If gCFStr.Contains(FirstColName) Then
                                                         ' Same drill as the grouped case but without group
                                                         ' conditions.
-                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE [" & FirstColName & "] = @DrillValue And [" & SecFldCol & "] = @DrillValue"
+                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE [" & FirstColName & "] = @DrillValue"
                                                     Else
-                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE [" & FirstColName & "] = @DrillValue And [" & SecFldCol & "] = @DrillValue"
+                                                        DrillCmd = "Select " + Fieldval + " From " & "[" & gReFirstFld & "]" + " WHERE [" & FirstColName & "] = @DrillValue"
                                                     End If
                                                 ElseIf rb_Summary.Checked = True Then
                                                 End If
@@ -228,6 +228,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                     DrillDataSet.Merge(sqlDS)
                                                 End If
                                             Catch ex As Exception
+                                                SqlConnectionDS.Close()
+                                                Throw
                                             End Try
                                             '------------------------------------------------- SqlDataSet Cmd -----------------------------------------------------------
                                         Next
@@ -255,6 +257,8 @@ Partial Public Class Frm_Validate_Duplicates
                                         End If
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 Else
                                     ' These switches are turned back on before the message, so
@@ -434,7 +438,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                 Dim GrpCriteria As String = Nothing
                                                 Try
                                                     For i_q As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                        PriFiledVal = .DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(i_q).ToString()).Value
+                                                        PriFiledVal = Convert.ToString(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(i_q).ToString()).Value)
                                                         Dim GrpFld As String = lstGrpSelFlds.CheckedItems(i_q).ToString()
                                                         If gCFStr.Contains(lstGrpSelFlds.CheckedItems(i_q).ToString()) Then
                                                             GrpCriteria = GrpCriteria & "IIf(IsNull([" & GrpFld & "]),'', [" & GrpFld & "]) = '" + Replace(PriFiledVal, "'", "''") + "' And "
@@ -498,6 +502,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                     DrillDataSet.Merge(sqlDS)
                                                 End If
                                             Catch ex As Exception
+                                                SqlConnectionDS.Close()
+                                                Throw
                                             End Try
                                             '------------------------------------------------- SqlDataSet Cmd -----------------------------------------------------------
                                         Next
@@ -520,6 +526,8 @@ Partial Public Class Frm_Validate_Duplicates
                                         End If
 
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 Else
                                     ' Turns Excel alerts and redrawing back on before reporting
@@ -555,9 +563,9 @@ Partial Public Class Frm_Validate_Duplicates
                             AddTo_TemplateLog(1)
                         Else
                             If gReGroupBy = Nothing Then
-                                gREQryStr = "SELECT Distinct [" & FirstColName & "], Count([" & FirstColName & "]) as [Count_" & FirstColName & "] FROM [" & gReFirstFld & "] WHERE [" & FirstColName & "] In (SELECT [" & SecFldCol & "] FROM [" & gReFirstFld & "] ) Group By [" & FirstColName & "]"
+                                gREQryStr = "SELECT Distinct [" & FirstColName & "], Count([" & FirstColName & "]) as [Count_" & FirstColName & "] FROM [" & gReFirstFld & "] WHERE [" & FirstColName & "] Not In (SELECT [" & SecFldCol & "] FROM [" & gReFirstFld & "] ) Group By [" & FirstColName & "]"
                             Else
-                                gREQryStr = "SELECT Distinct [" & FirstColName & "]," & gReGroupBy & ",Count([" & FirstColName & "]) as [Count_" & FirstColName & "] FROM [" & gReFirstFld & "] WHERE [" & FirstColName & "] In (SELECT [" & SecFldCol & "] FROM [" & gReFirstFld & "] ) Group By " + gReGroupBy + ",[" & FirstColName & "]"
+                                gREQryStr = "SELECT Distinct [" & FirstColName & "]," & gReGroupBy & ",Count([" & FirstColName & "]) as [Count_" & FirstColName & "] FROM [" & gReFirstFld & "] WHERE [" & FirstColName & "] Not In (SELECT [" & SecFldCol & "] FROM [" & gReFirstFld & "] ) Group By " + gReGroupBy + ",[" & FirstColName & "]"
 
                             End If
 
