@@ -11,7 +11,7 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' Dialog that pairs key columns and value columns of a primary and a secondary sheet. Condition,
-''' Condition1 and Ary_Diff grow with each accepted pair for the life of the form. Btn_OK_Click
+''' Condition1 and Ary_Diff grow with each accepted pair and shrink when a pair is removed. Btn_OK_Click
 ''' turns them into four OLE DB queries, or logs them as template steps.
 ''' </summary>
 Public Class Frm_ValueAnalysis
@@ -24,6 +24,7 @@ Public Class Frm_ValueAnalysis
     Private SecFileFldOrder As New ArrayList
     Dim ShtName As String = Nothing, SheetFileName As String = Nothing, Condition As String = Nothing, Condition1 As String = Nothing
     Dim Ary_Diff As New ArrayList
+    Dim CondParts As New ArrayList, Cond1Parts As New ArrayList
     ''' <summary>
     ''' Name and type lists filled by RelPriFlds and RelSecFlds, kept parallel by index.
     ''' </summary>
@@ -268,11 +269,15 @@ Public Class Frm_ValueAnalysis
             ' Appends the pf_ and sf_ aliased columns plus the difference for this pair; the
             ' trailing comma is trimmed in Btn_OK_Click. Blank cells count as zero, so a primary
             ' 100 against a blank secondary gives a difference of 100.
-            Condition = Condition & "pf.[" & CStr(lstJoinPriFlds.SelectedItem) & "] As pf_" & CStr(lstJoinPriFlds.SelectedItem) & ",sf.[" & CStr(lstJoinSecFlds.SelectedItem) & "] As sf_" & CStr(lstJoinSecFlds.SelectedItem) & ", " & "(IIF(ISNULL(pf." & CStr(lstJoinPriFlds.SelectedItem) & "), 0, pf." & CStr(lstJoinPriFlds.SelectedItem) & ") - " & "IIF(ISNULL(sf." & CStr(lstJoinSecFlds.SelectedItem) & "), 0, sf." & CStr(lstJoinSecFlds.SelectedItem) & ")) As Diff_" & LastName & ","
+            Dim CondPart As String = "pf.[" & CStr(lstJoinPriFlds.SelectedItem) & "] As [pf_" & CStr(lstJoinPriFlds.SelectedItem) & "],sf.[" & CStr(lstJoinSecFlds.SelectedItem) & "] As [sf_" & CStr(lstJoinSecFlds.SelectedItem) & "], " & "(IIF(ISNULL(pf.[" & CStr(lstJoinPriFlds.SelectedItem) & "]), 0, pf.[" & CStr(lstJoinPriFlds.SelectedItem) & "]) - " & "IIF(ISNULL(sf.[" & CStr(lstJoinSecFlds.SelectedItem) & "]), 0, sf.[" & CStr(lstJoinSecFlds.SelectedItem) & "])) As [Diff_" & LastName & "],"
+            CondParts.Add(CondPart)
+            Condition = Condition & CondPart
 
-            ' Each pair appends "difference = ", and the trailing " = " is stripped in
+            ' Each pair appends "difference = 0 AND ", and the trailing " AND " is stripped in
             ' Btn_OK_Click.
-            Condition1 = Condition1 & "(IIF(ISNULL(pf." & CStr(lstJoinPriFlds.SelectedItem) & "), 0, pf." & CStr(lstJoinPriFlds.SelectedItem) & ") - " & "IIF(ISNULL(sf." & CStr(lstJoinSecFlds.SelectedItem) & "), 0, sf." & CStr(lstJoinSecFlds.SelectedItem) & ")) = "
+            Dim Cond1Part As String = "(IIF(ISNULL(pf.[" & CStr(lstJoinPriFlds.SelectedItem) & "]), 0, pf.[" & CStr(lstJoinPriFlds.SelectedItem) & "]) - " & "IIF(ISNULL(sf.[" & CStr(lstJoinSecFlds.SelectedItem) & "]), 0, sf.[" & CStr(lstJoinSecFlds.SelectedItem) & "])) = 0 AND "
+            Cond1Parts.Add(Cond1Part)
+            Condition1 = Condition1 & Cond1Part
 
         Else
             MessageBox.Show("Selected fields Data type mismatch", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -291,6 +296,15 @@ Public Class Frm_ValueAnalysis
 
                 nIndex = lstJoinMatchingFlds.SelectedIndex
                 lstJoinMatchingFlds.Items.RemoveAt(nIndex)
+                Ary_Diff.RemoveAt(nIndex)
+                CondParts.RemoveAt(nIndex)
+                Cond1Parts.RemoveAt(nIndex)
+                Condition = Nothing
+                Condition1 = Nothing
+                For k As Integer = 0 To CondParts.Count - 1
+                    Condition = Condition & CStr(CondParts(k))
+                    Condition1 = Condition1 & CStr(Cond1Parts(k))
+                Next
             End If
 
 
@@ -431,11 +445,13 @@ Public Class Frm_ValueAnalysis
                 gReMaxVal1 = Condition1
 
                 gReMaxVal = gReMaxVal.TrimEnd(",")
-                ' Strips the trailing " = " left by Condition1. With two value pairs, "d1 = d2 = "
-                ' becomes "d1 = d2". A fully matched row is then one where the
-                ' primary-minus-secondary difference of the first pair equals that of the second.
+                ' Strips the trailing " AND " left by Condition1. With two value pairs,
+                ' "d1 = 0 AND d2 = 0 AND " becomes "d1 = 0 AND d2 = 0". A fully matched row is then
+                ' one where every primary-minus-secondary difference is zero.
                 gReMaxVal1 = gReMaxVal1.TrimEnd(" ")
-                gReMaxVal1 = gReMaxVal1.TrimEnd("=")
+                gReMaxVal1 = gReMaxVal1.TrimEnd("D")
+                gReMaxVal1 = gReMaxVal1.TrimEnd("N")
+                gReMaxVal1 = gReMaxVal1.TrimEnd("A")
                 gReMaxVal1 = gReMaxVal1.TrimEnd(" ")
                 Try
                     ' Needs at least two value pairs. With fewer, Ary_Diff(1) throws and
@@ -462,7 +478,7 @@ Public Class Frm_ValueAnalysis
                 Dim strSQL As String = Nothing
                 ' Example with key Code: "Select pf.[Code] As pf_Code,sf.[Code] As sf_Code,<pair
                 ' columns>,'FullyMatched' As Remarks From [P$] As pf,[S$] As sf Where pf.[Code] =
-                ' sf.[Code] And d1 = d2".
+                ' sf.[Code] And d1 = 0 AND d2 = 0".
                 strSQL = "Select " & gReMinVal & "," & gReMaxVal & ",'FullyMatched' As Remarks From " & gReFirstFld & " As pf," & gReSecFld & " As sf Where " & gReMinVal1 & " And " & gReMaxVal1
 
 
@@ -517,14 +533,16 @@ Public Class Frm_ValueAnalysis
                         End With
                     End If
                 Catch ex As Exception
+                    EndProgressBar()
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
                 ShtName = "VA_NotMatched"
 
-                ' Reverses the value test for the NotMatched stage, so "d1 = d2" becomes "d1 <>
-                ' d2". Every "=" in gReMaxVal1 is replaced, but gReMinVal1 is left alone. Rows
+                ' Negates the value test for the NotMatched stage, so "d1 = 0 AND d2 = 0" becomes
+                ' "NOT (d1 = 0 AND d2 = 0)". gReMinVal1 is left alone. Rows
                 ' still have to agree on all key columns.
-                gReMaxVal1 = gReMaxVal1.Replace("=", "<>")
+                gReMaxVal1 = "NOT (" & gReMaxVal1 & ")"
                 Dim strSQL1 As String = Nothing
                 strSQL1 = "Select " & gReMinVal & "," & gReMaxVal & ",'Not Matched' As Remarks From " & gReFirstFld & " As pf," & gReSecFld & " As sf Where " & gReMinVal1 & " And " & gReMaxVal1
 
@@ -785,6 +803,8 @@ Public Class Frm_ValueAnalysis
             swC = constr.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
             Dim searchrel As New FrmJoinFiles
 
+            SecRelName.Clear()
+            SecRelType.Clear()
             ' Each column found is appended to the form-level SecRelName and SecRelType at the
             ' same index, so the two lists must stay parallel. The lookup below returns the type
             ' of the first name that matches.
