@@ -156,6 +156,9 @@ Public Class Frm_ViewAuditLog
             Dim svdat As DataTable = New DataTable
             Return
         Catch ex As Exception
+            If cmd_Rank IsNot Nothing Then cmd_Rank.Dispose()
+            dasdd.Dispose()
+            dbConnection.Close()
             MsgBox("Can not open connection ! ")
         End Try
     End Sub
@@ -252,6 +255,7 @@ Public Class Frm_ViewAuditLog
         ' and every Item(n) used by the Perform routines.
         mgReTaskDate = Sa.ElementAt(21)
         mgReintFld = Sa.ElementAt(20)
+        mgReGroupBy = Sa.ElementAt(19)
         GlobalVariable1.gReGroupBy = Sa.ElementAt(19)
     End Sub
     Sub PerformAuditWise()
@@ -405,7 +409,7 @@ Public Class Frm_ViewAuditLog
         For R = 0 To distict.Rows.Count - 1
             Dim ActiveNBk As String = distict.Rows(R).Item(0).ToString()
             For k = 0 To Sdat.Rows.Count - 1
-                Dim CurNBk As String = Sdat.Rows(k).Item(16).ToString()
+                Dim CurNBk As String = Sdat.Rows(k).Item(17).ToString()
                 ActualFormula = Sdat.Rows(k).Item(3).ToString()
                 If CurNBk = ActiveNBk Then
                     CurRow = Nothing
@@ -565,6 +569,7 @@ Public Class Frm_ViewAuditLog
                 Globals.ThisAddIn.Application.ScreenUpdating = True
                 Globals.ThisAddIn.Application.DisplayAlerts = True
                 GlobalVariable1.EndPrb()
+                MsgBox("Export could not be completed ! " & ex.Message)
                 Me.Close()
             End Try
             Globals.ThisAddIn.Application.ScreenUpdating = True
