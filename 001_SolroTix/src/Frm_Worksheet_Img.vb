@@ -50,6 +50,8 @@ Public Class Frm_Worksheet_Img
         End Try
     End Sub
     Sub Picture_Preview()
+        Dim s1 As Shape = Nothing
+        Dim c As Microsoft.Office.Interop.Excel.ChartObject = Nothing
         Try
             GFName = "WorkSheetToImage"
             Dim w As Integer = gUpperBound.Count - 1
@@ -78,12 +80,12 @@ Public Class Frm_Worksheet_Img
                 Dim sCnt As Integer = wsObject.Shapes.Count
                 ' The picture just pasted is taken to be the last shape on the sheet, so its index
                 ' is the shape count read after the paste.
-                Dim s1 As Shape = Globals.ThisAddIn.Application.ActiveSheet.Shapes.Range(1).Item(sCnt)
+                s1 = wsObject.Shapes.Item(sCnt)
                 ' The picture goes back to the clipboard so it can be pasted into a chart of the
                 ' same position and size, because Chart.Export is what writes the image file.
                 s1.Copy()
                 ' Create a new chart with the picture
-                Dim c As Microsoft.Office.Interop.Excel.ChartObject = Globals.ThisAddIn.Application.Worksheets(wksht).ChartObjects.Add(s1.Left, s1.Top, s1.Width, s1.Height)
+                c = Globals.ThisAddIn.Application.Worksheets(wksht).ChartObjects.Add(s1.Left, s1.Top, s1.Width, s1.Height)
                 c.Activate()
                 Globals.ThisAddIn.Application.ActiveChart.ChartArea.Select()
                 Globals.ThisAddIn.Application.ActiveChart.Paste()
@@ -115,19 +117,33 @@ Public Class Frm_Worksheet_Img
                 ' Deletes the highest-numbered chart object, taken to be the one added above, and
                 ' then the pasted picture, so neither temporary object stays on the sheet.
                 Globals.ThisAddIn.Application.Worksheets(wksht).ChartObjects(Globals.ThisAddIn.Application.Worksheets(wksht).ChartObjects.Count).Delete()
+                c = Nothing
 
                 s1.Delete()
+                s1 = Nothing
 
                 No = z
                 ' Only the first block is exported, so No stays 0 and the preview loads Img1.jpg.
                 Exit For
             Next
-            ' Image.FromFile keeps the file open while the image is in use, so deleting or
-            ' exporting over this file can fail until the image is released. Any error here is
-            ' swallowed and the picture box keeps its old image.
-            Pic_Preview.Image = System.Drawing.Image.FromFile("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\Img" & No + 1 & ".jpg")
+            ' Image.FromFile keeps the file open while the image is in use, so the image is copied
+            ' and the file closed at once, leaving it free to be deleted or exported over. Any
+            ' error here removes the temporary picture and chart, clears the preview and is shown.
+            Dim oldImage As System.Drawing.Image = Pic_Preview.Image
+            Using img As System.Drawing.Image = System.Drawing.Image.FromFile("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\Img" & No + 1 & ".jpg")
+                Pic_Preview.Image = New System.Drawing.Bitmap(img)
+            End Using
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         Catch ex As Exception
-
+            Try
+                If c IsNot Nothing Then c.Delete()
+                If s1 IsNot Nothing Then s1.Delete()
+            Catch
+            End Try
+            Dim staleImage As System.Drawing.Image = Pic_Preview.Image
+            Pic_Preview.Image = Nothing
+            If staleImage IsNot Nothing Then staleImage.Dispose()
+            MessageBox.Show("Preview could not be created. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -198,7 +214,7 @@ Public Class Frm_Worksheet_Img
                 Globals.ThisAddIn.Application.ActiveSheet.Paste()
 
                 Dim sCnt As Integer = wsObject.Shapes.Count
-                Dim s1 As Shape = Globals.ThisAddIn.Application.ActiveSheet.Shapes.Range(1).Item(sCnt)
+                Dim s1 As Shape = wsObject.Shapes.Item(sCnt)
                 s1.Copy()
                 ' Create a new chart with the picture
                 Dim c As Microsoft.Office.Interop.Excel.ChartObject = Globals.ThisAddIn.Application.Worksheets(wksht).ChartObjects.Add(s1.Left, s1.Top, s1.Width, s1.Height)
@@ -230,6 +246,10 @@ Public Class Frm_Worksheet_Img
             Next
         Else
             Dim filePath As Object = Globals.ThisAddIn.Application.GetSaveAsFilename("", "Image (*.jpg), *.jpg")
+            If TypeOf filePath Is Boolean Then
+                EndProgressBar()
+                Exit Sub
+            End If
 
             'removing extension to add numeric value for multiple images 
             Dim imagename, imageext As String
@@ -260,7 +280,7 @@ Public Class Frm_Worksheet_Img
                 Globals.ThisAddIn.Application.ActiveSheet.Paste()
 
                 Dim sCnt As Integer = wsObject.Shapes.Count
-                Dim s1 As Shape = Globals.ThisAddIn.Application.ActiveSheet.Shapes.Range(1).Item(sCnt)
+                Dim s1 As Shape = wsObject.Shapes.Item(sCnt)
                 s1.Copy()
                 ' Create a new chart with the picture
                 Dim c As Microsoft.Office.Interop.Excel.ChartObject = Globals.ThisAddIn.Application.Worksheets(wksht).ChartObjects.Add(s1.Left, s1.Top, s1.Width, s1.Height)

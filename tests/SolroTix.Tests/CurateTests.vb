@@ -996,6 +996,20 @@ Public Class CurateTests
         Assert.True({"Img1.jpg", "Img2.jpg"}.All(Function(n) New IO.FileInfo(folder & n).LastWriteTime >= start))
     End Sub
 
+    <Fact>
+    Public Sub Mnu_WorksheetToImage_TakesThePastedPictureOnASheetThatAlreadyHoldsAChart()
+        Dim a As New AddIn({"Party", "Amount"}, {"P1", 10}, {"P2", 20})
+        a.Sheet.ChartObjects.Add(300, 10, 200, 100)
+        Press(a, "Mnu_WorksheetToImage", OnForm("Frm_Worksheet_Img",
+                                                Sub(f)
+                                                    AddIn.Ctl(Of Button)(f, "Btn_Ok").PerformClick()
+                                                    f.Close()
+                                                End Sub))
+        Assert.Equal("Worksheet to images converted successfully.", a.Messages.Last())
+        ' Only the chart that was there before: the temporary picture and chart are gone.
+        Assert.Equal(1, CInt(a.Sheet.Shapes.Count))
+    End Sub
+
     ''' <summary>Answers the form of that type name (the wait windows shown before it take answer slots too and are
     ''' left alone; other forms are closed).</summary>
     Private Shared Function OnForm(name As String, act As Action(Of Form)) As Action(Of Form)()
