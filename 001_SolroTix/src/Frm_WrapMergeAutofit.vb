@@ -61,8 +61,8 @@ Public Class Frm_WrapMergeAutofit
                         Exit Sub
                     ElseIf SelectType = "RowWise" Or SelectType = "MultiRowsAndColumns" Then
                         Dim i As Integer = 0
-                        ' An error ends the loop over rows but is swallowed, so the column autofit
-                        ' and closing still run.
+                        ' An error ends the loop over rows and is shown; the column autofit and
+                        ' closing still run.
                         Try
                             Dim StartRow As Integer = DistRows(0)
                             Dim EndRow As Integer = DistRows(DistRows.Count - 1)
@@ -108,6 +108,7 @@ Public Class Frm_WrapMergeAutofit
                             Next
                             Globals.ThisAddIn.Application.ActiveSheet.Rows.Autofit()
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                 ElseIf rb_ColumnAsCells.Checked = True Then
@@ -130,9 +131,9 @@ Public Class Frm_WrapMergeAutofit
                                 Dim StartRow As Integer = DistRows(0)
                                 Dim EndRow As Integer = DistRows(DistRows.Count - 1)
                                 For rosw = StartRow To EndRow
-                                    ' For column C and rows 2 to 4 this yields "C2:C3:C4" once the
-                                    ' leading colon is trimmed.
-                                    cellrange = cellrange + ":" + strCol & rosw
+                                    ' For column C and rows 2 to 4 this ends as "C2:C4", the first
+                                    ' and last rows of the column.
+                                    cellrange = strCol & StartRow & ":" & strCol & rosw
                                 Next
                                 cellrange = cellrange.TrimStart(":")
                                 Globals.ThisAddIn.Application.ActiveSheet.Range(cellrange).Select()
@@ -158,6 +159,7 @@ Public Class Frm_WrapMergeAutofit
                             Next
                             Globals.ThisAddIn.Application.ActiveSheet.Rows.Autofit()
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         End Try
                     End If
                 ElseIf rb_SingleCell.Checked = True Then
@@ -373,10 +375,10 @@ Public Class Frm_WrapMergeAutofit
         activeSheetName = Globals.ThisAddIn.Application.ActiveSheet.Name
         txt_SheetName.Text = activeSheetName + "_MergeCells"
         ' Excel limits sheet names to 31 characters. "Sheet1" gives "Sheet1_MergeCells" (17
-        ' characters), while a 25-character name would give 36 and falls back to the name plus
-        ' "_1".
+        ' characters), while a 25-character name would give 36 and falls back to the name, cut
+        ' to 29 characters, plus "_1".
         If txt_SheetName.Text.Length > 30 Then
-            txt_SheetName.Text = activeSheetName + "_1"
+            txt_SheetName.Text = activeSheetName.Substring(0, Math.Min(activeSheetName.Length, 29)) + "_1"
         End If
     End Sub
     Private Sub rb_Activesheet_CheckedChanged(sender As Object, e As EventArgs) Handles rb_Activesheet.CheckedChanged
@@ -394,6 +396,11 @@ Public Class Frm_WrapMergeAutofit
             checkIfRangeExists = True
         End If
     End Function
+
+    Private Sub Frm_WrapMergeAutofit_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Globals.ThisAddIn.Application.DisplayAlerts = True
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+    End Sub
 
     Private Sub btn_Cancel_Click(sender As Object, e As EventArgs) Handles btn_Cancel.Click
         Globals.ThisAddIn.Application.DisplayAlerts = True
