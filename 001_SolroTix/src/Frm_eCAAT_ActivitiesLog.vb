@@ -51,7 +51,7 @@ Public Class Frm_eCAAT_ActivitiesLog
         Dim tmp_SQL As String = ""
         Dim Get_FunctionName, Get_WorksheetName, Get_WorkbookName, Get_FilePath, Get_PerformedAt As String
         Dim Com As OleDbCommand
-        Dim Reader As OleDbDataReader
+        Dim Reader As OleDbDataReader = Nothing
         Dim str As String()
 
         Get_FunctionName = "" : Get_WorksheetName = "" : Get_WorkbookName = "" : Get_FilePath = "" : Get_PerformedAt = ""
@@ -83,6 +83,9 @@ Public Class Frm_eCAAT_ActivitiesLog
             ' On any database error the grid keeps whatever rows were added before the failure,
             ' and the message goes only to the console.
             Console.WriteLine(ex.Message)
+        Finally
+            If Reader IsNot Nothing Then Reader.Close()
+            Conn.Close()
         End Try
         DGVResults.Columns(4).DefaultCellStyle.Format = "dd'-'MMMM'-'yyyy"
     End Sub
@@ -152,8 +155,8 @@ Public Class Frm_eCAAT_ActivitiesLog
         If (MessageBox.Show("Do you want to Clear the Activites Log?", "eCAAT", System.Windows.Forms.MessageBoxButtons.YesNo, MessageBoxIcon.Information)) = System.Windows.Forms.DialogResult.Yes Then
             tmp_SQL = "Delete * FROM [eCAATActLog]"
             Com = New OleDbCommand
+            Dim Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Try
-                Dim Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Conn.Open()
                 Dim strSql As String = tmp_SQL
                 Com = New OleDbCommand(strSql, Conn)
@@ -164,6 +167,9 @@ Public Class Frm_eCAAT_ActivitiesLog
                 Me.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                Conn.Close()
             End Try
         End If
     End Sub
@@ -277,8 +283,8 @@ Public Class Frm_eCAAT_ActivitiesLog
             Globals.ThisAddIn.Application.Selection.entirecolumn.select()
             Globals.ThisAddIn.Application.Selection.HorizontalAlignment = XlHAlign.xlHAlignRight
 
-            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 3).Value = "Performed At"
-            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 4).Value = ""
+            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 3).Value = DGVResults.Columns(2).HeaderText
+            Globals.ThisAddIn.Application.ActiveSheet.Cells(1, 4).Value = DGVResults.Columns(3).HeaderText
             Globals.ThisAddIn.Application.Cells(1, 1).select()
         Catch ex As Exception
 
@@ -351,8 +357,8 @@ Public Class Frm_eCAAT_ActivitiesLog
             Dim strSql As String
             tmp_SQL = "Delete * FROM [eCAATActLog]"
             Com = New OleDbCommand
+            Dim Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
             Try
-                Dim Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
                 Conn.Open()
                 strSql = tmp_SQL
                 Com = New OleDbCommand(strSql, Conn)
@@ -361,16 +367,25 @@ Public Class Frm_eCAAT_ActivitiesLog
                 Conn.Close()
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
+            Finally
+                Conn.Close()
             End Try
         Catch ex As Exception
         End Try
         ' The file deletion runs even when the table delete fails, since that error is only
         ' written to the console.
         TemporaryFilesFolderPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\TemporaryFiles\"
-        Dim di As String() = Directory.GetFiles(TemporaryFilesFolderPath, "*.*",
+        Dim di As String() = New String() {}
+        If Directory.Exists(TemporaryFilesFolderPath) Then
+            di = Directory.GetFiles(TemporaryFilesFolderPath, "*.*",
                                         SearchOption.TopDirectoryOnly)
+        End If
         For Each TempFile As String In di
-            File.Delete(TempFile)
+            Try
+                File.Delete(TempFile)
+            Catch ex As Exception
+                Console.WriteLine(ex.Message)
+            End Try
         Next
         Me.Close()
         EndProgressBar()
