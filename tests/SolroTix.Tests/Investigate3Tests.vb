@@ -366,6 +366,24 @@ Public Class Investigate3Tests
         Assert.Equal("Bolt||1|70|70|70|70|0|70|", Row(ws, 3, 10))
     End Sub
 
+    ' Summary with no summary column picked is refused and the dialog stays open: Excel's screen updating and alerts
+    ' are on again while the user picks one (read before the ribbon button's own reset after the dialog).
+    <Fact>
+    Public Sub Mnu_Range_SummaryWithNoSummaryColumnGivesExcelBackItsScreen()
+        Dim a As New AddIn(TwoAcme)
+        Dim screenOn As Boolean
+        a.Press("Mnu_Range", Sub(f)
+                                 AddIn.Ctl(Of RadioButton)(f, "rb_ResultsSummary").Checked = True
+                                 f.BeginInvoke(New Action(Sub()
+                                                              AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                              screenOn = f.Visible AndAlso a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts
+                                                              If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                          End Sub))
+                             End Sub)
+        Assert.Equal({"Please select summary column."}, a.Messages.ToArray())
+        Assert.True(screenOn)
+    End Sub
+
     <Fact>
     Public Sub Mnu_forPivotColumns_PutsTheValuesUnderAColumnPerPivotValue()
         Dim a = Run(TwoAcme, "Mnu_forPivotColumns",
