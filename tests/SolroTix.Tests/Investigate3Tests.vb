@@ -384,6 +384,19 @@ Public Class Investigate3Tests
         Assert.True(screenOn)
     End Sub
 
+    ' A sheet with no text column offers no primary column, but the dialog still lists the columns to transpose and
+    ' its defaults.
+    <Fact>
+    Public Sub Mnu_Range_OnASheetWithNoTextColumnStillListsTheColumnsToTranspose()
+        Dim shown As String = Nothing
+        Run({New Object() {"Qty", "Amount"}, New Object() {2, 100}, New Object() {3, 70}}, "Mnu_Range",
+            Sub(f)
+                shown = String.Join("|", AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn").Items.Cast(Of Object)()) & " " & AddIn.Ctl(Of TextBox)(f, "txt_Resultcondition").Text
+                f.Close()
+            End Sub)
+        Assert.Equal("Qty|Amount 25", shown)
+    End Sub
+
     <Fact>
     Public Sub Mnu_forPivotColumns_PutsTheValuesUnderAColumnPerPivotValue()
         Dim a = Run(TwoAcme, "Mnu_forPivotColumns",
