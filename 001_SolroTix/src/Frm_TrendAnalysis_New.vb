@@ -68,7 +68,10 @@ Public Class Frm_TrendAnalysis_New
             GlobalVariable1.EndPrb()
             Me.Close()
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            GlobalVariable1.EndPrb()
+            MsgBox(ex.Message)
         End Try
     End Sub
     Dim RowCntWithForcast As Integer = 0
@@ -243,7 +246,7 @@ Public Class Frm_TrendAnalysis_New
             End Try
             Dim forcastPeriod As Integer = 0
             Try
-                If txt_ForcastPeriod.Text <> Nothing Then
+                If chk_Forecast.Checked = True And txt_ForcastPeriod.Text <> Nothing Then
                     ' The text is converted implicitly. The KeyPress handler lets only digits
                     ' through, and a value too large for Integer is caught here, leaving 0.
                     forcastPeriod = txt_ForcastPeriod.Text

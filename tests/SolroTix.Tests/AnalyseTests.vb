@@ -568,6 +568,19 @@ Partial Public Class AnalyseTests
     End Sub
 
     <Fact>
+    Public Sub Mnu_TrendAnalysis_WithAPeriodLeftAfterForecastIsUncheckedAddsNoForecastRows()
+        Dim a As New AddIn({"Month", "Sales"}, {"Jan", 10}, {"Feb", 14}, {"Mar", 20}, {"Apr", 24})
+        Run(a, "Mnu_TrendAnalysis", Sub(f) f.BeginInvoke(Sub()
+                                                              AddIn.Ctl(Of CheckBox)(f, "chk_Forecast").Checked = True
+                                                              AddIn.Ctl(Of TextBox)(f, "txt_ForcastPeriod").Text = "2"
+                                                              AddIn.Ctl(Of CheckBox)(f, "chk_Forecast").Checked = False
+                                                              AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                          End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Assert.Equal({"4", Nothing}, {CStr(ws.Cells(5, 1).Value), CStr(ws.Cells(6, 1).Value)})
+    End Sub
+
+    <Fact>
     Public Sub Mnu_TimeSeries_SplitsTheSalesIntoSeasonAndTrendAndForecastsASeason()
         Dim a As New AddIn({"Quarter", "Sales"}, {"Q1", 10}, {"Q2", 20}, {"Q3", 30}, {"Q4", 40}, {"Q1", 14}, {"Q2", 24}, {"Q3", 34}, {"Q4", 44})
         Run(a, "Mnu_TimeSeries", Sub(f) f.BeginInvoke(Sub()
