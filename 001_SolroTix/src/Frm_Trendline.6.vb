@@ -122,7 +122,6 @@ Partial Public Class Frm_Trendline
                 Call AddGroupByClauseForDrillDown(rws, DataGridView1)
 
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 Try
                     CelValue = CelValue.trim
                 Catch ex As Exception
@@ -144,7 +143,7 @@ Partial Public Class Frm_Trendline
 
                     Ds1 = FillDataset(SqlString, CommandType.Text, Nothing)
                 Catch ez As Exception
-
+                    Continue For
                 End Try
                 Try
                     Dim c1 As String = Nothing
@@ -180,7 +179,7 @@ Partial Public Class Frm_Trendline
                     End Try
                     Try
                         If Chk_Variances.Checked = True Then
-                            If MVF > CDbl(txt_Resultcondition.Text) Or txt_Resultcondition.Text = "0" Then
+                            If Not IsNumeric(txt_Resultcondition.Text) OrElse txt_Resultcondition.Text = "0" OrElse MVF > CDbl(txt_Resultcondition.Text) Then
                                 Try
                                     Ary_Cond.Add(DgvCurrentValue)
                                     Ary_Cond1.Add(CntValue)
@@ -354,7 +353,7 @@ Partial Public Class Frm_Trendline
             For cntX As Integer = 0 To gCFStr.Count - 1
                 cb_BaseColumn.Items.Add(gCFStr.Item(cntX))
             Next
-            cb_BaseColumn.SelectedIndex = 0
+            If cb_BaseColumn.Items.Count > 0 Then cb_BaseColumn.SelectedIndex = 0
 
             AddGroupByFieldsPre(lstGrpSelFlds)
 
@@ -369,9 +368,9 @@ Partial Public Class Frm_Trendline
                 cmb_DebitColumn.Items.Add(gCFMoney.Item(cntX))
             Next
 
-            cb_TransposeColumn.SelectedIndex = 0
-            cmb_DebitColumn.SelectedIndex = 0
-            cmb_CreditColumn.SelectedIndex = 0
+            If cb_TransposeColumn.Items.Count > 0 Then cb_TransposeColumn.SelectedIndex = 0
+            If cmb_DebitColumn.Items.Count > 0 Then cmb_DebitColumn.SelectedIndex = 0
+            If cmb_CreditColumn.Items.Count > 0 Then cmb_CreditColumn.SelectedIndex = 0
             txt_TrendCondtion.Text = 1
             txt_Resultcondition.Text = "25"
             Try
