@@ -14,7 +14,7 @@ Partial Public Class Frm_Trendline
             For colNo As Long = EmpC To 1 Step -1
 
                 If Globals.ThisAddIn.Application.WorksheetFunction.CountA((Globals.ThisAddIn.Application.ActiveSheet.Columns(colNo))) = 1 Then
-                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, colNo).value IsNot DBNull.Value Then
+                    If Globals.ThisAddIn.Application.ActiveSheet.cells(1, colNo).value IsNot Nothing Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(colNo).EntireColumn.Delete()
                     End If
                 End If
@@ -135,7 +135,7 @@ Partial Public Class Frm_Trendline
                 Globals.ThisAddIn.Application.ActiveWorkbook.Save()
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show("Unable to combine the columns: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             Me.Close()
         End If
@@ -224,11 +224,20 @@ Partial Public Class Frm_Trendline
                     Dim dtDiplayed As DataTable
                     Try
                         If DB_Trendline10 = "Occurence" Then
-                            dtDiplayed = dtResult.Select("[" & occFld & "]  > " & occ & "").CopyToDataTable
+                            Dim occRows As DataRow() = dtResult.Select("[" & occFld & "]  > " & occ & "")
+                            If occRows.Length = 0 Then
+                                EndPrb()
+                                MessageBox.Show("No records available to generate trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                Globals.ThisAddIn.Application.ScreenUpdating = True
+                                Globals.ThisAddIn.Application.DisplayAlerts = True
+                                Exit Sub
+                            End If
+                            dtDiplayed = occRows.CopyToDataTable
                         Else
                             dtDiplayed = dtResult
                         End If
                     Catch ex As Exception
+                        EndPrb()
                         MessageBox.Show("Please select a valid condition for trendline.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         Globals.ThisAddIn.Application.ScreenUpdating = True
                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -272,7 +281,8 @@ Partial Public Class Frm_Trendline
             End If
 
         Catch ex As Exception
-
+            EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 

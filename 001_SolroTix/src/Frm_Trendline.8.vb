@@ -668,6 +668,7 @@ Partial Public Class Frm_Trendline
             ' Any exception not caught by the inner handlers ends the run here. Sheets, sorting
             ' and pasted rows made so far are left as they are.
             GlobalVariable1.EndPrb()
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Me.Close()
