@@ -539,7 +539,7 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 oleConn.Open()
                                 Dim SelValue As String = Nothing
                                 For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
@@ -563,7 +563,7 @@ Public Class Frm_Validate_Totals
                                                 SelValue = ""
                                             End Try
                                             groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            ' A group field in neither gCFStr nor gCFNum adds no
+                                            ' A group field in none of gCFStr, gCFNum and gCFDate adds no
                                             ' condition, so it does not narrow that group's detail
                                             ' rows.
                                             If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
@@ -573,12 +573,12 @@ Public Class Frm_Validate_Totals
                                                 ' "?" markers in Sqlstr; the "@p" names are only
                                                 ' labels.
                                                 SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                ' Numeric group fields are turned into text so they
+                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) OrElse gCFDate.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                ' Numeric and date group fields are turned into text so they
                                                 ' can be compared with the string parameter taken
                                                 ' from the grid. Nulls become '' first, matching the
                                                 ' "" fallback in the parameter.
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
                                                 SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             End If
                                         Next
@@ -627,6 +627,7 @@ Public Class Frm_Validate_Totals
                                     End Try
                                 Next
                                 oleConn.Close()
+                                End Using
                                 ' If no detail query filled a table, Tables(0) throws and the
                                 ' Catch below ends the run without showing or exporting anything.
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -801,7 +802,7 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 oleConn.Open()
                                 Dim SelValue As String = Nothing
                                 For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
@@ -811,16 +812,20 @@ Public Class Frm_Validate_Totals
                                     Dim SqlParams As New List(Of OleDbParameter)
                                     Try
                                         For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            ' A DBNull key cannot convert to String here. The
-                                            ' exception goes to the Catch below, and the
-                                            ' conditions after it for this row are not added.
-                                            SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                            ' A DBNull key cannot convert to String here, so the
+                                            ' Catch turns it into an empty string, which matches
+                                            ' null cells through the IIf clause.
+                                            Try
+                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                            Catch
+                                                SelValue = ""
+                                            End Try
                                             Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
                                             ' NumField holds the numeric fields of the secondary
                                             ' sheet, loaded in cb_SecSht_SelectedIndexChanged.
                                             ' Group fields outside it are compared as text.
                                             If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
                                                 SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             Else
                                                 Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
@@ -862,6 +867,7 @@ Public Class Frm_Validate_Totals
                                     End Try
                                 Next
                                 oleConn.Close()
+                                End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
                                 cDs = DrillDataSet
@@ -1074,13 +1080,13 @@ Public Class Frm_Validate_Totals
                                                 ' text uses SqlParams.Count before the Add, so the
                                                 ' text and the parameter get the same index: @p0 for
                                                 ' the first condition, @p1 for the next.
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = @p" & SqlParams.Count
+                                                Sqlstr = Sqlstr & "[" & groupByValue & "] = @p" & SqlParams.Count & " And "
                                                 SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             Else
                                                 ' The marker and the parameter share the index from
                                                 ' SqlParams.Count, so @p0 is bound to the first
                                                 ' value added.
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = @p" & SqlParams.Count & " And "
+                                                Sqlstr = Sqlstr & "[" & groupByValue & "] = @p" & SqlParams.Count & " And "
                                                 SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             End If
 
@@ -1172,6 +1178,7 @@ Public Class Frm_Validate_Totals
                         Exit Sub
                     End If
 
+                    gREQryStr = "SELECT " & gReGroupBy & ",Sum([" & PriCol & "]) as [SumOf_" & PriCol & "],Sum([" & SecCol & "]) as [SumOf_" & SecCol & "],Round(Sum([" & PriCol & "]) - Sum([" & SecCol & "]),0) as Diff FROM [" & gReFirstFld & "] Group By " & gReGroupBy & " Having Round((Sum([" & PriCol & "]) - Sum([" & SecCol & "])),0) <> 0"
                     Dim x_S As New FrmNavigate
                     Dim y_S As FrmNavigate = x_S
                     If Server_Connection.FrmResultsEarlyBinding() = True Then
@@ -1320,7 +1327,7 @@ Public Class Frm_Validate_Totals
                                                 If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                     Sqlstr = Sqlstr & "[" & groupByValue & "] is Null  " & " And "
                                                 ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  is Null  "
+                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  is Null  " & " And "
                                                 End If
                                             Else
                                                 SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
@@ -1329,7 +1336,7 @@ Public Class Frm_Validate_Totals
                                                     Sqlstr = Sqlstr & "[" & groupByValue & "] = @p" & SqlParams.Count & " And "
                                                     SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                                 ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  = @p" & SqlParams.Count
+                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  = @p" & SqlParams.Count & " And "
                                                     SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                                 End If
                                             End If
@@ -1422,6 +1429,7 @@ Public Class Frm_Validate_Totals
                         Exit Sub
                     End If
 
+                    gREQryStr = "SELECT " & gReGroupBy & ",Sum([" & PriCol & "]) as [SumOf_" & PriCol & "],Sum([" & SecCol & "]) as [SumOf_" & SecCol & "],Round(Sum([" & PriCol & "]) - Sum([" & SecCol & "]),0) as Diff FROM [" & gReFirstFld & "] Group By " & gReGroupBy & " Having Round((Sum([" & PriCol & "]) - Sum([" & SecCol & "])),0) <> 0"
                     Dim x_S As New FrmNavigate
                     Dim y_S As FrmNavigate = x_S
                     If Server_Connection.FrmResultsEarlyBinding() = True Then
@@ -1634,7 +1642,7 @@ Public Class Frm_Validate_Totals
             resultform = False
             DetailsOrSummary = ""
             Dim ShtName As String = Nothing
-            ShtName = cb_PrimarySht.SelectedItem.ToString
+            ShtName = tabname.Substring(0, tabname.Length - 1)
             If rb_Details.Checked = True And rb_Summary.Checked = True Then
                 resultform = False
             Else
@@ -1715,7 +1723,7 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 oleConn.Open()
                                 Dim SelValue As String = Nothing
                                 For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
@@ -1738,8 +1746,8 @@ Public Class Frm_Validate_Totals
                                             If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                 Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
                                                 SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
+                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) OrElse gCFDate.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
                                                 SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             End If
                                         Next
@@ -1779,6 +1787,7 @@ Public Class Frm_Validate_Totals
                                     End Try
                                 Next
                                 oleConn.Close()
+                                End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
                                 cDs = DrillDataSet
@@ -1860,7 +1869,7 @@ Public Class Frm_Validate_Totals
             resultform = False
             DetailsOrSummary = ""
             Dim ShtName As String = Nothing
-            ShtName = cb_PrimarySht.SelectedItem.ToString
+            ShtName = tabname.Substring(0, tabname.Length - 1)
             If rb_Details.Checked = True And rb_Summary.Checked = True Then
                 resultform = False
             Else
@@ -1940,7 +1949,7 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                 oleConn.Open()
                                 Dim SelValue As String = Nothing
                                 For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
@@ -1950,10 +1959,14 @@ Public Class Frm_Validate_Totals
                                     Dim SqlParams As New List(Of OleDbParameter)
                                     Try
                                         For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                            Try
+                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                            Catch
+                                                SelValue = ""
+                                            End Try
                                             Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
                                             If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
                                                 SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
 
                                             Else
@@ -1998,6 +2011,7 @@ Public Class Frm_Validate_Totals
                                     End Try
                                 Next
                                 oleConn.Close()
+                                End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
                                 cDs = DrillDataSet

@@ -698,6 +698,28 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme|Acme|25"}, found.ToArray())
     End Sub
 
+    ''' <summary>Validate Totals, Details: the rows of each group whose Booked and Paid totals differ.</summary>
+    <Theory>
+    <InlineData("Year,Party")>
+    <InlineData("Dated")>
+    Public Sub Mnu_Totals_Details_ListsTheRowsOfTheGroupWhoseTotalsDiffer(groups As String)
+        Dim a As New AddIn({"Year", "Party", "Booked", "Paid", "Dated"}, {2023, "Acme", 100, 100, #1/5/2024#},
+                           {2024, "Acme", 200, 150, #1/6/2024#}, {2024, "Beta", 80, 80, #1/7/2024#}, {2024, "Acme", 10, 10, #1/8/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 4)
+        a.Press("Mnu_Totals",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriCol"), "Booked")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecCol"), "Paid")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), groups.Split(","c))
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                                                    Click(f, "btn_Validate")
+                                                End Sub))), res, res, res, res)
+        ' a numeric group field ahead of a text one, or a date group field: only the group of 2024 / Acme, or of
+        ' 6 Jan 2024, differs (200 + 10 against 150 + 10, or 200 against 150)
+        Assert.Equal(If(groups = "Dated", {"2024|Acme|200|150"}, {"2024|Acme|200|150", "2024|Acme|10|10"}), found.ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
         Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
