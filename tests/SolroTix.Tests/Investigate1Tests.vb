@@ -271,6 +271,13 @@ Public Class Investigate1Tests
         Assert.Equal("Dyne|5|OnlyInSecondary", Row(wb.Worksheets("VA_OnlyInSecondary"), 2, 3))
     End Sub
 
+    ''' <summary>Same run: only Acme, whose Amount agrees in both sheets, is fully matched.</summary>
+    <Fact>
+    Public Sub Mnu_Value_Analysis_FullyMatched_ListsOnlyRowsWhoseValuesAgree()
+        Dim ws = ValueAnalysis(True).Excel.ActiveWorkbook.Worksheets("VA_FullyMatched")
+        Assert.Equal({"Acme|Acme|100|100|0|FullyMatched", "|||||"}, {Row(ws, 2, 6), Row(ws, 3, 6)})
+    End Sub
+
     <Fact>
     Public Sub Mnu_Value_Analysis_WithNoMatchingField_AsksForOne()
         Assert.Equal({"Please set the matching field"}, ValueAnalysis(False).Messages.ToArray())
