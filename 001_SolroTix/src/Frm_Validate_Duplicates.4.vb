@@ -610,12 +610,12 @@ Partial Public Class Frm_Validate_Duplicates
                             Exit Sub
                         End If
                         If gReGroupBy = Nothing Then
-                            ' The summary test uses In, so it counts Sec_Field values that do
+                            ' As in Details, Not In counts the Sec_Field values that do not
                             ' occur in Pri_Field. A value in 2 secondary rows gives Count 2.
-                            gREQryStr = "SELECT Distinct" & " " & "[" & Sec_Field & "]" & "," & " " & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & "[" & Sec_Field & "]"
+                            gREQryStr = "SELECT Distinct" & " " & "[" & Sec_Field & "]" & "," & " " & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " Not In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & "[" & Sec_Field & "]"
 
                         Else
-                            gREQryStr = "SELECT Distinct " & gReGroupBy & "," & "[" & Sec_Field & "]" & "," & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & gReGroupBy & ",[" & Sec_Field & "]"
+                            gREQryStr = "SELECT Distinct " & gReGroupBy & "," & "[" & Sec_Field & "]" & "," & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " Not In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & gReGroupBy & ",[" & Sec_Field & "]"
                         End If
 
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -720,6 +720,26 @@ Public Class Investigate2Tests
         Assert.Equal(If(groups = "Dated", {"2024|Acme|200|150"}, {"2024|Acme|200|150", "2024|Acme|10|10"}), found.ToArray())
     End Sub
 
+    ''' <summary>Secondary with Summary counts the Sellers that no Buyer holds, as Secondary with Details lists them.</summary>
+    <Fact>
+    Public Sub Mnu_Duplicates_SecondarySummaryCountsTheSecondaryValuesMissingFromThePrimaryColumn()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
+                           {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        a.Press("Mnu_Duplicates",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_Secondary").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), res, res, res, res)
+        ' Beta sells once and buys never; Acme and Gamma are Buyers too
+        Assert.Equal({"Beta|1"}, found.ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
         Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
