@@ -740,6 +740,30 @@ Public Class Investigate2Tests
         Assert.Equal({"Beta|1"}, found.ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs it over a listed workbook that is not open and the open one: the closed one is reported and
+    ''' skipped, so the open workbook gets its one result sheet.</summary>
+    <Fact>
+    Public Sub Mnu_Duplicates_ViaELambda_SkipsAListedWorkbookThatIsNotOpen()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Try
+            a.Press("Mnu_Duplicates",
+                    Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {"Closed.xlsx", a.Excel.ActiveWorkbook.Name}
+                                                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                                                        AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                        Click(f, "Btn_OK")
+                                                    End Sub))))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim sheets = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).ToArray()
+        Assert.Equal({"Sheet1", "ValidateDuplicates"}, sheets)
+        Assert.Equal({"The workbook ""Closed.xlsx"" could not be activated and was skipped."}, a.Messages)
+    End Sub
+
     <Fact>
     Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
         Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
