@@ -149,7 +149,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                             ' Grid cells are looked up by the grouping column's
                                                             ' name. This works because the key query selects the
                                                             ' gReGroupBy columns under their own names.
-                                                            cel = .DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value
+                                                            cel = Convert.ToString(.DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value)
                                                             Dim strCol As String = lstGrpSelFlds.CheckedItems(G).ToString
                                                             ' A column found in neither gCFStr nor gCFNum adds
                                                             ' no condition and no parameter, which keeps the
@@ -186,7 +186,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Conditn_DrillDown = Conditn_DrillDown.TrimEnd(CType("A", Char))
                                                     Conditn_DrillDown = Conditn_DrillDown.TrimEnd(CType(" ", Char))
                                                     If rb_Details.Checked Then
-                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown)
+                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown) & " And [" & Prim & "] = ?"
+                                                        DrillParams.Add(If(gCFStr.Contains(Prim), If(CelValue, ""), .DataGridView1.Rows(RowIndex).Cells(0).Value))
                                                         qryString_DrillDown = If(qryString_DrillDown = Nothing, "", qryString_DrillDown)
                                                     ElseIf rb_Summary.Checked Then
                                                     End If
@@ -430,7 +431,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Dim Conditn_DrillDown As String = Nothing
                                                     Try
                                                         For G As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                            cel = .DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value
+                                                            cel = Convert.ToString(.DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value)
                                                             Dim strCol As String = lstGrpSelFlds.CheckedItems(G).ToString
                                                             If gCFStr.Contains(lstGrpSelFlds.CheckedItems(G).ToString) Then
                                                                 Conditn_DrillDown = Conditn_DrillDown & "IIf(IsNull([" & strCol & "]),'', [" & strCol & "]) = ?" & " And "
@@ -454,7 +455,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Conditn_DrillDown = Conditn_DrillDown.TrimEnd(CType(" ", Char))
 
                                                     If rb_Details.Checked Then
-                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown)
+                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown) & " And [" & Prim & "] = ?"
+                                                        DrillParams.Add(If(gCFStr.Contains(Prim), If(CelValue, ""), .DataGridView1.Rows(RowIndex).Cells(0).Value))
                                                         qryString_DrillDown = If(qryString_DrillDown = Nothing, "", qryString_DrillDown)
                                                     ElseIf rb_Summary.Checked Then
                                                     End If
