@@ -764,6 +764,47 @@ Public Class Investigate2Tests
         Assert.Equal({"The workbook ""Closed.xlsx"" could not be activated and was skipped."}, a.Messages)
     End Sub
 
+    ''' <summary>As eLambda runs it on two sheets whose key columns are named differently (Buyer, Vendor): Secondary lists the
+    ''' rows of the Buyers no Vendor holds, and Primary grouped by Seller the rows of the Buyers a Vendor holds.</summary>
+    <Theory>
+    <InlineData("Rb_Secondary", Nothing, "Gamma|Acme|200,Delta|Gamma|50")>
+    <InlineData("Rb_Primary", "Seller", "Acme|Acme|25,Acme|Beta|100")>
+    Public Sub Mnu_Duplicates_ViaELambda_TwoSheetsWithKeysNamedDifferentlyDrillOnTheKey(check As String, group As String, expected As String)
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
+                           {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws2 = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws2.Name = "Rates"
+        ws2.Cells(1, 1).Value = "Vendor" : ws2.Cells(2, 1).Value = "Acme" : ws2.Cells(3, 1).Value = "Beta"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Try
+            a.Press("Mnu_Duplicates",
+                    Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                                                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                                                        AddIn.Ctl(Of RadioButton)(f, "rb_multipleSheet").Checked = True
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Vendor")
+                                                        AddIn.Ctl(Of RadioButton)(f, check).Checked = True
+                                                        If group IsNot Nothing Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), group)
+                                                        Click(f, "Btn_OK")
+                                                    End Sub))))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim ws = SheetNamed(a, "ValidateDuplicates")
+        Dim rows As New List(Of String)
+        Dim r = 2
+        While CStr(ws.Cells(r, 1).Value) <> ""
+            rows.Add(String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value))))
+            r += 1
+        End While
+        Assert.Equal(expected.Split(","c), rows.ToArray())
+    End Sub
+
     <Fact>
     Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
         Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
