@@ -118,6 +118,7 @@ Partial Public Class Frm_Validate_Duplicates
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
+                                Dim cn2 As OleDb.OleDbConnection = Nothing
                                 Try
                                     ' The first-level result is bound to the grid so the loop
                                     ' below can read each row's values by index or by column name.
@@ -127,7 +128,6 @@ Partial Public Class Frm_Validate_Duplicates
                                     Dim cmd As OleDb.OleDbCommand = Nothing
                                     Dim Adapter As OleDb.OleDbDataAdapter = Nothing
                                     Dim dstemp As DataSet = New DataSet
-                                    Dim cn2 As OleDb.OleDbConnection
                                     ' HDR=YES makes the first worksheet row the column names, so
                                     ' every [field] in these queries is a header text. The
                                     ' connection opens the workbook file at path s.
@@ -278,7 +278,9 @@ Partial Public Class Frm_Validate_Duplicates
                                         n.Dispose()
                                     End If
                                 Catch ex As Exception
-
+                                    If cn2 IsNot Nothing Then cn2.Close()
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 ' Restores Excel alerts and screen updating before the message, so
@@ -446,6 +448,7 @@ Partial Public Class Frm_Validate_Duplicates
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
+                                Dim cn2 As OleDb.OleDbConnection = Nothing
                                 Try
                                     .DataGridView1.DataSource = cDs.Tables(0)
 
@@ -453,7 +456,6 @@ Partial Public Class Frm_Validate_Duplicates
                                     Dim cmd As OleDb.OleDbCommand = Nothing
                                     Dim Adapter As OleDb.OleDbDataAdapter = Nothing
                                     Dim dstemp As DataSet = New DataSet
-                                    Dim cn2 As OleDb.OleDbConnection
                                     cn2 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     cn2.Open()
 
@@ -572,7 +574,9 @@ Partial Public Class Frm_Validate_Duplicates
                                         n.Dispose()
                                     End If
                                 Catch ex As Exception
-
+                                    If cn2 IsNot Nothing Then cn2.Close()
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
