@@ -19,7 +19,7 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
         Try
             ' If there is no active window or cell, the error is ignored and the check box keeps
             ' its designer text.
-            Chk_WFP_CellValue.Text = "Insert Workbook File Name and Path in Active Cell :" & Globals.ThisAddIn.Application.ActiveWindow.ActiveCell.Select.range
+            Chk_WFP_CellValue.Text = "Insert Workbook File Name and Path in Active Cell :" & Globals.ThisAddIn.Application.ActiveWindow.ActiveCell.Address
         Catch ex As Exception
         End Try
     End Sub
@@ -48,7 +48,7 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
                 Exit Sub
             End If
             ' The cell is written first, then the header, then the footer. If a later write
-            ' throws, earlier writes stay, the outer Catch hides the error, and no success message
+            ' throws, earlier writes stay, the outer Catch reports the error, and no success message
             ' is shown.
             If Chk_WFP_CellValue.Checked = True Then
 
@@ -87,6 +87,7 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
             ' The form closes only after all chosen writes have succeeded.
             Me.Close()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -126,6 +127,7 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
     Private Sub Rb_HeaderLeftSection_Click(sender As Object, e As EventArgs) Handles Rb_HeaderLeftSection.Click, Rb_HeaderMiddleSection.Click, Rb_HeaderRightSection.Click
         If Rb_HeaderLeftSection.Checked = True Or Rb_HeaderMiddleSection.Checked = True Or Rb_HeaderRightSection.Checked = True Then
             Chk_WFP_Header.Checked = True
+            CType(sender, RadioButton).Checked = True
         Else
             Chk_WFP_Header.Checked = False
         End If
@@ -134,6 +136,7 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
     Private Sub Rb_FooterLeftSection_Click(sender As Object, e As EventArgs) Handles Rb_FooterLeftSection.Click, Rb_FooterMiddleSection.Click, Rb_FooterRightSection.Click
         If Rb_FooterLeftSection.Checked = True Or Rb_FooterMiddleSection.Checked = True Or Rb_FooterRightSection.Checked = True Then
             Chk_WFP_Footer.Checked = True
+            CType(sender, RadioButton).Checked = True
         Else
             Chk_WFP_Footer.Checked = False
         End If
@@ -181,6 +184,7 @@ Public Class Frm_WorkbookPath_HeaderFooterCell
     Private Sub Rb_CellInsertPath_Click(sender As Object, e As EventArgs) Handles Rb_CellInsertPath.Click, Rb_CellInsertFileNamePath.Click, Rb_CellInsertFileName.Click
         If Rb_CellInsertPath.Checked = True Or Rb_CellInsertFileNamePath.Checked = True Or Rb_CellInsertFileName.Checked = True Then
             Chk_WFP_CellValue.Checked = True
+            CType(sender, RadioButton).Checked = True
         Else
             Chk_WFP_CellValue.Checked = False
         End If
