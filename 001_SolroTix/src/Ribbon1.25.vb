@@ -200,7 +200,7 @@ Partial Public Class Ribbon1
             shCount = ConWS.Shapes.Count
             ' The pasted picture is taken to be the last shape on the selection's sheet, so
             ' the paste must land on that same sheet with nothing added in between.
-            Gcha = Globals.ThisAddIn.Application.ActiveSheet.Shapes.Range(1).Item(shCount)
+            Gcha = ConWS.Shapes.Item(shCount)
             Gcha.Copy()
             newChObj = Globals.ThisAddIn.Application.Worksheets(curSht).ChartObjects.Add(Left:=200, Top:=200, Width:=Gcha.Width, Height:=Gcha.Height)
             newChObj.Activate()
