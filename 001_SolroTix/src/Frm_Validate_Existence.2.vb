@@ -148,8 +148,8 @@ Partial Public Class Frm_Validate_Existence
 
             oleConn.Open()
             ' The restrictions are catalog, schema and table; the provider names a worksheet table
-            ' with a trailing "$".
-            Schemadt = oleConn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, cboSecondarySheet.SelectedItem.ToString & "$"})
+            ' with a trailing "$", and quotes a name that contains a space.
+            Schemadt = oleConn.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, If(cboSecondarySheet.SelectedItem.ToString.Contains(" "), "'" & cboSecondarySheet.SelectedItem.ToString & "$'", cboSecondarySheet.SelectedItem.ToString & "$")})
 
             For i As Integer = 0 To Schemadt.Rows.Count - 1
                 Dim CheckDT As Object = Schemadt.Rows(i).Item("DATA_TYPE")
@@ -200,9 +200,7 @@ Partial Public Class Frm_Validate_Existence
             Next
         Else
             For cnt = 0 To OrderFields.Count - 1
-                If OrderFields(cnt) <> cb_PriShtCols.SelectedItem.ToString Then
-                    cb_SecShtCols.Items.Add(OrderFields(cnt))
-                End If
+                cb_SecShtCols.Items.Add(OrderFields(cnt))
             Next
         End If
     End Sub
