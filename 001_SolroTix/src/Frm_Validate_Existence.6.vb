@@ -192,6 +192,7 @@ Partial Public Class Frm_Validate_Existence
                                             EndProgressBar()
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Else
+                                            Dim ExcelConnection As OleDb.OleDbConnection = Nothing
                                             Try
                                                 ' Binding the distinct values first gives the loop
                                                 ' below one grid row per value. The grid is rebound
@@ -204,7 +205,7 @@ Partial Public Class Frm_Validate_Existence
                                                 ' One connection serves all drill-down queries.
                                                 ' HDR=YES makes the sheet's first row the column
                                                 ' names that the bracketed names refer to.
-                                                Dim ExcelConnection As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                                ExcelConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                 ExcelConnection.Open()
                                                 Dim CelValue2 As String = Nothing 'Gridview value for Same column name of Grouped fields
                                                 'Test Loop
@@ -229,10 +230,10 @@ Partial Public Class Frm_Validate_Existence
                                                                 ' NULL mapped to ''. Numeric ones go through Cstr so
                                                                 ' they can compare against the grid's text value.
                                                                 If (gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString())) Then
-                                                                    Group = "IIf(IsNull([" & gReGroupCol & "]),'', [" & gReGroupCol & "]) = '" & CelValue2 & "' And "
+                                                                    Group = Group & "IIf(IsNull([" & gReGroupCol & "]),'', [" & gReGroupCol & "]) = '" & CelValue2 & "' And "
                                                                     'Condition for NUMERIC
                                                                 ElseIf (gCFNum.Contains(lstGrpSelFlds.CheckedItems(j).ToString())) Then
-                                                                    Group = Group & "Cstr(IIf(IsNull([" & gReGroupCol & "]),'',[" & gReGroupCol & "])) = '" & CelValue2 & "'"
+                                                                    Group = Group & "Cstr(IIf(IsNull([" & gReGroupCol & "]),'',[" & gReGroupCol & "])) = '" & CelValue2 & "' And "
                                                                 End If
                                                             Next
                                                         Catch ex As Exception
@@ -255,11 +256,11 @@ Partial Public Class Frm_Validate_Existence
                                                             ' value as a quoted literal; other columns get it
                                                             ' inline and unquoted.
                                                             If gCFStr.Contains(gReFirstCol1) Then
-                                                                ' Both columns must equal the value on the same row.
-                                                                ' Only such rows are returned, each tagged 'Exist'.
-                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & Group & " and [" & gReFirstCol1 & "] = '" & CelText & "' And [" & gReSecCol1 & "] = '" & CelText & "'"
+                                                                ' Only the checked column is filtered. The drill value
+                                                                ' came from the In result; rows are tagged 'Exist'.
+                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & Group & " and [" & gReFirstCol1 & "] = '" & CelText & "'"
                                                             Else
-                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & Group & " and [" & gReFirstCol1 & "] = " & CelValue & " and [" & gReSecCol1 & "] = " & CelValue & ""
+                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & Group & " and [" & gReFirstCol1 & "] = " & CelValue & ""
                                                             End If
                                                         ElseIf rb_Summary.Checked = True Then
 
@@ -267,10 +268,10 @@ Partial Public Class Frm_Validate_Existence
                                                     Else
                                                         If rb_Details.Checked = True Then
                                                             If gCFStr.Contains(gReFirstCol1) Then
-                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] = '" & CelText & "' And [" & gReSecCol1 & "] = '" & CelText & "'"
+                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] = '" & CelText & "'"
 
                                                             Else
-                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] = " & CelValue & " And [" & gReSecCol1 & "] = " & CelValue & ""
+                                                                Select_Query = "Select " & gReFirstCol & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] = " & CelValue & ""
                                                             End If
                                                         ElseIf rb_Summary.Checked = True Then
 
@@ -303,8 +304,8 @@ Partial Public Class Frm_Validate_Existence
                                                 Next  'end drill down 29/08/2014
                                                 ' If every drill-down query failed, DrillDataSet has
                                                 ' no table. The Tables(0) access that follows then
-                                                ' throws, and the Catch below skips the export for
-                                                ' this sheet.
+                                                ' throws, and the Catch below reports it and skips
+                                                ' the export for this sheet.
                                                 ExcelConnection.Close()
                                                 'End
                                                 frmd.DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -327,6 +328,8 @@ Partial Public Class Frm_Validate_Existence
                                                 frm1.ExportToExcel()
                                                 '---------------------- Drill Down 09/04/2014 --------------------
                                             Catch ex As Exception
+                                                If ExcelConnection IsNot Nothing Then ExcelConnection.Close()
+                                                MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             End Try
                                         End If
                                     Else
@@ -594,13 +597,14 @@ NextSheet2:
                                             EndProgressBar()
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         Else
+                                            Dim ExcelConnection As OleDb.OleDbConnection = Nothing
                                             Try
                                                 frmd.DataGridView1.DataSource = cDs.Tables(0)
                                                 DrillDataSet = New DataSet
                                                 Dim mCmd As OleDb.OleDbCommand = Nothing
                                                 Dim mAdp As OleDb.OleDbDataAdapter = Nothing
                                                 Dim mDs As New DataSet()
-                                                Dim ExcelConnection As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                                ExcelConnection = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                 ExcelConnection.Open()
                                                 Dim CelValue2 As String = Nothing 'Gridview value for Same column name of Grouped fields
                                                 'Test Loop
@@ -619,10 +623,10 @@ NextSheet2:
                                                                 CelValue2 = Replace(CelValue2, "'", "''")
                                                                 Dim gReGroupCol As String = lstGrpSelFlds.CheckedItems(j).ToString()
                                                                 If (gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString())) Then
-                                                                    Group = "IIf(IsNull([" & gReGroupCol & "]),'', [" & gReGroupCol & "]) = '" & CelValue2 & "' And "
+                                                                    Group = Group & "IIf(IsNull([" & gReGroupCol & "]),'', [" & gReGroupCol & "]) = '" & CelValue2 & "' And "
                                                                     'Condition for NUMERIC
                                                                 ElseIf (gCFNum.Contains(lstGrpSelFlds.CheckedItems(j).ToString())) Then
-                                                                    Group = Group & "Cstr(IIf(IsNull([" & gReGroupCol & "]),'',[" & gReGroupCol & "])) = '" & CelValue2 & "'"
+                                                                    Group = Group & "Cstr(IIf(IsNull([" & gReGroupCol & "]),'',[" & gReGroupCol & "])) = '" & CelValue2 & "' And "
                                                                 End If
                                                             Next
                                                         Catch ex As Exception
@@ -698,6 +702,8 @@ NextSheet2:
                                                 frm1.ExportToExcel()
                                                 '---------------------- Drill Down 09/04/2014 --------------------
                                             Catch ex As Exception
+                                                If ExcelConnection IsNot Nothing Then ExcelConnection.Close()
+                                                MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                             End Try
                                         End If
                                     Else
