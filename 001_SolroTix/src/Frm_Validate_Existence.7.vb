@@ -179,6 +179,7 @@ Partial Public Class Frm_Validate_Existence
                                                     ' s.
                                                     Dim c_Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                     c_Conn.Open()
+                                                    Try
                                                     Dim StoValue As String = Nothing
                                                     ' CelValue takes Cells(0) because the query above
                                                     ' puts the primary column first.
@@ -190,17 +191,16 @@ Partial Public Class Frm_Validate_Existence
                                                         If gReGroupBy = Nothing Then
                                                             If rb_Details.Checked = True Then 'Multiple Sheets--Details
                                                                 If gCFStr.Contains(PrimaryCol) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
-                                                                    ' Here [SecondaryCol] is looked up in the primary
-                                                                    ' sheet table gReFirstFld. A row comes back only if
-                                                                    ' both columns exist in that sheet and hold the same
-                                                                    ' value. Quotes are doubled: a'b becomes 'a''b'.
-                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = '" & Replace(CStr(CelValue & ""), "'", "''") & "' And [" & SecondaryCol & "] = '" & Replace(CStr(CelValue & ""), "'", "''") & "'"
+                                                                    ' Only [PrimaryCol] of the primary sheet table
+                                                                    ' gReFirstFld is matched. Quotes are doubled: a'b
+                                                                    ' becomes 'a''b'.
+                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = '" & Replace(CStr(CelValue & ""), "'", "''") & "'"
                                                                 Else
                                                                     ' Non-text values go in unquoted. For example, 42
-                                                                    ' gives "[Col] = 42 And [Other] = 42". An empty cell
+                                                                    ' gives "[Col] = 42". An empty cell
                                                                     ' leaves "= " with no operand; that command fails
                                                                     ' and the Catch below skips the row.
-                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = " & CelValue & " And [" & SecondaryCol & "] = " & CelValue & ""
+                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = " & CelValue & ""
                                                                 End If
                                                             ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
                                                             End If
@@ -213,10 +213,8 @@ Partial Public Class Frm_Validate_Existence
                                                                 For FGrp As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                                                     ' Grid columns carry the group field names because
                                                                     ' the query above selects them under those names.
-                                                                    ' Assigning a DBNull cell to the String StoValue
-                                                                    ' throws, and the Catch below then keeps only the
-                                                                    ' conditions built before that field.
-                                                                    StoValue = .DataGridView1.Rows(cellRow).Cells(lstGrpSelFlds.CheckedItems(FGrp).ToString).Value
+                                                                    ' A DBNull cell is read as an empty string.
+                                                                    StoValue = CStr(.DataGridView1.Rows(cellRow).Cells(lstGrpSelFlds.CheckedItems(FGrp).ToString).Value & "")
                                                                     Dim GCol As String = lstGrpSelFlds.CheckedItems(FGrp).ToString
                                                                     If gCFStr.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
                                                                         ' Text fields compare with Null mapped to '', so a
@@ -241,8 +239,8 @@ Partial Public Class Frm_Validate_Existence
                                                             ' trim before the value. If no checked group field
                                                             ' is in gCFStr or gCFNum, f_str stays Nothing and
                                                             ' this call throws, so the Catch at the end of the
-                                                            ' Try opened before the grid binding drops the
-                                                            ' drill-down and export for this sheet.
+                                                            ' Try opened before the grid binding shows the error
+                                                            ' and drops the drill-down and export for this sheet.
                                                             f_str = f_str.TrimEnd(" ")
                                                             f_str = f_str.TrimEnd("d")
                                                             f_str = f_str.TrimEnd("n")
@@ -283,11 +281,14 @@ Partial Public Class Frm_Validate_Existence
                                                         End Try
 
                                                     Next
-                                                    c_Conn.Close()
+                                                    Finally
+                                                        c_Conn.Close()
+                                                    End Try
 
                                                     ' Tables(0) exists only if at least one drill query
                                                     ' filled. If every query failed, this throws and the
-                                                    ' Catch below ends the sheet with no export.
+                                                    ' Catch below shows the error and ends the sheet with
+                                                    ' no export.
                                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                                     'Assign the Drill Down Data to cDS -Needed to View the Drill Data Successfully
                                                     cDs = New DataSet : cDs = DrillDataSet
@@ -303,6 +304,8 @@ Partial Public Class Frm_Validate_Existence
                                                     .ExportToExcel()
 
                                                 Catch ex As Exception
+                                                    EndProgressBar()
+                                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 End Try
                                             End If
 
@@ -411,13 +414,10 @@ Nextlab:
                                             If cDs.Tables(0).Rows.Count = 0 Then
                                                 EndProgressBar()
                                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                                                ' Exit Sub leaves the whole method. Later sheets and
-                                                ' workbooks are not processed, and neither Save
-                                                ' below runs.
-                                                Exit Sub
+                                                ' Later sheets and workbooks are still processed.
+                                            Else
+                                                .ExportToExcel()
                                             End If
-
-                                            .ExportToExcel()
 
                                         End With
                                     Else
@@ -580,6 +580,7 @@ Nextlab2:
                                                     Dim cDs_1 = New DataSet
                                                     Dim c_Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                     c_Conn.Open()
+                                                    Try
                                                     Dim StoValue As String = Nothing
                                                     For cellRow As Integer = 0 To .DataGridView1.Rows.Count - 1
                                                         Dim WhereCond As String = Nothing
@@ -607,9 +608,8 @@ Nextlab2:
                                                             Try
                                                                 For FGrp As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                                                     ' Same lookup by group field name. A DBNull cell
-                                                                    ' ends the condition list at that field through the
-                                                                    ' Catch below.
-                                                                    StoValue = .DataGridView1.Rows(cellRow).Cells(lstGrpSelFlds.CheckedItems(FGrp).ToString).Value
+                                                                    ' is read as an empty string.
+                                                                    StoValue = CStr(.DataGridView1.Rows(cellRow).Cells(lstGrpSelFlds.CheckedItems(FGrp).ToString).Value & "")
                                                                     Dim GCol As String = lstGrpSelFlds.CheckedItems(FGrp).ToString
                                                                     If gCFStr.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
                                                                         f_str = f_str & "IIf(IsNull([" & GCol & "]),'', [" & GCol & "]) = '" & Replace(StoValue, "'", "''") & "' And "
@@ -654,7 +654,9 @@ Nextlab2:
                                                         End Try
 
                                                     Next
-                                                    c_Conn.Close()
+                                                    Finally
+                                                        c_Conn.Close()
+                                                    End Try
 
                                                     .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                                     'Assign the Drill Down Data to cDS -Needed to View the Drill Data Successfully
@@ -671,6 +673,8 @@ Nextlab2:
                                                     .ExportToExcel()
 
                                                 Catch ex As Exception
+                                                    EndProgressBar()
+                                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                                 End Try
                                             End If
 
@@ -757,11 +761,11 @@ Nextlab3:
                                 Else
 
                                     If gReGroupBy = Nothing Then
-                                        ' This summary query uses In, so it counts values that are
-                                        ' found in the secondary sheet.
-                                        gREQryStr = "SELECT Distinct [" & PrimaryCol & "], Count([" & PrimaryCol & "]) as [Count_" & PrimaryCol & "] FROM [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] In (SELECT [" & SecondaryCol & "] FROM [" & gReSecFld & "] ) Group By [" & PrimaryCol & "]"
+                                        ' This summary query uses Not In, so it counts values that are
+                                        ' not found in the secondary sheet.
+                                        gREQryStr = "SELECT Distinct [" & PrimaryCol & "], Count([" & PrimaryCol & "]) as [Count_" & PrimaryCol & "] FROM [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] Not In (SELECT [" & SecondaryCol & "] FROM [" & gReSecFld & "] ) Group By [" & PrimaryCol & "]"
                                     Else
-                                        gREQryStr = "SELECT Distinct [" & PrimaryCol & "]," & gReGroupBy & ",Count([" & PrimaryCol & "]) as [Count_" & PrimaryCol & "] FROM [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] In (SELECT [" & SecondaryCol & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & PrimaryCol & "]"
+                                        gREQryStr = "SELECT Distinct [" & PrimaryCol & "]," & gReGroupBy & ",Count([" & PrimaryCol & "]) as [Count_" & PrimaryCol & "] FROM [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] Not In (SELECT [" & SecondaryCol & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & PrimaryCol & "]"
                                     End If
                                     s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName 'Get the WorkBook full path
                                     Dim f As New FrmNavigate
@@ -772,11 +776,10 @@ Nextlab3:
                                             If cDs.Tables(0).Rows.Count = 0 Then
                                                 EndProgressBar()
                                                 MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                            Else
+                                                ' This export runs only when records were found.
+                                                .ExportToExcel()
                                             End If
-
-                                            ' This export runs even after "No Records Found" is
-                                            ' shown, because the If above does not skip it.
-                                            .ExportToExcel()
 
                                         End With
                                     Else
