@@ -142,6 +142,7 @@ Partial Public Class Frm_Validate_Existence
                                         ' value because it holds a semicolon.
                                         Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
                                         con.Open()
+                                        Try
                                         Dim vgrpfldval As String = Nothing
                                         ' One detail query runs per distinct value, and the rows
                                         ' are gathered into DrillDataSet. A grid of N rows means N
@@ -158,7 +159,7 @@ Partial Public Class Frm_Validate_Existence
                                                         ' each checked group field must be a column of the
                                                         ' distinct list. It is, because gReGroupBy leads
                                                         ' that query's SELECT list.
-                                                        vgrpfldval = .DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(j).ToString).Value
+                                                        vgrpfldval = CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(j).ToString).Value & "")
                                                         Dim fldVal As String = lstGrpSelFlds.CheckedItems(j).ToString
                                                         ' Text fields are compared as they are and numeric
                                                         ' fields through CStr, both with Null mapped to ''
@@ -192,18 +193,18 @@ Partial Public Class Frm_Validate_Existence
                                                     ' without quotes, so it must read as a valid literal
                                                     ' as written.
                                                     If gCFStr.Contains(vPrimaryColfilter) Then
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "' And [" & vSelectedColfilterSec & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "'"
                                                     Else
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilter & "] = " & CelValue & " and [" & vSelectedColfilterSec & "] = " & CelValue & ""
+                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilter & "] = " & CelValue & ""
                                                     End If
                                                 ElseIf rb_Summary.Checked = True Then
                                                 End If
                                             Else
                                                 If rb_Details.Checked = True Then
                                                     If gCFStr.Contains(vPrimaryColfilter) Then
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "' And [" & vSelectedColfilterSec & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "'"
                                                     Else
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = " & CelValue & " And [" & vSelectedColfilterSec & "] = " & CelValue & ""
+                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = " & CelValue & ""
                                                     End If
                                                 ElseIf rb_Summary.Checked = True Then
                                                 End If
@@ -235,7 +236,9 @@ Partial Public Class Frm_Validate_Existence
                                             Catch abx As Exception
                                             End Try
                                         Next
-                                        con.Close()
+                                        Finally
+                                            con.Close()
+                                        End Try
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
@@ -257,6 +260,8 @@ Partial Public Class Frm_Validate_Existence
                                             .Dispose()
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 Else
                                     ' Excel alerts and screen updating are turned back on before
@@ -436,6 +441,7 @@ Partial Public Class Frm_Validate_Existence
                                         Dim ds As New DataSet
                                         Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
                                         con.Open()
+                                        Try
                                         Dim vgrpfldval As String = Nothing
                                         For i = 0 To .DataGridView1.Rows.Count - 1
 
@@ -445,7 +451,7 @@ Partial Public Class Frm_Validate_Existence
                                                 Dim vgrpstraddfld As String = Nothing
                                                 Try
                                                     For j = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                        vgrpfldval = .DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(j).ToString).Value
+                                                        vgrpfldval = CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(j).ToString).Value & "")
                                                         Dim fldVal As String = lstGrpSelFlds.CheckedItems(j).ToString
                                                         If gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
                                                             vgrpstraddfld = vgrpstraddfld & "IIf(IsNull([" & fldVal & "]),'', [" & fldVal & "]) = '" & Replace(vgrpfldval, "'", "''") & "' And "
@@ -503,7 +509,9 @@ Partial Public Class Frm_Validate_Existence
                                             Catch abx As Exception
                                             End Try
                                         Next
-                                        con.Close()
+                                        Finally
+                                            con.Close()
+                                        End Try
 
                                         .DataGridView1.DataSource = DrillDataSet.Tables(0)
                                         cDs = New DataSet
@@ -520,6 +528,8 @@ Partial Public Class Frm_Validate_Existence
                                             .Dispose()
                                         End If
                                     Catch ex As Exception
+                                        EndProgressBar()
+                                        MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     End Try
                                 Else
                                     Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -556,11 +566,11 @@ Partial Public Class Frm_Validate_Existence
                         Else
                             If gReGroupBy = Nothing Then
                                 gREQryStr = "SELECT Distinct [" & vPrimaryColfilterSec & "], Count([" & vPrimaryColfilterSec & "]) as [Count_" & vPrimaryColfilterSec & "] FROM [" & gReFirstFld & "] " &
-                            "WHERE [" & vPrimaryColfilterSec & "] In (SELECT [" & vSelectedColfilterPrim & "] FROM [" & gReFirstFld & "] ) " &
+                            "WHERE [" & vPrimaryColfilterSec & "] Not In (SELECT [" & vSelectedColfilterPrim & "] FROM [" & gReFirstFld & "] ) " &
                             "Group By [" & vPrimaryColfilterSec & "]"
                             Else
                                 gREQryStr = "SELECT Distinct " & gReGroupBy & ", [" & vPrimaryColfilterSec & "],Count([" & vPrimaryColfilterSec & "]) as [Count_" & vPrimaryColfilterSec & "] FROM [" & gReFirstFld & "] " &
-                               "WHERE [" & vPrimaryColfilterSec & "] In (SELECT [" & vSelectedColfilterPrim & "] FROM [" & gReFirstFld & "] ) " &
+                               "WHERE [" & vPrimaryColfilterSec & "] Not In (SELECT [" & vSelectedColfilterPrim & "] FROM [" & gReFirstFld & "] ) " &
                                   "Group By " & gReGroupBy & ",[" & vPrimaryColfilterSec & "]"
                             End If
                             S = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

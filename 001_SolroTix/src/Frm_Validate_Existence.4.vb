@@ -133,6 +133,7 @@ Partial Public Class Frm_Validate_Existence
                                     Dim Cnstr1 As String = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gblFuncPara.s & ";Extended Properties=""Excel 12.0;HDR=YES;"""
                                     Dim Cn1 As OleDbConnection = New OleDbConnection(Cnstr1)
                                     Cn1.Open()
+                                    Try
                                     Dim MinVal_Str2 As String = Nothing
 
                                     ' Second stage runs one query per first-stage row. Without
@@ -157,7 +158,7 @@ Partial Public Class Frm_Validate_Existence
                                                     ' The cell is read by column name, so each grid
                                                     ' column header must match the checked group field
                                                     ' text exactly.
-                                                    MinVal_Str2 = .DataGridView1.Rows(k).Cells(lstGrpSelFlds.CheckedItems(i).ToString).Value
+                                                    MinVal_Str2 = CStr(.DataGridView1.Rows(k).Cells(lstGrpSelFlds.CheckedItems(i).ToString).Value & "")
                                                     Dim GrpFldName As String = lstGrpSelFlds.CheckedItems(i).ToString
                                                     ' The field's membership in gCFStr or gCFNum decides
                                                     ' how its value is quoted. A field in neither list
@@ -167,20 +168,20 @@ Partial Public Class Frm_Validate_Existence
                                                         ' match an empty value. Single quotes are doubled so
                                                         ' a value like it's becomes 'it''s' inside the
                                                         ' literal.
-                                                        GrpC_cndtn = "IIf(IsNull([" & GrpFldName & "])," & "'', " & "[" & GrpFldName & "]" & ") = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
+                                                        GrpC_cndtn = GrpC_cndtn & "IIf(IsNull([" & GrpFldName & "])," & "'', " & "[" & GrpFldName & "]" & ") = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
                                                     ElseIf gblFuncPara.gCFNum.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
                                                         ' Numeric group fields go through CStr and are
                                                         ' compared as text, so the stored value must read
                                                         ' the same as the grid value, for example 5 compares
                                                         ' as '5'.
-                                                        GrpC_cndtn = GrpC_cndtn & "Cstr(IIf(IsNull([" & GrpFldName & "]),''," & "[" & GrpFldName & "]))" & " = '" & Replace(MinVal_Str2, "'", "''") & "'"
+                                                        GrpC_cndtn = GrpC_cndtn & "Cstr(IIf(IsNull([" & GrpFldName & "]),''," & "[" & GrpFldName & "]))" & " = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
                                                     End If
 
                                                 Next
                                             Catch ex As Exception
                                             End Try
-                                            ' The grouped WHERE text ends in " And " after a
-                                            ' text-typed field, so these trims strip the trailing
+                                            ' The grouped WHERE text ends in " And ", so these
+                                            ' trims strip the trailing
                                             ' space, "d", "n", "A" and space, for example
                                             ' "IIf(IsNull([Region]),'', [Region]) = 'North' And "
                                             ' becomes "IIf(IsNull([Region]),'', [Region]) =
@@ -200,15 +201,14 @@ Partial Public Class Frm_Validate_Existence
                                             If rb_Details.Checked = True Then
                                                 If gblFuncPara.gCFStr.Contains(fld1) = True Then
                                                     ' Text fields are quoted with single quotes doubled.
-                                                    ' The same cell value is compared against both
-                                                    ' bracketed columns.
-                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & "'" & Replace("" & gblFuncPara.CelValue, "'", "''") & "'" & " And " & "[" & fld2 & "]" & " = " & "'" & Replace("" & gblFuncPara.CelValue, "'", "''") & "'"
+                                                    ' Only the primary column is compared.
+                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & "'" & Replace("" & gblFuncPara.CelValue, "'", "''") & "'"
 
                                                 Else
                                                     ' Non-text fields are inserted without quotes, so
                                                     ' the cell value must be a literal that Jet SQL can
                                                     ' read as written.
-                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & gblFuncPara.CelValue & " And " & "[" & fld2 & "]" & " = " & gblFuncPara.CelValue & ""
+                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & gblFuncPara.CelValue & ""
 
                                                 End If
                                             ElseIf rb_Summary.Checked = True Then
@@ -244,12 +244,13 @@ Partial Public Class Frm_Validate_Existence
 
                                         End Try
                                     Next
-                                    Cn1.Close()
+                                    Finally
+                                        Cn1.Close()
+                                    End Try
 
                                     ' Tables(0) exists only after at least one row query has
                                     ' filled. Otherwise this line raises, and the surrounding
-                                    ' Catch ends the run without showing a result or ending the
-                                    ' progress bar.
+                                    ' Catch ends the progress bar and shows the error.
                                     .DataGridView1.DataSource = gblFuncPara.DrillDataSet.Tables(0)
 
                                     gblFuncPara.cDs = New DataSet
@@ -275,7 +276,8 @@ Partial Public Class Frm_Validate_Existence
                                     End If
 
                                 Catch ex As Exception
-
+                                    gblFuncPara.EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
 
@@ -447,6 +449,7 @@ Partial Public Class Frm_Validate_Existence
                                     Dim Cnstr1 As String = "Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gblFuncPara.s & ";Extended Properties=""Excel 12.0;HDR=YES;"""
                                     Dim Cn1 As OleDbConnection = New OleDbConnection(Cnstr1)
                                     Cn1.Open()
+                                    Try
                                     Dim MinVal_Str2 As String = Nothing
 
                                     For k As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -462,12 +465,12 @@ Partial Public Class Frm_Validate_Existence
 
                                                     ' The group value is read by column name, so grid
                                                     ' headers must equal the checked field names.
-                                                    MinVal_Str2 = .DataGridView1.Rows(k).Cells(lstGrpSelFlds.CheckedItems(i).ToString).Value
+                                                    MinVal_Str2 = CStr(.DataGridView1.Rows(k).Cells(lstGrpSelFlds.CheckedItems(i).ToString).Value & "")
                                                     Dim GrpFldName As String = lstGrpSelFlds.CheckedItems(i).ToString
                                                     If gblFuncPara.gCFStr.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
-                                                        GrpC_cndtn = "IIf(IsNull([" & GrpFldName & "])," & "'', " & "[" & GrpFldName & "]" & ") = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
+                                                        GrpC_cndtn = GrpC_cndtn & "IIf(IsNull([" & GrpFldName & "])," & "'', " & "[" & GrpFldName & "]" & ") = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
                                                     ElseIf gblFuncPara.gCFNum.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
-                                                        GrpC_cndtn = GrpC_cndtn & "Cstr(IIf(IsNull([" & GrpFldName & "]),''," & "[" & GrpFldName & "]))" & " = '" & Replace(MinVal_Str2, "'", "''") & "'"
+                                                        GrpC_cndtn = GrpC_cndtn & "Cstr(IIf(IsNull([" & GrpFldName & "]),''," & "[" & GrpFldName & "]))" & " = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
                                                     End If
                                                 Next
 
@@ -525,7 +528,9 @@ Partial Public Class Frm_Validate_Existence
 
                                         End Try
                                     Next
-                                    Cn1.Close()
+                                    Finally
+                                        Cn1.Close()
+                                    End Try
 
                                     ' This raises when no row query filled, and the Catch then
                                     ' ends without a result.
@@ -548,7 +553,8 @@ Partial Public Class Frm_Validate_Existence
                                     End If
 
                                 Catch ex As Exception
-
+                                    gblFuncPara.EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
 
                             Else
@@ -582,9 +588,9 @@ Partial Public Class Frm_Validate_Existence
                             Exit Sub
                         End If
                         If gblFuncPara.gReGroupBy = Nothing Then
-                            gblFuncPara.gREQryStr = "SELECT " & "Distinct [" & fld1 & "], " & "Count" & "([" & fld1 & "]) as " & "[Count_" & fld1 & "]" & " FROM " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE [" & fld1 & "]" & " In (SELECT " & "[" & fld2 & "]" & " FROM " & "[" & gblFuncPara.gReSecFld & "]" & " ) Group By " & "[" & fld1 & "]"
+                            gblFuncPara.gREQryStr = "SELECT " & "Distinct [" & fld1 & "], " & "Count" & "([" & fld1 & "]) as " & "[Count_" & fld1 & "]" & " FROM " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE [" & fld1 & "]" & " Not In (SELECT " & "[" & fld2 & "]" & " FROM " & "[" & gblFuncPara.gReSecFld & "]" & " ) Group By " & "[" & fld1 & "]"
                         Else
-                            gblFuncPara.gREQryStr = "SELECT " & "Distinct " & gblFuncPara.gReGroupBy & ", [" & fld1 & "]," & "Count" & "([" & fld1 & "]) as " & "[Count_" & fld1 & "]" & " FROM " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE [" & fld1 & "]" & " In (SELECT " & "[" & fld2 & "]" & " FROM " & "[" & gblFuncPara.gReSecFld & "]" & " ) Group By " & gblFuncPara.gReGroupBy & ",[" & fld1 & "]"
+                            gblFuncPara.gREQryStr = "SELECT " & "Distinct " & gblFuncPara.gReGroupBy & ", [" & fld1 & "]," & "Count" & "([" & fld1 & "]) as " & "[Count_" & fld1 & "]" & " FROM " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE [" & fld1 & "]" & " Not In (SELECT " & "[" & fld2 & "]" & " FROM " & "[" & gblFuncPara.gReSecFld & "]" & " ) Group By " & gblFuncPara.gReGroupBy & ",[" & fld1 & "]"
 
                         End If
 

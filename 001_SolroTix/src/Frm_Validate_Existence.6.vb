@@ -223,7 +223,7 @@ Partial Public Class Frm_Validate_Existence
                                                             For j As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                                                 ' Cells are looked up by group field name, so the
                                                                 ' result grid's columns must carry those names.
-                                                                CelValue2 = CType(frmd.DataGridView1.Rows(drilldown).Cells(lstGrpSelFlds.CheckedItems(j).ToString()).Value, String)
+                                                                CelValue2 = CStr(frmd.DataGridView1.Rows(drilldown).Cells(lstGrpSelFlds.CheckedItems(j).ToString()).Value & "")
                                                                 CelValue2 = Replace(CelValue2, "'", "''")
                                                                 Dim gReGroupCol As String = lstGrpSelFlds.CheckedItems(j).ToString()
                                                                 ' Text group fields are compared as strings, with
@@ -434,12 +434,13 @@ NextSheet1:
                                     '----------------- 30/01/2014 Change GridVIew to DGV-------------
                                     If FrmResultsEarlyBinding() Then
                                         ' No drill-down runs in summary mode. An empty result
-                                        ' still goes to ExportToExcel after the message.
+                                        ' is not exported.
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Else
+                                            frm1.ExportToExcel()
                                         End If
-                                        frm1.ExportToExcel()
                                         '--------------------- 30/01/2014 ----------------------------------
                                     Else
                                         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -619,7 +620,7 @@ NextSheet2:
                                                         Dim Group As String = Nothing
                                                         Try
                                                             For j As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                                CelValue2 = CType(frmd.DataGridView1.Rows(drilldown).Cells(lstGrpSelFlds.CheckedItems(j).ToString()).Value, String)
+                                                                CelValue2 = CStr(frmd.DataGridView1.Rows(drilldown).Cells(lstGrpSelFlds.CheckedItems(j).ToString()).Value & "")
                                                                 CelValue2 = Replace(CelValue2, "'", "''")
                                                                 Dim gReGroupCol As String = lstGrpSelFlds.CheckedItems(j).ToString()
                                                                 If (gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString())) Then
@@ -783,10 +784,11 @@ NextSheet3:
                                     If gReGroupBy = Nothing Then
 
                                         ' Same query shape as the Primary summary, with the
-                                        ' columns swapped by the assignments above.
-                                        gREQryStr = "SELECT Distinct [" & gReFirstCol1 & "], Count([" & gReFirstCol1 & "]) as [Count_" & gReFirstCol1 & "] FROM [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] In (SELECT [" & gReSecCol1 & "] FROM [" & gReFirstFld & "] ) Group By [" & gReFirstCol1 & "]"
+                                        ' columns swapped by the assignments above and Not In,
+                                        ' so it counts the values missing from the other column.
+                                        gREQryStr = "SELECT Distinct [" & gReFirstCol1 & "], Count([" & gReFirstCol1 & "]) as [Count_" & gReFirstCol1 & "] FROM [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] Not In (SELECT [" & gReSecCol1 & "] FROM [" & gReFirstFld & "] ) Group By [" & gReFirstCol1 & "]"
                                     Else
-                                        gREQryStr = "SELECT Distinct [" & gReFirstCol1 & "]," & gReGroupBy & ",Count([" & gReFirstCol1 & "]) as [Count_" & gReFirstCol1 & "] FROM [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] In (SELECT [" & gReSecCol1 & "] FROM [" & gReFirstFld & "] ) Group By " & gReGroupBy & ",[" & gReFirstCol1 & "]"
+                                        gREQryStr = "SELECT Distinct [" & gReFirstCol1 & "]," & gReGroupBy & ",Count([" & gReFirstCol1 & "]) as [Count_" & gReFirstCol1 & "] FROM [" & gReFirstFld & "] WHERE [" & gReFirstCol1 & "] Not In (SELECT [" & gReSecCol1 & "] FROM [" & gReFirstFld & "] ) Group By " & gReGroupBy & ",[" & gReFirstCol1 & "]"
 
                                     End If
 
@@ -802,9 +804,9 @@ NextSheet3:
                                         If cDs.Tables(0).Rows.Count = 0 Then
                                             EndProgressBar()
                                             MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                                        Else
+                                            frm1.ExportToExcel()
                                         End If
-                                        ' The export runs after the No Records message as well.
-                                        frm1.ExportToExcel()
                                         '--------------------- 30/01/2014 ----------------------------------
 
                                     Else

@@ -1406,13 +1406,13 @@ Public Class Investigate2Tests
         Return found
     End Function
 
-    ''' <summary>Details of Acme and Gamma (Buyers found among the Sellers): the rows holding the value in both columns, on one
-    ''' sheet and with the Sellers of a second sheet (the drill-down reads both columns of the primary sheet).</summary>
+    ''' <summary>Details of Acme and Gamma (Buyers found among the Sellers): every row of such a Buyer, whatever its own
+    ''' Seller, on one sheet and with the Sellers of a second sheet.</summary>
     <Fact>
-    Public Sub Mnu_Existance_Details_ListTheRowsHoldingTheValueInBothColumns()
+    Public Sub Mnu_Existance_Details_ListEveryRowOfAFoundValue()
         Dim rows = {New Object() {"Buyer", "Seller", "Amount", "Dated"}, New Object() {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
                     New Object() {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, New Object() {"Gamma", "Gamma", 50, New DateTime(2024, 3, 7)}, New Object() {"Acme", "Acme", 25, New DateTime(2024, 4, 8)}}
-        Assert.Equal({"Acme|Acme|25", "Gamma|Gamma|50"}, ExistenceDetails(New AddIn(rows), Nothing).OrderBy(Function(x) x).ToArray())
+        Assert.Equal({"Acme|Acme|25", "Acme|Beta|100", "Gamma|Acme|200", "Gamma|Gamma|50"}, ExistenceDetails(New AddIn(rows), Nothing).OrderBy(Function(x) x).ToArray())
         Dim a As New AddIn(rows)
         Dim wb = a.Excel.ActiveWorkbook
         Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
@@ -1420,7 +1420,7 @@ Public Class Investigate2Tests
         ws.Cells(1, 1).Value = "Seller" : ws.Cells(2, 1).Value = "Acme" : ws.Cells(3, 1).Value = "Zeta"
         wb.Worksheets("Sheet1").Activate()
         wb.Save()
-        Assert.Equal({"Acme|Acme|25"}, ExistenceDetails(a, "Old").ToArray())
+        Assert.Equal({"Acme|Acme|25", "Acme|Beta|100"}, ExistenceDetails(a, "Old").OrderBy(Function(x) x).ToArray())
     End Sub
 
     <Fact>
@@ -1446,6 +1446,24 @@ Public Class Investigate2Tests
                            Click(f, "Btn_OK")
                        End Sub), result, result, result)
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ''' <summary>Not Exists with Summary counts the Sellers missing from the Buyers (Beta), as its Details lists them.</summary>
+    <Fact>
+    Public Sub Mnu_Existance_NotExistsSummary_CountsTheValuesMissingFromTheOtherColumn()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
+                           {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, {"Delta", "Gamma", 50, New DateTime(2024, 3, 7)}, {"Acme", "Acme", 25, New DateTime(2024, 4, 8)})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        a.Press("Mnu_Existance",
+                Answer(Sub(f)
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                           AddIn.Ctl(Of RadioButton)(f, "Rb_Secondary").Checked = True
+                           AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                           Click(f, "Btn_OK")
+                       End Sub), res, res, res)
+        Assert.Equal({"Beta|1"}, found.ToArray())
     End Sub
 
     ''' <summary>Quick Join matches on the checked secondary key wherever it stands, reads an added column past the primary's
