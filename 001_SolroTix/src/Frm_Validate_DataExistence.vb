@@ -153,8 +153,8 @@ Public Class Frm_Validate_DataExistence
             oleConn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & pathname & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
             oleConn.Open()
             ' The restriction array is catalog, schema, table. The ACE provider names a worksheet
-            ' table as the sheet name followed by "$".
-            Schemadt = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, cboSecondarySheet.SelectedItem.ToString & "$"})
+            ' table as the sheet name followed by "$", quoted when the name contains a space.
+            Schemadt = oleConn.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, If(cboSecondarySheet.SelectedItem.ToString.Contains(" "), "'" & cboSecondarySheet.SelectedItem.ToString & "$'", cboSecondarySheet.SelectedItem.ToString & "$")})
             For x = 0 To Schemadt.Rows.Count - 1
                 Dim DT = Schemadt.Rows(x).Item("DATA_TYPE")
                 ' DATA_TYPE comes from the columns schema rowset. Columns whose type is in this

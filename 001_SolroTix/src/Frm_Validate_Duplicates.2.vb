@@ -248,8 +248,8 @@ Partial Public Class Frm_Validate_Duplicates
                 oleConn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & pathname & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 oleConn.Open()
                 ' The restriction array is catalog, schema, table. A worksheet appears to the
-                ' provider as its name followed by "$".
-                Schemadt = oleConn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, cboSecondarySheet.SelectedItem.ToString & "$"})
+                ' provider as its name followed by "$", quoted when the name contains a space.
+                Schemadt = oleConn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, If(cboSecondarySheet.SelectedItem.ToString.Contains(" "), "'" & cboSecondarySheet.SelectedItem.ToString & "$'", cboSecondarySheet.SelectedItem.ToString & "$")})
                 For delrow As Integer = 0 To Schemadt.Rows.Count - 1
                     Dim WordCheck As Object
                     Dim ResultCheck As Boolean
