@@ -1448,6 +1448,26 @@ Public Class Investigate2Tests
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
     End Sub
 
+    ''' <summary>As eLambda runs the Details on a listed sheet: the exported sheet holds every row of a found Buyer.</summary>
+    <Fact>
+    Public Sub Mnu_Existance_ViaELambda_Details_ExportsEveryRowOfAFoundValue()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
+                           {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, {"Gamma", "Gamma", 50, New DateTime(2024, 3, 7)}, {"Acme", "Acme", 25, New DateTime(2024, 4, 8)})
+        a.Press("Mnu_Existance",
+                Answer(Sub(f)
+                           SolroTix.GlobalVariable1.eLambda_Status = "True"
+                           SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                           SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                           AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                           Click(f, "Btn_OK")
+                       End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Dim got = Enumerable.Range(2, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value & "")))).ToArray()
+        Assert.Equal({"Acme|Beta|100", "Acme|Acme|25", "Gamma|Acme|200", "Gamma|Gamma|50", "||"}, got)
+    End Sub
+
     ''' <summary>Not Exists with Summary counts the Sellers missing from the Buyers (Beta), as its Details lists them.</summary>
     <Fact>
     Public Sub Mnu_Existance_NotExistsSummary_CountsTheValuesMissingFromTheOtherColumn()
