@@ -805,6 +805,46 @@ Public Class Investigate2Tests
         Assert.Equal(expected.Split(","c), rows.ToArray())
     End Sub
 
+    ''' <summary>Multiple sheets: Sheet1's Party against the Rates sheet's Client (key columns named differently);
+    ''' the form wants a date field.</summary>
+    Private Shared Function DuplicatesOnTwoSheets(mode As String, result As String, grouped As Boolean) As String()
+        Dim a As New AddIn({"Party", "Region", "Amount", "Dated"}, {"Acme", "North", 100, #1/5/2024#}, {"Beta", "South", 200, #2/6/2024#},
+                           {"Acme", "South", 50, #3/7/2024#}, {"Gamma", "North", 75, #4/8/2024#})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Rates"
+        ws.Cells(1, 1).Value = "Client" : ws.Cells(2, 1).Value = "Acme" : ws.Cells(3, 1).Value = "Delta"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Duplicates",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_multipleSheet").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Party")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Client")
+                                                    If grouped Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                                                    AddIn.Ctl(Of RadioButton)(f, mode).Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, result).Checked = True
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), res, res, res, res)
+        Return found.OrderBy(Function(x) x).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Duplicates_MultipleSheets_AvailableInBothShowsThePrimaryRowsOfTheMatchedKeys()
+        Assert.Equal({"Acme|North|100", "Acme|South|50"}, DuplicatesOnTwoSheets("Rb_Primary", "rb_Details", False))
+        ' grouped by Region: each group's rows of the matched key only (Gamma shares North with Acme but has no match)
+        Assert.Equal({"Acme|North|100", "Acme|South|50"}, DuplicatesOnTwoSheets("Rb_Primary", "rb_Details", True))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Duplicates_MultipleSheets_UniqueInBothListsAndCountsThePrimaryKeysMissingFromTheSecondary()
+        Assert.Equal({"Beta|South|200", "Gamma|North|75"}, DuplicatesOnTwoSheets("Rb_Secondary", "rb_Details", False))
+        Assert.Equal({"Beta|1", "Gamma|1"}, DuplicatesOnTwoSheets("Rb_Secondary", "rb_Summary", False))
+    End Sub
+
     <Fact>
     Public Sub Mnu_AnalyticalReview_ShowsTheDifferenceInNumberAndPercent()
         Dim a As New AddIn({"Party", "Booked", "Paid"}, {"Acme", 100, 100}, {"Beta", 200, 150}, {"Gamma", 80, 100})
