@@ -89,7 +89,7 @@ Partial Public Class Frm_Validate_Duplicates
 											Dim sCmd As SqlClient.SqlCommand = Nothing
 											Dim sDap As SqlClient.SqlDataAdapter = Nothing
 											Dim tmpDs As New DataSet
-											Dim dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
+											Using dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
 											dCn.Open()
 											Dim GlbCelValue As String = Nothing
 											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -99,7 +99,7 @@ Partial Public Class Frm_Validate_Duplicates
 													Dim gReGroupByCondition As String = Nothing
 													Try
 														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-															GlbCelValue = .DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value
+															GlbCelValue = Convert.ToString(.DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value)
 															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
 															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
 																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
@@ -117,15 +117,15 @@ Partial Public Class Frm_Validate_Duplicates
 													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
 													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
 													If rb_Details.Checked = True Then
-														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & "" & ""
+														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & " And [" & RngFromCol & "] = @CelValue"
 													ElseIf rb_Summary.Checked = True Then
 													End If
 												Else
 													If rb_Details.Checked = True Then
 														If gCFStr.Contains(RngFromCol) Then
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "' And [" & MinValCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
 														Else
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue And [" & MinValCol & "] = @CelValue"
+															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
 														End If
 													ElseIf rb_Summary.Checked = True Then
 													End If
@@ -136,7 +136,7 @@ Partial Public Class Frm_Validate_Duplicates
 													sCmd.CommandType = CommandType.Text
 													sCmd.CommandTimeout = 300
 													Call AssignParameters_SQL(sCmd, Nothing)
-													If gReGroupBy = Nothing AndAlso Not gCFStr.Contains(RngFromCol) Then
+													If gReGroupBy <> Nothing OrElse Not gCFStr.Contains(RngFromCol) Then
 														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
 													End If
 													sDap = New SqlClient.SqlDataAdapter(sCmd)
@@ -152,6 +152,7 @@ Partial Public Class Frm_Validate_Duplicates
 												End Try
 											Next
 											dCn.Close()
+											End Using
 											.DataGridView1.DataSource = DrillDataSet.Tables(0)
 											cDs = New DataSet
 											cDs = DrillDataSet
@@ -166,7 +167,8 @@ Partial Public Class Frm_Validate_Duplicates
 												.Dispose()
 											End If
 										Catch ex As Exception
-
+											EndProgressBar()
+											MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 										End Try
 									End If
 								Else
@@ -260,9 +262,9 @@ Partial Public Class Frm_Validate_Duplicates
 				resultform = True
 				Try
 					Dim RngFromCol As String = Nothing
-					RngFromCol = cb_SecShtCols.SelectedItem.ToString
+					RngFromCol = cb_PriShtCols.SelectedItem.ToString
 					Dim MinValCol As String = Nothing
-					MinValCol = cb_PriShtCols.SelectedItem.ToString
+					MinValCol = cb_SecShtCols.SelectedItem.ToString
 					gReFirstFld = PriDupRepStr
 					GFName = "ValidateDuplicates"
 					gReSecFld = cboSecondarySheet.SelectedItem.ToString
@@ -308,7 +310,7 @@ Partial Public Class Frm_Validate_Duplicates
 											Dim sCmd As SqlClient.SqlCommand = Nothing
 											Dim sDap As SqlClient.SqlDataAdapter = Nothing
 											Dim tmpDs As New DataSet
-											Dim dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
+											Using dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
 											dCn.Open()
 											Dim GlbCelValue As String = Nothing
 											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
@@ -318,7 +320,7 @@ Partial Public Class Frm_Validate_Duplicates
 													Dim gReGroupByCondition As String = Nothing
 													Try
 														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-															GlbCelValue = .DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value
+															GlbCelValue = Convert.ToString(.DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value)
 															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
 															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
 																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
@@ -335,7 +337,7 @@ Partial Public Class Frm_Validate_Duplicates
 													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
 													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
 													If rb_Details.Checked = True Then
-														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & "" & ""
+														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & " And [" & RngFromCol & "] = @CelValue"
 													ElseIf rb_Summary.Checked = True Then
 													End If
 												Else
@@ -354,7 +356,7 @@ Partial Public Class Frm_Validate_Duplicates
 													sCmd.CommandType = CommandType.Text
 													sCmd.CommandTimeout = 300
 													Call AssignParameters_SQL(sCmd, Nothing)
-													If gReGroupBy = Nothing AndAlso Not gCFStr.Contains(RngFromCol) Then
+													If gReGroupBy <> Nothing OrElse Not gCFStr.Contains(RngFromCol) Then
 														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
 													End If
 													sDap = New SqlClient.SqlDataAdapter(sCmd)
@@ -370,6 +372,7 @@ Partial Public Class Frm_Validate_Duplicates
 												End Try
 											Next
 											dCn.Close()
+											End Using
 											.DataGridView1.DataSource = DrillDataSet.Tables(0)
 											cDs = New DataSet
 											cDs = DrillDataSet
@@ -384,7 +387,8 @@ Partial Public Class Frm_Validate_Duplicates
 												.Dispose()
 											End If
 										Catch ex As Exception
-
+											EndProgressBar()
+											MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 										End Try
 									End If
 								Else
@@ -418,9 +422,9 @@ Partial Public Class Frm_Validate_Duplicates
 							AddTo_TemplateLog(1)
 						Else
 							If gReGroupBy = Nothing Then
-								gREQryStr = "SELECT Distinct [" & RngFromCol & "], Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By [" & RngFromCol & "]"
+								gREQryStr = "SELECT Distinct [" & RngFromCol & "], Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] Not In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By [" & RngFromCol & "]"
 							Else
-								gREQryStr = "SELECT Distinct [" & RngFromCol & "]," & gReGroupBy & ",Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & RngFromCol & "]"
+								gREQryStr = "SELECT Distinct [" & RngFromCol & "]," & gReGroupBy & ",Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] Not In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & RngFromCol & "]"
 							End If
 							Dim frmResults As New FrmNavigate()
 							With frmResults
