@@ -200,15 +200,15 @@ Partial Public Class Frm_Validate_Duplicates
                                             CelValue1_in = CelValue1_in.TrimEnd(" ")
                                             If rb_Details.Checked = True Then
                                                 If gCFStr.Contains(Pri_Field) Then
-                                                    ' Text comparison: Pri_Field and Sec_Field must both
-                                                    ' equal the value on the same row.
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = '" & CelValueText & "'" & " And [" & Sec_Field & "]" & " = '" & CelValueText & "'"
+                                                    ' Text comparison: the rows whose Pri_Field holds the
+                                                    ' value, as the Summary counts them.
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = '" & CelValueText & "'"
                                                 Else
                                                     ' Numeric comparison: CelValue goes in without
                                                     ' quotes, so it must read as a number literal.
                                                     ' Otherwise the query fails and its Catch adds
                                                     ' nothing for this row.
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = " & CelValue & " and [" & Sec_Field & "]" & " = " & CelValue & ""
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = " & CelValue & ""
                                                 End If
                                             ElseIf rb_Summary.Checked = True Then
                                             End If
@@ -216,9 +216,9 @@ Partial Public Class Frm_Validate_Duplicates
 
                                             If rb_Details.Checked = True Then
                                                 If gCFStr.Contains(Pri_Field) Then
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = '" & CelValueText & "'" & " And [" & Sec_Field & "]" & " = '" & CelValueText & "'"
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = '" & CelValueText & "'"
                                                 Else
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = " & CelValue & " And [" & Sec_Field & "]" & " = " & CelValue & ""
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = " & CelValue & ""
                                                 End If
                                             ElseIf rb_Summary.Checked = True Then
 

@@ -680,7 +680,7 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
-    Public Sub Mnu_Duplicates_ShowsTheRowsWhoseValueStandsInBothColumns()
+    Public Sub Mnu_Duplicates_ShowsEveryRowOfABuyerFoundAmongTheSellers()
         Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
                            {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
         Dim found As New List(Of String)
@@ -694,8 +694,8 @@ Public Class Investigate2Tests
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
                                                     Click(f, "Btn_OK")
                                                 End Sub))), res, res, res, res)
-        ' Acme and Gamma are Buyers found among the Sellers; the details are the rows holding the value in both columns
-        Assert.Equal({"Acme|Acme|25"}, found.ToArray())
+        ' Acme and Gamma are Buyers found among the Sellers; the details are their rows, as the Summary counts them
+        Assert.Equal({"Acme|Acme|25", "Acme|Beta|100", "Gamma|Acme|200"}, found.OrderBy(Function(x) x).ToArray())
     End Sub
 
     ''' <summary>Validate Totals, Details: the rows of each group whose Booked and Paid totals differ.</summary>
