@@ -124,12 +124,12 @@ Public Class Frm_TrimAndClean
         If Trim(Txt_SelectedPath.Text) <> Nothing Then
             xDirect = Txt_SelectedPath.Text & "\"
             ' Dir with a path returns the first file name, and each later Dir() call returns the
-            ' next one, ending with "". This first name is added without the extension check
-            ' applied in the loop.
+            ' next one, ending with "". This first name gets the same extension check as the
+            ' loop.
             xFname = Dir(xDirect, vbNormal)
             ' Option Compare Text makes this comparison case-insensitive. The active workbook is
             ' already the first entry of the list, so it is not listed twice.
-            If Cp = xFname Then
+            If Cp = xFname Or Not CStr(xFname).ToLower().Contains(".xls") Then
                 '''''''''''''if xFname and ActiveWorkbook are Same Then it will not be add in list
             Else
                 Chk_SelectWorkbook.Items.Add(xFname)
@@ -204,9 +204,13 @@ Public Class Frm_TrimAndClean
             Try
                 For i As Integer = 0 To Chk_SelectWorkbook.CheckedItems.Count - 1
                     Dim checkeditems As String = Chk_SelectWorkbook.CheckedItems(i).ToString
-                    ' Every checked workbook is opened from the folder; the first failure ends the
-                    ' loop.
+                    ' Every checked workbook is opened from the folder; a workbook that fails to
+                    ' open is skipped.
+                    Try
                     Globals.ThisAddIn.Application.Workbooks.Open(xDirect & checkeditems)
+                    Catch ex As Exception
+
+                    End Try
                 Next
             Catch ex As Exception
 
@@ -493,7 +497,7 @@ Public Class Frm_TrimAndClean
 
                             Globals.ThisAddIn.Application.ActiveSheet.Range(columnLetter & "2:" & columnLetter & CStr(xlng)).Select()
                             Globals.ThisAddIn.Application.Selection.Copy()
-                            Globals.ThisAddIn.Application.ActiveSheet.Range(COLLTR2 & "2").Select()
+                            Globals.ThisAddIn.Application.ActiveSheet.Range(COLLTR & "2").Select()
                             Globals.ThisAddIn.Application.Selection.PasteSpecial(Paste:=Excel.XlPasteType.xlPasteValues, Operation:=Excel.Constants.xlNone, SkipBlanks:=False _
                             , Transpose:=False)
                             Globals.ThisAddIn.Application.CutCopyMode = False
@@ -583,14 +587,15 @@ Public Class Frm_TrimAndClean
 
                 For RptFld As Integer = 0 To gCFOrderFields.Count - 1
 
-                    If fldvalue = gCFOrderFields(RptFld).ToString Then
+                    If fldvalue = gCFOrderFields(RptFld).ToString AndAlso RptFld < gCFOrderFields.Count - 1 Then
 
                         ' The entry after the matched field is taken as the header to place the
-                        ' result columns beside. If the match is the last entry, the index throws
-                        ' and the Catch ends the loop for all remaining fields.
+                        ' result columns beside. If the match is the last entry, there is none and
+                        ' the field's columns are left where they are.
                         FldColumnName = gCFOrderFields(RptFld + 1).ToString
                     End If
                 Next
+                If FldColumnName Is Nothing Then Continue For
 
                 '''''''''''''''''''''''''''''''''''Column Address''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 

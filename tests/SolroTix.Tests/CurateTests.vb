@@ -703,6 +703,23 @@ Public Class CurateTests
         Assert.True("Ee f" = CStr(a.Sheet.Cells(3, 1).Value), Dump(a))
     End Sub
 
+    ''' <summary>New Column: the new column beside the field holds its trimmed and cleaned text.</summary>
+    <Fact>
+    Public Sub Mnu_TrimAndClean_NewColumnHoldsTrimmedAndCleanedText()
+        Dim a As New AddIn({"Name", "Code"}, {"Ab" & ChrW(7) & "  c ", "X"}, {" Ee", "Y"})
+        Press(a, "Mnu_TrimAndClean", Sub(f)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectFlds"), "Name")
+                                         AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorkbook").SetItemChecked(0, True)
+                                         AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "Chk_SelectWorksheets"), "Sheet1")
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_SingleWorkSheet").Checked = True
+                                         AddIn.Ctl(Of RadioButton)(f, "Rb_NewColumn").Checked = True
+                                         AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                         If Not f.IsDisposed Then f.Close()
+                                     End Sub)
+        Assert.True("Name_TC" = CStr(a.Sheet.Cells(1, 2).Value), Dump(a))
+        Assert.Equal({"Ab c", "Ee"}, {CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(3, 2).Value)})
+    End Sub
+
     <Fact>
     Public Sub Mnu_HighlightAlternateRows_ColoursEvenRowsInChosenColour()
         Dim a = Book()
