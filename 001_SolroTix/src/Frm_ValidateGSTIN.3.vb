@@ -115,9 +115,10 @@ Partial Public Class Frm_ValidateGSTIN
 
         Try
             If Rb_Select_StateCode.Checked = True Then
-                Dim frm4 As New Frm_StateCode
+                Using frm4 As New Frm_StateCode
                 ' The dialog result is ignored, and any error from the picker is swallowed.
                 frm4.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
         End Try
@@ -128,8 +129,9 @@ Partial Public Class Frm_ValidateGSTIN
         Try
 
             If Rb_Select_Assess_Type.Checked = True Then
-                Dim frm4 As New Frm_AssesseeType
+                Using frm4 As New Frm_AssesseeType
                 frm4.ShowDialog()
+                End Using
             End If
 
         Catch ex As Exception
