@@ -269,8 +269,9 @@ Partial Public Class Frm_PANValidation
     Private Sub Rb_Select_StateCode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_Select_StateCode.Click
         Try
             If Rb_Select_StateCode.Checked = True Then
-                Dim StCode As New Frm_StateCode
+                Using StCode As New Frm_StateCode
                 StCode.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
         End Try
@@ -279,8 +280,9 @@ Partial Public Class Frm_PANValidation
     Private Sub Rb_Select_Assess_Type_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Rb_Select_Assess_Type.Click
         Try
             If Rb_Select_Assess_Type.Checked = True Then
-                Dim StCode As New Frm_AssesseeType
+                Using StCode As New Frm_AssesseeType
                 StCode.ShowDialog()
+                End Using
             End If
         Catch ex As Exception
         End Try
