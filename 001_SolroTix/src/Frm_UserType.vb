@@ -173,7 +173,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -204,7 +205,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -238,7 +240,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -268,7 +271,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -318,7 +322,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -347,7 +352,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -392,7 +398,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -419,7 +426,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -449,7 +457,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -480,7 +489,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -506,7 +516,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -542,7 +553,8 @@ Public Class Frm_UserType
                 ' The renewal request leaves workbooks untouched.
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -621,7 +633,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -642,7 +655,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -685,7 +699,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -709,7 +724,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -732,7 +748,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -773,7 +790,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
