@@ -236,11 +236,9 @@ Partial Public Class Frm_TransposeSpecial
                         ' test. A negative minimum gives a negative figure.
                         VarPercentage = ((MaxMinList.Max - MaxMinList.Min) * 100) / MaxMinList.Min
                         If Chk_Variances.Checked = True Then
-                            ' The threshold text is converted to Double for every group, so empty
-                            ' or non-numeric text throws and ends the run. Or does not
-                            ' short-circuit, so both sides are always evaluated. A threshold of 0
-                            ' keeps every group, including those with a NaN spread.
-                            If VarPercentage > txt_Resultcondition.Text Or txt_Resultcondition.Text = 0 Then
+                            ' An empty or non-numeric threshold is no threshold, like 0: it keeps
+                            ' every group, including those with a NaN spread.
+                            If Not IsNumeric(txt_Resultcondition.Text) OrElse txt_Resultcondition.Text = 0 OrElse VarPercentage > txt_Resultcondition.Text Then
                                 ' FieldList holds the group's rows, and they are contiguous, so
                                 ' first row to last row spans exactly the group's values.
                                 Globals.ThisAddIn.Application.Worksheets(sh1).Range(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(0), ResultCol), Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(FieldList.Count - 1), ResultCol)).Copy()
@@ -303,7 +301,7 @@ Partial Public Class Frm_TransposeSpecial
                                 MaxMinList.Add(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(i, ResultCol).Value)
                                 VarPercentage = ((MaxMinList.Max - MaxMinList.Min) * 100) / MaxMinList.Min
                                 If Chk_Variances.Checked = True Then
-                                    If VarPercentage > txt_Resultcondition.Text Or txt_Resultcondition.Text = 0 Then
+                                    If Not IsNumeric(txt_Resultcondition.Text) OrElse txt_Resultcondition.Text = 0 OrElse VarPercentage > txt_Resultcondition.Text Then
                                         Globals.ThisAddIn.Application.Worksheets(sh1).Range(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(0), ResultCol), Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(FieldList.Count - 1), ResultCol)).Copy()
                                         Globals.ThisAddIn.Application.Worksheets(SheetName).Activate()
                                         ResultCount = ResultCount + 1
@@ -342,7 +340,7 @@ Partial Public Class Frm_TransposeSpecial
                             MaxMinList.Add(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(i, ResultCol).Value)
                             VarPercentage = ((MaxMinList.Max - MaxMinList.Min) * 100) / MaxMinList.Min
                             If Chk_Variances.Checked = True Then
-                                If VarPercentage > txt_Resultcondition.Text Or txt_Resultcondition.Text = 0 Then
+                                If Not IsNumeric(txt_Resultcondition.Text) OrElse txt_Resultcondition.Text = 0 OrElse VarPercentage > txt_Resultcondition.Text Then
                                     Globals.ThisAddIn.Application.Worksheets(sh1).Range(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(0), ResultCol), Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(FieldList.Count - 1), ResultCol)).Copy()
                                     Globals.ThisAddIn.Application.Worksheets(SheetName).Activate()
                                     ResultCount = ResultCount + 1
@@ -386,7 +384,7 @@ Partial Public Class Frm_TransposeSpecial
                             MaxMinList.Add(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(i, ResultCol).Value)
                             VarPercentage = ((MaxMinList.Max - MaxMinList.Min) * 100) / MaxMinList.Min
                             If Chk_Variances.Checked = True Then
-                                If VarPercentage > txt_Resultcondition.Text Or txt_Resultcondition.Text = 0 Then
+                                If Not IsNumeric(txt_Resultcondition.Text) OrElse txt_Resultcondition.Text = 0 OrElse VarPercentage > txt_Resultcondition.Text Then
                                     Globals.ThisAddIn.Application.Worksheets(sh1).Range(Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(0), ResultCol), Globals.ThisAddIn.Application.Worksheets(sh1).Cells(FieldList(FieldList.Count - 1), ResultCol)).Copy()
                                     Globals.ThisAddIn.Application.Worksheets(SheetName).Activate()
                                     ResultCount = ResultCount + 1

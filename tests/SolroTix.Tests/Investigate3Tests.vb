@@ -397,6 +397,22 @@ Public Class Investigate3Tests
         Assert.Equal("Qty|Amount 25", shown)
     End Sub
 
+    ' An empty Variances threshold is no threshold (as 0): Acme is kept (Bolt, one record, fails the occurrence count the
+    ' box ticks), and the data sheet is left as it was.
+    <Fact>
+    Public Sub Mnu_Range_EmptyVariancesThresholdKeepsTheGroupsAndTheData()
+        Dim a = Run(TwoAcme, "Mnu_Range",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn"), "Amount")
+                        Field(Of CheckBox)(f, "Chk_Variances").Checked = True
+                        Field(Of TextBox)(f, "txt_Resultcondition").Text = ""
+                        Click(f, "btn_ok")
+                    End Sub)
+        Assert.Equal("Acme||2|140|70|40|100|1.5|100|40", Row(SheetNamed(a, "Sheet1_CT"), 2, 10))
+        Assert.Equal("Party|Qty|Rate|Amount|", Row(SheetNamed(a, "Sheet1"), 1, 5))
+    End Sub
+
     <Fact>
     Public Sub Mnu_forPivotColumns_PutsTheValuesUnderAColumnPerPivotValue()
         Dim a = Run(TwoAcme, "Mnu_forPivotColumns",
