@@ -613,6 +613,7 @@ Partial Public Class Frm_TransposeSpecial
             ' Any failure above lands here. The source sheet keeps whatever value freeze and sort
             ' already happened, and the output sheet keeps the rows written so far.
             EndPrb()
+            MessageBox.Show("Unable to add trendline. " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Me.Close()
         End Try
     End Sub

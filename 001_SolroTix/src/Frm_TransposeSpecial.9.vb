@@ -186,7 +186,8 @@ Partial Public Class Frm_TransposeSpecial
                 Me.Close()
 
             Catch ex As Exception
-
+                EndPrb()
+                MessageBox.Show("Unable to combine the columns: " & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             Me.Close()
         End If
