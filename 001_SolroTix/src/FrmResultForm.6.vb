@@ -40,8 +40,6 @@ Partial Public Class FrmResultForm
         selRowNum = DataGridView1.CurrentCell.RowIndex
         AddGroupByClauseForDrillDown()
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, vbTextCompare)
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, , vbTextCompare)
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, , vbTextCompare)
         Dim RowCount As Integer
         If GFName = "Classify" Then
 

@@ -58,8 +58,6 @@ Partial Public Class FrmResultMain
 
         AddGroupByClauseForDrillDown()
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, -1, CompareMethod.Text)
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, -1, CompareMethod.Text)
 
         If GFName = "Classify" Then
 

@@ -49,8 +49,6 @@ Partial Public Class FrmTopToLastXRecords
                 Dim Cel0Value As String = Nothing
                 AddGroupByClauseForDrillDown(J, DataGridView1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 If Svr_sCAAT_Active = False Then
                     If gReMinVal = Nothing Then
                         If CelValue = Nothing Then

@@ -70,8 +70,6 @@ Partial Public Class Frm_ABCAnalysis
                 AddGroupByClauseForDrillDown_Pareto_ABC_ABCD(DataGridView1, r)
 
                 gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
-                gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ") & ""
-                gDGVcurrentValueGroupBy = "" & Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ") & ""
 
 
                 'this helps to read the selected fields from the datatable

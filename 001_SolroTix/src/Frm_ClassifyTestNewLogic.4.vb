@@ -284,8 +284,6 @@ Partial Public Class Frm_ClassifyTestNewLogic
 
                 AddGroupByClauseForDrillDown(i, DataGridView1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 Dim fstrQuery As String = Nothing
                 If Svr_sCAAT_Active = True Then
                     If CelValue.ToString = Nothing Then

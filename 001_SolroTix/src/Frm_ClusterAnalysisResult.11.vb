@@ -50,8 +50,6 @@ Partial Public Class Frm_ClusterAnalysisResult
             AddGroupByClauseForDrillDown(DataGridView6, DataGridView6.CurrentCell.RowIndex)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, vbTextCompare)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , vbTextCompare)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , vbTextCompare)
 
             Try
                 If Svr_sCAAT_Active = False Then

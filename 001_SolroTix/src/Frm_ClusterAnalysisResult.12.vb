@@ -30,8 +30,6 @@ Partial Public Class Frm_ClusterAnalysisResult
             End Try
             AddGroupByClauseForDrillDown(DataGridView7, DataGridView7.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", Space(1) & "and" & Space(1), 1, -1, CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", Space(1) & "and" & Space(1), 1, -1, CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", Space(1) & "," & Space(1), 1, -1, CompareMethod.Text)
             Try
                 If Svr_sCAAT_Active = False Then
                     If gCFClusterOptions = "Details" Then

@@ -31,14 +31,10 @@ Partial Public Class Frm_ClusterAnalysisResult
             Catch ex As Exception
             End Try
             AddGroupByClauseForDrillDown(DataGridView8, DataGridView8.CurrentCell.RowIndex)
-            ' The three rewrites must run in this order. The third one adds commas, so it has to
-            ' come after the comma rewrite, or those commas would turn into " and " as well. LCase
-            ' lowers the whole clause, literal values included. The result starts with " and ", so
-            ' it can follow an existing WHERE condition. Example: "where a='x',b='y'" becomes "
-            ' and  a='x' and b='y'".
+            ' LCase lowers the whole clause, literal values included. The result starts with " and ",
+            ' so it can follow an existing WHERE condition. Example: "where a='x' and b='y'" becomes
+            ' " and  a='x' and b='y'".
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, -1, CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, -1, CompareMethod.Text)
 
             Try
                 ' Quote doubling keeps a value inside its SQL string literal, for example O'Neil

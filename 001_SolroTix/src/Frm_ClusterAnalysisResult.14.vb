@@ -53,13 +53,9 @@ Partial Public Class Frm_ClusterAnalysisResult
             ' This call runs for the current row before the rewrite below, and the replacements
             ' act on gDGVcurrentValueGroupBy as it stands after the call.
             Call AddGroupByClauseForDrillDown(DataGridView9, DataGridView9.CurrentCell.RowIndex)
-            ' The order of these three replacements matters. Commas become " and " before periods
-            ' become " , ", so the commas made from periods are not turned into "and" as well. For
-            ' example, "where a=1,b=2" becomes " and  a=1 and b=2", which can then follow an
-            ' existing WHERE condition. Every step lowercases the whole clause, values included.
+            ' For example, "where a=1 and b=2" becomes " and  a=1 and b=2", which can then follow an
+            ' existing WHERE condition. The whole clause is lowercased, values included.
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, Microsoft.VisualBasic.CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , Microsoft.VisualBasic.CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , Microsoft.VisualBasic.CompareMethod.Text)
             Try
                 ' When Svr_sCAAT_Active is True no query is built here. DrillDownResult then
                 ' receives QryStr as it already stands.

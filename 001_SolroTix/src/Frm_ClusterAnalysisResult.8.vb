@@ -36,8 +36,6 @@ Partial Public Class Frm_ClusterAnalysisResult
 
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             Try
                 Dim quotedCelValue As String = Replace(CelValue & "", "'", "''")

@@ -19,8 +19,6 @@ Partial Public Class Frm_ClusterAnalysisResult
             AddGroupByClauseForDrillDown(DataGridView4, DataGridView4.CurrentCell.RowIndex)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             Try
                 If Svr_sCAAT_Active = False Then
                     If gCFClusterOptions = "Details" Then

@@ -81,8 +81,6 @@ Partial Public Class Frm_MVF
                 Dim CntValue = DataGridView1.Rows(i).Cells(0).Value
                 AddGroupByClauseForDrillDown(DataGridView1, i)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 Dim wResultCond As String = Nothing
 
                 If Not Server_Connection.Svr_sCAAT_Active Then

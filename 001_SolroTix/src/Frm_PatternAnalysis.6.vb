@@ -57,8 +57,6 @@ Partial Public Class Frm_PatternAnalysis
                 AddGroupByClauseForDrillDown_Pareto_ABC_ABCD(DataGridView1, j)
 
                 GlobalVariable1.gDGVcurrentValueGroupBy = Microsoft.VisualBasic.Strings.Replace(LCase(GlobalVariable1.gDGVcurrentValueGroupBy), "where", " and ")
-                GlobalVariable1.gDGVcurrentValueGroupBy = Microsoft.VisualBasic.Strings.Replace(LCase(GlobalVariable1.gDGVcurrentValueGroupBy), ",", " and ")
-                GlobalVariable1.gDGVcurrentValueGroupBy = Microsoft.VisualBasic.Strings.Replace(LCase(GlobalVariable1.gDGVcurrentValueGroupBy), ".", " , ")
                 If Server_Connection.Svr_sCAAT_Active = False Then
                     If GlobalVariable1.gRePeriodType = "Summary" Then
                         If Convert.ToString(GlobalVariable1.CelValue) = Nothing Then

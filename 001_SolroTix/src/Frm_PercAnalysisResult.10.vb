@@ -33,8 +33,6 @@ Partial Public Class Frm_PercAnalysisResult
 
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If Svr_sCAAT_Active = False Then
                 If DisplayType = "Summary" Then
@@ -95,8 +93,6 @@ Partial Public Class Frm_PercAnalysisResult
             CelValue = DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(0).Value
             AddGroupByClauseForDrillDown(DataGridView4, DataGridView4.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If Svr_sCAAT_Active = False Then
                 If DisplayType = "Summary" Then

@@ -20,8 +20,6 @@ Partial Public Class Frm_PercAnalysisResult
             AddGroupByClauseForDrillDown(Me.DataGridView5, Me.DataGridView5.CurrentCell.RowIndex)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , CompareMethod.Text)
 
             If Svr_sCAAT_Active = False Then
 
@@ -105,8 +103,6 @@ Partial Public Class Frm_PercAnalysisResult
             AddGroupByClauseForDrillDown(Me.DataGridView6, Me.DataGridView6.CurrentCell.RowIndex)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", , , CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", , , CompareMethod.Text)
 
             If Svr_sCAAT_Active = False Then
 

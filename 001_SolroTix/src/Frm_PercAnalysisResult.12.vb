@@ -36,8 +36,6 @@ Partial Public Class Frm_PercAnalysisResult
             Dim celValueSql As String = Replace(Convert.ToString(CelValue), "'", "''")
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If Svr_sCAAT_Active = False Then
 
@@ -113,8 +111,6 @@ Partial Public Class Frm_PercAnalysisResult
 
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If Svr_sCAAT_Active = False Then
 

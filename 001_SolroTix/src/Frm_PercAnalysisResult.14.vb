@@ -32,10 +32,6 @@ Partial Public Class Frm_PercAnalysisResult
             ' catch any casing of "where". The lowercasing also applies to any values inside the
             ' clause.
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            ' Commas must become "and" before periods are rewritten. Otherwise the commas produced
-            ' by the next line would also be turned into "and".
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If Svr_sCAAT_Active = False Then
                 ' Option Compare Text makes these string tests case-insensitive.

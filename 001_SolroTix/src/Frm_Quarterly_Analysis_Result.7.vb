@@ -222,11 +222,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             CelValue1 = Nothing
             CelValue1 = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(1).Value
             AddGroupByClauseForDrillDown(DataGridView1, DataGridView1.CurrentCell.RowIndex)
-            ' Order matters: commas become " and " before periods become " , ", so the commas
-            ' produced here survive. "where a=1,b=2" becomes " and  a=1 and b=2".
+            ' "where a=1 and b=2" becomes " and  a=1 and b=2".
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             ' A String compared with = Nothing is also True for "", so an empty group-by field
             ' shows the message too.
             If gReGroupBy = Nothing Then
@@ -284,8 +281,6 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             CelValue1 = DataGridView2.Rows(DataGridView2.CurrentCell.RowIndex).Cells(1).Value
             AddGroupByClauseForDrillDown(DataGridView2, DataGridView2.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             If gReGroupBy = Nothing Then
                 MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub

@@ -43,11 +43,8 @@ Partial Public Class Frm_Quarterly_Analysis_Result
 
             AddGroupByClauseForDrillDown(Me.DataGridView3, DataGridView3.CurrentCell.RowIndex)
 
-            ' These three replacements run in this order because the commas added by the "." step
-            ' must not be turned into " and ". LCase also lowercases any values inside the clause.
+            ' LCase also lowercases any values inside the clause.
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             ' Under Option Compare Text an empty string also equals Nothing, so a blank grouping
             ' shows the message too.
@@ -115,8 +112,6 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             AddGroupByClauseForDrillDown(Me.DataGridView4, DataGridView4.CurrentCell.RowIndex)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If gReGroupBy = Nothing Then
                 MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

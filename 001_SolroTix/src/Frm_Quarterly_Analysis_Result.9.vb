@@ -25,8 +25,6 @@ Partial Public Class Frm_Quarterly_Analysis_Result
             AddGroupByClauseForDrillDown(DataGridView5, DataGridView5.CurrentCell.RowIndex)
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
             If (gReGroupBy = vbNullString) Then
                 MessageBox.Show("No records available to drill down", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)

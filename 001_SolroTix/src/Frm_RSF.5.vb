@@ -85,8 +85,6 @@ Partial Public Class Frm_RSF
                 Dim aryValue As Object = DataGridView1.Rows(s).Cells(0).Value
                 AddGroupByClauseForDrillDown(DataGridView1, s)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 Dim RE_Query As String
                 RE_Query = Nothing
                 If Svr_sCAAT_Active = False Then

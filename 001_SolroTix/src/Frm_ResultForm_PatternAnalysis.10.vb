@@ -32,16 +32,12 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             CelValue = DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(0).Value
             CelValue1 = DataGridView3.Rows(DataGridView3.CurrentCell.RowIndex).Cells(1).Value
 
-            ' Sets gDGVcurrentValueGroupBy for this row, which the next three lines rewrite into
-            ' extra AND conditions.
+            ' Sets gDGVcurrentValueGroupBy for this row, which the line below rewrites into extra
+            ' AND conditions.
             AddGroupByClauseForDrillDown(DataGridView3, DataGridView3.CurrentCell.RowIndex)
 
             'Query For Details Data
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1, CompareMethod.Text)
-            ' The comma-to-AND step must run before the dot step, or the commas that step inserts
-            ' would also turn into AND.
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ", 1, , CompareMethod.Text)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ", 1, , CompareMethod.Text)
 
 
             ' QryStr is cleared first, so when no branch assigns it, DrillDownResult is not

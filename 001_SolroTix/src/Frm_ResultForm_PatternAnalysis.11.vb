@@ -23,8 +23,6 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             CelValue1 = DataGridView4.Rows(DataGridView4.CurrentCell.RowIndex).Cells(1).Value
             AddGroupByClauseForDrillDown(DataGridView4, DataGridView4.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ") '' 2.4.5 Blank Rows Issue 
             QryStr = Nothing
             If Svr_sCAAT_Active = False Then
                 If gCFPatternOptions = "Details" Then

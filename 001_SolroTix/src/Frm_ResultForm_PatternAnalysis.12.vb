@@ -26,8 +26,6 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             AddGroupByClauseForDrillDown(DataGridView5, DataGridView5.CurrentCell.RowIndex)
             '6/11/2024
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             If Svr_sCAAT_Active = False Then
                 If (gCFPatternOptions = "Details") Then
                     Dim CAATCriteria0 As String = CStr(DataGridView5.Rows(DataGridView5.CurrentCell.RowIndex).Cells(DataGridView5.Columns.Count - 1).Value)

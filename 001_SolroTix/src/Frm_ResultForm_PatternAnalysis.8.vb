@@ -53,8 +53,6 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
             CelValue = DataGridView1.Rows(DataGridView1.CurrentCell.RowIndex).Cells(0).Value
             AddGroupByClauseForDrillDown(DataGridView1, DataGridView1.CurrentCell.RowIndex)
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
             QryStr = ""
             If (Svr_sCAAT_Active = False) Then
                 If gCFPatternOptions = "Details" Then

@@ -33,10 +33,6 @@ Partial Public Class Frm_ResultForm_PatternAnalysis
 
             gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
 
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
-
             If Svr_sCAAT_Active = False Then
 
                 If gCFPatternOptions = "Details" Then

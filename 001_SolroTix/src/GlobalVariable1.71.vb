@@ -11,8 +11,6 @@ Partial Public Class GlobalVariable1
         Dim qrySQL As String = Nothing
         AddGroupByClauseForDrillDown()
         gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-        gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
         If GFName = "Classify" Then
             CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value

@@ -255,8 +255,6 @@ Partial Public Class Temp_Frm_Classify
                 'New built query
                 AddGroupByClauseForDrillDown(r, DataGridView1)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
 
                 Dim sql As String = Nothing
                 If Svr_sCAAT_Active = False Then

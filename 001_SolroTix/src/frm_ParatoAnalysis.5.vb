@@ -209,8 +209,6 @@ Partial Public Class Frm_ParatoAnalysis
                 Dim Sql As String = Nothing
                 AddGroupByClauseForDrillDown_Pareto_ABC_ABCD(DataGridView1, row)
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ".", " , ")
                 If Svr_sCAAT_Active = False Then
                     If gRePeriodType = "Summary" Then
                         If Convert.ToString(CelValue) = Nothing Then

@@ -350,7 +350,6 @@ Partial Public Class Frm_TransposeSpecial
                 Call AddGroupByClauseForDrillDown(rws, DataGridView1)
 
                 gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
-                gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), ",", " and ")
                 Try
                     CelValue = CelValue.trim
                 Catch ex As Exception
