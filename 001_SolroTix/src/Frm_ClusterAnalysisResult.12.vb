@@ -29,7 +29,7 @@ Partial Public Class Frm_ClusterAnalysisResult
             Catch ex As Exception
             End Try
             AddGroupByClauseForDrillDown(DataGridView7, DataGridView7.CurrentCell.RowIndex)
-            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", Space(1) & "and" & Space(1), 1, -1, CompareMethod.Text)
+            gDGVcurrentValueGroupBy = Replace(LCase(gDGVcurrentValueGroupBy), "where", Space(1) & "and" & Space(1), 1, 1, CompareMethod.Text)
             Try
                 If Svr_sCAAT_Active = False Then
                     If gCFClusterOptions = "Details" Then

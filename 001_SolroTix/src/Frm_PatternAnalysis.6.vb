@@ -56,7 +56,7 @@ Partial Public Class Frm_PatternAnalysis
                 Dim selectQuery As String = Nothing
                 AddGroupByClauseForDrillDown_Pareto_ABC_ABCD(DataGridView1, j)
 
-                GlobalVariable1.gDGVcurrentValueGroupBy = Microsoft.VisualBasic.Strings.Replace(LCase(GlobalVariable1.gDGVcurrentValueGroupBy), "where", " and ")
+                GlobalVariable1.gDGVcurrentValueGroupBy = Microsoft.VisualBasic.Strings.Replace(LCase(GlobalVariable1.gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
                 If Server_Connection.Svr_sCAAT_Active = False Then
                     If GlobalVariable1.gRePeriodType = "Summary" Then
                         If Convert.ToString(GlobalVariable1.CelValue) = Nothing Then

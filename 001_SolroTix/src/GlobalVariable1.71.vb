@@ -47,7 +47,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             ElseIf CelValue = "Upper Bound" Then
@@ -57,7 +57,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             Else
@@ -76,7 +76,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             End If
@@ -108,7 +108,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             ElseIf CelValue = "Upper Bound" Then
@@ -118,7 +118,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
 
             Else
@@ -137,7 +137,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= " & SqlNumber(num1) & " and " & gReFirstFld & " <=" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -167,7 +167,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                 End If
             Else
                 Dim c As String = CelValue.Substring(CelValue.Length - 1)
@@ -176,7 +176,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC & "' or left(" & gReFirstFld & ",1)='" & FCU & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -203,21 +203,21 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy
                     End If
                 Case "Upper Bound"
                     Dim UpBound As Integer = gUpperBound.Count - 1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                     End If
                 Case "Blanks"
                     Dim Blank As Integer = gUpperBound.Count - 1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1)
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                     End If
                 Case Else
                     CelValue = CelValue.Replace("=", Nothing)
@@ -231,7 +231,7 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "')" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" & SqlText(num1) & "') and " & gReFirstFld & " <= CDate('" & SqlText(num2) & "')" & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy & ""
                     End If
             End Select
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -279,7 +279,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) < " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                 End If
             ElseIf CelValue.Contains("Upper Bound") Then
                 Dim DCont
@@ -289,7 +289,7 @@ Partial Public Class GlobalVariable1
                 If gReGroupBy = Nothing Then
                     qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & ") " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where (DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) > " & CelValue & ") " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                 End If
             Else
                 If CelValue = "Blanks" Then
@@ -298,7 +298,7 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1)
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     End If
                 Else
 
@@ -311,7 +311,7 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) >= " & SqlNumber(num1) & " and DateDiff('y'," & gReFirstFld & ",CDate('" & gReIncrVal & "')) <" & SqlNumber(num2) & " " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     End If
                 End If
             End If
@@ -344,7 +344,7 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('m', 0," & gReFirstFld & "),'mmm')='" & SqlText(CelValue) & "' and datepart('yyyy',dateadd('m', 0," & gReFirstFld & "))='" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     End If
 
                 Case "Day"
@@ -353,14 +353,14 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where format(dateadd('y', 0," & gReFirstFld & "),'mm/dd/yyyy') = format('" & SqlText(CelValue) & "','mm/dd/yyyy') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where dateadd('d', 0," & gReFirstFld & ") = CDATE('" & SqlText(CelValue) & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where dateadd('d', 0," & gReFirstFld & ") = CDATE('" & SqlText(CelValue) & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     End If
                 Case "Year"
                     CelValue = Globals.ThisAddIn.Application.Cells(Globals.ThisAddIn.Application.ActiveCell.Row, 1).value
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where datepart('yyyy',dateadd('yyyy',0," & gReFirstFld & " )) = '" & SqlText(CelValue) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     End If
                 Case "Quarter"
                     Dim celValue2
@@ -369,7 +369,7 @@ Partial Public Class GlobalVariable1
                     If gReGroupBy = Nothing Then
                         qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & ""
                     Else
-                        qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                        qrySQL = "Select * from [" & DrilFileName & "] where ('Q'+format(dateadd('q', 0," & gReFirstFld & "),'q'))='" & SqlText(CelValue) & "' " & " and datepart('yyyy',dateadd('q',0," & gReFirstFld & ")) = '" & SqlText(celValue2) & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & gDGVcurrentValueGroupBy & ""
                     End If
             End Select
 
@@ -578,9 +578,9 @@ Partial Public Class GlobalVariable1
                 qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1)
             Else
                 If gReActualcond = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + gDGVcurrentValueGroupBy & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " and " & gReSecFld & "=" & tmpcell1 + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  " + gDGVcurrentValueGroupBy & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -635,9 +635,9 @@ Partial Public Class GlobalVariable1
                 qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1)
             Else
                 If gReActualcond = Nothing Then
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gReFirstFld & "=" & tmpcell & " " + gDGVcurrentValueGroupBy & ""
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) & ""
+                    qrySQL = "Select * from [" & DrilFileName & "] where " & gReFirstFld & "=" & tmpcell & " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & "  " + gDGVcurrentValueGroupBy & ""
                 End If
             End If
             Dim RSDrilDown As Recordset = GetContentFromDB123Jet(Outputfilepath, qrySQL)
@@ -668,9 +668,9 @@ Partial Public Class GlobalVariable1
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("n")
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
 
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gDGVcurrentValueGroupBy
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
+                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + gDGVcurrentValueGroupBy
                 End If
             End If
 
@@ -706,9 +706,9 @@ Partial Public Class GlobalVariable1
                     gDGVcurrentValueGroupBy = gDGVcurrentValueGroupBy.TrimStart("d")
 
 
-                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
+                    qrySQL = "Select * from [" & DrilFileName & "] " & " where " & gDGVcurrentValueGroupBy
                 Else
-                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1)
+                    qrySQL = "Select * from [" & DrilFileName & "] " & gReActualcond & "  " + gDGVcurrentValueGroupBy
                 End If
             End If
 
@@ -763,7 +763,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < '" & gmin & "' " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -781,7 +781,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > '" & gmax & "' " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -808,7 +808,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select Top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= " + SqlNumber(num1) + " and " & gReFirstFld & " <=" + SqlNumber(num2) + " " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -887,7 +887,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " < CDate('" & gmin & "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -903,7 +903,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " > CDate('" & gmax & "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -919,7 +919,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " is null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -942,7 +942,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "') " + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " >= CDate('" + SqlText(num1) + "') and " & gReFirstFld & " <= CDate('" + SqlText(num2) + "')" + Replace(LCase(gReActualcond), "where", " and ", 1, 1) + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReFirstFld & " is null,1," & gReFirstFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
                         Dim DS As New DataSet
@@ -1022,7 +1022,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " Is Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time())"
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where " & gReFirstFld & " IS Null " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
                         End If
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
 
@@ -1040,7 +1040,7 @@ Partial Public Class GlobalVariable1
                         If gReGroupBy = Nothing Then
                             qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) & " " & "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
                         Else
-                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + Replace(LCase(gDGVcurrentValueGroupBy), "where", " and ", 1, 1) + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
+                            qrySQL = "Select top " & ExtNumber & " * from [" & DrilFileName & "] where (left(" & gReFirstFld & ",1)='" & FC0 & "' or left(" & gReFirstFld & ",1)='" & FCU0 & "') " & Replace(LCase(gReActualcond), "where", " and ", 1, 1) + " " + gDGVcurrentValueGroupBy + " " + "ORDER BY Rnd(-(iif(1000* " & gReSecFld & " is null,1," & gReSecFld & "))*Time()) "
                         End If
 
                         Dim Da As New OleDbDataAdapter(qrySQL, Con)
