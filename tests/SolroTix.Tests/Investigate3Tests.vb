@@ -413,6 +413,21 @@ Public Class Investigate3Tests
         Assert.Equal("Party|Qty|Rate|Amount|", Row(SheetNamed(a, "Sheet1"), 1, 5))
     End Sub
 
+    ' A group value with a comma in it ("North, East") is matched as it stands, so its row is in the result.
+    <Fact>
+    Public Sub Mnu_Range_GroupValueWithACommaKeepsItsRows()
+        Dim a = Run({New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North, East", 100},
+                     New Object() {"Bolt", "South", 70}, New Object() {"Acme", "North, East", 40}}, "Mnu_Range",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn"), "Amount")
+                        AddIn.Tick(Field(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Extracted_Range_CT")
+        Assert.Equal({"North, East|Acme||2|140", "South|Bolt||1|70"}, {Row(ws, 2, 5), Row(ws, 3, 5)})
+    End Sub
+
     <Fact>
     Public Sub Mnu_forPivotColumns_PutsTheValuesUnderAColumnPerPivotValue()
         Dim a = Run(TwoAcme, "Mnu_forPivotColumns",
