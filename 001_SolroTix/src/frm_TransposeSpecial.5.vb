@@ -296,7 +296,8 @@ Partial Public Class Frm_TransposeSpecial
             End If
 
         Catch ex As Exception
-
+            EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
     End Sub
@@ -371,7 +372,7 @@ Partial Public Class Frm_TransposeSpecial
 
                     Ds1 = FillDataset(SqlString, CommandType.Text, Nothing)
                 Catch ez As Exception
-
+                    Continue For
                 End Try
                 Try
                     Dim c1 As String = Nothing
