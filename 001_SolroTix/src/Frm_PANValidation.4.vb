@@ -270,7 +270,7 @@ Partial Public Class Frm_PANValidation
         Try
             If Rb_Select_StateCode.Checked = True Then
                 Using StCode As New Frm_StateCode
-                StCode.ShowDialog()
+                    StCode.ShowDialog()
                 End Using
             End If
         Catch ex As Exception
@@ -281,7 +281,7 @@ Partial Public Class Frm_PANValidation
         Try
             If Rb_Select_Assess_Type.Checked = True Then
                 Using StCode As New Frm_AssesseeType
-                StCode.ShowDialog()
+                    StCode.ShowDialog()
                 End Using
             End If
         Catch ex As Exception

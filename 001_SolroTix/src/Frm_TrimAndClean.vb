@@ -207,7 +207,7 @@ Public Class Frm_TrimAndClean
                     ' Every checked workbook is opened from the folder; a workbook that fails to
                     ' open is skipped.
                     Try
-                    Globals.ThisAddIn.Application.Workbooks.Open(xDirect & checkeditems)
+                        Globals.ThisAddIn.Application.Workbooks.Open(xDirect & checkeditems)
                     Catch ex As Exception
 
                     End Try

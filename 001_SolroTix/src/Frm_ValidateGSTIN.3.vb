@@ -116,8 +116,8 @@ Partial Public Class Frm_ValidateGSTIN
         Try
             If Rb_Select_StateCode.Checked = True Then
                 Using frm4 As New Frm_StateCode
-                ' The dialog result is ignored, and any error from the picker is swallowed.
-                frm4.ShowDialog()
+                    ' The dialog result is ignored, and any error from the picker is swallowed.
+                    frm4.ShowDialog()
                 End Using
             End If
         Catch ex As Exception
@@ -130,7 +130,7 @@ Partial Public Class Frm_ValidateGSTIN
 
             If Rb_Select_Assess_Type.Checked = True Then
                 Using frm4 As New Frm_AssesseeType
-                frm4.ShowDialog()
+                    frm4.ShowDialog()
                 End Using
             End If
 

@@ -141,114 +141,114 @@ Partial Public Class Frm_Validate_Duplicates
                                         ' so the bracketed field names must match those headers.
                                         ' ACE reads the workbook file on disk.
                                         Using cn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                        cn.Open()
-                                        Dim dblVariable As String = Nothing
-                                        ' One detail query for each key row in the grid.
-                                        For i As Integer = 0 To .DataGridView1.Rows.Count - 1
-                                            Dim strOleSelCriteria As String = Nothing
+                                            cn.Open()
+                                            Dim dblVariable As String = Nothing
+                                            ' One detail query for each key row in the grid.
+                                            For i As Integer = 0 To .DataGridView1.Rows.Count - 1
+                                                Dim strOleSelCriteria As String = Nothing
                                             Dim KeyParameters() As OleDbParameter = Nothing
-                                            ' Cell 0 is the first column of the bound query. That
-                                            ' is the key column z when there is no grouping, and
-                                            ' the first group field when grouping is on.
-                                            CelValue = .DataGridView1.Rows(i).Cells(0).Value
-                                            If gReGroupBy <> Nothing Then
-                                                Dim gIMCelvalue As String = Nothing
-                                                Try
-                                                    For intgr As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                        Dim strValue As String
-                                                        ' Single quotes are doubled so the value can sit
-                                                        ' inside a quoted SQL literal. For example, a'b
-                                                        ' becomes a''b.
+                                                ' Cell 0 is the first column of the bound query. That
+                                                ' is the key column z when there is no grouping, and
+                                                ' the first group field when grouping is on.
+                                                CelValue = .DataGridView1.Rows(i).Cells(0).Value
+                                                If gReGroupBy <> Nothing Then
+                                                    Dim gIMCelvalue As String = Nothing
+                                                    Try
+                                                        For intgr As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                            Dim strValue As String
+                                                            ' Single quotes are doubled so the value can sit
+                                                            ' inside a quoted SQL literal. For example, a'b
+                                                            ' becomes a''b.
                                                         dblVariable = Replace(CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(intgr).ToString()).Value & ""), "'", "''")
 
 
-                                                        strValue = lstGrpSelFlds.CheckedItems(intgr).ToString()
-                                                        ' Text fields compare IIf(IsNull(...),'',...) so
-                                                        ' that an empty cell matches an empty grid value.
-                                                        ' Numeric fields are passed through Cstr so they
-                                                        ' compare as text against the quoted value. A field
-                                                        ' in neither list adds no condition.
-                                                        If gCFStr.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
-                                                            gIMCelvalue = gIMCelvalue + "IIf(IsNull([" + strValue + "]),'', [" + strValue + "]) = '" + dblVariable + "' And "
-                                                        ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
-                                                            gIMCelvalue = gIMCelvalue + "Cstr(IIf(IsNull([" + strValue + "]),'',[" + strValue + "])) = '" + dblVariable + "' And "
+                                                            strValue = lstGrpSelFlds.CheckedItems(intgr).ToString()
+                                                            ' Text fields compare IIf(IsNull(...),'',...) so
+                                                            ' that an empty cell matches an empty grid value.
+                                                            ' Numeric fields are passed through Cstr so they
+                                                            ' compare as text against the quoted value. A field
+                                                            ' in neither list adds no condition.
+                                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
+                                                                gIMCelvalue = gIMCelvalue + "IIf(IsNull([" + strValue + "]),'', [" + strValue + "]) = '" + dblVariable + "' And "
+                                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
+                                                                gIMCelvalue = gIMCelvalue + "Cstr(IIf(IsNull([" + strValue + "]),'',[" + strValue + "])) = '" + dblVariable + "' And "
 
-                                                        End If
-                                                    Next
+                                                            End If
+                                                        Next
 
-                                                Catch ex As Exception
+                                                    Catch ex As Exception
 
-                                                End Try
-
-
-                                                ' Removes the trailing " And " left by the loop by
-                                                ' trimming characters rather than a substring. For
-                                                ' example, "[Region] = 'N' And " becomes "[Region] =
-                                                ' 'N'". This works because every condition ends with
-                                                ' a closing quote, so the trim stops there.
-                                                gIMCelvalue = gIMCelvalue.TrimEnd(" ")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd("d")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd("n")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd("A")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd(" ")
+                                                    End Try
 
 
-                                                ' Only Details builds a row query. Summary leaves
-                                                ' the criteria empty.
-                                                If rb_Details.Checked = True Then
+                                                    ' Removes the trailing " And " left by the loop by
+                                                    ' trimming characters rather than a substring. For
+                                                    ' example, "[Region] = 'N' And " becomes "[Region] =
+                                                    ' 'N'". This works because every condition ends with
+                                                    ' a closing quote, so the trim stops there.
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd(" ")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd("d")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd("n")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd("A")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd(" ")
+
+
+                                                    ' Only Details builds a row query. Summary leaves
+                                                    ' the criteria empty.
+                                                    If rb_Details.Checked = True Then
                                                     strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE " + gIMCelvalue + " And Cstr(IIf(IsNull([" + z + "]),'',[" + z + "])) = ?"
                                                     KeyParameters = {New OleDbParameter("?", CStr(.DataGridView1.Rows(i).Cells(z).Value & ""))}
-                                                ElseIf rb_Summary.Checked = True Then
+                                                    ElseIf rb_Summary.Checked = True Then
 
-                                                End If
-                                            Else
-
-                                                If rb_Details.Checked = True Then
-                                                    ' Text key columns get a quoted, escaped literal.
-                                                    ' Any other column gets the value inserted unquoted,
-                                                    ' as a number.
-                                                    If gCFStr.Contains(z) Then
-                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = '" & Replace(CelValue & "", "'", "''") & "'"
-                                                    Else
-                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = " & CelValue & ""
                                                     End If
+                                                Else
 
-                                                ElseIf rb_Summary.Checked = True Then
+                                                    If rb_Details.Checked = True Then
+                                                        ' Text key columns get a quoted, escaped literal.
+                                                        ' Any other column gets the value inserted unquoted,
+                                                        ' as a number.
+                                                        If gCFStr.Contains(z) Then
+                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        Else
+                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = " & CelValue & ""
+                                                        End If
 
+                                                    ElseIf rb_Summary.Checked = True Then
+
+                                                    End If
                                                 End If
-                                            End If
 
-                                            ' Each key value runs its own query. A query that
-                                            ' fails is skipped and the loop goes on to the next
-                                            ' key. For 50 keys this is 50 round trips on one open
-                                            ' connection.
-                                            Try
-                                                Dim drnew As DataSet = New DataSet()
+                                                ' Each key value runs its own query. A query that
+                                                ' fails is skipped and the loop goes on to the next
+                                                ' key. For 50 keys this is 50 round trips on one open
+                                                ' connection.
+                                                Try
+                                                    Dim drnew As DataSet = New DataSet()
 
-                                                cmd = New OleDbCommand(strOleSelCriteria, cn)
-                                                cmd.CommandType = CommandType.Text
-                                                ' Allows up to 300 seconds for each detail query.
-                                                cmd.CommandTimeout = 300
+                                                    cmd = New OleDbCommand(strOleSelCriteria, cn)
+                                                    cmd.CommandType = CommandType.Text
+                                                    ' Allows up to 300 seconds for each detail query.
+                                                    cmd.CommandTimeout = 300
 
                                                 AssignParameters(cmd, KeyParameters)
-                                                da = New OleDbDataAdapter(cmd)
-                                                da.Fill(drnew)
+                                                    da = New OleDbDataAdapter(cmd)
+                                                    da.Fill(drnew)
 
-                                                cmd.Cancel()
-                                                ' Every Fill produces a table with the same default
-                                                ' name, so Merge appends each row's detail records
-                                                ' into one table.
-                                                If IsNothing(DrillDataSet) Then
-                                                    DrillDataSet = drnew
-                                                Else
-                                                    DrillDataSet.Merge(drnew)
-                                                End If
+                                                    cmd.Cancel()
+                                                    ' Every Fill produces a table with the same default
+                                                    ' name, so Merge appends each row's detail records
+                                                    ' into one table.
+                                                    If IsNothing(DrillDataSet) Then
+                                                        DrillDataSet = drnew
+                                                    Else
+                                                        DrillDataSet.Merge(drnew)
+                                                    End If
 
-                                            Catch ex1 As Exception
+                                                Catch ex1 As Exception
 
-                                            End Try
-                                        Next
-                                        cn.Close()
+                                                End Try
+                                            Next
+                                            cn.Close()
                                         End Using
 
 
@@ -471,88 +471,88 @@ Partial Public Class Frm_Validate_Duplicates
                                         Dim da As OleDb.OleDbDataAdapter = Nothing
                                         Dim ds As New DataSet()
                                         Using cn As New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                        cn.Open()
-                                        Dim dblVariable As String = Nothing
-                                        For i As Integer = 0 To .DataGridView1.Rows.Count - 1
-                                            Dim strOleSelCriteria As String = Nothing
+                                            cn.Open()
+                                            Dim dblVariable As String = Nothing
+                                            For i As Integer = 0 To .DataGridView1.Rows.Count - 1
+                                                Dim strOleSelCriteria As String = Nothing
                                             Dim KeyParameters() As OleDbParameter = Nothing
-                                            CelValue = .DataGridView1.Rows(i).Cells(0).Value
-                                            If gReGroupBy <> Nothing Then
-                                                Dim gIMCelvalue As String = Nothing
-                                                Try
-                                                    For intgr As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                        Dim strValue As String
+                                                CelValue = .DataGridView1.Rows(i).Cells(0).Value
+                                                If gReGroupBy <> Nothing Then
+                                                    Dim gIMCelvalue As String = Nothing
+                                                    Try
+                                                        For intgr As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                            Dim strValue As String
                                                         dblVariable = Replace(CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(intgr).ToString()).Value & ""), "'", "''")
 
 
-                                                        strValue = lstGrpSelFlds.CheckedItems(intgr).ToString()
-                                                        If gCFStr.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
-                                                            gIMCelvalue = gIMCelvalue + "IIf(IsNull([" + strValue + "]),'', [" + strValue + "]) = '" + dblVariable + "' And "
-                                                        ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
-                                                            gIMCelvalue = gIMCelvalue + "Cstr(IIf(IsNull([" + strValue + "]),'',[" + strValue + "])) = '" + dblVariable + "' And "
+                                                            strValue = lstGrpSelFlds.CheckedItems(intgr).ToString()
+                                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
+                                                                gIMCelvalue = gIMCelvalue + "IIf(IsNull([" + strValue + "]),'', [" + strValue + "]) = '" + dblVariable + "' And "
+                                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(intgr).ToString()) Then
+                                                                gIMCelvalue = gIMCelvalue + "Cstr(IIf(IsNull([" + strValue + "]),'',[" + strValue + "])) = '" + dblVariable + "' And "
 
-                                                        End If
-                                                    Next
+                                                            End If
+                                                        Next
 
-                                                Catch ex As Exception
+                                                    Catch ex As Exception
 
-                                                End Try
-
-
-                                                ' Removes the trailing " And " by trimming
-                                                ' characters. Every condition ends with a quote, so
-                                                ' the trim cannot eat into the last comparison.
-                                                gIMCelvalue = gIMCelvalue.TrimEnd(" ")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd("d")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd("n")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd("A")
-                                                gIMCelvalue = gIMCelvalue.TrimEnd(" ")
+                                                    End Try
 
 
-                                                If rb_Details.Checked = True Then
+                                                    ' Removes the trailing " And " by trimming
+                                                    ' characters. Every condition ends with a quote, so
+                                                    ' the trim cannot eat into the last comparison.
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd(" ")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd("d")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd("n")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd("A")
+                                                    gIMCelvalue = gIMCelvalue.TrimEnd(" ")
+
+
+                                                    If rb_Details.Checked = True Then
                                                     strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE " + gIMCelvalue + " And Cstr(IIf(IsNull([" + z + "]),'',[" + z + "])) = ?"
                                                     KeyParameters = {New OleDbParameter("?", CStr(.DataGridView1.Rows(i).Cells(z).Value & ""))}
-                                                ElseIf rb_Summary.Checked = True Then
+                                                    ElseIf rb_Summary.Checked = True Then
 
-                                                End If
-                                            Else
-
-                                                If rb_Details.Checked = True Then
-                                                    If gCFStr.Contains(z) Then
-                                                        ' In this mode only the key column is filtered.
-                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = '" & Replace(CelValue & "", "'", "''") & "'"
-                                                    Else
-                                                        strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = " & CelValue & ""
                                                     End If
+                                                Else
 
-                                                ElseIf rb_Summary.Checked = True Then
+                                                    If rb_Details.Checked = True Then
+                                                        If gCFStr.Contains(z) Then
+                                                            ' In this mode only the key column is filtered.
+                                                            strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        Else
+                                                            strOleSelCriteria = "Select " + gReSelFields_ToDisplay + " From [" + gReFirstFld + "] WHERE [" + z + "] = " & CelValue & ""
+                                                        End If
 
+                                                    ElseIf rb_Summary.Checked = True Then
+
+                                                    End If
                                                 End If
-                                            End If
 
-                                            Try
-                                                Dim drnew As DataSet = New DataSet()
+                                                Try
+                                                    Dim drnew As DataSet = New DataSet()
 
-                                                cmd = New OleDbCommand(strOleSelCriteria, cn)
-                                                cmd.CommandType = CommandType.Text
-                                                cmd.CommandTimeout = 300
+                                                    cmd = New OleDbCommand(strOleSelCriteria, cn)
+                                                    cmd.CommandType = CommandType.Text
+                                                    cmd.CommandTimeout = 300
 
                                                 AssignParameters(cmd, KeyParameters)
-                                                da = New OleDbDataAdapter(cmd)
-                                                da.Fill(drnew)
+                                                    da = New OleDbDataAdapter(cmd)
+                                                    da.Fill(drnew)
 
-                                                cmd.Cancel()
-                                                If IsNothing(DrillDataSet) Then
-                                                    DrillDataSet = drnew
-                                                Else
-                                                    DrillDataSet.Merge(drnew)
-                                                End If
+                                                    cmd.Cancel()
+                                                    If IsNothing(DrillDataSet) Then
+                                                        DrillDataSet = drnew
+                                                    Else
+                                                        DrillDataSet.Merge(drnew)
+                                                    End If
 
-                                            Catch ex1 As Exception
+                                                Catch ex1 As Exception
 
-                                            End Try
-                                        Next
-                                        cn.Close()
+                                                End Try
+                                            Next
+                                            cn.Close()
                                         End Using
 
                                         ' Replaces the key list with the detail rows collected for

@@ -90,68 +90,68 @@ Partial Public Class Frm_Validate_Duplicates
 											Dim sDap As SqlClient.SqlDataAdapter = Nothing
 											Dim tmpDs As New DataSet
 											Using dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
-											dCn.Open()
-											Dim GlbCelValue As String = Nothing
-											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
-												Dim gReDrillQryStr As String = Nothing
-												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
-												If gReGroupBy <> Nothing Then
-													Dim gReGroupByCondition As String = Nothing
-													Try
-														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+    											dCn.Open()
+    											Dim GlbCelValue As String = Nothing
+    											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
+    												Dim gReDrillQryStr As String = Nothing
+    												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
+    												If gReGroupBy <> Nothing Then
+    													Dim gReGroupByCondition As String = Nothing
+    													Try
+    														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
 															GlbCelValue = Convert.ToString(.DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value)
-															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
-															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															End If
+    															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
+    															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															End If
 
-														Next
-													Catch ex As Exception
+    														Next
+    													Catch ex As Exception
 
-													End Try
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													If rb_Details.Checked = True Then
+    													End Try
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													If rb_Details.Checked = True Then
 														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & " And [" & RngFromCol & "] = @CelValue"
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												Else
-													If rb_Details.Checked = True Then
-														If gCFStr.Contains(RngFromCol) Then
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												Else
+    													If rb_Details.Checked = True Then
+    														If gCFStr.Contains(RngFromCol) Then
 															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-														Else
+    														Else
 															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
-														End If
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												End If
-												Try
-													tmpDs = New DataSet
-													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
-													sCmd.CommandType = CommandType.Text
-													sCmd.CommandTimeout = 300
-													Call AssignParameters_SQL(sCmd, Nothing)
+    														End If
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												End If
+    												Try
+    													tmpDs = New DataSet
+    													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
+    													sCmd.CommandType = CommandType.Text
+    													sCmd.CommandTimeout = 300
+    													Call AssignParameters_SQL(sCmd, Nothing)
 													If gReGroupBy <> Nothing OrElse Not gCFStr.Contains(RngFromCol) Then
-														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
-													End If
-													sDap = New SqlClient.SqlDataAdapter(sCmd)
-													sDap.Fill(tmpDs)
-													sCmd.Cancel()
-													If IsNothing(DrillDataSet) Then
-														DrillDataSet = tmpDs
-													Else
-														DrillDataSet.Merge(tmpDs)
-													End If
-												Catch ex As Exception
+    														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
+    													End If
+    													sDap = New SqlClient.SqlDataAdapter(sCmd)
+    													sDap.Fill(tmpDs)
+    													sCmd.Cancel()
+    													If IsNothing(DrillDataSet) Then
+    														DrillDataSet = tmpDs
+    													Else
+    														DrillDataSet.Merge(tmpDs)
+    													End If
+    												Catch ex As Exception
 
-												End Try
-											Next
-											dCn.Close()
+    												End Try
+    											Next
+    											dCn.Close()
 											End Using
 											.DataGridView1.DataSource = DrillDataSet.Tables(0)
 											cDs = New DataSet
@@ -311,67 +311,67 @@ Partial Public Class Frm_Validate_Duplicates
 											Dim sDap As SqlClient.SqlDataAdapter = Nothing
 											Dim tmpDs As New DataSet
 											Using dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
-											dCn.Open()
-											Dim GlbCelValue As String = Nothing
-											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
-												Dim gReDrillQryStr As String = Nothing
-												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
-												If gReGroupBy <> Nothing Then
-													Dim gReGroupByCondition As String = Nothing
-													Try
-														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+    											dCn.Open()
+    											Dim GlbCelValue As String = Nothing
+    											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
+    												Dim gReDrillQryStr As String = Nothing
+    												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
+    												If gReGroupBy <> Nothing Then
+    													Dim gReGroupByCondition As String = Nothing
+    													Try
+    														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
 															GlbCelValue = Convert.ToString(.DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value)
-															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
-															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															End If
-														Next
-													Catch ex As Exception
+    															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
+    															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															End If
+    														Next
+    													Catch ex As Exception
 
-													End Try
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													If rb_Details.Checked = True Then
+    													End Try
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													If rb_Details.Checked = True Then
 														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & " And [" & RngFromCol & "] = @CelValue"
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												Else
-													If rb_Details.Checked = True Then
-														If gCFStr.Contains(RngFromCol) Then
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-														Else
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
-														End If
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												End If
-												Try
-													tmpDs = New DataSet
-													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
-													sCmd.CommandType = CommandType.Text
-													sCmd.CommandTimeout = 300
-													Call AssignParameters_SQL(sCmd, Nothing)
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												Else
+    													If rb_Details.Checked = True Then
+    														If gCFStr.Contains(RngFromCol) Then
+    															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+    														Else
+    															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
+    														End If
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												End If
+    												Try
+    													tmpDs = New DataSet
+    													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
+    													sCmd.CommandType = CommandType.Text
+    													sCmd.CommandTimeout = 300
+    													Call AssignParameters_SQL(sCmd, Nothing)
 													If gReGroupBy <> Nothing OrElse Not gCFStr.Contains(RngFromCol) Then
-														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
-													End If
-													sDap = New SqlClient.SqlDataAdapter(sCmd)
-													sDap.Fill(tmpDs)
-													sCmd.Cancel()
-													If IsNothing(DrillDataSet) Then
-														DrillDataSet = tmpDs
-													Else
-														DrillDataSet.Merge(tmpDs)
-													End If
-												Catch ex As Exception
+    														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
+    													End If
+    													sDap = New SqlClient.SqlDataAdapter(sCmd)
+    													sDap.Fill(tmpDs)
+    													sCmd.Cancel()
+    													If IsNothing(DrillDataSet) Then
+    														DrillDataSet = tmpDs
+    													Else
+    														DrillDataSet.Merge(tmpDs)
+    													End If
+    												Catch ex As Exception
 
-												End Try
-											Next
-											dCn.Close()
+    												End Try
+    											Next
+    											dCn.Close()
 											End Using
 											.DataGridView1.DataSource = DrillDataSet.Tables(0)
 											cDs = New DataSet

@@ -143,99 +143,99 @@ Partial Public Class Frm_Validate_Existence
                                         Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
                                         con.Open()
                                         Try
-                                        Dim vgrpfldval As String = Nothing
-                                        ' One detail query runs per distinct value, and the rows
-                                        ' are gathered into DrillDataSet. A grid of N rows means N
-                                        ' queries on this one connection.
-                                        For i = 0 To .DataGridView1.Rows.Count - 1
+                                            Dim vgrpfldval As String = Nothing
+                                            ' One detail query runs per distinct value, and the rows
+                                            ' are gathered into DrillDataSet. A grid of N rows means N
+                                            ' queries on this one connection.
+                                            For i = 0 To .DataGridView1.Rows.Count - 1
 
-                                            Dim vgrpstraddfld1 As String = Nothing
-                                            CelValue = .DataGridView1.Rows(i).Cells(0).Value
-                                            If gReGroupBy <> Nothing Then
-                                                Dim vgrpstraddfld As String = Nothing
-                                                Try
-                                                    For j = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                        ' Group field cells are looked up by column name, so
-                                                        ' each checked group field must be a column of the
-                                                        ' distinct list. It is, because gReGroupBy leads
-                                                        ' that query's SELECT list.
+                                                Dim vgrpstraddfld1 As String = Nothing
+                                                CelValue = .DataGridView1.Rows(i).Cells(0).Value
+                                                If gReGroupBy <> Nothing Then
+                                                    Dim vgrpstraddfld As String = Nothing
+                                                    Try
+                                                        For j = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                            ' Group field cells are looked up by column name, so
+                                                            ' each checked group field must be a column of the
+                                                            ' distinct list. It is, because gReGroupBy leads
+                                                            ' that query's SELECT list.
                                                         vgrpfldval = CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(j).ToString).Value & "")
-                                                        Dim fldVal As String = lstGrpSelFlds.CheckedItems(j).ToString
-                                                        ' Text fields are compared as they are and numeric
-                                                        ' fields through CStr, both with Null mapped to ''
-                                                        ' so that a blank group value still matches. Single
-                                                        ' quotes are doubled, so O'Brien is written as
-                                                        ' 'O''Brien'. A field found in neither gCFStr nor
-                                                        ' gCFNum adds no condition.
-                                                        If gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
-                                                            vgrpstraddfld = vgrpstraddfld & "IIf(IsNull([" & fldVal & "]),'', [" & fldVal & "]) = '" & Replace(vgrpfldval, "'", "''") & "' And "
-                                                        ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
-                                                            vgrpstraddfld = vgrpstraddfld & "Cstr(IIf(IsNull([" & fldVal & "]),'',[" & fldVal & "])) = '" & Replace(vgrpfldval, "'", "''") & "' And "
-                                                        End If
-                                                    Next
-                                                Catch ex As Exception
-                                                End Try
+                                                            Dim fldVal As String = lstGrpSelFlds.CheckedItems(j).ToString
+                                                            ' Text fields are compared as they are and numeric
+                                                            ' fields through CStr, both with Null mapped to ''
+                                                            ' so that a blank group value still matches. Single
+                                                            ' quotes are doubled, so O'Brien is written as
+                                                            ' 'O''Brien'. A field found in neither gCFStr nor
+                                                            ' gCFNum adds no condition.
+                                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
+                                                                vgrpstraddfld = vgrpstraddfld & "IIf(IsNull([" & fldVal & "]),'', [" & fldVal & "]) = '" & Replace(vgrpfldval, "'", "''") & "' And "
+                                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
+                                                                vgrpstraddfld = vgrpstraddfld & "Cstr(IIf(IsNull([" & fldVal & "]),'',[" & fldVal & "])) = '" & Replace(vgrpfldval, "'", "''") & "' And "
+                                                            End If
+                                                        Next
+                                                    Catch ex As Exception
+                                                    End Try
 
-                                                ' These calls strip the trailing " And " one
-                                                ' character at a time. Each condition ends with a
-                                                ' closing quote, so the repeated TrimEnd calls stop
-                                                ' there. For example, "[Region] = 'N' And " becomes
-                                                ' "[Region] = 'N'".
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd("d")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd("n")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd("A")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
+                                                    ' These calls strip the trailing " And " one
+                                                    ' character at a time. Each condition ends with a
+                                                    ' closing quote, so the repeated TrimEnd calls stop
+                                                    ' there. For example, "[Region] = 'N' And " becomes
+                                                    ' "[Region] = 'N'".
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd("d")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd("n")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd("A")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
 
-                                                If rb_Details.Checked = True Then
-                                                    ' Text columns get a quoted literal with its quotes
-                                                    ' doubled. Other columns take CelValue inline
-                                                    ' without quotes, so it must read as a valid literal
-                                                    ' as written.
-                                                    If gCFStr.Contains(vPrimaryColfilter) Then
+                                                    If rb_Details.Checked = True Then
+                                                        ' Text columns get a quoted literal with its quotes
+                                                        ' doubled. Other columns take CelValue inline
+                                                        ' without quotes, so it must read as a valid literal
+                                                        ' as written.
+                                                        If gCFStr.Contains(vPrimaryColfilter) Then
                                                         vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-                                                    Else
+                                                        Else
                                                         vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilter & "] = " & CelValue & ""
+                                                        End If
+                                                    ElseIf rb_Summary.Checked = True Then
                                                     End If
-                                                ElseIf rb_Summary.Checked = True Then
-                                                End If
-                                            Else
-                                                If rb_Details.Checked = True Then
-                                                    If gCFStr.Contains(vPrimaryColfilter) Then
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-                                                    Else
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = " & CelValue & ""
-                                                    End If
-                                                ElseIf rb_Summary.Checked = True Then
-                                                End If
-                                            End If
-
-                                            ' A failing detail query is skipped, and the loop goes
-                                            ' on with the next value.
-                                            Try
-                                                ds = New DataSet
-                                                cmd = New OleDbCommand(vgrpstraddfld1, con)
-                                                cmd.CommandType = CommandType.Text
-                                                cmd.CommandTimeout = 300
-                                                AssignParameters(cmd, Nothing)
-
-                                                da = New OleDbDataAdapter(cmd)
-                                                da.Fill(ds)
-                                                cmd.Cancel()
-
-                                                ' Each Fill puts its rows in a table named "Table".
-                                                ' Merge adds them to the same-named table in
-                                                ' DrillDataSet, since every query has the same
-                                                ' column list. No key is set, so rows are appended
-                                                ' rather than matched.
-                                                If IsNothing(DrillDataSet) = True Then
-                                                    DrillDataSet = ds
                                                 Else
-                                                    DrillDataSet.Merge(ds)
+                                                    If rb_Details.Checked = True Then
+                                                        If gCFStr.Contains(vPrimaryColfilter) Then
+                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        Else
+                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilter & "] = " & CelValue & ""
+                                                        End If
+                                                    ElseIf rb_Summary.Checked = True Then
+                                                    End If
                                                 End If
-                                            Catch abx As Exception
-                                            End Try
-                                        Next
+
+                                                ' A failing detail query is skipped, and the loop goes
+                                                ' on with the next value.
+                                                Try
+                                                    ds = New DataSet
+                                                    cmd = New OleDbCommand(vgrpstraddfld1, con)
+                                                    cmd.CommandType = CommandType.Text
+                                                    cmd.CommandTimeout = 300
+                                                    AssignParameters(cmd, Nothing)
+
+                                                    da = New OleDbDataAdapter(cmd)
+                                                    da.Fill(ds)
+                                                    cmd.Cancel()
+
+                                                    ' Each Fill puts its rows in a table named "Table".
+                                                    ' Merge adds them to the same-named table in
+                                                    ' DrillDataSet, since every query has the same
+                                                    ' column list. No key is set, so rows are appended
+                                                    ' rather than matched.
+                                                    If IsNothing(DrillDataSet) = True Then
+                                                        DrillDataSet = ds
+                                                    Else
+                                                        DrillDataSet.Merge(ds)
+                                                    End If
+                                                Catch abx As Exception
+                                                End Try
+                                            Next
                                         Finally
                                             con.Close()
                                         End Try
@@ -442,73 +442,73 @@ Partial Public Class Frm_Validate_Existence
                                         Dim con As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=" & Chr(34) & "Excel 12.0;HDR=YES;" & Chr(34))
                                         con.Open()
                                         Try
-                                        Dim vgrpfldval As String = Nothing
-                                        For i = 0 To .DataGridView1.Rows.Count - 1
+                                            Dim vgrpfldval As String = Nothing
+                                            For i = 0 To .DataGridView1.Rows.Count - 1
 
-                                            Dim vgrpstraddfld1 As String = Nothing
-                                            CelValue = .DataGridView1.Rows(i).Cells(0).Value
-                                            If gReGroupBy <> Nothing Then
-                                                Dim vgrpstraddfld As String = Nothing
-                                                Try
-                                                    For j = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                Dim vgrpstraddfld1 As String = Nothing
+                                                CelValue = .DataGridView1.Rows(i).Cells(0).Value
+                                                If gReGroupBy <> Nothing Then
+                                                    Dim vgrpstraddfld As String = Nothing
+                                                    Try
+                                                        For j = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                                         vgrpfldval = CStr(.DataGridView1.Rows(i).Cells(lstGrpSelFlds.CheckedItems(j).ToString).Value & "")
-                                                        Dim fldVal As String = lstGrpSelFlds.CheckedItems(j).ToString
-                                                        If gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
-                                                            vgrpstraddfld = vgrpstraddfld & "IIf(IsNull([" & fldVal & "]),'', [" & fldVal & "]) = '" & Replace(vgrpfldval, "'", "''") & "' And "
-                                                        ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
-                                                            vgrpstraddfld = vgrpstraddfld & "Cstr(IIf(IsNull([" & fldVal & "]),'',[" & fldVal & "])) = '" & Replace(vgrpfldval, "'", "''") & "' And "
+                                                            Dim fldVal As String = lstGrpSelFlds.CheckedItems(j).ToString
+                                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
+                                                                vgrpstraddfld = vgrpstraddfld & "IIf(IsNull([" & fldVal & "]),'', [" & fldVal & "]) = '" & Replace(vgrpfldval, "'", "''") & "' And "
+                                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(j).ToString()) Then
+                                                                vgrpstraddfld = vgrpstraddfld & "Cstr(IIf(IsNull([" & fldVal & "]),'',[" & fldVal & "])) = '" & Replace(vgrpfldval, "'", "''") & "' And "
+                                                            End If
+                                                        Next
+                                                    Catch ex As Exception
+                                                    End Try
+
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd("d")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd("n")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd("A")
+                                                    vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
+
+                                                    If rb_Details.Checked = True Then
+                                                        If gCFStr.Contains(vPrimaryColfilterSec) Then
+                                                            ' The detail filter tests only the listed column,
+                                                            ' because that value was already found absent from
+                                                            ' the other column.
+                                                            vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilterSec & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        Else
+                                                            vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilterSec & "] = " & CelValue & ""
                                                         End If
-                                                    Next
-                                                Catch ex As Exception
-                                                End Try
-
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd("d")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd("n")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd("A")
-                                                vgrpstraddfld = vgrpstraddfld.TrimEnd(" ")
-
-                                                If rb_Details.Checked = True Then
-                                                    If gCFStr.Contains(vPrimaryColfilterSec) Then
-                                                        ' The detail filter tests only the listed column,
-                                                        ' because that value was already found absent from
-                                                        ' the other column.
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilterSec & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-                                                    Else
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE " & vgrpstraddfld & " and [" & vPrimaryColfilterSec & "] = " & CelValue & ""
+                                                    ElseIf rb_Summary.Checked = True Then
                                                     End If
-                                                ElseIf rb_Summary.Checked = True Then
-                                                End If
-                                            Else
-                                                If rb_Details.Checked = True Then
-                                                    If gCFStr.Contains(vPrimaryColfilterSec) Then
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilterSec & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-                                                    Else
-                                                        vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilterSec & "] = " & CelValue & ""
-                                                    End If
-                                                ElseIf rb_Summary.Checked = True Then
-                                                End If
-                                            End If
-
-                                            Try
-                                                ds = New DataSet
-                                                cmd = New OleDbCommand(vgrpstraddfld1, con)
-                                                cmd.CommandType = CommandType.Text
-                                                cmd.CommandTimeout = 300
-                                                AssignParameters(cmd, Nothing)
-
-                                                da = New OleDbDataAdapter(cmd)
-                                                da.Fill(ds)
-                                                cmd.Cancel()
-
-                                                If IsNothing(DrillDataSet) = True Then
-                                                    DrillDataSet = ds
                                                 Else
-                                                    DrillDataSet.Merge(ds)
+                                                    If rb_Details.Checked = True Then
+                                                        If gCFStr.Contains(vPrimaryColfilterSec) Then
+                                                            vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilterSec & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+                                                        Else
+                                                            vgrpstraddfld1 = "Select " & vDisplayFields & ",'Not Exist' As Remarks From [" & gReFirstFld & "] WHERE [" & vPrimaryColfilterSec & "] = " & CelValue & ""
+                                                        End If
+                                                    ElseIf rb_Summary.Checked = True Then
+                                                    End If
                                                 End If
-                                            Catch abx As Exception
-                                            End Try
-                                        Next
+
+                                                Try
+                                                    ds = New DataSet
+                                                    cmd = New OleDbCommand(vgrpstraddfld1, con)
+                                                    cmd.CommandType = CommandType.Text
+                                                    cmd.CommandTimeout = 300
+                                                    AssignParameters(cmd, Nothing)
+
+                                                    da = New OleDbDataAdapter(cmd)
+                                                    da.Fill(ds)
+                                                    cmd.Cancel()
+
+                                                    If IsNothing(DrillDataSet) = True Then
+                                                        DrillDataSet = ds
+                                                    Else
+                                                        DrillDataSet.Merge(ds)
+                                                    End If
+                                                Catch abx As Exception
+                                                End Try
+                                            Next
                                         Finally
                                             con.Close()
                                         End Try

@@ -134,116 +134,116 @@ Partial Public Class Frm_Validate_Existence
                                     Dim Cn1 As OleDbConnection = New OleDbConnection(Cnstr1)
                                     Cn1.Open()
                                     Try
-                                    Dim MinVal_Str2 As String = Nothing
+                                        Dim MinVal_Str2 As String = Nothing
 
-                                    ' Second stage runs one query per first-stage row. Without
-                                    ' grouping, column 0 is fld1. With grouping, column 0 is the
-                                    ' first group field, because the first-stage SELECT lists the
-                                    ' group fields before fld1.
-                                    For k As Integer = 0 To .DataGridView1.Rows.Count - 1
-                                        Dim Qry_Str As String = Nothing
-                                        gblFuncPara.CelValue = .DataGridView1.Rows(k).Cells(0).Value
+                                        ' Second stage runs one query per first-stage row. Without
+                                        ' grouping, column 0 is fld1. With grouping, column 0 is the
+                                        ' first group field, because the first-stage SELECT lists the
+                                        ' group fields before fld1.
+                                        For k As Integer = 0 To .DataGridView1.Rows.Count - 1
+                                            Dim Qry_Str As String = Nothing
+                                            gblFuncPara.CelValue = .DataGridView1.Rows(k).Cells(0).Value
 
 
-                                        ' Comparing a String with Nothing treats "" and Nothing as
-                                        ' equal, so an empty group list counts as no grouping.
-                                        If gblFuncPara.gReGroupBy <> Nothing Then
-                                            Dim GrpC_cndtn As String = Nothing
-                                            ' An exception while building conditions is swallowed,
-                                            ' and whatever text GrpC_cndtn holds at that point is
-                                            ' still used in the query.
-                                            Try
-                                                For i As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                            ' Comparing a String with Nothing treats "" and Nothing as
+                                            ' equal, so an empty group list counts as no grouping.
+                                            If gblFuncPara.gReGroupBy <> Nothing Then
+                                                Dim GrpC_cndtn As String = Nothing
+                                                ' An exception while building conditions is swallowed,
+                                                ' and whatever text GrpC_cndtn holds at that point is
+                                                ' still used in the query.
+                                                Try
+                                                    For i As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
 
-                                                    ' The cell is read by column name, so each grid
-                                                    ' column header must match the checked group field
-                                                    ' text exactly.
+                                                        ' The cell is read by column name, so each grid
+                                                        ' column header must match the checked group field
+                                                        ' text exactly.
                                                     MinVal_Str2 = CStr(.DataGridView1.Rows(k).Cells(lstGrpSelFlds.CheckedItems(i).ToString).Value & "")
-                                                    Dim GrpFldName As String = lstGrpSelFlds.CheckedItems(i).ToString
-                                                    ' The field's membership in gCFStr or gCFNum decides
-                                                    ' how its value is quoted. A field in neither list
-                                                    ' adds no condition for that field.
-                                                    If gblFuncPara.gCFStr.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
-                                                        ' Text fields map Null to '' so empty cells can
-                                                        ' match an empty value. Single quotes are doubled so
-                                                        ' a value like it's becomes 'it''s' inside the
-                                                        ' literal.
+                                                        Dim GrpFldName As String = lstGrpSelFlds.CheckedItems(i).ToString
+                                                        ' The field's membership in gCFStr or gCFNum decides
+                                                        ' how its value is quoted. A field in neither list
+                                                        ' adds no condition for that field.
+                                                        If gblFuncPara.gCFStr.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
+                                                            ' Text fields map Null to '' so empty cells can
+                                                            ' match an empty value. Single quotes are doubled so
+                                                            ' a value like it's becomes 'it''s' inside the
+                                                            ' literal.
                                                         GrpC_cndtn = GrpC_cndtn & "IIf(IsNull([" & GrpFldName & "])," & "'', " & "[" & GrpFldName & "]" & ") = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
-                                                    ElseIf gblFuncPara.gCFNum.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
-                                                        ' Numeric group fields go through CStr and are
-                                                        ' compared as text, so the stored value must read
-                                                        ' the same as the grid value, for example 5 compares
-                                                        ' as '5'.
+                                                        ElseIf gblFuncPara.gCFNum.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
+                                                            ' Numeric group fields go through CStr and are
+                                                            ' compared as text, so the stored value must read
+                                                            ' the same as the grid value, for example 5 compares
+                                                            ' as '5'.
                                                         GrpC_cndtn = GrpC_cndtn & "Cstr(IIf(IsNull([" & GrpFldName & "]),''," & "[" & GrpFldName & "]))" & " = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
-                                                    End If
+                                                        End If
 
-                                                Next
-                                            Catch ex As Exception
-                                            End Try
+                                                    Next
+                                                Catch ex As Exception
+                                                End Try
                                             ' The grouped WHERE text ends in " And ", so these
                                             ' trims strip the trailing
-                                            ' space, "d", "n", "A" and space, for example
-                                            ' "IIf(IsNull([Region]),'', [Region]) = 'North' And "
-                                            ' becomes "IIf(IsNull([Region]),'', [Region]) =
-                                            ' 'North'". Each TrimEnd removes every trailing copy
-                                            ' of its character, not just one.
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd("d")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd("n")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd("A")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
-                                            If rb_Details.Checked = True Then
-                                                Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & GrpC_cndtn & ""
-                                            ElseIf rb_Summary.Checked = True Then
+                                                ' space, "d", "n", "A" and space, for example
+                                                ' "IIf(IsNull([Region]),'', [Region]) = 'North' And "
+                                                ' becomes "IIf(IsNull([Region]),'', [Region]) =
+                                                ' 'North'". Each TrimEnd removes every trailing copy
+                                                ' of its character, not just one.
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd("d")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd("n")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd("A")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
+                                                If rb_Details.Checked = True Then
+                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & GrpC_cndtn & ""
+                                                ElseIf rb_Summary.Checked = True Then
 
-                                            End If
-                                        Else
-                                            If rb_Details.Checked = True Then
-                                                If gblFuncPara.gCFStr.Contains(fld1) = True Then
-                                                    ' Text fields are quoted with single quotes doubled.
+                                                End If
+                                            Else
+                                                If rb_Details.Checked = True Then
+                                                    If gblFuncPara.gCFStr.Contains(fld1) = True Then
+                                                        ' Text fields are quoted with single quotes doubled.
                                                     ' Only the primary column is compared.
                                                     Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & "'" & Replace("" & gblFuncPara.CelValue, "'", "''") & "'"
 
-                                                Else
-                                                    ' Non-text fields are inserted without quotes, so
-                                                    ' the cell value must be a literal that Jet SQL can
-                                                    ' read as written.
+                                                    Else
+                                                        ' Non-text fields are inserted without quotes, so
+                                                        ' the cell value must be a literal that Jet SQL can
+                                                        ' read as written.
                                                     Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & gblFuncPara.CelValue & ""
 
+                                                    End If
+                                                ElseIf rb_Summary.Checked = True Then
+
                                                 End If
-                                            ElseIf rb_Summary.Checked = True Then
-
-                                            End If
-                                        End If
-
-                                        ' A failing row query is skipped silently, and the loop
-                                        ' goes on with the next row.
-                                        Try
-                                            Ds1 = New DataSet
-                                            Cmd1 = New OleDb.OleDbCommand(Qry_Str, Cn1)
-                                            Cmd1.CommandType = CommandType.Text
-                                            ' 300 seconds applies to each row query separately,
-                                            ' not to the whole loop.
-                                            Cmd1.CommandTimeout = 300
-                                            AssignParameters(Cmd1, Nothing)
-                                            DA1 = New OleDb.OleDbDataAdapter(Cmd1)
-                                            DA1.Fill(Ds1)
-                                            Cmd1.Cancel()
-                                            ' DrillDataSet is a new empty DataSet at this point,
-                                            ' so Merge is the path taken. Each fill names its
-                                            ' table "Table", so Merge appends every row query's
-                                            ' rows into one table. With no primary key, duplicate
-                                            ' rows are kept.
-                                            If IsNothing(gblFuncPara.DrillDataSet) Then
-                                                gblFuncPara.DrillDataSet = Ds1
-                                            Else
-                                                gblFuncPara.DrillDataSet.Merge(Ds1)
                                             End If
 
-                                        Catch ex As Exception
+                                            ' A failing row query is skipped silently, and the loop
+                                            ' goes on with the next row.
+                                            Try
+                                                Ds1 = New DataSet
+                                                Cmd1 = New OleDb.OleDbCommand(Qry_Str, Cn1)
+                                                Cmd1.CommandType = CommandType.Text
+                                                ' 300 seconds applies to each row query separately,
+                                                ' not to the whole loop.
+                                                Cmd1.CommandTimeout = 300
+                                                AssignParameters(Cmd1, Nothing)
+                                                DA1 = New OleDb.OleDbDataAdapter(Cmd1)
+                                                DA1.Fill(Ds1)
+                                                Cmd1.Cancel()
+                                                ' DrillDataSet is a new empty DataSet at this point,
+                                                ' so Merge is the path taken. Each fill names its
+                                                ' table "Table", so Merge appends every row query's
+                                                ' rows into one table. With no primary key, duplicate
+                                                ' rows are kept.
+                                                If IsNothing(gblFuncPara.DrillDataSet) Then
+                                                    gblFuncPara.DrillDataSet = Ds1
+                                                Else
+                                                    gblFuncPara.DrillDataSet.Merge(Ds1)
+                                                End If
 
-                                        End Try
-                                    Next
+                                            Catch ex As Exception
+
+                                            End Try
+                                        Next
                                     Finally
                                         Cn1.Close()
                                     End Try
@@ -450,84 +450,84 @@ Partial Public Class Frm_Validate_Existence
                                     Dim Cn1 As OleDbConnection = New OleDbConnection(Cnstr1)
                                     Cn1.Open()
                                     Try
-                                    Dim MinVal_Str2 As String = Nothing
+                                        Dim MinVal_Str2 As String = Nothing
 
-                                    For k As Integer = 0 To .DataGridView1.Rows.Count - 1
-                                        Dim Qry_Str As String = Nothing
-                                        ' Column 0 is fld1 without grouping, or the first group
-                                        ' field with grouping.
-                                        gblFuncPara.CelValue = .DataGridView1.Rows(k).Cells(0).Value
+                                        For k As Integer = 0 To .DataGridView1.Rows.Count - 1
+                                            Dim Qry_Str As String = Nothing
+                                            ' Column 0 is fld1 without grouping, or the first group
+                                            ' field with grouping.
+                                            gblFuncPara.CelValue = .DataGridView1.Rows(k).Cells(0).Value
 
-                                        If gblFuncPara.gReGroupBy <> Nothing Then
-                                            Dim GrpC_cndtn As String = Nothing
-                                            Try
-                                                For i As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                            If gblFuncPara.gReGroupBy <> Nothing Then
+                                                Dim GrpC_cndtn As String = Nothing
+                                                Try
+                                                    For i As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
 
-                                                    ' The group value is read by column name, so grid
-                                                    ' headers must equal the checked field names.
+                                                        ' The group value is read by column name, so grid
+                                                        ' headers must equal the checked field names.
                                                     MinVal_Str2 = CStr(.DataGridView1.Rows(k).Cells(lstGrpSelFlds.CheckedItems(i).ToString).Value & "")
-                                                    Dim GrpFldName As String = lstGrpSelFlds.CheckedItems(i).ToString
-                                                    If gblFuncPara.gCFStr.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
+                                                        Dim GrpFldName As String = lstGrpSelFlds.CheckedItems(i).ToString
+                                                        If gblFuncPara.gCFStr.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
                                                         GrpC_cndtn = GrpC_cndtn & "IIf(IsNull([" & GrpFldName & "])," & "'', " & "[" & GrpFldName & "]" & ") = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
-                                                    ElseIf gblFuncPara.gCFNum.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
+                                                        ElseIf gblFuncPara.gCFNum.Contains(lstGrpSelFlds.CheckedItems(i).ToString) = True Then
                                                         GrpC_cndtn = GrpC_cndtn & "Cstr(IIf(IsNull([" & GrpFldName & "]),''," & "[" & GrpFldName & "]))" & " = '" & Replace(MinVal_Str2, "'", "''") & "' " & "And "
-                                                    End If
-                                                Next
+                                                        End If
+                                                    Next
 
-                                            Catch ex As Exception
-                                            End Try
+                                                Catch ex As Exception
+                                                End Try
 
-                                            ' Same trimming as the Primary branch: it strips the
-                                            ' trailing " And " left by a text-typed group
-                                            ' condition, one character class at a time.
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd("d")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd("n")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd("A")
-                                            GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
-                                            If rb_Details.Checked = True Then
-                                                Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & GrpC_cndtn & ""
-                                            ElseIf rb_Summary.Checked = True Then
+                                                ' Same trimming as the Primary branch: it strips the
+                                                ' trailing " And " left by a text-typed group
+                                                ' condition, one character class at a time.
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd("d")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd("n")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd("A")
+                                                GrpC_cndtn = GrpC_cndtn.TrimEnd(" ")
+                                                If rb_Details.Checked = True Then
+                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & GrpC_cndtn & ""
+                                                ElseIf rb_Summary.Checked = True Then
 
-                                            End If
-
-                                        Else
-                                            If rb_Details.Checked = True Then
-                                                If gblFuncPara.gCFStr.Contains(fld1) = True Then
-                                                    ' Only fld1 is compared here, with single quotes
-                                                    ' doubled inside the literal.
-                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & "'" & Replace("" & gblFuncPara.CelValue, "'", "''") & "'"
-                                                Else
-                                                    Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & gblFuncPara.CelValue & ""
                                                 End If
 
-
-                                            ElseIf rb_Summary.Checked = True Then
-
-                                            End If
-                                        End If
-
-                                        Try
-                                            Ds1 = New DataSet
-                                            Cmd1 = New OleDb.OleDbCommand(Qry_Str, Cn1)
-                                            Cmd1.CommandType = CommandType.Text
-                                            Cmd1.CommandTimeout = 300
-                                            AssignParameters(Cmd1, Nothing)
-                                            DA1 = New OleDb.OleDbDataAdapter(Cmd1)
-                                            DA1.Fill(Ds1)
-                                            Cmd1.Cancel()
-                                            ' As in the Primary branch, each fill's "Table" is
-                                            ' appended into one table by Merge.
-                                            If IsNothing(gblFuncPara.DrillDataSet) Then
-                                                gblFuncPara.DrillDataSet = Ds1
                                             Else
-                                                gblFuncPara.DrillDataSet.Merge(Ds1)
+                                                If rb_Details.Checked = True Then
+                                                    If gblFuncPara.gCFStr.Contains(fld1) = True Then
+                                                        ' Only fld1 is compared here, with single quotes
+                                                        ' doubled inside the literal.
+                                                        Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & "'" & Replace("" & gblFuncPara.CelValue, "'", "''") & "'"
+                                                    Else
+                                                        Qry_Str = "Select " & SelFlds & " From " & "[" & gblFuncPara.gReFirstFld & "]" & " WHERE " & "[" & fld1 & "]" & " = " & gblFuncPara.CelValue & ""
+                                                    End If
+
+
+                                                ElseIf rb_Summary.Checked = True Then
+
+                                                End If
                                             End If
 
-                                        Catch ex As Exception
+                                            Try
+                                                Ds1 = New DataSet
+                                                Cmd1 = New OleDb.OleDbCommand(Qry_Str, Cn1)
+                                                Cmd1.CommandType = CommandType.Text
+                                                Cmd1.CommandTimeout = 300
+                                                AssignParameters(Cmd1, Nothing)
+                                                DA1 = New OleDb.OleDbDataAdapter(Cmd1)
+                                                DA1.Fill(Ds1)
+                                                Cmd1.Cancel()
+                                                ' As in the Primary branch, each fill's "Table" is
+                                                ' appended into one table by Merge.
+                                                If IsNothing(gblFuncPara.DrillDataSet) Then
+                                                    gblFuncPara.DrillDataSet = Ds1
+                                                Else
+                                                    gblFuncPara.DrillDataSet.Merge(Ds1)
+                                                End If
 
-                                        End Try
-                                    Next
+                                            Catch ex As Exception
+
+                                            End Try
+                                        Next
                                     Finally
                                         Cn1.Close()
                                     End Try

@@ -180,107 +180,107 @@ Partial Public Class Frm_Validate_Existence
                                                     Dim c_Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                     c_Conn.Open()
                                                     Try
-                                                    Dim StoValue As String = Nothing
-                                                    ' CelValue takes Cells(0) because the query above
-                                                    ' puts the primary column first.
-                                                    For cellRow As Integer = 0 To .DataGridView1.Rows.Count - 1
-                                                        Dim WhereCond As String = Nothing
-                                                        CelValue = .DataGridView1.Rows(cellRow).Cells(0).Value
+                                                        Dim StoValue As String = Nothing
+                                                        ' CelValue takes Cells(0) because the query above
+                                                        ' puts the primary column first.
+                                                        For cellRow As Integer = 0 To .DataGridView1.Rows.Count - 1
+                                                            Dim WhereCond As String = Nothing
+                                                            CelValue = .DataGridView1.Rows(cellRow).Cells(0).Value
 
 
-                                                        If gReGroupBy = Nothing Then
-                                                            If rb_Details.Checked = True Then 'Multiple Sheets--Details
-                                                                If gCFStr.Contains(PrimaryCol) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
+                                                            If gReGroupBy = Nothing Then
+                                                                If rb_Details.Checked = True Then 'Multiple Sheets--Details
+                                                                    If gCFStr.Contains(PrimaryCol) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
                                                                     ' Only [PrimaryCol] of the primary sheet table
                                                                     ' gReFirstFld is matched. Quotes are doubled: a'b
                                                                     ' becomes 'a''b'.
                                                                     WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = '" & Replace(CStr(CelValue & ""), "'", "''") & "'"
-                                                                Else
-                                                                    ' Non-text values go in unquoted. For example, 42
+                                                                    Else
+                                                                        ' Non-text values go in unquoted. For example, 42
                                                                     ' gives "[Col] = 42". An empty cell
-                                                                    ' leaves "= " with no operand; that command fails
-                                                                    ' and the Catch below skips the row.
+                                                                        ' leaves "= " with no operand; that command fails
+                                                                        ' and the Catch below skips the row.
                                                                     WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = " & CelValue & ""
+                                                                    End If
+                                                                ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
                                                                 End If
-                                                            ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
-                                                            End If
 
-                                                        Else
+                                                            Else
 
-                                                            'Validate Checked Items which is used in Group Selected Fields List Box
-                                                            Dim f_str As String = Nothing
-                                                            Try
-                                                                For FGrp As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                                    ' Grid columns carry the group field names because
-                                                                    ' the query above selects them under those names.
+                                                                'Validate Checked Items which is used in Group Selected Fields List Box
+                                                                Dim f_str As String = Nothing
+                                                                Try
+                                                                    For FGrp As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                                        ' Grid columns carry the group field names because
+                                                                        ' the query above selects them under those names.
                                                                     ' A DBNull cell is read as an empty string.
                                                                     StoValue = CStr(.DataGridView1.Rows(cellRow).Cells(lstGrpSelFlds.CheckedItems(FGrp).ToString).Value & "")
-                                                                    Dim GCol As String = lstGrpSelFlds.CheckedItems(FGrp).ToString
-                                                                    If gCFStr.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
-                                                                        ' Text fields compare with Null mapped to '', so a
-                                                                        ' blank cell matches an empty grid value. Quotes are
-                                                                        ' doubled, so a'b becomes 'a''b'. A field in neither
-                                                                        ' gCFStr nor gCFNum adds no condition.
-                                                                        f_str = f_str & "IIf(IsNull([" & GCol & "]),'', [" & GCol & "]) = '" & Replace(StoValue, "'", "''") & "' And "
-                                                                    ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle Numeric Field
-                                                                        ' Numeric fields are wrapped in CStr, so the test is
-                                                                        ' a text comparison against the grid value, with
-                                                                        ' Null read as ''.
-                                                                        f_str = f_str & "Cstr(IIf(IsNull([" & GCol & "]),'',[" & GCol & "])) = '" & Replace(StoValue, "'", "''") & "' And "
-                                                                    End If
-                                                                Next
+                                                                        Dim GCol As String = lstGrpSelFlds.CheckedItems(FGrp).ToString
+                                                                        If gCFStr.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
+                                                                            ' Text fields compare with Null mapped to '', so a
+                                                                            ' blank cell matches an empty grid value. Quotes are
+                                                                            ' doubled, so a'b becomes 'a''b'. A field in neither
+                                                                            ' gCFStr nor gCFNum adds no condition.
+                                                                            f_str = f_str & "IIf(IsNull([" & GCol & "]),'', [" & GCol & "]) = '" & Replace(StoValue, "'", "''") & "' And "
+                                                                        ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle Numeric Field
+                                                                            ' Numeric fields are wrapped in CStr, so the test is
+                                                                            ' a text comparison against the grid value, with
+                                                                            ' Null read as ''.
+                                                                            f_str = f_str & "Cstr(IIf(IsNull([" & GCol & "]),'',[" & GCol & "])) = '" & Replace(StoValue, "'", "''") & "' And "
+                                                                        End If
+                                                                    Next
+                                                                Catch ex As Exception
+                                                                End Try
+
+                                                                ' These five trims strip the trailing " And " left
+                                                                ' by the loop, one character kind at a time. TrimEnd
+                                                                ' removes every trailing match, so "[X] = 'a' And "
+                                                                ' becomes "[X] = 'a'"; the closing quote stops the
+                                                                ' trim before the value. If no checked group field
+                                                                ' is in gCFStr or gCFNum, f_str stays Nothing and
+                                                                ' this call throws, so the Catch at the end of the
+                                                            ' Try opened before the grid binding shows the error
+                                                            ' and drops the drill-down and export for this sheet.
+                                                                f_str = f_str.TrimEnd(" ")
+                                                                f_str = f_str.TrimEnd("d")
+                                                                f_str = f_str.TrimEnd("n")
+                                                                f_str = f_str.TrimEnd("A")
+                                                                f_str = f_str.TrimEnd(" ")
+                                                                If rb_Details.Checked = True Then 'Multiple Sheets--Details
+                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE " & f_str & ""
+                                                                ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
+                                                                End If
+
+                                                            End If
+                                                            ' A failing drill query only skips that grid row,
+                                                            ' and nothing is reported.
+                                                            Try
+                                                                cDs_1 = New DataSet
+                                                                cmd = New OleDbCommand(WhereCond, c_Conn)
+                                                                cmd.CommandType = CommandType.Text
+                                                                ' 300 seconds, which is five minutes per drill
+                                                                ' query.
+                                                                cmd.CommandTimeout = 300
+                                                                AssignParameters(cmd, Nothing)
+                                                                Olec = New OleDbDataAdapter(cmd)
+                                                                Olec.Fill(cDs_1)
+                                                                cmd.Cancel()
+
+                                                                ' DrillDataSet is set to a new DataSet before the
+                                                                ' loop, so in this method the first result also goes
+                                                                ' through Merge, which adds the table. Merge appends
+                                                                ' rows without a key, so records fetched for two
+                                                                ' grid rows appear twice.
+                                                                If IsNothing(DrillDataSet) = True Then
+                                                                    DrillDataSet = cDs_1
+                                                                Else
+                                                                    DrillDataSet.Merge(cDs_1)
+                                                                End If
+
                                                             Catch ex As Exception
                                                             End Try
 
-                                                            ' These five trims strip the trailing " And " left
-                                                            ' by the loop, one character kind at a time. TrimEnd
-                                                            ' removes every trailing match, so "[X] = 'a' And "
-                                                            ' becomes "[X] = 'a'"; the closing quote stops the
-                                                            ' trim before the value. If no checked group field
-                                                            ' is in gCFStr or gCFNum, f_str stays Nothing and
-                                                            ' this call throws, so the Catch at the end of the
-                                                            ' Try opened before the grid binding shows the error
-                                                            ' and drops the drill-down and export for this sheet.
-                                                            f_str = f_str.TrimEnd(" ")
-                                                            f_str = f_str.TrimEnd("d")
-                                                            f_str = f_str.TrimEnd("n")
-                                                            f_str = f_str.TrimEnd("A")
-                                                            f_str = f_str.TrimEnd(" ")
-                                                            If rb_Details.Checked = True Then 'Multiple Sheets--Details
-                                                                WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE " & f_str & ""
-                                                            ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
-                                                            End If
-
-                                                        End If
-                                                        ' A failing drill query only skips that grid row,
-                                                        ' and nothing is reported.
-                                                        Try
-                                                            cDs_1 = New DataSet
-                                                            cmd = New OleDbCommand(WhereCond, c_Conn)
-                                                            cmd.CommandType = CommandType.Text
-                                                            ' 300 seconds, which is five minutes per drill
-                                                            ' query.
-                                                            cmd.CommandTimeout = 300
-                                                            AssignParameters(cmd, Nothing)
-                                                            Olec = New OleDbDataAdapter(cmd)
-                                                            Olec.Fill(cDs_1)
-                                                            cmd.Cancel()
-
-                                                            ' DrillDataSet is set to a new DataSet before the
-                                                            ' loop, so in this method the first result also goes
-                                                            ' through Merge, which adds the table. Merge appends
-                                                            ' rows without a key, so records fetched for two
-                                                            ' grid rows appear twice.
-                                                            If IsNothing(DrillDataSet) = True Then
-                                                                DrillDataSet = cDs_1
-                                                            Else
-                                                                DrillDataSet.Merge(cDs_1)
-                                                            End If
-
-                                                        Catch ex As Exception
-                                                        End Try
-
-                                                    Next
+                                                        Next
                                                     Finally
                                                         c_Conn.Close()
                                                     End Try
@@ -581,79 +581,79 @@ Nextlab2:
                                                     Dim c_Conn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                                     c_Conn.Open()
                                                     Try
-                                                    Dim StoValue As String = Nothing
-                                                    For cellRow As Integer = 0 To .DataGridView1.Rows.Count - 1
-                                                        Dim WhereCond As String = Nothing
-                                                        CelValue = .DataGridView1.Rows(cellRow).Cells(0).Value
+                                                        Dim StoValue As String = Nothing
+                                                        For cellRow As Integer = 0 To .DataGridView1.Rows.Count - 1
+                                                            Dim WhereCond As String = Nothing
+                                                            CelValue = .DataGridView1.Rows(cellRow).Cells(0).Value
 
 
-                                                        If gReGroupBy = Nothing Then
-                                                            If rb_Details.Checked = True Then 'Multiple Sheets--Details
-                                                                If gCFStr.Contains(PrimaryCol) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
-                                                                    ' Only the one column is matched in this branch.
-                                                                    ' Quotes are doubled as in the text case above.
-                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = '" & Replace(CStr(CelValue & ""), "'", "''") & "'"
-                                                                Else
-                                                                    ' The value goes in unquoted. An empty cell gives a
-                                                                    ' command that fails, and that grid row is skipped.
-                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = " & CelValue & ""
+                                                            If gReGroupBy = Nothing Then
+                                                                If rb_Details.Checked = True Then 'Multiple Sheets--Details
+                                                                    If gCFStr.Contains(PrimaryCol) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
+                                                                        ' Only the one column is matched in this branch.
+                                                                        ' Quotes are doubled as in the text case above.
+                                                                        WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = '" & Replace(CStr(CelValue & ""), "'", "''") & "'"
+                                                                    Else
+                                                                        ' The value goes in unquoted. An empty cell gives a
+                                                                        ' command that fails, and that grid row is skipped.
+                                                                        WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE [" & PrimaryCol & "] = " & CelValue & ""
+                                                                    End If
+                                                                ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
                                                                 End If
-                                                            ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
-                                                            End If
 
-                                                        Else
+                                                            Else
 
-                                                            'Validate Checked Items which is used in Group Selected Fields List Box
-                                                            Dim f_str As String = Nothing
-                                                            Try
-                                                                For FGrp As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                                    ' Same lookup by group field name. A DBNull cell
+                                                                'Validate Checked Items which is used in Group Selected Fields List Box
+                                                                Dim f_str As String = Nothing
+                                                                Try
+                                                                    For FGrp As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                                        ' Same lookup by group field name. A DBNull cell
                                                                     ' is read as an empty string.
                                                                     StoValue = CStr(.DataGridView1.Rows(cellRow).Cells(lstGrpSelFlds.CheckedItems(FGrp).ToString).Value & "")
-                                                                    Dim GCol As String = lstGrpSelFlds.CheckedItems(FGrp).ToString
-                                                                    If gCFStr.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
-                                                                        f_str = f_str & "IIf(IsNull([" & GCol & "]),'', [" & GCol & "]) = '" & Replace(StoValue, "'", "''") & "' And "
-                                                                    ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle Numeric Field
-                                                                        f_str = f_str & "Cstr(IIf(IsNull([" & GCol & "]),'',[" & GCol & "])) = '" & Replace(StoValue, "'", "''") & "' And "
-                                                                    End If
-                                                                Next
+                                                                        Dim GCol As String = lstGrpSelFlds.CheckedItems(FGrp).ToString
+                                                                        If gCFStr.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle String Field
+                                                                            f_str = f_str & "IIf(IsNull([" & GCol & "]),'', [" & GCol & "]) = '" & Replace(StoValue, "'", "''") & "' And "
+                                                                        ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems(FGrp).ToString) = True Then 'Compare Group field(Where Cond) field -To Handle Numeric Field
+                                                                            f_str = f_str & "Cstr(IIf(IsNull([" & GCol & "]),'',[" & GCol & "])) = '" & Replace(StoValue, "'", "''") & "' And "
+                                                                        End If
+                                                                    Next
+                                                                Catch ex As Exception
+                                                                End Try
+
+                                                                ' Same trim of the trailing " And " as in the
+                                                                ' primary branch. A Nothing f_str throws here and
+                                                                ' ends this sheet's drill-down without export.
+                                                                f_str = f_str.TrimEnd(" ")
+                                                                f_str = f_str.TrimEnd("d")
+                                                                f_str = f_str.TrimEnd("n")
+                                                                f_str = f_str.TrimEnd("A")
+                                                                f_str = f_str.TrimEnd(" ")
+                                                                If rb_Details.Checked = True Then 'Multiple Sheets--Details
+                                                                    WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE " & f_str & ""
+                                                                ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
+                                                                End If
+
+                                                            End If
+                                                            Try
+                                                                cDs_1 = New DataSet
+                                                                cmd = New OleDbCommand(WhereCond, c_Conn)
+                                                                cmd.CommandType = CommandType.Text
+                                                                cmd.CommandTimeout = 300
+                                                                AssignParameters(cmd, Nothing)
+                                                                Olec = New OleDbDataAdapter(cmd)
+                                                                Olec.Fill(cDs_1)
+                                                                cmd.Cancel()
+
+                                                                If IsNothing(DrillDataSet) = True Then
+                                                                    DrillDataSet = cDs_1
+                                                                Else
+                                                                    DrillDataSet.Merge(cDs_1)
+                                                                End If
+
                                                             Catch ex As Exception
                                                             End Try
 
-                                                            ' Same trim of the trailing " And " as in the
-                                                            ' primary branch. A Nothing f_str throws here and
-                                                            ' ends this sheet's drill-down without export.
-                                                            f_str = f_str.TrimEnd(" ")
-                                                            f_str = f_str.TrimEnd("d")
-                                                            f_str = f_str.TrimEnd("n")
-                                                            f_str = f_str.TrimEnd("A")
-                                                            f_str = f_str.TrimEnd(" ")
-                                                            If rb_Details.Checked = True Then 'Multiple Sheets--Details
-                                                                WhereCond = "Select " & SelectedFieldsToDisplay & " From [" & gReFirstFld & "] WHERE " & f_str & ""
-                                                            ElseIf rb_Summary.Checked = True Then 'Multiple Sheets--Summary
-                                                            End If
-
-                                                        End If
-                                                        Try
-                                                            cDs_1 = New DataSet
-                                                            cmd = New OleDbCommand(WhereCond, c_Conn)
-                                                            cmd.CommandType = CommandType.Text
-                                                            cmd.CommandTimeout = 300
-                                                            AssignParameters(cmd, Nothing)
-                                                            Olec = New OleDbDataAdapter(cmd)
-                                                            Olec.Fill(cDs_1)
-                                                            cmd.Cancel()
-
-                                                            If IsNothing(DrillDataSet) = True Then
-                                                                DrillDataSet = cDs_1
-                                                            Else
-                                                                DrillDataSet.Merge(cDs_1)
-                                                            End If
-
-                                                        Catch ex As Exception
-                                                        End Try
-
-                                                    Next
+                                                        Next
                                                     Finally
                                                         c_Conn.Close()
                                                     End Try

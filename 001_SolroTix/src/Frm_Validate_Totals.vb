@@ -540,93 +540,93 @@ Public Class Frm_Validate_Totals
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
                                 Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    ' CelValue takes the first column of the current summary row.
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            Dim groupByValue As String = Nothing
-                                            Try
-                                                ' A DBNull key in the summary grid cannot convert to
-                                                ' String, so the Catch turns it into an empty
-                                                ' string. A column name missing from the grid lands
-                                                ' there too. An empty string matches the
-                                                ' IIf(IsNull(...),'',...) clause, so null and empty
-                                                ' keys select the same detail rows.
-                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
-                                            Catch
-                                                SelValue = ""
-                                            End Try
-                                            groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        ' CelValue takes the first column of the current summary row.
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                Dim groupByValue As String = Nothing
+                                                Try
+                                                    ' A DBNull key in the summary grid cannot convert to
+                                                    ' String, so the Catch turns it into an empty
+                                                    ' string. A column name missing from the grid lands
+                                                    ' there too. An empty string matches the
+                                                    ' IIf(IsNull(...),'',...) clause, so null and empty
+                                                    ' keys select the same detail rows.
+                                                    SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                                Catch
+                                                    SelValue = ""
+                                                End Try
+                                                groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
                                             ' A group field in none of gCFStr, gCFNum and gCFDate adds no
-                                            ' condition, so it does not narrow that group's detail
-                                            ' rows.
-                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                ' OleDb binds parameters by position, not by name.
-                                                ' The order of SqlParams must match the order of the
-                                                ' "?" markers in Sqlstr; the "@p" names are only
-                                                ' labels.
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                ' condition, so it does not narrow that group's detail
+                                                ' rows.
+                                                If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    ' OleDb binds parameters by position, not by name.
+                                                    ' The order of SqlParams must match the order of the
+                                                    ' "?" markers in Sqlstr; the "@p" names are only
+                                                    ' labels.
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) OrElse gCFDate.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                 ' Numeric and date group fields are turned into text so they
-                                                ' can be compared with the string parameter taken
-                                                ' from the grid. Nulls become '' first, matching the
-                                                ' "" fallback in the parameter.
+                                                    ' can be compared with the string parameter taken
+                                                    ' from the grid. Nulls become '' first, matching the
+                                                    ' "" fallback in the parameter.
                                                 Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            End If
-                                        Next
-                                    Catch
-                                    End Try
-                                    Dim TBDKeyCon As String = Nothing
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                End If
+                                            Next
+                                        Catch
+                                        End Try
+                                        Dim TBDKeyCon As String = Nothing
 
-                                    ' Strips the " And " left after the last text clause. It trims
-                                    ' trailing spaces, then every trailing d, every trailing n and
-                                    ' every trailing A, then spaces again. Example:
-                                    ' "IIf(IsNull([Region]),'', [Region]) = ? And " becomes
-                                    ' "IIf(IsNull([Region]),'', [Region]) = ?". This works because
-                                    ' each clause ends in "?" before the joiner; a clause ending
-                                    ' in d, n or A would lose those letters too.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                        ' Strips the " And " left after the last text clause. It trims
+                                        ' trailing spaces, then every trailing d, every trailing n and
+                                        ' every trailing A, then spaces again. Example:
+                                        ' "IIf(IsNull([Region]),'', [Region]) = ? And " becomes
+                                        ' "IIf(IsNull([Region]),'', [Region]) = ?". This works because
+                                        ' each clause ends in "?" before the joiner; a clause ending
+                                        ' in d, n or A would lose those letters too.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    ' SQLStrMain is set only for Details; this loop runs only
-                                    ' inside the Details branch.
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            ' Each per-group detail query may run for up to 300
-                                            ' seconds.
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        ' SQLStrMain is set only for Details; this loop runs only
+                                        ' inside the Details branch.
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                ' Each per-group detail query may run for up to 300
+                                                ' seconds.
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
                                 End Using
                                 ' If no detail query filled a table, Tables(0) throws and the
                                 ' Catch below ends the run without showing or exporting anything.
@@ -803,15 +803,15 @@ Public Class Frm_Validate_Totals
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
                                 Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                             ' A DBNull key cannot convert to String here, so the
                                             ' Catch turns it into an empty string, which matches
                                             ' null cells through the IIf clause.
@@ -820,53 +820,53 @@ Public Class Frm_Validate_Totals
                                             Catch
                                                 SelValue = ""
                                             End Try
-                                            Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            ' NumField holds the numeric fields of the secondary
-                                            ' sheet, loaded in cb_SecSht_SelectedIndexChanged.
-                                            ' Group fields outside it are compared as text.
-                                            If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                                ' NumField holds the numeric fields of the secondary
+                                                ' sheet, loaded in cb_SecSht_SelectedIndexChanged.
+                                                ' Group fields outside it are compared as text.
+                                                If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                 Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            Else
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            End If
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                Else
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                End If
 
-                                        Next
-                                    Catch
-                                    End Try
-                                    ' Removes the trailing " And "; clauses end in "?" before the
-                                    ' joiner.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                            Next
+                                        Catch
+                                        End Try
+                                        ' Removes the trailing " And "; clauses end in "?" before the
+                                        ' joiner.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
                                 End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
@@ -1724,69 +1724,69 @@ Public Class Frm_Validate_Totals
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
                                 Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            Dim groupByValue As String = Nothing
-                                            Try
-                                                ' As in ValidateSingleSheets, a null or missing key
-                                                ' becomes an empty string, which matches null cells
-                                                ' through the IIf clause.
-                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
-                                            Catch
-                                                SelValue = ""
-                                            End Try
-                                            groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                Dim groupByValue As String = Nothing
+                                                Try
+                                                    ' As in ValidateSingleSheets, a null or missing key
+                                                    ' becomes an empty string, which matches null cells
+                                                    ' through the IIf clause.
+                                                    SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                                Catch
+                                                    SelValue = ""
+                                                End Try
+                                                groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                                If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) OrElse gCFDate.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                 Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            End If
-                                        Next
-                                    Catch
-                                    End Try
-                                    Dim TBDKeyCon As String = Nothing
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                End If
+                                            Next
+                                        Catch
+                                        End Try
+                                        Dim TBDKeyCon As String = Nothing
 
-                                    ' Removes the trailing " And " exactly as in
-                                    ' ValidateSingleSheets; clauses end in "?" before the joiner.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                        ' Removes the trailing " And " exactly as in
+                                        ' ValidateSingleSheets; clauses end in "?" before the joiner.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
                                 End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
@@ -1950,67 +1950,67 @@ Public Class Frm_Validate_Totals
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
                                 Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
                                             Try
                                                 SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
                                             Catch
                                                 SelValue = ""
                                             End Try
-                                            Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                                If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                 Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
 
-                                            Else
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                Else
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
 
-                                            End If
+                                                End If
 
-                                        Next
-                                    Catch
-                                    End Try
-                                    ' Removes the trailing " And " exactly as in
-                                    ' ValidateMultipleSheets; clauses end in "?" before the
-                                    ' joiner.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                            Next
+                                        Catch
+                                        End Try
+                                        ' Removes the trailing " And " exactly as in
+                                        ' ValidateMultipleSheets; clauses end in "?" before the
+                                        ' joiner.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
                                 End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
