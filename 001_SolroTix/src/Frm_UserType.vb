@@ -132,8 +132,8 @@ Public Class Frm_UserType
                     p.Arguments = User_selected_mode
                 End If
                 ' Process.Start runs before the workbooks are closed. If it throws, including when
-                ' the elevation prompt is declined, the outer Catch skips both the workbook close
-                ' and Me.Close.
+                ' the elevation prompt is declined, the outer Catch skips the workbook close,
+                ' shows the error and closes the form.
                 Process.Start(p)
                 Try
                     Close_Excel_Applications()
@@ -141,6 +141,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -171,7 +173,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -202,7 +205,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -236,7 +240,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -266,7 +271,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -316,7 +322,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -345,7 +352,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -390,7 +398,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -417,7 +426,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -447,7 +457,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -478,7 +489,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -504,7 +516,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -540,7 +553,8 @@ Public Class Frm_UserType
                 ' The renewal request leaves workbooks untouched.
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
 
         Else
@@ -619,7 +633,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -640,7 +655,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -683,7 +699,8 @@ Public Class Frm_UserType
                 End Try
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -707,7 +724,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -730,7 +748,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -771,7 +790,8 @@ Public Class Frm_UserType
                 Process.Start(p)
                 Me.Close()
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Me.Close()
             End Try
         Else
             MessageBox.Show("One or more components are missing. Please re-install the setup.", "WinCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -834,9 +854,7 @@ Public Class Frm_UserType
                 Dim Book_FullName As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
                 Dim Book_Name As String = Globals.ThisAddIn.Application.ActiveWorkbook.Name
                 If Book_FullName.Contains("\") Then
-                Else
                     Globals.ThisAddIn.Application.ActiveWorkbook.Save()
-
                 End If
             Next
         Catch ex As Exception

@@ -149,7 +149,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                             ' Grid cells are looked up by the grouping column's
                                                             ' name. This works because the key query selects the
                                                             ' gReGroupBy columns under their own names.
-                                                            cel = .DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value
+                                                            cel = Convert.ToString(.DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value)
                                                             Dim strCol As String = lstGrpSelFlds.CheckedItems(G).ToString
                                                             ' A column found in neither gCFStr nor gCFNum adds
                                                             ' no condition and no parameter, which keeps the
@@ -186,22 +186,21 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Conditn_DrillDown = Conditn_DrillDown.TrimEnd(CType("A", Char))
                                                     Conditn_DrillDown = Conditn_DrillDown.TrimEnd(CType(" ", Char))
                                                     If rb_Details.Checked Then
-                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown)
+                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown) & " And [" & Prim & "] = ?"
+                                                        DrillParams.Add(If(gCFStr.Contains(Prim), If(CelValue, ""), .DataGridView1.Rows(RowIndex).Cells(0).Value))
                                                         qryString_DrillDown = If(qryString_DrillDown = Nothing, "", qryString_DrillDown)
                                                     ElseIf rb_Summary.Checked Then
                                                     End If
                                                 Else
                                                     If rb_Details.Checked Then
                                                         If gCFStr.Contains(Prim) Then
-                                                            ' Both placeholders take the key of the current
-                                                            ' result row, so the two Add calls below must stay
-                                                            ' paired with them.
-                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?" & " And [" & Sec & "] = ?"
-                                                            DrillParams.Add(If(CelValue, ""))
+                                                            ' The placeholder takes the key of the current
+                                                            ' result row, so the Add call below must stay
+                                                            ' paired with it.
+                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?"
                                                             DrillParams.Add(If(CelValue, ""))
                                                         Else
-                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?" & " And [" & Sec & "] = ?"
-                                                            DrillParams.Add(.DataGridView1.Rows(RowIndex).Cells(0).Value)
+                                                            qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE [" & Prim & "] = ?"
                                                             DrillParams.Add(.DataGridView1.Rows(RowIndex).Cells(0).Value)
                                                         End If
                                                     End If
@@ -238,7 +237,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                         DrillDataSet.Merge(ds_DrillDown)
                                                     End If
                                                 Catch ex As Exception
-
+                                                    cn_DrillDown.Close()
+                                                    Throw
                                                 End Try
                                             Next
                                             '''''''''***************************************************
@@ -255,7 +255,8 @@ Partial Public Class Frm_Validate_Duplicates
                                             End If
                                             .ExportToExcel()
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                     End If
 
@@ -361,12 +362,11 @@ Partial Public Class Frm_Validate_Duplicates
                 resultform = True
                 Try
                     Dim Prim As String = Nothing
-                    ' In this branch the column roles swap: Prim takes the column chosen for
-                    ' the secondary sheet and Sec the one chosen for the primary sheet. The
-                    ' queries still read from gReFirstFld.
-                    Prim = cb_SecShtCols.SelectedItem.ToString
+                    ' Prim takes the column chosen for the primary sheet and Sec the one
+                    ' chosen for the secondary sheet. The queries read from gReFirstFld.
+                    Prim = cb_PriShtCols.SelectedItem.ToString
                     Dim Sec As String = Nothing
-                    Sec = cb_PriShtCols.SelectedItem.ToString
+                    Sec = cb_SecShtCols.SelectedItem.ToString
                     gReFirstFld = PrimSht & "$"
                     GFName = "ValidateDuplicates"
                     gReSecFld = cboSecondarySheet.SelectedItem.ToString & "$"
@@ -431,7 +431,7 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Dim Conditn_DrillDown As String = Nothing
                                                     Try
                                                         For G As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                                            cel = .DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value
+                                                            cel = Convert.ToString(.DataGridView1.Rows(RowIndex).Cells(lstGrpSelFlds.CheckedItems(G).ToString).Value)
                                                             Dim strCol As String = lstGrpSelFlds.CheckedItems(G).ToString
                                                             If gCFStr.Contains(lstGrpSelFlds.CheckedItems(G).ToString) Then
                                                                 Conditn_DrillDown = Conditn_DrillDown & "IIf(IsNull([" & strCol & "]),'', [" & strCol & "]) = ?" & " And "
@@ -455,7 +455,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                     Conditn_DrillDown = Conditn_DrillDown.TrimEnd(CType(" ", Char))
 
                                                     If rb_Details.Checked Then
-                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown)
+                                                        qryString_DrillDown = "Select " & SelCols_ToDis & " From [" & gReFirstFld & "] WHERE " & (Conditn_DrillDown) & " And [" & Prim & "] = ?"
+                                                        DrillParams.Add(If(gCFStr.Contains(Prim), If(CelValue, ""), .DataGridView1.Rows(RowIndex).Cells(0).Value))
                                                         qryString_DrillDown = If(qryString_DrillDown = Nothing, "", qryString_DrillDown)
                                                     ElseIf rb_Summary.Checked Then
                                                     End If
@@ -493,7 +494,8 @@ Partial Public Class Frm_Validate_Duplicates
                                                         DrillDataSet.Merge(ds_DrillDown)
                                                     End If
                                                 Catch ex As Exception
-
+                                                    cn_DrillDown.Close()
+                                                    Throw
                                                 End Try
                                             Next
                                             '''''''''***************************************************
@@ -508,7 +510,8 @@ Partial Public Class Frm_Validate_Duplicates
                                             End If
                                             .ExportToExcel()
                                         Catch ex As Exception
-
+                                            EndProgressBar()
+                                            MessageBox.Show("Error in Result Binding" & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                         End Try
                                     End If
 
@@ -545,9 +548,9 @@ Partial Public Class Frm_Validate_Duplicates
                             AddTo_TemplateLog(1)
                         Else
                             If gReGroupBy = Nothing Then
-                                gREQryStr = "SELECT Distinct [" & Prim & "], Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By [" & Prim & "]"
+                                gREQryStr = "SELECT Distinct [" & Prim & "], Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] Not In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By [" & Prim & "]"
                             Else
-                                gREQryStr = "SELECT Distinct [" & Prim & "]," & gReGroupBy & ",Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & Prim & "]"
+                                gREQryStr = "SELECT Distinct [" & Prim & "]," & gReGroupBy & ",Count([" & Prim & "]) as [Count_" & Prim & "] FROM [" & gReFirstFld & "] WHERE [" & Prim & "] Not In (SELECT [" & Sec & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & Prim & "]"
                             End If
 
                             s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -118,6 +118,7 @@ Partial Public Class Frm_Validate_Duplicates
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
+                                Dim cn2 As OleDb.OleDbConnection = Nothing
                                 Try
                                     ' The first-level result is bound to the grid so the loop
                                     ' below can read each row's values by index or by column name.
@@ -127,7 +128,6 @@ Partial Public Class Frm_Validate_Duplicates
                                     Dim cmd As OleDb.OleDbCommand = Nothing
                                     Dim Adapter As OleDb.OleDbDataAdapter = Nothing
                                     Dim dstemp As DataSet = New DataSet
-                                    Dim cn2 As OleDb.OleDbConnection
                                     ' HDR=YES makes the first worksheet row the column names, so
                                     ' every [field] in these queries is a header text. The
                                     ' connection opens the workbook file at path s.
@@ -200,15 +200,15 @@ Partial Public Class Frm_Validate_Duplicates
                                             CelValue1_in = CelValue1_in.TrimEnd(" ")
                                             If rb_Details.Checked = True Then
                                                 If gCFStr.Contains(Pri_Field) Then
-                                                    ' Text comparison: Pri_Field and Sec_Field must both
-                                                    ' equal the value on the same row.
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = '" & CelValueText & "'" & " And [" & Sec_Field & "]" & " = '" & CelValueText & "'"
+                                                    ' Text comparison: the rows whose Pri_Field holds the
+                                                    ' value, as the Summary counts them.
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = '" & CelValueText & "'"
                                                 Else
                                                     ' Numeric comparison: CelValue goes in without
                                                     ' quotes, so it must read as a number literal.
                                                     ' Otherwise the query fails and its Catch adds
                                                     ' nothing for this row.
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = " & CelValue & " and [" & Sec_Field & "]" & " = " & CelValue & ""
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & CelValue1_in & " and [" & Pri_Field & "]" & " = " & CelValue & ""
                                                 End If
                                             ElseIf rb_Summary.Checked = True Then
                                             End If
@@ -216,9 +216,9 @@ Partial Public Class Frm_Validate_Duplicates
 
                                             If rb_Details.Checked = True Then
                                                 If gCFStr.Contains(Pri_Field) Then
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = '" & CelValueText & "'" & " And [" & Sec_Field & "]" & " = '" & CelValueText & "'"
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = '" & CelValueText & "'"
                                                 Else
-                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = " & CelValue & " And [" & Sec_Field & "]" & " = " & CelValue & ""
+                                                    GQStr = "Select " & strSelectedFieldsToDisplay & " From [" & gReFirstFld & "]" & " WHERE " & "[" & Pri_Field & "]" & " = " & CelValue & ""
                                                 End If
                                             ElseIf rb_Summary.Checked = True Then
 
@@ -278,7 +278,9 @@ Partial Public Class Frm_Validate_Duplicates
                                         n.Dispose()
                                     End If
                                 Catch ex As Exception
-
+                                    If cn2 IsNot Nothing Then cn2.Close()
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 ' Restores Excel alerts and screen updating before the message, so
@@ -446,6 +448,7 @@ Partial Public Class Frm_Validate_Duplicates
                                     MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                     Exit Sub
                                 End If
+                                Dim cn2 As OleDb.OleDbConnection = Nothing
                                 Try
                                     .DataGridView1.DataSource = cDs.Tables(0)
 
@@ -453,7 +456,6 @@ Partial Public Class Frm_Validate_Duplicates
                                     Dim cmd As OleDb.OleDbCommand = Nothing
                                     Dim Adapter As OleDb.OleDbDataAdapter = Nothing
                                     Dim dstemp As DataSet = New DataSet
-                                    Dim cn2 As OleDb.OleDbConnection
                                     cn2 = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                                     cn2.Open()
 
@@ -572,7 +574,9 @@ Partial Public Class Frm_Validate_Duplicates
                                         n.Dispose()
                                     End If
                                 Catch ex As Exception
-
+                                    If cn2 IsNot Nothing Then cn2.Close()
+                                    EndProgressBar()
+                                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 End Try
                             Else
                                 Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -610,12 +614,12 @@ Partial Public Class Frm_Validate_Duplicates
                             Exit Sub
                         End If
                         If gReGroupBy = Nothing Then
-                            ' The summary test uses In, so it counts Sec_Field values that do
+                            ' As in Details, Not In counts the Sec_Field values that do not
                             ' occur in Pri_Field. A value in 2 secondary rows gives Count 2.
-                            gREQryStr = "SELECT Distinct" & " " & "[" & Sec_Field & "]" & "," & " " & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & "[" & Sec_Field & "]"
+                            gREQryStr = "SELECT Distinct" & " " & "[" & Sec_Field & "]" & "," & " " & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " Not In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & "[" & Sec_Field & "]"
 
                         Else
-                            gREQryStr = "SELECT Distinct " & gReGroupBy & "," & "[" & Sec_Field & "]" & "," & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & gReGroupBy & ",[" & Sec_Field & "]"
+                            gREQryStr = "SELECT Distinct " & gReGroupBy & "," & "[" & Sec_Field & "]" & "," & "Count([" & Sec_Field & "]) as [Count_" & Sec_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " WHERE " & "[" & Sec_Field & "]" & " Not In" & " (SELECT " & "[" & Pri_Field & "]" & " FROM" & " " & "[" & gReFirstFld & "]" & " ) Group By " & gReGroupBy & ",[" & Sec_Field & "]"
                         End If
 
                         s = Globals.ThisAddIn.Application.ActiveWorkbook.FullName

@@ -89,69 +89,70 @@ Partial Public Class Frm_Validate_Duplicates
 											Dim sCmd As SqlClient.SqlCommand = Nothing
 											Dim sDap As SqlClient.SqlDataAdapter = Nothing
 											Dim tmpDs As New DataSet
-											Dim dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
-											dCn.Open()
-											Dim GlbCelValue As String = Nothing
-											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
-												Dim gReDrillQryStr As String = Nothing
-												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
-												If gReGroupBy <> Nothing Then
-													Dim gReGroupByCondition As String = Nothing
-													Try
-														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-															GlbCelValue = .DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value
-															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
-															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															End If
+											Using dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
+    											dCn.Open()
+    											Dim GlbCelValue As String = Nothing
+    											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
+    												Dim gReDrillQryStr As String = Nothing
+    												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
+    												If gReGroupBy <> Nothing Then
+    													Dim gReGroupByCondition As String = Nothing
+    													Try
+    														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+															GlbCelValue = Convert.ToString(.DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value)
+    															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
+    															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															End If
 
-														Next
-													Catch ex As Exception
+    														Next
+    													Catch ex As Exception
 
-													End Try
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													If rb_Details.Checked = True Then
-														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & "" & ""
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												Else
-													If rb_Details.Checked = True Then
-														If gCFStr.Contains(RngFromCol) Then
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "' And [" & MinValCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-														Else
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue And [" & MinValCol & "] = @CelValue"
-														End If
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												End If
-												Try
-													tmpDs = New DataSet
-													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
-													sCmd.CommandType = CommandType.Text
-													sCmd.CommandTimeout = 300
-													Call AssignParameters_SQL(sCmd, Nothing)
-													If gReGroupBy = Nothing AndAlso Not gCFStr.Contains(RngFromCol) Then
-														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
-													End If
-													sDap = New SqlClient.SqlDataAdapter(sCmd)
-													sDap.Fill(tmpDs)
-													sCmd.Cancel()
-													If IsNothing(DrillDataSet) Then
-														DrillDataSet = tmpDs
-													Else
-														DrillDataSet.Merge(tmpDs)
-													End If
-												Catch ex As Exception
+    													End Try
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													If rb_Details.Checked = True Then
+														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & " And [" & RngFromCol & "] = @CelValue"
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												Else
+    													If rb_Details.Checked = True Then
+    														If gCFStr.Contains(RngFromCol) Then
+															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+    														Else
+															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
+    														End If
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												End If
+    												Try
+    													tmpDs = New DataSet
+    													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
+    													sCmd.CommandType = CommandType.Text
+    													sCmd.CommandTimeout = 300
+    													Call AssignParameters_SQL(sCmd, Nothing)
+													If gReGroupBy <> Nothing OrElse Not gCFStr.Contains(RngFromCol) Then
+    														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
+    													End If
+    													sDap = New SqlClient.SqlDataAdapter(sCmd)
+    													sDap.Fill(tmpDs)
+    													sCmd.Cancel()
+    													If IsNothing(DrillDataSet) Then
+    														DrillDataSet = tmpDs
+    													Else
+    														DrillDataSet.Merge(tmpDs)
+    													End If
+    												Catch ex As Exception
 
-												End Try
-											Next
-											dCn.Close()
+    												End Try
+    											Next
+    											dCn.Close()
+											End Using
 											.DataGridView1.DataSource = DrillDataSet.Tables(0)
 											cDs = New DataSet
 											cDs = DrillDataSet
@@ -166,7 +167,8 @@ Partial Public Class Frm_Validate_Duplicates
 												.Dispose()
 											End If
 										Catch ex As Exception
-
+											EndProgressBar()
+											MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 										End Try
 									End If
 								Else
@@ -260,9 +262,9 @@ Partial Public Class Frm_Validate_Duplicates
 				resultform = True
 				Try
 					Dim RngFromCol As String = Nothing
-					RngFromCol = cb_SecShtCols.SelectedItem.ToString
+					RngFromCol = cb_PriShtCols.SelectedItem.ToString
 					Dim MinValCol As String = Nothing
-					MinValCol = cb_PriShtCols.SelectedItem.ToString
+					MinValCol = cb_SecShtCols.SelectedItem.ToString
 					gReFirstFld = PriDupRepStr
 					GFName = "ValidateDuplicates"
 					gReSecFld = cboSecondarySheet.SelectedItem.ToString
@@ -308,68 +310,69 @@ Partial Public Class Frm_Validate_Duplicates
 											Dim sCmd As SqlClient.SqlCommand = Nothing
 											Dim sDap As SqlClient.SqlDataAdapter = Nothing
 											Dim tmpDs As New DataSet
-											Dim dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
-											dCn.Open()
-											Dim GlbCelValue As String = Nothing
-											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
-												Dim gReDrillQryStr As String = Nothing
-												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
-												If gReGroupBy <> Nothing Then
-													Dim gReGroupByCondition As String = Nothing
-													Try
-														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-															GlbCelValue = .DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value
-															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
-															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
-																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
-															End If
-														Next
-													Catch ex As Exception
+											Using dCn As New SqlClient.SqlConnection(Svr_ConnectionString)
+    											dCn.Open()
+    											Dim GlbCelValue As String = Nothing
+    											For gi As Integer = 0 To .DataGridView1.Rows.Count - 1
+    												Dim gReDrillQryStr As String = Nothing
+    												CelValue = .DataGridView1.Rows(gi).Cells(0).Value
+    												If gReGroupBy <> Nothing Then
+    													Dim gReGroupByCondition As String = Nothing
+    													Try
+    														For jGrp = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+															GlbCelValue = Convert.ToString(.DataGridView1.Rows(gi).Cells(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString).Value)
+    															Dim FldName As String = lstGrpSelFlds.CheckedItems.Item(jGrp).ToString
+    															If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "IIf(IsNull([" & FldName & "]),'', [" & FldName & "]) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(jGrp).ToString) Then
+    																gReGroupByCondition &= "Cstr(IIf(IsNull([" & FldName & "]),'',[" & FldName & "])) = '" & Replace(GlbCelValue, "'", "''") & "' And "
+    															End If
+    														Next
+    													Catch ex As Exception
 
-													End Try
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
-													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
-													If rb_Details.Checked = True Then
-														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & "" & ""
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												Else
-													If rb_Details.Checked = True Then
-														If gCFStr.Contains(RngFromCol) Then
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
-														Else
-															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
-														End If
-													ElseIf rb_Summary.Checked = True Then
-													End If
-												End If
-												Try
-													tmpDs = New DataSet
-													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
-													sCmd.CommandType = CommandType.Text
-													sCmd.CommandTimeout = 300
-													Call AssignParameters_SQL(sCmd, Nothing)
-													If gReGroupBy = Nothing AndAlso Not gCFStr.Contains(RngFromCol) Then
-														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
-													End If
-													sDap = New SqlClient.SqlDataAdapter(sCmd)
-													sDap.Fill(tmpDs)
-													sCmd.Cancel()
-													If IsNothing(DrillDataSet) Then
-														DrillDataSet = tmpDs
-													Else
-														DrillDataSet.Merge(tmpDs)
-													End If
-												Catch ex As Exception
+    													End Try
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("d")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("n")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd("A")
+    													gReGroupByCondition = gReGroupByCondition.TrimEnd(" ")
+    													If rb_Details.Checked = True Then
+														gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE " & gReGroupByCondition & " And [" & RngFromCol & "] = @CelValue"
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												Else
+    													If rb_Details.Checked = True Then
+    														If gCFStr.Contains(RngFromCol) Then
+    															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = '" & Replace(CelValue & "", "'", "''") & "'"
+    														Else
+    															gReDrillQryStr = "Select " & FirstSheetDislayFlds & " From [" & gReFirstFld & "] WHERE [" & RngFromCol & "] = @CelValue"
+    														End If
+    													ElseIf rb_Summary.Checked = True Then
+    													End If
+    												End If
+    												Try
+    													tmpDs = New DataSet
+    													sCmd = New SqlClient.SqlCommand(gReDrillQryStr, dCn)
+    													sCmd.CommandType = CommandType.Text
+    													sCmd.CommandTimeout = 300
+    													Call AssignParameters_SQL(sCmd, Nothing)
+													If gReGroupBy <> Nothing OrElse Not gCFStr.Contains(RngFromCol) Then
+    														sCmd.Parameters.AddWithValue("@CelValue", CelValue)
+    													End If
+    													sDap = New SqlClient.SqlDataAdapter(sCmd)
+    													sDap.Fill(tmpDs)
+    													sCmd.Cancel()
+    													If IsNothing(DrillDataSet) Then
+    														DrillDataSet = tmpDs
+    													Else
+    														DrillDataSet.Merge(tmpDs)
+    													End If
+    												Catch ex As Exception
 
-												End Try
-											Next
-											dCn.Close()
+    												End Try
+    											Next
+    											dCn.Close()
+											End Using
 											.DataGridView1.DataSource = DrillDataSet.Tables(0)
 											cDs = New DataSet
 											cDs = DrillDataSet
@@ -384,7 +387,8 @@ Partial Public Class Frm_Validate_Duplicates
 												.Dispose()
 											End If
 										Catch ex As Exception
-
+											EndProgressBar()
+											MessageBox.Show(ex.Message, "sCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
 										End Try
 									End If
 								Else
@@ -418,9 +422,9 @@ Partial Public Class Frm_Validate_Duplicates
 							AddTo_TemplateLog(1)
 						Else
 							If gReGroupBy = Nothing Then
-								gREQryStr = "SELECT Distinct [" & RngFromCol & "], Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By [" & RngFromCol & "]"
+								gREQryStr = "SELECT Distinct [" & RngFromCol & "], Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] Not In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By [" & RngFromCol & "]"
 							Else
-								gREQryStr = "SELECT Distinct [" & RngFromCol & "]," & gReGroupBy & ",Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & RngFromCol & "]"
+								gREQryStr = "SELECT Distinct [" & RngFromCol & "]," & gReGroupBy & ",Count([" & RngFromCol & "]) as [Count_" & RngFromCol & "] FROM [" & gReFirstFld & "] WHERE [" & RngFromCol & "] Not In (SELECT [" & MinValCol & "] FROM [" & gReSecFld & "] ) Group By " & gReGroupBy & ",[" & RngFromCol & "]"
 							End If
 							Dim frmResults As New FrmNavigate()
 							With frmResults

@@ -539,94 +539,95 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    ' CelValue takes the first column of the current summary row.
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            Dim groupByValue As String = Nothing
-                                            Try
-                                                ' A DBNull key in the summary grid cannot convert to
-                                                ' String, so the Catch turns it into an empty
-                                                ' string. A column name missing from the grid lands
-                                                ' there too. An empty string matches the
-                                                ' IIf(IsNull(...),'',...) clause, so null and empty
-                                                ' keys select the same detail rows.
-                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
-                                            Catch
-                                                SelValue = ""
-                                            End Try
-                                            groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            ' A group field in neither gCFStr nor gCFNum adds no
-                                            ' condition, so it does not narrow that group's detail
-                                            ' rows.
-                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                ' OleDb binds parameters by position, not by name.
-                                                ' The order of SqlParams must match the order of the
-                                                ' "?" markers in Sqlstr; the "@p" names are only
-                                                ' labels.
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                ' Numeric group fields are turned into text so they
-                                                ' can be compared with the string parameter taken
-                                                ' from the grid. Nulls become '' first, matching the
-                                                ' "" fallback in the parameter.
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            End If
-                                        Next
-                                    Catch
-                                    End Try
-                                    Dim TBDKeyCon As String = Nothing
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        ' CelValue takes the first column of the current summary row.
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                Dim groupByValue As String = Nothing
+                                                Try
+                                                    ' A DBNull key in the summary grid cannot convert to
+                                                    ' String, so the Catch turns it into an empty
+                                                    ' string. A column name missing from the grid lands
+                                                    ' there too. An empty string matches the
+                                                    ' IIf(IsNull(...),'',...) clause, so null and empty
+                                                    ' keys select the same detail rows.
+                                                    SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                                Catch
+                                                    SelValue = ""
+                                                End Try
+                                                groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                            ' A group field in none of gCFStr, gCFNum and gCFDate adds no
+                                                ' condition, so it does not narrow that group's detail
+                                                ' rows.
+                                                If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    ' OleDb binds parameters by position, not by name.
+                                                    ' The order of SqlParams must match the order of the
+                                                    ' "?" markers in Sqlstr; the "@p" names are only
+                                                    ' labels.
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) OrElse gCFDate.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                ' Numeric and date group fields are turned into text so they
+                                                    ' can be compared with the string parameter taken
+                                                    ' from the grid. Nulls become '' first, matching the
+                                                    ' "" fallback in the parameter.
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                End If
+                                            Next
+                                        Catch
+                                        End Try
+                                        Dim TBDKeyCon As String = Nothing
 
-                                    ' Strips the " And " left after the last text clause. It trims
-                                    ' trailing spaces, then every trailing d, every trailing n and
-                                    ' every trailing A, then spaces again. Example:
-                                    ' "IIf(IsNull([Region]),'', [Region]) = ? And " becomes
-                                    ' "IIf(IsNull([Region]),'', [Region]) = ?". This works because
-                                    ' each clause ends in "?" before the joiner; a clause ending
-                                    ' in d, n or A would lose those letters too.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                        ' Strips the " And " left after the last text clause. It trims
+                                        ' trailing spaces, then every trailing d, every trailing n and
+                                        ' every trailing A, then spaces again. Example:
+                                        ' "IIf(IsNull([Region]),'', [Region]) = ? And " becomes
+                                        ' "IIf(IsNull([Region]),'', [Region]) = ?". This works because
+                                        ' each clause ends in "?" before the joiner; a clause ending
+                                        ' in d, n or A would lose those letters too.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    ' SQLStrMain is set only for Details; this loop runs only
-                                    ' inside the Details branch.
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            ' Each per-group detail query may run for up to 300
-                                            ' seconds.
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        ' SQLStrMain is set only for Details; this loop runs only
+                                        ' inside the Details branch.
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                ' Each per-group detail query may run for up to 300
+                                                ' seconds.
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
+                                End Using
                                 ' If no detail query filled a table, Tables(0) throws and the
                                 ' Catch below ends the run without showing or exporting anything.
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
@@ -801,67 +802,72 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            ' A DBNull key cannot convert to String here. The
-                                            ' exception goes to the Catch below, and the
-                                            ' conditions after it for this row are not added.
-                                            SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
-                                            Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            ' NumField holds the numeric fields of the secondary
-                                            ' sheet, loaded in cb_SecSht_SelectedIndexChanged.
-                                            ' Group fields outside it are compared as text.
-                                            If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            Else
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            End If
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                            ' A DBNull key cannot convert to String here, so the
+                                            ' Catch turns it into an empty string, which matches
+                                            ' null cells through the IIf clause.
+                                            Try
+                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                            Catch
+                                                SelValue = ""
+                                            End Try
+                                                Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                                ' NumField holds the numeric fields of the secondary
+                                                ' sheet, loaded in cb_SecSht_SelectedIndexChanged.
+                                                ' Group fields outside it are compared as text.
+                                                If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                Else
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                End If
 
-                                        Next
-                                    Catch
-                                    End Try
-                                    ' Removes the trailing " And "; clauses end in "?" before the
-                                    ' joiner.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                            Next
+                                        Catch
+                                        End Try
+                                        ' Removes the trailing " And "; clauses end in "?" before the
+                                        ' joiner.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
+                                End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
                                 cDs = DrillDataSet
@@ -1074,13 +1080,13 @@ Public Class Frm_Validate_Totals
                                                 ' text uses SqlParams.Count before the Add, so the
                                                 ' text and the parameter get the same index: @p0 for
                                                 ' the first condition, @p1 for the next.
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = @p" & SqlParams.Count
+                                                Sqlstr = Sqlstr & "[" & groupByValue & "] = @p" & SqlParams.Count & " And "
                                                 SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             Else
                                                 ' The marker and the parameter share the index from
                                                 ' SqlParams.Count, so @p0 is bound to the first
                                                 ' value added.
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = @p" & SqlParams.Count & " And "
+                                                Sqlstr = Sqlstr & "[" & groupByValue & "] = @p" & SqlParams.Count & " And "
                                                 SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                             End If
 
@@ -1172,6 +1178,7 @@ Public Class Frm_Validate_Totals
                         Exit Sub
                     End If
 
+                    gREQryStr = "SELECT " & gReGroupBy & ",Sum([" & PriCol & "]) as [SumOf_" & PriCol & "],Sum([" & SecCol & "]) as [SumOf_" & SecCol & "],Round(Sum([" & PriCol & "]) - Sum([" & SecCol & "]),0) as Diff FROM [" & gReFirstFld & "] Group By " & gReGroupBy & " Having Round((Sum([" & PriCol & "]) - Sum([" & SecCol & "])),0) <> 0"
                     Dim x_S As New FrmNavigate
                     Dim y_S As FrmNavigate = x_S
                     If Server_Connection.FrmResultsEarlyBinding() = True Then
@@ -1320,7 +1327,7 @@ Public Class Frm_Validate_Totals
                                                 If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
                                                     Sqlstr = Sqlstr & "[" & groupByValue & "] is Null  " & " And "
                                                 ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  is Null  "
+                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  is Null  " & " And "
                                                 End If
                                             Else
                                                 SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
@@ -1329,7 +1336,7 @@ Public Class Frm_Validate_Totals
                                                     Sqlstr = Sqlstr & "[" & groupByValue & "] = @p" & SqlParams.Count & " And "
                                                     SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                                 ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  = @p" & SqlParams.Count
+                                                    Sqlstr = Sqlstr & "[" & groupByValue & "]  = @p" & SqlParams.Count & " And "
                                                     SqlParams.Add(New SqlParameter("@p" & SqlParams.Count, If(SelValue, "")))
                                                 End If
                                             End If
@@ -1422,6 +1429,7 @@ Public Class Frm_Validate_Totals
                         Exit Sub
                     End If
 
+                    gREQryStr = "SELECT " & gReGroupBy & ",Sum([" & PriCol & "]) as [SumOf_" & PriCol & "],Sum([" & SecCol & "]) as [SumOf_" & SecCol & "],Round(Sum([" & PriCol & "]) - Sum([" & SecCol & "]),0) as Diff FROM [" & gReFirstFld & "] Group By " & gReGroupBy & " Having Round((Sum([" & PriCol & "]) - Sum([" & SecCol & "])),0) <> 0"
                     Dim x_S As New FrmNavigate
                     Dim y_S As FrmNavigate = x_S
                     If Server_Connection.FrmResultsEarlyBinding() = True Then
@@ -1634,7 +1642,7 @@ Public Class Frm_Validate_Totals
             resultform = False
             DetailsOrSummary = ""
             Dim ShtName As String = Nothing
-            ShtName = cb_PrimarySht.SelectedItem.ToString
+            ShtName = tabname.Substring(0, tabname.Length - 1)
             If rb_Details.Checked = True And rb_Summary.Checked = True Then
                 resultform = False
             Else
@@ -1715,70 +1723,71 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            Dim groupByValue As String = Nothing
-                                            Try
-                                                ' As in ValidateSingleSheets, a null or missing key
-                                                ' becomes an empty string, which matches null cells
-                                                ' through the IIf clause.
-                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
-                                            Catch
-                                                SelValue = ""
-                                            End Try
-                                            groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
-                                            End If
-                                        Next
-                                    Catch
-                                    End Try
-                                    Dim TBDKeyCon As String = Nothing
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                                Dim groupByValue As String = Nothing
+                                                Try
+                                                    ' As in ValidateSingleSheets, a null or missing key
+                                                    ' becomes an empty string, which matches null cells
+                                                    ' through the IIf clause.
+                                                    SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                                Catch
+                                                    SelValue = ""
+                                                End Try
+                                                groupByValue = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                                If gCFStr.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                            ElseIf gCFNum.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) OrElse gCFDate.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                End If
+                                            Next
+                                        Catch
+                                        End Try
+                                        Dim TBDKeyCon As String = Nothing
 
-                                    ' Removes the trailing " And " exactly as in
-                                    ' ValidateSingleSheets; clauses end in "?" before the joiner.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                        ' Removes the trailing " And " exactly as in
+                                        ' ValidateSingleSheets; clauses end in "?" before the joiner.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
+                                End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
                                 cDs = DrillDataSet
@@ -1860,7 +1869,7 @@ Public Class Frm_Validate_Totals
             resultform = False
             DetailsOrSummary = ""
             Dim ShtName As String = Nothing
-            ShtName = cb_PrimarySht.SelectedItem.ToString
+            ShtName = tabname.Substring(0, tabname.Length - 1)
             If rb_Details.Checked = True And rb_Summary.Checked = True Then
                 resultform = False
             Else
@@ -1940,64 +1949,69 @@ Public Class Frm_Validate_Totals
                                 Dim oleCmd As OleDbCommand = Nothing
                                 Dim oleAdp As OleDbDataAdapter = Nothing
                                 Dim ds As DataSet = New DataSet
-                                Dim oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
-                                oleConn.Open()
-                                Dim SelValue As String = Nothing
-                                For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
-                                    Dim SQLStrMain As String = Nothing
-                                    CelValue = x.DataGridView1.Rows(I).Cells(0).Value
-                                    Dim Sqlstr As String = Nothing
-                                    Dim SqlParams As New List(Of OleDbParameter)
-                                    Try
-                                        For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
-                                            SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
-                                            Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
-                                            If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
-                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ?"
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                Using oleConn As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                                    oleConn.Open()
+                                    Dim SelValue As String = Nothing
+                                    For I As Integer = 0 To x.DataGridView1.Rows.Count - 1
+                                        Dim SQLStrMain As String = Nothing
+                                        CelValue = x.DataGridView1.Rows(I).Cells(0).Value
+                                        Dim Sqlstr As String = Nothing
+                                        Dim SqlParams As New List(Of OleDbParameter)
+                                        Try
+                                            For iCondition As Integer = 0 To lstGrpSelFlds.CheckedItems.Count - 1
+                                            Try
+                                                SelValue = x.DataGridView1.Rows(I).Cells(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString).Value
+                                            Catch
+                                                SelValue = ""
+                                            End Try
+                                                Dim groupByValue As String = lstGrpSelFlds.CheckedItems.Item(iCondition).ToString
+                                                If NumField.Contains(lstGrpSelFlds.CheckedItems.Item(iCondition).ToString) Then
+                                                Sqlstr = Sqlstr & " Cstr(IIf(IsNull([" & groupByValue & "]),'',[" & groupByValue & "])) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
 
-                                            Else
-                                                Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
-                                                SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
+                                                Else
+                                                    Sqlstr = Sqlstr & "IIf(IsNull([" & groupByValue & "]),'', [" & groupByValue & "]) = ? And "
+                                                    SqlParams.Add(New OleDbParameter("@p" & SqlParams.Count, If(SelValue, "")))
 
-                                            End If
+                                                End If
 
-                                        Next
-                                    Catch
-                                    End Try
-                                    ' Removes the trailing " And " exactly as in
-                                    ' ValidateMultipleSheets; clauses end in "?" before the
-                                    ' joiner.
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
-                                    Sqlstr = Sqlstr.TrimEnd("d")
-                                    Sqlstr = Sqlstr.TrimEnd("n")
-                                    Sqlstr = Sqlstr.TrimEnd("A")
-                                    Sqlstr = Sqlstr.TrimEnd(" ")
+                                            Next
+                                        Catch
+                                        End Try
+                                        ' Removes the trailing " And " exactly as in
+                                        ' ValidateMultipleSheets; clauses end in "?" before the
+                                        ' joiner.
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
+                                        Sqlstr = Sqlstr.TrimEnd("d")
+                                        Sqlstr = Sqlstr.TrimEnd("n")
+                                        Sqlstr = Sqlstr.TrimEnd("A")
+                                        Sqlstr = Sqlstr.TrimEnd(" ")
 
-                                    If rb_Details.Checked = True Then
-                                        SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
-                                    ElseIf rb_Summary.Checked = True Then
-                                    End If
-                                    Try
-                                        ds = New DataSet
-                                        oleCmd = New OleDbCommand(SQLStrMain, oleConn)
-                                        With oleCmd
-                                            .CommandType = CommandType.Text
-                                            .CommandTimeout = 300
-                                        End With
-                                        AssignParameters(oleCmd, SqlParams.ToArray())
-                                        oleAdp = New OleDbDataAdapter(oleCmd)
-                                        oleAdp.Fill(ds)
-                                        oleCmd.Cancel()
-                                        If IsNothing(DrillDataSet) Then
-                                            DrillDataSet = ds
-                                        Else
-                                            DrillDataSet.Merge(ds)
+                                        If rb_Details.Checked = True Then
+                                            SQLStrMain = "Select " & SelFieldstoDisplay & " From [" & gReFirstFld & "] WHERE " & Sqlstr & ""
+                                        ElseIf rb_Summary.Checked = True Then
                                         End If
-                                    Catch as1 As Exception
-                                    End Try
-                                Next
-                                oleConn.Close()
+                                        Try
+                                            ds = New DataSet
+                                            oleCmd = New OleDbCommand(SQLStrMain, oleConn)
+                                            With oleCmd
+                                                .CommandType = CommandType.Text
+                                                .CommandTimeout = 300
+                                            End With
+                                            AssignParameters(oleCmd, SqlParams.ToArray())
+                                            oleAdp = New OleDbDataAdapter(oleCmd)
+                                            oleAdp.Fill(ds)
+                                            oleCmd.Cancel()
+                                            If IsNothing(DrillDataSet) Then
+                                                DrillDataSet = ds
+                                            Else
+                                                DrillDataSet.Merge(ds)
+                                            End If
+                                        Catch as1 As Exception
+                                        End Try
+                                    Next
+                                    oleConn.Close()
+                                End Using
                                 x.DataGridView1.DataSource = DrillDataSet.Tables(0)
                                 cDs = New DataSet
                                 cDs = DrillDataSet

@@ -680,7 +680,7 @@ Public Class Investigate2Tests
     End Sub
 
     <Fact>
-    Public Sub Mnu_Duplicates_ShowsTheRowsWhoseValueStandsInBothColumns()
+    Public Sub Mnu_Duplicates_ShowsEveryRowOfABuyerFoundAmongTheSellers()
         Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
                            {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
         Dim found As New List(Of String)
@@ -694,8 +694,155 @@ Public Class Investigate2Tests
                                                     AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
                                                     Click(f, "Btn_OK")
                                                 End Sub))), res, res, res, res)
-        ' Acme and Gamma are Buyers found among the Sellers; the details are the rows holding the value in both columns
-        Assert.Equal({"Acme|Acme|25"}, found.ToArray())
+        ' Acme and Gamma are Buyers found among the Sellers; the details are their rows, as the Summary counts them
+        Assert.Equal({"Acme|Acme|25", "Acme|Beta|100", "Gamma|Acme|200"}, found.OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ''' <summary>Validate Totals, Details: the rows of each group whose Booked and Paid totals differ.</summary>
+    <Theory>
+    <InlineData("Year,Party")>
+    <InlineData("Dated")>
+    Public Sub Mnu_Totals_Details_ListsTheRowsOfTheGroupWhoseTotalsDiffer(groups As String)
+        Dim a As New AddIn({"Year", "Party", "Booked", "Paid", "Dated"}, {2023, "Acme", 100, 100, #1/5/2024#},
+                           {2024, "Acme", 200, 150, #1/6/2024#}, {2024, "Beta", 80, 80, #1/7/2024#}, {2024, "Acme", 10, 10, #1/8/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 4)
+        a.Press("Mnu_Totals",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriCol"), "Booked")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecCol"), "Paid")
+                                                    AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), groups.Split(","c))
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                                                    Click(f, "btn_Validate")
+                                                End Sub))), res, res, res, res)
+        ' a numeric group field ahead of a text one, or a date group field: only the group of 2024 / Acme, or of
+        ' 6 Jan 2024, differs (200 + 10 against 150 + 10, or 200 against 150)
+        Assert.Equal(If(groups = "Dated", {"2024|Acme|200|150"}, {"2024|Acme|200|150", "2024|Acme|10|10"}), found.ToArray())
+    End Sub
+
+    ''' <summary>Secondary with Summary counts the Sellers that no Buyer holds, as Secondary with Details lists them.</summary>
+    <Fact>
+    Public Sub Mnu_Duplicates_SecondarySummaryCountsTheSecondaryValuesMissingFromThePrimaryColumn()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
+                           {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        a.Press("Mnu_Duplicates",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                    AddIn.Ctl(Of RadioButton)(f, "Rb_Secondary").Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), res, res, res, res)
+        ' Beta sells once and buys never; Acme and Gamma are Buyers too
+        Assert.Equal({"Beta|1"}, found.ToArray())
+    End Sub
+
+    ''' <summary>As eLambda runs it over a listed workbook that is not open and the open one: the closed one is reported and
+    ''' skipped, so the open workbook gets its one result sheet.</summary>
+    <Fact>
+    Public Sub Mnu_Duplicates_ViaELambda_SkipsAListedWorkbookThatIsNotOpen()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Try
+            a.Press("Mnu_Duplicates",
+                    Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {"Closed.xlsx", a.Excel.ActiveWorkbook.Name}
+                                                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                                                        AddIn.Ctl(Of RadioButton)(f, "rb_Singleworksheet").Checked = True
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                                                        Click(f, "Btn_OK")
+                                                    End Sub))))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim sheets = a.Excel.ActiveWorkbook.Worksheets.Cast(Of Object)().Select(Function(w) CStr(w.Name)).ToArray()
+        Assert.Equal({"Sheet1", "ValidateDuplicates"}, sheets)
+        Assert.Equal({"The workbook ""Closed.xlsx"" could not be activated and was skipped."}, a.Messages)
+    End Sub
+
+    ''' <summary>As eLambda runs it on two sheets whose key columns are named differently (Buyer, Vendor): Secondary lists the
+    ''' rows of the Buyers no Vendor holds, and Primary grouped by Seller the rows of the Buyers a Vendor holds.</summary>
+    <Theory>
+    <InlineData("Rb_Secondary", Nothing, "Gamma|Acme|200,Delta|Gamma|50")>
+    <InlineData("Rb_Primary", "Seller", "Acme|Acme|25,Acme|Beta|100")>
+    Public Sub Mnu_Duplicates_ViaELambda_TwoSheetsWithKeysNamedDifferentlyDrillOnTheKey(check As String, group As String, expected As String)
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, #1/5/2024#}, {"Gamma", "Acme", 200, #2/6/2024#},
+                           {"Delta", "Gamma", 50, #3/7/2024#}, {"Acme", "Acme", 25, #4/8/2024#})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws2 = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws2.Name = "Rates"
+        ws2.Cells(1, 1).Value = "Vendor" : ws2.Cells(2, 1).Value = "Acme" : ws2.Cells(3, 1).Value = "Beta"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Try
+            a.Press("Mnu_Duplicates",
+                    Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                        SolroTix.GlobalVariable1.eLambda_Status = "True"
+                                                        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+                                                        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1"}
+                                                        AddIn.Ctl(Of RadioButton)(f, "rb_multipleSheet").Checked = True
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                                                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Vendor")
+                                                        AddIn.Ctl(Of RadioButton)(f, check).Checked = True
+                                                        If group IsNot Nothing Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), group)
+                                                        Click(f, "Btn_OK")
+                                                    End Sub))))
+        Finally
+            SolroTix.GlobalVariable1.eLambda_Status = "False"
+        End Try
+        Dim ws = SheetNamed(a, "ValidateDuplicates")
+        Dim rows As New List(Of String)
+        Dim r = 2
+        While CStr(ws.Cells(r, 1).Value) <> ""
+            rows.Add(String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value))))
+            r += 1
+        End While
+        Assert.Equal(expected.Split(","c), rows.ToArray())
+    End Sub
+
+    ''' <summary>Multiple sheets: Sheet1's Party against the Rates sheet's Client (key columns named differently);
+    ''' the form wants a date field.</summary>
+    Private Shared Function DuplicatesOnTwoSheets(mode As String, result As String, grouped As Boolean) As String()
+        Dim a As New AddIn({"Party", "Region", "Amount", "Dated"}, {"Acme", "North", 100, #1/5/2024#}, {"Beta", "South", 200, #2/6/2024#},
+                           {"Acme", "South", 50, #3/7/2024#}, {"Gamma", "North", 75, #4/8/2024#})
+        Dim wb = a.Excel.ActiveWorkbook
+        Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
+        ws.Name = "Rates"
+        ws.Cells(1, 1).Value = "Client" : ws.Cells(2, 1).Value = "Acme" : ws.Cells(3, 1).Value = "Delta"
+        wb.Worksheets("Sheet1").Activate()
+        wb.Save()
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found)
+        a.Press("Mnu_Duplicates",
+                Answer(Sub(f) f.BeginInvoke(New Action(Sub()
+                                                    AddIn.Ctl(Of RadioButton)(f, "rb_multipleSheet").Checked = True
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cboSecondarySheet"), "Rates")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Party")
+                                                    Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Client")
+                                                    If grouped Then AddIn.Tick(AddIn.Ctl(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                                                    AddIn.Ctl(Of RadioButton)(f, mode).Checked = True
+                                                    AddIn.Ctl(Of RadioButton)(f, result).Checked = True
+                                                    Click(f, "Btn_OK")
+                                                End Sub))), res, res, res, res)
+        Return found.OrderBy(Function(x) x).ToArray()
+    End Function
+
+    <Fact>
+    Public Sub Mnu_Duplicates_MultipleSheets_AvailableInBothShowsThePrimaryRowsOfTheMatchedKeys()
+        Assert.Equal({"Acme|North|100", "Acme|South|50"}, DuplicatesOnTwoSheets("Rb_Primary", "rb_Details", False))
+        ' grouped by Region: each group's rows of the matched key only (Gamma shares North with Acme but has no match)
+        Assert.Equal({"Acme|North|100", "Acme|South|50"}, DuplicatesOnTwoSheets("Rb_Primary", "rb_Details", True))
+    End Sub
+
+    <Fact>
+    Public Sub Mnu_Duplicates_MultipleSheets_UniqueInBothListsAndCountsThePrimaryKeysMissingFromTheSecondary()
+        Assert.Equal({"Beta|South|200", "Gamma|North|75"}, DuplicatesOnTwoSheets("Rb_Secondary", "rb_Details", False))
+        Assert.Equal({"Beta|1", "Gamma|1"}, DuplicatesOnTwoSheets("Rb_Secondary", "rb_Summary", False))
     End Sub
 
     <Fact>
@@ -987,6 +1134,30 @@ Public Class Investigate2Tests
         Assert.Equal("Valid", CStr(ws.Cells(4, 3).Value))
     End Sub
 
+    ''' <summary>Ignore 91: a plain ten-digit number that begins with 91 keeps its 91 and is valid.</summary>
+    <Fact>
+    Public Sub Mnu_ValidateMobileNumber_Ignore91KeepsATenDigitNumberThatBeginsWith91()
+        Dim a As New AddIn({"Name", "Mobile"}, {"A", 9123456789.0}, {"B", 919123456789.0})
+        a.Press("Mnu_ValidateMobileNumber",
+                Sub(f)
+                    Pick(AddIn.Ctl(Of ComboBox)(f, "Cbo_GSTINField"), "Mobile")
+                    AddIn.Ctl(Of CheckBox)(f, "Chk_Ignore91").Checked = True
+                    Click(f, "Btn_OK")
+                End Sub)
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(1)
+        Assert.Equal("Valid", CStr(ws.Cells(2, 3).Value))
+        Assert.Equal("Valid", CStr(ws.Cells(3, 3).Value))
+    End Sub
+
+    ''' <summary>OK with no column picked: asked to pick one, and the sheet gets no status column.</summary>
+    <Fact>
+    Public Sub Mnu_ValidateMobileNumber_NoColumnPickedAsksForOne()
+        Dim a As New AddIn({"Name", "Mobile"}, {"A", 9876543210.0})
+        a.Press("Mnu_ValidateMobileNumber", Sub(f) Click(f, "Btn_OK"))
+        Assert.True(a.Messages.Contains("Please Select Column Name"), String.Join("|", a.Messages))
+        Assert.Null(a.Excel.ActiveWorkbook.Worksheets(1).Cells(1, 3).Value)
+    End Sub
+
     ''' <summary>A sheet with no column of the type the job needs: the handler's own message, no dialog.</summary>
     <Theory>
     <InlineData("Mnu_VerifyNumbers", "No Numeric Fields Available")>
@@ -1275,13 +1446,13 @@ Public Class Investigate2Tests
         Return found
     End Function
 
-    ''' <summary>Details of Acme and Gamma (Buyers found among the Sellers): the rows holding the value in both columns, on one
-    ''' sheet and with the Sellers of a second sheet (the drill-down reads both columns of the primary sheet).</summary>
+    ''' <summary>Details of Acme and Gamma (Buyers found among the Sellers): every row of such a Buyer, whatever its own
+    ''' Seller, on one sheet and with the Sellers of a second sheet.</summary>
     <Fact>
-    Public Sub Mnu_Existance_Details_ListTheRowsHoldingTheValueInBothColumns()
+    Public Sub Mnu_Existance_Details_ListEveryRowOfAFoundValue()
         Dim rows = {New Object() {"Buyer", "Seller", "Amount", "Dated"}, New Object() {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
                     New Object() {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, New Object() {"Gamma", "Gamma", 50, New DateTime(2024, 3, 7)}, New Object() {"Acme", "Acme", 25, New DateTime(2024, 4, 8)}}
-        Assert.Equal({"Acme|Acme|25", "Gamma|Gamma|50"}, ExistenceDetails(New AddIn(rows), Nothing).OrderBy(Function(x) x).ToArray())
+        Assert.Equal({"Acme|Acme|25", "Acme|Beta|100", "Gamma|Acme|200", "Gamma|Gamma|50"}, ExistenceDetails(New AddIn(rows), Nothing).OrderBy(Function(x) x).ToArray())
         Dim a As New AddIn(rows)
         Dim wb = a.Excel.ActiveWorkbook
         Dim ws = wb.Worksheets.Add(After:=wb.Worksheets(1))
@@ -1289,7 +1460,7 @@ Public Class Investigate2Tests
         ws.Cells(1, 1).Value = "Seller" : ws.Cells(2, 1).Value = "Acme" : ws.Cells(3, 1).Value = "Zeta"
         wb.Worksheets("Sheet1").Activate()
         wb.Save()
-        Assert.Equal({"Acme|Acme|25"}, ExistenceDetails(a, "Old").ToArray())
+        Assert.Equal({"Acme|Acme|25", "Acme|Beta|100"}, ExistenceDetails(a, "Old").OrderBy(Function(x) x).ToArray())
     End Sub
 
     <Fact>
@@ -1315,6 +1486,44 @@ Public Class Investigate2Tests
                            Click(f, "Btn_OK")
                        End Sub), result, result, result)
         Assert.Equal({"Acme:2", "Gamma:1"}, found.OrderBy(Function(x) x).ToArray())
+    End Sub
+
+    ''' <summary>As eLambda runs the Details on a listed sheet: the exported sheet holds every row of a found Buyer.</summary>
+    <Fact>
+    Public Sub Mnu_Existance_ViaELambda_Details_ExportsEveryRowOfAFoundValue()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
+                           {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, {"Gamma", "Gamma", 50, New DateTime(2024, 3, 7)}, {"Acme", "Acme", 25, New DateTime(2024, 4, 8)})
+        a.Press("Mnu_Existance",
+                Answer(Sub(f)
+                           SolroTix.GlobalVariable1.eLambda_Status = "True"
+                           SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(a.Excel.ActiveWorkbook.Name)
+                           SolroTix.GlobalVariable1.eLambda_WorksheetNames.Add("Sheet1")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                           AddIn.Ctl(Of RadioButton)(f, "rb_Details").Checked = True
+                           Click(f, "Btn_OK")
+                       End Sub))
+        Dim ws = a.Excel.ActiveWorkbook.Worksheets(2)
+        Dim got = Enumerable.Range(2, 5).Select(Function(r) String.Join("|", Enumerable.Range(1, 3).Select(Function(c) CStr(ws.Cells(r, c).Value & "")))).ToArray()
+        Assert.Equal({"Acme|Beta|100", "Acme|Acme|25", "Gamma|Acme|200", "Gamma|Gamma|50", "||"}, got)
+    End Sub
+
+    ''' <summary>Not Exists with Summary counts the Sellers missing from the Buyers (Beta), as its Details lists them.</summary>
+    <Fact>
+    Public Sub Mnu_Existance_NotExistsSummary_CountsTheValuesMissingFromTheOtherColumn()
+        Dim a As New AddIn({"Buyer", "Seller", "Amount", "Dated"}, {"Acme", "Beta", 100, New DateTime(2024, 1, 5)},
+                           {"Gamma", "Acme", 200, New DateTime(2024, 2, 6)}, {"Delta", "Gamma", 50, New DateTime(2024, 3, 7)}, {"Acme", "Acme", 25, New DateTime(2024, 4, 8)})
+        Dim found As New List(Of String)
+        Dim res = ResultGrid(found, 2)
+        a.Press("Mnu_Existance",
+                Answer(Sub(f)
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_PriShtCols"), "Buyer")
+                           Pick(AddIn.Ctl(Of ComboBox)(f, "cb_SecShtCols"), "Seller")
+                           AddIn.Ctl(Of RadioButton)(f, "Rb_Secondary").Checked = True
+                           AddIn.Ctl(Of RadioButton)(f, "rb_Summary").Checked = True
+                           Click(f, "Btn_OK")
+                       End Sub), res, res, res)
+        Assert.Equal({"Beta|1"}, found.ToArray())
     End Sub
 
     ''' <summary>Quick Join matches on the checked secondary key wherever it stands, reads an added column past the primary's

@@ -366,6 +366,68 @@ Public Class Investigate3Tests
         Assert.Equal("Bolt||1|70|70|70|70|0|70|", Row(ws, 3, 10))
     End Sub
 
+    ' Summary with no summary column picked is refused and the dialog stays open: Excel's screen updating and alerts
+    ' are on again while the user picks one (read before the ribbon button's own reset after the dialog).
+    <Fact>
+    Public Sub Mnu_Range_SummaryWithNoSummaryColumnGivesExcelBackItsScreen()
+        Dim a As New AddIn(TwoAcme)
+        Dim screenOn As Boolean
+        a.Press("Mnu_Range", Sub(f)
+                                 AddIn.Ctl(Of RadioButton)(f, "rb_ResultsSummary").Checked = True
+                                 f.BeginInvoke(New Action(Sub()
+                                                              AddIn.Ctl(Of Button)(f, "btn_ok").PerformClick()
+                                                              screenOn = f.Visible AndAlso a.Excel.ScreenUpdating AndAlso a.Excel.DisplayAlerts
+                                                              If Not f.IsDisposed AndAlso f.Visible Then f.Close()
+                                                          End Sub))
+                             End Sub)
+        Assert.Equal({"Please select summary column."}, a.Messages.ToArray())
+        Assert.True(screenOn)
+    End Sub
+
+    ' A sheet with no text column offers no primary column, but the dialog still lists the columns to transpose and
+    ' its defaults.
+    <Fact>
+    Public Sub Mnu_Range_OnASheetWithNoTextColumnStillListsTheColumnsToTranspose()
+        Dim shown As String = Nothing
+        Run({New Object() {"Qty", "Amount"}, New Object() {2, 100}, New Object() {3, 70}}, "Mnu_Range",
+            Sub(f)
+                shown = String.Join("|", AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn").Items.Cast(Of Object)()) & " " & AddIn.Ctl(Of TextBox)(f, "txt_Resultcondition").Text
+                f.Close()
+            End Sub)
+        Assert.Equal("Qty|Amount 25", shown)
+    End Sub
+
+    ' An empty Variances threshold is no threshold (as 0): Acme is kept (Bolt, one record, fails the occurrence count the
+    ' box ticks), and the data sheet is left as it was.
+    <Fact>
+    Public Sub Mnu_Range_EmptyVariancesThresholdKeepsTheGroupsAndTheData()
+        Dim a = Run(TwoAcme, "Mnu_Range",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn"), "Amount")
+                        Field(Of CheckBox)(f, "Chk_Variances").Checked = True
+                        Field(Of TextBox)(f, "txt_Resultcondition").Text = ""
+                        Click(f, "btn_ok")
+                    End Sub)
+        Assert.Equal("Acme||2|140|70|40|100|1.5|100|40", Row(SheetNamed(a, "Sheet1_CT"), 2, 10))
+        Assert.Equal("Party|Qty|Rate|Amount|", Row(SheetNamed(a, "Sheet1"), 1, 5))
+    End Sub
+
+    ' A group value with a comma in it ("North, East") is matched as it stands, so its row is in the result.
+    <Fact>
+    Public Sub Mnu_Range_GroupValueWithACommaKeepsItsRows()
+        Dim a = Run({New Object() {"Party", "Region", "Amount"}, New Object() {"Acme", "North, East", 100},
+                     New Object() {"Bolt", "South", 70}, New Object() {"Acme", "North, East", 40}}, "Mnu_Range",
+                    Sub(f)
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_BaseColumn"), "Party")
+                        Pick(AddIn.Ctl(Of ComboBox)(f, "cb_TransposeColumn"), "Amount")
+                        AddIn.Tick(Field(Of CheckedListBox)(f, "lstGrpSelFlds"), "Region")
+                        Click(f, "btn_ok")
+                    End Sub)
+        Dim ws = SheetNamed(a, "Extracted_Range_CT")
+        Assert.Equal({"North, East|Acme||2|140", "South|Bolt||1|70"}, {Row(ws, 2, 5), Row(ws, 3, 5)})
+    End Sub
+
     <Fact>
     Public Sub Mnu_forPivotColumns_PutsTheValuesUnderAColumnPerPivotValue()
         Dim a = Run(TwoAcme, "Mnu_forPivotColumns",
