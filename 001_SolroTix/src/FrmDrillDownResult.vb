@@ -172,7 +172,7 @@ Public Class FrmDrillDownResult
         DataGridView1.Font = gOptionsResultsGrid_Font
 
 
-        ' Options "0" and "2" give Raised borders, "1" Single. Any value outside "0" to "10" gives Custom.
+        ' Options "0" and "2" give Raised borders, "1" Single. Any value outside "0" to "10" gives Single.
         Select Case gOptionsMainGrid_GridLines
             Case Is = "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -197,7 +197,7 @@ Public Class FrmDrillDownResult
             Case Is = "10"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Case Else
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
         End Select
         For Each DC As Object In Me.DataGridView1.Columns()
             ' Column value types map to tags: "S" for text, "c" for numeric and "D" for date. Any

@@ -393,7 +393,7 @@ Public Class FrmDynamicFilter
         DataGridView1.RowHeadersDefaultCellStyle.SelectionForeColor = gOptionsResultsGrid_ForeColor
         DataGridView1.ForeColor = gOptionsMainGrid_ForeColor
         DataGridView1.Font = gOptionsResultsGrid_Font
-        ' Options "0" and "2" give Raised borders, "1" Single, and any value not listed gives Custom.
+        ' Options "0" and "2" give Raised borders, "1" Single, and any value not listed gives Single.
         Select Case gOptionsMainGrid_GridLines
             Case "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -418,7 +418,7 @@ Public Class FrmDynamicFilter
             Case "10"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Case Else
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
         End Select
         ' The tags are the keys ShowStatistics switches on: "S" for text, "c" for numbers and "D"
         ' for dates. Types not listed get no tag.

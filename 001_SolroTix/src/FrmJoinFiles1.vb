@@ -1242,7 +1242,7 @@ Public Class FrmJoinFiles1
             DataGridView2.Font = gOptionsResultsGrid_Font
             'Sets the GridLines based on User Options
             Select Case gOptionsMainGrid_GridLines
-                ' Options 0 and 2 give raised borders, 1 single, and any unlisted value gives Custom.
+                ' Options 0 and 2 give raised borders, 1 single, and any unlisted value gives Single.
                 Case "0"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Raised
                 Case "1"
@@ -1266,7 +1266,7 @@ Public Class FrmJoinFiles1
                 Case "10"
                     DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
                 Case Else
-                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                    DataGridView2.CellBorderStyle = DataGridViewCellBorderStyle.Single
             End Select
 
             'Code added for SetTagColumnProperty

@@ -73,9 +73,9 @@ Partial Public Class FrmResultForm
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.RaisedHorizontal
             Case "10" '    DataGridViewCellBorderStyle.SunkenHorizontal
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
-            ' Any value outside "0" to "10", including an empty one, gives Custom borders.
+            ' Any value outside "0" to "10", including an empty one, gives Single borders.
             Case Else
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
         End Select
 
         ' Any column type is read through its DataGridViewColumn value type. Types not listed

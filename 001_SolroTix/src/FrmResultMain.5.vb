@@ -31,7 +31,7 @@ Partial Public Class FrmResultMain
 
         Me.DataGridView1.Font = gOptionsResultsGrid_Font
 
-        ' Codes outside "0" to "10", including an unset option, fall through to Custom.
+        ' Codes outside "0" to "10", including an unset option, fall through to Single.
         Select Case gOptionsMainGrid_GridLines
             Case "0"
                 Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -56,7 +56,7 @@ Partial Public Class FrmResultMain
             Case "10"
                 Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Case Else
-                Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                Me.DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
 
         End Select
 

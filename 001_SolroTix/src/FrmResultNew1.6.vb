@@ -315,7 +315,7 @@ ReportD:
 
 
         DataGridView1.Font = GlobalVariable1.gOptionsResultsGrid_Font
-        ' Options "0" and "2" give Raised, "1" Single. Any value outside "0" to "10" gives Custom.
+        ' Options "0" and "2" give Raised, "1" Single. Any value outside "0" to "10" gives Single.
         Select Case GlobalVariable1.gOptionsMainGrid_GridLines
             Case "0"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -340,7 +340,7 @@ ReportD:
             Case "10"
                 DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.SunkenHorizontal
             Case Else
-                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Custom
+                DataGridView1.CellBorderStyle = DataGridViewCellBorderStyle.Single
         End Select
 Err_Proc:
         Try
