@@ -254,7 +254,7 @@ Partial Public Class Frm_MVF
 
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim MyFilePath As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = temp_sheetname & "_" & (jq + 1) & "_" & ExcelSheetLoc_WBName
+                                                NewFileName = temp_sheetname & "_" & (jq + 1) & "_1stMVF_" & ExcelSheetLoc_WBName
 
                                                 Dim CntNos As Integer = 0
                                                 CntNos = AryClassifyFld.Count
@@ -362,7 +362,7 @@ NextRecord:             gReMinVal = "Low"
 
                                             If ExcelSheetLoc_NewWB = "New_WB" Then
                                                 Dim MyFilePath As String = ExcelSheetLoc_WBLocation
-                                                NewFileName = temp_sheetname & "_" & (jq + 1) & "_" & ExcelSheetLoc_WBName
+                                                NewFileName = temp_sheetname & "_" & (jq + 1) & "_2ndMVF_" & ExcelSheetLoc_WBName
 
                                                 Dim CntNos As Integer = 0
                                                 CntNos = AryClassifyFld.Count
