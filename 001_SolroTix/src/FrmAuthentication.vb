@@ -148,7 +148,6 @@ Public Class FrmAuthentication
 
         Dim tmptyp As String = Nothing
         Dim tmp As String = Nothing
-        Dim j As Integer
         Dim cnn As OleDbConnection
         Dim schemaTable As DataTable
         Dim i As Integer
@@ -164,7 +163,7 @@ Public Class FrmAuthentication
         SecColType.Clear()
 
         For i = 0 To dt.Rows.Count - 1
-            If schemaTable.Rows(j)("TABLE_TYPE").ToString = "TABLE" Then
+            If schemaTable.Select("TABLE_NAME = '" & dt.Rows(i)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Select Case (dt.Rows(i)("DATA_TYPE")) ' text
                     Case 130, 201, 129, 202
                         SecColName.Add(dt.Rows(i)("COLUMN_NAME").ToString)

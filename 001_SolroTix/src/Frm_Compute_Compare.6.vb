@@ -22,12 +22,11 @@ Partial Public Class Frm_Compute_Compare
         oleDbcon = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
         oleDbcon.Open()
 
-        Dim tblI As Integer
         Dim tbls As DataTable = oleDbcon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing})
         Dim cols As DataTable = oleDbcon.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, setabname, Nothing})
         Dim tt As Boolean
         For col = 0 To cols.Rows.Count - 1
-            If tbls.Rows(tblI).Item("TABLE_TYPE").ToString = "TABLE" Then
+            If tbls.Select("TABLE_NAME = '" & cols.Rows(col)("TABLE_NAME").ToString.Replace("'", "''") & "' AND TABLE_TYPE = 'TABLE'").Length > 0 Then
                 Dim col2 = cols.Rows(col).Item("DATA_TYPE")
                 tt = col2 = 130 Or col2 = 201 Or col2 = 129 Or col2 = 202
                 If tt Then
