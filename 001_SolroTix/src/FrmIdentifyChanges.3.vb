@@ -244,8 +244,8 @@ Partial Public Class FrmIdentifyChanges
                 End Try
 
 
-                ' The secondary file is closed once its column count is read. Its data is read
-                ' below through SelWBFilePath, not from the open workbook.
+                ' The secondary file is closed here. Its data is read below through
+                ' SelWBFilePath, not from the open workbook.
                 If RadioLocation.Checked = True Then
                     Try
                         Globals.ThisAddIn.Application.Workbooks.Item(ComboWorkBookName2.SelectedItem.ToString).Close()

@@ -533,7 +533,7 @@ Partial Public Class Frm_Validate_Existence
                                     End Try
 
                                     ' This raises when no row query filled, and the Catch then
-                                    ' ends without a result.
+                                    ' ends the progress bar and shows the error.
                                     .DataGridView1.DataSource = gblFuncPara.DrillDataSet.Tables(0)
 
                                     gblFuncPara.cDs = New DataSet

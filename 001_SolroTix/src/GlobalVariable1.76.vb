@@ -111,8 +111,8 @@ Partial Public Class GlobalVariable1
 
                     ElseIf sheet.Visible = XlSheetVisibility.xlSheetVisible Then
 
-                        ' These quoted branches matter only for names the cleaning loop left
-                        ' untouched after it stopped early.
+                        ' Every branch quotes the name in the link; a name with a special
+                        ' character is shown with a leading quote.
                         If sName1.Contains(" ") Then
                             Globals.ThisAddIn.Application.ActiveSheet.cells(rnum + 1, 1).Hyperlinks.Add _
                              (Anchor:=Globals.ThisAddIn.Application.ActiveSheet.cells(rnum + 1, 1), _
