@@ -291,7 +291,6 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                     Dim GCFNumber2 As String = Globals.ThisAddIn.Application.Selection.Address
                     GCFNumber2 = GlobalVariable1.REMOVEALPHA(GCFNumber2)
                     Dim StartRowNo As Integer = 0
-                    Dim LastCellValue As String = ""
                     Dim SeenCounts As New System.Collections.Generic.Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
                     ' Counts each value's occurrences in row order, so A, B, A gives 1, 1, 2.
                     ' Equal values need not be next to each other.
@@ -307,7 +306,6 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                         End If
                         SeenCounts(CellValue) = StartRowNo
                         Globals.ThisAddIn.Application.Range(GCFNumber & "" & i & "").Value = StartRowNo
-                        LastCellValue = CellValue
                     Next
 
                 Next

@@ -205,7 +205,6 @@ SearchFormat:=False).Select
                                     ' B, A gives 1, 2, 1, 3. Equal values need not be next to each
                                     ' other.
                                     Dim Cnt As Integer = 0 ''Row Count Value
-                                    Dim Str1 As String = ""
                                     Dim Seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
                                     For RowDat As Integer = 2 To CurRows
                                         Dim Str2 As String = CStr(Globals.ThisAddIn.Application.Range(BCol & RowDat).Value)
@@ -219,7 +218,6 @@ SearchFormat:=False).Select
                                         End If
                                         Seen(Str2) = Cnt
                                         Globals.ThisAddIn.Application.Range(AddrColRes & RowDat).Value = Cnt
-                                        Str1 = Str2
                                     Next
                                 Next
                                 EndProgressBar()

@@ -234,7 +234,6 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                 Dim srn As String = Globals.ThisAddIn.Application.Selection.Address
                                 srn = REMOVEALPHA(srn)
                                 Dim cvalue As Integer = 0
-                                Dim pvalue As String = ""
                                 Dim seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
                                 ' Each value's occurrences are numbered in row order, so equal
                                 ' values need not be next to each other. Example: A, A, B, A give
@@ -252,7 +251,6 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                     seen(CurrentValue) = cvalue
                                     Globals.ThisAddIn.Application.Range(COLUMNA & r & "").Value = cvalue
 
-                                    pvalue = CurrentValue
                                 Next
                             Next
                             EndProgressBar()
@@ -603,7 +601,6 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                         Dim srn As String = Globals.ThisAddIn.Application.Selection.Address
                                                         srn = REMOVEALPHA(srn)
                                                         Dim cvalue As Integer = 0
-                                                        Dim pvalue As String = ""
                                                         Dim seen As New Dictionary(Of String, Integer)(StringComparer.CurrentCultureIgnoreCase)
                                                         ' Each value's occurrences are counted in row
                                                         ' order; equal values need not be next to each other.
@@ -618,7 +615,6 @@ Partial Public Class FrmDataIdentifyDuplicatesNew
                                                             seen(CurrentValue) = cvalue
                                                             Globals.ThisAddIn.Application.Range(COLUMNA & r & "").Value = cvalue
 
-                                                            pvalue = CurrentValue
                                                         Next
                                                     Next
                                                     EndProgressBar()

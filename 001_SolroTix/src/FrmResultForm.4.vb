@@ -14,7 +14,7 @@ Partial Public Class FrmResultForm
         Dim ColType As New ArrayList, ColName As New ArrayList
         Dim Col As String = Nothing, columnName As String = Nothing
 
-        Dim DBConn As OleDbConnection, ColDT As DataTable, TblDT As DataTable, j As Int32, x As Int32, ColDataType As Object, ColIsTxt As Boolean
+        Dim DBConn As OleDbConnection, ColDT As DataTable, TblDT As DataTable, j As Int32, ColDataType As Object, ColIsTxt As Boolean
 
         ' In demo mode the schema is read from the Access database; otherwise it comes from the
         ' workbook at gFilePath, with the first row taken as headers.

@@ -445,7 +445,6 @@ Partial Public Class FrmResultMain
                 gReFirstFld = gReFirstFld.TrimEnd(",")
             End If
             If RBFirstArray IsNot Nothing Then
-                Dim SRBfArray() As String = SRBfirst.Split(",")
                 Dim FinalArray As String = Nothing
                 For ArrayCount As Integer = 0 To RBFirstArray.Count - 1
                     Dim Ele As String = DataGridView1.Rows(selRowNum).Cells(ArrayCount).Value.ToString
