@@ -174,8 +174,8 @@ Partial Public Class AnalyseTests
         wb.Save()
         Dim folder = IO.Path.Combine(IO.Path.GetTempPath(), "rd_" & Guid.NewGuid().ToString("N"))
         IO.Directory.CreateDirectory(folder)
-        SolroTix.GlobalVariable1.eLambda_WorkbookNames.Add(wb.Name)
-        SolroTix.GlobalVariable1.eLambda_WorksheetNames.AddRange({"Sheet1", "Sheet2"})
+        SolroTix.GlobalVariable1.eLambda_WorkbookNames = New ArrayList From {wb.Name}
+        SolroTix.GlobalVariable1.eLambda_WorksheetNames = New ArrayList From {"Sheet1", "Sheet2"}
         Try
             Run(a, "Mnu_DuplicateRemove", Sub(f) f.BeginInvoke(Sub()
                                                                     SolroTix.GlobalVariable1.eLambda_Status = "True"
