@@ -116,9 +116,8 @@ Partial Public Class Frm_eCAAT_NewRerun
     End Sub
 
     ''' <summary>
-    ''' Fills the unbound grid row by row. Values are copied into a String array, so a NULL field
-    ''' cannot be converted. The catch then ends the loop, and the rows added so far stay in the
-    ''' grid.
+    ''' Fills the unbound grid row by row. Values are copied into an Object array, so a NULL field
+    ''' stays DBNull and shows as an empty cell.
     ''' </summary>
     Sub LoadResultsInformation_WithOutError()
         Dim Grid_Qry As String
@@ -160,7 +159,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Dim Qry As String
         ' Holds 22 entries, indexes 0 to 21, one per selected field. The array is reused for every
         ' row.
-        Dim QryArr(21) As String
+        Dim QryArr(21) As Object
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
 
@@ -205,6 +204,8 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
         Finally
+            If Dr IsNot Nothing Then Dr.Close()
+            Cn4.Close()
         End Try
     End Sub
 
@@ -420,7 +421,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
         Dim Cn4 As OleDbConnection
         Dim Qry As String
-        Dim QryArr(21) As String
+        Dim QryArr(21) As Object
         Dim Cmd As OleDbCommand = New OleDbCommand
         Dim Dr As OleDbDataReader
 
@@ -464,6 +465,8 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch Ex As Exception
             Console.WriteLine(Ex.Message)
         Finally
+            If Dr IsNot Nothing Then Dr.Close()
+            Cn4.Close()
         End Try
 
     End Sub
