@@ -40,7 +40,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             " Order By TaskDate desc"
 
         Dim SelSql_S As String, Cmd_S As OleDbCommand = New OleDbCommand
-        Dim Dr_S As OleDbDataReader
+        Dim Dr_S As OleDbDataReader = Nothing
         Dim Con_S As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
         Try
@@ -54,7 +54,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             While Dr_S.Read()
                 ' Each index must match its position in the select list above, so adding or moving
                 ' a field means changing both places.
-                arr = New String() {Dr_S(0), Dr_S(1), Dr_S(2), Dr_S(3), Dr_S(4), Dr_S(5), Dr_S(6), Dr_S(7), Dr_S(8), Dr_S(9), Dr_S(10), Dr_S(11), Dr_S(12), Dr_S(13), Dr_S(14), Dr_S(15), Dr_S(16), Dr_S(17), Dr_S(18), Dr_S(19), Dr_S(20), Dr_S(21)}
+                arr = New String() {Convert.ToString(Dr_S(0)), Convert.ToString(Dr_S(1)), Convert.ToString(Dr_S(2)), Convert.ToString(Dr_S(3)), Convert.ToString(Dr_S(4)), Convert.ToString(Dr_S(5)), Convert.ToString(Dr_S(6)), Convert.ToString(Dr_S(7)), Convert.ToString(Dr_S(8)), Convert.ToString(Dr_S(9)), Convert.ToString(Dr_S(10)), Convert.ToString(Dr_S(11)), Convert.ToString(Dr_S(12)), Convert.ToString(Dr_S(13)), Convert.ToString(Dr_S(14)), Convert.ToString(Dr_S(15)), Convert.ToString(Dr_S(16)), Convert.ToString(Dr_S(17)), Convert.ToString(Dr_S(18)), Convert.ToString(Dr_S(19)), Convert.ToString(Dr_S(20)), Convert.ToString(Dr_S(21))}
                 DGV_RerunParameters.Rows.Add(arr)
             End While
             Dr_S.Close()
@@ -66,6 +66,9 @@ Partial Public Class Frm_eCAAT_NewRerun
             ' A failure is only written to the console, and any rows added before it stay in the
             ' grid.
             Console.WriteLine(ex.Message)
+        Finally
+            If Dr_S IsNot Nothing Then Dr_S.Close()
+            Con_S.Close()
         End Try
 
     End Sub
@@ -81,7 +84,7 @@ Partial Public Class Frm_eCAAT_NewRerun
         Sqr_S = "Select [chkFunc],Count([chkFunc]) As NoOfTimes From [ReRunMst] Group By [chkFunc]"
 
         Dim SelSql_S As String, Cmd_S As OleDbCommand = New OleDbCommand
-        Dim Dr_S As OleDbDataReader
+        Dim Dr_S As OleDbDataReader = Nothing
         Dim Con_S As OleDbConnection = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
 
         Try
@@ -103,6 +106,9 @@ Partial Public Class Frm_eCAAT_NewRerun
 
         Catch ex As Exception
             Console.WriteLine(ex.Message)
+        Finally
+            If Dr_S IsNot Nothing Then Dr_S.Close()
+            Con_S.Close()
         End Try
 
     End Sub
