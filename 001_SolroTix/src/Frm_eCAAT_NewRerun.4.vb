@@ -27,6 +27,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             Dim cc As Single = e.ColumnIndex
             ' A header click has RowIndex -1 and carries no task.
             If cr = -1 Then
+                EndProgressBar()
                 Exit Sub
             End If
             ' Column layout: 1 is the function name, 4 to 14 hold fields, values, conditions,
@@ -52,11 +53,11 @@ Partial Public Class Frm_eCAAT_NewRerun
 
             End Try
 
-            ' " Where " is prefixed unless the condition already contains "where" anywhere. For
+            ' " Where " is prefixed unless the condition already begins with "where". For
             ' example, "Amount > 100" becomes " Where Amount > 100". LCase makes the check ignore
             ' case.
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -220,14 +221,15 @@ Partial Public Class Frm_eCAAT_NewRerun
             End If
 
             ' Opening the connection proves the file path exists, and the count query proves the
-            ' sheet exists. Each failure has its own message and exits before any global such as s
-            ' is changed.
+            ' sheet exists. Each failure has its own message and exits before s is pointed at the
+            ' rerun file.
+            Dim fpath As OleDbConnection = Nothing
             Try
                 Dim Cmd As OleDbCommand = Nothing
                 Dim da As OleDbDataAdapter = Nothing
                 Dim ds As New DataSet
                 ' HDR=YES makes the first sheet row supply the column names.
-                Dim fpath As New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gReRunTaskFilePath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
+                fpath = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & gReRunTaskFilePath & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 Try
 
                     fpath.Open()
@@ -251,6 +253,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 oDR.Close()
                 fpath.Close()
             Catch ex As Exception
+                If fpath IsNot Nothing Then fpath.Close()
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
@@ -277,6 +280,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     xlconn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 xlconn.Open()
+                Try
                 Dim Strsql As String = Nothing
                 ' The field name is bracketed so names with spaces work in SQL. gRePeriodType
                 ' keeps the bracketed form from here on, so the gCFDate check below compares the
@@ -297,14 +301,16 @@ Partial Public Class Frm_eCAAT_NewRerun
                             FrmF.CBOKeyField.Items.Add("")
                         Else
                             Dim tdate As Date = CDate(dr.Item(0))
-                            tdate = FormatDateTime(tdate, DateFormat.ShortDate)
-                            FrmF.CBOKeyField.Items.Add(tdate)
+                            FrmF.CBOKeyField.Items.Add(FormatDateTime(tdate, DateFormat.ShortDate))
                         End If
                     Else
                         FrmF.CBOKeyField.Items.Add(dr.Item(0).ToString)
                     End If
                 End While
-                xlconn.Close()
+                dr.Close()
+                Finally
+                    xlconn.Close()
+                End Try
                 FrmF.LoadStrataResults()
                 FrmF.DataGridView1.DoubleBuffered(True)
                 FrmF.ShowDialog()
@@ -506,9 +512,10 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
 End Class
