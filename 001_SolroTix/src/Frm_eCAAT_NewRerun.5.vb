@@ -17,6 +17,7 @@ Partial Public Class Frm_eCAAT_NewRerun
             Dim tmprecol As Single = e.ColumnIndex
             ' RowIndex is -1 for the header row, which holds no task.
             If tmprerow = -1 Then
+                EndProgressBar()
                 Return
             Else
                 ' Cell positions are the grid's column contract: 1 task name, 4 and 5 fields, 6 to
@@ -237,6 +238,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                 'Check the Excel File and Existance of Sheet At Reading Time
 
+                Dim Con As System.Data.OleDb.OleDbConnection = Nothing
                 Try
                     ' This block only probes the workbook: opening the connection fails when the
                     ' file is missing and the count query fails when the sheet is absent, giving
@@ -244,7 +246,6 @@ Partial Public Class Frm_eCAAT_NewRerun
                     Dim Cmd As System.Data.OleDb.OleDbCommand = Nothing
                     Dim Da As System.Data.OleDb.OleDbDataAdapter = Nothing
                     Dim dst As New DataSet
-                    Dim Con As System.Data.OleDb.OleDbConnection
                     ' HDR=YES makes the first sheet row the column names, so the field names
                     ' stored in the task must match that header text.
                     Con = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + gReRunTaskFilePath + ";Extended Properties=""Excel 12.0;HDR=YES;""")
@@ -272,6 +273,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     Con.Close()
 
                 Catch exm As Exception
+                    If Con IsNot Nothing Then Con.Close()
 
                     EndProgressBar()
                     MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -304,6 +306,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                         cn = New OleDb.OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" + GlobalVariable1.s + ";Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If
                     cn.Open()
+                    Try
                     Dim Quy As String = Nothing
                     ' This rewrites the global itself, so anything reading gRePeriodType later in
                     ' this run sees the bracketed name.
@@ -339,7 +342,9 @@ Partial Public Class Frm_eCAAT_NewRerun
                             StratisficationResult.CBOKeyField.Items.Add(dr.Item(0).ToString)
                         End If
                     End While
-                    cn.Close()
+                    Finally
+                        cn.Close()
+                    End Try
                     StratisficationResult.LoadStrataResults()
                     StratisficationResult.DataGridView1.DoubleBuffered(True)
                     StratisficationResult.ShowDialog()
@@ -493,9 +498,10 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(GlobalVariable1.PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            GlobalVariable1.gReReRunStatus = False
+            GlobalVariable1.s = CurrentFilePath
         End Try
-        GlobalVariable1.gReReRunStatus = False
-        GlobalVariable1.s = CurrentFilePath
     End Sub
 
     ''' <summary>
