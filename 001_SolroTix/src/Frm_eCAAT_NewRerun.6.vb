@@ -378,8 +378,8 @@ Partial Public Class Frm_eCAAT_NewRerun
                                 ' Date values are listed in short date form rather than the
                                 ' provider's full date and time.
                                 Dim dtDate As Date = dr_2.Item(0)
-                                dtDate = FormatDateTime(dtDate, DateFormat.ShortDate)
-                                fFrmSKeyfieldResult.CBOKeyField.Items.Add(dtDate)
+                                Dim strShortDate As String = FormatDateTime(dtDate, DateFormat.ShortDate)
+                                fFrmSKeyfieldResult.CBOKeyField.Items.Add(strShortDate)
 
                             End If
 
@@ -450,6 +450,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                         Frm_Cluster_result.ShowDialog()
                     End With
+                    Exit Sub
 
                 Case "Cluster"
                     Dim Frm_Cluster_result As New Frm_ClusterResult
@@ -566,11 +567,12 @@ Partial Public Class Frm_eCAAT_NewRerun
             EndProgressBar()
 
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Clears the rerun flag and restores the shared file path, including after the general
+            ' error.
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        ' Clears the rerun flag and restores the shared file path, including after the general
-        ' error.
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
     Private Sub Dgv_Sch_AutoRun_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dgv_Sch_AutoRun.CellContentClick
         ' The current cell must be a check-box cell, since any other cell type makes this cast
