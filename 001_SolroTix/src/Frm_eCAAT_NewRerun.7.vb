@@ -22,7 +22,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                 LoadResultsInformation()
                 ' Indexes assume at least 22 columns. Columns 0 to 3 and 18 stay visible. An
-                ' exception on any line skips the rest of the block without a message.
+                ' exception on any line skips the rest of the block, shows a message and hides the button.
                 Dgv_AutoRun.Columns(4).Visible = False
                 Dgv_AutoRun.Columns(5).Visible = False
                 Dgv_AutoRun.Columns(6).Visible = False
@@ -43,10 +43,12 @@ Partial Public Class Frm_eCAAT_NewRerun
                 ' Applies only to DateTime cell values, for example day 5 of month 3 shows as
                 ' "05-March-" and the year. MMMM is the full month name in the current culture.
                 Dgv_AutoRun.Columns(3).DefaultCellStyle.Format = "dd'-'MMMM'-'yyyy"
+                ' Shown only when the results loaded and the columns were set up.
+                Btn_Rerun.Visible = True
             Catch ex As Exception
+                Btn_Rerun.Visible = False
+                System.Windows.Forms.MessageBox.Show("Unable to load the rerun results: " & ex.Message)
             End Try
-            ' Outside the Try, so the button's visibility is set even when loading fails.
-            Btn_Rerun.Visible = True
 
         ElseIf TabControl1.SelectedTab.Name = "AutoRun" Then
             Try
