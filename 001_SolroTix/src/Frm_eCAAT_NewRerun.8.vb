@@ -24,7 +24,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End If
             Catch ex As Exception
             End Try
-            Dim lines() As String = XmlStr.Split(Environment.NewLine)
+            Dim lines() As String = XmlStr.Split(New String() {vbCrLf, vbLf, vbCr}, StringSplitOptions.None)
             Dim list As List(Of String) = New List(Of String)(lines)
             ' The loop walks backwards so that RemoveAt does not shift lines that have not been
             ' checked yet.
@@ -273,12 +273,15 @@ Partial Public Class Frm_eCAAT_NewRerun
                 Dim cmd1 As OleDbCommand = New OleDbCommand(sheetname, oleConn)
                 cmd1.CommandType = CommandType.Text
 
-                Dim dr As OleDbDataReader = cmd1.ExecuteReader()
-                While dr.Read()
-                End While
+                Try
+                    Dim dr As OleDbDataReader = cmd1.ExecuteReader()
+                    While dr.Read()
+                    End While
 
-                dr.Close()
-                oleConn.Close()
+                    dr.Close()
+                Finally
+                    oleConn.Close()
+                End Try
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -290,9 +293,8 @@ Partial Public Class Frm_eCAAT_NewRerun
             tabname = gReRunTaskFileName & "$"
             LoadGlobalVariables_ReRunTask()
 
-            ' Each named branch below opens its own result form and leaves with Exit Sub. That
-            ' skips the reset of gReReRunStatus and s at the end of this method, so only the
-            ' generic FrmNavigate path and the error path restore them.
+            ' Each named branch below opens its own result form and leaves with Exit Sub; the
+            ' Finally restores gReReRunStatus and s.
             If GFName = "SKeyfield" Then
                 Dim frm1 As New FrmAnaKeyFieldStratisficationResult
                 frm1.LabelIndex.Text = gRePeriodType
@@ -309,6 +311,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                 End If
 
                 conn.Open()
+                Try
                 Dim sql As String = Nothing
                 ' The brackets are written back into the global gRePeriodType, so everything after
                 ' this line, including the gCFDate check below, sees the bracketed name. gCFDate
@@ -333,17 +336,18 @@ Partial Public Class Frm_eCAAT_NewRerun
                         Else
                             Dim result As Date = CDate(reader(0))
 
-                            ' FormatDateTime returns a string, which is converted back to Date
-                            ' here, so only the date part survives.
-                            result = FormatDateTime(result, DateFormat.ShortDate)
-                            frm1.CBOKeyField.Items.Add(result)
+                            ' FormatDateTime returns a string, and the list shows that short
+                            ' date string, so only the date part survives.
+                            frm1.CBOKeyField.Items.Add(FormatDateTime(result, DateFormat.ShortDate))
                         End If
                     Else
                         frm1.CBOKeyField.Items.Add(reader(0).ToString())
                     End If
 
                 End While
-                conn.Close()
+                Finally
+                    conn.Close()
+                End Try
 
                 frm1.LoadStrataResults()
                 frm1.DataGridView1.DoubleBuffered(True)
@@ -494,11 +498,12 @@ Partial Public Class Frm_eCAAT_NewRerun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Runs on every exit, including each Exit Sub and the Catch, so the rerun flag and the
+            ' external file path are always restored.
+            gReReRunStatus = False
+            s = CurrentFilePath     'To retain external file path connection through globle variable
         End Try
-        ' This is also reached after the Catch, so the rerun flag and the external file path are
-        ' restored when a step throws.
-        gReReRunStatus = False
-        s = CurrentFilePath     'To retain external file path connection through globle variable
     End Sub
 
     ''' <summary>
