@@ -14,6 +14,7 @@ Public Class Frm_eLambda_FunctionsList
     ''' </summary>
     Dim ds As New DataSet
     Dim ModuleName As String = Nothing
+    Dim CellToolTip As ToolTip = Nothing
 
     ''' <summary>
     ''' Load rebuilds Menu_List from the bundled spreadsheet before reading it, so the grid reflects
@@ -169,6 +170,8 @@ Public Class Frm_eLambda_FunctionsList
         Catch ex As Exception
             Console.WriteLine(ex.Message)
 
+        Finally
+            olecnn_TB.Close()
         End Try
 
     End Sub
@@ -211,6 +214,7 @@ Public Class Frm_eLambda_FunctionsList
         ' Under VB string rules an empty string also equals Nothing, so a blank Function cell gets
         ' the same message as no selection.
         If Form_Name = Nothing Then
+            GlobalVariable1.EndProgressBar()
             MessageBox.Show("Please select a function to Run", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             ' Trailing spaces are trimmed here before matching; Run passes the name as read.
@@ -232,6 +236,7 @@ Public Class Frm_eLambda_FunctionsList
 
         Next
         If Form_Name = Nothing Then
+            GlobalVariable1.EndProgressBar()
             MessageBox.Show("Please select a function to Run", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
             Open_Form_Based_on_Function_Name(Form_Name, Menu_Name)
@@ -548,6 +553,10 @@ Public Class Frm_eLambda_FunctionsList
         Me.Close()
     End Sub
 
+    Private Sub Frm_eLambda_FunctionsList_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        If CellToolTip IsNot Nothing Then CellToolTip.Dispose()
+    End Sub
+
     ''' <summary>
     ''' Drops Menu_List. It throws if the table is absent, which the caller ignores.
     ''' </summary>
@@ -594,7 +603,9 @@ Public Class Frm_eLambda_FunctionsList
             If e.Button = Windows.Forms.MouseButtons.Right Then
                 If Not e.RowIndex = -1 And e.ColumnIndex = 2 Then
                     ''Code To Display Tooltip
+                    If CellToolTip IsNot Nothing Then CellToolTip.Dispose()
                     Dim ToolTip1 As New ToolTip()
+                    CellToolTip = ToolTip1
                     ToolTip1.SetToolTip(Panel1, "")
                     ToolTip1.UseFading = True
                     ToolTip1.UseAnimation = True
@@ -627,8 +638,9 @@ Public Class Frm_eLambda_FunctionsList
     End Sub
 
     Private Sub DGVResults1_CellMouseLeave(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DGVResults1.CellMouseLeave
-        Dim ToolTip1 As New ToolTip()
-        ToolTip1.SetToolTip(Panel1, "")
+        Using ToolTip1 As New ToolTip()
+            ToolTip1.SetToolTip(Panel1, "")
+        End Using
     End Sub
 
     ''' <summary>
@@ -664,14 +676,15 @@ Public Class Frm_eLambda_FunctionsList
                 Try
                     ds.Tables.Add(dataset1.Copy)
                     ' Single quotes are doubled to keep the literal intact: O'Neil becomes Panel
-                    ' like '%O''Neil%'. An empty box gives '%%', which lists every row with a
-                    ' Panel value. Matching is case-insensitive by the DataTable default. A
-                    ' pattern the expression parser rejects, such as a lone '[', throws here, and
-                    ' the grid then stays unbound.
-                    ds.Tables(0).DefaultView.RowFilter = "Panel like '" + "%" + Txt_PanelName.Text.Replace("'", "''") + "%" + "'"
+                    ' like '%O''Neil%'. The characters [ ] * % are put in brackets so that they
+                    ' match as typed, as Search and Run does: 50% becomes '%50[%]%'. An empty box
+                    ' gives '%%', which lists every row with a Panel value. Matching is
+                    ' case-insensitive by the DataTable default.
+                    ds.Tables(0).DefaultView.RowFilter = "Panel like '" + "%" + System.Text.RegularExpressions.Regex.Replace(Txt_PanelName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%" + "'"
                     DGVResults1.DataSource = ds.Tables(0).DefaultView
                 Catch ex As Exception
-
+                    ds.Tables(0).DefaultView.RowFilter = ""
+                    DGVResults1.DataSource = ds.Tables(0).DefaultView
                 End Try
 
 
@@ -688,6 +701,8 @@ Public Class Frm_eLambda_FunctionsList
             Catch ex As Exception
                 Console.WriteLine(ex.Message)
 
+            Finally
+                olecnn_TB.Close()
             End Try
 
         Catch ex As Exception
@@ -727,10 +742,11 @@ Public Class Frm_eLambda_FunctionsList
 
             Try
                 ds.Tables.Add(dataset1.Copy)
-                ds.Tables(0).DefaultView.RowFilter = "Menu like '" + "%" + Txt_MenuName.Text.Replace("'", "''") + "%" + "'"
+                ds.Tables(0).DefaultView.RowFilter = "Menu like '" + "%" + System.Text.RegularExpressions.Regex.Replace(Txt_MenuName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%" + "'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
-
+                ds.Tables(0).DefaultView.RowFilter = ""
+                DGVResults1.DataSource = ds.Tables(0).DefaultView
             End Try
 
 
@@ -747,6 +763,8 @@ Public Class Frm_eLambda_FunctionsList
         Catch ex As Exception
             Console.WriteLine(ex.Message)
 
+        Finally
+            olecnn_TB.Close()
         End Try
 
     End Sub
@@ -782,10 +800,11 @@ Public Class Frm_eLambda_FunctionsList
 
             Try
                 ds.Tables.Add(dataset1.Copy)
-                ds.Tables(0).DefaultView.RowFilter = "Function like '" + "%" + Txt_FunctionName.Text.Replace("'", "''") + "%" + "'"
+                ds.Tables(0).DefaultView.RowFilter = "Function like '" + "%" + System.Text.RegularExpressions.Regex.Replace(Txt_FunctionName.Text.Replace("'", "''"), "[\[\]*%]", "[$0]") + "%" + "'"
                 DGVResults1.DataSource = ds.Tables(0).DefaultView
             Catch ex As Exception
-
+                ds.Tables(0).DefaultView.RowFilter = ""
+                DGVResults1.DataSource = ds.Tables(0).DefaultView
             End Try
 
 
@@ -802,6 +821,8 @@ Public Class Frm_eLambda_FunctionsList
         Catch ex As Exception
             Console.WriteLine(ex.Message)
 
+        Finally
+            olecnn_TB.Close()
         End Try
     End Sub
 
