@@ -38,6 +38,7 @@ Partial Public Class Frm_forPivotColumns
 
         Call STartProgressBar()
 
+        Dim PivotSheet As Object = Nothing
         Try
 
             Dim PD_Range As Excel.Range
@@ -74,7 +75,7 @@ Partial Public Class Frm_forPivotColumns
             Globals.ThisAddIn.Application.DisplayAlerts = False
             ' The added sheet becomes the active sheet, which is why the next lines rename it
             ' through ActiveSheet.
-            Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(Sh_Name))
+            PivotSheet = Globals.ThisAddIn.Application.Sheets.Add(After:=Globals.ThisAddIn.Application.Sheets(Sh_Name))
             Try
                 PSheetName = PSheetName
                 Globals.ThisAddIn.Application.ActiveSheet.Name = PSheetName
@@ -158,6 +159,7 @@ Partial Public Class Frm_forPivotColumns
             Globals.ThisAddIn.Application.DisplayAlerts = False
 
             Globals.ThisAddIn.Application.Sheets(PSheetName).Delete
+            PivotSheet = Nothing
 
             Globals.ThisAddIn.Application.Sheets(ResultShtName).Select()
 
@@ -229,8 +231,14 @@ Partial Public Class Frm_forPivotColumns
             Me.Close()
         Catch ex As Exception
             Call EndProgressBar()
+            Globals.ThisAddIn.Application.DisplayAlerts = False
+            Try
+                If PivotSheet IsNot Nothing Then PivotSheet.Delete()
+            Catch
+            End Try
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
