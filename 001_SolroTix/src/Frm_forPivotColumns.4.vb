@@ -21,9 +21,14 @@ Partial Public Class Frm_forPivotColumns
             ResultShtName = "PivotColumns"
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         Catch ex As Exception
-            ' If "PivotColumns" is taken, the name gets the current second (0-59) as a suffix. If
-            ' that name is taken too, the exception leaves this method.
-            ResultShtName = "PivotColumns" & "_" & Now.Second
+            ' If "PivotColumns" is taken, the name gets the current second as a suffix. While that
+            ' name is taken too, the suffix is raised by one.
+            Dim nameSuffix As Integer = Now.Second
+            ResultShtName = "PivotColumns" & "_" & nameSuffix
+            Do While SheetExists(ResultShtName)
+                nameSuffix += 1
+                ResultShtName = "PivotColumns" & "_" & nameSuffix
+            Loop
             Globals.ThisAddIn.Application.ActiveSheet.Name = ResultShtName
         End Try
 
@@ -218,6 +223,11 @@ Partial Public Class Frm_forPivotColumns
                     Dim endPoint As String
                     endPoint = Nothing
                     endPoint = Ary_Header(countS)
+                    ' Entry countS was captured before the countS earlier inserts, so it is moved
+                    ' right by that many columns. The last entry already matches the final layout.
+                    If countS < cb_TransposeColumn.CheckedItems.Count - 1 Then
+                        endPoint = Split(Globals.ThisAddIn.Application.ActiveSheet.Range(endPoint & "1").Offset(0, countS).Address, "$", -1, CompareMethod.Text)(1)
+                    End If
                     If rb_Lines.Checked = True Then
                         ' Rows 1 and 2 are left out. Row 2 takes the "_Sparklines" label below and
                         ' becomes the header row once row 1 is deleted after the loop.
@@ -358,9 +368,12 @@ Partial Public Class Frm_forPivotColumns
         Globals.ThisAddIn.Application.ActiveSheet.Tab.ColorIndex = 33
         Globals.ThisAddIn.Application.Cells.Select()
         Globals.ThisAddIn.Application.Cells.EntireColumn.AutoFit()
-        ' In the single-item case, column B holds the sparklines, whose cells contain no text, so
-        ' the AutoFit above would narrow it. The width is therefore set again.
-        Globals.ThisAddIn.Application.Columns("B:B").ColumnWidth = 13
+        ' With sparklines, column B holds the (first item's) sparklines, whose cells contain no
+        ' text, so the AutoFit above would narrow it. The width is therefore set again. With a
+        ' chart, B holds data and keeps its AutoFit width.
+        If rb_SparkLine.Checked = True Then
+            Globals.ThisAddIn.Application.Columns("B:B").ColumnWidth = 13
+        End If
 
         Globals.ThisAddIn.Application.Range("A1").Select()
     End Sub
