@@ -182,29 +182,31 @@ Partial Public Class Frm_forPivotColumns
         Try
             ' Deleting from the rightmost column first keeps the letters of the columns still to
             ' be checked from shifting.
+            ' The statistics start at C after the sparkline move, otherwise at B.
+            Dim FirstStatCol As Integer = If(rb_SparkLine.Checked, 3, 2)
             If Chk_MVF.Checked = False Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("H:H").Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(FirstStatCol + 5).Delete()
             End If
             If Chk_Maximum.Checked = False Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("G:G").Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(FirstStatCol + 4).Delete()
             End If
             If Chk_Minimum.Checked = False Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("F:F").Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(FirstStatCol + 3).Delete()
             End If
             If Chk_Average.Checked = False Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("E:E").Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(FirstStatCol + 2).Delete()
             End If
             If Chk_Sum.Checked = False Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("D:D").Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(FirstStatCol + 1).Delete()
             End If
             If Chk_Count.Checked = False Then
                 Globals.ThisAddIn.Application.DisplayAlerts = False
-                Globals.ThisAddIn.Application.ActiveSheet.Columns("C:C").Delete()
+                Globals.ThisAddIn.Application.ActiveSheet.Columns(FirstStatCol).Delete()
             End If
         Catch ex As Exception
         End Try
