@@ -36,11 +36,11 @@ Partial Public Class Frm_forPivotColumns
                 Dim temp1 As String = Nothing
                 temp1 = Ary_TotColumns(i).ToString
 
-                ' This searches the whole sheet for the header text as a partial, case-insensitive
+                ' This searches the whole sheet for the header text as a whole-cell, case-insensitive
                 ' match and takes the first hit after the active cell. If nothing matches, Find
                 ' returns Nothing and Select throws. The outer Catch then ends the whole run
                 ' silently, with no columns removed and no save.
-                Globals.ThisAddIn.Application.Cells.Find(What:=temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                Globals.ThisAddIn.Application.Cells.Find(What:=temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
 
                 Dim sel1 As String = Nothing
                 sel1 = Globals.ThisAddIn.Application.Selection.Address
@@ -229,9 +229,9 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Count(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    ' This is a partial match starting after the active cell. If the label is
+                    ' This is a whole-cell match starting after the active cell. If the label is
                     ' missing, Select throws and the outer Catch skips all remaining removals.
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -254,7 +254,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Sum(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -273,7 +273,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Average(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -293,7 +293,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Minimum(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -312,7 +312,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_Maximum(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
@@ -331,7 +331,7 @@ Partial Public Class Frm_forPivotColumns
                     Dim temp1 As String = Ary_MVF(i).ToString
 
                     Globals.ThisAddIn.Application.Rows("1:1").Select()
-                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlPart, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
+                    Globals.ThisAddIn.Application.Selection.Find(What:="" & temp1 & "", After:=Globals.ThisAddIn.Application.ActiveCell, LookIn:=Excel.XlFindLookIn.xlFormulas, LookAt:=Excel.XlLookAt.xlWhole, SearchOrder:=Excel.XlSearchOrder.xlByRows, SearchDirection:=Excel.XlSearchDirection.xlNext, MatchCase:=False, SearchFormat:=False).Select()
                     Dim sel1 As String = Nothing
                     sel1 = Globals.ThisAddIn.Application.Selection.Address
                     sel1 = GlobalVariable1.REMOVEALPHA(sel1)
