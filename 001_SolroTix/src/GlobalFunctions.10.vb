@@ -31,7 +31,7 @@ Partial Public Class GlobalFunctions
 
                 column = Globals.ThisAddIn.Application.ActiveCell.Column
                 Dim maxRowCount As Long
-                maxRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                maxRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim LeadChar As Integer
                 LeadChar = 0
                 Dim FL As FrmInputBoxForConvertCells
@@ -42,11 +42,12 @@ Partial Public Class GlobalFunctions
                 LeadChar = FL.ReturnVal
                 Dim value As Object
 
-                ' Row 1 is skipped as the header. The used range's row count is taken as the last
-                ' row number.
+                ' Row 1 is skipped as the header. The last row number is taken from the used range's
+                ' first row and row count.
                 For row = 2 To maxRowCount
                     value = Globals.ThisAddIn.Application.ActiveSheet.Cells(row, column).Value
                     If Not value Is Nothing Then
+                        value = CStr(value)
                         ' Cells not longer than the count are cleared instead of trimmed. With a
                         ' count of 2, "ABCDE" becomes "CDE" and "AB" is emptied.
                         If value.Length - LeadChar >= 1 Then
@@ -62,7 +63,7 @@ Partial Public Class GlobalFunctions
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs after the Try block, so screen updating comes back on even when an exception
         ' was caught.
@@ -82,7 +83,7 @@ Partial Public Class GlobalFunctions
                 Dim column As Long
                 column = Globals.ThisAddIn.Application.ActiveCell.Column
                 Dim maxRowCount As Long
-                maxRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                maxRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim LeadChar As Integer
                 LeadChar = 0
                 Dim FL As FrmInputBoxForConvertCells
@@ -96,6 +97,7 @@ Partial Public Class GlobalFunctions
                 For row = 2 To maxRowCount
                     value = Globals.ThisAddIn.Application.ActiveSheet.Cells(row, column).Value
                     If Not value Is Nothing Then
+                        value = CStr(value)
                         If value.Length - LeadChar >= 1 Then
                             ' This keeps the first Length minus count characters. With a count of
                             ' 2, "ABCDE" becomes "ABC".
@@ -109,6 +111,7 @@ Partial Public Class GlobalFunctions
             End If
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This runs after the Try block, so the progress bar is ended on every path, including a
         ' declined confirmation.
@@ -131,7 +134,7 @@ Partial Public Class GlobalFunctions
 
                 column = Globals.ThisAddIn.Application.ActiveCell.Column
                 Dim maxRowCount As Long
-                maxRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                maxRowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim LeadChar As String
 
                 Dim FL As FrmInputBoxForConvertCells
