@@ -36,7 +36,7 @@ Partial Public Class GlobalFunctions
                                 Try
                                     ' Text cells make the multiplication throw, and the empty
                                     ' Catch skips just that cell.
-                                    Globals.ThisAddIn.Application.Selection.Cells(x, y).value = -1 * Globals.ThisAddIn.Application.Selection.Cells(x, y).value
+                                    If .value IsNot Nothing Then Globals.ThisAddIn.Application.Selection.Cells(x, y).value = -1 * Globals.ThisAddIn.Application.Selection.Cells(x, y).value
 
                                 Catch ex As Exception
                                 End Try
@@ -54,7 +54,7 @@ Partial Public Class GlobalFunctions
                         For y = 1 To icountcolumn
                             With Globals.ThisAddIn.Application.Selection.Cells(x, y)
                                 Try
-                                    Globals.ThisAddIn.Application.Selection.Cells(x, y).value = -1 * Globals.ThisAddIn.Application.Selection.Cells(x, y).value
+                                    If .value IsNot Nothing Then Globals.ThisAddIn.Application.Selection.Cells(x, y).value = -1 * Globals.ThisAddIn.Application.Selection.Cells(x, y).value
 
                                 Catch ex As Exception
                                 End Try
@@ -93,11 +93,12 @@ Partial Public Class GlobalFunctions
                         ' stays 2 for the remaining columns, and the outer loop then resumes at 3,
                         ' so row 1 is skipped.
                         x = x + 1
+                        If x > icount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(x, y)
                             Try
-                                ' An empty cell gives Nothing, so Split throws and the run stops
-                                ' with the message.
+                                ' An empty cell gives Nothing and is skipped.
                                 Dim smystring As String = Globals.ThisAddIn.Application.Selection.Cells(x, y).value
+                                If smystring Is Nothing Then Continue For
                                 Dim sGetSplit As String() = smystring.Split(".")
                                 ' "1.234,56" splits to "1" and "234,56", then "234" and "56",
                                 ' giving "1,234.56". With a second ".", as in "1.234.567,89", the
@@ -111,7 +112,7 @@ Partial Public Class GlobalFunctions
                                             Globals.ThisAddIn.Application.Selection.Cells(x, y).value = sum
                                             ' The format is set on a whole column, not only on the
                                             ' converted cell.
-                                            Globals.ThisAddIn.Application.ActiveSheet.columns(y).numberformat = "$0.00"
+                                            .EntireColumn.numberformat = "$0.00"
                                         Else
                                         End If
 
@@ -124,6 +125,7 @@ Partial Public Class GlobalFunctions
 
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndPrb()
                                 MessageBox.Show("The selected column is not a number", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End Try
@@ -133,6 +135,7 @@ Partial Public Class GlobalFunctions
                         With Globals.ThisAddIn.Application.Selection.Cells(x, y)
                             Try
                                 Dim smystring As String = Globals.ThisAddIn.Application.Selection.Cells(x, y).value
+                                If smystring Is Nothing Then Continue For
                                 Dim sGetSplit As String() = smystring.Split(".")
                                 If sGetSplit.Length >= 2 Then
                                     Dim SSplitLoc As String() = sGetSplit(1).Split(",")
@@ -140,7 +143,7 @@ Partial Public Class GlobalFunctions
                                         Try
                                             Dim sum As String = sGetSplit(0) & "," & SSplitLoc(0) & "." & SSplitLoc(1)
                                             Globals.ThisAddIn.Application.Selection.Cells(x, y).value = sum
-                                            Globals.ThisAddIn.Application.ActiveSheet.columns(y).numberformat = "$0.00"
+                                            .EntireColumn.numberformat = "$0.00"
 
                                         Catch ex As Exception
                                         End Try
@@ -152,6 +155,7 @@ Partial Public Class GlobalFunctions
 
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndPrb()
                                 MessageBox.Show("The selected column is not a number", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End Try
