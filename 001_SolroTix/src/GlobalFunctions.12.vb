@@ -24,6 +24,7 @@ Partial Public Class GlobalFunctions
                                     Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Left(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value, Len(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value) - 1)
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndPrb()
                                 MessageBox.Show("Selected cells are not number format", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                                 Exit Sub
                             End Try
@@ -37,6 +38,7 @@ Partial Public Class GlobalFunctions
                                     Globals.ThisAddIn.Application.Selection.Cells(i, j).Value = -1 * Left(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value, Len(Globals.ThisAddIn.Application.Selection.Cells(i, j).Value) - 1)
                                 End If
                             Catch ex As Exception
+                                GlobalVariable1.EndPrb()
                                 MessageBox.Show("Selected cells are not number format", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
                                 Exit Sub
                             End Try
