@@ -57,8 +57,9 @@ Partial Public Class GlobalFunctions
             GlobalVariable1.EndPrb()
 
         Catch ex As Exception
-            ' The progress bar is closed on failure too, and the error is not shown.
+            ' The progress bar is closed on failure too, and the error is shown.
             GlobalVariable1.EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
