@@ -60,7 +60,7 @@ Partial Public Class GlobalFunctions
             x = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
 
             ' Locked cannot be changed on a protected sheet. If Unprotect itself fails, the outer
-            ' Catch ends the method with no message.
+            ' Catch ends the method with a message.
             Globals.ThisAddIn.Application.ActiveWorkbook.ActiveSheet.unprotect()
             Globals.ThisAddIn.Application.ActiveSheet.cells.select()
             ' Every cell is unlocked first, so after Protect only the formula cells are locked.
@@ -99,6 +99,8 @@ Partial Public Class GlobalFunctions
                 MessageBox.Show("The selected sheet is already protected, unprotect the sheet and perform this operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
+            EndPrb()
+            MessageBox.Show("The selected sheet is already protected, unprotect the sheet and perform this operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         EndPrb()
 
@@ -146,7 +148,8 @@ Partial Public Class GlobalFunctions
                 MessageBox.Show("The selected sheet is already protected, unprotect the sheet and perform this operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
         Catch ex As Exception
-
+            EndPrb()
+            MessageBox.Show("The selected sheet is already protected, unprotect the sheet and perform this operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         EndPrb()
 
