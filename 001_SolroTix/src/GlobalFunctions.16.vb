@@ -13,9 +13,9 @@ Partial Public Class GlobalFunctions
             Dim j As Long
             Dim n As Long
             j = Globals.ThisAddIn.Application.ActiveCell.Column
-            ' The scan covers rows 1 through the used range's row count in the active cell's
+            ' The scan covers rows 1 through the used range's last row in the active cell's
             ' column.
-            n = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+            n = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
             Dim Value_to_Find As String = Nothing
             Value_to_Find = InputBox("Enter the value to find?", "eCAAT", "")
@@ -113,7 +113,7 @@ AA:         OccuranceValue = Nothing
                     Exit Sub
                 End If
                 ' Offset(0, 0) is the selection itself, so the new name refers to the selected
-                ' cells. An invalid name throws and is swallowed by the empty Catch.
+                ' cells. An invalid name throws and is reported by the Catch.
                 Globals.ThisAddIn.Application.Names.Add(CustomName, Globals.ThisAddIn.Application.ActiveSheet.range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.Offset(0, 0)))
             ElseIf result.Equals(DialogResult.No) Then
                 Dim ListCustomNames As New ArrayList
@@ -136,6 +136,7 @@ AA:         OccuranceValue = Nothing
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -162,9 +163,9 @@ AA:         OccuranceValue = Nothing
         Try
             Dim ListOfNames As New ArrayList
             Dim iCount As Object
-            ' ActiveSheet.Names holds only sheet-scoped names, not workbook-level ones.
-            For iCount = 1 To Globals.ThisAddIn.Application.ActiveSheet.Names.Count
-                ListOfNames.Add(Globals.ThisAddIn.Application.ActiveSheet.Names.Item(iCount).Name)
+            ' ActiveWorkbook.Names holds both workbook-level and sheet-scoped names.
+            For iCount = 1 To Globals.ThisAddIn.Application.ActiveWorkbook.Names.Count
+                ListOfNames.Add(Globals.ThisAddIn.Application.ActiveWorkbook.Names.Item(iCount).Name)
             Next
             If ListOfNames.Count = 0 Then
                 MessageBox.Show("No Named ranges are present in the active sheet", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -220,9 +221,9 @@ AA:         OccuranceValue = Nothing
             Dim RowCount As Integer = Globals.ThisAddIn.Application.Selection.Rows.Count
             Dim ColCount As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             ' 1048576 is the row count of a whole worksheet column, so a full-column selection is
-            ' cut down to the used range's row count instead of walking every row.
+            ' cut down to the used range's last row instead of walking every row.
             If RowCount = 1048576 Then
-                RowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                RowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim i, j As Integer
             For i = 1 To RowCount
@@ -231,7 +232,7 @@ AA:         OccuranceValue = Nothing
                         i = i + 1
                         Dim A2 = Globals.ThisAddIn.Application.Selection.Cells(i, j)
                         TempString = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                        If TempString = Nothing Then Continue For
+                        If TempString = Nothing OrElse CBool(A2.HasFormula) Then Continue For
 
                         'To remove all exterior spaces at the end of string
                         TempString = TempString.TrimEnd(New Char() {" "})
@@ -245,8 +246,8 @@ AA:         OccuranceValue = Nothing
                     Else
                         Dim A3 = Globals.ThisAddIn.Application.Selection.Cells(i, j)
                         TempString = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
-                        ' Empty cells compare equal to Nothing and are left untouched.
-                        If TempString = Nothing Then Continue For
+                        ' Empty cells compare equal to Nothing and are left untouched, as are formula cells.
+                        If TempString = Nothing OrElse CBool(A3.HasFormula) Then Continue For
 
                         'To remove all exterior spaces at the end of string
 
@@ -265,6 +266,7 @@ AA:         OccuranceValue = Nothing
 
         Catch ex As Exception
             GlobalVariable1.EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         ' This runs after the Try block, so screen updating comes back even when a cell update
         ' throws.
