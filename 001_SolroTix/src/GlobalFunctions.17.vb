@@ -45,6 +45,7 @@ Partial Public Class GlobalFunctions
                 For j As Integer = 1 To CCount
                     If i = 1 And ActRow = 1 Then
                         i = i + 1
+                        If i > RCount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             ' The cell value is converted to String by late binding. Comparing a
                             ' String to Nothing with = also matches "", so both empty cells and
@@ -75,8 +76,9 @@ Partial Public Class GlobalFunctions
             EndPrb()
         Catch ex As Exception
             ' The progress bar is closed here too, so a failing cell does not leave it open. The
-            ' error itself is discarded.
+            ' error is then shown to the user.
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
@@ -98,6 +100,7 @@ Partial Public Class GlobalFunctions
                 For j As Integer = 1 To CCount
                     If i = 1 And ActRow = 1 Then
                         i = i + 1
+                        If i > RCount Then Exit For
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Dim strval As String = Globals.ThisAddIn.Application.Selection.Cells(i, j).Value
                             If strval = Nothing Then
@@ -127,6 +130,7 @@ Partial Public Class GlobalFunctions
             EndPrb()
         Catch ex As Exception
             EndPrb()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.ScreenUpdating = True
     End Sub
@@ -193,6 +197,7 @@ Top:
                     ' Each creation form is disposed before the jump back, so repeated passes do
                     ' not keep old forms alive.
                     FrmOrganisation.Dispose()
+                    FrmOrg.Dispose()
                     GoTo Top
                 Else
                     Exit Sub
