@@ -139,7 +139,7 @@ Partial Public Class GlobalFunctions
                         ' Both the value and the field go through lcase so case does not matter.
                         ' Single quotes are doubled so the word stays inside the SQL literal.
                         str = LCase(strArr(i).ToString)
-                        str = str.Replace("'", "''")
+                        str = str.Replace("'", "''").Replace("[", "[[]").Replace("%", "[%]").Replace("_", "[_]")
                         StrConditions = StrConditions + "("
                         For z = 0 To gCFOrderFields.Count - 1
                             StrConditions = StrConditions & "lcase([" & gCFOrderFields(z) & "]) like '%" & str & "%' or "
@@ -391,7 +391,7 @@ Partial Public Class GlobalFunctions
 
                 For Each wsA As Object In Globals.ThisAddIn.Application.Worksheets
                     ' CountA = 0 means the used range holds no non-blank cell.
-                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(wsA.UsedRange) = 0 Then
+                    If Globals.ThisAddIn.Application.WorksheetFunction.CountA(wsA.UsedRange) = 0 AndAlso wsA.Shapes.Count = 0 Then
                         ' Excel refuses to delete the last visible sheet. That error ends the loop
                         ' in the Catch below.
                         wsA.Delete()
