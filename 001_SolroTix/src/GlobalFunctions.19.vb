@@ -152,7 +152,7 @@ Partial Public Class GlobalFunctions
                         End If
                     Next
                 Catch ex As Exception
-                    EndProgressBar()
+                    ' The failure on the last blank sheet is expected, so the progress bar stays open.
                 End Try
                 Dim ICnt As Integer
                 For ICnt = 0 To TabNames.Count - 1
@@ -164,16 +164,18 @@ Partial Public Class GlobalFunctions
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(TabNames(ICnt)).Cells.Select()
                     Globals.ThisAddIn.Application.Selection.copy()
                     Globals.ThisAddIn.Application.Windows.Item(NewFileName).Activate()
-                    ' Sheets.Add with no position puts the new sheet before the active one and
-                    ' activates it, so the copies land in the reverse of the source order and keep
-                    ' Excel's default names.
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
+                    ' The first copy goes into the remaining blank sheet. Each later copy is added
+                    ' after the last sheet, so the source order and sheet names are kept.
+                    If ICnt > 0 Then
+                        Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add(After:=Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Count))
+                    End If
                     Globals.ThisAddIn.Application.ActiveSheet.Paste()
+                    Globals.ThisAddIn.Application.ActiveSheet.Name = TabNames(ICnt)
                 Next
 
                 Globals.ThisAddIn.Application.Windows.Item(NewFileName).Activate()
                 Try
-                    ' Second pass: now that the copies exist, the leftover blank sheet can go.
+                    ' Second pass: now that the copies exist, any blank sheet can go.
                     ' Copies of empty source sheets are removed here too.
                     For Each ws In Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets
                         If Globals.ThisAddIn.Application.WorksheetFunction.CountA(ws.UsedRange) = 0 Then
@@ -266,6 +268,9 @@ Partial Public Class GlobalFunctions
                 End If
             End If
         Catch ex As Exception
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         ' This runs even when the user answers No.
         eCAAT_UpdateMostUsedFunctions("Convert PDF Format")
