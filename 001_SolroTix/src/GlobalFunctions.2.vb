@@ -39,6 +39,7 @@ Partial Public Class GlobalFunctions
             ' dialog opened, but not after an early Exit Sub or an exception.
             eCAAT_UpdateMostUsedFunctions("Compare Files")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_Appand_Click()
@@ -61,6 +62,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Append Files")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_Consolidate_Click()
@@ -83,6 +85,7 @@ Partial Public Class GlobalFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -98,6 +101,7 @@ Partial Public Class GlobalFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -132,6 +136,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Authentication Check")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_StratifiedRandom_Click()
@@ -149,6 +154,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Stratified Random Sampling")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_Random_Click()
@@ -166,6 +172,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Random Sampling")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_Systematic_Click()
@@ -183,6 +190,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Systematic Sampling")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_WorkbookNavigator_Click()
@@ -196,6 +204,7 @@ Partial Public Class GlobalFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_RowView_Click()
@@ -212,6 +221,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Row Properties")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_SplitColumn_Click()
@@ -228,6 +238,7 @@ Partial Public Class GlobalFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_CombineColumn_Click()
@@ -244,6 +255,7 @@ Partial Public Class GlobalFunctions
                 frm.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_ArrangeColumn_Click()
@@ -266,6 +278,7 @@ Partial Public Class GlobalFunctions
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_QueryByValues_Click()
@@ -283,6 +296,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Dynamic Query")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_SplitSheetByGroup_Click()
@@ -304,6 +318,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Split By Group")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_RemoveNANCharacter_Click()
@@ -326,10 +341,10 @@ Partial Public Class GlobalFunctions
                 columncount = Globals.ThisAddIn.Application.Selection.Columns.Count
                 colindex = Globals.ThisAddIn.Application.ActiveCell.Column
                 ' A row count of 1048576 means whole columns are selected, so the count drops to
-                ' the used-range row count. For example, selecting column C on a sheet with 400
+                ' the last used row. For example, selecting column C on a sheet with 400
                 ' used rows processes 400 rows instead of 1,048,576.
                 If rowcount = 1048576 Then
-                    rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
                 selectedrowIndex = Globals.ThisAddIn.Application.ActiveCell.Row
 
