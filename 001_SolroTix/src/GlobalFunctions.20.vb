@@ -34,9 +34,9 @@ Partial Public Class GlobalFunctions
                 Dim recFound As Integer = 0
                 ' Each space-separated word is searched on its own. A cell is coloured when it
                 ' contains any of the words.
-                ar = val.Split(" ")
-                Colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                Rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                ar = val.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
+                Colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                Rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 ' Starting at row 2 leaves the first row unsearched.
                 For RowIteration = 2 To Rowcount
                     For ColIteration = 1 To Colcount
@@ -251,17 +251,22 @@ Partial Public Class GlobalFunctions
             For j = 1 To SheetCount
                 Dim sheetname As String
                 sheetname = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(j).Name
+                If Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(j).Visible <> XlSheetVisibility.xlSheetVisible Then
+                    Continue For
+                End If
                 ' The sort key and range below are taken from ActiveSheet, so each sheet must be
                 ' activated before its sort is set up.
                 Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(sheetname).activate
                 Dim usedrngaddrss As String
                 ' UsedRange.Address comes back like "$A$1:$F$200". The part after the colon,
                 ' stripped of "$", gives "F200", so the sort range becomes "A2:F200". If the used
-                ' range is a single cell, the address has no colon, strarr(1) throws, and the
-                ' Catch stops the loop for the remaining sheets.
+                ' range is a single cell, the address has no colon and the sheet is skipped.
                 usedrngaddrss = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.address()
                 Dim strarr() As String
                 strarr = usedrngaddrss.Split(":")
+                If strarr.Length < 2 Then
+                    Continue For
+                End If
                 strarr(1) = strarr(1).Replace("$", "")
                 Globals.ThisAddIn.Application.ActiveSheet.Range("A2").Select()
                 ' Clearing first stops sort fields left from an earlier sort on this sheet from
@@ -287,9 +292,10 @@ Partial Public Class GlobalFunctions
             MessageBox.Show("Successfully Sorted all the sheets.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Catch ex As Exception
             ' Display settings are restored on failure as well. Sheets sorted before the failing
-            ' one stay sorted, and no message is shown.
+            ' one stay sorted, and a message is shown.
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show("Could not sort all the sheets.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
         eCAAT_UpdateMostUsedFunctions("Sort To All Sheet")
     End Sub
