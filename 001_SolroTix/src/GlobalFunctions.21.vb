@@ -42,7 +42,7 @@ Partial Public Class GlobalFunctions
 
     ''' <summary>
     ''' Exports each sheet of the active workbook to its own PDF in a folder the user picks. Screen
-    ''' updating and alerts are restored on every path that does not throw.
+    ''' updating and alerts are restored on every path.
     ''' </summary>
     Public Shared Sub Mnu_WorkbookToPDF_Click()
         Try
@@ -83,6 +83,7 @@ Partial Public Class GlobalFunctions
                     parts(0) = SheetName & "_" & Date.Now.Day & "_" & Date.Now.Month & "_" & Date.Now.Year & ".pdf"
                     ' ExportAsFixedFormat is called on ActiveSheet, so each sheet must be
                     ' activated before it is exported.
+                    If Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(j).Visible <> Excel.XlSheetVisibility.xlSheetVisible Then Continue For
                     Globals.ThisAddIn.Application.ActiveWorkbook.Sheets(SheetName).Activate()
                     Globals.ThisAddIn.Application.ActiveSheet.ExportAsFixedFormat(Type:=Excel.XlFixedFormatType.xlTypePDF, Filename:=folderP & parts(0), Quality:=Excel.XlFixedFormatQuality.xlQualityStandard, IncludeDocProperties:=True, IgnorePrintAreas:=False, OpenAfterPublish:=False)
                 Next
@@ -96,6 +97,9 @@ Partial Public Class GlobalFunctions
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -122,9 +126,9 @@ Partial Public Class GlobalFunctions
                 Dim COL As Long
                 COL = Globals.ThisAddIn.Application.ActiveCell.Column
                 ' 1048576 is the sheet's full row count, so a whole-column selection is cut to the
-                ' used range's row count instead of walking every row.
+                ' used range's last row instead of walking every row.
                 If CNT = 1048576 Then
-                    CNT = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    CNT = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
                 iii = Globals.ThisAddIn.Application.ActiveCell.Row
                 For N = 1 To CNT
@@ -134,6 +138,7 @@ Partial Public Class GlobalFunctions
                         ' and the rest of the loop works from row 2.
                         If N = 1 And iii = 1 Then
                             N = N + 1
+                            If N > CNT Then Exit For
                             MyVals = Globals.ThisAddIn.Application.Selection.Cells(N, N1)
                             ' A cell that cannot be converted or written is left as it is, and the
                             ' loop goes on to the next cell.
@@ -179,7 +184,7 @@ Partial Public Class GlobalFunctions
                 Dim COL As Long
                 COL = Globals.ThisAddIn.Application.ActiveCell.Column
                 If CNT = 1048576 Then
-                    CNT = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    CNT = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
                 iii = Globals.ThisAddIn.Application.ActiveCell.Row
                 For N = 1 To CNT
@@ -188,6 +193,7 @@ Partial Public Class GlobalFunctions
                         ' active cell is on row 1.
                         If N = 1 And iii = 1 Then
                             N = N + 1
+                            If N > CNT Then Exit For
                             MyVals = Globals.ThisAddIn.Application.Selection.Cells(N, N1)
                             Try
                                 Globals.ThisAddIn.Application.Selection.Cells(N, N1).value = REMOVENUMERIC(Globals.ThisAddIn.Application.Selection.Cells(N, N1).value)
