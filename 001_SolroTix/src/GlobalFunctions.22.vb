@@ -595,8 +595,9 @@ Partial Public Class GlobalFunctions
 
             STartProgressBar()
 
-            ' This method has no Try, so an exception here propagates and skips the restore lines
-            ' below.
+            ' This method has no Catch, so an exception here propagates; the Finally block below
+            ' still restores the settings.
+            Try
             Globals.ThisAddIn.Application.DisplayAlerts = False
             Globals.ThisAddIn.Application.ScreenUpdating = False
 
@@ -606,9 +607,11 @@ Partial Public Class GlobalFunctions
             Globals.ThisAddIn.Application.Selection.EntireRow.Hidden = False
             Globals.ThisAddIn.Application.Selection.EntireColumn.Hidden = False
             Globals.ThisAddIn.Application.Range("A1").select
+            Finally
             EndProgressBar()
             Globals.ThisAddIn.Application.DisplayAlerts = True
             Globals.ThisAddIn.Application.ScreenUpdating = True
+            End Try
 
         ElseIf result = DialogResult.No Then
             Exit Sub
