@@ -32,7 +32,7 @@ Partial Public Class GlobalFunctions
             ' leaves early.
             eCAAT_UpdateMostUsedFunctions("Aging")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -58,9 +58,10 @@ Partial Public Class GlobalFunctions
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
-        ' This sits after the Try, so it is recorded even when the dialog throws. An early Exit
+        ' This sits after the Try, but the Catch leaves early when the dialog throws. An early Exit
         ' Sub still skips it.
         eCAAT_UpdateMostUsedFunctions("Cluster")
     End Sub
@@ -160,7 +161,8 @@ Partial Public Class GlobalFunctions
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
         eCAAT_UpdateMostUsedFunctions("Column Statistics")
     End Sub
