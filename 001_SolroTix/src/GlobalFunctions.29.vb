@@ -22,10 +22,11 @@ Partial Public Class GlobalFunctions
 
                 Dim objGlobalFindReplaceForm As New Frm_SearchByValuesAndColums
                 objGlobalFindReplaceForm.ShowDialog()
+                objGlobalFindReplaceForm.Dispose()
             End If
             eCAAT_UpdateMostUsedFunctions("By Column(s)/Value(s)")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -47,7 +48,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("All Values")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -163,6 +164,7 @@ Partial Public Class GlobalFunctions
 
                         Catch ex As Exception
                             MsgBox(ex.ToString)
+                            Exit Sub
                         End Try
                     Catch ex As Exception
 
@@ -170,6 +172,8 @@ Partial Public Class GlobalFunctions
                 End If
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         ' Outside the Try, but every early Exit Sub above skips it. Usage is recorded only when no
         ' exit is taken.
@@ -204,8 +208,8 @@ Partial Public Class GlobalFunctions
                     ' highlighted, so this search matches per cell rather than per row.
                     newary = filtervalue.Split(" "c)
 
-                    colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                    rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                    colcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                    rowcount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
                     ' Starts at row 2, so row 1 is treated as a header and never highlighted.
                     For cntr = 2 To rowcount
@@ -261,6 +265,8 @@ Partial Public Class GlobalFunctions
 
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
         End Try
         eCAAT_UpdateMostUsedFunctions("By Values")
     End Sub
@@ -319,7 +325,7 @@ Partial Public Class GlobalFunctions
                             End If
                         Next
                         If OccurrenceNum = 0 Then
-                            MessageBox.Show(Occurrence_PositionNum & "th Occurence of " & FindVal & " is not available in the Specified Column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                            MessageBox.Show(OccurrenceNumbr & "th Occurence of " & FindVal & " is not available in the Specified Column", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                             Exit Sub
                         ElseIf OccurrenceNumbr > OccurrenceNum Then
                             MessageBox.Show(" Given Value " & FindVal & " is available in Only :- " & OccurrenceNum & " Places. " & vbNewLine & " So You Cannot to find is " & OccurrenceNumbr & "th Occurrence", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
