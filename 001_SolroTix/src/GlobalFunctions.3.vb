@@ -50,10 +50,10 @@ Partial Public Class GlobalFunctions
 
                 For i = 1 To lrow
                     For j = 1 To lCol
-                        ' When the selection starts at row 1, that row is treated as a header. i
-                        ' jumps to 2, so row 2 is cleaned in this pass and the outer Next moves on
-                        ' to row 3.
-                        If i = 1 And IStartoR = 1 Then
+                        ' When the selection starts at row 1 and spans more rows, row 1 is treated
+                        ' as a header. i jumps to 2, so row 2 is cleaned in this pass and the outer
+                        ' Next moves on to row 3. A selection of row 1 alone is cleaned as it is.
+                        If i = 1 And IStartoR = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                             i = i + 1
 
                             With Globals.ThisAddIn.Application.Selection.Cells(i, j)
@@ -95,7 +95,7 @@ Partial Public Class GlobalFunctions
     ''' <remarks></remarks>
     Public Shared Sub Mnu_TagEvenNumberRows_Click()
 
-        ' Any error in this action is swallowed without a message.
+        ' Any error in this action is reported to the user in a message.
         Try
             LoadGlobalVariables()
 
@@ -119,7 +119,7 @@ Partial Public Class GlobalFunctions
 
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -185,6 +185,8 @@ Partial Public Class GlobalFunctions
             Else
 
             End If
+
+            TagResultValue = 0
 
         Else
 
