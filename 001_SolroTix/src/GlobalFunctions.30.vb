@@ -5,8 +5,8 @@ Partial Public Class GlobalFunctions
     ''' Every menu handler below follows this pattern. It loads the sheet's field lists and skips
     ''' the dialog when CheckVal is 1. It refuses with a message when the needed list is empty, and
     ''' otherwise shows the form modally and records usage. Exit Sub on an empty list leaves the
-    ''' whole Sub, so nothing is recorded then. Errors are swallowed without any message to the
-    ''' user.
+    ''' whole Sub, so nothing is recorded then. Most handlers swallow errors without any message
+    ''' to the user.
     ''' </summary>
     Public Shared Sub Mnu_DuplicateUnique_Click_New()
         Try
@@ -28,7 +28,7 @@ Partial Public Class GlobalFunctions
             ' also skips usage recording.
             eCAAT_UpdateMostUsedFunctions("Duplicates - Identify Uniques")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -323,13 +323,14 @@ Partial Public Class GlobalFunctions
                 ' This runs after the field check and before the form, so it is skipped when the
                 ' sheet has no fields.
                 DemoLic_ValidationMsg()
-                ' The inner Try keeps a failure in the form from skipping the usage line that
+                ' The inner Try reports a failure in the form and skips the usage line that
                 ' follows it.
                 Try
                     Dim IdentifyChangesForm As FrmIdentifyChanges = New FrmIdentifyChanges
                     IdentifyChangesForm.ShowDialog()
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
                 ' This call is inside the Else, so unlike most handlers, usage is not recorded
                 ' when CheckVal is 1.
@@ -350,19 +351,21 @@ Partial Public Class GlobalFunctions
                 If gCFAllFields.Count = 0 Then MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information) : Exit Sub
                 DemoLic_ValidationMsg()
                 ' This is the same inner Try as in Mnu_IdentifyChanges_Click_New. Here usage is
-                ' recorded after the outer End Try, so it also runs on CheckVal = 1 and on errors.
+                ' recorded after the outer End Try, so it also runs on CheckVal = 1.
                 Try
                     Dim CompareSheetForm As Frm_CompareSheets_Changes = New Frm_CompareSheets_Changes
                     CompareSheetForm.ShowDialog()
                 Catch ex As Exception
-
+                    MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End Try
             End If
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
         End Try
-        ' This call is outside both Try blocks, so a failure in DemoLic_ValidationMsg or in the
-        ' outer steps still records usage.
+        ' This call is outside both Try blocks, so it also runs when CheckVal is 1.
         eCAAT_UpdateMostUsedFunctions("Compare Sheet")
     End Sub
 
