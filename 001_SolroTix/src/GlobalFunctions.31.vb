@@ -8,6 +8,8 @@ Partial Public Class GlobalFunctions
         Try
             LoadGlobalVariables()
             If CheckVal = 1 Then
+                EndProgressBar()
+                MessageBox.Show("Please rename Worksheet with valid name (without special characters).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Else
                 ' Reached only when CheckVal is not 1, so any other value is set back to 0 before
                 ' the field checks.
@@ -55,6 +57,7 @@ Partial Public Class GlobalFunctions
                 CheckVal = 0
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Sampling_Status = False
                     Exit Sub
                 End If
                 Dim objfrmFreqAnalysis As New Temp_Frm_Classify()
@@ -66,6 +69,7 @@ Partial Public Class GlobalFunctions
             ' message was shown.
             eCAAT_UpdateMostUsedFunctions("Classify")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' This is placed after the Try, so both a normal end and a caught exception clear the
         ' flag.
@@ -142,12 +146,14 @@ Partial Public Class GlobalFunctions
             Sampling_Status = True
             If gCFAllFields.Count() = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Sampling_Status = False
                 Exit Sub
             End If
             Dim objfrmFreqAnalysis As New Frm_AnalysisStatistics_Validate_New
             objfrmFreqAnalysis.Text = "Statistics"
             objfrmFreqAnalysis.ShowDialog()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Sampling_Status = False
     End Sub
@@ -306,19 +312,22 @@ Partial Public Class GlobalFunctions
     End Sub
     Public Shared Sub Mnu_Sampl_Profile_Numeric()
         ' The three profile commands use IsitForSampling rather than Sampling_Status. They have no
-        ' Try, skip the rename check and record no usage, so any exception goes to the caller.
+        ' Catch, skip the rename check and record no usage, so any exception goes to the caller.
         IsitForSampling = True
-        LoadGlobalVariables()
-        If gCFNum.Count() = 0 Then
-            MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Exit Sub
-        Else
+        Try
+            LoadGlobalVariables()
+            If gCFNum.Count() = 0 Then
+                MessageBox.Show("No Numeric Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
+            Else
 
-        End If
-        Dim objfrmsatisfiedRandomNumeric As New frmsatisfiedRandomNumeric()
-        objfrmsatisfiedRandomNumeric.Text = "Numeric"
-        objfrmsatisfiedRandomNumeric.ShowDialog()
-        IsitForSampling = False
+            End If
+            Dim objfrmsatisfiedRandomNumeric As New frmsatisfiedRandomNumeric()
+            objfrmsatisfiedRandomNumeric.Text = "Numeric"
+            objfrmsatisfiedRandomNumeric.ShowDialog()
+        Finally
+            IsitForSampling = False
+        End Try
     End Sub
 
     ''' <summary>
@@ -330,12 +339,14 @@ Partial Public Class GlobalFunctions
         LoadGlobalVariables()
         If gCFDate.Count = 0 Then
             MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            IsitForSampling = False
             Exit Sub
         ElseIf gCFNum.Count = 0 Then
             ' Numeric fields are optional here. OK carries on without them, and only Cancel stops
             ' the command; closing the box also returns Cancel.
             Dim res As Integer = MessageBox.Show("No Numeric Field Available.Click Ok to Continue the function", "eCAAT", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
             If res = DialogResult.Cancel Then
+                IsitForSampling = False
                 Exit Sub
             End If
         End If
@@ -350,12 +361,14 @@ Partial Public Class GlobalFunctions
         LoadGlobalVariables()
         If gCFStr.Count = 0 Then
             MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            IsitForSampling = False
             Exit Sub
         ElseIf gCFNum.Count = 0 Then
             ' Numeric fields are optional here as well. Any answer other than Cancel opens the
             ' character dialog with character fields only.
             Dim res As Integer = MessageBox.Show("No Numeric Field Available.Click Ok to Continue the function", "eCAAT", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
             If res = DialogResult.Cancel Then
+                IsitForSampling = False
                 Exit Sub
             End If
         End If
