@@ -38,6 +38,7 @@ Partial Public Class GlobalFunctions
             ' exception.
             eCAAT_UpdateMostUsedFunctions("Strata Analysis")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -190,9 +191,10 @@ Partial Public Class GlobalFunctions
                 MVF.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
-        ' This sits outside the Try, so usage is recorded even when an exception is swallowed; a
-        ' Return from the field check still skips it.
+        ' This sits outside the Try; an exception or a Return from the field check skips it.
         eCAAT_UpdateMostUsedFunctions("Max. Variance Factor")
 
     End Sub
@@ -567,6 +569,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Join Files")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -650,6 +653,7 @@ Partial Public Class GlobalFunctions
                 da.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' These sit outside the Try, so Excel's screen updating and alert prompts are switched
         ' back on whichever way the dialog ended, even after an exception.
