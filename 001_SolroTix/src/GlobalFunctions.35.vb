@@ -12,7 +12,7 @@ Partial Public Class GlobalFunctions
 #Region "Compare File New"
     ''' <summary>
     ''' Opens the file comparison dialog once at least two sheets and one field exist. Any exception
-    ''' is caught and dropped without a message.
+    ''' is caught and its message is shown.
     ''' </summary>
     Public Shared Sub Mnu_CompareFile_Click_New()
         Try
@@ -43,7 +43,7 @@ Partial Public Class GlobalFunctions
             ' record.
             Call eCAAT_UpdateMostUsedFunctions("Compare Files")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -297,7 +297,7 @@ Partial Public Class GlobalFunctions
 
             Call eCAAT_UpdateMostUsedFunctions("Authentication Check")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
