@@ -14,9 +14,9 @@ Partial Public Class GlobalFunctions
             FrRw = Globals.ThisAddIn.Application.ActiveCell.Row
             For i = 1 To ToRw Step 1
                 For j = 1 To ToCol Step 1
-                    ' When the active cell is in sheet row 1, the first selected row is treated as
-                    ' a header: i jumps to 2 and row 1 stays blank.
-                    If i = 1 And FrRw = 1 Then
+                    ' When the active cell is in sheet row 1 and more than one row is selected, the
+                    ' first selected row is treated as a header: i jumps to 2 and row 1 stays blank.
+                    If i = 1 And FrRw = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         i = i + 1
                         With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                             Globals.ThisAddIn.Application.Selection.Cells(i, j).value = "P"
