@@ -112,6 +112,7 @@ Partial Public Class GlobalFunctions
 
             GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Copy Tag")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
