@@ -39,6 +39,8 @@ Partial Public Class GlobalFunctions
         End Try
         ' TagResultValue of 1 means rows were tagged. On every refusal path it is reset to 0.
         If TagResultValue = 1 Then
+            Dim rsGetCursor As Object = Nothing
+            Dim rnstr As Object = Nothing
             Try
                 If gCFOrderFields.Contains("Tag") = False Then
                     Dim ts_result As DialogResult = MessageBox.Show("No Rows are tagged", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -47,9 +49,9 @@ Partial Public Class GlobalFunctions
                 End If
                 System.Windows.Forms.Application.DoEvents()
                 Dim strQuery As String = "select * FROM [" & tabname & "] where tag='+' "
-                Dim rsGetCursor As Object = GetContentFromDB123(s, strQuery)
+                rsGetCursor = GetContentFromDB123(s, strQuery)
                 Dim Unstr = "Select * from [" & tabname & "] where tag Is Null"
-                Dim rnstr As Object = GetContentFromDB123(s, Unstr)
+                rnstr = GetContentFromDB123(s, Unstr)
                 ' BOF and EOF both true means the query returned no rows.
                 If rnstr.BOF And rnstr.EOF Then
                     MessageBox.Show("No Records met the Criteria", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -119,6 +121,10 @@ Partial Public Class GlobalFunctions
             Catch ex As Exception
                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Globals.ThisAddIn.Application.Cursor = XlMousePointer.xlDefault
+            Finally
+                ' A query that failed leaves its recordset unopened, and Close on it would raise.
+                If rnstr IsNot Nothing AndAlso rnstr.State = 1 Then rnstr.Close()
+                If rsGetCursor IsNot Nothing AndAlso rsGetCursor.State = 1 Then rsGetCursor.Close()
             End Try
             ' Usage is recorded even when an error was caught above.
             eCAAT_UpdateMostUsedFunctions("Move Tag")
