@@ -8,15 +8,13 @@ Partial Public Class GlobalFunctions
         UndoFileLocation = Nothing
         Try
             Globals.ThisAddIn.Application.ActiveCell.EntireRow.Copy()
-            ' The row is inserted after copying, so the paste goes into a new empty row below the
-            ' active cell and existing rows move down.
+            ' Inserting while the row is copied inserts the copy below the active cell, moves the
+            ' existing rows down and ends the copy mode, so no paste follows.
             Globals.ThisAddIn.Application.ActiveCell.Offset(1).EntireRow.Insert()
-            Globals.ThisAddIn.Application.ActiveCell.Offset(1).EntireRow.PasteSpecial(Excel.XlPasteType.xlPasteAll, Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
 
             'remove marquee
             Globals.ThisAddIn.Application.DisplayAlerts = False
-            ' Saving with alerts off avoids a save prompt, and the save also ends the copy marquee
-            ' noted above.
+            ' Saving with alerts off avoids a save prompt.
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
@@ -25,7 +23,9 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Duplicate Row(s)")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
     End Sub
 
@@ -159,10 +159,9 @@ Partial Public Class GlobalFunctions
         UndoFileLocation = Nothing
         Try
             Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Copy()
-            ' This is the column version of the row duplication: the copy is pasted into a new
-            ' column to the right.
+            ' This is the column version of the row duplication: the insert puts the copy into a
+            ' new column to the right.
             Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Offset(0, 1).Insert()
-            Globals.ThisAddIn.Application.ActiveCell.EntireColumn.Offset(0, 1).PasteSpecial(Excel.XlPasteType.xlPasteAll, Excel.XlPasteSpecialOperation.xlPasteSpecialOperationNone)
 
             'remove marquee
             Globals.ThisAddIn.Application.DisplayAlerts = False
@@ -171,6 +170,9 @@ Partial Public Class GlobalFunctions
 
             eCAAT_UpdateMostUsedFunctions("Duplicate Column")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        Finally
+            Globals.ThisAddIn.Application.DisplayAlerts = True
         End Try
 
     End Sub
@@ -245,6 +247,7 @@ Partial Public Class GlobalFunctions
             If CheckVal = 1 Then
                 EndProgressBar()
                 MessageBox.Show("Please rename Worksheet with valid name (without special characters).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             Else
                 CheckVal = 0
 
@@ -419,6 +422,7 @@ Partial Public Class GlobalFunctions
 
             LoadGlobalVariables()
             If CheckVal = 1 Then
+                Exit Sub
             Else
                 CheckVal = 0
                 If AvailableSheets.Count < 1 Then

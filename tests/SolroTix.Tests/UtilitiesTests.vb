@@ -782,4 +782,15 @@ Public Class UtilitiesTests
                                    End Sub)
         Assert.Equal({"1", "2:The 'Classify' function:", "251"}, shown)
     End Sub
+
+    ''' <summary>Duplicate Row(s) from Search and Run: the active row's copy goes in below it, with no error shown.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_DuplicateRowsCopiesTheActiveRowBelowItWithNoError()
+        Dim a = Book()
+        Dim messages = a.RunFromSearch("Duplicate Row(s)", Sub(f) f.Close())
+        Assert.Empty(messages)
+        Dim col = Enumerable.Range(1, 6).Select(Function(r) CStr(a.Sheet.Cells(r, 1).Value)).ToArray()
+        Assert.Null(col(5)) ' one row more
+        Assert.Equal({"Party", "Acme", "Bolt", "Cask"}, col.Take(5).Distinct().ToArray())
+    End Sub
 End Class
