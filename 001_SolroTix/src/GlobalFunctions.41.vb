@@ -61,7 +61,7 @@ Partial Public Class GlobalFunctions
                     End If
 
                     ' The range from Selection to its zero offset is the selection itself. An
-                    ' invalid or duplicate-conflicting name throws and is swallowed by the Catch.
+                    ' invalid or duplicate-conflicting name throws and is reported by the Catch.
                     Globals.ThisAddIn.Application.Names.Add(My_Name, Globals.ThisAddIn.Application.ActiveSheet.range(
                             Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.Offset(0, 0)))
                 ElseIf (Sel_dialog.Equals(DialogResult.No)) Then
@@ -92,7 +92,7 @@ Partial Public Class GlobalFunctions
 
 
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
         End Sub
@@ -139,8 +139,9 @@ Partial Public Class GlobalFunctions
             Try
                 numrows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
                 numcols = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
+                Dim usedRng As Excel.Range = Globals.ThisAddIn.Application.ActiveSheet.UsedRange
                 ' Locked can only be changed on an unprotected sheet. If this fails, the outer
-                ' Catch ends silently without a message.
+                ' Catch shows the error message.
                 Globals.ThisAddIn.Application.ActiveWorkbook.ActiveSheet.unprotect()
 
                 Globals.ThisAddIn.Application.ActiveSheet.cells().select()
@@ -158,13 +159,12 @@ Partial Public Class GlobalFunctions
                             temp = 1
                         End If
                     Next
-                    ' Indexes count from the sheet origin, not from UsedRange. With numrows = 10
-                    ' and numcols = 4 this scans rows 2 to 12 and columns 1 to 5, so row 1 is
-                    ' never checked.
-                    For row As Integer = 0 To numrows
-                        For column As Integer = 0 To numcols
-                            If Globals.ThisAddIn.Application.Cells(row + 2, column + 1).formula.contains("=") Then
-                                Globals.ThisAddIn.Application.Cells(row + 2, column + 1).select()
+                    ' Indexes count from the top-left cell of UsedRange, so every used cell is
+                    ' checked.
+                    For row As Integer = 0 To numrows - 1
+                        For column As Integer = 0 To numcols - 1
+                            If usedRng.Cells(row + 1, column + 1).formula.contains("=") Then
+                                usedRng.Cells(row + 1, column + 1).select()
                                 Globals.ThisAddIn.Application.Selection.Locked = True
                                 temp = 1
                             End If
@@ -187,7 +187,8 @@ Partial Public Class GlobalFunctions
                     MessageBox.Show("The selected sheet is already protected, unprotect the sheet and perform this operation", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End Try
             Catch ex As Exception
-
+                GlobalVariable1.EndPrb()
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
             GlobalVariable1.EndPrb()
         End Sub
@@ -222,8 +223,8 @@ Partial Public Class GlobalFunctions
                         End If
                     Next
 
-                    ' Uses the same origin-based range as the protect method: rows 2 to numrows +
-                    ' 2 and columns 1 to numcols + 1.
+                    ' Scans from the sheet origin: rows 2 to numrows + 2 and columns 1 to
+                    ' numcols + 1.
                     For row As Integer = 0 To numrows
 
                         For column As Integer = 0 To numcols
@@ -319,6 +320,7 @@ Partial Public Class GlobalFunctions
             End Try
         End Sub
         Public Shared Sub Mnu_Pivot_Table_Click()
+            Dim NewSheet As Object = Nothing
             Try
 
 
@@ -337,7 +339,7 @@ Partial Public Class GlobalFunctions
 
                 GlobalVariable1.LoadGlobalVariables()
             ' The ordered list is used only when it covers all fields. Either list needs at least
-            ' two entries, or the index throws and the outer Catch ends the method silently.
+            ' two entries, or the index throws into the outer Catch.
             If GlobalVariable1.gCFAllFields.Count = GlobalVariable1.gCFOrderFields.Count Then
                 rowField = GlobalVariable1.gCFOrderFields(0).ToString
                 dataField = GlobalVariable1.gCFOrderFields(1).ToString
@@ -353,7 +355,7 @@ Partial Public Class GlobalFunctions
                 Globals.ThisAddIn.Application.DisplayAlerts = False
                 ' Sheets.Add(Before, After): the new sheet goes right after the source sheet and
                 ' becomes active.
-                Globals.ThisAddIn.Application.Sheets.Add(, Globals.ThisAddIn.Application.Sheets(ActiveSheetName))
+                NewSheet = Globals.ThisAddIn.Application.Sheets.Add(, Globals.ThisAddIn.Application.Sheets(ActiveSheetName))
 
                 Try
                 PivotSheet = PivotSheet
@@ -390,7 +392,10 @@ Partial Public Class GlobalFunctions
                     .Position = 1
                 End With
             Catch ex As Exception
-
+                Globals.ThisAddIn.Application.DisplayAlerts = False
+                If NewSheet IsNot Nothing Then NewSheet.Delete()
+                Globals.ThisAddIn.Application.DisplayAlerts = True
+                MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Try
 
     End Sub
