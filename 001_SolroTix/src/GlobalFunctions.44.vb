@@ -44,7 +44,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("By Date And Time")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -69,7 +69,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("By Column(s)")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -88,11 +88,13 @@ Partial Public Class GlobalFunctions
             End If
             CheckVal = 0
             ' These flags are set before the field check, so an early exit at the field check
-            ' leaves them as set here.
+            ' clears them again first.
             TrendLineStatus = True
             TrendLinefunctionType = "StratifyNumeric"
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                TrendLinefunctionType = ""
+                TrendLineStatus = False
                 Exit Sub
             End If
             Dim UsdRangeCount As Integer = 0
@@ -114,8 +116,10 @@ Partial Public Class GlobalFunctions
                     Dim StaNumeric As New FrmStaNumeric
                     StaNumeric.ShowDialog()
                 ElseIf dResult = DialogResult.Cancel Then
-                    ' Cancel leaves without opening the form and without reaching the flag reset
-                    ' below.
+                    ' Cancel leaves without opening the form, clearing the flags before it
+                    ' exits.
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -152,6 +156,7 @@ Partial Public Class GlobalFunctions
             TrendLineStatus = True
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                TrendLineStatus = False
                 Exit Sub
             End If
             Dim UsdRangeCount As Integer = 0
@@ -168,6 +173,7 @@ Partial Public Class GlobalFunctions
                     Dim StaDate As New FrmStaDate
                     StaDate.ShowDialog()
                 ElseIf dResult = DialogResult.Cancel Then
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -199,6 +205,8 @@ Partial Public Class GlobalFunctions
             TrendLinefunctionType = "StratifyNumeric"
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                TrendLinefunctionType = ""
+                TrendLineStatus = False
                 Exit Sub
             End If
             Dim UsdRangeCount As Integer = 0
@@ -215,6 +223,8 @@ Partial Public Class GlobalFunctions
                     Dim StaCharacter As New FrmStaCharacter
                     StaCharacter.ShowDialog()
                 ElseIf dResult = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -245,6 +255,7 @@ Partial Public Class GlobalFunctions
             TrendLineStatus = True
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                TrendLineStatus = False
                 Exit Sub
             End If
             TrendLineStatus = True
@@ -262,6 +273,7 @@ Partial Public Class GlobalFunctions
                     Dim Aging As New FrmAging_TwoFld
                     Aging.ShowDialog()
                 ElseIf dResult = DialogResult.Cancel Then
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -312,6 +324,8 @@ Partial Public Class GlobalFunctions
                         Dim classifierquadrant As New Frm_PatternAnalysis1
                         classifierquadrant.ShowDialog()
                     ElseIf dResult = DialogResult.Cancel Then
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -366,6 +380,8 @@ Partial Public Class GlobalFunctions
                         Dim percfrm As New Frm_PercAnalysis
                         percfrm.ShowDialog()
                     ElseIf dResult = DialogResult.Cancel Then
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -418,6 +434,8 @@ Partial Public Class GlobalFunctions
                         Dim clusterfrm As New Frm_ClusterAnalysis
                         clusterfrm.ShowDialog()
                     ElseIf dResult = DialogResult.Cancel Then
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
