@@ -59,22 +59,26 @@ Partial Public Class GlobalFunctions
                         ' Yes and No open the same form. Only this flag differs, and it is
                         ' assigned before the form is created.
                         BG_TrendLine_Status = "Yes"
-                        Dim sp_goto As New Frm_Analysis_Pattern()
-                        sp_goto.ShowDialog()
+                        Using sp_goto As New Frm_Analysis_Pattern()
+                            sp_goto.ShowDialog()
+                        End Using
                     ElseIf ch = DialogResult.No Then
                         BG_TrendLine_Status = "No"
                         Dim sp_goto As New Frm_Analysis_Pattern()
                         sp_goto.ShowDialog()
+                        sp_goto.Dispose()
                     ElseIf ch = DialogResult.Cancel Then
-                        ' Cancel leaves through Exit Sub before the resets below. TrendLineStatus
-                        ' stays True, TrendLinefunctionType keeps "Pattern", and no usage is
+                        ' Cancel clears both flags and leaves through Exit Sub, so no usage is
                         ' recorded.
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
                     BG_TrendLine_Status = "No"
                     Dim sp_goto As New Frm_Analysis_Pattern()
                     sp_goto.ShowDialog()
+                    sp_goto.Dispose()
                 End If
 
                 ' ShowDialog is modal, so these resets run only after the dialog has closed.
@@ -137,8 +141,9 @@ Partial Public Class GlobalFunctions
                         Dim sp_goto As New Frm_Data_PatternAnalysis1()
                         sp_goto.ShowDialog()
                     ElseIf ch = DialogResult.Cancel Then
-                        ' Cancel returns before the resets below, leaving TrendLineStatus True and
-                        ' "Quadrants" in place, and skips the usage record.
+                        ' Cancel clears both flags and returns, skipping the usage record.
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -204,8 +209,9 @@ Partial Public Class GlobalFunctions
                         Dim sp_goto As New Frm_PercentileAnalysisData()
                         sp_goto.ShowDialog()
                     ElseIf ch = DialogResult.Cancel Then
-                        ' Cancel leaves TrendLineStatus True and "Percentiles" in place and
-                        ' records no usage.
+                        ' Cancel clears both flags and records no usage.
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -268,8 +274,9 @@ Partial Public Class GlobalFunctions
                         Dim sp_goto As New Frm_Cluster()
                         sp_goto.ShowDialog()
                     ElseIf ch = DialogResult.Cancel Then
-                        ' Cancel leaves TrendLineStatus True and "Clusters" in place and records
-                        ' no usage.
+                        ' Cancel clears both flags and records no usage.
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -333,8 +340,9 @@ Partial Public Class GlobalFunctions
                         Dim sp_goto As New Frm_Pattern()
                         sp_goto.ShowDialog()
                     ElseIf ch = DialogResult.Cancel Then
-                        ' Cancel leaves TrendLineStatus True and "Patterns" in place and records
-                        ' no usage.
+                        ' Cancel clears both flags and records no usage.
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -380,9 +388,10 @@ Partial Public Class GlobalFunctions
             End If
 
             Dim sp_goto As New Frm_TransposeSpecial()
-            ' Any exception ends the action silently, because the empty Catch shows no message.
+            ' Any exception ends the action, and the Catch shows its message.
             sp_goto.ShowDialog()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -412,6 +421,7 @@ Partial Public Class GlobalFunctions
             Dim sp_goto As New Frm_Sparklines()
             sp_goto.ShowDialog()
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -459,7 +469,9 @@ Partial Public Class GlobalFunctions
                         Dim sp_goto As New FrmAnalysisOutLiers()
                         sp_goto.ShowDialog()
                     ElseIf ch = DialogResult.Cancel Then
-                        ' Cancel returns before TrendLineStatus and "Outliers" are cleared.
+                        ' Cancel clears TrendLineStatus and "Outliers" before returning.
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
@@ -519,7 +531,9 @@ Partial Public Class GlobalFunctions
                     Dim sp_goto As New Frm_ParatoAnalysis()
                     sp_goto.ShowDialog()
                 ElseIf ch = DialogResult.Cancel Then
-                    ' Cancel returns before TrendLineStatus and "Pareto" are cleared.
+                    ' Cancel clears TrendLineStatus and "Pareto" before returning.
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
