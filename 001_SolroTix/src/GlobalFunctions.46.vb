@@ -79,6 +79,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -90,6 +92,7 @@ Partial Public Class GlobalFunctions
 
             End If
 
+            TrendLinefunctionType = ""
             TrendLineStatus = False
         Catch ex As Exception
             ' Any exception ends the action without a message. Only the trend-line state is
@@ -139,6 +142,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -206,6 +211,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -265,6 +272,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -325,6 +334,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -385,6 +396,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -442,6 +455,8 @@ Partial Public Class GlobalFunctions
                     trnddata.ShowDialog()
 
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
@@ -473,12 +488,12 @@ Partial Public Class GlobalFunctions
                 Exit Sub
             End If
             CheckVal = 0
-            TrendLineStatus = True
-            TrendLinefunctionType = "ToplastX"
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Exit Sub
             End If
+            TrendLineStatus = True
+            TrendLinefunctionType = "ToplastX"
             Dim NoOfRows As Integer = 0
             NoOfRows = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
             If NoOfRows > 3000 Then
@@ -499,6 +514,8 @@ Partial Public Class GlobalFunctions
 
                     trndtopx.ShowDialog()
                 ElseIf dr = DialogResult.Cancel Then
+                    TrendLinefunctionType = ""
+                    TrendLineStatus = False
                     Exit Sub
                 End If
             Else
