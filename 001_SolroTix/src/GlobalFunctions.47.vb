@@ -43,6 +43,8 @@ Partial Public Class GlobalFunctions
                         Dim FrmObj_MIS = New FrmMIS_Sampling
                         FrmObj_MIS.ShowDialog()
                     ElseIf Rs = Windows.Forms.DialogResult.Cancel Then
+                        TrendLinefunctionType = ""
+                        TrendLineStatus = False
                         Exit Sub
                     End If
                 Else
