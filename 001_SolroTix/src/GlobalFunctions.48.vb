@@ -46,6 +46,7 @@ Partial Public Class GlobalFunctions
                 End Try
 
                 Call ListOfLedgers()
+                Dim harmoniseFailed As Boolean = False
 
                 Try
 
@@ -114,9 +115,9 @@ Partial Public Class GlobalFunctions
                     Globals.ThisAddIn.Application.Selection.AutoFilter()
                     Globals.ThisAddIn.Application.ActiveSheet.Rows("2:2").Select()
 
-                    ' End(xlDown) stops at the first blank cell in column A. A blank ledger name
-                    ' therefore ends the selection early.
-                    Globals.ThisAddIn.Application.ActiveSheet.Range(Globals.ThisAddIn.Application.Selection, Globals.ThisAddIn.Application.Selection.End(Excel.XlDirection.xlDown)).Select()
+                    ' Selects every data row down to lastRow, so a blank ledger name does not
+                    ' end the selection early.
+                    Globals.ThisAddIn.Application.ActiveSheet.Rows("2:" & lastRow & "").Select()
 
                     ' Filters on column C for TRUE, so the rows picked for deletion are the
                     ' unchanged names. Only names that trimming or cleaning altered should remain.
@@ -138,10 +139,14 @@ Partial Public Class GlobalFunctions
                     ' Closes the progress window on failure. The closing lines below still run
                     ' afterwards.
                     WINCER_PF.processThread.Close()
+                    harmoniseFailed = True
+                    MessageBox.Show("Harmonising LedgerNames could not be completed. The workbook has not been saved." & vbCrLf & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End Try
 
-                ' This save runs even if the harmonising step failed partway.
-                Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                ' This save runs only if the harmonising step completed.
+                If Not harmoniseFailed Then
+                    Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+                End If
 
             End If
 
