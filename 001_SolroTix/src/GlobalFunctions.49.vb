@@ -191,6 +191,7 @@ Partial Public Class GlobalFunctions
             If CheckVal = 1 Then
                 Call EndProgressBar()
                 MessageBox.Show("Please rename Worksheet with valid name (without special characters).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             Else
                 CheckVal = 0
                 If gCFAllFields.Count = 0 Then
@@ -215,6 +216,7 @@ Partial Public Class GlobalFunctions
             If CheckVal = 1 Then
                 Call EndProgressBar()
                 MessageBox.Show("Please rename Worksheet with valid name (without special characters).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             Else
                 CheckVal = 0
                 If gCFAllFields.Count = 0 Then
@@ -289,6 +291,7 @@ Partial Public Class GlobalFunctions
             If CheckVal = 1 Then
                 Call EndProgressBar()
                 MessageBox.Show("Please rename Worksheet with valid name (without special characters).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             Else
                 CheckVal = 0
                 If gCFAllFields.Count = 0 Then
@@ -313,6 +316,7 @@ Partial Public Class GlobalFunctions
             If CheckVal = 1 Then
                 Call EndProgressBar()
                 MessageBox.Show("Please rename Worksheet with valid name (without special characters).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Exit Sub
             Else
                 CheckVal = 0
                 If gCFAllFields.Count = 0 Then
@@ -447,6 +451,9 @@ Partial Public Class GlobalFunctions
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
+            Globals.ThisAddIn.Application.ScreenUpdating = True
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
