@@ -26,7 +26,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -326,7 +326,8 @@ Partial Public Class GlobalFunctions
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
