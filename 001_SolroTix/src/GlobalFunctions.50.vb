@@ -13,7 +13,7 @@ Partial Public Class GlobalFunctions
         ' 1048576 is the sheet's row count, so a whole-column selection is cut down to the used
         ' range's rows.
         If NumOfRows = 1048576 Then
-            NumOfRows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            NumOfRows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
         End If
         Reply = Globals.ThisAddIn.Application.ActiveCell.Row
         For CurentRow = 1 To NumOfRows
@@ -72,7 +72,7 @@ Partial Public Class GlobalFunctions
             NumOfRows = Globals.ThisAddIn.Application.Selection.Rows.Count
             NumOfCols = Globals.ThisAddIn.Application.Selection.Columns.Count
             If NumOfRows = 1048576 Then
-                NumOfRows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                NumOfRows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim s As String
             For CurentRow = 1 To NumOfRows
@@ -112,7 +112,7 @@ Partial Public Class GlobalFunctions
     End Sub
     Public Shared Sub GiveFUllPermissionsToFolder(ByVal CurentPath As String, Optional ByVal DomainUser As String = "Everyone")
         Dim FolderPath As String = CurentPath
-        Dim PermissionThatYouWantToSet As String = "Everyone"
+        Dim PermissionThatYouWantToSet As String = DomainUser
         Dim DirInfo = New System.IO.DirectoryInfo(FolderPath)
         ' Only the access rules are read, so the owner and audit settings are left as they are
         ' when this is written back.
