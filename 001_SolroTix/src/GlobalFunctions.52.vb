@@ -24,7 +24,7 @@ Partial Public Class GlobalFunctions
             Case "04"
                 Get_Month_from_Number = "APR"
             Case "05"
-                Get_Month_from_Number = "May"
+                Get_Month_from_Number = "MAY"
             Case "06"
                 Get_Month_from_Number = "JUN"
             Case "07"
