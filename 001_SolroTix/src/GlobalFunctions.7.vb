@@ -121,10 +121,11 @@ Partial Public Class GlobalFunctions
                 Dim userRow As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
                 For i = 1 To usedRowSelect
                     For j = 1 To usedColSelect
-                        ' When the active cell is in row 1, the first selected row is treated as a
-                        ' header. On the first column i jumps to 2, later columns see i = 2 and
-                        ' take the Else branch, and Next then continues from row 3.
-                        If i = 1 And userRow = 1 Then
+                        ' When the active cell is in row 1 and more than one row is selected, the
+                        ' first selected row is treated as a header. On the first column i jumps to
+                        ' 2, later columns see i = 2 and take the Else branch, and Next then
+                        ' continues from row 3. A selection of row 1 alone is cleaned as it is.
+                        If i = 1 And userRow = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                             i = i + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                                 ' This per-cell Try skips a cell that fails, for example one whose
