@@ -68,9 +68,9 @@ Partial Public Class GlobalFunctions
                 For j = 1 To rowCount
                     For i = 1 To columnCount
                         ' On the first pass with row 1 in play, j moves to 2 and stays there for
-                        ' the remaining columns. Row 1 is never converted, and the next outer pass
-                        ' continues from row 3.
-                        If (j = 1 And r_Cell = 1) Then
+                        ' the remaining columns. Row 1 is not converted unless it is the only selected
+                        ' row, and the next outer pass continues from row 3.
+                        If (j = 1 And r_Cell = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1) Then
                             j = j + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(j, i)
 
@@ -135,7 +135,7 @@ Partial Public Class GlobalFunctions
                 For j = 1 To rowCount
                     For i = 1 To columnCount
                         ' Same header-row skip as the upper-case command.
-                        If (j = 1 And r_Cell = 1) Then
+                        If (j = 1 And r_Cell = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1) Then
                             j = j + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(j, i)
 
