@@ -16,7 +16,7 @@ Partial Public Class GlobalFunctions
             If myResponse1.Equals(DialogResult.Yes) Then
                 Dim strAddress As String
                 ' Selection is late-bound. A selection without an address, such as a chart, raises
-                ' here, and the command ends without a message.
+                ' here, and the command ends with an error message.
                 strAddress = Globals.ThisAddIn.Application.Selection.address
                 If strAddress = vbNullString Then
                     ' The answer to this box is ignored; the command exits whichever button is
@@ -33,7 +33,7 @@ Partial Public Class GlobalFunctions
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     Public Shared Sub Mnu_ConvertCharacter_Click()
@@ -186,9 +186,9 @@ Partial Public Class GlobalFunctions
                 ' Only the active cell's column is wrapped, even when the selection spans several
                 ' columns.
                 iColumn = Globals.ThisAddIn.Application.ActiveCell.Column
-                ' This is a row count, not a last-row index. A used range of 50 rows makes the
-                ' loop stop at row 50.
-                irow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                ' This is the last row index of the used range, taking its starting row into
+                ' account.
+                irow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 ' Row 1 is never wrapped.
                 For i = 2 To irow
                     Globals.ThisAddIn.Application.ActiveSheet.Cells(i, iColumn).WrapText = True
