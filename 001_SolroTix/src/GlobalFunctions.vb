@@ -181,7 +181,7 @@ Partial Public Class GlobalFunctions
             ' dialog.
             eCAAT_UpdateMostUsedFunctions("Numeric Stratification")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -736,7 +736,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Join Files") '2.0
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 End Class
