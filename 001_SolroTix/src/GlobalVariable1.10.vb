@@ -21,8 +21,8 @@ Partial Public Class GlobalVariable1
 
     Public Shared Function Classify_New() As String
         Classify_New = Nothing
+        Dim oleDbConnection1 As New OleDbConnection
         Try
-            Dim oleDbConnection1 As New OleDbConnection
             If gREeCAATDemo = True Then
 
                 oleDbConnection1 = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=C:\ProgramData\PRISAREX\eCAAT\Prisarex.mdb;Jet OLEDB:Database Password=;")
@@ -59,8 +59,8 @@ Partial Public Class GlobalVariable1
 
                 Dim getcountfld As Integer = selectreader1.FieldCount
                 For dr_fcnt As Integer = 1 To getcountfld
-                    Dim first_fval As Int64 = selectreader1.Item(dr_fcnt - 1).ToString()
-                    getsumar.Add(first_fval)
+                    Dim first_fval As Decimal = If(IsDBNull(selectreader1.Item(dr_fcnt - 1)), 0D, CDec(selectreader1.Item(dr_fcnt - 1)))
+                    getsumar.Add(first_fval.ToString(System.Globalization.CultureInfo.InvariantCulture))
                 Next
                 selectreader1.Close()
 
@@ -102,13 +102,11 @@ Partial Public Class GlobalVariable1
                                 End If
                                 If OnlyPercentage = "True" Then
                                     If getsumar(scnt) = "0" Or getsumar(scnt) = 0 Then
-                                        getvalue = getvalue & "sum([" & secondfld.ElementAt(scnt) & "])" & " as " & "[SumOf" & secondfld.ElementAt(scnt) & "]" & " ," & "''" & " " & "as" & " " & "[PercentageOf" & secondfld.ElementAt(scnt) & "],"
+                                        getvalue = getvalue & "''" & " " & "as" & " " & "[PercentageOf" & secondfld.ElementAt(scnt) & "],"
 
                                     Else
-                                        getvalue = getvalue & "sum([" & secondfld.ElementAt(scnt) & "])" & " as " & "[SumOf" & secondfld.ElementAt(scnt) & "]" & " ," & "sum(" & "[" & secondfld.ElementAt(scnt) & "]" & ")" & "*" & "100.00000/" & getsumar(scnt) & " as " & "[PercentageOf" & secondfld.ElementAt(scnt) & "]" & ","
+                                        getvalue = getvalue & "sum(" & "[" & secondfld.ElementAt(scnt) & "]" & ")" & "*" & "100.00000/" & getsumar(scnt) & " as " & "[PercentageOf" & secondfld.ElementAt(scnt) & "]" & ","
                                     End If
-                                Else
-                                    getvalue = getvalue & "sum([" & secondfld.ElementAt(scnt) & "])" & " as " & "[SumOf" & secondfld.ElementAt(scnt) & "]" & " ,"
                                 End If
 
                             Catch ex As Exception
@@ -414,6 +412,8 @@ Partial Public Class GlobalVariable1
             End If
 
         Catch ex As Exception
+            oleDbConnection1.Close()
+            Throw
         End Try
         DrilFileName = tabname
         GFName = "Classify"
