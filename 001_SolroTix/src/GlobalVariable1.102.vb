@@ -32,6 +32,7 @@ Partial Public Class GlobalVariable1
             Dim fus As New FrmUs
             fus.AboutUs_From_Which_Tab = Ribbon_Tab_Selected
             fus.ShowDialog()
+            fus.Dispose()
         Catch ex As Exception
 
         End Try
@@ -94,10 +95,13 @@ Partial Public Class GlobalVariable1
                         ElseIf IntPtr.Size = 8 Then
                         End If
                         Dim _CurVer As String = Nothing
-                        Dim _RKey1 As RegistryKey = _
+                        Dim _RKey0 As RegistryKey = _
                           My.Computer.Registry.ClassesRoot.OpenSubKey _
-                          ("Excel.Application", False).OpenSubKey _
+                          ("Excel.Application", False)
+                        Dim _RKey1 As RegistryKey = _
+                          _RKey0.OpenSubKey _
                           ("CurVer", False)
+                        _RKey0.Close()
                         _CurVer = _RKey1.GetValue("").ToString
                         _RKey1.Close()
                         Select Case _CurVer
@@ -159,6 +163,10 @@ Partial Public Class GlobalVariable1
                 CrushTally = "Yes"
                 EndProgressBar()
                 MessageBox.Show("Tally/Company is not opened. Please Open Tally and Select Company.", "T-CAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Try
+                    If objConnection IsNot Nothing Then objConnection.close()
+                Catch
+                End Try
                 Exit Sub
             End Try
             Try
@@ -168,7 +176,7 @@ Partial Public Class GlobalVariable1
 
             ' Sheets.Add activates the new sheet, and every ActiveSheet reference after this point
             ' targets it.
-            Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
+            Dim tmpSheet As Object = Globals.ThisAddIn.Application.ActiveWorkbook.Sheets.Add()
             Try
                 ' Naming fails if a sheet called StartYear already exists. The fallback appends
                 ' the current millisecond.
@@ -255,9 +263,8 @@ Partial Public Class GlobalVariable1
                 Try
                     ' The sheet is only temporary and is removed once processed. DisplayAlerts is
                     ' False so Excel does not ask to confirm the deletion.
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets("StartYear").delete()
+                    tmpSheet.delete()
                 Catch ex As Exception
-                    Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets("StartYear" & "_" & (CType(Date.Now.Millisecond, String))).delete()
                 End Try
                 Globals.ThisAddIn.Application.DisplayAlerts = True
 
