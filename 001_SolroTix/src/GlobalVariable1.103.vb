@@ -42,6 +42,8 @@ Partial Public Class GlobalVariable1
                 While dataR.Read()
                     companyname = dataR(0)
                 End While
+                dataR.Close()
+                objOdbcconn.Close()
                 gReFirstFld = companyname
             Catch ex As Exception
                 httpreplace()
@@ -122,6 +124,7 @@ Partial Public Class GlobalVariable1
 
 
             ConStr.Open()
+            Try
 
             Dim O As DateTime = DateTime.Now.Date
             Qry = Nothing
@@ -178,10 +181,12 @@ Partial Public Class GlobalVariable1
                     End Using
                 End Using
             Next
-            ConStr.Close()
+            Finally
+                ConStr.Close()
+            End Try
 
         Catch ex As Exception
-
+            NoHeaderMsgBox("Error in saving template details.")
         End Try
     End Sub
 
@@ -209,6 +214,8 @@ Partial Public Class GlobalVariable1
                     ' final comma.
                     companyname = companyname & dataR(0) & ","
                 End While
+                dataR.Close()
+                objOdbcconn.Close()
                 companyname = companyname.TrimEnd(",")
                 TCAAT_CompanyNumber = companyname
             Catch ex As Exception
@@ -356,12 +363,15 @@ Partial Public Class GlobalVariable1
             ' to the filtered set.
             Dim CountTotalQuery As String = "select COUNT(*) FROM [" & tabname & "] " & gReActualcond & "" + ""
 
-            AgeingQuery2 = New OleDbCommand(CountTotalQuery, ConnExcel)
-            AgeingReader2 = AgeingQuery2.ExecuteReader()
-            AgeingReader2.Read()
-            CountTotal = AgeingReader2(0)
-            AgeingReader2.Close()
-            ConnExcel.Close()
+            Try
+                AgeingQuery2 = New OleDbCommand(CountTotalQuery, ConnExcel)
+                AgeingReader2 = AgeingQuery2.ExecuteReader()
+                AgeingReader2.Read()
+                CountTotal = AgeingReader2(0)
+                AgeingReader2.Close()
+            Finally
+                ConnExcel.Close()
+            End Try
 
             ' Builds the alias suffix by removing a leading "[" or "'", a trailing "]" and all
             ' spaces, so "[Party Name]" becomes "PartyName" in ClassifyOn_PartyName,
