@@ -45,11 +45,11 @@ Partial Public Class Frm_eCAAT_NewRerun
 
 
                 ' In VB a String compared with Nothing counts as empty, so both a null and an
-                ' empty condition skip this block. Any occurrence of "where", in any case, counts
-                ' as already prefixed; otherwise "Amount > 100" becomes " Where Amount > 100",
+                ' empty condition skip this block. A condition beginning with "where", in any case,
+                ' counts as already prefixed; otherwise "Amount > 100" becomes " Where Amount > 100",
                 ' ready to follow a FROM clause.
                 If gReActualcond <> Nothing Then
-                    If LCase(gReActualcond).Contains("where") = False Then
+                    If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                         gReActualcond = " Where " + gReActualcond
                     End If
                 End If

@@ -104,9 +104,9 @@ Partial Public Class Frm_eCAAT_NewRerun
 
             ' Conditions are stored without the keyword, so one is added. For example, "Amount >
             ' 100" becomes " Where Amount > 100". LCase makes the check case-insensitive, and a
-            ' condition holding "where" anywhere, even inside a field name, is left unchanged.
+            ' condition that already begins with "where" is left unchanged.
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -622,7 +622,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                     End Try
 
                     If gReActualcond <> Nothing Then
-                        If Not LCase(gReActualcond).Contains("where") Then
+                        If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                             gReActualcond = " Where " & gReActualcond
                         End If
                     End If

@@ -89,11 +89,11 @@ Partial Public Class Frm_eCAAT_NewRerun
             Catch ex As Exception
 
             End Try
-            ' A stored condition without the word "where" gets the keyword added in front, so
-            ' "[Amount] > 100" becomes " Where [Amount] > 100". LCase is needed because
-            ' String.Contains compares ordinally, whatever Option Compare says.
+            ' A stored condition that does not begin with "where" gets the keyword added in front,
+            ' so "[Amount] > 100" becomes " Where [Amount] > 100". LCase is needed because
+            ' String.StartsWith compares by culture and case, whatever Option Compare says.
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
