@@ -331,11 +331,10 @@ Partial Public Class Frm_eCAAT_NewRerun
                             If tempVal2 = Nothing Or tempVal2 = "" Then
                                 StratisficationResult.CBOKeyField.Items.Add("")
                             Else
-                                ' Round-tripping through the short date string drops the time
-                                ' part, so values differing only in time show the same date.
+                                ' The short date string is listed, so values differing only in
+                                ' time show the same date.
                                 Dim d2 As Date = CType(dr.Item(0), DateTime)
-                                d2 = FormatDateTime(d2, DateFormat.ShortDate)
-                                StratisficationResult.CBOKeyField.Items.Add(d2)
+                                StratisficationResult.CBOKeyField.Items.Add(FormatDateTime(d2, DateFormat.ShortDate))
 
                             End If
                         Else

@@ -827,8 +827,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                                     KA.CBOKeyField.Items.Add("")
                                 Else
                                     Dim newdate As Date = CDate(drCust4.Item(0))
-                                    newdate = CDate(FormatDateTime(newdate, DateFormat.ShortDate))
-                                    KA.CBOKeyField.Items.Add(newdate)
+                                    KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
                                 End If
 
                             Else
