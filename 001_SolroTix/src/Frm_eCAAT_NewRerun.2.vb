@@ -39,7 +39,8 @@ Partial Public Class Frm_eCAAT_NewRerun
             ' These indexes follow the column order of the SELECT in LoadResultsInformation, where
             ' 4 to 17 and 19 to 21 are the re-run parameters and 18 is File Path. Reordering that
             ' query changes which columns are hidden. If the load left the grid with no columns,
-            ' the first line here throws and the catch skips the date format too.
+            ' the first line here throws; the catch skips the date format too, shows a message
+            ' and hides the rerun button.
             Dgv_AutoRun.Columns(4).Visible = False
             Dgv_AutoRun.Columns(5).Visible = False
             Dgv_AutoRun.Columns(6).Visible = False
@@ -63,7 +64,8 @@ Partial Public Class Frm_eCAAT_NewRerun
             Dgv_AutoRun.Columns(3).DefaultCellStyle.Format = "dd'-'MMMM'-'yyyy"
 
         Catch ex As Exception
-
+            Btn_Rerun.Visible = False
+            System.Windows.Forms.MessageBox.Show("Unable to load the rerun results: " & ex.Message)
         End Try
 
 
