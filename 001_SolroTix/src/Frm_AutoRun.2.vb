@@ -128,12 +128,11 @@ Partial Public Class Frm_AutoRun
             While reader.Read = True
 
                 'This Creates Single Record(row)
-                Dim row(21) As String
+                Dim row(21) As Object
 
                 'Assigns Value to Cells in the Row
                 row(0) = reader.Item(0)
-                ' Each value is converted to String on assignment. A Null field raises an
-                ' exception that ends the loop, so only the rows read before it stay in the grid.
+                ' Each value keeps its stored type, so a Null field stays DBNull.Value in its cell.
                 row(1) = reader.Item(1)
                 row(2) = reader.Item(2)
                 row(3) = reader.Item(3)
@@ -169,7 +168,8 @@ Partial Public Class Frm_AutoRun
         Catch ex As Exception
             ' Errors go only to the console. Rows added before the failure remain visible.
             Console.WriteLine(ex.Message)
-
+        Finally
+            connection.Close()
         End Try
 
 
@@ -207,7 +207,7 @@ Partial Public Class Frm_AutoRun
             While reader.Read = True
 
                 'This Creates Single Record(row)
-                Dim row(21) As String
+                Dim row(21) As Object
 
                 'Assigns Value to Cells in the Row
                 row(0) = reader.Item(0)
@@ -245,7 +245,8 @@ Partial Public Class Frm_AutoRun
 
         Catch ex As Exception
             Console.WriteLine(ex.Message)
-
+        Finally
+            connection.Close()
         End Try
 
 
@@ -304,7 +305,8 @@ Partial Public Class Frm_AutoRun
 
         Catch ex As Exception
             Console.WriteLine(ex.Message)
-
+        Finally
+            connection.Close()
         End Try
 
 
