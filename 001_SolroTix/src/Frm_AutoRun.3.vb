@@ -47,10 +47,10 @@ Partial Public Class Frm_AutoRun
             End Try
 
             ' An empty condition counts as equal to Nothing, so it gets no prefix. For example,
-            ' "Amount > 100" becomes " Where Amount > 100". A condition that already contains
+            ' "Amount > 100" becomes " Where Amount > 100". A condition that already begins with
             ' "where" in any case is left as stored.
             If gReActualcond <> Nothing Then
-                If Not LCase(gReActualcond).Contains("where") Then
+                If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If

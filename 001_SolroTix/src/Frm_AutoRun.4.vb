@@ -52,10 +52,10 @@ Partial Public Class Frm_AutoRun
             End Try
             ' Comparing with Nothing in VB also treats an empty string as Nothing, so a blank
             ' condition stays blank. A condition saved without the keyword gets one, e.g. "Amount
-            ' > 5" becomes " Where Amount > 5". Any "where" anywhere in the text, even inside a
-            ' field name, stops the prefix.
+            ' > 5" becomes " Where Amount > 5". A condition that already begins with "where"
+            ' keeps its text.
             If Not gReActualcond = Nothing Then
-                If VB.LCase(gReActualcond).Contains("where") = False Then
+                If VB.LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond & ""
                 End If
             End If

@@ -70,10 +70,10 @@ Partial Public Class Frm_AutoRun
                 End Try
 
                 ' Comparing with Nothing treats it as "", so an empty condition gets no prefix.
-                ' Contains is case-sensitive, hence LCase. Any "where" anywhere in the text, even
-                ' inside a field name, stops " Where " being added.
+                ' StartsWith is case-sensitive, hence LCase. A text that already begins with
+                ' "where" gets no second " Where ".
                 If gReActualcond <> Nothing Then
-                    If LCase(gReActualcond).Contains("where") = False Then
+                    If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                         gReActualcond = " Where " & gReActualcond
                     End If
                 End If

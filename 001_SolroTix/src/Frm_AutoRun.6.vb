@@ -56,11 +56,11 @@ Partial Public Class Frm_AutoRun
                     End Try
 
                     ' VB treats a Nothing string as empty, so an empty condition stays empty.
-                    ' Otherwise " Where " is added unless the substring "where" appears anywhere
-                    ' in the text, in any case. LCase is needed because String.Contains ignores
+                    ' Otherwise " Where " is added unless the text already begins with "where",
+                    ' in any case. LCase is needed because String.StartsWith ignores
                     ' Option Compare Text. Example: "Amount > 100" becomes " Where Amount > 100".
                     If gReActualcond <> Nothing Then
-                        If Not LCase(gReActualcond).Contains("where") Then
+                        If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                             gReActualcond = " Where " & gReActualcond
                         End If
                     End If

@@ -108,8 +108,8 @@ Partial Public Class Frm_AutoRun
                     ' In VB an empty string equals Nothing, so an empty condition gets no prefix.
                     If gReActualcond <> Nothing Then
                         ' For example, "Amount > 100" becomes " Where Amount > 100". A condition
-                        ' containing "where" anywhere, in any case, is left as it is.
-                        If Not LCase(gReActualcond).Contains("where") Then
+                        ' beginning with "where", in any case, is left as it is.
+                        If Not LCase(gReActualcond).Trim().StartsWith("where ") Then
                             gReActualcond = " Where " & gReActualcond
                         End If
                     End If

@@ -148,11 +148,11 @@ Public Class Frm_RerunTasks
             Catch ex_71 As Exception
             End Try
 
-            ' The condition is stored without its keyword. " Where " is added unless "where"
-            ' already appears anywhere in the text, in any case. For example, [Amt] > 100 becomes
+            ' The condition is stored without its keyword. " Where " is added unless the text
+            ' already begins with "where", in any case. For example, [Amt] > 100 becomes
             ' " Where [Amt] > 100".
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
@@ -618,9 +618,9 @@ Public Class Frm_RerunTasks
             Catch ex_71 As Exception
             End Try
 
-            ' Same rule as for double-click: " Where " is added unless "where" already appears.
+            ' Same rule as for double-click: " Where " is added unless the text begins with "where".
             If gReActualcond <> Nothing Then
-                If LCase(gReActualcond).Contains("where") = False Then
+                If LCase(gReActualcond).Trim().StartsWith("where ") = False Then
                     gReActualcond = " Where " & gReActualcond
                 End If
             End If
