@@ -277,11 +277,9 @@ Partial Public Class Frm_AutoRun
                         If Valueofstring = Nothing Or Valueofstring = "" Then
                             Call iop.CBOKeyField.Items.Add("")
                         Else
-                            ' Converting the short-date string back to DateTime drops the time
-                            ' portion before the value is listed.
+                            ' The short-date string is listed, without the time portion.
                             Dim aser As DateTime = rdr(0)
-                            aser = FormatDateTime(aser, DateFormat.ShortDate)
-                            iop.CBOKeyField.Items.Add(aser)
+                            iop.CBOKeyField.Items.Add(FormatDateTime(aser, DateFormat.ShortDate))
                         End If
                     Else
                         iop.CBOKeyField.Items.Add(rdr(0).ToString)

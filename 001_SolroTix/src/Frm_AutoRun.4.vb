@@ -304,10 +304,8 @@ Partial Public Class Frm_AutoRun
                             FrmAnaKeyFldStratRes.CBOKeyField.Items.Add("")
                         Else
                             DateTimeNow = AgingRead(0)
-                            ' Formatting to a short date and assigning the result back to a
-                            ' DateTime drops the time part.
-                            DateTimeNow = FormatDateTime(DateTimeNow, DateFormat.ShortDate)
-                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(DateTimeNow)
+                            ' The short-date string is listed, without the time part.
+                            FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(FormatDateTime(DateTimeNow, DateFormat.ShortDate))
                         End If
 
                     Else

@@ -340,8 +340,7 @@ Partial Public Class Frm_AutoRun
                                 KF.CBOKeyField.Items.Add("")
                             Else
                                 Dim simple As Date = dr(0)
-                                simple = FormatDateTime(simple, DateFormat.ShortDate)
-                                KF.CBOKeyField.Items.Add(simple)
+                                KF.CBOKeyField.Items.Add(FormatDateTime(simple, DateFormat.ShortDate))
                             End If
                         Else
                             KF.CBOKeyField.Items.Add(dr(0).ToString)

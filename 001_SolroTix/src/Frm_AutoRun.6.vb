@@ -306,11 +306,9 @@ Partial Public Class Frm_AutoRun
                                     KA.CBOKeyField.Items.Add("")
                                 Else
                                     Dim newdate As Date = CDate(drCust4.Item(0))
-                                    ' Round-tripping through a short-date string drops the time
-                                    ' part, using the current culture. The item is added as a
-                                    ' Date, not as text.
-                                    newdate = CDate(FormatDateTime(newdate, DateFormat.ShortDate))
-                                    KA.CBOKeyField.Items.Add(newdate)
+                                    ' The short-date string of the current culture is listed,
+                                    ' without the time part.
+                                    KA.CBOKeyField.Items.Add(FormatDateTime(newdate, DateFormat.ShortDate))
                                 End If
 
                             Else

@@ -364,8 +364,7 @@ Partial Public Class Frm_AutoRun
                                     objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add("")
                                 Else
                                     Dim RESULT01 = CDate(getdata(0))
-                                    RESULT01 = FormatDateTime(RESULT01, DateFormat.ShortDate)
-                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(RESULT01)
+                                    objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(FormatDateTime(RESULT01, DateFormat.ShortDate))
                                 End If
                             Else
                                 objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(getdata(0).ToString)

@@ -337,11 +337,9 @@ Public Class Frm_RerunTasks
                             frm.CBOKeyField.Items.Add("")
                         Else
                             Dim dateFromString As DateTime = drr13(0)
-                            ' FormatDateTime returns a string, and assigning it back to a DateTime
-                            ' parses it again. The time of day is dropped, and the combo gets a
-                            ' date-only DateTime.
-                            dateFromString = FormatDateTime(dateFromString, DateFormat.ShortDate)
-                            frm.CBOKeyField.Items.Add(dateFromString)
+                            ' FormatDateTime returns a string, which the combo lists: the date
+                            ' without its time of day.
+                            frm.CBOKeyField.Items.Add(FormatDateTime(dateFromString, DateFormat.ShortDate))
                         End If
                     Else
                         frm.CBOKeyField.Items.Add(drr13(0).ToString())
@@ -776,9 +774,8 @@ Public Class Frm_RerunTasks
                             frm.CBOKeyField.Items.Add("")
                         Else
                             Dim dateFromString As DateTime = drr13(0)
-                            ' Going back through a string drops the time of day.
-                            dateFromString = FormatDateTime(dateFromString, DateFormat.ShortDate)
-                            frm.CBOKeyField.Items.Add(dateFromString)
+                            ' The short-date string is listed, without the time of day.
+                            frm.CBOKeyField.Items.Add(FormatDateTime(dateFromString, DateFormat.ShortDate))
                         End If
                     Else
                         frm.CBOKeyField.Items.Add(drr13(0).ToString())
