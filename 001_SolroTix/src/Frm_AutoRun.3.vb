@@ -295,8 +295,8 @@ Partial Public Class Frm_AutoRun
                 Exit Sub
 
             ElseIf GFName = "Pareto Analysis" Then
-                ' Each named branch shows its result modally and returns. These returns skip the
-                ' reset of gReReRunStatus and s at the end of the method.
+                ' Each named branch shows its result modally and returns. The Finally resets
+                ' gReReRunStatus and s on these returns too.
                 Call CallParetoAnalysis()
                 Exit Sub
             ElseIf GFName = "Pareto Analysis Two" Then
@@ -430,9 +430,10 @@ Partial Public Class Frm_AutoRun
             ' Any failure not handled above ends the rerun with the generic message.
             Call EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
 End Class

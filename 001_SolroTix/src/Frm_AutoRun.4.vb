@@ -459,11 +459,12 @@ Partial Public Class Frm_AutoRun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' Also runs after the catch path, so a failed rerun still resets the rerun flag and the
+            ' file path.
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-        ' Also runs after the catch path, so a failed rerun still resets the rerun flag and the
-        ' file path.
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
     ''' <summary>

@@ -547,8 +547,8 @@ Partial Public Class Frm_AutoRun
                             Exit Sub
                         End If
                     Else
-                        ' On a failed bind the rerun status and s are reset here, because Exit Sub
-                        ' skips the reset at the end.
+                        ' On a failed bind the rerun status and s are reset here, and again by the
+                        ' Finally.
                         MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         EndProgressBar()
                         gReReRunStatus = False
@@ -566,11 +566,12 @@ Partial Public Class Frm_AutoRun
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Finally
+                ' This runs after both success and the caught error, so the rerun state never survives
+                ' this call.
+                gReReRunStatus = False
+                s = CurrentFilePath
             End Try
-            ' This runs after both success and the caught error, so the rerun state never survives
-            ' this call.
-            gReReRunStatus = False
-            s = CurrentFilePath
         End If
     End Sub
 

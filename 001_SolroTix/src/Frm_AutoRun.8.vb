@@ -562,11 +562,10 @@ Partial Public Class Frm_AutoRun
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Finally
+            ' This reset runs on every way out of the Try, each Exit Sub included.
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-
-        ' This reset runs only when the Try finishes normally or through the outer Catch. Every
-        ' Exit Sub inside the Try skips it.
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 End Class

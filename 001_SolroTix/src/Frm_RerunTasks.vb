@@ -112,9 +112,8 @@ Public Class Frm_RerunTasks
 
     ''' <summary>
     ''' Rebuilds the task's global parameters from the double-clicked row, checks that its workbook
-    ''' and sheet can be opened, then opens the result for that function name. An Exit Sub inside
-    ''' the Try skips the closing reset, so only the generic path and the catch set s back to
-    ''' CurrentFilePath.
+    ''' and sheet can be opened, then opens the result for that function name. The Finally sets s
+    ''' back to CurrentFilePath on every exit.
     ''' </summary>
     Private Sub DGVResults_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DGVResults.CellDoubleClick
         STartProgressBar()
@@ -511,10 +510,10 @@ Public Class Frm_RerunTasks
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
     ''' <summary>
     ''' Builds group-by select items from a comma list; empty entries are skipped. For example,
@@ -939,10 +938,10 @@ Public Class Frm_RerunTasks
         Catch ex As Exception
             EndProgressBar()
             MessageBox.Show(PRISAREX_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+        Finally
+            gReReRunStatus = False
+            s = CurrentFilePath
         End Try
-
-        gReReRunStatus = False
-        s = CurrentFilePath
     End Sub
 
 End Class
