@@ -406,7 +406,7 @@ Partial Public Class Frm_AutoRun
                         .ShowDialog()
 
                     End With
-
+                    Exit Sub
                 End If
                 If GFName = "Cluster" Then
                     Dim CAna As New Frm_ClusterResult
