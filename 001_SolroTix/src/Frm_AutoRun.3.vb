@@ -22,6 +22,7 @@ Partial Public Class Frm_AutoRun
             Dim kj As Single = e.RowIndex
             Dim colIndex As Single = e.ColumnIndex
             If kj = -1 Then
+                Call EndProgressBar()
                 Exit Sub
             End If
             ' Settings are read by fixed column position (1 to 21), so reordering the saved-task

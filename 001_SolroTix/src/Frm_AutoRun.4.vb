@@ -29,6 +29,7 @@ Partial Public Class Frm_AutoRun
             col = e.ColumnIndex
             ' A header click gives a row index of -1, so there is no task to load.
             If row = -1 Then
+                EndProgressBar()
                 Exit Sub
             End If
             GFName = Dgv_Sch_AutoRun.Rows(row).Cells(1).Value.ToString
