@@ -26,7 +26,7 @@ Partial Public Class Frm_AutoRun
             End Try
 
 
-            Dim fileLines As String() = XmlStr.Split(vbNewLine)
+            Dim fileLines As String() = XmlStr.Split(New String() {vbCrLf, vbLf, vbCr}, StringSplitOptions.None)
             Dim fileLinesList As List(Of String) = New List(Of String)(fileLines)
 
             ' Walking backwards keeps RemoveAt from shifting the lines that are still to be

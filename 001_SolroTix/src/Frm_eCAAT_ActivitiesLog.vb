@@ -308,7 +308,7 @@ Public Class Frm_eCAAT_ActivitiesLog
             Catch ex As Exception
             End Try
 
-            Dim Arr As String() = XmlStr.Split(Environment.NewLine)
+            Dim Arr As String() = XmlStr.Split(New String() {vbCrLf, vbLf, vbCr}, StringSplitOptions.None)
             Dim list As New List(Of String)(Arr)
 
             ' Walks backwards so that RemoveAt does not shift indexes not yet visited.
