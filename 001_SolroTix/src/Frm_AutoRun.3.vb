@@ -230,11 +230,14 @@ Partial Public Class Frm_AutoRun
                 Dim countCmd As OleDbCommand
                 countCmd = New OleDbCommand(countQry, reRunCon)
                 countCmd.CommandType = CommandType.Text
+                Try
                 Dim countRdr As OleDbDataReader = countCmd.ExecuteReader()
                 While countRdr.Read()
                 End While
                 countRdr.Close()
-                reRunCon.Close()
+                Finally
+                    reRunCon.Close()
+                End Try
             Catch ex As Exception
                 Call EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -261,6 +264,7 @@ Partial Public Class Frm_AutoRun
                     str_Con = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";Extended Properties=""Excel 12.0;HDR=YES;""")
                 End If
                 str_Con.Open()
+                Try
                 Dim Valuecollection As String = Nothing
                 ' Brackets let field names with spaces work. gRePeriodType keeps the bracketed
                 ' form from here on, including in the gCFDate test below.
@@ -286,7 +290,9 @@ Partial Public Class Frm_AutoRun
                         iop.CBOKeyField.Items.Add(rdr(0).ToString)
                     End If
                 End While
-                str_Con.Close()
+                Finally
+                    str_Con.Close()
+                End Try
                 iop.LoadStrataResults()
                 iop.DataGridView1.DoubleBuffered(True)
                 iop.ShowDialog()

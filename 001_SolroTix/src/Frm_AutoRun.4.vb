@@ -247,13 +247,16 @@ Partial Public Class Frm_AutoRun
                 ssqltable = "Select count(*) from [" & gReRunTaskFileName & "$]"
                 Dim command As OleDbCommand = New OleDbCommand(ssqltable, sCon)
                 command.CommandType = CommandType.Text
+                Try
                 Dim DR1 As OleDbDataReader = command.ExecuteReader
 
                 While DR1.Read
                 End While
                 DR1.Close()
 
-                sCon.Close()
+                Finally
+                    sCon.Close()
+                End Try
             Catch ex As Exception
                 EndProgressBar()
                 MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -282,6 +285,7 @@ Partial Public Class Frm_AutoRun
                 End If
 
                 AgingCon.Open()
+                Try
                 Dim sqltable As String = Nothing
                 ' The brackets let column names with spaces work in SQL. gRePeriodType keeps the
                 ' bracketed form from here on, so the gCFDate check below tests the bracketed
@@ -313,7 +317,9 @@ Partial Public Class Frm_AutoRun
                         FrmAnaKeyFldStratRes.CBOKeyField.Items.Add(AgingRead(0).ToString)
                     End If
                 End While
-                AgingCon.Close()
+                Finally
+                    AgingCon.Close()
+                End Try
                 FrmAnaKeyFldStratRes.LoadStrataResults()
                 FrmAnaKeyFldStratRes.DataGridView1.DoubleBuffered(True)
                 FrmAnaKeyFldStratRes.ShowDialog()

@@ -284,12 +284,15 @@ Partial Public Class Frm_AutoRun
                     Dim cmd9 As OleDbCommand = New OleDbCommand(query1, cnPwd)
                     cmd9.CommandType = CommandType.Text
                     Dim dwrr As OleDbDataReader
+                    Try
                     dwrr = cmd9.ExecuteReader
                     While dwrr.Read()
 
                     End While
                     dwrr.Close()
-                    cnPwd.Close()
+                    Finally
+                        cnPwd.Close()
+                    End Try
                 Catch ex As Exception
                     EndProgressBar()
                     MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -319,6 +322,7 @@ Partial Public Class Frm_AutoRun
                         conn = New OleDbConnection("Provider=Microsoft.Ace.OLEDB.12.0;Data Source=" & s & ";" & "Extended Properties=""Excel 12.0;HDR=YES;""")
                     End If
                     conn.Open()
+                    Try
                     Dim query As String = Nothing
                     ' gRePeriodType now keeps its bracketed form for the rest of the run, so the
                     ' gCFDate.Contains check below matches bracketed column names.
@@ -346,7 +350,9 @@ Partial Public Class Frm_AutoRun
                             KF.CBOKeyField.Items.Add(dr(0).ToString)
                         End If
                     End While
-                    conn.Close()
+                    Finally
+                        conn.Close()
+                    End Try
                     ' Strata results are loaded only after the key-field list is filled.
                     Call KF.LoadStrataResults()
                     KF.DataGridView1.DoubleBuffered(True)

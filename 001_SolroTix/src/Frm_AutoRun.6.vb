@@ -248,12 +248,15 @@ Partial Public Class Frm_AutoRun
                         SqlQuery = "Select count(*) from [" & Replace(gReRunTaskFileName, "]", "") & "$]"
                         Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
                         cmd.CommandType = CommandType.Text
+                        Try
                         Dim odrCust As OleDbDataReader = cmd.ExecuteReader
                         While odrCust.Read
 
                         End While
                         odrCust.Close()
-                        CustConStr.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
 
                     Catch ex As Exception
                         EndProgressBar()
@@ -284,6 +287,7 @@ Partial Public Class Frm_AutoRun
                         End If
 
                         CustConStr.Open()
+                        Try
                         Dim sqlstr4 As String = Nothing
                         ' gRePeriodType is rewritten in place to its bracketed form with "]"
                         ' removed. Later code, including the gCFDate lookup below, sees "[Field]"
@@ -320,7 +324,9 @@ Partial Public Class Frm_AutoRun
 
 
                         '£ Close Connection
-                        CustConStr.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
                         ' Results are loaded before the modal dialog opens, with double buffering
                         ' on the grid.
                         KA.LoadStrataResults()

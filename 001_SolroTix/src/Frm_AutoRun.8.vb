@@ -301,11 +301,14 @@ Partial Public Class Frm_AutoRun
                         sqlquery = "Select count(*) from [" & gReRunTaskFileName.Replace("]", "") & "$]"
                         Dim selectCommand As New OleDb.OleDbCommand(sqlquery, oleConn)
                         selectCommand.CommandType = CommandType.Text
+                        Try
                         Dim getdata As OleDb.OleDbDataReader = selectCommand.ExecuteReader
                         While getdata.Read
                         End While
                         getdata.Close()
-                        oleConn.Close()
+                        Finally
+                            oleConn.Close()
+                        End Try
                     Catch ex As Exception
                         EndProgressBar()
                         MessageBox.Show("ReRun sheet Name is not available in the specified file.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -342,6 +345,7 @@ Partial Public Class Frm_AutoRun
 
 
                         oleConn.Open()
+                        Try
                         Dim sqlquery As String = Nothing
 
                         ' The global is rewritten into bracketed form, so "Vendor" becomes
@@ -370,7 +374,9 @@ Partial Public Class Frm_AutoRun
                                 objFrmAnaKeyFieldStratisficationResult.CBOKeyField.Items.Add(getdata(0).ToString)
                             End If
                         End While
-                        oleConn.Close()
+                        Finally
+                            oleConn.Close()
+                        End Try
 
                         objFrmAnaKeyFieldStratisficationResult.LoadStrataResults()
                         objFrmAnaKeyFieldStratisficationResult.DataGridView1.DoubleBuffered(True)

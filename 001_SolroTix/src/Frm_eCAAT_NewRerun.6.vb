@@ -302,13 +302,16 @@ Partial Public Class Frm_eCAAT_NewRerun
                 sqlReReRun = "Select count(*) from [" & gReRunTaskFileName & "$" & "]"
                 Dim cmd As OleDbCommand = New OleDbCommand(sqlReReRun, cnReReRunfile)
                 cmd.CommandType = CommandType.Text
+                Try
                 Dim dr As OleDbDataReader = cmd.ExecuteReader()
                 'Loop on recordset
                 While dr.Read()
 
                 End While
                 dr.Close()
-                cnReReRunfile.Close()
+                Finally
+                    cnReReRunfile.Close()
+                End Try
 
             Catch ex As Exception
                 EndProgressBar()
@@ -347,6 +350,7 @@ Partial Public Class Frm_eCAAT_NewRerun
 
                     End If
                     cn2.Open()
+                    Try
                     Qry2 = Nothing
 
 
@@ -389,7 +393,9 @@ Partial Public Class Frm_eCAAT_NewRerun
                         End If
                     End While
 
-                    cn2.Close()
+                    Finally
+                        cn2.Close()
+                    End Try
                     fFrmSKeyfieldResult.LoadStrataResults()
                     fFrmSKeyfieldResult.DataGridView1.DoubleBuffered(True)
                     fFrmSKeyfieldResult.ShowDialog()
@@ -783,12 +789,15 @@ Partial Public Class Frm_eCAAT_NewRerun
                         SqlQuery = "Select count(*) from [" & Replace(gReRunTaskFileName, "]", "") & "$]"
                         Dim cmd As New OleDb.OleDbCommand(SqlQuery, CustConStr)
                         cmd.CommandType = CommandType.Text
+                        Try
                         Dim odrCust As OleDbDataReader = cmd.ExecuteReader
                         While odrCust.Read
 
                         End While
                         odrCust.Close()
-                        CustConStr.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
 
                     Catch ex As Exception
                         EndProgressBar()
@@ -813,6 +822,7 @@ Partial Public Class Frm_eCAAT_NewRerun
                         End If
 
                         CustConStr.Open()
+                        Try
                         Dim sqlstr4 As String = Nothing
                         gRePeriodType = "[" & Replace(gRePeriodType, "]", "") & "]"
                         sqlstr4 = "SELECT distinct " & gRePeriodType & " from [" & Replace(tabname, "]", "") & "] order by " & gRePeriodType & " ASC"
@@ -836,7 +846,9 @@ Partial Public Class Frm_eCAAT_NewRerun
                             End If
                         End While
 
-                        CustConStr.Close()
+                        Finally
+                            CustConStr.Close()
+                        End Try
                         KA.LoadStrataResults()
 
                         ExtensionMethods.ExtensionMethods.DoubleBuffered(KA.DataGridView1, True)
