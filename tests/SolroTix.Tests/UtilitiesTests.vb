@@ -793,4 +793,14 @@ Public Class UtilitiesTests
         Assert.Null(col(5)) ' one row more
         Assert.Equal({"Party", "Acme", "Bolt", "Cask"}, col.Take(5).Distinct().ToArray())
     End Sub
+
+    ''' <summary>Non-Alphabetic Characters from Search and Run on the one cell A1 (a header) leaves the cell below it,
+    ''' which was not selected, as it was.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_NonAlphabeticOnTheSingleCellA1LeavesTheCellBelowAsItIs()
+        Dim a As New AddIn({"Party", "Code"}, {"Acme1", "AB-12"}, {"Bolt2", "CD-34"})
+        a.Sheet.Range("A1").Select()
+        WithMessageAnswer("Yes", Sub() a.RunFromSearch("Non-Alphabetic Characters", Sub(f) f.Close()))
+        Assert.Equal("Acme1", CStr(a.Sheet.Cells(2, 1).Value))
+    End Sub
 End Class
