@@ -38,18 +38,20 @@ Partial Public Class GlobalFunctions
             If Result.Equals(DialogResult.Yes) Then
                 Globals.ThisAddIn.Application.ScreenUpdating = False
 
-                rowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                rowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
 
-                colCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                colCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
 
                 'Deleting ending empty rows
                 For x As Integer = rowCount To 1 Step -1
                     ' Rows are walked from the bottom up because deleting a row shifts the rows
                     ' below it upward. A top-down loop would skip the row after each deletion.
-                    ' COUNTA of 0 means the row holds no values or formulas.
+                    ' COUNTA of 0 means the row holds no values or formulas. The walk stops at the
+                    ' last row that holds any, so empty rows between the data stay.
                     If (Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Rows(x)) = 0) Then
                         Globals.ThisAddIn.Application.ActiveSheet.Rows(x).EntireRow.Delete()
-
+                    Else
+                        Exit For
                     End If
                 Next
 
@@ -59,7 +61,8 @@ Partial Public Class GlobalFunctions
                     ' as rows.
                     If (Globals.ThisAddIn.Application.WorksheetFunction.CountA(Globals.ThisAddIn.Application.ActiveSheet.Columns(x)) = 0) Then
                         Globals.ThisAddIn.Application.ActiveSheet.Columns(x).EntireColumn.Delete()
-
+                    Else
+                        Exit For
                     End If
                 Next
                 Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -102,6 +105,10 @@ Partial Public Class GlobalFunctions
                 ' The full path is read before Close because the workbook object cannot be used
                 ' after it closes.
                 Dim fName As String = Globals.ThisAddIn.Application.ActiveWorkbook.FullName
+                If String.IsNullOrEmpty(Globals.ThisAddIn.Application.ActiveWorkbook.Path) Then
+                    MessageBox.Show("The current file has not been saved to disk.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit Sub
+                End If
 
                 Globals.ThisAddIn.Application.ActiveWorkbook.Close()
                 File.Delete(fName)
@@ -109,7 +116,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Close & Delete Current File")
         Catch ex As Exception
-
+            MessageBox.Show("The current file could not be deleted." & vbNewLine & ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -206,6 +213,7 @@ Partial Public Class GlobalFunctions
             processThread.Show("Validating Column Name And Identifying Column Data Type...Please Wait")
             LoadGlobalVariables()
             If CheckVal = 1 Then
+                EndProgressBar()
             Else
                 CheckVal = 0
 
@@ -215,6 +223,8 @@ Partial Public Class GlobalFunctions
             End If
 
         Catch ex As Exception
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         eCAAT_UpdateMostUsedFunctions("Trim and Clean")
@@ -233,7 +243,7 @@ Partial Public Class GlobalFunctions
             strArr = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' The time is appended so each run keeps its own undo copy. The delete only clears a
             ' copy made in the same second.
-            strArr(0) = strArr(0) & "_undo" & (Date.Now.Date) & "_" & (Date.Now.Hour) & "_" & (Date.Now.Minute) & "_" & (Date.Now.Second)
+            strArr(0) = strArr(0) & "_undo" & (Date.Now.Day) & "_" & (Date.Now.Month) & "_" & (Date.Now.Year) & "_" & (Date.Now.Hour) & "_" & (Date.Now.Minute) & "_" & (Date.Now.Second)
             System.IO.File.Delete(directorylocation & "\" & strArr(0) & "." & strArr(1))
             UndoFileLocation = directorylocation & "\" & strArr(0) & "." & strArr(1) & ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)

@@ -803,4 +803,15 @@ Public Class UtilitiesTests
         WithMessageAnswer("Yes", Sub() a.RunFromSearch("Non-Alphabetic Characters", Sub(f) f.Close()))
         Assert.Equal("Acme1", CStr(a.Sheet.Cells(2, 1).Value))
     End Sub
+
+    ''' <summary>Harmonise Sheet (s) from Search and Run saves its undo copy where it says it does.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_HarmoniseSheetSavesItsUndoCopy()
+        Dim a = Book()
+        ' The undo folder, where the Excel stand-in's SaveCopyAs writes (it takes the backslashes as separators).
+        IO.Directory.CreateDirectory(IO.Path.GetFullPath("C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"))
+        a.RunFromSearch("Harmonise Sheet (s)", Sub(f) f.Close())
+        Assert.NotNull(SolroTix.GlobalVariable1.UndoFileLocation)
+        Assert.True(IO.File.Exists(IO.Path.GetFullPath(SolroTix.GlobalVariable1.UndoFileLocation)))
+    End Sub
 End Class
