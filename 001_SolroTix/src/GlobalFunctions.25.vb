@@ -17,7 +17,7 @@ Partial Public Class GlobalFunctions
             ' The part before the last dot gets "_undo" plus date and time parts, and the text
             ' after that dot is used as the extension. This keeps backups from separate runs
             ' apart.
-            strFname(0) = strFname(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
+            strFname(0) = strFname(0) & "_undo" & Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
             ' Any existing file with the same name is deleted first so SaveCopyAs can write the
             ' copy.
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))
@@ -58,7 +58,7 @@ Partial Public Class GlobalFunctions
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
-            strFname(0) = strFname(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
+            strFname(0) = strFname(0) & "_undo" & Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))
             UndoFileLocation = UndoFileDirectory + "\" + strFname(0) + "." + strFname(1) + ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
@@ -88,10 +88,10 @@ Partial Public Class GlobalFunctions
                     FormulaColumn = Globals.ThisAddIn.Application.ActiveCell.Column
 
                     ' 1048576 is the worksheet row limit, so a whole-column selection is cut down
-                    ' to the used range's row count. The loop below takes its rows from the
-                    ' address, not from Totalrows.
+                    ' to the used range's last row. For a whole column, the loop below runs from
+                    ' row 1 to Totalrows.
                     If Totalrows = 1048576 Then
-                        Totalrows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                        Totalrows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                     End If
 
                     FormulaRow = Globals.ThisAddIn.Application.ActiveCell.Row
@@ -125,13 +125,19 @@ Partial Public Class GlobalFunctions
                             StrRange += Array1(i)
                         End If
                     Next
-                    FrRow = StringArray(0).Replace(StrRange, "")
-                    ToRow = StringArray(1).Replace(StrRange, "")
+                    If StringArray(0).Replace(StrRange, "") = "" Then
+                        FrRow = 1
+                        ToRow = Totalrows
+                    Else
+                        FrRow = StringArray(0).Replace(StrRange, "")
+                        ToRow = StringArray(StringArray.Length - 1).Replace(StrRange, "")
+                    End If
+                    Dim FailedRows As Integer = 0
                     ' Rows come from the selection, but the column always comes from the active
                     ' cell.
                     FormulaColumn = Globals.ThisAddIn.Application.ActiveCell.Column
                     For i = FrRow To ToRow
-                        ' If Excel rejects a row's formula, this Catch skips that row and the loop
+                        ' If Excel rejects a row's formula, this Catch counts that row and the loop
                         ' moves on.
                         Try
                             ' The cell's current value is inlined ahead of the typed suffix. A
@@ -147,11 +153,16 @@ Partial Public Class GlobalFunctions
                             ' cell.
                             Returnval1.select()
                         Catch ez As Exception
+                            FailedRows += 1
                         End Try
                     Next
                     Call GlobalVariable1.EndPrb()
                     Globals.ThisAddIn.Application.ScreenUpdating = True
-                    MessageBox.Show("Formula applied successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    If FailedRows = 0 Then
+                        MessageBox.Show("Formula applied successfully.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Else
+                        MessageBox.Show("Formula could not be applied to " & FailedRows & " cell(s).", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    End If
                 End If
                 ' This runs when the user answers No, but not on the early Exit Sub paths.
                 Call eCAAT_UpdateMostUsedFunctions("Apply Formula To Cells")
@@ -184,7 +195,7 @@ Partial Public Class GlobalFunctions
             UndoFileDirectory = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim strFname() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
-            strFname(0) = strFname(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
+            strFname(0) = strFname(0) & "_undo" & Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
             System.IO.File.Delete(UndoFileDirectory & "\" & strFname(0) & "." & strFname(1))
             UndoFileLocation = UndoFileDirectory + "\" + strFname(0) + "." + strFname(1) + ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
