@@ -192,7 +192,7 @@ Partial Public Class GlobalFunctions
             Dim undo_notate As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' Unlike the print commands, this backup name carries a time stamp, so each run writes
             ' a new file.
-            undo_notate(0) = undo_notate(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
+            undo_notate(0) = undo_notate(0) & "_undo" & Date.Now.ToString("yyyyMMdd") & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
             ' This removes an earlier backup of the same name. File.Delete raises no error when
             ' the file does not exist.
             File.Delete(undofilepath & "\" & undo_notate(0) & "." & undo_notate(1))

@@ -287,8 +287,8 @@ Partial Public Class Ribbon1
             ' stays Nothing.
             Dim Undofile() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
             ' Hour, minute and second are not zero-padded: "Book1.xlsx" at 14:05:09 gives
-            ' "Book1_undo" & Now.Date & "_14_5_9".
-            Undofile(0) = Undofile(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+            ' "Book1_undo" & yyyyMMdd & "_14_5_9".
+            Undofile(0) = Undofile(0) & "_undo" & Now.ToString("yyyyMMdd") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
 
             ' File.Delete does not throw for a missing file; this clears a copy saved in the same
             ' second before SaveCopyAs writes.

@@ -102,8 +102,8 @@ Partial Public Class Ribbon1
             ' dot fails on FileNamePart(1), and no undo copy is made.
             Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
             ' Hour, minute and second are not zero-padded. Book1.xlsx saved at 14:05:09 becomes
-            ' Book1_undo<date text>_14_5_9.xlsx.
-            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+            ' Book1_undo<yyyyMMdd>_14_5_9.xlsx.
+            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.ToString("yyyyMMdd") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
             ' File.Delete does not throw when the file is absent, so this clears only a
             ' same-second copy before SaveCopyAs writes the undo file. A missing UndoFiles folder
             ' throws instead, and the catch below then skips the undo copy.
@@ -172,7 +172,7 @@ Partial Public Class Ribbon1
             UndoDirectoryPath = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
             Dim FileNamePart As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString(), "\.(?=[^.]*$)")
-            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.Date & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
+            FileNamePart(0) = FileNamePart(0) & "_undo" & Now.ToString("yyyyMMdd") & "_" & Now.Hour & "_" & Now.Minute & "_" & Now.Second
             System.IO.File.Delete(UndoDirectoryPath & "\" & FileNamePart(0) & "." & FileNamePart(1))
             UndoFileLocation = UndoDirectoryPath & "\" & FileNamePart(0) & "." & FileNamePart(1) & ""
             DirectCast(Globals.ThisAddIn.Application.ActiveWorkbook, Excel.Workbook).SaveCopyAs(UndoFileLocation)
