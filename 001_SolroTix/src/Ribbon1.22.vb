@@ -296,6 +296,7 @@ Partial Public Class Ribbon1
         Catch ex As Exception
 
             Call ExcelDisplayAndScreenupdationTrueStatus()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
 
