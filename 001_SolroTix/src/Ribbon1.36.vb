@@ -181,7 +181,8 @@ Partial Public Class Ribbon1
                 frmTrimAndClean.ShowDialog()
             End If
         Catch ex As Exception
-
+            EndProgressBar()
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
         ' Usage is recorded even when the form was skipped or threw, since this sits outside the
