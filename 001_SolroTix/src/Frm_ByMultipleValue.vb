@@ -40,10 +40,10 @@ Public Class Frm_ByMultipleValue
 
                 intMatch = 0
 
-                strFullstr = strFindstr.Split(" ")
+                strFullstr = strFindstr.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
 
-                LstCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count
-                LstRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                LstCol = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Column + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.Count - 1
+                LstRow = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 ' Row 1 is never scanned.
                 For RwCnt = 2 To LstRow
 
