@@ -353,10 +353,11 @@ Partial Public Class GlobalFunctions
                 ' run over the selection, not over sheet coordinates.
                 For i = 1 To rowcount
                     For j = 1 To columncount
-                        ' When the active cell is in row 1, that row is treated as a header and
-                        ' left unchanged. Raising i to 2 on the first column means every column is
-                        ' processed from row 2, and the outer loop then carries on from row 3.
-                        If i = 1 And selectedrowIndex = 1 Then
+                        ' When the active cell is in row 1 and more than one row is selected, that
+                        ' row is treated as a header and left unchanged. Raising i to 2 on the first
+                        ' column means every column is processed from row 2, and the outer loop then
+                        ' carries on from row 3. A selection of row 1 alone is cleaned as it is.
+                        If i = 1 And selectedrowIndex = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                             i = i + 1
                             With Globals.ThisAddIn.Application.Selection.Cells(i, j)
                                 ' A cell that fails to read or write is skipped so that the
