@@ -38,9 +38,9 @@ Partial Public Class GlobalFunctions
                 LStartoC = Globals.ThisAddIn.Application.ActiveCell.Column
 
                 ' A whole-column selection reports 1048576 rows, the sheet's full height. The used
-                ' range's row count is used instead so the loop stops near the data.
+                ' range's last row is used instead so the loop stops at the end of the data.
                 If lrow = 1048576 Then
-                    lrow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    lrow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
 
                 End If
 

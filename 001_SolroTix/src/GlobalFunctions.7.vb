@@ -13,9 +13,9 @@ Partial Public Class GlobalFunctions
             ' overwritten directly.
             If MessageBox.Show("This Function removes any Non-Alpha Numeric Characters in the Active Cell Column. Undo Operations is not Possible", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information).Equals(DialogResult.Yes) Then
                 Dim acCol As Long = Globals.ThisAddIn.Application.ActiveCell.Column
-                Dim acRows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                Dim acRows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim i As Long
-                ' Row 1 is left alone as a header. The upper bound is the used range's row count.
+                ' Row 1 is left alone as a header. The upper bound is the used range's last row.
                 For i = 2 To acRows
                     Dim acThisValue = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, acCol).Value
                     Globals.ThisAddIn.Application.ActiveSheet.Cells(i, acCol).value = REMOVEALPHANUMERIC(acThisValue)
@@ -38,7 +38,7 @@ Partial Public Class GlobalFunctions
 
 
                 Dim acCol As Long = Globals.ThisAddIn.Application.ActiveCell.Column
-                Dim acRows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                Dim acRows As Long = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim i As Long
                 For i = 2 To acRows
                     Dim acThisValue = Globals.ThisAddIn.Application.ActiveSheet.Cells(i, acCol).Value
@@ -62,7 +62,7 @@ Partial Public Class GlobalFunctions
             If MessageBox.Show("This Function removes multiple spaces in the Active Column. " + vbNewLine + " Undo Operations is not Possible.", "eCAAT", MessageBoxButtons.YesNo, MessageBoxIcon.Information).Equals(DialogResult.Yes) Then
                 Dim acCol As Long = Globals.ThisAddIn.Application.ActiveCell.Column
 
-                RowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count
+                RowCount = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Row + Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Rows.Count - 1
                 Dim st1 As String
                 Dim uni() As Char
                 Dim lngIdx As Integer
@@ -113,10 +113,10 @@ Partial Public Class GlobalFunctions
                 Dim acCol As Long = Globals.ThisAddIn.Application.ActiveCell.Column
 
                 ' Selecting a whole column reports 1048576 rows, the full worksheet height. The
-                ' loop then stops at the used-range row count instead of visiting every empty row
+                ' loop then stops at the used range's last row instead of visiting every empty row
                 ' below it.
                 If usedRowSelect = 1048576 Then
-                    usedRowSelect = Globals.ThisAddIn.Application.activesheet.usedrange.rows.count
+                    usedRowSelect = Globals.ThisAddIn.Application.activesheet.usedrange.row + Globals.ThisAddIn.Application.activesheet.usedrange.rows.count - 1
                 End If
                 Dim userRow As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
                 For i = 1 To usedRowSelect

@@ -57,9 +57,9 @@ Partial Public Class GlobalFunctions
                 rowCount = Globals.ThisAddIn.Application.Selection.Rows.Count
                 columnCount = Globals.ThisAddIn.Application.Selection.Columns.Count
                 ' 1048576 is the full row count of a worksheet, meaning a whole column was
-                ' selected. The loop is then limited to the used range's row count.
+                ' selected. The loop is then limited to the used range's last row.
                 If rowCount = 1048576 Then
-                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
 
                 ' The active cell's row, not the selection's first row, decides whether row 1 is
@@ -128,7 +128,7 @@ Partial Public Class GlobalFunctions
                 columnCount = Globals.ThisAddIn.Application.Selection.Columns.Count
                 ' Same whole-column limit as the upper-case command.
                 If rowCount = 1048576 Then
-                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                    rowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
                 End If
 
                 r_Cell = Globals.ThisAddIn.Application.ActiveCell.Row
