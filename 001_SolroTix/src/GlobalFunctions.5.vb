@@ -53,7 +53,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Time Series")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -344,7 +344,8 @@ Partial Public Class GlobalFunctions
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
         Catch ex As Exception
-
+            Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

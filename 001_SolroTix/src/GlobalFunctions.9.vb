@@ -71,7 +71,7 @@ Partial Public Class GlobalFunctions
                 Globals.ThisAddIn.Application.Selection.NumberFormat = "m/d/yyyy"
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

@@ -209,7 +209,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Character Stratification")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -236,7 +236,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Date Stratification")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -256,7 +256,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Keyfield Stratification")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
