@@ -1182,4 +1182,54 @@ Public Class CurateTests
         Assert.Equal({"Undo Operations is not possible in this function"}, a.Messages)
         Assert.Equal({"X 1", "A b", "Cd"}, {CStr(a.Sheet.Cells(2, 1).Value), CStr(a.Sheet.Cells(2, 2).Value), CStr(a.Sheet.Cells(2, 3).Value)})
     End Sub
+
+    ''' <summary>Runs the Search and Run entry with the range selected, answering Yes to its Yes/No box; returns column c, rows 1 to n.</summary>
+    Private Shared Function RunOnSelection(a As AddIn, name As String, selection As String, c As Integer, n As Integer) As String()
+        Dim sw = Diagnostics.Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 8000
+            Application.DoEvents() : Threading.Thread.Sleep(50)
+        End While
+        a.Press("Mnu_SearchAndRun")
+        Dim s = Application.OpenForms.OfType(Of SolroTix.Frm_Search_and_Run_eCAAT_BI_TS)().Single()
+        a.Sheet.Range(selection).Select()
+        Dim g = AddIn.Ctl(Of DataGridView)(s, "DGVResults1")
+        g.ClearSelection()
+        g.Rows.Cast(Of DataGridViewRow)().First(Function(r) CStr(r.Cells("Function").Value) = name).Selected = True
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible AndAlso x.GetType().Name = "MessageBoxForm").ToList()
+                                       Dim yes = f.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
+                                       If yes IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf yes.PerformClick)) Else f.Close()
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            AddIn.Ctl(Of Button)(s, "Btn_Run").PerformClick()
+        Finally
+            timer.Stop()
+            s.Close()
+        End Try
+        Return Enumerable.Range(1, n).Select(Function(r) CStr(a.Sheet.Cells(r, c).Value)).ToArray()
+    End Function
+
+    ''' <summary>Only cells of row 1 selected: row 1 is cleaned, not row 2 below the selection.</summary>
+    <Fact>
+    Public Sub SearchAndRun_AllSpaces_Row1Selected_CleansRow1NotRow2()
+        Dim a As New AddIn({"Party Name", "Amt X"}, {"a b", "c d"})
+        Assert.Equal({"PartyName", "a b"}, RunOnSelection(a, "All Spaces", "A1:B1", 1, 2))
+    End Sub
+
+    ''' <summary>A whole column: row 1 stays as the header, the rows below are cleaned.</summary>
+    <Fact>
+    Public Sub SearchAndRun_AllSpaces_WholeColumn_KeepsTheHeader()
+        Dim a As New AddIn({"Party Name"}, {"a b"}, {"c d"})
+        Assert.Equal({"Party Name", "ab", "cd"}, RunOnSelection(a, "All Spaces", "A:A", 1, 3))
+    End Sub
+
+    ''' <summary>A whole column of data that starts below two empty rows: the last rows are cleaned too.</summary>
+    <Fact>
+    Public Sub SearchAndRun_NonAlphaNumeric_WholeColumnBelowEmptyRows_CleansTheLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Party#Name"}, {"a#b"}, {"c#d"})
+        Assert.Equal({Nothing, Nothing, "PartyName", "ab", "cd"}, RunOnSelection(a, "Non-AlphaNumeric Characters", "A:A", 1, 5))
+    End Sub
 End Class
