@@ -241,9 +241,9 @@ Public Class Frm_RemoveAllSpaces
             Dim totalcol As Integer = Globals.ThisAddIn.Application.Selection.Columns.Count
             Dim SC As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             ' A whole-column selection reports 1048576 rows, the sheet's row limit. It is clipped
-            ' to the used-range row count so the loop does not walk empty rows.
+            ' to the used range's last row so the loop does not walk empty rows.
             If totalRow = 1048576 Then
-                totalRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                totalRow = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim SR As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
             For i As Integer = 1 To totalRow

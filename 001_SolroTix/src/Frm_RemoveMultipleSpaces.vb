@@ -237,8 +237,8 @@ Public Class Frm_RemoveMultipleSpaces
             Dim column As Integer
             Dim Totcolumn As Long = Globals.ThisAddIn.Application.ActiveCell.Column
             ' 1048576 is the row count of a whole-column selection, so a full-column pick is
-            ' limited to the used range instead of looping over every worksheet row.
-            If RowNo = 1048576 Then RowNo = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+            ' limited to the used range's last row instead of looping over every worksheet row.
+            If RowNo = 1048576 Then RowNo = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             RowToSelect = Globals.ThisAddIn.Application.ActiveCell.Row
             For row = 1 To RowNo
                 For column = 1 To ColumnNo

@@ -244,9 +244,9 @@ Public Class Frm_RemoveNonAlphaNumericCharacter
             Dim startCol As Long = Globals.ThisAddIn.Application.ActiveCell.Column
 
             ' 1048576 is the row count of an entire worksheet column. A whole-column selection is
-            ' cut down to the used range so that empty rows are not walked.
+            ' cut down to the used range's last row so that empty rows are not walked.
             If (noOfRows = 1048576) Then
-                noOfRows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
+                noOfRows = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
             End If
             Dim startRow As Integer = Globals.ThisAddIn.Application.ActiveCell.Row
 
