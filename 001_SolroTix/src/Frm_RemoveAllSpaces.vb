@@ -249,10 +249,11 @@ Public Class Frm_RemoveAllSpaces
             For i As Integer = 1 To totalRow
                 For J As Integer = 1 To totalcol
 
-                    ' When the selection starts in row 1, the first pass bumps i to 2, so the
-                    ' header row is never changed. For example, totalRow 5 gives rows 2, 3, 4 and
-                    ' 5. From then on i is not 1, so the rest runs through the Else branch.
-                    If i = 1 And SR = 1 Then
+                    ' When a selection of more than one row starts in row 1, the first pass bumps
+                    ' i to 2, so the header row is never changed. For example, totalRow 5 gives
+                    ' rows 2, 3, 4 and 5. From then on i is not 1, so the rest runs through the
+                    ' Else branch. A selection of row 1 alone is cleaned as it is.
+                    If i = 1 And SR = 1 And totalRow > 1 Then
                         i = i + 1
                         Dim OC = Globals.ThisAddIn.Application.Selection.Cells(i, J)
                         ' Each cell has its own Try, so a cell that fails to convert is left
