@@ -1232,4 +1232,19 @@ Public Class CurateTests
         Dim a As New AddIn({Nothing}, {Nothing}, {"Party#Name"}, {"a#b"}, {"c#d"})
         Assert.Equal({Nothing, Nothing, "PartyName", "ab", "cd"}, RunOnSelection(a, "Non-AlphaNumeric Characters", "A:A", 1, 5))
     End Sub
+
+    ''' <summary>The ribbon's form, Selected Range with only cells of row 1 selected: row 1 is cleaned, not row 2.</summary>
+    <Fact>
+    Public Sub Mnu_RemoveAllSpaces_SelectedRangeInRow1_CleansRow1NotRow2()
+        Dim a As New AddIn({"Party Name", "Amt X"}, {"a b", "c d"})
+        Press(a, "Mnu_RemoveAllSpaces", Sub(f)
+                                            a.Sheet.Range("A1:B1").Select()
+                                            AddIn.Ctl(Of RadioButton)(f, "Rb_SelectedRange").Checked = True
+                                            AddIn.Ctl(Of TextBox)(f, "Txt_StartingRange").Text = "A1"
+                                            AddIn.Ctl(Of TextBox)(f, "Txt_EndingRange").Text = "B1"
+                                            AddIn.Ctl(Of Button)(f, "Btn_OK").PerformClick()
+                                            If Not f.IsDisposed Then f.Close()
+                                        End Sub)
+        Assert.Equal({"PartyName", "a b"}, {CStr(a.Sheet.Cells(1, 1).Value), CStr(a.Sheet.Cells(2, 1).Value)})
+    End Sub
 End Class
