@@ -216,10 +216,10 @@ Partial Public Class GlobalFunctions
                 End If
                 Dim ie As Object
                 Dim je As Object
-                ' The row and column counts are used as the last row and column index. The range
-                ' therefore matches the data only when the used range starts at A1.
-                ie = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                je = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                ' The last row and column index are the used range's first row and column plus
+                ' its row and column counts, so title rows above the table are allowed for.
+                ie = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
+                je = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
                 ' The range starts at row 2, so row 1 is left as a header.
                 Range1 = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(2, 1), Globals.ThisAddIn.Application.Cells(ie, je))
                 Range1.Select()
@@ -251,8 +251,8 @@ Partial Public Class GlobalFunctions
                 End If
                 Dim i As Object
                 Dim j As Object
-                i = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                j = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                i = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
+                j = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
                 Range1 = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(2, 1), Globals.ThisAddIn.Application.Cells(i, j))
                 Range1.Select()
                 STartProgressBar()
@@ -280,7 +280,7 @@ Partial Public Class GlobalFunctions
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
         Catch ex As Exception
-
+            EndProgressBar()
         End Try
         Globals.ThisAddIn.Application.ScreenUpdating = True
         Globals.ThisAddIn.Application.DisplayAlerts = True

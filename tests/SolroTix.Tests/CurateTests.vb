@@ -732,6 +732,29 @@ Public Class CurateTests
         Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 4).Interior.Color))
     End Sub
 
+    ''' <summary>The same job as Search and Run starts it (GlobalFunctions.Mnu_EC_HLAlternateRows), answered Yes and OK.</summary>
+    <Fact>
+    Public Sub Mnu_EC_HLAlternateRows_TableBelowEmptyRowsColoursItsLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3}, {"Delta", 4}, {"Echo", 5})
+        Dim seen As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 200}
+        AddHandler timer.Tick, Sub()
+                                   For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Visible).ToList()
+                                       Dim b = f.Controls.OfType(Of Button)().FirstOrDefault(Function(x) x.Text.Replace("&", "") = "Yes" OrElse x.Text = "OK")
+                                       If b IsNot Nothing AndAlso seen.Add(f) Then f.BeginInvoke(New MethodInvoker(AddressOf b.PerformClick))
+                                   Next
+                               End Sub
+        timer.Start()
+        Try
+            SolroTix.GlobalFunctions.Mnu_EC_HLAlternateRows()
+        Finally
+            timer.Stop()
+        End Try
+        Dim white = CDbl(a.Sheet.Cells(4, 1).Interior.Color)
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(7, 2).Interior.Color))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(8, 2).Interior.Color))
+    End Sub
+
     <Fact>
     Public Sub Mnu_HighlightErrors_ColoursErrorCells()
         Dim a As New AddIn({"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3})
