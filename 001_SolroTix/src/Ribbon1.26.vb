@@ -65,13 +65,13 @@ Partial Public Class Ribbon1
                     Exit Sub
 
                 End If
-                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                columncount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
+                columncount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
 
-                ' Counts are used as the last row and column index, so this covers the data only
-                ' when the used range starts at A1. Row 1 is left out as the header. With a
-                ' one-row used range the corners are rows 2 and 1, so the range becomes A1 through
-                ' row 2.
+                ' The last row and column index are the used range's first row and column plus its
+                ' counts, so title rows above the table are allowed for. Row 1 is left out as the
+                ' header. With a one-row used range at row 1 the corners are rows 2 and 1, so the
+                ' range becomes A1 through row 2.
                 xlrange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(2, 1), Globals.ThisAddIn.Application.Cells(rowcount, columncount))
                 xlrange.Select()
                 ' The progress bar starts only after the colour is chosen, so cancelling the
@@ -104,8 +104,8 @@ Partial Public Class Ribbon1
                     Exit Sub
 
                 End If
-                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
-                columncount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count
+                rowcount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.row + Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count - 1
+                columncount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.column + Globals.ThisAddIn.Application.ActiveSheet.usedrange.columns.count - 1
 
                 xlrange = Globals.ThisAddIn.Application.Range(Globals.ThisAddIn.Application.Cells(2, 1), Globals.ThisAddIn.Application.Cells(rowcount, columncount))
                 xlrange.Select()
@@ -138,6 +138,7 @@ Partial Public Class Ribbon1
             Globals.ThisAddIn.Application.Range("A1:A1").Select()
             GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
         Catch ex As Exception
+            GlobalVariable1.EndProgressBar()
         End Try
         GlobalFunctions.ExcelDisplayAndScreenupdationTrueStatus()
         Try

@@ -732,6 +732,18 @@ Public Class CurateTests
         Assert.NotEqual(white, CDbl(a.Sheet.Cells(5, 4).Interior.Color))
     End Sub
 
+    ''' <summary>A table under two empty rows: the rows at its end are coloured too.</summary>
+    <Fact>
+    Public Sub Mnu_HighlightAlternateRows_TableBelowEmptyRowsColoursItsLastRows()
+        Dim a As New AddIn({Nothing}, {Nothing}, {"Name", "Amount"}, {"Acme", 1}, {"Beta", 2}, {"Gamma", 3}, {"Delta", 4}, {"Echo", 5})
+        Press(a, "Mnu_HighlightAlternateRows", Sub(f)
+                                                   f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
+                                               End Sub)
+        Dim white = CDbl(a.Sheet.Cells(4, 1).Interior.Color)
+        Assert.NotEqual(white, CDbl(a.Sheet.Cells(7, 2).Interior.Color))
+        Assert.Equal(white, CDbl(a.Sheet.Cells(8, 2).Interior.Color))
+    End Sub
+
     ''' <summary>The same job as Search and Run starts it (GlobalFunctions.Mnu_EC_HLAlternateRows), answered Yes and OK.</summary>
     <Fact>
     Public Sub Mnu_EC_HLAlternateRows_TableBelowEmptyRowsColoursItsLastRows()
