@@ -836,6 +836,20 @@ Public Class ProfileTests
                      Enumerable.Range(1, 3).Select(Function(r) String.Join("|", Enumerable.Range(1, 5).Select(Function(c) CStr(ws.Cells(r, c).Value)))).ToArray())
     End Sub
 
+    ''' <summary>From Search and Run, on a sheet that the field load rejects (its one column is named F1): the rename
+    ''' message, and the form does not open.</summary>
+    <Fact>
+    Public Sub SearchAndRun_ExtractEmailIds_RejectedSheetOpensNoForm()
+        Dim a As New AddIn({"F1"}, {"ann@acme.com"})
+        Dim forms As New List(Of String)
+        Dim msgs = a.RunFromSearch("Extract Email Ids", Sub(f)
+                                                            forms.Add(f.Name)
+                                                            f.Close()
+                                                        End Sub)
+        Assert.Contains("Please rename Worksheet with valid name (without special characters).", msgs)
+        Assert.Empty(forms)
+    End Sub
+
     <Fact>
     Public Sub Mnu_Extract_EmailID_NoColumnTicked_SaysSelectTheColumn()
         Dim a As New AddIn({"Party", "Contact"}, {"Acme", "ann@acme.com"})
