@@ -232,7 +232,7 @@ Public Class FrmUs
             Case Is = "04"
                 Get_Month_from_Number = "APR"
             Case Is = "05"
-                Get_Month_from_Number = "May"
+                Get_Month_from_Number = "MAY"
             Case Is = "06"
                 Get_Month_from_Number = "JUN"
             Case Is = "07"

@@ -358,7 +358,7 @@ Public Class Frm_LicenseInfo
             Case "04"
                 Return ("APR")
             Case "05"
-                Return ("May")
+                Return ("MAY")
             Case "06"
                 Return ("JUN")
             Case "07"

@@ -280,7 +280,7 @@ Public Class FrmUs
             Case "04"
                 Return "APR"
             Case "05"
-                Return "May"
+                Return "MAY"
             Case "06"
                 Return "JUN"
             Case "07"
