@@ -14,15 +14,15 @@ Partial Public Class GlobalFunctions
             Dim strUndoFileLocation As String = Nothing
             strUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strOriginalFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
+            Dim strOriginalFileName() As String = {System.IO.Path.GetFileNameWithoutExtension(Globals.ThisAddIn.Application.ActiveWorkbook.Name), System.IO.Path.GetExtension(Globals.ThisAddIn.Application.ActiveWorkbook.Name)}
             ' A workbook named "Ledger.xlsx" gives the undo copy "Ledger_undo.xlsx". Each run
             ' overwrites the one undo file for that workbook name.
             strOriginalFileName(0) = strOriginalFileName(0) & "_undo"
             ' File.Delete does nothing when the file is absent, so the first run still saves. A
             ' missing UndoFiles folder throws here, and the empty Catch then skips the whole undo
             ' step.
-            System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1))
-            UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1) & ""
+            System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & strOriginalFileName(1))
+            UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & strOriginalFileName(1) & ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
         Catch ex As Exception
         End Try
@@ -43,6 +43,7 @@ Partial Public Class GlobalFunctions
             ' This is outside the If, so usage is recorded even when the user answers No.
             GlobalVariable1.eCAAT_UpdateMostUsedFunctions("To Currency") 'tab,mosfunctions
         Catch ex As Exception
+            MessageBox.Show("The selected cells could not be converted to Currency format.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
     End Sub
 
@@ -53,10 +54,10 @@ Partial Public Class GlobalFunctions
             Dim strUndoFileLocation As String = Nothing
             strUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strOriginalFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
+            Dim strOriginalFileName() As String = {System.IO.Path.GetFileNameWithoutExtension(Globals.ThisAddIn.Application.ActiveWorkbook.Name), System.IO.Path.GetExtension(Globals.ThisAddIn.Application.ActiveWorkbook.Name)}
             strOriginalFileName(0) = strOriginalFileName(0) & "_undo"
-            System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1))
-            UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1) & ""
+            System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & strOriginalFileName(1))
+            UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & strOriginalFileName(1) & ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
         Catch ex As Exception
         End Try
@@ -234,12 +235,12 @@ Partial Public Class GlobalFunctions
             Dim strUndoFileLocation As String = Nothing
             strUndoFileLocation = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             UndoFileName = Globals.ThisAddIn.Application.ActiveWorkbook.Name
-            Dim strOriginalFileName() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
+            Dim strOriginalFileName() As String = {System.IO.Path.GetFileNameWithoutExtension(Globals.ThisAddIn.Application.ActiveWorkbook.Name), System.IO.Path.GetExtension(Globals.ThisAddIn.Application.ActiveWorkbook.Name)}
             ' Unlike the other commands, the time stamp gives each rename its own undo copy
             ' instead of overwriting one.
-            strOriginalFileName(0) = strOriginalFileName(0) & "_undo" & Date.Now.Date & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
-            System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1))
-            UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & "." & strOriginalFileName(1) & ""
+            strOriginalFileName(0) = strOriginalFileName(0) & "_undo" & Date.Now.Date.ToString("yyyyMMdd") & "_" & Date.Now.Hour & "_" & Date.Now.Minute & "_" & Date.Now.Second
+            System.IO.File.Delete(strUndoFileLocation & "\" & strOriginalFileName(0) & strOriginalFileName(1))
+            UndoFileLocation = strUndoFileLocation & "\" & strOriginalFileName(0) & strOriginalFileName(1) & ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
             ' This is inside the save Try, so a failed undo save also skips the usage record.
             GlobalVariable1.eCAAT_UpdateMostUsedFunctions("Change Sheet Name") 'tab,mosfunctions
