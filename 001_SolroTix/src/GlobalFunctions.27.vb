@@ -81,7 +81,7 @@ Partial Public Class GlobalFunctions
                                         If size.Length = 2 Then
                                             Dim t_val = t_value_array(0) + "," + size(0) + "." + size(1)
                                             Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).value = t_val
-                                            Globals.ThisAddIn.Application.ActiveSheet.columns(ccolcount).numberformat = "$0.00"
+                                            Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).EntireColumn.numberformat = "$0.00"
                                         Else
                                         End If
                                     Catch ex As Exception
@@ -90,6 +90,7 @@ Partial Public Class GlobalFunctions
                                     Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).value = value1_2
                                 End If
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("The selected column is not a number", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End Try
@@ -105,7 +106,7 @@ Partial Public Class GlobalFunctions
                                         Try
                                             Dim t_val_le = t_valuee_array(0) + "," + size1(0) + "." + size1(1)
                                             Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).value = t_val_le
-                                            Globals.ThisAddIn.Application.ActiveSheet.columns(ccolcount).numberformat = "$0.00"
+                                            Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).EntireColumn.numberformat = "$0.00"
                                         Catch ex As Exception
                                         End Try
                                     Else
@@ -114,6 +115,7 @@ Partial Public Class GlobalFunctions
                                     Globals.ThisAddIn.Application.Selection.Cells(crowcount, ccolcount).value = value1_2e
                                 End If
                             Catch ex As Exception
+                                EndPrb()
                                 MessageBox.Show("The selected column is not a number", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                                 Exit Sub
                             End Try
