@@ -248,6 +248,17 @@ Public Class UtilitiesTests
         Assert.Equal(tool, ToolOfEntry(menu, name))
     End Sub
 
+    ''' <summary>A sampling entry refused for a missing type turns its sampling flag off again: the entries run after it
+    ''' do not run as samples.</summary>
+    <Fact>
+    Public Sub Mnu_SearchAndRun_SamplingEntriesRefusedForAMissingType_LeaveSamplingOff()
+        Dim a As New AddIn({"Amount", "Qty"}, {100, 1}, {250, 2})
+        Assert.Equal({"No Character Field Available."}, a.RunFromSearch("TotCount", Sub(f) f.Close()))
+        Assert.False(SolroTix.GlobalVariable1.Sampling_Status)
+        Assert.Equal({"No Date Field Available."}, a.RunFromSearch("Date", Sub(f) f.Close(), "Profile"))
+        Assert.False(SolroTix.GlobalVariable1.IsitForSampling)
+    End Sub
+
     ''' <summary>In the recently used list the last column is the function's name, not the favourites' tick box: a click
     ''' on a name (there, as in the favourites view) leaves it as it is.</summary>
     <Fact>
