@@ -37,19 +37,21 @@ Partial Public Class Ribbon1
         End Try
         'OneDrive Completed
         GlobalVariable1.IsitForSampling = True
-        ' The sampling flag is set before the metadata load and cleared only after the dialog
-        ' closes, so it stays on for the whole dialog.
+        ' The sampling flag is set before the metadata load and cleared after the dialog closes
+        ' or on an exit before it, so it stays on for the whole dialog.
         LoadGlobalVariables()
         RemovingSpecialCharctersFromColumnName()
         ' Compared as text. An unset (Nothing) CloseForm is not equal to "True", so the command
         ' continues.
         If CloseForm = "True" Then
+            GlobalVariable1.IsitForSampling = False
             Exit Sub
         End If
         ' The progress bar is ended before any message box or dialog is shown.
         EndProgressBar()
         If gCFDate.Count = 0 Then
             MessageBox.Show("No Date Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            GlobalVariable1.IsitForSampling = False
         Else
             ' A missing numeric field is only a warning here; the date field is the one that is
             ' required.
@@ -60,6 +62,7 @@ Partial Public Class Ribbon1
                 ' DialogResult.Cancel, so only Cancel stops the command and OK goes on to the
                 ' dialog.
                 If obj = 2 Then
+                    GlobalVariable1.IsitForSampling = False
                     Exit Sub
                 End If
             End If
@@ -98,11 +101,13 @@ Partial Public Class Ribbon1
         LoadGlobalVariables()
         RemovingSpecialCharctersFromColumnName()
         If CloseForm = "True" Then
+            GlobalVariable1.IsitForSampling = False
             Exit Sub
         End If
         EndProgressBar()
         If gCFStr.Count = 0 Then
             MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            GlobalVariable1.IsitForSampling = False
         Else
             If gCFNum.Count = 0 Then
                 Dim obj As Integer
@@ -110,6 +115,7 @@ Partial Public Class Ribbon1
                 ' 2 is DialogResult.Cancel. Only Cancel stops here, and OK opens the dialog
                 ' without a numeric field.
                 If obj = 2 Then
+                    GlobalVariable1.IsitForSampling = False
                     Exit Sub
                 End If
             End If
@@ -213,6 +219,7 @@ Partial Public Class Ribbon1
                 EndProgressBar()
                 If gCFStr.Count = 0 Then
                     MessageBox.Show("No Character Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Sampling_Status = False
                     Exit Sub
                 End If
                 If gCFNum.Count = 0 Then
@@ -416,6 +423,7 @@ Partial Public Class Ribbon1
             ' No CheckVal branch here: whenever any field exists, the dialog opens.
             If gCFAllFields.Count = 0 Then
                 MessageBox.Show("No Field Available.", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Sampling_Status = False
                 Exit Sub
             End If
 

@@ -460,8 +460,8 @@ Partial Public Class Ribbon1
         Catch ex As Exception
 
         End Try
-        ' IsitForSampling goes back to False only after the dialog closes. Both early exits below
-        ' leave it True.
+        ' IsitForSampling goes back to False after the dialog closes, or when no numeric field
+        ' or anything else stops the command before it.
         IsitForSampling = True
 
 
@@ -469,6 +469,7 @@ Partial Public Class Ribbon1
         LoadGlobalVariables()
         RemovingSpecialCharctersFromColumnName()
         If CloseForm = "True" Then
+            IsitForSampling = False
             Exit Sub
         End If
 
@@ -477,6 +478,7 @@ Partial Public Class Ribbon1
         ' This handler needs a numeric field, not just any field.
         If gCFNum.Count = 0 Then
             System.Windows.Forms.MessageBox.Show("No Numeric Field Available.", "eCAAT", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
+            IsitForSampling = False
             Exit Sub
         Else
 

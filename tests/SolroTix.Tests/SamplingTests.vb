@@ -121,6 +121,18 @@ Public Class SamplingTests
         Assert.Equal({"No Character Field Available.", "No Character Field Available.", "No Date Field Available.", "No Date Field Available."}, numbers.Messages)
     End Sub
 
+    ''' <summary>A job refused for a missing type turns its sampling flag off again, as its dialog's close does: the
+    ''' jobs after it do not run as samples.</summary>
+    <Fact>
+    Public Sub Sampling_JobsRefusedForAMissingType_LeaveSamplingOff()
+        Dim numbers = Settled(New AddIn({"Amount", "Qty"}, {100, 1}, {200, 2}, {300, 3}))
+        numbers.Press("Mnu_TopLastX")
+        Assert.False(SolroTix.GlobalVariable1.Sampling_Status)
+        numbers.Press("Mnu_Sampl_SatDateB")
+        Assert.False(SolroTix.GlobalVariable1.IsitForSampling)
+        Assert.Equal({"No Character Field Available.", "No Date Field Available."}, numbers.Messages)
+    End Sub
+
     <Fact>
     Public Sub Sampling_NumericJobsOnATextOnlySheet_SayNoNumericField()
         Dim text = Settled(New AddIn({"Party", "Region"}, {"Acme", "North"}, {"Beta", "South"}, {"Cobalt", "East"}))
