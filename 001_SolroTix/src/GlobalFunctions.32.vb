@@ -258,10 +258,11 @@ Partial Public Class GlobalFunctions
             Dim UndoLoc As String = Nothing
             UndoLoc = "C:\ProgramData\PRISAREX\eCAAT\" & System.Environment.UserName & "\UndoFiles"
             Dim FileNamearr() As String = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name, "\.(?=[^.]*$)")
+            If FileNamearr.Length = 1 Then FileNamearr = {FileNamearr(0), "xlsx"}
 
             ' For "Ledger.xlsx" the copy is "Ledger_undo.xlsx" in UndoFiles. Only the text before
-            ' the last dot and the part after it are used. A name with no dot fails on index 1.
-            ' That error is caught and UndoFileLocation stays Nothing, but the sort still runs.
+            ' the last dot and the part after it are used. A name with no dot, such as an unsaved
+            ' "Book1", gets the extension xlsx, so its copy is saved too.
             FileNamearr(0) = FileNamearr(0) & "_undo"
             ' Removes an earlier undo copy with the same name. File.Delete does not raise for a
             ' missing file, but it raises when the folder is absent, and then no copy is saved.
@@ -283,6 +284,8 @@ Partial Public Class GlobalFunctions
                 For j = 1 To wscount
 
                     Dim wsName As String = Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(j).Name
+                    ' A hidden sheet cannot be activated, so it is left as it is.
+                    If Globals.ThisAddIn.Application.ActiveWorkbook.Worksheets(j).Visible <> Excel.XlSheetVisibility.xlSheetVisible Then Continue For
 
                     ' The ranges below come from ActiveSheet, so each sheet has to be active in
                     ' turn.
@@ -294,9 +297,10 @@ Partial Public Class GlobalFunctions
                     sortBy = Globals.ThisAddIn.Application.ActiveSheet.UsedRange.address
 
                     ' An address such as "$A$1:$F$120" yields "F120", so the sort range is
-                    ' "A2:F120". A one-cell used range has no colon, so index 1 raises and the
-                    ' catch skips all remaining sheets.
+                    ' "A2:F120". A one-cell used range has no colon and nothing to sort, so that
+                    ' sheet is left as it is.
                     Dim Array1() As String = sortBy.Split(":")
+                    If Array1.Length < 2 Then Continue For
                     Array1(1) = Array1(1).Replace("$", "")
 
                     Globals.ThisAddIn.Application.ActiveSheet.Range("A2").Select()
@@ -334,6 +338,7 @@ Partial Public Class GlobalFunctions
             ' If a sheet fails partway through, the sheets already sorted stay sorted.
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
         End Try
 
@@ -392,11 +397,13 @@ Partial Public Class GlobalFunctions
                     If cDs.Tables(0).Rows.Count = 0 Then
                         EndProgressBar()
                         MessageBox.Show("No Records Found", "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        RemoveRandomSortColumn()
                         Exit Sub
                     End If
                 Else
                     MessageBox.Show(WINCER_Err_Msg, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     EndProgressBar()
+                    RemoveRandomSortColumn()
                     Exit Sub
                 End If
 
@@ -425,12 +432,26 @@ Partial Public Class GlobalFunctions
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            ' Saved even after an error, in whatever state the sheet was left.
+            ' Saved even after an error, once the added column is removed.
+            RemoveRandomSortColumn()
             Globals.ThisAddIn.Application.ActiveWorkbook.Save()
             Globals.ThisAddIn.Application.ScreenUpdating = True
             Globals.ThisAddIn.Application.DisplayAlerts = True
 
         End Try
+    End Sub
+
+    ''' <summary>
+    ''' Removes the column that Random Sort added (while it is still the last used column), saves,
+    ''' and turns screen updating and alerts back on.
+    ''' </summary>
+    Private Shared Sub RemoveRandomSortColumn()
+        If Globals.ThisAddIn.Application.ActiveSheet.cells(1, Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.count).value = "eCAAT_TS_SC_No" Then
+            Globals.ThisAddIn.Application.ActiveSheet.cells(1, Globals.ThisAddIn.Application.ActiveSheet.UsedRange.Columns.count).EntireColumn.Delete()
+            Globals.ThisAddIn.Application.ActiveWorkbook.Save()
+        End If
+        Globals.ThisAddIn.Application.ScreenUpdating = True
+        Globals.ThisAddIn.Application.DisplayAlerts = True
     End Sub
 
 End Class
