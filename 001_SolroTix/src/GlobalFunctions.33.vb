@@ -9,7 +9,7 @@ Public Partial Class GlobalFunctions
 
     ''' <summary>
     ''' Saves an undo copy of the active workbook, then sorts the selection in the order the user
-    ''' picks. Every error is swallowed, so the user gets no message on failure.
+    ''' picks. An error in making the undo copy is swallowed; a failed sort is shown to the user.
     ''' </summary>
     Public Shared Sub Mnu_SortBySelection_Click_New()
         'Ver 3.0.1 New Function
@@ -32,12 +32,13 @@ Public Partial Class GlobalFunctions
 
             Dim name As String = i(0)
 
-            ' The path is stored before SaveCopyAs runs, so if the save fails the variable still
-            ' holds this path although no new copy was written.
+            ' The path is stored before SaveCopyAs runs, and the catch clears it again if the
+            ' save fails.
             UndoFileLocation = oSfile + "\" + name + "." + i(1) + ""
             Globals.ThisAddIn.Application.ActiveWorkbook.SaveCopyAs(UndoFileLocation)
 
         Catch ex As Exception
+            UndoFileLocation = Nothing
         End Try
         ' This block is separate from the undo block, so the sort still runs when the copy could
         ' not be made.
@@ -67,10 +68,11 @@ Public Partial Class GlobalFunctions
             Else
                 Exit Sub
             End If
-            ' This is reached only after Apply succeeds, so a failed sort is swallowed by the
+            ' This is reached only after Apply succeeds, so a failed sort is reported by the
             ' catch and not counted.
             eCAAT_UpdateMostUsedFunctions("Sort - By Selection")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
