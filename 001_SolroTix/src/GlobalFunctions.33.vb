@@ -20,9 +20,9 @@ Public Partial Class GlobalFunctions
             oSfile = "C:\ProgramData\PRISAREX\eCAAT\" & Environment.UserName & "\UndoFiles"
             ' The workbook name is split at its last dot, so
             ' "Audit.xlsx" gives "Audit_undo.xlsx" in the UndoFiles folder. A name with no dot,
-            ' such as an unsaved workbook, has no i(1). The catch below then leaves
-            ' UndoFileLocation as Nothing and no copy is made.
+            ' such as an unsaved workbook, gets the extension xlsx, so its copy is made too.
             Dim i As String() = System.Text.RegularExpressions.Regex.Split(Globals.ThisAddIn.Application.ActiveWorkbook.Name.ToString, "\.(?=[^.]*$)")
+            If i.Length = 1 Then i = {i(0), "xlsx"}
 
             i(0) = i(0) + "_undo"
             ' Any earlier undo copy for this workbook is removed first so SaveCopyAs writes a
