@@ -23,16 +23,17 @@ Partial Public Class GlobalFunctions
             If vIntRowCount = 1048576 Then
                 vIntRowCount = Globals.ThisAddIn.Application.ActiveSheet.usedrange.rows.count
             End If
-            ' Only the active cell's row decides whether the header is skipped, not the top of the
-            ' selection.
+            ' The active cell's row (not the top of the selection) and the selected row count
+            ' decide whether the header is skipped.
             IntNewColor = Globals.ThisAddIn.Application.ActiveCell.Row
 
             For Temp1 = 1 To vIntRowCount
                 For TempCols = 1 To vIntColCount
 
-                    ' Bumping the counter to 2 skips row 1. Later columns then see 2 and take the
-                    ' other branch, so row 2 is still written once per column.
-                    If Temp1 = 1 And IntNewColor = 1 Then
+                    ' With more than one row selected, bumping the counter to 2 skips row 1. Later
+                    ' columns then see 2 and take the other branch, so row 2 is still written once
+                    ' per column.
+                    If Temp1 = 1 And IntNewColor = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         Temp1 = Temp1 + 1
                         Globals.ThisAddIn.Application.Selection.Cells(Temp1, TempCols).value = "P"
                         Globals.ThisAddIn.Application.Selection.Cells(Temp1, TempCols).font.Name = "Wingdings 2"

@@ -45,10 +45,10 @@ Partial Public Class GlobalFunctions
             StartInsertRow = Globals.ThisAddIn.Application.ActiveCell.Row
             For cnt = 1 To RowCnt
                 For cnt2 = 1 To colcnt
-                    ' When the active cell is on row 1, cnt is bumped to 2 inside the loop, so row
-                    ' 1 is never marked. Row 2 is then finished at cnt 2 and the loop goes on from
-                    ' row 3.
-                    If cnt = 1 And StartInsertRow = 1 Then
+                    ' When the active cell is on row 1 and more than one row is selected, cnt is
+                    ' bumped to 2 inside the loop, so row 1 is never marked. Row 2 is then finished
+                    ' at cnt 2 and the loop goes on from row 3.
+                    If cnt = 1 And StartInsertRow = 1 AndAlso Globals.ThisAddIn.Application.Selection.Rows.Count > 1 Then
                         cnt = cnt + 1
                         With Globals.ThisAddIn.Application.Selection.Cells(cnt, cnt2)
                             Globals.ThisAddIn.Application.Selection.Cells(cnt, cnt2).value = "O"
