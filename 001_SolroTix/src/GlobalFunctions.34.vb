@@ -67,6 +67,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("By Period")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -94,6 +95,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Aging")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -122,6 +124,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Monthly")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -147,6 +150,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Day Of Week")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -172,6 +176,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Quarterly")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -215,9 +220,11 @@ Partial Public Class GlobalFunctions
                 RSF.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
-        ' Outside the Try, as in the variance factor launcher; a Return from the field check still
-        ' skips it.
+        ' Outside the Try, as in the variance factor launcher; an exception or a Return from the
+        ' field check skips it.
         eCAAT_UpdateMostUsedFunctions("Relative Size Factor")
 
     End Sub
@@ -246,6 +253,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("MIS")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -270,6 +278,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Compute & Compare")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -295,6 +304,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Compute & Validate")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -319,6 +329,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Compute4Conditions")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -343,6 +354,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Numeric")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -364,6 +376,7 @@ Partial Public Class GlobalFunctions
             eCAAT_UpdateMostUsedFunctions("Character")
 
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -387,6 +400,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Exceptions")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -407,9 +421,10 @@ Partial Public Class GlobalFunctions
                 LIST.ShowDialog()
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
         End Try
-        ' Outside the Try, so it runs after a swallowed exception but not after a Return from the
-        ' field check.
+        ' Outside the Try; an exception or a Return from the field check skips it.
         eCAAT_UpdateMostUsedFunctions("List To Find")
 
     End Sub
@@ -432,6 +447,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Verify Numbers")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -452,6 +468,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Dynamic Query")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -474,6 +491,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Benford's Law")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -494,6 +512,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Trend Analysis")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -514,6 +533,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Time Series")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -540,6 +560,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Correlation")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -588,6 +609,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("3-way Matching")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -612,6 +634,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Append Files")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>
@@ -636,6 +659,7 @@ Partial Public Class GlobalFunctions
             End If
             eCAAT_UpdateMostUsedFunctions("Consolidate")
         Catch ex As Exception
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
     ''' <summary>

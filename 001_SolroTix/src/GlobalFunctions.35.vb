@@ -60,7 +60,7 @@ Partial Public Class GlobalFunctions
             ScriptFrm.ShowDialog()
             Call eCAAT_UpdateMostUsedFunctions("eLambda")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         ' Placed after the Try block so these settings come back after a caught exception. An Exit
         ' Sub inside the Try skips them.
@@ -91,7 +91,7 @@ Partial Public Class GlobalFunctions
             End If
             Call eCAAT_UpdateMostUsedFunctions("Vallidate Patterns")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         Globals.ThisAddIn.Application.DisplayAlerts = True
@@ -118,7 +118,7 @@ Partial Public Class GlobalFunctions
             Call eCAAT_UpdateMostUsedFunctions("Vallidate GSTIN")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -153,7 +153,7 @@ Partial Public Class GlobalFunctions
 
             Call eCAAT_UpdateMostUsedFunctions("Extract Email ID")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -184,7 +184,7 @@ Partial Public Class GlobalFunctions
 
             Call eCAAT_UpdateMostUsedFunctions("Validate Domain")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -224,7 +224,7 @@ Partial Public Class GlobalFunctions
 
             Call eCAAT_UpdateMostUsedFunctions("Validate Mobile No.")
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -245,7 +245,7 @@ Partial Public Class GlobalFunctions
                 frmLuhn.ShowDialog()
             End If
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
         Globals.ThisAddIn.Application.DisplayAlerts = True
         Globals.ThisAddIn.Application.ScreenUpdating = True
@@ -324,7 +324,7 @@ Partial Public Class GlobalFunctions
             Call eCAAT_UpdateMostUsedFunctions("Analytical Review")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
@@ -351,7 +351,7 @@ Partial Public Class GlobalFunctions
             Call eCAAT_UpdateMostUsedFunctions("Debit and Credit Column")
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 #End Region
@@ -372,7 +372,7 @@ Partial Public Class GlobalFunctions
 
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "eCAAT", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
